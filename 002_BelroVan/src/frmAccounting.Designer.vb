@@ -1,0 +1,4 @@
+Partial Class frmAccounting
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmFroGro
+	Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtGroupStatus As System.Windows.Forms.TextBox
+    Friend WithEvents cboIATA As System.Windows.Forms.ComboBox
+    Friend WithEvents cboGuaranteeType As System.Windows.Forms.ComboBox
+    Friend WithEvents cboTax As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDepReq As System.Windows.Forms.TextBox
+    Friend WithEvents txtDepPaid As System.Windows.Forms.TextBox
+    Friend WithEvents txtDepositDue As System.Windows.Forms.TextBox
+    Friend WithEvents txtContactFName As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents pbCancel As System.Windows.Forms.PictureBox
+    Friend WithEvents pbSave As System.Windows.Forms.PictureBox
+    Friend WithEvents btnShowPickUps As System.Windows.Forms.Button
+    Friend WithEvents cboCountry As System.Windows.Forms.ComboBox
+    Friend WithEvents txtGroupID As System.Windows.Forms.TextBox
+    Friend WithEvents txtSearchGroupID As System.Windows.Forms.TextBox
+    Friend WithEvents btnPackages As System.Windows.Forms.Button
+    Friend WithEvents cmdAvail As System.Windows.Forms.Button
+    Friend WithEvents txtSpecialRequest As System.Windows.Forms.TextBox
+    Friend WithEvents btnCalDep As System.Windows.Forms.Button
+    Friend WithEvents cboConf As System.Windows.Forms.ComboBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents txtExpDate As System.Windows.Forms.TextBox
+    Friend WithEvents btnRefund As System.Windows.Forms.Button
+    Friend WithEvents txtBalance As System.Windows.Forms.TextBox
+    Friend WithEvents lblBalance As System.Windows.Forms.Label
+    Friend WithEvents cboCustomConfLetter As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents lblLanguage As System.Windows.Forms.Label
+    Friend WithEvents cboLanguage As System.Windows.Forms.ComboBox
+    Friend WithEvents btnRoomAll As System.Windows.Forms.Button
+    Friend WithEvents txtAllocDropDays As Controls.DataColumnBox
+    Friend WithEvents cboAllocDropCode As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnCalAll As System.Windows.Forms.Button
+    Friend WithEvents txtAllocationDrop As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents pbEventCal As System.Windows.Forms.PictureBox
+    Friend WithEvents txtHSPGroupID As System.Windows.Forms.TextBox
+    Friend WithEvents btnNewArrival As System.Windows.Forms.Button
+    Friend WithEvents btnReactivate As System.Windows.Forms.Button
+    Friend WithEvents cboPhoneType1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPhoneType2 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtState As System.Windows.Forms.TextBox
+    Friend WithEvents btnCalAllocDrop As System.Windows.Forms.Button
+    Friend WithEvents btnCompanyAdd As System.Windows.Forms.Button
+    Friend WithEvents btnSource As System.Windows.Forms.Button
+    Friend WithEvents grpActivities As System.Windows.Forms.GroupBox
+    Friend WithEvents lblSelectedActivity As System.Windows.Forms.Label
+    Friend WithEvents btnCal3 As System.Windows.Forms.Button
+    Friend WithEvents txtSDDate As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+End Class

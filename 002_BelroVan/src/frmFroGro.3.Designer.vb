@@ -1,0 +1,55 @@
+Partial Class frmFroGro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grdActivities As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Cal2 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents grdActivityDetails As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents grpGroupActvdetails As System.Windows.Forms.GroupBox
+    Friend WithEvents txtActivityCharge As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtActivityTax As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents btnShowExistingActv As System.Windows.Forms.Button
+    Friend WithEvents btnReserveNewActv As System.Windows.Forms.Button
+    Friend WithEvents txtActivityTotal As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents btnShowExistingActv1 As System.Windows.Forms.Button
+    Friend WithEvents btnReserveNewActv1 As System.Windows.Forms.Button
+    Friend WithEvents pbArrowLL As System.Windows.Forms.PictureBox
+    Friend WithEvents pbArrowRR As System.Windows.Forms.PictureBox
+    Friend WithEvents pbArrowL As System.Windows.Forms.PictureBox
+    Friend WithEvents pbArrowR As System.Windows.Forms.PictureBox
+    Friend WithEvents grdResActivityDetail As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents btnVoid As System.Windows.Forms.Button
+    Friend WithEvents ChkAllowFDPickUp As System.Windows.Forms.CheckBox
+    Friend WithEvents cboDiscount As System.Windows.Forms.ComboBox
+    Friend WithEvents grpBWGroupInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAllocations As System.Windows.Forms.Button
+    Friend WithEvents txtGroupPlannerLORDATIX As System.Windows.Forms.TextBox
+    Friend WithEvents txtBWComments As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txteLeadID As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroupOnlineURL As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtBWRatePlanCode As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents cboGuaranteeMethod As System.Windows.Forms.ComboBox
+    Friend WithEvents txtBWGroupID As System.Windows.Forms.TextBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents cboCancelPolicy As System.Windows.Forms.ComboBox
+    Friend WithEvents cboGroupType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents cboBookingChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents btnBWGroupInfo As System.Windows.Forms.Button
+    Friend WithEvents pbCancelBWInfo As System.Windows.Forms.PictureBox
+    Friend WithEvents pbSaveBWInfo As System.Windows.Forms.PictureBox
+    Friend WithEvents cboGroupPlannerAddrType As System.Windows.Forms.ComboBox
+    Friend WithEvents btnReSync As System.Windows.Forms.Button
+    Friend WithEvents btnRestrictions As System.Windows.Forms.Button
+    Friend WithEvents grpRestrictions As System.Windows.Forms.GroupBox
+End Class

@@ -1,0 +1,64 @@
+Partial Class frmFroRes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdAvail As System.Windows.Forms.Button
+    Friend WithEvents txtMultipleResID As System.Windows.Forms.TextBox
+    Friend WithEvents btnNewReq As System.Windows.Forms.Button
+    Friend WithEvents txtGroupName As System.Windows.Forms.TextBox
+    Friend WithEvents txtCentralConf As System.Windows.Forms.TextBox
+    Friend WithEvents txtResMadeBy As System.Windows.Forms.TextBox
+    Friend WithEvents cboCountry As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDeposit As System.Windows.Forms.TextBox
+    Friend WithEvents txtTotals As System.Windows.Forms.TextBox
+    Friend WithEvents txtBalance As System.Windows.Forms.TextBox
+    Friend WithEvents btnPackages As System.Windows.Forms.Button
+    Friend WithEvents lblWknd As System.Windows.Forms.Label
+    Friend WithEvents lblDay As System.Windows.Forms.Label
+    Friend WithEvents lblDeposit As System.Windows.Forms.Label
+    Friend WithEvents lblTotals As System.Windows.Forms.Label
+    Friend WithEvents txtSpecialRequest As System.Windows.Forms.TextBox
+    Friend WithEvents lblOverRide As System.Windows.Forms.Label
+    Friend WithEvents btnTA As System.Windows.Forms.Button
+    Friend WithEvents cboGuaranteeType As System.Windows.Forms.ComboBox
+    Friend WithEvents lblGuaranteeType As System.Windows.Forms.Label
+    Friend WithEvents btnRefund As System.Windows.Forms.Button
+    Friend WithEvents txtExpDate As System.Windows.Forms.TextBox
+    Friend WithEvents grpGuestIncentive As System.Windows.Forms.GroupBox
+    Friend WithEvents grpGuestTotals As System.Windows.Forms.GroupBox
+    Friend WithEvents txtNumNights As System.Windows.Forms.TextBox
+    Friend WithEvents txtRoomRev As System.Windows.Forms.TextBox
+    Friend WithEvents txtMemberNum As System.Windows.Forms.TextBox
+    Friend WithEvents txtEffectiveDate As System.Windows.Forms.TextBox
+    Friend WithEvents txtFirstDate As System.Windows.Forms.TextBox
+    Friend WithEvents txtLastDate As System.Windows.Forms.TextBox
+    Friend WithEvents txtFranchiseMemberID As System.Windows.Forms.TextBox
+    Friend WithEvents cboRatePrivate As System.Windows.Forms.ComboBox
+    Friend WithEvents btnHistoryOld As System.Windows.Forms.Button
+    Friend WithEvents btnHistoryNew As System.Windows.Forms.Button
+    Friend WithEvents txtBirthDate As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lblFolioName As System.Windows.Forms.Label
+    Friend WithEvents txtFolioName As System.Windows.Forms.TextBox
+    Friend WithEvents txtTWConfReq As System.Windows.Forms.TextBox
+    Friend WithEvents lblTWConfReq As System.Windows.Forms.Label
+    Friend WithEvents lblTWCxlReq As System.Windows.Forms.Label
+    Friend WithEvents btnViewCL As System.Windows.Forms.Button
+    Friend WithEvents btnSource As System.Windows.Forms.Button
+    Friend WithEvents txtMinStay As System.Windows.Forms.TextBox
+    Friend WithEvents lblMinStay As System.Windows.Forms.Label
+    Friend WithEvents txtResStatus As System.Windows.Forms.TextBox
+    Friend WithEvents pbAirport As System.Windows.Forms.PictureBox
+    Friend WithEvents pbDriverLicense As System.Windows.Forms.PictureBox
+    Friend WithEvents btnScanID As System.Windows.Forms.Button
+    Friend WithEvents txtMadeByAreaCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtMadeByCountryCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtMadeByPhone As System.Windows.Forms.TextBox
+    Friend WithEvents lblDowArr As System.Windows.Forms.Label
+    Friend WithEvents lblDowDep As System.Windows.Forms.Label
+    Friend WithEvents btnGotoFolio As System.Windows.Forms.Button
+    Friend WithEvents txtAltConf As System.Windows.Forms.TextBox
+    Friend WithEvents chkDoNotMove As System.Windows.Forms.CheckBox
+    Friend WithEvents pbPrint As System.Windows.Forms.PictureBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+
+End Class

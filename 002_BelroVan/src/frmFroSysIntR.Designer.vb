@@ -1,0 +1,332 @@
+Option Compare Text
+Option Explicit On
+
+Imports System
+Imports System.Drawing
+Imports System.Windows.Forms
+
+Partial Class frmFroSysIntR
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    Friend WithEvents Cal1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents lblTotal As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lblRecNum As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents pbRefresh As System.Windows.Forms.PictureBox
+    Friend WithEvents pbMonitor As System.Windows.Forms.PictureBox
+    Friend WithEvents pbEnd As System.Windows.Forms.PictureBox
+    Friend WithEvents pbStart As System.Windows.Forms.PictureBox
+    Friend WithEvents lvReport As System.Windows.Forms.ListView
+    Friend WithEvents cbPC As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtDateEnd As System.Windows.Forms.TextBox
+    Friend WithEvents txtDateStart As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtCheck As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents tmrShowLog As System.Windows.Forms.Timer
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cbRev As System.Windows.Forms.ComboBox
+    Friend WithEvents txtRoom As System.Windows.Forms.TextBox
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFroSysIntR))
+        Me.Cal1 = New System.Windows.Forms.MonthCalendar()
+        Me.lblTotal = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.lblRecNum = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.pbRefresh = New System.Windows.Forms.PictureBox()
+        Me.pbMonitor = New System.Windows.Forms.PictureBox()
+        Me.pbEnd = New System.Windows.Forms.PictureBox()
+        Me.pbStart = New System.Windows.Forms.PictureBox()
+        Me.lvReport = New System.Windows.Forms.ListView()
+        Me.cbPC = New System.Windows.Forms.ComboBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.txtDateEnd = New System.Windows.Forms.TextBox()
+        Me.txtDateStart = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.txtCheck = New System.Windows.Forms.TextBox()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.tmrShowLog = New System.Windows.Forms.Timer(Me.components)
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.cbRev = New System.Windows.Forms.ComboBox()
+        Me.txtRoom = New System.Windows.Forms.TextBox()
+        Me.Label7 = New System.Windows.Forms.Label()
+        CType(Me.pbRefresh, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbMonitor, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbEnd, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbStart, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Cal1
+        '
+        Me.Cal1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.Cal1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Cal1.Location = New System.Drawing.Point(70, 96)
+        Me.Cal1.Name = "Cal1"
+        Me.Cal1.TabIndex = 219
+        Me.Cal1.Visible = False
+        '
+        'lblTotal
+        '
+        Me.lblTotal.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.lblTotal.Location = New System.Drawing.Point(402, 588)
+        Me.lblTotal.Name = "lblTotal"
+        Me.lblTotal.Size = New System.Drawing.Size(76, 16)
+        Me.lblTotal.TabIndex = 216
+        Me.lblTotal.Text = "0"
+        Me.lblTotal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label6
+        '
+        Me.Label6.Location = New System.Drawing.Point(286, 588)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(108, 16)
+        Me.Label6.TabIndex = 215
+        Me.Label6.Text = "Total Charges:"
+        '
+        'lblRecNum
+        '
+        Me.lblRecNum.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.lblRecNum.Location = New System.Drawing.Point(182, 588)
+        Me.lblRecNum.Name = "lblRecNum"
+        Me.lblRecNum.Size = New System.Drawing.Size(52, 16)
+        Me.lblRecNum.TabIndex = 214
+        Me.lblRecNum.Text = "0"
+        Me.lblRecNum.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(42, 588)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(136, 16)
+        Me.Label4.TabIndex = 213
+        Me.Label4.Text = "Number of Records:"
+        '
+        'pbRefresh
+        '
+        Me.pbRefresh.BackColor = System.Drawing.Color.Transparent
+        Me.pbRefresh.Image = CType(resources.GetObject("pbRefresh.Image"), System.Drawing.Image)
+        Me.pbRefresh.Location = New System.Drawing.Point(690, 44)
+        Me.pbRefresh.Name = "pbRefresh"
+        Me.pbRefresh.Size = New System.Drawing.Size(92, 44)
+        Me.pbRefresh.TabIndex = 212
+        Me.pbRefresh.TabStop = False
+        '
+        'pbMonitor
+        '
+        Me.pbMonitor.BackColor = System.Drawing.Color.Transparent
+        Me.pbMonitor.Image = CType(resources.GetObject("pbMonitor.Image"), System.Drawing.Image)
+        Me.pbMonitor.Location = New System.Drawing.Point(786, 44)
+        Me.pbMonitor.Name = "pbMonitor"
+        Me.pbMonitor.Size = New System.Drawing.Size(92, 44)
+        Me.pbMonitor.TabIndex = 211
+        Me.pbMonitor.TabStop = False
+        '
+        'pbEnd
+        '
+        Me.pbEnd.Image = My.Resources.Resources.frmFroRes___btnCal1
+        Me.pbEnd.Location = New System.Drawing.Point(266, 68)
+        Me.pbEnd.Name = "pbEnd"
+        Me.pbEnd.Size = New System.Drawing.Size(24, 20)
+        Me.pbEnd.TabIndex = 210
+        Me.pbEnd.TabStop = False
+        '
+        'pbStart
+        '
+        Me.pbStart.Image = My.Resources.Resources.frmFroRes___btnCal1
+        Me.pbStart.Location = New System.Drawing.Point(266, 44)
+        Me.pbStart.Name = "pbStart"
+        Me.pbStart.Size = New System.Drawing.Size(24, 20)
+        Me.pbStart.TabIndex = 209
+        Me.pbStart.TabStop = False
+        '
+        'lvReport
+        '
+        Me.lvReport.FullRowSelect = True
+        Me.lvReport.Location = New System.Drawing.Point(42, 160)
+        Me.lvReport.Name = "lvReport"
+        Me.lvReport.Size = New System.Drawing.Size(836, 416)
+        Me.lvReport.Sorting = System.Windows.Forms.SortOrder.Ascending
+        Me.lvReport.TabIndex = 207
+        Me.lvReport.UseCompatibleStateImageBehavior = False
+        Me.lvReport.View = System.Windows.Forms.View.Details
+        '
+        'cbPC
+        '
+        Me.cbPC.Items.AddRange(New Object() {"Guest Charges", "City Ledger Charges", "Lost Charges"})
+        Me.cbPC.Location = New System.Drawing.Point(472, 72)
+        Me.cbPC.Name = "cbPC"
+        Me.cbPC.Size = New System.Drawing.Size(176, 22)
+        Me.cbPC.TabIndex = 3
+        Me.cbPC.Text = "ComboBox1"
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(324, 76)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(144, 16)
+        Me.Label3.TabIndex = 204
+        Me.Label3.Text = "Charges:"
+        '
+        'txtDateEnd
+        '
+        Me.txtDateEnd.Location = New System.Drawing.Point(146, 68)
+        Me.txtDateEnd.Name = "txtDateEnd"
+        Me.txtDateEnd.Size = New System.Drawing.Size(112, 22)
+        Me.txtDateEnd.TabIndex = 1
+        Me.txtDateEnd.Text = "TextBox1"
+        '
+        'txtDateStart
+        '
+        Me.txtDateStart.Location = New System.Drawing.Point(146, 44)
+        Me.txtDateStart.Name = "txtDateStart"
+        Me.txtDateStart.Size = New System.Drawing.Size(112, 22)
+        Me.txtDateStart.TabIndex = 0
+        Me.txtDateStart.Text = "TextBox1"
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(46, 72)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(96, 16)
+        Me.Label2.TabIndex = 201
+        Me.Label2.Text = "End Date:"
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(46, 48)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(96, 16)
+        Me.Label1.TabIndex = 200
+        Me.Label1.Text = "Start Date:"
+        '
+        'txtCheck
+        '
+        Me.txtCheck.Location = New System.Drawing.Point(472, 120)
+        Me.txtCheck.Name = "txtCheck"
+        Me.txtCheck.Size = New System.Drawing.Size(116, 22)
+        Me.txtCheck.TabIndex = 5
+        '
+        'Label9
+        '
+        Me.Label9.Location = New System.Drawing.Point(324, 124)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(144, 16)
+        Me.Label9.TabIndex = 227
+        Me.Label9.Text = "Check Number:"
+        '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.Label10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Label10.Font = New System.Drawing.Font("Verdana", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.ForeColor = System.Drawing.Color.White
+        Me.Label10.Location = New System.Drawing.Point(6, 8)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(908, 28)
+        Me.Label10.TabIndex = 228
+        Me.Label10.Text = "Restaurant"
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'tmrShowLog
+        '
+        Me.tmrShowLog.Interval = 1
+        '
+        'Label5
+        '
+        Me.Label5.Location = New System.Drawing.Point(324, 52)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(144, 16)
+        Me.Label5.TabIndex = 230
+        Me.Label5.Text = "Revenue Center:"
+        '
+        'cbRev
+        '
+        Me.cbRev.Location = New System.Drawing.Point(472, 48)
+        Me.cbRev.Name = "cbRev"
+        Me.cbRev.Size = New System.Drawing.Size(176, 22)
+        Me.cbRev.TabIndex = 2
+        Me.cbRev.Text = "ComboBox1"
+        '
+        'txtRoom
+        '
+        Me.txtRoom.Location = New System.Drawing.Point(472, 96)
+        Me.txtRoom.Name = "txtRoom"
+        Me.txtRoom.Size = New System.Drawing.Size(116, 22)
+        Me.txtRoom.TabIndex = 4
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(324, 100)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(144, 16)
+        Me.Label7.TabIndex = 233
+        Me.Label7.Text = "Room #:"
+        '
+        'frmFroSysIntR
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(234, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(920, 616)
+        Me.Controls.Add(Me.txtRoom)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.cbRev)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.txtCheck)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Cal1)
+        Me.Controls.Add(Me.lblTotal)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.lblRecNum)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.pbRefresh)
+        Me.Controls.Add(Me.pbMonitor)
+        Me.Controls.Add(Me.pbEnd)
+        Me.Controls.Add(Me.pbStart)
+        Me.Controls.Add(Me.lvReport)
+        Me.Controls.Add(Me.cbPC)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.txtDateEnd)
+        Me.Controls.Add(Me.txtDateStart)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "frmFroSysIntR"
+        Me.Text = "frmFroSysIntR"
+        CType(Me.pbRefresh, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbMonitor, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbEnd, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbStart, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmFrontOffice
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents picSupSta As PictureBox
+    Friend WithEvents picSupRes As PictureBox
+    Friend WithEvents picPBXGue_G As PictureBox
+    Friend WithEvents picPBXGro_G As PictureBox
+    Friend WithEvents picPBXArr_G As PictureBox
+    Friend WithEvents picPBXDep_G As PictureBox
+    Friend WithEvents picSupRes_G As PictureBox
+    Friend WithEvents picSupSta_G As PictureBox
+    Friend WithEvents picSupRep_G As PictureBox
+    Friend WithEvents picSupSys_G As PictureBox
+    Friend WithEvents picCasGue_G As PictureBox
+    Friend WithEvents picCasGro_G As PictureBox
+    Friend WithEvents picCasHou_G As PictureBox
+    Friend WithEvents btnRepDep As Button
+    Friend WithEvents btnRepPac As Button
+    Friend WithEvents btnRepArr As Button
+    Friend WithEvents btnRepTwo As Button
+    Friend WithEvents btnRepOve As Button
+    Friend WithEvents btnRepInH As Button
+    Friend WithEvents btnRepOpe As Button
+    Friend WithEvents btnRepDow As Button
+    Friend WithEvents SubEmpty As Panel
+    Friend WithEvents SubInfo As Panel
+    Friend WithEvents btnSupResNon As Button
+    Friend WithEvents btnSupResSpe As Button
+    Friend WithEvents btnSupResPre As Button
+    Friend WithEvents btnSupResRea As Button
+    Friend WithEvents btnSupResLos As Button
+    Friend WithEvents btnSupResHot As Button
+    Friend WithEvents subSupSta As Panel
+    Friend WithEvents btnSupStaShi As Button
+    Friend WithEvents subSupOpe As Panel
+    Friend WithEvents btnSupOpeVer As Button
+    Friend WithEvents btnSupOpeBan As Button
+    Friend WithEvents subSupRep As Panel
+    Friend WithEvents btnSupRepAdv As Button
+    Friend WithEvents btnSupRepMar As Button
+    Friend WithEvents btnSupRepRoo As Button
+    Friend WithEvents btnSupRepRat As Button
+    Friend WithEvents btnSupRepOve As Button
+    Friend WithEvents btnSupRepRes As Button
+    Friend WithEvents subSupSys As Panel
+    Friend WithEvents btnSupSysCur As Button
+    Friend WithEvents btnSupSysPri As Button
+    Friend WithEvents btnSupSysIni As Button
+    Friend WithEvents btnSupSysInt As Button
+    Friend WithEvents btnResConfLetter As Button
+    Friend WithEvents btnResDupRes As Button
+    Friend WithEvents btnResCanRes As Button
+    Friend WithEvents btnResAdvDep As Button
+    Friend WithEvents btnResCheckIn As Button
+    Friend WithEvents pbClose_B As PictureBox
+    Friend WithEvents ResRes As PictureBox
+End Class

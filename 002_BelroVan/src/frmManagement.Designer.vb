@@ -1,0 +1,50 @@
+Partial Class frmManagement
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pbRoomTypeConfig As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRoomPhoneExt As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRoomHouseAccounts As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPropGeneral As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPropFixedFees As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPropLetters As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPropForms As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPropParameters As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRateSeasons As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRateRoom As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRatePackage As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRateRev As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRateDiscount As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPeakDates As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRateMin As System.Windows.Forms.PictureBox
+    Friend WithEvents pbAccReport As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pAdmin_tabs As System.Windows.Forms.Panel
+    Friend WithEvents pbSecurity As System.Windows.Forms.PictureBox
+    Friend WithEvents pbReports As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecast As System.Windows.Forms.PictureBox
+    Friend WithEvents SubForecast As System.Windows.Forms.Panel
+    Friend WithEvents SubBlank As System.Windows.Forms.Panel
+    Friend WithEvents subReports As System.Windows.Forms.Panel
+    Friend WithEvents subUtilities As System.Windows.Forms.Panel
+    Friend WithEvents pbHotelStatus As System.Windows.Forms.PictureBox
+    Friend WithEvents pbStatic As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRoomTypePop As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRevenue As System.Windows.Forms.PictureBox
+    Friend WithEvents pbMarketMixForecast As System.Windows.Forms.PictureBox
+    Friend WithEvents pbOccupancyForecast As System.Windows.Forms.PictureBox
+    Friend WithEvents pbYieldMgmtForecast As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRevenueForecast As System.Windows.Forms.PictureBox
+    Friend WithEvents pbUtilCon As System.Windows.Forms.PictureBox
+    Friend WithEvents pbUtilRep As System.Windows.Forms.PictureBox
+    Friend WithEvents pbUtilEma As System.Windows.Forms.PictureBox
+    Friend WithEvents pbAccCodes As System.Windows.Forms.PictureBox
+    Friend WithEvents pbAccSetup As System.Windows.Forms.PictureBox
+    Friend WithEvents pbAccGL As System.Windows.Forms.PictureBox
+    Friend WithEvents pAdmin_menu As System.Windows.Forms.Panel
+    Friend WithEvents pbClose_admin As System.Windows.Forms.PictureBox
+    Friend WithEvents pbHelp_admin As System.Windows.Forms.PictureBox
+    Friend WithEvents pbSetup As System.Windows.Forms.PictureBox
+    Friend WithEvents pbAdmin As System.Windows.Forms.PictureBox
+    Friend WithEvents pSetup_menu As System.Windows.Forms.Panel
+    Friend WithEvents pbClose As System.Windows.Forms.PictureBox
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Its only control, btnExportXML, is declared in the designer file.
+''' </summary>
+Public Class frmMexicoExportXML
+
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmSAMCitLed
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents rdo1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents cboMember As System.Windows.Forms.ComboBox
+    Friend WithEvents cboAccount As System.Windows.Forms.ComboBox
+    Friend WithEvents cboTerms As System.Windows.Forms.ComboBox
+    Friend WithEvents cboStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents cboTaxExempt As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPrivate As System.Windows.Forms.ComboBox
+    Friend WithEvents cboOverride As System.Windows.Forms.ComboBox
+    Friend WithEvents txtZip As System.Windows.Forms.TextBox
+    Friend WithEvents txtCity As System.Windows.Forms.TextBox
+    Friend WithEvents txtAddress2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtAddress1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtCompany As System.Windows.Forms.TextBox
+    Friend WithEvents txtContactLName As System.Windows.Forms.TextBox
+    Friend WithEvents txtFaxExt As System.Windows.Forms.TextBox
+    Friend WithEvents txtPhoneExt As System.Windows.Forms.TextBox
+    Friend WithEvents txtEmail As System.Windows.Forms.TextBox
+    Friend WithEvents txtFax As System.Windows.Forms.TextBox
+    Friend WithEvents txtPhone As System.Windows.Forms.TextBox
+    Friend WithEvents txtContactFName As System.Windows.Forms.TextBox
+    Friend WithEvents txtBillZip As System.Windows.Forms.TextBox
+    Friend WithEvents txtBillCity As System.Windows.Forms.TextBox
+    Friend WithEvents txtBillAddress2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBillAddress1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtCreditLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtDiscount As System.Windows.Forms.TextBox
+    Friend WithEvents txtDiscountDays As System.Windows.Forms.TextBox
+    Friend WithEvents txtOverride As System.Windows.Forms.TextBox
+    Friend WithEvents txtComments As System.Windows.Forms.TextBox
+    Friend WithEvents pbSave As System.Windows.Forms.PictureBox
+    Friend WithEvents pbCancel As System.Windows.Forms.PictureBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+End Class

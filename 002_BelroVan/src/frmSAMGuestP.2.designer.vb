@@ -1,0 +1,53 @@
+Partial Class frmSAMGuestP
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtPhone As System.Windows.Forms.TextBox
+    Friend WithEvents txtExpiration As System.Windows.Forms.TextBox
+    Friend WithEvents txtAccountNumber As System.Windows.Forms.TextBox
+    Friend WithEvents txtEmail As System.Windows.Forms.TextBox
+    Friend WithEvents txtZip As System.Windows.Forms.TextBox
+    Friend WithEvents txtAddr2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtAddr1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGuestLName As System.Windows.Forms.TextBox
+    Friend WithEvents txtGuestFName As System.Windows.Forms.TextBox
+    Friend WithEvents txtNightsUsed As System.Windows.Forms.TextBox
+    Friend WithEvents txtNightsEarned As System.Windows.Forms.TextBox
+    Friend WithEvents cboGuestType As System.Windows.Forms.ComboBox
+    Friend WithEvents txtIncentive As System.Windows.Forms.TextBox
+    Friend WithEvents cboCountry As System.Windows.Forms.ComboBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtFaxAreaCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtAreaCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtCountryCode As System.Windows.Forms.TextBox
+    Friend WithEvents pbCalStart As System.Windows.Forms.PictureBox
+    Friend WithEvents Cal1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents pbCalEnd As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents pbNew_Delete As System.Windows.Forms.PictureBox
+    Friend WithEvents cboAccNum As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents chkDoNotMail As System.Windows.Forms.CheckBox
+    Friend WithEvents cboConfPref As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDriversLicense As System.Windows.Forms.TextBox
+    Friend WithEvents txtFranchiseNumber As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents txtDriversLicenseState As System.Windows.Forms.TextBox
+    Friend WithEvents chkOptIn As System.Windows.Forms.CheckBox
+    Friend WithEvents btnView As System.Windows.Forms.Button
+    Friend WithEvents txtAccNum As System.Windows.Forms.TextBox
+    Friend WithEvents txtState As System.Windows.Forms.TextBox
+    Friend WithEvents lblProfileType As System.Windows.Forms.Label
+    Friend WithEvents txtTotalADR As System.Windows.Forms.TextBox
+    Friend WithEvents txtIncentiveADR As System.Windows.Forms.TextBox
+    Friend WithEvents txtIncentiveRoomRev As System.Windows.Forms.TextBox
+    Friend WithEvents txtIncentiveRoomNights As System.Windows.Forms.TextBox
+    Friend WithEvents txtIncentiveDate As System.Windows.Forms.TextBox
+    Friend WithEvents cboPhoneType1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPhoneType2 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTaxNumber As System.Windows.Forms.TextBox
+    Friend WithEvents lblTaxNumber As System.Windows.Forms.Label
+    Friend WithEvents btnGDPRDelete As Button
+    Friend WithEvents btnGDPRExport As Button
+End Class

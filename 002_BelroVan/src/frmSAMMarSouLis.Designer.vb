@@ -1,0 +1,167 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmSAMMarSouLis
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtTotalSelected As System.Windows.Forms.TextBox
+    Friend WithEvents txtTotalRecords As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents pbExport As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPrint As System.Windows.Forms.PictureBox
+    Private WithEvents grdSource As C1.Win.C1TrueDBGrid.C1TrueDBGrid
+    Friend WithEvents pbClose As PictureBox
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSAMMarSouLis))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.pbClose = New System.Windows.Forms.PictureBox()
+        Me.grdSource = New C1.Win.C1TrueDBGrid.C1TrueDBGrid()
+        Me.txtTotalSelected = New System.Windows.Forms.TextBox()
+        Me.txtTotalRecords = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.pbExport = New System.Windows.Forms.PictureBox()
+        Me.pbPrint = New System.Windows.Forms.PictureBox()
+        Me.GroupBox1.SuspendLayout()
+        CType(Me.pbClose, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.grdSource, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbExport, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbPrint, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.pbClose)
+        Me.GroupBox1.Controls.Add(Me.grdSource)
+        Me.GroupBox1.Controls.Add(Me.txtTotalSelected)
+        Me.GroupBox1.Controls.Add(Me.txtTotalRecords)
+        Me.GroupBox1.Controls.Add(Me.Label2)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Controls.Add(Me.pbExport)
+        Me.GroupBox1.Controls.Add(Me.pbPrint)
+        Me.GroupBox1.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(914, 595)
+        Me.GroupBox1.TabIndex = 1
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Tag = ""
+        '
+        'pbClose
+        '
+        Me.pbClose.Image = CType(resources.GetObject("pbClose.Image"), System.Drawing.Image)
+        Me.pbClose.Location = New System.Drawing.Point(420, 555)
+        Me.pbClose.Name = "pbClose"
+        Me.pbClose.Size = New System.Drawing.Size(75, 30)
+        Me.pbClose.TabIndex = 10
+        Me.pbClose.TabStop = False
+        '
+        'grdSource
+        '
+        Me.grdSource.BackColor = System.Drawing.Color.White
+        Me.grdSource.CaptionHeight = 17
+        Me.grdSource.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.grdSource.Images.Add(CType(resources.GetObject("grdSource.Images"), System.Drawing.Image))
+        Me.grdSource.Location = New System.Drawing.Point(23, 123)
+        Me.grdSource.Name = "grdSource"
+        Me.grdSource.PreviewInfo.Location = New System.Drawing.Point(0, 0)
+        Me.grdSource.PreviewInfo.Size = New System.Drawing.Size(0, 0)
+        Me.grdSource.PreviewInfo.ZoomFactor = 75.0R
+        Me.grdSource.PrintInfo.PageSettings = CType(resources.GetObject("grdSource.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
+        Me.grdSource.PropBag = resources.GetString("grdSource.PropBag")
+        Me.grdSource.RowHeight = 15
+        Me.grdSource.Size = New System.Drawing.Size(863, 420)
+        Me.grdSource.TabIndex = 8
+        Me.grdSource.Text = "C1TrueDBGrid1"
+        '
+        'txtTotalSelected
+        '
+        Me.txtTotalSelected.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtTotalSelected.Location = New System.Drawing.Point(772, 66)
+        Me.txtTotalSelected.Name = "txtTotalSelected"
+        Me.txtTotalSelected.Size = New System.Drawing.Size(100, 22)
+        Me.txtTotalSelected.TabIndex = 7
+        '
+        'txtTotalRecords
+        '
+        Me.txtTotalRecords.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtTotalRecords.Location = New System.Drawing.Point(772, 37)
+        Me.txtTotalRecords.Name = "txtTotalRecords"
+        Me.txtTotalRecords.Size = New System.Drawing.Size(100, 22)
+        Me.txtTotalRecords.TabIndex = 6
+        '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(560, 68)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(208, 23)
+        Me.Label2.TabIndex = 5
+        Me.Label2.Text = "TOTAL SELECTED"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label1
+        '
+        Me.Label1.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(568, 39)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(196, 23)
+        Me.Label1.TabIndex = 4
+        Me.Label1.Text = "TOTAL RECORDS"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'pbExport
+        '
+        Me.pbExport.Image = CType(resources.GetObject("pbExport.Image"), System.Drawing.Image)
+        Me.pbExport.Location = New System.Drawing.Point(168, 40)
+        Me.pbExport.Name = "pbExport"
+        Me.pbExport.Size = New System.Drawing.Size(90, 45)
+        Me.pbExport.TabIndex = 3
+        Me.pbExport.TabStop = False
+        '
+        'pbPrint
+        '
+        Me.pbPrint.Image = CType(resources.GetObject("pbPrint.Image"), System.Drawing.Image)
+        Me.pbPrint.Location = New System.Drawing.Point(66, 41)
+        Me.pbPrint.Name = "pbPrint"
+        Me.pbPrint.Size = New System.Drawing.Size(90, 45)
+        Me.pbPrint.TabIndex = 0
+        Me.pbPrint.TabStop = False
+        '
+        'frmSAMMarSouLis
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(234, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(919, 636)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "frmSAMMarSouLis"
+        Me.Text = "frmSAMMarSouLis"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        CType(Me.pbClose, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.grdSource, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbExport, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbPrint, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,220 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmSAMRepForOthers
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents m_CrystalViewer As CrystalDecisions.Windows.Forms.CrystalReportViewer
+    Friend WithEvents pbArrivalStart As System.Windows.Forms.PictureBox
+    Friend WithEvents txtResArrival2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtResArrival1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Cal1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents pbRefresh As System.Windows.Forms.PictureBox
+    Friend WithEvents pbArrivalEnd As System.Windows.Forms.PictureBox
+    Friend WithEvents lblWarning As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ChkIncludeTax As System.Windows.Forms.CheckBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ChkSumDemographic As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkCompanyDetailed As System.Windows.Forms.CheckBox
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSAMRepForOthers))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.ChkCompanyDetailed = New System.Windows.Forms.CheckBox()
+        Me.ChkSumDemographic = New System.Windows.Forms.CheckBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.ChkIncludeTax = New System.Windows.Forms.CheckBox()
+        Me.lblWarning = New System.Windows.Forms.Label()
+        Me.pbArrivalEnd = New System.Windows.Forms.PictureBox()
+        Me.pbRefresh = New System.Windows.Forms.PictureBox()
+        Me.pbArrivalStart = New System.Windows.Forms.PictureBox()
+        Me.txtResArrival2 = New System.Windows.Forms.TextBox()
+        Me.txtResArrival1 = New System.Windows.Forms.TextBox()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.Cal1 = New System.Windows.Forms.MonthCalendar()
+        Me.m_CrystalViewer = New CrystalDecisions.Windows.Forms.CrystalReportViewer()
+        Me.GroupBox1.SuspendLayout()
+        CType(Me.pbArrivalEnd, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbRefresh, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbArrivalStart, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.ChkCompanyDetailed)
+        Me.GroupBox1.Controls.Add(Me.ChkSumDemographic)
+        Me.GroupBox1.Controls.Add(Me.Label2)
+        Me.GroupBox1.Controls.Add(Me.ChkIncludeTax)
+        Me.GroupBox1.Controls.Add(Me.lblWarning)
+        Me.GroupBox1.Controls.Add(Me.pbArrivalEnd)
+        Me.GroupBox1.Controls.Add(Me.pbRefresh)
+        Me.GroupBox1.Controls.Add(Me.pbArrivalStart)
+        Me.GroupBox1.Controls.Add(Me.txtResArrival2)
+        Me.GroupBox1.Controls.Add(Me.txtResArrival1)
+        Me.GroupBox1.Controls.Add(Me.Label24)
+        Me.GroupBox1.Controls.Add(Me.Cal1)
+        Me.GroupBox1.Controls.Add(Me.m_CrystalViewer)
+        Me.GroupBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(914, 595)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        '
+        'ChkCompanyDetailed
+        '
+        Me.ChkCompanyDetailed.Location = New System.Drawing.Point(568, 40)
+        Me.ChkCompanyDetailed.Name = "ChkCompanyDetailed"
+        Me.ChkCompanyDetailed.Size = New System.Drawing.Size(232, 42)
+        Me.ChkCompanyDetailed.TabIndex = 163
+        Me.ChkCompanyDetailed.Text = "Include Guest  Reservation"
+        Me.ChkCompanyDetailed.Visible = False
+        '
+        'ChkSumDemographic
+        '
+        Me.ChkSumDemographic.Location = New System.Drawing.Point(200, 40)
+        Me.ChkSumDemographic.Name = "ChkSumDemographic"
+        Me.ChkSumDemographic.Size = New System.Drawing.Size(168, 42)
+        Me.ChkSumDemographic.TabIndex = 162
+        Me.ChkSumDemographic.Text = "Summary Only"
+        Me.ChkSumDemographic.Visible = False
+        '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(232, 16)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(553, 16)
+        Me.Label2.TabIndex = 161
+        Me.Label2.Text = "Date range greater than 2 weeks will be in summary format"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'ChkIncludeTax
+        '
+        Me.ChkIncludeTax.Location = New System.Drawing.Point(440, 40)
+        Me.ChkIncludeTax.Name = "ChkIncludeTax"
+        Me.ChkIncludeTax.Size = New System.Drawing.Size(168, 42)
+        Me.ChkIncludeTax.TabIndex = 160
+        Me.ChkIncludeTax.Text = "Tax Inclusive"
+        '
+        'lblWarning
+        '
+        Me.lblWarning.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblWarning.Location = New System.Drawing.Point(344, 320)
+        Me.lblWarning.Name = "lblWarning"
+        Me.lblWarning.Size = New System.Drawing.Size(232, 24)
+        Me.lblWarning.TabIndex = 138
+        Me.lblWarning.Text = "No records match your criteria."
+        Me.lblWarning.Visible = False
+        '
+        'pbArrivalEnd
+        '
+        Me.pbArrivalEnd.Image = My.Resources.Resources.frmFroRes___btnCal1
+        Me.pbArrivalEnd.Location = New System.Drawing.Point(160, 53)
+        Me.pbArrivalEnd.Name = "pbArrivalEnd"
+        Me.pbArrivalEnd.Size = New System.Drawing.Size(25, 24)
+        Me.pbArrivalEnd.TabIndex = 128
+        Me.pbArrivalEnd.TabStop = False
+        '
+        'pbRefresh
+        '
+        Me.pbRefresh.Image = CType(resources.GetObject("pbRefresh.Image"), System.Drawing.Image)
+        Me.pbRefresh.Location = New System.Drawing.Point(805, 24)
+        Me.pbRefresh.Name = "pbRefresh"
+        Me.pbRefresh.Size = New System.Drawing.Size(90, 48)
+        Me.pbRefresh.TabIndex = 127
+        Me.pbRefresh.TabStop = False
+        '
+        'pbArrivalStart
+        '
+        Me.pbArrivalStart.Image = My.Resources.Resources.frmFroRes___btnCal1
+        Me.pbArrivalStart.Location = New System.Drawing.Point(160, 21)
+        Me.pbArrivalStart.Name = "pbArrivalStart"
+        Me.pbArrivalStart.Size = New System.Drawing.Size(25, 24)
+        Me.pbArrivalStart.TabIndex = 120
+        Me.pbArrivalStart.TabStop = False
+        '
+        'txtResArrival2
+        '
+        Me.txtResArrival2.BackColor = System.Drawing.Color.White
+        Me.txtResArrival2.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtResArrival2.Location = New System.Drawing.Point(64, 53)
+        Me.txtResArrival2.Name = "txtResArrival2"
+        Me.txtResArrival2.Size = New System.Drawing.Size(96, 22)
+        Me.txtResArrival2.TabIndex = 4
+        '
+        'txtResArrival1
+        '
+        Me.txtResArrival1.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtResArrival1.Location = New System.Drawing.Point(64, 21)
+        Me.txtResArrival1.Name = "txtResArrival1"
+        Me.txtResArrival1.Size = New System.Drawing.Size(96, 22)
+        Me.txtResArrival1.TabIndex = 2
+        '
+        'Label24
+        '
+        Me.Label24.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label24.Location = New System.Drawing.Point(8, 21)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(48, 16)
+        Me.Label24.TabIndex = 1
+        Me.Label24.Text = "Start"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Cal1
+        '
+        Me.Cal1.Enabled = False
+        Me.Cal1.Location = New System.Drawing.Point(504, 256)
+        Me.Cal1.Name = "Cal1"
+        Me.Cal1.TabIndex = 125
+        Me.Cal1.Visible = False
+        '
+        'm_CrystalViewer
+        '
+        Me.m_CrystalViewer.ActiveViewIndex = -1
+        Me.m_CrystalViewer.AutoScroll = True
+        Me.m_CrystalViewer.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.m_CrystalViewer.CachedPageNumberPerDoc = 10
+        Me.m_CrystalViewer.Cursor = System.Windows.Forms.Cursors.Default
+        Me.m_CrystalViewer.EnableDrillDown = False
+        Me.m_CrystalViewer.Location = New System.Drawing.Point(16, 88)
+        Me.m_CrystalViewer.Name = "m_CrystalViewer"
+        Me.m_CrystalViewer.ShowCloseButton = False
+        Me.m_CrystalViewer.ShowCopyButton = False
+        Me.m_CrystalViewer.ShowGroupTreeButton = False
+        Me.m_CrystalViewer.ShowLogo = False
+        Me.m_CrystalViewer.ShowParameterPanelButton = False
+        Me.m_CrystalViewer.ShowRefreshButton = False
+        Me.m_CrystalViewer.Size = New System.Drawing.Size(880, 496)
+        Me.m_CrystalViewer.TabIndex = 8
+        Me.m_CrystalViewer.ToolPanelView = CrystalDecisions.Windows.Forms.ToolPanelViewType.None
+        '
+        'frmSAMRepForOthers
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(234, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(919, 636)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "frmSAMRepForOthers"
+        Me.Text = "frmSAMRepForOthers"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        CType(Me.pbArrivalEnd, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbRefresh, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbArrivalStart, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

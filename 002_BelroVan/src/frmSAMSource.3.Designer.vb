@@ -1,0 +1,4 @@
+Partial Class frmSAMSource
+    Inherits System.Windows.Forms.Form
+
+End Class

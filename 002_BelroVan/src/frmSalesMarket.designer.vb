@@ -1,0 +1,53 @@
+Partial Class frmSalesMarket
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pbHistoryMarket As System.Windows.Forms.PictureBox
+    Friend WithEvents pbHistoryReferal As System.Windows.Forms.PictureBox
+    Friend WithEvents pbHistoryReason As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlSAM As System.Windows.Forms.Panel
+    Friend WithEvents subSource As System.Windows.Forms.Panel
+    Friend WithEvents pbSourceInfo As System.Windows.Forms.PictureBox
+    Friend WithEvents pbSourceListing As System.Windows.Forms.PictureBox
+    Friend WithEvents subTravelAgent As System.Windows.Forms.Panel
+    Friend WithEvents pbTravelInfo As System.Windows.Forms.PictureBox
+    Friend WithEvents pbTravelListing As System.Windows.Forms.PictureBox
+    Friend WithEvents subCityLedger As System.Windows.Forms.Panel
+    Friend WithEvents pbCityLedgerInfo As System.Windows.Forms.PictureBox
+    Friend WithEvents pbCityLedgerListing As System.Windows.Forms.PictureBox
+    Friend WithEvents subGuestProfiler As System.Windows.Forms.Panel
+    Friend WithEvents pbIncentiveRedemption As System.Windows.Forms.PictureBox
+    Friend WithEvents pbIncentiveAccruals As System.Windows.Forms.PictureBox
+    Friend WithEvents pbIncentiveStatement As System.Windows.Forms.PictureBox
+    Friend WithEvents pbIncentiveList As System.Windows.Forms.PictureBox
+    Friend WithEvents subInfo As System.Windows.Forms.Panel
+    Friend WithEvents fraTop As System.Windows.Forms.Panel
+    Friend WithEvents pbRoomTypePop As System.Windows.Forms.PictureBox
+    Friend WithEvents subClose As System.Windows.Forms.Panel
+    Friend WithEvents pbSubClose As System.Windows.Forms.PictureBox
+    Friend WithEvents subReportsForecast As System.Windows.Forms.Panel
+    Friend WithEvents pbMarketMixForecast As System.Windows.Forms.PictureBox
+    Friend WithEvents pbYieldMgmtForecast As System.Windows.Forms.PictureBox
+    Friend WithEvents btnSupRepFCO As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecastGuest As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecastReason As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecastReferal As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecastCity As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecastTravel As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecastMarket As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecastSource As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForecastGroups As System.Windows.Forms.PictureBox
+    Friend WithEvents lblSysdate As System.Windows.Forms.Label
+    Friend WithEvents lblUser As System.Windows.Forms.Label
+    Friend WithEvents pbMailListSetUp As System.Windows.Forms.PictureBox
+    Friend WithEvents lblCS As System.Windows.Forms.Label
+    Friend WithEvents btnQL_B As System.Windows.Forms.PictureBox
+    Friend WithEvents pbInfo As System.Windows.Forms.PictureBox
+    Friend WithEvents pbLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents pbResOrigFor As System.Windows.Forms.PictureBox
+    Friend WithEvents pbForcastDiscountCodes As System.Windows.Forms.PictureBox
+    Friend WithEvents pbResOrigHis As System.Windows.Forms.PictureBox
+    Friend WithEvents pbHistoryMerge As System.Windows.Forms.PictureBox
+    Friend WithEvents pbDemographicFor As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PbVMOnline As System.Windows.Forms.PictureBox
+End Class

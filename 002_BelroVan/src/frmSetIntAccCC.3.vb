@@ -1,0 +1,4 @@
+Partial Public Class frmSetIntAccCC
+	Inherits System.Windows.Forms.Form
+
+End Class

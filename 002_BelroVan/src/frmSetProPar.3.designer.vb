@@ -1,0 +1,4 @@
+Partial Class frmSetProPar
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,246 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmSupActRep
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents m_CrystalViewer As CrystalDecisions.Windows.Forms.CrystalReportViewer
+    Friend WithEvents pbArrivalEnd As System.Windows.Forms.PictureBox
+    Friend WithEvents pbArrivalStart As System.Windows.Forms.PictureBox
+    Friend WithEvents txtResArrival2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtResArrival1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Cal1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents pbRefresh As System.Windows.Forms.PictureBox
+    Friend WithEvents lblWarning As System.Windows.Forms.Label
+    Friend WithEvents cboOper As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cboField As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtSearchValue As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSupActRep))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtSearchValue = New System.Windows.Forms.TextBox()
+        Me.cboField = New System.Windows.Forms.ComboBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.cboOper = New System.Windows.Forms.ComboBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.lblWarning = New System.Windows.Forms.Label()
+        Me.m_CrystalViewer = New CrystalDecisions.Windows.Forms.CrystalReportViewer()
+        Me.pbRefresh = New System.Windows.Forms.PictureBox()
+        Me.pbArrivalEnd = New System.Windows.Forms.PictureBox()
+        Me.pbArrivalStart = New System.Windows.Forms.PictureBox()
+        Me.txtResArrival2 = New System.Windows.Forms.TextBox()
+        Me.txtResArrival1 = New System.Windows.Forms.TextBox()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.Cal1 = New System.Windows.Forms.MonthCalendar()
+        Me.GroupBox1.SuspendLayout()
+        CType(Me.pbRefresh, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbArrivalEnd, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbArrivalStart, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.Label2)
+        Me.GroupBox1.Controls.Add(Me.txtSearchValue)
+        Me.GroupBox1.Controls.Add(Me.cboField)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Controls.Add(Me.cboOper)
+        Me.GroupBox1.Controls.Add(Me.Label5)
+        Me.GroupBox1.Controls.Add(Me.lblWarning)
+        Me.GroupBox1.Controls.Add(Me.m_CrystalViewer)
+        Me.GroupBox1.Controls.Add(Me.pbRefresh)
+        Me.GroupBox1.Controls.Add(Me.pbArrivalEnd)
+        Me.GroupBox1.Controls.Add(Me.pbArrivalStart)
+        Me.GroupBox1.Controls.Add(Me.txtResArrival2)
+        Me.GroupBox1.Controls.Add(Me.txtResArrival1)
+        Me.GroupBox1.Controls.Add(Me.Label24)
+        Me.GroupBox1.Controls.Add(Me.Cal1)
+        Me.GroupBox1.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(914, 595)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Reservation Modification Log"
+        '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(184, 64)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(96, 16)
+        Me.Label2.TabIndex = 141
+        Me.Label2.Text = "Search Value"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtSearchValue
+        '
+        Me.txtSearchValue.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.txtSearchValue.Location = New System.Drawing.Point(288, 64)
+        Me.txtSearchValue.Name = "txtSearchValue"
+        Me.txtSearchValue.Size = New System.Drawing.Size(176, 22)
+        Me.txtSearchValue.TabIndex = 140
+        '
+        'cboField
+        '
+        Me.cboField.Items.AddRange(New Object() {"ALL", "Arrival Date", "Checked Out", "CheckIn", "CXL", "CXL-Reason", "Departure Date", "Guest Name", "New Reservation", "Override Rate", "Reactivated", "Reinstated", "Room Block Rel", "Room Blocked", "Room Move", "RoomType", "WalkIn Reservation", "WeekDay Discount", "WeekEnd Discount"})
+        Me.cboField.Location = New System.Drawing.Point(288, 40)
+        Me.cboField.Name = "cboField"
+        Me.cboField.Size = New System.Drawing.Size(176, 22)
+        Me.cboField.TabIndex = 138
+        '
+        'Label1
+        '
+        Me.Label1.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(184, 40)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(96, 16)
+        Me.Label1.TabIndex = 139
+        Me.Label1.Text = "Field Modified"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'cboOper
+        '
+        Me.cboOper.Location = New System.Drawing.Point(288, 16)
+        Me.cboOper.Name = "cboOper"
+        Me.cboOper.Size = New System.Drawing.Size(176, 22)
+        Me.cboOper.TabIndex = 136
+        '
+        'Label5
+        '
+        Me.Label5.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Location = New System.Drawing.Point(216, 16)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(64, 16)
+        Me.Label5.TabIndex = 137
+        Me.Label5.Text = "Operator"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lblWarning
+        '
+        Me.lblWarning.Location = New System.Drawing.Point(192, 248)
+        Me.lblWarning.Name = "lblWarning"
+        Me.lblWarning.Size = New System.Drawing.Size(232, 24)
+        Me.lblWarning.TabIndex = 135
+        Me.lblWarning.Text = "No records match your criteria."
+        Me.lblWarning.Visible = False
+        '
+        'm_CrystalViewer
+        '
+        Me.m_CrystalViewer.ActiveViewIndex = -1
+        Me.m_CrystalViewer.AutoScroll = True
+        Me.m_CrystalViewer.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.m_CrystalViewer.CachedPageNumberPerDoc = 10
+        Me.m_CrystalViewer.Cursor = System.Windows.Forms.Cursors.Default
+        Me.m_CrystalViewer.EnableDrillDown = False
+        Me.m_CrystalViewer.Location = New System.Drawing.Point(16, 88)
+        Me.m_CrystalViewer.Name = "m_CrystalViewer"
+        Me.m_CrystalViewer.ShowCloseButton = False
+        Me.m_CrystalViewer.ShowCopyButton = False
+        Me.m_CrystalViewer.ShowGroupTreeButton = False
+        Me.m_CrystalViewer.ShowLogo = False
+        Me.m_CrystalViewer.ShowParameterPanelButton = False
+        Me.m_CrystalViewer.ShowRefreshButton = False
+        Me.m_CrystalViewer.Size = New System.Drawing.Size(592, 408)
+        Me.m_CrystalViewer.TabIndex = 8
+        Me.m_CrystalViewer.ToolPanelView = CrystalDecisions.Windows.Forms.ToolPanelViewType.None
+        '
+        'pbRefresh
+        '
+        Me.pbRefresh.Image = CType(resources.GetObject("pbRefresh.Image"), System.Drawing.Image)
+        Me.pbRefresh.Location = New System.Drawing.Point(536, 16)
+        Me.pbRefresh.Name = "pbRefresh"
+        Me.pbRefresh.Size = New System.Drawing.Size(90, 48)
+        Me.pbRefresh.TabIndex = 127
+        Me.pbRefresh.TabStop = False
+        '
+        'pbArrivalEnd
+        '
+        Me.pbArrivalEnd.Image = My.Resources.Resources.frmFroRes___btnCal1
+        Me.pbArrivalEnd.Location = New System.Drawing.Point(160, 40)
+        Me.pbArrivalEnd.Name = "pbArrivalEnd"
+        Me.pbArrivalEnd.Size = New System.Drawing.Size(25, 24)
+        Me.pbArrivalEnd.TabIndex = 121
+        Me.pbArrivalEnd.TabStop = False
+        '
+        'pbArrivalStart
+        '
+        Me.pbArrivalStart.Image = My.Resources.Resources.frmFroRes___btnCal1
+        Me.pbArrivalStart.Location = New System.Drawing.Point(160, 16)
+        Me.pbArrivalStart.Name = "pbArrivalStart"
+        Me.pbArrivalStart.Size = New System.Drawing.Size(25, 24)
+        Me.pbArrivalStart.TabIndex = 120
+        Me.pbArrivalStart.TabStop = False
+        '
+        'txtResArrival2
+        '
+        Me.txtResArrival2.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtResArrival2.Location = New System.Drawing.Point(64, 40)
+        Me.txtResArrival2.Name = "txtResArrival2"
+        Me.txtResArrival2.Size = New System.Drawing.Size(96, 22)
+        Me.txtResArrival2.TabIndex = 4
+        '
+        'txtResArrival1
+        '
+        Me.txtResArrival1.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtResArrival1.Location = New System.Drawing.Point(64, 16)
+        Me.txtResArrival1.Name = "txtResArrival1"
+        Me.txtResArrival1.Size = New System.Drawing.Size(96, 22)
+        Me.txtResArrival1.TabIndex = 2
+        '
+        'Label24
+        '
+        Me.Label24.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label24.Location = New System.Drawing.Point(8, 16)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(48, 16)
+        Me.Label24.TabIndex = 1
+        Me.Label24.Text = "Start"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Cal1
+        '
+        Me.Cal1.Enabled = False
+        Me.Cal1.Location = New System.Drawing.Point(288, 80)
+        Me.Cal1.Name = "Cal1"
+        Me.Cal1.TabIndex = 125
+        Me.Cal1.Visible = False
+        '
+        'frmSupActRep
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(234, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(919, 611)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmSupActRep"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        CType(Me.pbRefresh, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbArrivalEnd, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbArrivalStart, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

@@ -1,0 +1,334 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmTWAvailTierYield
+    Inherits System.Windows.Forms.Form
+
+#Region "Dispose"
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+#End Region
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Cal1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents pbCancel As System.Windows.Forms.PictureBox
+    Friend WithEvents pbStart As System.Windows.Forms.PictureBox
+    Friend WithEvents txtDtFrom As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtDtTo As System.Windows.Forms.TextBox
+    Friend WithEvents pbEnd As System.Windows.Forms.PictureBox
+    Friend WithEvents pbOK As System.Windows.Forms.PictureBox
+    Friend WithEvents grdTWRT As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents grpWeekDays As System.Windows.Forms.GroupBox
+    Friend WithEvents ChkSunday As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMonday As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkTuesday As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkWednesday As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkThursday As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkFriday As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkSaturday As System.Windows.Forms.CheckBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cboTier As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDebug As System.Windows.Forms.TextBox
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmTWAvailTierYield))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.txtDebug = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.cboTier = New System.Windows.Forms.ComboBox()
+        Me.grpWeekDays = New System.Windows.Forms.GroupBox()
+        Me.ChkSaturday = New System.Windows.Forms.CheckBox()
+        Me.ChkFriday = New System.Windows.Forms.CheckBox()
+        Me.ChkThursday = New System.Windows.Forms.CheckBox()
+        Me.ChkWednesday = New System.Windows.Forms.CheckBox()
+        Me.ChkTuesday = New System.Windows.Forms.CheckBox()
+        Me.chkMonday = New System.Windows.Forms.CheckBox()
+        Me.ChkSunday = New System.Windows.Forms.CheckBox()
+        Me.pbOK = New System.Windows.Forms.PictureBox()
+        Me.grdTWRT = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.pbEnd = New System.Windows.Forms.PictureBox()
+        Me.txtDtTo = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.pbCancel = New System.Windows.Forms.PictureBox()
+        Me.pbStart = New System.Windows.Forms.PictureBox()
+        Me.txtDtFrom = New System.Windows.Forms.TextBox()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.Cal1 = New System.Windows.Forms.MonthCalendar()
+        Me.GroupBox1.SuspendLayout()
+        Me.grpWeekDays.SuspendLayout()
+        CType(Me.pbOK, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.grdTWRT, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbEnd, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbCancel, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbStart, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.txtDebug)
+        Me.GroupBox1.Controls.Add(Me.Label3)
+        Me.GroupBox1.Controls.Add(Me.cboTier)
+        Me.GroupBox1.Controls.Add(Me.grpWeekDays)
+        Me.GroupBox1.Controls.Add(Me.pbOK)
+        Me.GroupBox1.Controls.Add(Me.grdTWRT)
+        Me.GroupBox1.Controls.Add(Me.pbEnd)
+        Me.GroupBox1.Controls.Add(Me.txtDtTo)
+        Me.GroupBox1.Controls.Add(Me.Label2)
+        Me.GroupBox1.Controls.Add(Me.pbCancel)
+        Me.GroupBox1.Controls.Add(Me.pbStart)
+        Me.GroupBox1.Controls.Add(Me.txtDtFrom)
+        Me.GroupBox1.Controls.Add(Me.Label24)
+        Me.GroupBox1.Controls.Add(Me.Cal1)
+        Me.GroupBox1.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 0)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(528, 432)
+        Me.GroupBox1.TabIndex = 2
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "ASSIGN - MANUAL YIELD"
+        '
+        'txtDebug
+        '
+        Me.txtDebug.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtDebug.Location = New System.Drawing.Point(352, 296)
+        Me.txtDebug.Multiline = True
+        Me.txtDebug.Name = "txtDebug"
+        Me.txtDebug.ReadOnly = True
+        Me.txtDebug.Size = New System.Drawing.Size(152, 72)
+        Me.txtDebug.TabIndex = 146
+        Me.txtDebug.Visible = False
+        '
+        'Label3
+        '
+        Me.Label3.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(352, 24)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(152, 16)
+        Me.Label3.TabIndex = 144
+        Me.Label3.Text = "Tier"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'cboTier
+        '
+        Me.cboTier.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cboTier.Location = New System.Drawing.Point(352, 40)
+        Me.cboTier.Name = "cboTier"
+        Me.cboTier.Size = New System.Drawing.Size(96, 21)
+        Me.cboTier.TabIndex = 143
+        '
+        'grpWeekDays
+        '
+        Me.grpWeekDays.Controls.Add(Me.ChkSaturday)
+        Me.grpWeekDays.Controls.Add(Me.ChkFriday)
+        Me.grpWeekDays.Controls.Add(Me.ChkThursday)
+        Me.grpWeekDays.Controls.Add(Me.ChkWednesday)
+        Me.grpWeekDays.Controls.Add(Me.ChkTuesday)
+        Me.grpWeekDays.Controls.Add(Me.chkMonday)
+        Me.grpWeekDays.Controls.Add(Me.ChkSunday)
+        Me.grpWeekDays.Location = New System.Drawing.Point(352, 72)
+        Me.grpWeekDays.Name = "grpWeekDays"
+        Me.grpWeekDays.Size = New System.Drawing.Size(152, 216)
+        Me.grpWeekDays.TabIndex = 139
+        Me.grpWeekDays.TabStop = False
+        Me.grpWeekDays.Text = "Days of week"
+        '
+        'ChkSaturday
+        '
+        Me.ChkSaturday.Checked = True
+        Me.ChkSaturday.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ChkSaturday.Location = New System.Drawing.Point(16, 176)
+        Me.ChkSaturday.Name = "ChkSaturday"
+        Me.ChkSaturday.Size = New System.Drawing.Size(112, 16)
+        Me.ChkSaturday.TabIndex = 6
+        Me.ChkSaturday.Text = "Saturday"
+        '
+        'ChkFriday
+        '
+        Me.ChkFriday.Checked = True
+        Me.ChkFriday.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ChkFriday.Location = New System.Drawing.Point(16, 152)
+        Me.ChkFriday.Name = "ChkFriday"
+        Me.ChkFriday.Size = New System.Drawing.Size(112, 16)
+        Me.ChkFriday.TabIndex = 5
+        Me.ChkFriday.Text = "Friday"
+        '
+        'ChkThursday
+        '
+        Me.ChkThursday.Checked = True
+        Me.ChkThursday.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ChkThursday.Location = New System.Drawing.Point(16, 128)
+        Me.ChkThursday.Name = "ChkThursday"
+        Me.ChkThursday.Size = New System.Drawing.Size(112, 16)
+        Me.ChkThursday.TabIndex = 4
+        Me.ChkThursday.Text = "Thursday"
+        '
+        'ChkWednesday
+        '
+        Me.ChkWednesday.Checked = True
+        Me.ChkWednesday.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ChkWednesday.Location = New System.Drawing.Point(16, 104)
+        Me.ChkWednesday.Name = "ChkWednesday"
+        Me.ChkWednesday.Size = New System.Drawing.Size(112, 16)
+        Me.ChkWednesday.TabIndex = 3
+        Me.ChkWednesday.Text = "Wednesday"
+        '
+        'ChkTuesday
+        '
+        Me.ChkTuesday.Checked = True
+        Me.ChkTuesday.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ChkTuesday.Location = New System.Drawing.Point(16, 80)
+        Me.ChkTuesday.Name = "ChkTuesday"
+        Me.ChkTuesday.Size = New System.Drawing.Size(112, 16)
+        Me.ChkTuesday.TabIndex = 2
+        Me.ChkTuesday.Text = "Tuesday"
+        '
+        'chkMonday
+        '
+        Me.chkMonday.Checked = True
+        Me.chkMonday.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkMonday.Location = New System.Drawing.Point(16, 56)
+        Me.chkMonday.Name = "chkMonday"
+        Me.chkMonday.Size = New System.Drawing.Size(112, 16)
+        Me.chkMonday.TabIndex = 1
+        Me.chkMonday.Text = "Monday"
+        '
+        'ChkSunday
+        '
+        Me.ChkSunday.Checked = True
+        Me.ChkSunday.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ChkSunday.Location = New System.Drawing.Point(16, 32)
+        Me.ChkSunday.Name = "ChkSunday"
+        Me.ChkSunday.Size = New System.Drawing.Size(112, 16)
+        Me.ChkSunday.TabIndex = 0
+        Me.ChkSunday.Text = "Sunday"
+        '
+        'pbOK
+        '
+        Me.pbOK.Image = CType(resources.GetObject("pbOK.Image"), System.Drawing.Image)
+        Me.pbOK.Location = New System.Drawing.Point(152, 376)
+        Me.pbOK.Name = "pbOK"
+        Me.pbOK.Size = New System.Drawing.Size(90, 45)
+        Me.pbOK.TabIndex = 138
+        Me.pbOK.TabStop = False
+        '
+        'grdTWRT
+        '
+        Me.grdTWRT.ColumnInfo = "10,0,0,0,0,105,Columns:"
+        Me.grdTWRT.ExtendLastCol = True
+        Me.grdTWRT.Location = New System.Drawing.Point(16, 72)
+        Me.grdTWRT.Name = "grdTWRT"
+        Me.grdTWRT.Rows.DefaultSize = 21
+        Me.grdTWRT.Size = New System.Drawing.Size(328, 296)
+        Me.grdTWRT.StyleInfo = resources.GetString("grdTWRT.StyleInfo")
+        Me.grdTWRT.TabIndex = 137
+        '
+        'pbEnd
+        '
+        Me.pbEnd.Image = Global.BelroVan.My.Resources.Resources.frmFroRes___btnCal1
+        Me.pbEnd.Location = New System.Drawing.Point(256, 40)
+        Me.pbEnd.Name = "pbEnd"
+        Me.pbEnd.Size = New System.Drawing.Size(25, 24)
+        Me.pbEnd.TabIndex = 136
+        Me.pbEnd.TabStop = False
+        '
+        'txtDtTo
+        '
+        Me.txtDtTo.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtDtTo.Location = New System.Drawing.Point(160, 40)
+        Me.txtDtTo.Name = "txtDtTo"
+        Me.txtDtTo.Size = New System.Drawing.Size(96, 20)
+        Me.txtDtTo.TabIndex = 135
+        '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(160, 24)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(175, 16)
+        Me.Label2.TabIndex = 134
+        Me.Label2.Text = "End Date"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'pbCancel
+        '
+        Me.pbCancel.Image = CType(resources.GetObject("pbCancel.Image"), System.Drawing.Image)
+        Me.pbCancel.Location = New System.Drawing.Point(256, 376)
+        Me.pbCancel.Name = "pbCancel"
+        Me.pbCancel.Size = New System.Drawing.Size(90, 45)
+        Me.pbCancel.TabIndex = 127
+        Me.pbCancel.TabStop = False
+        '
+        'pbStart
+        '
+        Me.pbStart.Image = Global.BelroVan.My.Resources.Resources.frmFroRes___btnCal1
+        Me.pbStart.Location = New System.Drawing.Point(120, 40)
+        Me.pbStart.Name = "pbStart"
+        Me.pbStart.Size = New System.Drawing.Size(25, 24)
+        Me.pbStart.TabIndex = 121
+        Me.pbStart.TabStop = False
+        '
+        'txtDtFrom
+        '
+        Me.txtDtFrom.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtDtFrom.Location = New System.Drawing.Point(24, 40)
+        Me.txtDtFrom.Name = "txtDtFrom"
+        Me.txtDtFrom.Size = New System.Drawing.Size(96, 20)
+        Me.txtDtFrom.TabIndex = 4
+        '
+        'Label24
+        '
+        Me.Label24.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label24.Location = New System.Drawing.Point(24, 24)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(130, 16)
+        Me.Label24.TabIndex = 3
+        Me.Label24.Text = "Start Date"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Cal1
+        '
+        Me.Cal1.Enabled = False
+        Me.Cal1.Location = New System.Drawing.Point(264, 56)
+        Me.Cal1.Name = "Cal1"
+        Me.Cal1.TabIndex = 126
+        Me.Cal1.Visible = False
+        '
+        'frmTWAvailTierYield
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(234, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(546, 440)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmTWAvailTierYield"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.grpWeekDays.ResumeLayout(False)
+        CType(Me.pbOK, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.grdTWRT, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbEnd, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbCancel, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbStart, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

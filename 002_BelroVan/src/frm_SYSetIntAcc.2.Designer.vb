@@ -1,0 +1,4 @@
+Partial Class frm_SYSetIntAcc
+  Inherits System.Windows.Forms.Form
+
+End Class

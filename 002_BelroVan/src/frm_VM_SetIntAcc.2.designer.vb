@@ -1,0 +1,4 @@
+Partial Class frm_VM_SetIntAcc
+    Inherits System.Windows.Forms.Form
+
+End Class

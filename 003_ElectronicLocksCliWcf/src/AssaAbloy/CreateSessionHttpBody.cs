@@ -1,0 +1,8 @@
+namespace ElectronicLocks.Cli.Wcf.AssaAbloy
+{
+    public class CreateSessionHttpBody
+    {
+        public string Username { get; set; }
+        public string Password { get; set; }
+    }
+}
