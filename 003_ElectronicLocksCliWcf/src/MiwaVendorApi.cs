@@ -280,7 +280,7 @@ namespace ElectronicLocks.Cli.Wcf
                 CheckInTime = DateTime.Now,
                 CheckOutTime = request.Expires,
                 MainRoomNumber = request.RoomNumber,
-                IssueType = request.IsDuplicateCard ? IssueType.Joiner : IssueType.Guest
+                IssueType = request.IsDuplicateCard ? IssueType.Duplicate : IssueType.Normal
             };
 
             var message = MessageBuilder.CreateMessage(CommandBuilder.CreateRequestToIssueGuestCard(createCardRequest));
