@@ -47,6 +47,15 @@ Namespace My.Resources
         End Property
         
         '''<summary>
+        '''  Looks up a localized string similar to Your request has been filled..
+        '''</summary>
+        Friend ReadOnly Property _0() As String
+            Get
+                Return ResourceManager.GetString("0", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
         Friend ReadOnly Property btn_form__bg_136x36() As System.Drawing.Bitmap
