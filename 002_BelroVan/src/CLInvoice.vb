@@ -471,8 +471,8 @@ Public Class CLInvoice
 
                 SetParamFieldValue(pfNParamFieldObj, "RevIncTaxSumm", True, "")
                 Dim sTaxName As String = ""
-                If Not IsDBNull(Management.GetSystemParam.Tables(0).Rows(0).Item("TaxName")) Then
-                    sTaxName = Management.GetSystemParam.Tables(0).Rows(0).Item("TaxName") & ""
+                If Not IsDBNull(Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxName")) Then
+                    sTaxName = Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxName") & ""
                 Else
                     sTaxName = "GST"
                 End If

@@ -1084,8 +1084,8 @@ Done:
                 End If
             ElseIf IsRevTaxInclusive() Then
                 Dim sTaxName As String
-                If Not IsDBNull(Management.GetSystemParam().Tables(0).Rows(0).Item("TaxName")) Then
-                    sTaxName = Management.GetSystemParam().Tables(0).Rows(0).Item("TaxName")
+                If Not IsDBNull(Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxName")) Then
+                    sTaxName = Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxName")
                 Else
                     sTaxName = "GST"
                 End If
@@ -2057,8 +2057,8 @@ Done:
             If Not bIsLocal OrElse bForceNormal Then
                 If IsRevTaxInclusive() Then
                     Dim sTaxName As String
-                    If Not IsDBNull(Management.GetSystemParam().Tables(0).Rows(0).Item("TaxName")) Then
-                        sTaxName = Management.GetSystemParam().Tables(0).Rows(0).Item("TaxName")
+                    If Not IsDBNull(Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxName")) Then
+                        sTaxName = Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxName")
                     Else
                         sTaxName = "GST"
                     End If

@@ -38,11 +38,11 @@ Partial Public Class frmAccCL_Home
 
         cboAccNum.Text = ""
         cboAcc_ComName.Text = ""
-        cboCountry_CoAdd.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry_CoAdd.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
         ' Drops any data bindings on the billing country before the default is set. CleanCboBoxesX
         ' leaves them in place.
         cboCountry_BilAdd.DataBindings.Clear()
-        cboCountry_BilAdd.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry_BilAdd.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
 
         cboAcc_MemCode.Text = ""
         cboAcc_Terms.Text = ""
@@ -71,8 +71,8 @@ Partial Public Class frmAccCL_Home
     ''' </summary>
     Private Sub CleanCboBoxesX()
 
-        cboCountry_CoAdd.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
-        cboCountry_BilAdd.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry_CoAdd.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry_BilAdd.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
 
         cboAcc_MemCode.Text = ""
         cboAcc_Terms.Text = ""
@@ -461,10 +461,10 @@ Partial Public Class frmAccCL_Home
         cboAcc_Terms.Text = ""
         ' Unlike CleanCboBoxes, a property with no country falls back to 0 here. This also resets
         ' cboCountry_CoAddr and the language.
-        cboCountry_BilAdd.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, 0, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry_BilAdd.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, 0, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
         'CBN-4025 4.3.2.0
-        cboCountry_CoAdd.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, 0, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
-        cboCountry_CoAddr.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, 0, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry_CoAdd.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, 0, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry_CoAddr.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, 0, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
         cboAcc_Language.SelectedValue = 0
 
         cboPhoneType1.SelectedValue = 0

@@ -1124,7 +1124,7 @@ Partial Public Class frmAccNig_RepRep
         Dim tmpDailyReport As New DataTable
         If iNumCopies = 0 AndAlso Not bEMail Then Exit Sub
         Dim iIsTax As Integer
-        Dim boTaxIncl As Object = Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")
+        Dim boTaxIncl As Object = Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")
         If boTaxIncl = True Then
             iIsTax = 0
         Else : iIsTax = 1
@@ -1200,7 +1200,7 @@ Partial Public Class frmAccNig_RepRep
         Dim tmpDailyReport As New DataTable
         If iNumCopies = 0 AndAlso Not bEMail Then Exit Sub
         Dim iIsTax As Integer
-        Dim boTaxIncl As Object = Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")
+        Dim boTaxIncl As Object = Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")
         If boTaxIncl = True Then
             iIsTax = 0
         Else : iIsTax = 1
@@ -1273,7 +1273,7 @@ Partial Public Class frmAccNig_RepRep
         Dim tmpDailyReport As New DataTable
         If iNumCopies = 0 AndAlso Not bEMail Then Exit Sub
         Dim iIsTax As Integer
-        If CBool(Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")) Then
+        If CBool(Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")) Then
             iIsTax = 0
         Else : iIsTax = 1
         End If

@@ -90,7 +90,7 @@ Partial Public Class frmAccOwn_Home
             cboRoom_SelectionChangeCommitted(Nothing, Nothing)
         End If
         ' A DBNull property country gives -1, which matches no item.
-        cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))
+        cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))
         m_bLoading = False
     End Sub
 
@@ -194,7 +194,7 @@ Partial Public Class frmAccOwn_Home
         btn1099No.Checked = True
         cboCategory.SelectedIndex = 0
         cboOwnerName.SelectedIndex = 0
-        cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))
+        cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))
         txtState.Text = ""
 
         ' Cleared so that a later Load does not preselect the last room.
@@ -783,7 +783,7 @@ Partial Public Class frmAccOwn_Home
                                 cboCountry.SelectedValue = CStr(trRow("CountryID"))
                             End If
                         Else
-                            cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))
+                            cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))
                         End If
 
                         If trRow("Email") IsNot System.Convert.DBNull Then

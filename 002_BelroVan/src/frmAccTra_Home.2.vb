@@ -84,7 +84,7 @@ Partial Public Class frmAccTra_Home
                         Else
                             ' With no country on the agent, the property's own country is used, or
                             ' -1 when the property has none either.
-                            cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+                            cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
                         End If
 
                         If TARow.Item("Email") IsNot Convert.DBNull Then

@@ -138,7 +138,7 @@ Partial Public Class frmAccTra_Home
 		cboAgency.SelectedIndex = 0
 		' Default the country to the property's own country. -1 is used when the property has
 		' none.
-		cboCountry.SelectedValue = IIf(Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country") Is System.Convert.DBNull, -1, Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country"))
+		cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country"))
 		
 		cboSource.SelectedIndex = 0
 		cboTAType.SelectedIndex = 0

@@ -255,7 +255,7 @@ Public Class frmAdmForMix
 
         ' Reads the first row of the system parameters, so an empty table throws. When tax
         ' inclusion is off, the box is hidden and stays unchecked, so 0 is sent.
-        If CBool(Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive")) Then
+        If CBool(Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive")) Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

@@ -214,7 +214,7 @@ Public Class frmAdmRepCensus
 
         ' The tax choice appears only when the system parameter enables it, and it then starts
         ' checked. Otherwise it stays hidden and unchecked, so reports use flag 1.
-        If Management.GetSystemParam.Tables(0).Rows(0)("TaxInclusive") = True Then
+        If Business.Management.GetSystemParam.Tables(0).Rows(0)("TaxInclusive") = True Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

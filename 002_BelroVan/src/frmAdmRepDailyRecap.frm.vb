@@ -179,7 +179,7 @@ Public Class frmAdmRepDailyRecap
         pbArrivalEnd.Refresh()
         ' Reads the first row of the system parameters. The Tax Inclusive choice is offered only
         ' when TaxInclusive is set, and it then starts checked.
-        If Management.GetSystemParam().Tables(0).Rows(0)("TaxInclusive") Then
+        If Business.Management.GetSystemParam().Tables(0).Rows(0)("TaxInclusive") Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

@@ -429,7 +429,7 @@ Public Class frmAdmRepSta
         cboDayOfWeek.SelectedIndex = 0
 
         'Hide or show "Include Tax" checkbox
-        If CBool(Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive")) Then
+        If CBool(Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive")) Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

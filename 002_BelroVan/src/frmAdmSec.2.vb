@@ -71,7 +71,7 @@ Partial Public Class frmAdmSec
 
 		' Text alerts are enabled only when SMTP_Server is neither DBNull nor empty. AndAlso keeps
 		' Len from being evaluated on DBNull.
-		If Not IsDBNull(Management.GetSystemParam().Tables(0).Rows(0)("SMTP_Server")) AndAlso Len(Management.GetSystemParam().Tables(0).Rows(0)("SMTP_Server")) > 0 Then
+		If Not IsDBNull(Business.Management.GetSystemParam().Tables(0).Rows(0)("SMTP_Server")) AndAlso Len(Business.Management.GetSystemParam().Tables(0).Rows(0)("SMTP_Server")) > 0 Then
 			Me.grpTextAlerts.Enabled = True
 		Else
 			Me.grpTextAlerts.Enabled = False

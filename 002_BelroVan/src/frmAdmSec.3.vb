@@ -89,7 +89,7 @@ Partial Public Class frmAdmSec
                         ' m_dtSecurity, so they happen before the additions are saved below.
                         ' bChanges is set even when the employee never held this function, so any
                         ' clear box makes the table save.
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 2)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 2)
                         bChanges = True
                     End If
                     If cbFO_Cashiering.Checked Then
@@ -105,7 +105,7 @@ Partial Public Class frmAdmSec
                         End If
                     Else
                         findArray(1) = eResFn.CASHIERING
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 3)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 3)
                         bChanges = True
                     End If
                     If cbFO_PBX.Checked Then
@@ -120,7 +120,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 4)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 4)
                         bChanges = True
                     End If
                     If cbFO_RoomRack.Checked Then
@@ -135,7 +135,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 5)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 5)
                         bChanges = True
                     End If
                     If cbFO_Supervisor.Checked Then
@@ -150,7 +150,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 6)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 6)
                         bChanges = True
                     End If
                     If cbFO_Reports.Checked Then
@@ -165,7 +165,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 7)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 7)
                         bChanges = True
                     End If
                     If cbFO_Interfaces.Checked Then
@@ -180,7 +180,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 8)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 8)
                         bChanges = True
                     End If
                 Else
@@ -263,7 +263,7 @@ Partial Public Class frmAdmSec
             Else
                 ' When the area box is clear the function boxes are not read. One revoke is issued
                 ' with 0 in place of a function ID.
-                Call Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 0)
+                Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, 0)
                 bChanges = True
             End If
         End If
@@ -325,7 +325,7 @@ Partial Public Class frmAdmSec
                     Else
                         ' The revoke is applied through Management straight away. It still counts
                         ' as a change even if no such row existed, so the table is saved.
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 11)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 11)
                         bChanges = True
                     End If
 
@@ -341,7 +341,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 12)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 12)
                         bChanges = True
                     End If
 
@@ -357,7 +357,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 13)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 13)
                         bChanges = True
                     End If
 
@@ -373,7 +373,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 14)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 14)
                         bChanges = True
                     End If
 
@@ -423,7 +423,7 @@ Partial Public Class frmAdmSec
             Else
                 ' With Housekeeping cleared, one revoke with 0 as the function replaces the four
                 ' per-function revokes.
-                Call Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 0)
+                Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.HOUSEKEEPING, 0)
                 bChanges = True
             End If
         End If
@@ -493,7 +493,7 @@ Partial Public Class frmAdmSec
                     Else
                         ' The revoke goes through Management at once, ahead of the Tables.Update
                         ' below. bChanges is set whether or not the employee held the function.
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 25)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 25)
                         bChanges = True
                     End If
                     If cbMaint_Warranty.Checked Then
@@ -508,7 +508,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 26)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 26)
                         bChanges = True
                     End If
                     If cbMaint_Reports.Checked Then
@@ -523,7 +523,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 27)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 27)
                         bChanges = True
                     End If
                     If cbMaint_Setup.Checked Then
@@ -538,7 +538,7 @@ Partial Public Class frmAdmSec
                             bChanges = True
                         End If
                     Else
-                        Call Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 28)
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 28)
                         bChanges = True
                     End If
                 Else
@@ -593,7 +593,7 @@ Partial Public Class frmAdmSec
             Else
                 ' A cleared Maintenance box issues a single revoke with 0 as the function, and the
                 ' function boxes are not read.
-                Call Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 0)
+                Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, 0)
                 bChanges = True
             End If
         End If

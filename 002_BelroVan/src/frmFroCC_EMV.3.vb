@@ -16,13 +16,6 @@ Partial Public Class frmFroCC_EMV
 
 #Region " Property "
 
-    Public Property Mode As CCFormMode
-    Public Property CCNum As String
-    Public Property ExpDate As String
-    Public Property CCAuthID As Integer
-    Public Property CCAuthStatus As CCAuthStatus
-    Public Property AuthMode As CCAuthMode
-    Public Property PaymtMethodID As Integer
 
     Public Property ChargeAmount As Decimal
         Get

@@ -9,15 +9,6 @@ Partial Public Class frmFroCC_EMV
     'Code Section - Variables
 
     'Code Section - Properties
-    Public Property Mode() As CCFormMode
-
-    Public Property CCNum() As String
-
-    Public Property CCAuthID() As Integer
-
-    Public Property AuthMode() As CCAuthMode
-
-    Public Property CashTransLogID() As Integer
 
     Private Sub txtExpDate_Validated(sender As Object, e As EventArgs) Handles txtExpDate.Validated
         Dim dv As DataView

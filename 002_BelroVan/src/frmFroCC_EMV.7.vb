@@ -73,13 +73,5 @@ Partial Public Class frmFroCC_EMV
 
 
 #Region "Delegate"
-    Delegate Sub SafeSetCCNumCallback(ByVal strText As String)
-    Delegate Sub SafeSetExpDateCallback(ByVal strText As String)
-    Delegate Sub SafeSetNameOnCardCallBack(ByVal strText As String)
-    Delegate Sub SafeSetAmountCallback(ByVal strText As String)
-    Delegate Sub SafeSetStatusCallback(ByVal strText As String)
-    Delegate Sub SafeSetAuxDataCallback(ByVal strText As String)
-    Delegate Sub SafeSetAuthBtnCallback(ByVal strText As String)
-    Delegate Sub SafeSetAuthCodeCallback(ByVal strText As String, ByVal blnAllow As Boolean)
 #End Region
 End Class

@@ -9,9 +9,6 @@ Partial Public Class frmFroCasDet
 
 
     'Qty Suite Variables
-    Private touristTaxGenInfo As [Shared].Contracts.TouristTaxGeneralInfo
-    Private vatResults As [Shared].Contracts.VatValidationResults
-    Private spesoRepo As [Shared].Contracts.ISpesometroRepository
 
 
     Protected Overridable Sub ChildFormRaiseEvent(ByVal e As MDIChildEventArgs)

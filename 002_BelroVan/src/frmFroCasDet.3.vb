@@ -9,11 +9,6 @@ Imports BelroVan.Data
 Partial Public Class frmFroCasDet
     Inherits System.Windows.Forms.Form
 
-    Public m_sMsg_Date_Time, m_sMsg_Posted,
-            m_sMsg_Code, m_sMsg_Description,
-            m_sMsg_Reference, m_sMsg_Amount,
-            m_sMsg_Original, m_sMsg_Modified,
-            m_sMsg_By, m_sMsg_From, m_sMsg_Void As String
 
 #Region "Module Level Variables..."
 

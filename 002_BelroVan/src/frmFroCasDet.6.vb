@@ -615,7 +615,7 @@ Partial Public Class frmFroCasDet
                     Try
                         ' Errors here are ignored, so a failure to set the room dirty never undoes
                         ' a completed checkout.
-                        If Not IsDBNull(Management.GetSystemParam.Tables(0).Rows(0)("SetRoomDirtyOnCheckOut")) AndAlso CBool(Management.GetSystemParam.Tables(0).Rows(0)("SetRoomDirtyOnCheckOut")) Then
+                        If Not IsDBNull(Business.Management.GetSystemParam.Tables(0).Rows(0)("SetRoomDirtyOnCheckOut")) AndAlso CBool(Business.Management.GetSystemParam.Tables(0).Rows(0)("SetRoomDirtyOnCheckOut")) Then
                             Cashiering.SetRoomDirty(mintResID)
                         End If
                     Catch ex As Exception

@@ -274,6 +274,18 @@ Partial Public Class frmFroGro
     Private Sub txtGroupName_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGroupName.Enter
     End Sub
 
+    ''' <summary>
+    ''' The dates are recorded when the field gains focus, before any edit, so Leave and
+    ''' Validating can tell an unchanged date from a new one.
+    ''' </summary>
+    Private Sub txtArrival_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtArrival.Enter
+        If IsDate(txtArrival.Text) Then mdatOrigArrival = CDate(txtArrival.Text)
+    End Sub
+
+    Private Sub txtDeparture_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDeparture.Enter
+        If IsDate(txtDeparture.Text) Then mdatOrigDeparture = CDate(txtDeparture.Text)
+    End Sub
+
     Private Sub txtArrival_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtArrival.Leave
 
         If txtArrival.Text = "" Then Exit Sub

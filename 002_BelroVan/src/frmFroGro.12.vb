@@ -6,7 +6,6 @@ Imports System.ComponentModel
 Partial Public Class frmFroGro
     Inherits System.Windows.Forms.Form
 
-    Public Property Mode As Integer
 
     Private Sub cboIATA_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboIATA.SelectionChangeCommitted
         ' A value of 0 opens the travel agent list. If that is cancelled, the selection stays at

@@ -106,7 +106,7 @@ Partial Public Class frmFroGro
                     Else
                         ' The log gets the old stored ID and the newly typed ID, written before
                         ' the allocation itself is saved.
-                        Management.SetSysModLog(0, 0, "GroupAllocation", "HSP_GroupID", iGroupAllocationHSPID.ToString, txtHSPGroupID.Text, Globals.VM_EmpLogIn.EmployeeID, Globals.VM_EmpLogIn.EmpLogIn)
+                        Business.Management.SetSysModLog(0, 0, "GroupAllocation", "HSP_GroupID", iGroupAllocationHSPID.ToString, txtHSPGroupID.Text, Globals.VM_EmpLogIn.EmployeeID, Globals.VM_EmpLogIn.EmpLogIn)
                         GetGroHSP = True
                     End If
                 Else
@@ -223,7 +223,7 @@ Partial Public Class frmFroGro
             ' Clearing a stored ID is logged as a change to "0" once the user confirms.
             If MsgBox(m_sMsg_Are_you_sure_you_want_to, MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                 txtHSPGroupID.Text = ""
-                Management.SetSysModLog(0, 0, "GroupAllocation", "HSP_GroupID", iGroupAllocationHSPID.ToString, "0", Globals.VM_EmpLogIn.EmployeeID, Globals.VM_EmpLogIn.EmpLogIn)
+                Business.Management.SetSysModLog(0, 0, "GroupAllocation", "HSP_GroupID", iGroupAllocationHSPID.ToString, "0", Globals.VM_EmpLogIn.EmployeeID, Globals.VM_EmpLogIn.EmpLogIn)
             End If
         End If
     End Sub

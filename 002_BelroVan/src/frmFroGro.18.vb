@@ -338,6 +338,46 @@ Partial Public Class frmFroGro
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The arrival, departure and deposit-due buttons work as btnCalAllocDrop does: the mode tells
+    ''' Cal1_DateSelected which field the picked date belongs to, the calendar opens under the
+    ''' button on the field's date (the audit date when the field holds none), and a second click
+    ''' hides it again.
+    ''' </summary>
+    Private Sub btnCal1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCal1.Click
+        ShowCalendar(CalMode.ArrivalDate, txtArrival, 154, 207)
+    End Sub
+
+    Private Sub btnCal2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCal2.Click
+        ShowCalendar(CalMode.DepartureDate, txtDeparture, 178, 207)
+    End Sub
+
+    Private Sub btnCalDep_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCalDep.Click
+        ShowCalendar(CalMode.DepositDueDate, txtDepositDue, 182, 512)
+    End Sub
+
+    Private Sub ShowCalendar(ByVal iMode As CalMode, ByVal txtDate As TextBox, ByVal iTop As Integer, ByVal iLeft As Integer)
+        Try
+            Cal1.Top = iTop
+            Cal1.Left = iLeft
+            iCalMode = iMode
+
+            If IsDate(txtDate.Text) Then
+                Cal1.SelectionStart = CDate(txtDate.Text)
+            Else
+                Cal1.SelectionStart = mdatAuditDate
+            End If
+            Cal1.SelectionEnd = Cal1.SelectionStart
+
+            Cal1.Visible = Not Cal1.Visible
+            If Cal1.Visible Then
+                Cal1.BringToFront()
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
     Private Sub btnSource_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSource.Click
         Dim frmFroResMul As New frmFroResMulti
         Dim intSourceCodeID As Integer

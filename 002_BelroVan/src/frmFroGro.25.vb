@@ -317,7 +317,7 @@ Partial Public Class frmFroGro
                                     'New code for freeform reason without gridlook
                                     Dim VoidReason As String = ""
                                     Dim frm As New frmFroCasDetVdR
-                                    If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                                    If frm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                                         VoidReason = frm.VoidReason
                                     End If
                                     ' Card voids are logged with an empty reason. Other voids

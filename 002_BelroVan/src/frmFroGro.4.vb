@@ -217,7 +217,7 @@ Partial Public Class frmFroGro
                 .DisplayMember = "Description"
                 ' A null property country becomes -1. That matches no ID, so nothing is selected.
                 ' Rows(0) throws if the property table is empty.
-                .SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))
+                .SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))
                 AddHandler cboCountry.KeyDown, AddressOf Utility.ComboKeyDown
             End With
             With cboIATA

@@ -11,7 +11,6 @@ Partial Public Class frmFroGro
 
     ' Used to restore the original days if user hits escape
 
-    Public Property Mode As Integer
 
 #End Region
 

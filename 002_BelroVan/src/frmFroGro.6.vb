@@ -207,7 +207,7 @@ Partial Public Class frmFroGro
         txtState.Text = ""
         ' Defaults the country to the property's own country. A null property country gives -1,
         ' which selects nothing.
-        cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
         cboIATA.SelectedIndex = -1
         cboMarket.SelectedValue = 0
         ' SelectedIndex = 0 further down overrides this, so payment method ends on the first list

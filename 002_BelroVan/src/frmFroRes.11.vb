@@ -7,17 +7,6 @@ Partial Public Class frmFroRes
     Inherits Form
 
 
-    Public m_sMsg_3_UC_CXL As String
-    Public m_sMsg_12_EstP_Balance As String
-
-    Public m_sMsg_5_UC_LOCAL As String
-    Public m_sMsg_9_3rd_PARTY As String
-    Public m_sMsg_2_UC_IN As String
-    Public m_sMsg_12_CurP_Balance As String
-
-    Public m_sMsg_3_UC_OUT As String
-    Public m_sMsg_3_UC_GTD As String
-    Public m_sMsg_3_UC_HLD As String
 
 
     Private Sub FillTextBoxesReservation()
@@ -409,18 +398,5 @@ Partial Public Class frmFroRes
         End If
     End Sub
 
-    Public Property Mode As Integer
-
-    Public Property ArrivalDate As Date
-
-    Public Property DepartureDate As Date
-
-    Public Property Adults As Integer
-
-    Public Property RoomTypeID As Integer
-
-    Public Property RoomID As Integer
-
-    Public Property MarketSegmentID As Integer
 
 End Class

@@ -5,12 +5,6 @@ Imports BelroVan.Business
 Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
-    Public m_sMsg_12_EstP_Balance As String
-    Public m_sMsg_7_Balance As String
-    Public m_sMsg_2_No As String
-    Public m_sMsg_3_Yes As String
-    Public m_sMsg_13_Look_up_IATA3 As String
-    Public m_sMsg_9_LoadCombo As String
 
 #Region "Declare ArrayLists"
     'for caching the values
@@ -184,7 +178,7 @@ Partial Public Class frmFroRes
         If cboCountry.Text <> "" Then
             iCountry = cboCountry.SelectedValue
         Else
-            iCountry = CInt(If(Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Management.GetPropertyInfo().Tables(0).Rows(0)("Country")))
+            iCountry = CInt(If(Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country")))
         End If
 
 

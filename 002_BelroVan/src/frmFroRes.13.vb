@@ -12,34 +12,6 @@ Partial Public Class frmFroRes
 	Inherits System.Windows.Forms.Form
 
 #Region "Form Variable Declarations"
-	Public m_sMsg_41_Reservation_is_currently_being_updated_ As String
-	Public m_sMsg_27_Cannot_obtain_current_lock1 As String
-	Public m_sMsg_30_The_Credit_Card_is_Expired_111 As String
-	Public m_sMsg_78_This_reservation_is_a_CENTRAL_BILL_and_ As String
-	Public m_sMsg_25_Two_Way_Interface_Warning As String
-	Public m_sMsg_15_VM_Channel_Mgmt As String
-	Public m_sMsg_28_This_reservation_was_made_by As String
-	Public m_sMsg_47_Any_changes_to_Dates_or_Rates_should_be As String
-	Public m_sMsg_17_Interface_Warning As String
-
-	Public m_sMsg_0x4656650d_3rd_Party As String
-	Public m_sMsg_0x0f3a4334_Credit_Card_has_Expired As String
-	Public m_sMsg_0x89be6475_WARNING_GUEST_IS_A_SKIP As String
-	Public m_sMsg_0x2ded7899_WARNING_GUEST_IS_A_DO_NOT_REN As String
-	Public m_sMsg_0x52fe7160_GUEST_IS_BEST_WESTERN_REWARDS_M As String
-	Public m_sMsg_0xd0c8665d_Guest_History_Detail As String
-	Public m_sMsg_0x002c9a69_Old As String
-	Public m_sMsg_0x002c8259_New As String
-	Public m_sMsg_0x047ba423_CONF_ As String
-	Public m_sMsg_0x0042b8df_FOLIO As String
-	Public m_sMsg_0x210664d0_GUEST_ID As String
-	Public m_sMsg_0x26a024d0_GROUP_ID As String
-	Public m_sMsg_0x4476c25c_ARRIVAL As String
-	Public m_sMsg_0x04471025_DEPARTURE As String
-	Public m_sMsg_0x056bbf23_ROOM_ As String
-	Public m_sMsg_0x00051c45_TYPE As String
-	Public m_sMsg_0x00056405_RATE As String
-	Public m_sMsg_0x0c77a1b0_DISCOUNT As String
 
 #End Region
 

@@ -6,29 +6,6 @@ Imports BelroVan.Business.Globals.CodeMsgMapping
 Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
-    Public m_sMsg_0x26a024d0_GROUP_ID As String
-    Public m_sMsg_0x140bf5f4_RES_ACTV_DETAIL_ID As String
-    Public m_sMsg_0x056014d4_RES_ID As String
-    Public m_sMsg_0x456144d4_ACTV_ID As String
-    Public m_sMsg_0x47b423b2_ACCT_CODE_ID As String
-    Public m_sMsg_0x66c54db9_DESCRIPTION As String
-    Public m_sMsg_0x76647b40_ACCT_CODE As String
-    Public m_sMsg_0x47640165_START_DATE As String
-    Public m_sMsg_0x1a640401_END_DATE As String
-    Public m_sMsg_0x476508f5_START_TIME As String
-    Public m_sMsg_0x1a650d91_END_TIME As String
-    Public m_sMsg_0x004c0183_ITEMS As String
-    Public m_sMsg_0x04511913_ADULTS As String
-    Public m_sMsg_0x0047cd84_CHILD As String
-    Public m_sMsg_0x637b87d9_CHARGEITEM As String
-    Public m_sMsg_0x37b16dd2_CHARGEADULT As String
-    Public m_sMsg_0x37b3b1c2_CHARGECHILD As String
-    Public m_sMsg_0x6170a059_SUBTOTAL As String
-    Public m_sMsg_0x00005048_TAX As String
-    Public m_sMsg_0x0050a05c_TOTAL As String
-    Public m_sMsg_0x7b991b17_COMMENTS As String
-    Public m_sMsg_0x016450a3_POSTED_DATE As String
-    Public m_sMsg_0x61c532e6_CASH_TRANS_LOG As String
 
 
     ''' <summary>

@@ -3,44 +3,6 @@ Option Compare Text
 Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
-    Public m_sMsg_0x00051c45_TYPE As String
-    Public m_sMsg_0x456144d4_ACTV_ID As String
-    Public m_sMsg_0x47b423b2_ACCT_CODE_ID As String
-    Public m_sMsg_0x66c54db9_DESCRIPTION As String
-    Public m_sMsg_0x47640165_START_DATE As String
-    Public m_sMsg_0x1a640401_END_DATE As String
-    Public m_sMsg_0x637b87d9_CHARGEITEM As String
-    Public m_sMsg_0x37b16dd2_CHARGEADULT As String
-    Public m_sMsg_0x37b3b1c2_CHARGECHILD As String
-    Public m_sMsg_0x61447b40_ACTV_CODE As String
-    Public m_sMsg_0x60411a2a_FREQUENCY As String
-    Public m_sMsg_0x3e9de255_MIN_RENTAL_Mins As String
-    Public m_sMsg_0xc47c42a8_MIN_CHARGE As String
-    Public m_sMsg_0xfb6d9888_INCREMENTMins As String
-    Public m_sMsg_0xbe1a5f2a_INCREMENT_CHARGE As String
-    Public m_sMsg_0x047c4635_CHARGE As String
-    Public m_sMsg_0xcb9fbeba_INTERNAL_COMMENTS As String
-    Public m_sMsg_0x83cdefc6_REV_DURATION_Mins As String
-    Public m_sMsg_0x527bb2bf_ALLOW_CASH_CUSTOMERS As String
-    Public m_sMsg_0x4cd221f7_You_have_selected As String
-    Public m_sMsg_0x00427fb9_Daily As String
-    Public m_sMsg_0x3c52ffa5_Open_Times As String
-    Public m_sMsg_0x209b0fd3_Revolving As String
-    Public m_sMsg_0x2652fb76_Set_Times As String
-    Public m_sMsg_0x3c72fda5_open_times As String
-    Public m_sMsg_0x5a6e6791_which_is_an As String
-    Public m_sMsg_0x742e0e3f_activity As String
-    Public m_sMsg_0x1ef5a6e4_which_is As String
-    Public m_sMsg_0x413613c4_charged_per As String
-    Public m_sMsg_0xc62f15ed_charged_per_item As String
-    Public m_sMsg_0xa5d7b741_Min_rental_charge_is As String
-    Public m_sMsg_0x472ac861_Additional_Rental_Charge_is As String
-    Public m_sMsg_0x00006082_for As String
-    Public m_sMsg_0x004bf91e_Mins As String
-    Public m_sMsg_0x17ba7d8e_ChargeItem As String
-    Public m_sMsg_0x7b36dd3b_ChargeAdult As String
-    Public m_sMsg_0xfd1b1c5c_and_ChargeChild As String
-    Public m_sMsg_0xb9fbe9b6_Internal_Comments As String
 
     Public Sub LoadActivity(ByVal blnSkipSettingDate As Boolean)
         Try

@@ -15,16 +15,9 @@ Partial Public Class frmFroRes
     '----------------------
     'ACTIVITY DETAIL TAB
     '----------------------
-    Public m_sMsg_0x456144d4_ACTV_ID As String
-    Public m_sMsg_0x476508f5_START_TIME As String
-    Public m_sMsg_0x1a650d91_END_TIME As String
-    Public m_sMsg_0x040bf094_ACTV_DETAIL_ID As String
     '----------------------
     'RES DEPOSIT TAB
     '----------------------
-    Public m_sMsg_0x4004a7c4_DEPOSIT As String
-    Public m_sMsg_0x056131a4_REFUND As String
-    Public m_sMsg_0x42a621c4_FORFEIT As String
     '----------------------
     'PRIVATE VARIABLES
     '----------------------

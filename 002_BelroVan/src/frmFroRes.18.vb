@@ -580,4 +580,34 @@ Partial Public Class frmFroRes
 
     End Sub
 
+    ''' <summary>
+    ''' Same focus rule as cmdAvail. The rate screen gets the stay, the room type and the number of
+    ''' adults, and errors are ignored silently.
+    ''' </summary>
+    Private Sub cmdRate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRate.Click
+        ' displays the rates for the given date range
+        Try
+            If cmdRate.Focused Then
+                txtGuestID.Focus()
+
+                Dim MultiFormEvent As New MDIChildEventArgs
+                MultiFormEvent.FrmIndex = 2
+
+                MultiFormEvent.ReadOnlyMode = True
+                MultiFormEvent.BeginDate = CDate(txtArrival.Text)
+                MultiFormEvent.EndDate = CDate(txtDeparture.Text)
+                MultiFormEvent.RoomTypeID = CInt(cboRoomType.SelectedValue)
+                MultiFormEvent.Persons = CInt(txtAdults.Text)
+                ChildFormRaiseEvent(MultiFormEvent)
+
+            ElseIf txtFName.Focused Then
+                txtArrival.Focus()
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
 End Class

@@ -8,28 +8,6 @@ Imports BelroVan.Business.Globals
 Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
-    Public m_sMsg_There_are_no_more, m_sMsg_left_in_inventory As String
-    Public m_sMsg_Please_enter_the_Password_to_override_the_requirement As String
-    Public m_sMsg_Invalid_Password As String
-    Public m_sMsg_Room_Type_has_been_Overbooked_at_least_one_night As String
-    Public m_sMsg_Invalid_Arrival_Departure_Dates_and_or_RoomType As String
-    Public m_sMsg_Room_Type_Oversold_for_this_period As String
-    Public m_sMsg_Room_Already_Blocked_for_Another_Reservation As String
-    Public m_sMsg_Invalid_Dates As String
-    Public m_sMsg_Rate_Plan_has_been_closed_at_least_one_night As String
-    Public m_sMsg_Room_Type_OverBook As String
-    Public m_sMsg_Rate_Plan_Closed As String
-    Public m_sMsg_Invalid_override_Password As String
-    Public m_sMsg_Rate_not_setup_for_this_period As String
-    Public m_sMsg_Please_enter_Address As String
-    Public m_sMsg_Please_enter_City As String
-    Public m_sMsg_Please_enter_State As String
-    Public m_sMsg_Please_enter_Telephone_Number As String
-    Public m_sMsg_Please_select_the_Market_Segment As String
-    Public m_sMsg_Please_select_the_Referral_Method As String
-    Public m_sMsg_Please_enter_the_Reason_for_Stay As String
-    Public m_sMsg_0xa4253e2e_Please_enter_the_Reason_for_Sta As String
-    Public m_sMsg_Please_enter_Email As String
 
 
     Private Sub ValidateExtras_DateChanged(ByVal iExtra As Integer, ByVal sArrival As String, ByVal sDeparture As String)
@@ -77,6 +55,78 @@ Partial Public Class frmFroRes
     ''' </summary>
     Private Sub txtDeparture_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDeparture.Enter
         mstrOrgDepartureDate = txtDeparture.Text
+    End Sub
+
+    ''' <summary>
+    ''' The calendar opens under its button on the field's date, and a second click hides it
+    ''' again. iCalMode tells Cal1_DateSelected which field the picked date belongs to.
+    ''' </summary>
+    Private Sub btnCal1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCal1.Click
+        Try
+            Cal1.Top = 137
+            Cal1.Left = 282
+            iCalMode = CalMode.ArrivalDate
+            If IsDate(txtArrival.Text) Then
+                Cal1.SelectionStart = CDate(txtArrival.Text)
+                Cal1.SelectionEnd = Cal1.SelectionStart
+            End If
+            Cal1.Visible = Not Cal1.Visible
+            If Cal1.Visible = True Then
+                Cal1.BringToFront()
+            End If
+        Catch ex As System.Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub btnCal2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCal2.Click
+        Try
+            Cal1.Top = 159
+            Cal1.Left = 282
+            iCalMode = CalMode.DepartureDate
+            If IsDate(txtDeparture.Text) Then
+                Cal1.SelectionStart = CDate(txtDeparture.Text)
+                Cal1.SelectionEnd = Cal1.SelectionStart
+            End If
+            Cal1.Visible = Not Cal1.Visible
+            If Cal1.Visible = True Then
+                Cal1.BringToFront()
+            End If
+        Catch ex As System.Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A dragged range fills both dates; it ends on the departure day. The dates are checked by
+    ''' txtArrival_Validating and txtDeparture_Validating when the focus leaves the fields.
+    ''' </summary>
+    Private Sub Cal1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles Cal1.DateSelected
+        Try
+            If e.Start <> e.End Then iCalMode = CalMode.Both
+
+            Select Case iCalMode
+                Case CalMode.ArrivalDate
+                    txtArrival.Text = e.Start.ToShortDateString
+                    txtArrival.Focus()
+                    txtArrival.Select(0, txtArrival.TextLength)
+                Case CalMode.DepartureDate
+                    txtDeparture.Text = e.Start.ToShortDateString
+                    txtDeparture.Focus()
+                    txtDeparture.Select(0, txtDeparture.TextLength)
+                Case CalMode.Both
+                    txtArrival.Text = e.Start.ToShortDateString
+                    txtDeparture.Text = e.End.ToShortDateString
+                    txtArrival.Focus()
+                    txtDeparture.Focus()
+                    txtDeparture.Select(0, txtDeparture.TextLength)
+            End Select
+
+        Catch ex As System.Exception
+            MsgBox(ex.Message)
+        Finally
+            Cal1.Visible = False
+        End Try
     End Sub
 
     Private Function MinNightStayVerification(ByRef sender As Object, ByVal datStartDate As Date, Optional ByVal datDepDate As Date = #12:00:00 AM#, Optional ByVal intGroupID As Integer = 0) As Boolean
@@ -396,6 +446,61 @@ Partial Public Class frmFroRes
 
     End Sub
 
+    Private Sub txtFName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFName.KeyDown
+        ' Enter or Tab moves focus to the arrival date. Leaving this box then runs the guest search.
+        If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Tab Then
+            txtArrival.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' On a new reservation every exit from the first name field repeats the lookup and may reopen
+    ''' the guest list.
+    ''' </summary>
+    Private Sub txtFName_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFName.Leave
+        Try
+            If mbNewRes = True AndAlso txtLName.Text <> "" Then
+                GuestValidation()
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Searches by last name and first initial. With no rows, the guest is treated as new (ID 0).
+    ''' In the picker, AddNew resets the ID to 0, OK loads that history, and Update leaves the ID
+    ''' and fields as they are.
+    ''' </summary>
+    Private Sub GuestValidation(Optional ByVal blnAutoAddIfNotFound As Boolean = False)
+        Dim ds As DataSet
+        Dim frmGList As frmFroResGuestList
+        Dim rs As frmFroResGuestList.GuestListResult
+
+        ds = Reservation.GetGuestHistoryByLName(Convert.ToString(txtLName.Text), Strings.Left(Convert.ToString(txtFName.Text), 1))
+        If ds.Tables(0).Rows.Count = 0 Then
+            gGuestHistoryID = 0
+            bNewGuest = True
+        Else
+            frmGList = New frmFroResGuestList()
+            With frmGList
+                .GuestListDataset = ds
+                .GuestHistoryID = gGuestHistoryID
+                .ShowDialog(Me)
+
+                rs = .GuestList
+            End With
+            Select Case rs
+                Case frmFroResGuestList.GuestListResult.AddNew
+                    gGuestHistoryID = 0
+                    bNewGuest = True
+                Case frmFroResGuestList.GuestListResult.OK
+                    LoadGuestHistoryInfo()  'LOAD Last Previous Booking Information
+                Case frmFroResGuestList.GuestListResult.Update
+            End Select
+        End If
+    End Sub
+
     Private Sub pbSave_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbSave.MouseEnter
         pbSave.Image = Translate.GetTranslatedImage("frmPics", "pbSaveBox")
     End Sub
@@ -445,7 +550,7 @@ Partial Public Class frmFroRes
     ''' </summary>
     Private Sub ValidaParametros()
         Dim dtInfo As New DataTable
-        dtInfo = Management.GetSystemParam().Tables(0)
+        dtInfo = Business.Management.GetSystemParam().Tables(0)
 
         '************************************************************************
         '*

@@ -7,20 +7,6 @@ Imports VModBusiness = BelroVan.Business
 Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
-    Public m_sMsg_Are_you_sure_you_wish_to_cancel_creation_of_this_new_Reservation As String
-    Public m_sMsg_Cancel_Confirmation As String
-    Public m_sMsg_Please_enter_Guest_Last_Name As String
-    Public m_sMsg_Please_enter_Guest_First_Name As String
-    Public m_sMsg_Please_enter_Arrival_Date As String
-    Public m_sMsg_Please_enter_Departure_Date As String
-    Public m_sMsg_Please_enter_Number_of_Adults As String
-    Public m_sMsg_Please_select_the_Room_Type As String
-    Public m_sMsg_Please_select_the_Rate_Type As String
-    Public m_sMsg_Please_select_the_Method_of_Payment As String
-    Public m_sMsg_Cannot_exceed As String
-    Public m_sMsg_guests_defined_for_Room_Type As String
-    Public m_sMsg_Invalid_LORDATIX_Num_Must_be_16_digits As String
-    Public m_sMsg_0x055e6c8d_Please_enter_Folio_Name As String
 
     Private Sub pbCancel_MouseEnter(sender As Object, e As EventArgs) Handles pbCancel.MouseEnter
         pbCancel.Image = Business.Globals.Translate.GetTranslatedImage("frmPics", "pbCancelBox")

@@ -37,19 +37,6 @@ Imports BelroVan.Business.HMS.Gateways
 Partial Public Class frmFroRes
   Inherits System.Windows.Forms.Form
 
-  Public m_sMsg_Room_is_Already_Blocked_or_Out_Of_Service As String
-  Public m_sMsg_Room_is_Currently_Occupied As String
-  Public m_sMsg_Room_is_Out_Of_Service As String
-
-  Public m_sMsg_0x44ac14ab_Room_Blocked As String
-  Public m_sMsg_0x99f4b851_Room_Move As String
-  Public m_sMsg_0x00432f21_Guest_moved_room As String
-  Public m_sMsg_0x22374dba_Guest_moved_from_room As String
-  Public m_sMsg_0x0000072f_to As String
-  Public m_sMsg_0x52654998_Set_Room As String
-  Public m_sMsg_0x042e53af_Dirty As String
-  Public m_sMsg_0xb7e9a438_Room_Block_Released As String
-  Public m_sMsg_0x07aa042f_Company_Default As String
 
   ' FORM-SCOPED VARIABLES
 

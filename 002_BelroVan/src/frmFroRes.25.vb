@@ -354,6 +354,19 @@ Partial Public Class frmFroRes
         End Select
     End Sub
 
+    ''' <summary>
+    ''' The override shows as currency, as it does when loaded. A blank override stays blank, and
+    ''' text that is not numeric becomes 0.
+    ''' </summary>
+    Private Sub txtOverRide_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOverRide.Validated
+        If txtOverRide.Text = "" Then Exit Sub
+        If IsNumeric(txtOverRide.Text) Then
+            txtOverRide.Text = Format(CDec(txtOverRide.Text), "C")
+        Else
+            txtOverRide.Text = Format(0, "C")
+        End If
+    End Sub
+
     Private Sub cboRateType_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs) Handles cboRateType.SelectionChangeCommitted
         Dim intRoomID As Integer
         ' The checked-in room is remembered because the calls below may change the selection; it

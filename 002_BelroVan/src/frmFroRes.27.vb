@@ -8,36 +8,6 @@ Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
 #Region " Propeties "
-    ''' <summary>
-    ''' Gets or sets the ArrivalDate
-    ''' </summary>
-    ''' <value> This should be a DateTime.</value>
-    Property ArrivalDate As DateTime
-    ''' <summary>
-    ''' Gets or sets the DepartureDate
-    ''' </summary>
-    ''' <value> This should be a DateTime.</value>
-    Property DepartureDate As DateTime
-    ''' <summary>
-    ''' Gets or sets the adults
-    ''' </summary>
-    ''' <value> This should be a Int32.</value>
-    Property Adults As Int32
-    ''' <summary>
-    ''' Gets or sets the DiscountCodeID
-    ''' </summary>
-    ''' <value> This should be a Int32.</value>
-    Property DiscountCodeID As Int32
-    ''' <summary>
-    ''' Gets or sets the email
-    ''' </summary>
-    ''' <value> This should be a String.</value>
-    Property Email As String
-    ''' <summary>
-    ''' Gets or sets the PaymentMethodID
-    ''' </summary>
-    ''' <value> This should be a Int32.</value>
-    Property PaymentMethodID As Int32
 
 
 #End Region

@@ -10,9 +10,6 @@ Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
 #Region "Public and Friend Variable Declarations"
-    Public m_sMsg_View_Company_Profile As String
-    Public m_sMsg_View_City_Ledger_Account_Profile As String
-    Public m_sMsg_Car_and_Driver_License_Info As String
 
 #End Region
 

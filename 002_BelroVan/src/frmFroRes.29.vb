@@ -18,10 +18,6 @@ Partial Public Class frmFroRes
 #Region "  Class Variables  "
 
 
-    Public m_sMsg_Rate_Changes As String
-    Public m_sMsg_Change_of_Num_of_Adults_may_cause_Rates_to_change_Wish_to_keep_the_OverRide_Rate As String
-    Public m_sMsg_Change_of_Num_of_Adults_may_cause_Rates_to_change_Wish_to_keep_the_Tier_Level As String
-    Public m_sMsg_0x4e2d993f_Payment_has_already_been_paid_t As String
 
 #End Region
 

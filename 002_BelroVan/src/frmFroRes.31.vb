@@ -7,17 +7,6 @@ Imports BelroVan.Controls
 
 Partial Public Class frmFroRes
 	Inherits System.Windows.Forms.Form
-    Public m_sMsg_Groups_Guarantee_Type_is_paying_charges_Cannot_change_guest_history_name_Please_change_or_create_a_name_only_folio_instead As String
-    Public m_sMsg_Change_Guest As String
-    Public m_sMsg_Loyalty_Club_Card_does_NOT_match_current_Guest_Change_Guest_to_match_Card As String
-
-    Public m_sMsg_0x47403c6e_Info_on_Card_is_different_Upda As String
-    Public m_sMsg_0x4e11894e_Replace_Guest_Info As String
-    Public m_sMsg_0x14bedc3b_If_Guest_Name_and_LORDATIX_do_not_ As String
-    Public m_sMsg_0x0279deec_Two_Way_Warning As String
-    Public m_sMsg_0xb0f3c790_Loyalty_Club_ As String
-    Public m_sMsg_0x8a91de50_There_are_no_more As String
-    Public m_sMsg_0x15fd45eb_left_in_inventory As String
 
 
     Private Sub frmFroRes_Closed(sender As Object, e As EventArgs) Handles Me.FormClosed
@@ -29,6 +18,22 @@ Partial Public Class frmFroRes
 
         DeleteTempScanFiles()
 
+    End Sub
+
+    ''' <summary>
+    ''' As the account and rooming-list screens save their edits when focus leaves them, an
+    ''' existing reservation is validated and saved here. A new reservation is saved only through
+    ''' pbSave.
+    ''' </summary>
+    Private Sub frmFroRes_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Leave
+        Try
+            If gResID <> 0 AndAlso mbNewRes = False Then
+                ValidateAll()
+                UpdateTables(False, False, False)
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
 

@@ -23,20 +23,6 @@ Partial Public Class frmFroRes
 
 #Region "Declarations"
 
-    Public m_sMsg_Please_enter_the_Password_to_override_the_requirement As String
-    Public m_sMsg_Room_Type_has_been_Overbooked_at_least_one_night As String
-    Public m_sMsg_Room_Type_OverBook As String
-    Public m_sMsg_Please_enter_Arrival_Date As String
-    Public m_sMsg_Invalid_Email_Address As String
-    Public m_sMsg_0x03da5b6e_This_LORDATIX_Profile_does_not_match As String
-    Public m_sMsg_0x3e382b10_Do_you_want_to_change_the_Guest As String
-    Public m_sMsg_0x745e306e_Name_Change As String
-    Public m_sMsg_0xe96b72c2_This_LORDATIX_Profile_does_not_match As String
-    Public m_sMsg_0xefb88cf4_Do_you_want_to_change_the_addre As String
-    Public m_sMsg_0x102c4c31_Address_Change As String
-
-    Public Property Mode As Integer
-    Public Property City As String
 
 #End Region
 

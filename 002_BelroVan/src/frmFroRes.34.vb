@@ -6,22 +6,6 @@ Imports BelroVan.Business
 Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
-    Public m_sMsg_Rate_Changes As String
-    Public m_sMsg_Refund_has_already_been_given_on_this_Deposit As String
-    Public m_sMsg_Status_must_be_GTD_or_HLD_in_order_to_offset_the_Arrival_Date As String
-    Public m_sMsg_Change_of_Dates_may_cause_Rates_Discount_to_change As String
-    Public m_sMsg_Change_of_Dates_may_cause_Rates_Discount_to_change_Wish_to_keep_the_Override_Rates As String
-    Public m_sMsg_Change_of_Dates_may_cause_Rates_Discount_to_change_Wish_to_keep_the_Original_Rates As String
-    Public m_sMsg_This_Accounting_Code_can_not_be_Voided As String
-    Public m_sMsg_Deposit_has_already_been_Voided As String
-    Public m_sMsg_Cannot_Void_Check_Exists_for_Owner As String
-    Public m_sMsg_Cannot_Void_Settled_Credit_or_Debit_Card_Payments As String
-    Public m_sMsg_Can_only_Void_Deposits As String
-    Public m_sMsg_Can_only_Void_Deposits_when_Status_is_HOLD_or_GUARANTEED As String
-    Public m_sMsg_0x4004a7c4_DEPOSIT As String
-    Public m_sMsg_0x056131a4_REFUND As String
-    Public m_sMsg_0x20440585_Res_Move_Arrive As String
-    Public m_sMsg_0x20032dd4_Res_Move_Depart As String
 
     Private Sub btnNewArrival_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewArrival.Click
         Dim frmNew As frmFroGroGetDate

@@ -7,17 +7,6 @@ Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
 #Region "Form Variable(s)"
-    Public m_sMsg_No_changes_are_allowed_to_Posted_Activity As String
-    Public m_sMsg_Please_select_valid_Activity_before_entering_details As String
-    Public m_sMsg_Please_enter_Number_of_Items_for_this_Activity As String
-    Public m_sMsg_Invalid_Entry_please_enter_only_Number_of_Adults_Children_for_this_Activity As String
-    Public m_sMsg_Number_of_Items_cant_be_zero_please_enter_valid_number_for_this_Activity As String
-    Public m_sMsg_Exceeds_Total_Available_Items_for_this_Activity_Avail As String
-    Public m_sMsg_Please_enter_Number_of_Adults_for_this_Activity As String
-    Public m_sMsg_Invalid_Entry_please_enter_only_Number_of_Items_for_this_Activity As String
-    Public m_sMsg_Number_of_Adults_Child_cant_be_zero_please_enter_valid_number_for_this_Activity As String
-    Public m_sMsg_Adult_Child_Count_Exceeds_Total_Available_Items_for_this_Activity_Avail As String
-    Public m_sMsg_Please_enter_Number_of_Children_for_this_Activity As String
 #End Region
 
 #Region "Grid Events"

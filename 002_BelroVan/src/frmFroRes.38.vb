@@ -12,14 +12,8 @@ Partial Public Class frmFroRes
     Public Delegate Sub LoadMDIChildEventHandler(ByVal sender As Object, ByVal e As MDIChildEventArgs)
     Public Delegate Sub UpateResTabEventHandler(ByVal sender As Object, ByVal e As ResTabEventArgs)
 
-    Public m_sMsg_Charge_Item As String
-    Public m_sMsg_Charge_Adult As String
-    Public m_sMsg_Charge_Child As String
-
-    Public m_sMsg_Posted_Date As String
 
     'User Forms Errors
-    Public m_sMsg_Invalid_Num_Rooms_Must_Be_Greater_Than_0 As String
 
     Private Enum AcctPostingType
         Cash = 12

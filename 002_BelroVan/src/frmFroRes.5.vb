@@ -13,26 +13,6 @@ Partial Public Class frmFroRes
 
 #Region "Variables"
     ' MsgBox Variables
-    Public m_sMsg_70_Can_not_duplicate_this_Group_Reservatio As String
-    Public m_sMsg_60_Can_only_Duplicate_Reservations_that_ar As String
-    Public m_sMsg_42_Do_you_wish_to_Duplicate_This_Reservati As String
-    Public m_sMsg_3_UC_NEW As String
-    Public m_sMsg_3_UC_ALL As String
-    Public m_sMsg_6_UC_RMATAX As String
-    Public m_sMsg_5_UC_INCID As String
-    Public m_sMsg_4_UC_NAME As String
-    Public m_sMsg_14_Reactivate_the As String
-    Public m_sMsg_21_Reactivation_SubFolio As String
-    Public m_sMsg_50_Do_you_want_to_Reactivate_this_reservat As String
-    Public m_sMsg_48_If_you_click_yes_a_request_will_be_sen As String
-    Public m_sMsg_32_Check_status_in_about_3_minutes As String
-    Public m_sMsg_22_Reactivate_Reservation As String
-    Public m_sMsg_77_Do_you_want_to_Reactivate_this_reservat As String
-    Public m_sMsg_10_Checked_In As String
-    Public m_sMsg_11_Checked_Out As String
-    Public m_sMsg_57_Cannot_Reactivate_this_Reservation_at_t As String
-    Public m_sMsg_35_Can_not_Reactivate_for_this_period As String
-    Public m_sMsg_37_Room_is_not_available_for_this_period As String
     'Others
 #End Region
 

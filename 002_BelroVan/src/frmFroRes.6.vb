@@ -14,30 +14,6 @@ Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
 #Region "Message Declarations"
-    Public m_sMsg_49_Please_Select_a_Reservation_or_SubFolio As String
-    Public m_sMsg_65_This_Reservation_is_NOT_within_the_allo As String
-    Public m_sMsg_24_Do_you_wish_to_continue As String
-    Public m_sMsg_21_Outside_Cancel_Period As String
-    Public m_sMsg_37_Are_you_sure_you_wish_to_Cancel_Folio As String
-    Public m_sMsg_43_Are_you_sure_you_wish_to_Cancel_Reserva As String
-    Public m_sMsg_15_for_Reservation As String
-    Public m_sMsg_100_The_Payment_has_already_been_collected As String
-    Public m_sMsg_83_Any_refund_due_the_guest_needs_to_be_ap As String
-    Public m_sMsg_28_Clerk_informed_of_CRS_Refund As String
-    Public m_sMsg_18_Cancel_Reservation As String
-    Public m_sMsg_3_UC_CXL As String
-    Public m_sMsg_18_Main_Reservation As String
-    Public m_sMsg_30_Cancel_Confirmation_Number_is As String
-    Public m_sMsg_17_Reason_for_Cancel As String
-    Public m_sMsg_26_Reason_for_Cancel_Required As String
-    Public m_sMsg_10_CXLReason As String
-    Public m_sMsg_26_Cancel_ResRemove_Activity As String
-    Public m_sMsg_6_Failed As String
-    Public m_sMsg_47_Could_not_Cancel_this_Reservation_or_Su As String
-
-    Public m_sMsg_20_EMail_Confirm_Letter As String
-    Public m_sMsg_20P_EMail_Proforma_Invoice As String
-    Public m_sMsg_21_The_Email_was_sent_to As String
 #End Region
 
     'Reservation Dataset

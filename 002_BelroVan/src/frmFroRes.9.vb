@@ -5,12 +5,6 @@ Imports BelroVan.Business
 Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' These replacement texts must be set before the folio fill, or a swiped card shows an empty
-    ''' marker.
-    ''' </summary>
-    Public m_sMsg_9_UC_D8SWIPED8 As String
-    Public m_sMsg_9_UC_8SWIPED8D As String
 
     Private Sub StoreGuaranteeCXL()
         If Not mdsFroRes Is Nothing AndAlso mdsFroRes.Tables("Reservation").Rows.Count > 0 Then
@@ -72,6 +66,34 @@ Partial Public Class frmFroRes
                 cboTax.SelectedIndex = 2
         End Select
         '>TAX
+    End Sub
+
+    Private Sub btnTaxExempt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTaxExempt.Click
+        Try
+            ' Return if there is no reservation
+            If mdsFroRes.Tables("Reservation").Rows.Count = 0 Then Return
+            Dim frmMulti As New frmFroResMulti(miTaxStatus, miExemptFixedFee, miExemptFlatTax, msExemptTaxReason, "")
+            frmMulti.Mode = 2
+            Dim result As DialogResult = frmMulti.ShowDialog(Me)
+            If result = Windows.Forms.DialogResult.OK Then
+
+                mdsFroRes.Tables("Reservation").Rows(0)("TaxStatus") = frmMulti.TaxStatus
+                mdsFroRes.Tables("Reservation").Rows(0)("ExemptFixedFee") = frmMulti.ExemptFixedFee
+                mdsFroRes.Tables("Reservation").Rows(0)("ExemptFlatTax") = frmMulti.ExemptFlatTax
+                mdsFroRes.Tables("Reservation").Rows(0)("ExemptTaxReason") = frmMulti.ExemptTaxReason
+
+                ' Reading back from the row keeps these fields equal to what will be saved and to
+                ' what SetUpTax shows.
+                miTaxStatus = mdsFroRes.Tables("Reservation").Rows(0)("TaxStatus")
+                miExemptFixedFee = mdsFroRes.Tables("Reservation").Rows(0)("ExemptFixedFee")
+                miExemptFlatTax = mdsFroRes.Tables("Reservation").Rows(0)("ExemptFlatTax")
+                msExemptTaxReason = mdsFroRes.Tables("Reservation").Rows(0)("ExemptTaxReason")
+                SetUpTax()
+                frmMulti.Dispose()
+            End If
+        Catch ex As Exception
+
+        End Try
     End Sub
     Private Sub FillTextBoxesFromResSubFolio()
         Dim rowsFSF As DataRowCollection = mdsFroRes.Tables("ReservationSubFolio").Rows

@@ -6,11 +6,6 @@ Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
 
 #Region "Form Properties"
-    Public m_sMsg_City_Ledger_Acct As String
-    Public m_sMsg_0xf63c4145_SWIPED As String
-    Public m_sMsg_0x63c416a2_SWIPED As String
-    Public m_sMsg_0x801ed79a_This_City_Ledger_Account_allows As String
-    Public m_sMsg_0x61d4d5ad_Payment_Method As String
 
 
     ' Remove once credit card process is streamlined

@@ -8,19 +8,6 @@ Partial Public Class frmFroResMulti
 
 #Region "BW V3 With Diagnositics"
 
-    Public Enum FormMode
-        MultiRes
-        RateDetail
-        RevenueTax
-        SpecialReqRes
-        SpecialReqGroup
-        PendingMessage
-        ReasonForStayRes
-        ReasonForStayGroup
-        TAList
-        CLProfile
-        SourceCodeProfile
-    End Enum
     Private Enum eMsgType As Byte
         PENDING
         READ

@@ -19,7 +19,7 @@ Partial Public Class frmFroResMulti
     ''' The Mode property takes an Integer, so callers pass these values (1 to 11) and the setter
     ''' compares against them.
     ''' </summary>
-    Private Enum FormMode
+    Public Enum FormMode
         RateDetail = 1
         RevenueTax = 2
         MultiRes = 3

@@ -534,7 +534,7 @@ Partial Public Class frmFroResMulti
         ' untouched.
         If mintSourceCodeID <> 0 Then
 
-            accountPeriod = SAM.GetCurAcctPeriod()
+            accountPeriod = Business.SAM.GetCurAcctPeriod()
             ' With no current period row, accountPeriodID stays 0 and the totals are looked up for
             ' period 0.
             If accountPeriod.Rows.Count > 0 Then
@@ -553,7 +553,7 @@ Partial Public Class frmFroResMulti
 
             ' The year-to-date figure comes from a separate calculation and is assigned without
             ' currency formatting here.
-            txtRevYTD.Text = SAM.CalcRevenue_YTD(mintSourceCodeID, accountPeriodID, True)
+            txtRevYTD.Text = Business.SAM.CalcRevenue_YTD(mintSourceCodeID, accountPeriodID, True)
         End If
     End Sub
 

@@ -17,7 +17,7 @@ Partial Public Class frmFroResMulti
             .DataSource = arrCountry
             .ValueMember = "ID"
             .DisplayMember = "Description"
-            .SelectedValue = IIf(Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is DBNull.Value, -1, Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
+            .SelectedValue = IIf(Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is DBNull.Value, -1, Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
         End With
 
         AddHandler cboCountry.KeyDown, AddressOf Utility.ComboKeyDown

@@ -128,13 +128,13 @@ Public Class frmFroRooWorOrd
             Exit Sub
         End If
 
-        If Maintenance.IsDupWorkOrder(miRoomID, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text), 0) = True Then
+        If Business.Maintenance.IsDupWorkOrder(miRoomID, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text), 0) = True Then
             MsgBox(m_sMsg_36_Duplicate_or_Overlapping_Work_Order, , m_sMsg_25_Can_not_create_work_order)
             mValidateAdd = False
             Exit Sub
         End If
 
-        arrAvail = Maintenance.GetRoomAvailability(miRoomID, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text))
+        arrAvail = Business.Maintenance.GetRoomAvailability(miRoomID, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text))
 
         If arrAvail(0) = 2 Then 'Room is already blocked
             MsgBox(m_sMsg_23_Room_is_already_blocked, , m_sMsg_25_Can_not_create_work_order)
@@ -381,7 +381,7 @@ Public Class frmFroRooWorOrd
 
         txtDateReported.Text = CDate(dtMaintWorkOrder.Rows(0).Item("ReportedDate")).ToShortDateString
 
-        txtReportedBy.Text = Maintenance.GetEmployeeLogin(dtMaintWorkOrder.Rows(0).Item("ReportedByID"))
+        txtReportedBy.Text = Business.Maintenance.GetEmployeeLogin(dtMaintWorkOrder.Rows(0).Item("ReportedByID"))
 
         If dtMaintWorkOrder.Rows(0).Item("CompletedDate") Is System.DBNull.Value Then
             txtDateCompleted.Text = Nothing
@@ -501,9 +501,9 @@ Public Class frmFroRooWorOrd
                 ' message.
                 If CDate(txtOutOfServiceDate.Text) <> CDate(txtBackInServiceDate.Text) Then
 
-                    Maintenance.BlockRoom(miRoomID, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text))
+                    Business.Maintenance.BlockRoom(miRoomID, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text))
 
-                    Maintenance.UpdateAvailUsage(Maintenance.GetRoomType(miRoomID), CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text), VM_UpdateUsageType.Decr)
+                    Business.Maintenance.UpdateAvailUsage(Business.Maintenance.GetRoomType(miRoomID), CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text), VM_UpdateUsageType.Decr)
 
                     SendPSPECIFIC(drNew)
 
@@ -540,7 +540,7 @@ Public Class frmFroRooWorOrd
                 ' is nothing to release or announce.
                 If CDate(txtOutOfServiceDate.Text) <> CDate(txtBackInServiceDate.Text) Then
 
-                    Maintenance.InsertOwnerDetail(msRoomNo, dtMaintWorkOrder.Rows(0).Item("MaintWorkOrderID"), 0)
+                    Business.Maintenance.InsertOwnerDetail(msRoomNo, dtMaintWorkOrder.Rows(0).Item("MaintWorkOrderID"), 0)
 
                     ' Strictly between: the room was out for at least one audit day and comes back
                     ' before its planned date. Example: out day 10, back day 14, audit day 12
@@ -551,9 +551,9 @@ Public Class frmFroRooWorOrd
 
                     ' Releases the same stored range that BlockRoom took when the order was
                     ' created. The usage increment mirrors the decrement made then.
-                    Maintenance.UnblockRoom(miRoomID, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text))
+                    Business.Maintenance.UnblockRoom(miRoomID, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text))
 
-                    Maintenance.UpdateAvailUsage(Maintenance.GetRoomType(miRoomID), CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text), VM_UpdateUsageType.Incr)
+                    Business.Maintenance.UpdateAvailUsage(Business.Maintenance.GetRoomType(miRoomID), CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text), VM_UpdateUsageType.Incr)
 
                     If (CDate(txtBackInServiceDate.Text) <> CDate(txtOutOfServiceDate.Text)) Then
                         SendPSPECIFIC(dtMaintWorkOrder.Rows(0))

@@ -133,7 +133,7 @@ Public Class frmFroSysInt
         ' Cleared before any status pass starts, so sbShowStatusStart does not skip every check.
         bStopTest = False
 
-        mdsDevices = Management.GetDeviceInterfaces
+        mdsDevices = Business.Management.GetDeviceInterfaces
         mdsDevice_CA = DeviceInterface.GetDeviceInterface_CA
         mdsDevice_ICA = DeviceInterface.GetDeviceInterface_ICA
         mdsDevice_CC = DeviceInterface.GetDeviceInterface_CC

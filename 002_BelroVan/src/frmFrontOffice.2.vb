@@ -1,7 +1,6 @@
 Partial Public Class frmFrontOffice
     Inherits Form
 
-    Private WithEvents frmNewMDI As Form
 
 #Region "Front Office Forms MDI"
     Public Shared Property ChangeSubMenu As Boolean
@@ -21,7 +20,6 @@ Partial Public Class frmFrontOffice
     Private WithEvents NewMDIBoo As frmFroResBook
     Private WithEvents NewMDIResRat As frmFroResRat
     Private WithEvents NewMDIWait As frmFroResResWai
-    Private WithEvents NewMDIRes As frmFroRes
     Private WithEvents NewMDIGro As frmFroGro
     Private WithEvents NewMDIGroSea As frmFroGroSea
     Private WithEvents NewMDIGroRoo As frmFroGroRoo

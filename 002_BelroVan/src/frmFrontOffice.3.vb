@@ -157,7 +157,7 @@ Partial Public Class frmFrontOffice
     ''' frmFrontOffice, whether or not it is ever shown.
     ''' </summary>
     Friend frmNewMDI As System.Windows.Forms.Form = New System.Windows.Forms.Form()
-    Friend NewMDIRes As frmFroRes = New frmFroRes()
+    Friend WithEvents NewMDIRes As frmFroRes = New frmFroRes()
     ''' <summary>
     ''' PreviousReservationChild starts on Reservation, the same as LastReservationTab and
     ''' miCurrentFOMode, so the reservation area opens on its main entry until a sub screen is

@@ -685,7 +685,7 @@ Public Class frmInfo
         If mdtSupervisorRolodex.Rows(0).Item("CountryID") Is System.DBNull.Value Then
             ' With no country on the entry, the property's own country is shown, or the blank -1
             ' entry when that is null too.
-            cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+            cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
         Else
             cboCountry.SelectedValue = mdtSupervisorRolodex.Rows(0).Item("CountryID")
         End If
@@ -1049,7 +1049,7 @@ Public Class frmInfo
         txtState.Text = ""
         txtZip.Clear()
 
-        cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
 
         txtContactFName.Clear()
         txtContactLName.Clear()

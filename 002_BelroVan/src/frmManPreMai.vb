@@ -59,11 +59,11 @@ Public Class frmManPreMai
         Globals.Translate.TranslateForm(Me)
 
 
-        mdtMaintPreventativeWorkOrder = Maintenance.GetMaintPreventativeWorkOrder()
+        mdtMaintPreventativeWorkOrder = Business.Maintenance.GetMaintPreventativeWorkOrder()
         ' On load this uses the accounting date; pbRefresh_Click reloads it for the date in
         ' txtDateToAssign instead.
-        mdtPreventativeMaintenance = Maintenance.GetPreventativeMaintenance(Utility.AccountingTimeStamp())
-        mdtMaintPreventativeItem = Maintenance.GetMaintPreventativeItem()
+        mdtPreventativeMaintenance = Business.Maintenance.GetPreventativeMaintenance(Utility.AccountingTimeStamp())
+        mdtMaintPreventativeItem = Business.Maintenance.GetMaintPreventativeItem()
 
         ' The views are still empty here, so the grids come up blank. pbRefresh_Click, run from
         ' the Enter handler, builds the views and fills the grids. The setup loops parse
@@ -292,7 +292,7 @@ Public Class frmManPreMai
         mdtMaintPreventativeWorkOrder.Rows.Add(dr)
         ' Only the new row is sent and then accepted. The refresh that follows reloads every table
         ' and rebuilds both views.
-        Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges)
+        Business.Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges)
         mdtMaintPreventativeWorkOrder.AcceptChanges()
 
         pbRefresh_Click(Nothing, Nothing)
@@ -442,7 +442,7 @@ Public Class frmManPreMai
             End If
         Next
         mdtMaintPreventativeWorkOrder.Rows.Add(dr)
-        Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges)
+        Business.Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges)
         mdtMaintPreventativeWorkOrder.AcceptChanges()
         pbRefresh_Click(Nothing, Nothing)
     End Sub
@@ -493,7 +493,7 @@ Public Class frmManPreMai
                 If mdtMaintPreventativeWorkOrder.Rows(i).Item("CommonAreaCodeID") IsNot DBNull.Value Then
                     If CInt(mdtMaintPreventativeWorkOrder.Rows(i).Item("pAssignmentID")) = PAssignmentID And CInt(mdtMaintPreventativeWorkOrder.Rows(i).Item("CommonAreaCodeID")) = AreaID Then
                         mdtMaintPreventativeWorkOrder.Rows(i).Delete()
-                        Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges)
+                        Business.Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges)
                         mdtMaintPreventativeWorkOrder.AcceptChanges()
                         Exit Sub
                     End If
@@ -501,7 +501,7 @@ Public Class frmManPreMai
                 If mdtMaintPreventativeWorkOrder.Rows(i).Item("RoomID") IsNot DBNull.Value Then
                     If CInt(mdtMaintPreventativeWorkOrder.Rows(i).Item("pAssignmentID")) = PAssignmentID And CInt(mdtMaintPreventativeWorkOrder.Rows(i).Item("RoomID")) = RoomID Then
                         mdtMaintPreventativeWorkOrder.Rows(i).Delete()
-                        Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges)
+                        Business.Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges)
                         mdtMaintPreventativeWorkOrder.AcceptChanges()
                         Exit Sub
                     End If
@@ -588,9 +588,9 @@ Err_Handler:
             txtDateToAssign.Text = DateTime.Now.ToShortDateString
         End If
 
-        mdtMaintPreventativeWorkOrder = Maintenance.GetMaintPreventativeWorkOrder()
-        mdtMaintPreventativeItem = Maintenance.GetMaintPreventativeItem()
-        mdtPreventativeMaintenance = Maintenance.GetPreventativeMaintenance(CDate(txtDateToAssign.Text))
+        mdtMaintPreventativeWorkOrder = Business.Maintenance.GetMaintPreventativeWorkOrder()
+        mdtMaintPreventativeItem = Business.Maintenance.GetMaintPreventativeItem()
+        mdtPreventativeMaintenance = Business.Maintenance.GetPreventativeMaintenance(CDate(txtDateToAssign.Text))
 
         ' PreventativeItemID is compared as a quoted string, and with the blank item selected the
         ' value is 0. Area rows are told from room rows by which of CommonAreaCodeID and RoomType
@@ -702,8 +702,8 @@ Err_Handler:
     Private Sub pbForecast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbForecast.Click
         Dim dStartDt As Date = Utility.AccountingTimeStamp().Date
 
-        m_dtFC_Rooms = Maintenance.MaintSixtyDayFC_Rooms(dStartDt)
-        m_dtFC_Common = Maintenance.MaintSixtyDayFC_CommonArea(dStartDt)
+        m_dtFC_Rooms = Business.Maintenance.MaintSixtyDayFC_Rooms(dStartDt)
+        m_dtFC_Common = Business.Maintenance.MaintSixtyDayFC_CommonArea(dStartDt)
 
         RefreshReport()
     End Sub

@@ -302,7 +302,7 @@ Public Class frmManRepPre
         mdtPreMaint.Clear()
         ' The whole table is replaced by the new query result. Rows from the previous filter are
         ' not kept.
-        mdtPreMaint = Maintenance.Getvw_VM_ManPreMaintAnalysis(l_strWhere)
+        mdtPreMaint = Business.Maintenance.Getvw_VM_ManPreMaintAnalysis(l_strWhere)
 
         RefreshReport()
 

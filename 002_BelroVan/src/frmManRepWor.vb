@@ -254,7 +254,7 @@ Public Class frmManRepWor
         End If
 
         ' The table is replaced on every refresh. RefreshReport binds whatever this call returns.
-        mdtvw_VM_ManWorkOrder = Maintenance.Getvw_VM_ManWorkOrderAnalysis(sWhere)
+        mdtvw_VM_ManWorkOrder = Business.Maintenance.Getvw_VM_ManWorkOrderAnalysis(sWhere)
 
         RefreshReport()
 

@@ -273,8 +273,8 @@ Public Class frmManSetAss
                                         mdtMaintPreventativeAssignment.Rows(i).Delete()
                                         ' The deletion is written at once and the table reloaded,
                                         ' so it does not wait for the save on close.
-                                        Call Maintenance.UpdateDataTable(mdtMaintPreventativeAssignment.GetChanges)
-                                        mdtMaintPreventativeAssignment = Maintenance.GetMaintPreventativeAssignment()
+                                        Call Business.Maintenance.UpdateDataTable(mdtMaintPreventativeAssignment.GetChanges)
+                                        mdtMaintPreventativeAssignment = Business.Maintenance.GetMaintPreventativeAssignment()
                                         ' Only the room-type grid is rebuilt here; the item grid
                                         ' is not refreshed.
                                         Call SetupgrdRoomType()
@@ -338,8 +338,8 @@ ErrHandler2:
         ' The table is reloaded after the insert so the new row's PAssignmentID reaches column 6
         ' through DisplayAssignment. While that column stays empty, the next save of this row
         ' inserts again.
-        Call Maintenance.UpdateDataTable(mdtMaintPreventativeAssignment.GetChanges)
-        mdtMaintPreventativeAssignment = Maintenance.GetMaintPreventativeAssignment()
+        Call Business.Maintenance.UpdateDataTable(mdtMaintPreventativeAssignment.GetChanges)
+        mdtMaintPreventativeAssignment = Business.Maintenance.GetMaintPreventativeAssignment()
         Call DisplayAssignment(grdRoomType.Item(grdRoomType.Row, 0), grdRoomType.Item(grdRoomType.Row, 1))
     End Sub
 

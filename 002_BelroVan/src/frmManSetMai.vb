@@ -64,7 +64,7 @@ Public Class frmManSetMai
     End Sub
 
     Private Sub SetupgrdCommonAreas()
-        mdtMaintCommonArea = Maintenance.GetMaintCommonArea
+        mdtMaintCommonArea = Business.Maintenance.GetMaintCommonArea
 
         With grdCommonAreas
             ' Clearing the source first makes the grid rebind to the freshly loaded table instead
@@ -143,7 +143,7 @@ Public Class frmManSetMai
             If grdCommonAreas.Columns(0).Text = "" Then
                 iRes = 0
             Else
-                iRes = Maintenance.DeleteMaintCommonArea(CInt(grdCommonAreas.Columns(0).Text))
+                iRes = Business.Maintenance.DeleteMaintCommonArea(CInt(grdCommonAreas.Columns(0).Text))
             End If
 
             ' A nonzero result means the code is still in use; cancelling keeps the row in the
@@ -178,7 +178,7 @@ Public Class frmManSetMai
     End Sub
 
     Private Sub SetupgrdWorkOrderItems()
-        mdtMaintItem = Maintenance.GetMaintItem
+        mdtMaintItem = Business.Maintenance.GetMaintItem
 
         With grdWorkOrderItems
             .DataSource = Nothing
@@ -236,7 +236,7 @@ Public Class frmManSetMai
             If grdWorkOrderItems.Columns(0).Text = "" Then
                 iRes = 0
             Else
-                iRes = Maintenance.DeleteMaintItem(CInt(grdWorkOrderItems.Columns(0).Text))
+                iRes = Business.Maintenance.DeleteMaintItem(CInt(grdWorkOrderItems.Columns(0).Text))
             End If
 
             If iRes <> 0 Then
@@ -266,7 +266,7 @@ Public Class frmManSetMai
     End Sub
 
     Private Sub SetupgrdPreventative()
-        mdtMaintPreventativeItem = Maintenance.GetMaintPreventativeItem
+        mdtMaintPreventativeItem = Business.Maintenance.GetMaintPreventativeItem
 
         With grdPreventative
             .DataSource = Nothing
@@ -350,7 +350,7 @@ Public Class frmManSetMai
             If grdPreventative.Columns(0).Text = "" Then
                 iRes = 0
             Else
-                iRes = Maintenance.DeleteMaintPreventativeItem(CInt(grdPreventative.Columns(0).Text))
+                iRes = Business.Maintenance.DeleteMaintPreventativeItem(CInt(grdPreventative.Columns(0).Text))
             End If
 
             If iRes <> 0 Then

@@ -32,7 +32,7 @@ Public Class frmManSetWar
         Globals.Translate.TranslateForm(Me)
 
         ''Load the table that contains all fields.
-        mdtManSetWar = Maintenance.GetMaintWarrantyItem()
+        mdtManSetWar = Business.Maintenance.GetMaintWarrantyItem()
 
         ''Connect the maintenance table to the smaller data grid.
         SetupgrdWarrantyItems()
@@ -167,7 +167,7 @@ er2:
             If grdWarrantyItems.Columns(0).Text <> "" Then
                 ' A True result means the item is in use. The delete is then cancelled and the row
                 ' stays.
-                If Maintenance.DeleteWarrantyItem(CInt(grdWarrantyItems.Columns(0).Text)) Then
+                If Business.Maintenance.DeleteWarrantyItem(CInt(grdWarrantyItems.Columns(0).Text)) Then
                     MsgBox(m_sMsg_Can_not_delete_Row_Maintenance_item_in_use, , m_sMsg_Delete_error)
                     e.Cancel = True
                 End If
@@ -184,7 +184,7 @@ er2:
         ' GetChanges returns Nothing when no row was added, edited or deleted, so no save call is
         ' made then.
         If mdtManSetWar.GetChanges() IsNot Nothing Then
-            Maintenance.UpdateMaintWarrantyItem(mdtManSetWar.GetChanges())
+            Business.Maintenance.UpdateMaintWarrantyItem(mdtManSetWar.GetChanges())
             ' Marks the saved rows unchanged so they are not sent again.
             mdtManSetWar.AcceptChanges()
         End If

@@ -59,7 +59,7 @@ Public Class frmManWarran
 #Region "Warranty Item Grid"
     Private Sub SetupgrdWarrantyItem()
 
-        mdtMaintWarrantyItem = Maintenance.GetMaintWarrantyItem
+        mdtMaintWarrantyItem = Business.Maintenance.GetMaintWarrantyItem
 
         With grdWarrantyItem
             ' Column 0 holds the WarrantyItemID that SelChange reads to tell which item is
@@ -160,12 +160,12 @@ Public Class frmManWarran
 
     Private Sub LoadGridTables()
 
-        mdtMaintWarrantyList = Maintenance.GetMaintWarrantyList(0)
+        mdtMaintWarrantyList = Business.Maintenance.GetMaintWarrantyList(0)
         ' The copy is the baseline for UpdatePrimaryTable, which reads both tables by the same row
         ' index, so rows must never be added to, removed from or reordered in mdtMaintWarrantyList
         ' between loads.
         mdtMaintWarrantyListCopy = mdtMaintWarrantyList.Copy
-        mdtPrimaryWarrantyList = Maintenance.PrimaryWarrantyList
+        mdtPrimaryWarrantyList = Business.Maintenance.PrimaryWarrantyList
     End Sub
 
 #Region "Room Grid"
@@ -434,8 +434,8 @@ Public Class frmManWarran
                                     ' refetched, so the old row positions no longer apply; setting
                                     ' the index to Count below ends the scan instead of reading
                                     ' the new table with them.
-                                    Maintenance.UpdateDataTable(mdtPrimaryWarrantyList.GetChanges())
-                                    mdtPrimaryWarrantyList = Maintenance.PrimaryWarrantyList
+                                    Business.Maintenance.UpdateDataTable(mdtPrimaryWarrantyList.GetChanges())
+                                    mdtPrimaryWarrantyList = Business.Maintenance.PrimaryWarrantyList
                                     ' Returns the list row to the no-record state with Modified
                                     ' cleared, so it is not saved again.
                                     mdtMaintWarrantyList.Rows(intListIdx).Item("MaintWarrantyListID") = 0
@@ -479,8 +479,8 @@ Public Class frmManWarran
                             ' The new row is committed and the table refetched at once because its
                             ' MaintWarrantyListID only exists after the save; GetWarrantyItemID
                             ' then finds it by item and location.
-                            Maintenance.UpdateDataTable(mdtPrimaryWarrantyList.GetChanges())
-                            mdtPrimaryWarrantyList = Maintenance.PrimaryWarrantyList
+                            Business.Maintenance.UpdateDataTable(mdtPrimaryWarrantyList.GetChanges())
+                            mdtPrimaryWarrantyList = Business.Maintenance.PrimaryWarrantyList
                             Dim intID As Integer = GetWarrantyItemID(CInt(mdtMaintWarrantyList.Rows(intListIdx).Item("WarrantyItemID")), CInt(mdtMaintWarrantyList.Rows(intListIdx).Item("RoomID")), CInt(mdtMaintWarrantyList.Rows(intListIdx).Item("CommonAreaCodeID")))
                             ' Storing the new ID keeps this list row tied to its saved record, so
                             ' a later delete or update can find it before the tables are reloaded.
@@ -536,7 +536,7 @@ Public Class frmManWarran
             blnUpdate = True
             ' Only in-place updates are still pending here; deletes and inserts were committed as
             ' they happened.
-            Maintenance.UpdateDataTable(mdtPrimaryWarrantyList.GetChanges())
+            Business.Maintenance.UpdateDataTable(mdtPrimaryWarrantyList.GetChanges())
         End If
         Return blnUpdate
     End Function

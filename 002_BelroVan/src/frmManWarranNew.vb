@@ -62,7 +62,7 @@ Public Class frmManWarranNew
 
         Dim iRow As Integer
 
-        mdtMaintWarrantyItem = Maintenance.GetMaintWarrantyItem
+        mdtMaintWarrantyItem = Business.Maintenance.GetMaintWarrantyItem
 
         With grdWarrantyItem
 
@@ -197,7 +197,7 @@ Public Class frmManWarranNew
             iCommonAreaCodeID = grdCommonLocations(grdCommonLocations.Row, iColRoomID)
             sCommonAreaSerialNumber = grdCommonLocations(grdCommonLocations.Row, iColSerialNumber)
 
-            bSuccess = Maintenance.InsertUpdateSerNum_MaintWarrantyList(iMaintWarrantyItemID, iRoomID, _
+            bSuccess = Business.Maintenance.InsertUpdateSerNum_MaintWarrantyList(iMaintWarrantyItemID, iRoomID, _
                                                        sRoomSerialNumber, iCommonAreaCodeID, sCommonAreaSerialNumber)
 
         Catch ex As Exception

@@ -672,7 +672,7 @@ Public Class frmManWorOrd
         CheckAvailabilityForWorkOrder = True
 
         Try
-            Dim iStatus As Integer = Maintenance.GetRoomAvailabilityStatus(dFromDate, dToDate, iRoomTypeID, iRoomID, intNumRooms)
+            Dim iStatus As Integer = Business.Maintenance.GetRoomAvailabilityStatus(dFromDate, dToDate, iRoomTypeID, iRoomID, intNumRooms)
             If iStatus = 2 Then 'Room is blocked by reservation
                 Throw New Exception(m_sMsg_Room_Blocked_by_any_Reservation)
             ElseIf iStatus = 3 Then  'In case dtOutOfServiceDate is greater or equal to dtBackInServiceDate
@@ -1102,7 +1102,7 @@ Public Class frmManWorOrd
                 If mMaintWorkOrderID = 0 OrElse dtOutOfServiceDate <> CDate(txtOutOfServiceDate.Text) OrElse dtBackInServiceDate <> CDate(txtBackInServiceDate.Text) Then
                     ' For an edit, this runs only when a date changed. mMaintWorkOrderID is passed
                     ' so the order does not clash with itself.
-                    If Maintenance.IsDupWorkOrder(cboRooms.SelectedValue, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text), mMaintWorkOrderID) Then
+                    If Business.Maintenance.IsDupWorkOrder(cboRooms.SelectedValue, CDate(txtOutOfServiceDate.Text), CDate(txtBackInServiceDate.Text), mMaintWorkOrderID) Then
                         MsgBox(m_sMsg_Duplicate_or_Overlapping_Work_Order, , m_sMsg_Can_not_create_work_order)
                         mValidateAdd = False
                     Else

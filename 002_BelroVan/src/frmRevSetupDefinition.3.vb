@@ -355,7 +355,7 @@ Partial Public Class frmRevSetupDefinition
     End Function
 
     Public Sub LoadRoomTypes()
-        dtRoomType = Management.GetRoomTypeConfigDT()
+        dtRoomType = Business.Management.GetRoomTypeConfigDT()
         cboRoomType.Items.Clear()
         cboRoomType.DataSource = dtRoomType
         cboRoomType.DisplayMember = "RoomType"

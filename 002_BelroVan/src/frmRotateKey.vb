@@ -989,7 +989,7 @@ Public Class frmRotateKey
                     lblStatus.Text = m_sMsg_Storing_Key & "..."
                     Me.Refresh()
                     Application.DoEvents()
-                    Dim dt As DataTable = Management.GetSystemParamDT()
+                    Dim dt As DataTable = Business.Management.GetSystemParamDT()
 
                     ' Only the first row of SystemParam is updated, and the table must hold at
                     ' least one row.

@@ -38,7 +38,7 @@ Partial Public Class frmSAMCitLed
         mdtCityLedger = Globals.Tables.CityLedger("")
         ' The modification detail set is loaded here so that AddNewCLModDetail has it to work
         ' with.
-        mdsCLModDetail = Management.GetCLModDetail()
+        mdsCLModDetail = Business.Management.GetCLModDetail()
         Call SetupComboBoxes()
         m_FormState = eFormMode.BROWSE_NO_SOURCE_SELECTED
         pbCancel.Image = Globals.Translate.GetTranslatedImage("frmSAM_pics", "pbCancel_G")

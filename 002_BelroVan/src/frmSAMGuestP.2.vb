@@ -287,7 +287,7 @@ Partial Public Class frmSAMGuestP
         Me.txtZip.Clear()
         ' Added CountryID to vw_VMProp_Names.
         ' Inserted row 0 in VMCountry table.
-        Me.cboCountry.SelectedValue = IIf(Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country"))
+        Me.cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Business.Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country"))
         Me.txtCountryCode.Clear()
         Me.txtAreaCode.Clear()
         Me.txtFaxAreaCode.Clear() ' 3.1.35

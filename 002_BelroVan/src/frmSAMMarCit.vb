@@ -725,7 +725,7 @@ Public Class frmSAMMarCit
         If m_bLoaded Then
             If cboCountry1.SelectedIndex = 0 Then
                 m_lCtrlsModified(eCTRL_ID.cboCountry1) = False
-                cboCountry1.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+                cboCountry1.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
                 cboCountry2.Enabled = False
                 m_lCtrlsModified(eCTRL_ID.cboCountry2) = False
             Else

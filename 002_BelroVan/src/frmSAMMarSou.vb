@@ -1016,7 +1016,7 @@ Public Class frmSAMMarSou
                 m_lCtrlsModified(eCTRL_ID.cboCountry1) = False
                 ' A DBNull property country becomes -1. Otherwise the To box is returned to the
                 ' property's own country.
-                cboCountry2.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+                cboCountry2.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
                 cboCountry2.Enabled = False
                 ' This flag is cleared after SelectedValue is set because that assignment raises
                 ' cboCountry2's handler, which may mark the control as modified.
@@ -1415,8 +1415,8 @@ Public Class frmSAMMarSou
         ' Country resets to the property's country rather than to All. A DBNull country becomes
         ' -1.
         cboStatus.SelectedIndex = 0
-        cboCountry1.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
-        cboCountry2.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry1.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry2.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
         cboDiscount1.SelectedIndex = 0
         cboDiscount2.SelectedIndex = 0
         cboCategory1.SelectedIndex = 0

@@ -1155,8 +1155,8 @@ Partial Public Class frmSAMMarTra
         cboIATA1.SelectedIndex = 0
         cboIATA2.SelectedIndex = 0
         ' The property's country is the default, and -1 is used when it has none.
-        cboCountry1.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
-        cboCountry2.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry1.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry2.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
         cboEmail.SelectedIndex = 0
         cboFax.SelectedIndex = 0
         cboSource1.SelectedIndex = 0

@@ -266,7 +266,7 @@ myExit:
         Me.GroupBox1.Text = m_sMsg_Group_Forecast
         ' The TaxInclusive system parameter decides whether the tax option is offered. When
         ' offered, it starts checked.
-        If Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive") Then
+        If Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive") Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

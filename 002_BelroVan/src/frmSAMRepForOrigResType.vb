@@ -308,7 +308,7 @@ Public Class frmSAMRepForOrigResType
 
         ' The tax box is shown and checked only when the system is tax inclusive. Otherwise it
         ' stays hidden and unchecked, so iIncTax is 0.
-        If Management.GetSystemParam().Tables(0).Rows(0)("TaxInclusive") = True Then
+        If Business.Management.GetSystemParam().Tables(0).Rows(0)("TaxInclusive") = True Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

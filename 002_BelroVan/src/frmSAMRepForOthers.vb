@@ -407,7 +407,7 @@ Public Class frmSAMRepForOthers
         ' The tax option is offered, and checked by default, only when the system parameter
         ' TaxInclusive is set. Otherwise it stays hidden and unchecked, so every query gets a tax
         ' flag of 0.
-        If Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive") Then
+        If Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive") Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

@@ -72,7 +72,7 @@ Public Class frmSAMRepHisDemographic
 
         ' Tax inclusion is offered only when the system parameter is on. Otherwise the box stays
         ' hidden and unchecked, so the report always runs with 0.
-        If Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive") = True Then
+        If Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive") = True Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

@@ -46,7 +46,7 @@ Public Class frmSAMRepHisSou
     Private Sub frmSAMRepFor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Globals.Translate.TranslateForm(Me)
 
-        mdsReportsForecast = SAM.GetReportForecast
+        mdsReportsForecast = Business.SAM.GetReportForecast
         ' Only current rows with grid = 9 are shown. The same filter is rebuilt in RefreshPage.
         mReportsForecastView = New DataView(mdsReportsForecast.Tables(0), "grid = 9", "", DataViewRowState.CurrentRows)
         grdForecast.DataSource = mReportsForecastView
@@ -67,7 +67,7 @@ Public Class frmSAMRepHisSou
             ' Added, so GetChanges(Modified) leaves them out.
             If mdsReportsForecast.HasChanges(DataRowState.Modified) Then
                 Dim insertedDataSet As DataSet = mdsReportsForecast.GetChanges(DataRowState.Modified)
-                SAM.UpdateDataSet(insertedDataSet, "SAMReportForecast")
+                Business.SAM.UpdateDataSet(insertedDataSet, "SAMReportForecast")
             End If
         Catch ex As Exception
             ' A failed save only shows a message. The form is already closing, so the changes are

@@ -125,7 +125,7 @@ Public Class frmSAMSetup
 
         Globals.Translate.TranslateForm(Me)
         ' Loaded before SetupcboBoxes, whose Populate calls read row 0 of this table.
-        mdsSystemParam = Management.GetSystemParam.Tables(0)
+        mdsSystemParam = Business.Management.GetSystemParam.Tables(0)
         SetupcboBoxes()
         SetupgrdSourceCategoryCodes()
         SetupgrdMarketSegments()
@@ -424,7 +424,7 @@ Public Class frmSAMSetup
         Dim DR As MsgBoxResult
         DR = MsgBox(m_sMsg_Delete_Row, MsgBoxStyle.YesNo, m_sMsg_Caution)
         If DR = MsgBoxResult.Yes Then
-            If SAM.SalesSourceCategoryUsage(grdSourceCategoryCodes.Columns(0).Text) > 0 Then
+            If Business.SAM.SalesSourceCategoryUsage(grdSourceCategoryCodes.Columns(0).Text) > 0 Then
                 MsgBox(m_sMsg_Company_Code_in_use)
                 e.Cancel = True
             Else
@@ -542,7 +542,7 @@ Public Class frmSAMSetup
         DR = MsgBox(m_sMsg_Delete_Row, MsgBoxStyle.YesNo, m_sMsg_Caution)
         If DR = MsgBoxResult.Yes Then
 
-            If Not SAM.DeleteMarketSegmentCodeStats(grdMarketSegments.Columns(0).Text) Then
+            If Not Business.SAM.DeleteMarketSegmentCodeStats(grdMarketSegments.Columns(0).Text) Then
                 MsgBox(m_sMsg_Company_Code_in_use)
                 e.Cancel = True
             Else
@@ -661,7 +661,7 @@ Public Class frmSAMSetup
         Dim DR As MsgBoxResult
         DR = MsgBox(m_sMsg_Delete_Row, MsgBoxStyle.YesNo, m_sMsg_Caution)
         If DR = MsgBoxResult.Yes Then
-            If Not SAM.DeleteReasonForStayCodeStats(grdReasons.Columns(0).Text) Then
+            If Not Business.SAM.DeleteReasonForStayCodeStats(grdReasons.Columns(0).Text) Then
                 MsgBox(m_sMsg_Company_Code_in_use)
                 e.Cancel = True
             Else
@@ -783,7 +783,7 @@ Public Class frmSAMSetup
         Dim DR As MsgBoxResult
         DR = MsgBox(m_sMsg_Delete_Row, MsgBoxStyle.YesNo, m_sMsg_Caution)
         If DR = MsgBoxResult.Yes Then
-            If Not SAM.DeleteReferralCodeStats(grdReferralCodes.Columns(0).Text) Then
+            If Not Business.SAM.DeleteReferralCodeStats(grdReferralCodes.Columns(0).Text) Then
                 MsgBox(m_sMsg_Company_Code_in_use)
                 e.Cancel = True
             Else

@@ -86,7 +86,7 @@ Partial Public Class frmSAMSource
                         ' if that is also null. IIf evaluates both branches, so the property
                         ' lookup always runs twice, and an empty property table throws into the
                         ' Catch.
-                        cboCountry.SelectedValue = IIf(Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is Convert.DBNull, -1, Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
+                        cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is Convert.DBNull, -1, Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
                     Else
                         cboCountry.SelectedValue = mdtSalesSourceCode.Rows(i).Item("CountryID")
                     End If
@@ -178,7 +178,7 @@ Partial Public Class frmSAMSource
 
                     ' The revenue tax exempt value and miTaxStatus are set before SetUpTax is
                     ' called. SetUpTax is called whether or not TaxStatus is null.
-                    miRevTaxValue = SAM.GetRevTaxExemptValue()
+                    miRevTaxValue = Business.SAM.GetRevTaxExemptValue()
                     If mdtSalesSourceCode.Rows(i).Item("TaxStatus") Is DBNull.Value Then
                         cboTax.SelectedValue = -1
                     Else

@@ -523,7 +523,7 @@ Partial Public Class frmSAMSource
         ' The country defaults to the property's country from the first row of the property info.
         ' A null country selects the blank -1 entry. IIf evaluates both arguments, so the row is
         ' read on either path.
-        cboCountry.SelectedValue = VB.IIf(Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country"))
+        cboCountry.SelectedValue = VB.IIf(Business.Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Business.Management.GetPropertyInfo().Tables(0).Rows(0).Item("Country"))
         cboCategoryCode.SelectedValue = -1
         rdoOverrideNo.Checked = True
         rdoOverrideYes.Checked = False

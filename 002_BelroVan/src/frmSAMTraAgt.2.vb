@@ -425,7 +425,7 @@ Partial Public Class frmSAMTraAgt
         txtZip.Clear()
         ' An agent with no country defaults to the property's country, or to the blank entry when
         ' the property has none.
-        cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+        cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
 
 
         txtFedID.Clear()
@@ -529,7 +529,7 @@ Partial Public Class frmSAMTraAgt
                 End If
 
                 If mdtTravelAgent.Rows(i).Item("CountryID") Is System.DBNull.Value Then
-                    cboCountry.SelectedValue = IIf(Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.Convert.DBNull, -1, Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
+                    cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
 
                 Else
                     cboCountry.SelectedValue = mdtTravelAgent.Rows(i).Item("CountryID")

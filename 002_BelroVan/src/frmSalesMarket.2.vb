@@ -29,8 +29,8 @@ Partial Public Class frmSalesMarket
 
 
     'Marketing management core modules
-    Dim NewSAMSouLis As New frmSAMSouLis
-    Dim NewSAMTraLis As New frmSAMTraLis
+    Dim WithEvents NewSAMSouLis As New frmSAMSouLis
+    Dim WithEvents NewSAMTraLis As New frmSAMTraLis
     ''' <summary>
     ''' Only WithEvents fields can be wired up with Handles clauses, and assigning a new form to one
     ''' moves those handlers to the new instance.

@@ -653,4 +653,128 @@ Partial Public Class frmSalesMarket
     End Sub
 
 
+    Private Sub pbDemographicFor_Click(sender As Object, e As EventArgs) Handles pbDemographicFor.Click
+        ScreenSettings(SAM.ReportsDemographicForecast)
+    End Sub
+
+    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
+        ScreenSettings(SAM.ReportsDemographicHistory)
+    End Sub
+
+    Private Sub pbHistoryMerge_Click(sender As Object, e As EventArgs) Handles pbHistoryMerge.Click
+        ' The history merge lookup is modal, as the mailing-list setup is.
+        Dim HistoryMerge As New frmLU_HistoryMerge()
+        HistoryMerge.ShowDialog()
+    End Sub
+
+    Private Sub pbInfo_Click(sender As Object, e As EventArgs) Handles pbInfo.Click
+        ScreenSettings(SAM.Info)
+    End Sub
+
+    Private Sub pbInfo_MouseEnter(sender As Object, e As EventArgs) Handles pbInfo.MouseEnter
+        pbInfo.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbInfo_B")
+    End Sub
+
+    Private Sub pbInfo_MouseLeave(sender As Object, e As EventArgs) Handles pbInfo.MouseLeave
+        pbInfo.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbInfo_G")
+    End Sub
+
+    ''' <summary>
+    ''' KeyPreview is set on the form, so F12 reaches this handler even while a hosted screen's
+    ''' control has focus.
+    ''' </summary>
+    Private Sub frmSalesMarket_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+        If e.KeyCode = Keys.F12 Then btnQL_B_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' A Key of 0 means nothing was chosen and this screen stays open. A non-zero key is handed on
+    ''' through KeyShortCut before the screen closes.
+    ''' </summary>
+    Private Sub btnQL_B_Click(sender As Object, e As EventArgs) Handles btnQL_B.Click
+        frmQuickLink = New frmKeyPreview
+        frmQuickLink.ShowDialog()
+        If frmQuickLink.Key <> 0 Then
+            Dim vKey As Integer = frmQuickLink.Key
+            frmQuickLink.Close()
+            frmQuickLink = Nothing
+            KeyShortCut = vKey
+            Call pbClose_Click(sender, e)
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub btnQL_B_MouseEnter(sender As Object, e As EventArgs) Handles btnQL_B.MouseEnter
+        btnQL_B.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbQL_B")
+    End Sub
+
+    Private Sub btnQL_B_MouseLeave(sender As Object, e As EventArgs) Handles btnQL_B.MouseLeave
+        btnQL_B.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbQL_G")
+    End Sub
+
+    Private Sub pbLogo_Click(sender As Object, e As EventArgs) Handles pbLogo.Click
+        ' The utility is looked up in the process's current working directory.
+        Dim StrVM_VNCPath As String = IO.Directory.GetCurrentDirectory & "\" & "VM_VNC.exe "
+        If IO.File.Exists(StrVM_VNCPath) Then
+            Shell(StrVM_VNCPath, AppWinStyle.NormalFocus, False)
+        Else
+            MsgBox(m_sMsg_The_remote_connection_utility_was_not_found)
+        End If
+    End Sub
+
+    Private Sub pbLogo_MouseEnter(sender As Object, e As EventArgs) Handles pbLogo.MouseEnter
+        Cursor.Current = Cursors.Hand
+        sender.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbLogo_Support")
+    End Sub
+
+    Private Sub pbLogo_MouseLeave(sender As Object, e As EventArgs) Handles pbLogo.MouseLeave
+        Cursor.Current = Cursors.Default
+        ' Load chose the training logo in training mode, so a hover keeps it.
+        If Globals.VM_App.bTrainingMode Then
+            sender.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbLogo_Train")
+        Else
+            sender.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbLogo")
+        End If
+    End Sub
+
+    Private Sub PbVMOnline_Click(sender As Object, e As EventArgs) Handles PbVMOnline.Click
+        System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(CurDir() & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
+    End Sub
+
+    Private Sub pbOnCall_Click(sender As Object, e As EventArgs) Handles pbOnCall.Click
+        Dim FrmOnCall As New frmOnCall
+        FrmOnCall.ShowDialog()
+    End Sub
+
+    Private Sub pbOnCall_MouseEnter(sender As Object, e As EventArgs) Handles pbOnCall.MouseEnter
+        pbOnCall.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbOnCall_Over")
+    End Sub
+
+    Private Sub pbOnCall_MouseLeave(sender As Object, e As EventArgs) Handles pbOnCall.MouseLeave
+        pbOnCall.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbOnCall")
+    End Sub
+
+    Private Sub lblGuestRequestsPending_Click(sender As Object, e As EventArgs) Handles lblGuestRequestsPending.Click
+        ' Opening pending guest requests needs the front office supervisor right. The screen opens
+        ' over the current one with the close strip showing, and failures while creating it are
+        ' ignored.
+        If Globals.VM_EmpLogIn.AccessFRONTOFFICE_SUPERVISOR = True Then
+            Try
+                subClose.BringToFront()
+                With CObj(New frmFroSupResSrq(True))
+                    .SuspendLayout()
+                    .Location = New Point(0, 0)
+                    .MdiParent = Me
+                    .Dock = DockStyle.Fill
+                    .BringToFront()
+                    .Show()
+                    .ResumeLayout()
+                End With
+            Catch ex As Exception
+            End Try
+        Else
+            MsgBox(m_sMsg_Access_Denied)
+        End If
+    End Sub
+
 End Class

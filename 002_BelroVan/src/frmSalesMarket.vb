@@ -7,30 +7,6 @@ Imports BelroVan.Business.Calculations.SharedRates
 Partial Public Class frmSalesMarket
 	Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' WithEvents lets Handles clauses in this class bind to whatever form is stored in the field.
-    ''' Assigning a new instance moves those handlers to it, and setting the field to Nothing
-    ''' detaches them.
-    ''' </summary>
-    Private WithEvents frmNewMDI As Form
-    Private WithEvents NewSAMRepFor As frmSAMRepFor
-    Private WithEvents NewSAMRepForOthers As frmSAMRepForOthers
-    Private WithEvents NewAdmForOcc As frmAdmForOcc
-    Private WithEvents NewAdmForMix As frmAdmForMix
-    ''' <summary>
-    ''' Both fields are of type frmSAMRepForOrigResType, but each holds its own instance. Each also
-    ''' keeps its own Handles bindings, so events from one never reach the other's handlers.
-    ''' </summary>
-    Private WithEvents NewSAMRepForOrigResType As frmSAMRepForOrigResType
-    Private WithEvents NewSAMRepHisOrigResType As frmSAMRepForOrigResType
-    Private WithEvents NewAdmForYie As frmAdmForYie
-    Private WithEvents NewMarFC As frmSAMRepMarArr
-    Private WithEvents NewSAMRepHis As frmSAMRepHist
-    Private WithEvents NewSAMRepHisOth As frmSAMRepHistOth
-    Private WithEvents NewAdmRepRmPop As frmAdmRepRmPop
-    Private WithEvents NewAdmRepYie As frmAdmRepYie
-    Private WithEvents NewSAMSouLis As frmSAMSouLis
-    Private WithEvents NewSAMTraLis As frmSAMTraLis
     Friend WithEvents pbSOB As PictureBox
     Friend WithEvents pbYieldMGT As PictureBox
     Friend WithEvents pbDiscountCode As PictureBox

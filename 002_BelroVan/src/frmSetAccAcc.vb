@@ -91,7 +91,7 @@ Public Class frmSetAccAcc
 
         Me.mdsAcctType = Business.Management.GetAcctType
         Me.mdsAcctPostingType = Business.Management.GetAcctPostingType()
-        Me.mdsAcctRevType = Management.GetAcctRevType()
+        Me.mdsAcctRevType = Business.Management.GetAcctRevType()
 
         Call SetupgrdAccountingCode()
 

@@ -137,11 +137,11 @@ Public Class frmSetAccRep
     Private Sub frmSetAccRep_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Globals.Translate.TranslateForm(Me)
 
-        mdsGLAccount = Management.GetGLAccount
-        mdsReportCategory = Management.GetReportCategory
-        mdsReportSubCategory = Management.GetReportSubCategory
-        mdsAccountingperiod = Management.GetAccountingPeriod
-        mdsSystemParam = Management.GetSystemParam
+        mdsGLAccount = Business.Management.GetGLAccount
+        mdsReportCategory = Business.Management.GetReportCategory
+        mdsReportSubCategory = Business.Management.GetReportSubCategory
+        mdsAccountingperiod = Business.Management.GetAccountingPeriod
+        mdsSystemParam = Business.Management.GetSystemParam
 
 
         ' Cash-drop categories are rows of ReportCategory with categoryType 'O', sorted by code
@@ -188,7 +188,7 @@ Public Class frmSetAccRep
         Try
             If mdsAccountingperiod.HasChanges Then
                 ds = mdsAccountingperiod.GetChanges
-                Management.UpdateDataSet(ds, "AccountingPeriod")
+                Business.Management.UpdateDataSet(ds, "AccountingPeriod")
             End If
         Catch ex As System.Exception
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
@@ -197,7 +197,7 @@ Public Class frmSetAccRep
         Try
             If mdsSystemParam.HasChanges Then
                 ds = mdsSystemParam.GetChanges
-                Management.UpdateDataSet(ds, "SystemParam")
+                Business.Management.UpdateDataSet(ds, "SystemParam")
             End If
         Catch ex As System.Exception
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
@@ -206,7 +206,7 @@ Public Class frmSetAccRep
         Try
             If mdsReportCategory.HasChanges Then
                 ds = mdsReportCategory.GetChanges
-                Management.UpdateDataSet(ds, "ReportCategory")
+                Business.Management.UpdateDataSet(ds, "ReportCategory")
             End If
         Catch ex As System.Exception
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
@@ -215,7 +215,7 @@ Public Class frmSetAccRep
         Try
             If mdsReportSubCategory.HasChanges Then
                 ds = mdsReportSubCategory.GetChanges
-                Management.UpdateDataSet(ds, "ReportSubCategory")
+                Business.Management.UpdateDataSet(ds, "ReportSubCategory")
             End If
         Catch ex As System.Exception
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
@@ -224,7 +224,7 @@ Public Class frmSetAccRep
         Try
             If mdsGLAccount.HasChanges Then
                 ds = mdsGLAccount.GetChanges
-                Management.UpdateDataSet(ds, "GLAccount")
+                Business.Management.UpdateDataSet(ds, "GLAccount")
             End If
         Catch ex As System.Exception
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
@@ -715,14 +715,14 @@ ErrorHandler:
             ' would discard them.
             If mdsGLAccount.HasChanges Then
                 Dim ds As DataSet = mdsGLAccount.GetChanges
-                Management.UpdateDataSet(ds, "GLAccount")
+                Business.Management.UpdateDataSet(ds, "GLAccount")
             End If
         Catch ex As System.Exception
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
         End Try
 
         mdsGLAccount.Clear()
-        mdsGLAccount = Management.GetGLAccount
+        mdsGLAccount = Business.Management.GetGLAccount
         ' The grid's old fields and styles are cleared before rebinding to the new dataset. The
         ' combo is then rebuilt so it lists the reloaded accounts.
         grdGLAccount.ClearCellStyle(C1.Win.C1TrueDBGrid.CellStyleFlag.AllCells)

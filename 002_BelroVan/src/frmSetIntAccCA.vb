@@ -204,8 +204,8 @@ Public Class frmSetIntAccCA
         modMain.frmCA = Me
         Me.Top = 2000
 
-        mdsDeviceIPC = Management.GetDeviceInterfacePostingCodes()
-        mdsDevices = Management.GetDeviceInterfaces()
+        mdsDeviceIPC = Business.Management.GetDeviceInterfacePostingCodes()
+        mdsDevices = Business.Management.GetDeviceInterfaces()
         mdsDevicePA = DeviceInterface.GetDevicePA()
         mdsDevice_CA = DeviceInterface.GetDeviceInterface_CA()
 

@@ -5,8 +5,6 @@ Imports BelroVan.Business
 Partial Public Class frmSetIntAccCC
     Inherits System.Windows.Forms.Form
 
-    Delegate Sub SafeSetAuthCodeCallback(ByVal strText As String)
-    Delegate Sub SafeSetStatusCallback(ByVal strText As String)
 
     ''' <summary>
     ''' Handles both the test and connect buttons. This is the only command that falls back to the

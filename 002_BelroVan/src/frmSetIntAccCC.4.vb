@@ -117,8 +117,8 @@ Partial Public Class frmSetIntAccCC
 
         AddHandler Globals.DeviceServer.ShowData, AddressOf ShowData
 
-        mdsDeviceIPC = Management.GetDeviceInterfacePostingCodes()
-        mdsDevices = Management.GetDeviceInterfaces()
+        mdsDeviceIPC = Business.Management.GetDeviceInterfacePostingCodes()
+        mdsDevices = Business.Management.GetDeviceInterfaces()
         mdsDevicePA = DeviceInterface.GetDevicePA()
         mdsDevice_CC = DeviceInterface.GetDeviceInterface_CC()
 

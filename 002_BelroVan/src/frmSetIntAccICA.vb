@@ -191,9 +191,9 @@ Public Class frmSetIntAccICA
         Globals.Translate.TranslateForm(Me)
         frmICA = Me
 
-        mdsDeviceIPC = Management.GetDeviceInterfacePostingCodes()
+        mdsDeviceIPC = Business.Management.GetDeviceInterfacePostingCodes()
 
-        mdsDevices = Management.GetDeviceInterfaces()
+        mdsDevices = Business.Management.GetDeviceInterfaces()
         mdsDevicePA = DeviceInterface.GetDevicePA()
         mdsDevice_ICA = DeviceInterface.GetDeviceInterface_ICA()
         mdsDevice_ICA_WU = DeviceInterface.GetDeviceInterface_ICA_WU()

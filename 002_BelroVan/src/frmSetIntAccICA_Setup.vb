@@ -206,13 +206,13 @@ Public Class frmSetIntAccICA_Setup
             ' edits. GetChanges sends only the modified or added rows.
             If mdsDeviceICA_Setup.HasChanges() Then
                 ds = mdsDeviceICA_Setup.GetChanges
-                Management.UpdateDataSet(ds, "DeviceInterface_ICA_Setup")
+                Business.Management.UpdateDataSet(ds, "DeviceInterface_ICA_Setup")
             End If
 
             ' The items table is saved separately. A failure in the first update skips this one.
             If mdsDeviceICA_Setup_I.HasChanges() Then
                 ds = mdsDeviceICA_Setup_I.GetChanges
-                Management.UpdateDataSet(ds, "DeviceInterface_ICA_Setup_Items")
+                Business.Management.UpdateDataSet(ds, "DeviceInterface_ICA_Setup_Items")
             End If
 
         Catch

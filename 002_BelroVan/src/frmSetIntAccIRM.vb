@@ -131,8 +131,8 @@ Partial Public Class frmSetIntAccIRM
         Globals.Translate.TranslateForm(Me)
         frmIRM = Me
 
-        mdsDeviceIPC = Management.GetDeviceInterfacePostingCodes
-        mdsDevices = Management.GetDeviceInterfaces
+        mdsDeviceIPC = Business.Management.GetDeviceInterfacePostingCodes
+        mdsDevices = Business.Management.GetDeviceInterfaces
         mdsDevicePA = DeviceInterface.GetDevicePA
         mdsDevice_IRM = DeviceInterface.GetDeviceInterface_IRM
         mdsDevice_IRM_LN = DeviceInterface.GetDeviceInterface_IRM_LN

@@ -393,7 +393,7 @@ Partial Public Class frmSetPCRate
                             strTmp = ""
                             ' ValidateRateLimits returns one result. Any result other than enValid
                             ' produces a warning that the user may override.
-                            Select Case Management.ValidateRateLimits(CDec(strTmp1), mdecPrevRate)
+                            Select Case Business.Management.ValidateRateLimits(CDec(strTmp1), mdecPrevRate)
                                 Case Management.enRateValidResult.enGreaterThanLimit
                                     strTmp = m_sMsg_Amount_IsGreaterThan_Fixed_Exception_Limit
 

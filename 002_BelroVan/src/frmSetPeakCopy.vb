@@ -46,7 +46,7 @@ Public Class frmSetPeakCopy
         'Init Room Types & Plans
         If SelectedRoomTypeID > 0 Then
             ' A preselected room type shows its name on the "Selected" option and starts checked.
-            Me.rbRmTypeSel.Text = Management.GetRoomTypeCon(CStr(SelectedRoomTypeID))
+            Me.rbRmTypeSel.Text = Business.Management.GetRoomTypeCon(CStr(SelectedRoomTypeID))
             Me.rbRmTypeSel.Checked = True
             Me.rbRmTypeSel.Enabled = True
             Me.rbRmTypeAll.Enabled = True
@@ -227,12 +227,12 @@ Public Class frmSetPeakCopy
                     If DateInPattern(AvailDate, strWeekPattern) Then
                         ' The copy is written first so the read-back below returns the rows as
                         ' stored for this date, one per room type and discount code matched.
-                        Management.CopyPeakDate(Me.FromDate, SelectedRoomTypeID, Me.SelectedDiscountCodeID, Me.txtPeakDateDesc.Text, AvailDate, Me.chkOverwrite.Checked)
+                        Business.Management.CopyPeakDate(Me.FromDate, SelectedRoomTypeID, Me.SelectedDiscountCodeID, Me.txtPeakDateDesc.Text, AvailDate, Me.chkOverwrite.Checked)
 
                         strStart = ""
                         str3rd = ""
 
-                        rsDates = Management.GetPeakDates(AvailDate, Me.SelectedRoomTypeID, Me.SelectedDiscountCodeID)
+                        rsDates = Business.Management.GetPeakDates(AvailDate, Me.SelectedRoomTypeID, Me.SelectedDiscountCodeID)
                         For Each rowDates In rsDates.Rows
                             ' Start and end date are the same peak day in fixed MM/dd/yyyy form,
                             ' independent of the screen's culture; fields are joined with "~", and

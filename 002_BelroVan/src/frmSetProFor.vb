@@ -79,7 +79,7 @@ Public Class frmSetProFor
         m_dtFormText = Globals.Tables.FormText
 
         ''" System Parameters 
-        mdsSystemParam = Management.GetSystemParam()
+        mdsSystemParam = Business.Management.GetSystemParam()
 
         ''" User Preferences 
         marrLang = Utility.BuildComboArray("LanguagePreference", "LanguageDescription", "LanguagePrefID", "", "", "", "", True)

@@ -386,7 +386,7 @@ Partial Public Class frmSetProGen
             ' Management.GetPropertyInfo(). If that is also DBNull, it falls back to 0.
             cboCountry1.SelectedValue = CInt(mdtPropertyInfo.Rows(0)("Country"))
         Else
-            cboCountry1.SelectedValue = IIf(Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is System.Convert.DBNull, 0, Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
+            cboCountry1.SelectedValue = IIf(Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is System.Convert.DBNull, 0, Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
         End If
 
         ' Each combo gets its own list. Binding the same list to several combos on one form would
@@ -403,7 +403,7 @@ Partial Public Class frmSetProGen
         If Not mdtPropertyInfo.Rows(0)("MailCountry") Is System.Convert.DBNull Then
             cboCountry2.SelectedValue = CInt(mdtPropertyInfo.Rows(0)("MailCountry"))
         Else
-            cboCountry2.SelectedValue = IIf(Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is System.Convert.DBNull, 0, Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
+            cboCountry2.SelectedValue = IIf(Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is System.Convert.DBNull, 0, Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
         End If
 
         marrCountry3 = Utility.BuildComboArray("Country", "CountryName", "CountryID", "", "", "", "", True)
@@ -418,7 +418,7 @@ Partial Public Class frmSetProGen
         If Not mdtPropertyInfo.Rows(0)("DealerCountry") Is System.Convert.DBNull Then
             cboCountry3.SelectedValue = CInt(mdtPropertyInfo.Rows(0)("DealerCountry"))
         Else
-            cboCountry3.SelectedValue = IIf(Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is System.Convert.DBNull, 0, Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
+            cboCountry3.SelectedValue = IIf(Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country") Is System.Convert.DBNull, 0, Business.Management.GetPropertyInfo().Tables(0).Rows(0)("Country"))
         End If
 
         If Not mdtPropertyInfo.Rows(0)("State") Is System.Convert.DBNull Then

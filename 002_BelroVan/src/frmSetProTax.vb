@@ -207,13 +207,13 @@ Partial Public Class frmSetProTax
 
         Try
             ' Get General Ledger Accounting Codes
-            _accountingCodes = Management.GetAccountingCodes()
+            _accountingCodes = Business.Management.GetAccountingCodes()
 
             'Get System Parameters
-            _systemParam = Management.GetSystemParam()
+            _systemParam = Business.Management.GetSystemParam()
 
             ' Get Revenue Tax Report Order
-            _revTaxReportOrder = Management.GetRevTaxReportOrder()
+            _revTaxReportOrder = Business.Management.GetRevTaxReportOrder()
 
         Catch ex As Exception
             MsgBox(m_sMsg_29_Could_not_load_System_tables & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
@@ -748,7 +748,7 @@ Partial Public Class frmSetProTax
                 .Columns(1).ValueItems.Translate = True
 
                 'exempt codes
-                Dim ExemptTypeID As System.Data.DataView = New DataView(Management.GetTaxExemptNatureCodes().Tables(0), String.Empty, "NatureCode, NatureCodeDesc", DataViewRowState.CurrentRows)
+                Dim ExemptTypeID As System.Data.DataView = New DataView(Business.Management.GetTaxExemptNatureCodes().Tables(0), String.Empty, "NatureCode, NatureCodeDesc", DataViewRowState.CurrentRows)
 
                 For iLoop As Integer = 0 To ExemptTypeID.Count - 1
                     Dim vLimit As New C1.Win.C1TrueDBGrid.ValueItem
@@ -779,7 +779,7 @@ Partial Public Class frmSetProTax
                 meTable.Rows.Add(dr)
             Next
         Else
-            _taxExemptCodes = Management.GetTaxExemptCodes()
+            _taxExemptCodes = Business.Management.GetTaxExemptCodes()
             Dim taxExemptCodes As System.Data.DataView = New DataView(_taxExemptCodes.Tables(0), "", "TaxExemptCode", DataViewRowState.CurrentRows)
 
             ' Setup the 3 columns

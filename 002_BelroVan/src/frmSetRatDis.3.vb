@@ -33,7 +33,7 @@ Partial Public Class frmSetRatDis
         m_bFormHasFocus = True
         bIsNewRow = False
 
-        dtDiscountCode = Management.DiscountCodeSetup(" ORDER BY DiscountCode ")
+        dtDiscountCode = Business.Management.DiscountCodeSetup(" ORDER BY DiscountCode ")
         dtBlockout = Globals.Tables.DiscountBlockOut("")
         dtAccountingCode = Globals.Tables.AccountingCode("where guestLedger = 1 and AcctTypeID = 1 and active = 1 and AcctRevTypeID = 6")
 

@@ -45,7 +45,7 @@ Partial Public Class frmSetRatDis
         ' The rate change update runs once per row update, because the counter is cleared
         ' afterwards.
         If intChangeDiscountCode > 0 Then
-            Management.UpdateRateChangeDiscountCode(intChangeDiscountCode)
+            Business.Management.UpdateRateChangeDiscountCode(intChangeDiscountCode)
         End If
         intChangeDiscountCode = 0
     End Sub
@@ -56,7 +56,7 @@ Partial Public Class frmSetRatDis
         If grdDiscountCode.Row > 0 AndAlso MsgBox(m_sMsg_11_Delete_Row, MsgBoxStyle.YesNo, m_sMsg_8_Caution) = MsgBoxResult.Yes Then
             Try
                 prevRow = grdDiscountCode.Row
-                Management.DeleteDiscount(grdDiscountCode.Columns(0).Text)
+                Business.Management.DeleteDiscount(grdDiscountCode.Columns(0).Text)
                 ' After the delete the form data is reloaded, and the grid is put back on the same
                 ' row position.
                 frmSetRatDis_Load(sender, New System.EventArgs)
@@ -129,7 +129,7 @@ Partial Public Class frmSetRatDis
         ' The parameter row is written before ResetRateLimitParms runs, so the reset sees the new
         ' min, max and delta.
         Supervisor.UpdateDataTable(mdtSysParam)
-        Management.ResetRateLimitParms()
+        Business.Management.ResetRateLimitParms()
         SaveRateLevels()
     End Sub
 

@@ -160,11 +160,6 @@ Partial Public Class frmSetRatDis
     Dim dblFlat_Temp As Double
     Dim bIsNewRow As Boolean = False
     Dim intChangeDiscountCode As Integer = 0
-    Dim mArrConfirmCodeE As ArrayList
-    Dim marrCXLCodeW As ArrayList
-    Dim marrCXLCodeE As ArrayList
-    Dim marrCXLCode As ArrayList
-    Dim marrConfirmCode As ArrayList
     ''' <summary>
     ''' Field initializers run before the body of Sub New. So this system parameter query runs
     ''' before InitializeComponent, and any exception it throws stops the form from being created.

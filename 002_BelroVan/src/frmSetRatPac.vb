@@ -66,13 +66,13 @@ Partial Public Class frmSetRatPac
         Call Globals.Translate.TranslateForm(Me)
         mbLoaded = False
         m_bFormHasFocus = True
-        mdsPackage = Management.GetPackage()
-        mdsPackageDetail = Management.GetPackageDetail()
-        mSystemDate = CDate(Management.GetSystemParam.Tables(0).Rows(0).Item("SystemDate"))
+        mdsPackage = Business.Management.GetPackage()
+        mdsPackageDetail = Business.Management.GetPackageDetail()
+        mSystemDate = CDate(Business.Management.GetSystemParam.Tables(0).Rows(0).Item("SystemDate"))
 
         ' Lists only seasons ending no earlier than six months before the system date, sorted by
         ' start date. The cutoff goes into the filter as a #MM/dd/yy# literal.
-        mSeasonView = New DataView(Management.GetSeason.Tables(0), "EndDate >= #" & Format(mSystemDate.AddMonths(-6), "MM/dd/yy") & "#", "StartDate", DataViewRowState.CurrentRows)
+        mSeasonView = New DataView(Business.Management.GetSeason.Tables(0), "EndDate >= #" & Format(mSystemDate.AddMonths(-6), "MM/dd/yy") & "#", "StartDate", DataViewRowState.CurrentRows)
 
         SetupgrdSeason()
         If mSeasonView.Count > 0 Then
@@ -124,7 +124,7 @@ Partial Public Class frmSetRatPac
             If mdsPackageDetail.HasChanges Then
                 If Not (mdsPackageDetail.HasErrors) Then
                     dschanges = mdsPackageDetail.GetChanges()
-                    Management.UpdateDataSet(dschanges, "PackageDetail")
+                    Business.Management.UpdateDataSet(dschanges, "PackageDetail")
                     mdsPackageDetail.AcceptChanges()
                 Else
                     mdsPackageDetail.RejectChanges()
@@ -139,7 +139,7 @@ Partial Public Class frmSetRatPac
             If mdsPackage.HasChanges Then
                 If Not (mdsPackage.HasErrors) Then
                     dschanges = mdsPackage.GetChanges()
-                    Management.UpdateDataSet(dschanges, "Package")
+                    Business.Management.UpdateDataSet(dschanges, "Package")
                     mdsPackage.AcceptChanges()
                 Else
                     mdsPackage.RejectChanges()
@@ -397,7 +397,7 @@ Partial Public Class frmSetRatPac
             End If
             ' A True result from DeletePackage is handled as a refusal because the package is on a
             ' reservation, and the grid keeps the row.
-            If Management.DeletePackage(CInt(grdPackage.Columns(0).Text)) Then
+            If Business.Management.DeletePackage(CInt(grdPackage.Columns(0).Text)) Then
                 MsgBox(m_sMsg_54_Can_not_delete_Row_Package_associated_, MsgBoxStyle.OkOnly, m_sMsg_12_Delete_error)
                 e.Cancel = True
                 Exit Sub
@@ -502,10 +502,10 @@ GoTo5:
                 ValidateDataSetPackage(mdsPackage)
                 Dim dschanges As DataSet = mdsPackage.GetChanges()
                 If Not (mdsPackage.HasErrors) Then
-                    Management.UpdateDataSet(dschanges, "Package")
+                    Business.Management.UpdateDataSet(dschanges, "Package")
                     mdsPackage.AcceptChanges()
                     mdsPackage.Clear()
-                    mdsPackage = Management.GetPackage()
+                    mdsPackage = Business.Management.GetPackage()
                 Else
                     mdsPackage.RejectChanges()
                 End If
@@ -535,7 +535,7 @@ GoTo5:
                     ' When GetChanges returns Nothing, pending changes are rejected instead of
                     ' sent.
                     If Not dschanges Is Nothing Then
-                        Management.UpdateDataSet(dschanges, "Package")
+                        Business.Management.UpdateDataSet(dschanges, "Package")
                         mdsPackage.AcceptChanges()
                     Else
                         mdsPackage.RejectChanges()

@@ -63,10 +63,10 @@ Public Class frmSetRatRev
         ' The flag keeps the grid update and edit handlers from changing rows while the grids are
         ' being bound.
         m_bLoading = True
-        mdsRoomTypeConfig = Management.GetRoomTypeConfig
-        mdsRateDistribution = Management.GetRateDistribution()
+        mdsRoomTypeConfig = Business.Management.GetRoomTypeConfig
+        mdsRateDistribution = Business.Management.GetRateDistribution()
         ' get any taxes set up for room charges - they're not subject to expense distribution
-        mRevTaxCodes = Management.GetAccountingCodes().Tables(0).Select("GuestLedger = 1 And AcctRevTypeID = 1")
+        mRevTaxCodes = Business.Management.GetAccountingCodes().Tables(0).Select("GuestLedger = 1 And AcctRevTypeID = 1")
         SetupgrdRoomTypes()
         If mdsRoomTypeConfig.Tables(0).Rows.Count > 0 Then
             ' Column 0 of the first row holds the room type ID. The rate grid opens on that room
@@ -101,7 +101,7 @@ Public Class frmSetRatRev
                 ' Only changed rows are sent. A failure is shown in a message box, and the form
                 ' still closes.
                 Dim oDataSet As DataSet = mdsRateDistribution.GetChanges()
-                Management.UpdateDataSet(oDataSet, "RateDistribution")
+                Business.Management.UpdateDataSet(oDataSet, "RateDistribution")
             End If
         Catch ex As Exception
             MsgBox(m_sMsg_16_Caught_exception & ": " & ex.Message)

@@ -38,7 +38,7 @@ Public Class frmSetRatSea
         'changed to fix 11-15-07
         pbCopy.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbCopy_G")
 
-        mdsSeason = Management.GetSeason()
+        mdsSeason = Business.Management.GetSeason()
         mdtSeasonCopy = mdsSeason.Tables(0).Copy()
         mdtSystem = Globals.Tables.SystemParam("")
 
@@ -115,7 +115,7 @@ Public Class frmSetRatSea
 
                 ' update database
                 Dim ds As DataSet = mdsSeason.GetChanges()
-                Management.UpdateDataSet(ds, "Season")
+                Business.Management.UpdateDataSet(ds, "Season")
 
                 mdsSeason.AcceptChanges()
             End If
@@ -261,7 +261,7 @@ Public Class frmSetRatSea
             ' The in-use check applies only to saved rows. A row with no ID is deleted once the
             ' user confirms.
             If grdSeason.Columns(0).Text <> "" Then
-                If Not Management.CanDeleteSeason(CInt(grdSeason.Columns(0).Text)) Then
+                If Not Business.Management.CanDeleteSeason(CInt(grdSeason.Columns(0).Text)) Then
                     MsgBox(m_sMsg_34_Can_not_delete_row_Season_in_use, MsgBoxStyle.OkOnly, m_sMsg_12_Delete_error)
                     e.Cancel = True
                 End If

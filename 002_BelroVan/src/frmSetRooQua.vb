@@ -54,7 +54,7 @@ Public Class frmSetRooQua
 		' deletes the row.
 		If MsgBox(m_sMsg_11_Delete_Row, MsgBoxStyle.YesNo, m_sMsg_8_Caution) = MsgBoxResult.Yes Then
 			'Check if qualifier is used by a room. 
-			If Management.IsQualifierUsed(CInt(grdQualifiers.Columns("QualifierTypeID").Text)) Then
+			If Business.Management.IsQualifierUsed(CInt(grdQualifiers.Columns("QualifierTypeID").Text)) Then
 				Dim sMessage As String = m_sMsg_24_Cannot_delete_qualifier & " " & vbCrLf & vbCrLf & m_sMsg_42_This_qualifier_is_used_by_1_or_more_roo
 				MsgBox(sMessage, MsgBoxStyle.OkOnly, m_sMsg_12_Delete_error)
 				e.Cancel = True

@@ -110,7 +110,7 @@ Public Class frmSetRooRooT
 
         Label1.Text = "(*) = " & m_sMsg_Room_Revenue
 
-        mdtRoomTypeConfig = Management.GetRoomTypeConfigDT
+        mdtRoomTypeConfig = Business.Management.GetRoomTypeConfigDT
 
         ' Setup up all the the Glyph columns to show specific values when their value is True.
         setupgrdRoomTypeConfig()
@@ -364,7 +364,7 @@ Public Class frmSetRooRooT
             Exit Sub
         End Try
 
-        If Management.IsRoomConfigUsed(iRoomTypeConfigID) Then
+        If Business.Management.IsRoomConfigUsed(iRoomTypeConfigID) Then
             MsgBox(m_sMsg_33_Can_not_delete_Room_type_in_use, MsgBoxStyle.OkOnly, m_sMsg_12_Delete_error)
             e.Cancel = True
             Exit Sub
@@ -372,7 +372,7 @@ Public Class frmSetRooRooT
 
         ' Statistics are removed here, at delete time. The deleted row itself only reaches the
         ' database when the form closes.
-        Management.RemoveRoomTypeStatistics(iRoomTypeConfigID)
+        Business.Management.RemoveRoomTypeStatistics(iRoomTypeConfigID)
 
     End Sub
 

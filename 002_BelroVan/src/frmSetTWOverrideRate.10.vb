@@ -206,7 +206,7 @@ Partial Public Class frmSetTWOverrideRate
                                             ' entered value, so the first entry is compared with
                                             ' itself (enter 120 with no previous rate and 120 is
                                             ' checked against 120).
-                                            Select Case Management.ValidateRateLimits(grdDiscounts(e.Row, e.Col), mdecPrevRate)
+                                            Select Case Business.Management.ValidateRateLimits(grdDiscounts(e.Row, e.Col), mdecPrevRate)
                                                 Case Management.enRateValidResult.AmountIsGreater : sMsg = m_sMsg_Amount_IsGreaterThan_Fixed_Exception_Limit
                                                 Case Management.enRateValidResult.AmountIsLess : sMsg = m_sMsg_Amount_IsLessThan_Fixed_Exception_Limit
                                                 Case Management.enRateValidResult.AmountHasChanged : sMsg = m_sMsg_Amount_HasChangedMoreThan_Fixed_Exception_

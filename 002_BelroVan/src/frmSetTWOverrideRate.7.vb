@@ -206,7 +206,7 @@ Partial Public Class frmSetTWOverrideRate
                         mdecRTRatePerOne = CDec(grdRoomTypeConfig(e.Row, e.Col))
                     End If
 
-                    Select Case Management.ValidateRateLimits(CDec(grdRoomTypeConfig(e.Row, e.Col)), mdecRTRatePerOne)
+                    Select Case Business.Management.ValidateRateLimits(CDec(grdRoomTypeConfig(e.Row, e.Col)), mdecRTRatePerOne)
                         Case Management.enRateValidResult.rvrGreaterThan
                             sMsg = m_sMsg_Amount_IsGreaterThan_Fixed_Exception_Limit
                         Case Management.enRateValidResult.rvrLessThan

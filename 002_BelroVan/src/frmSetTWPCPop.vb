@@ -320,7 +320,7 @@ Public Class frmSetTWPCPop
                 ' The rate is optional; blank or zero is saved as 0, and only a positive rate is
                 ' checked against the limits.
                 If grdTWRT.GetDataDisplay(iLoop, 7) <> "" AndAlso IsNumeric(grdTWRT.GetDataDisplay(iLoop, 7)) AndAlso CDec(grdTWRT.GetDataDisplay(iLoop, 7)) > 0 Then   ' nightly rate 
-                    Select Case Management.ValidateRateLimits(grdTWRT.GetDataDisplay(iLoop, 7), 0)
+                    Select Case Business.Management.ValidateRateLimits(grdTWRT.GetDataDisplay(iLoop, 7), 0)
                         Case Management.enRateValidResult.rverGreaterThanLimit
                             strMsg &= "RoomType: " & grdTWRT.GetDataDisplay(iLoop, 2) & " - " & "Rate > Limit" & vbCrLf
                         Case Management.enRateValidResult.rverLessThanLimit

@@ -203,7 +203,7 @@ Public Class frmSupForOcc
 
         ' When the system is not tax inclusive, the box is hidden and stays unchecked, so the
         ' fetch always gets False.
-        If CBool(Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")) Then
+        If CBool(Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")) Then
             ChkIncludeTax.Visible = True
             ChkIncludeTax.Checked = True
         Else

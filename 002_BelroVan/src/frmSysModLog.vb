@@ -57,7 +57,7 @@ Public Class frmSysModLog
     End Sub
 
     Private Sub DumpLog()
-        Dim dataTable As DataTable = Management.GetSysModLog(0, 0, Nothing, Nothing, Nothing, 0)
+        Dim dataTable As DataTable = Business.Management.GetSysModLog(0, 0, Nothing, Nothing, Nothing, 0)
 
         lvFile.Items.Clear()
         ' A null or empty result leaves the list empty.

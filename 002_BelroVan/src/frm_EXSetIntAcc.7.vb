@@ -7,12 +7,6 @@ Imports BelroVan.Business
 Partial Public Class frm_EXSetIntAcc
     Inherits System.Windows.Forms.Form
 
-    Public m_sMsg_18_Expedia_Error_Logs As String,
-           m_sMsg_EX_Send_Error As String,
-           m_sMsg_Option_not_available_for As String,
-           m_sMsg_Please_call_support As String,
-           m_sMsg_Invalid_User_Rights As String,
-           m_sMsg_Not_applied_if_Tier_Type As String
 
     Private Sub sbFillScreen()
         sbFillF

@@ -31,8 +31,8 @@ Public Class frm_EYSetRevType
 
     Private Sub SetupGrid()
 
-        mdtAPT = Management.GetAcctPostingTypeDT()
-        mdtAPTInclude = Management.IncludeAcctPostingType()
+        mdtAPT = Business.Management.GetAcctPostingTypeDT()
+        mdtAPTInclude = Business.Management.IncludeAcctPostingType()
 
         ' Keeps only the header row, so grid row n+1 always holds table row n.
         grdAPT.Rows.Count = 1
@@ -176,8 +176,8 @@ Public Class frm_EYSetRevType
         ' Both tables are written only if some description row matched, so include flags alone
         ' never trigger a save.
         If bChangeExists Then
-            Call Management.UpdateDataTable(mdtAPT)
-            Call Management.UpdateDataTable(mdtAPTInclude)
+            Call Business.Management.UpdateDataTable(mdtAPT)
+            Call Business.Management.UpdateDataTable(mdtAPTInclude)
             ' Clears the row states so the same edits are not sent again on a later save.
             mdtAPT.AcceptChanges()
             mdtAPTInclude.AcceptChanges()
@@ -194,7 +194,7 @@ Public Class frm_EYSetRevType
             If CBool(grdAPT(e.Row, 3)) Then
                 ' Include can only be ticked when an accounting code exists; otherwise the tick is
                 ' undone and the row is not marked changed.
-                If Not Management.AcctPostingTypeUsed(grdAPT(e.Row, 0)) Then
+                If Not Business.Management.AcctPostingTypeUsed(grdAPT(e.Row, 0)) Then
                     MsgBox("Revenue Category not defined in Management/Accounting Code Setups.")
                     e.Cancel = True
                     grdAPT(e.Row, 3) = False

@@ -14,8 +14,8 @@ Public Class frm_ILSetRevType
     End Sub
 
     Private Sub SetupGrid()
-        mdtAPT = Management.GetAcctPostingTypeDT
-        mdtAPTInclude = Management.IncludeAcctPostingType
+        mdtAPT = Business.Management.GetAcctPostingTypeDT
+        mdtAPTInclude = Business.Management.IncludeAcctPostingType
         ' Only the header row is kept, so data row i goes to grid row i + 1.
         grdAPT.Rows.Count = 1
         grdAPT.Cols.Count = 4
@@ -123,8 +123,8 @@ Public Class frm_ILSetRevType
 
         ' Both tables are written only when at least one description row matched its ID.
         If lbUpdate Then
-            Call Management.UpdateDataTable(mdtAPT)
-            Call Management.UpdateDataTable(mdtAPTInclude)
+            Call Business.Management.UpdateDataTable(mdtAPT)
+            Call Business.Management.UpdateDataTable(mdtAPTInclude)
             ' Accepting changes after the update marks the rows unchanged, so the same edits are
             ' not sent again.
             mdtAPT.AcceptChanges()
@@ -134,7 +134,7 @@ Public Class frm_ILSetRevType
     Private Sub grdAPT_AfterEdit(sender As Object, e As RowColEventArgs) Handles grdAPT.AfterEdit
         ' Include can only be switched on for a category that has an accounting code. Otherwise
         ' the box is unticked again and the row is not marked as changed.
-        If e.Col = 3 AndAlso CBool(grdAPT(e.Row, 3)) AndAlso Not Management.AcctPostingTypeUsed(CStr(grdAPT(e.Row, 0))) Then
+        If e.Col = 3 AndAlso CBool(grdAPT(e.Row, 3)) AndAlso Not Business.Management.AcctPostingTypeUsed(CStr(grdAPT(e.Row, 0))) Then
             MsgBox("Revenue Category not defined in Management/Accounting Code Setups.")
             e.Cancel = True
             grdAPT(e.Row, 3) = False

@@ -171,7 +171,7 @@ Public Class frm_MRSetRmType
                         If Trim(CStr(grdMRRT(iRowindex, e.Col))) = Trim(CStr(grdMRRT(e.Row, e.Col))) Then
                             e.Cancel = True
                             MsgBox("Please enter other Room Type, Because this is exist for BelroVan!", MsgBoxStyle.Exclamation, "Warning")
-                            grdMRRT(e.Row, e.Col) = Management.GetRoomTypeCon(sOldRoomType)
+                            grdMRRT(e.Row, e.Col) = Business.Management.GetRoomTypeCon(sOldRoomType)
                             Exit For
                         End If
                     End If

@@ -87,10 +87,6 @@ Partial Public Class frm_PG_SetIntAcc
 
     'Declare Variables
     Private m_iSelectedSeasonID As Integer
-    Private m_iWDConfirmID As Integer
-    Private m_iWEConfirmID As Integer
-    Private m_iWDCXLID As Integer
-    Private m_iWECXLID As Integer
 
     Private m_iSelected_GRRTID As Integer           'for GRRT
     Private m_iSelected_VMRTID As Integer             'for mddtgrrt

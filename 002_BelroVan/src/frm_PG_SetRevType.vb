@@ -15,8 +15,8 @@ Public Class frm_PG_SetRevType
     Private Sub SetupGrid()
         Dim intCount As Integer
 
-        mdtAPT = Management.GetAcctPostingTypeDT
-        mdtAPTInclude = Management.IncludeAcctPostingType
+        mdtAPT = Business.Management.GetAcctPostingTypeDT
+        mdtAPTInclude = Business.Management.IncludeAcctPostingType
 
         With grdAPT
             ' Keep only the header row so a reload does not add duplicate rows.
@@ -142,8 +142,8 @@ Public Class frm_PG_SetRevType
 
         ' Both tables are written together, and only when some description row matched its ID.
         If blnDTChanged Then
-            Management.UpdateDataTable(mdtAPT)
-            Management.UpdateDataTable(mdtAPTInclude)
+            Business.Management.UpdateDataTable(mdtAPT)
+            Business.Management.UpdateDataTable(mdtAPTInclude)
             ' Accept changes only after the update, so the same rows are not sent again on a later
             ' save.
             mdtAPT.AcceptChanges()
@@ -158,7 +158,7 @@ Public Class frm_PG_SetRevType
         If e.Col = 3 AndAlso CBool(grdAPT.Item(e.Row, 3)) Then
             ' Include can only be ticked for a type already used in the accounting code setups.
             ' Otherwise the tick is undone and the row is left unmarked.
-            If Not Management.AcctPostingTypeUsed(CStr(grdAPT.Item(e.Row, 0))) Then
+            If Not Business.Management.AcctPostingTypeUsed(CStr(grdAPT.Item(e.Row, 0))) Then
                 MsgBox("Revenue Category not defined in Management/Accounting Code Setups.")
                 e.Cancel = True
                 grdAPT.Item(e.Row, 3) = False

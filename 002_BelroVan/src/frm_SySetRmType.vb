@@ -384,7 +384,7 @@ Public Class frm_SySetRmType
                             MsgBox(m_sMsg_69_Please_enter_other_Room_Type_Because_t, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, m_sMsg_7_Warning)
 
 
-                            grdSyRT.Item(e.Row, e.Col) = Management.GetRoomTypeCon(sOldRoomType)
+                            grdSyRT.Item(e.Row, e.Col) = Business.Management.GetRoomTypeCon(sOldRoomType)
                             Exit For
                         End If
                     End If

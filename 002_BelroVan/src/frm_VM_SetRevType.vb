@@ -20,8 +20,8 @@ Public Class frm_VM_SetRevType
     End Sub
     Private Sub SetupGrid()
 
-        mdtAPT = Management.GetAcctPostingTypeDT
-        mdtAPTInclude = Management.IncludeAcctPostingType
+        mdtAPT = Business.Management.GetAcctPostingTypeDT
+        mdtAPTInclude = Business.Management.IncludeAcctPostingType
 
         With grdAPT
             .Rows.Count = 1
@@ -145,8 +145,8 @@ Public Class frm_VM_SetRevType
         ' Nothing is written unless at least one flagged row matched in mdtAPT. Both tables are
         ' then saved together.
         If bMod = True Then
-            Management.UpdateDataTable(mdtAPT)
-            Management.UpdateDataTable(mdtAPTInclude)
+            Business.Management.UpdateDataTable(mdtAPT)
+            Business.Management.UpdateDataTable(mdtAPTInclude)
             mdtAPT.AcceptChanges()
             mdtAPTInclude.AcceptChanges()
         End If
@@ -160,7 +160,7 @@ Public Class frm_VM_SetRevType
 
                 ' A category can be included only if it is set up in accounting. Otherwise the
                 ' check is cleared and the row is not flagged.
-                If Management.AcctPostingTypeUsed(CStr(grdAPT(e.Row, 0))) = False Then
+                If Business.Management.AcctPostingTypeUsed(CStr(grdAPT(e.Row, 0))) = False Then
                     MsgBox("Revenue Category not defined in Management/Accounting Code Setups.")
                     e.Cancel = True
                     grdAPT(e.Row, 3) = False

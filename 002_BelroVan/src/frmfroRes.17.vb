@@ -6,16 +6,6 @@ Imports BelroVan.Business.Globals
 
 Partial Public Class frmFroRes
     Inherits System.Windows.Forms.Form
-    Public m_sMsg_0x00042625_Date As String
-    Public m_sMsg_0x0045a24b_Clerk As String
-    Public m_sMsg_0x00052fb5_Time As String
-    Public m_sMsg_0x2b34dc38_Field_Action As String
-    Public m_sMsg_0xa6507b7c_Old_Value As String
-    Public m_sMsg_0x25507b7d_New_Value As String
-    Public m_sMsg_0x01703098_Scanner_Error As String
-    Public m_sMsg_0x9b387909_Please_enter_the_Guest_Last_Nam As String
-    Public m_sMsg_0x915a26d7_Please_enter_the_Guest_First_Na As String
-    Public m_sMsg_0x5783374b_Please_select_the_Method_of_Pay As String
 
 
     Private Sub LoadModDetail()

@@ -421,6 +421,7 @@ Module modMain
         ReportsCensus
         Activities
         Spesometro
+        Info
     End Enum
 
 #Region "enum used in several forms"
@@ -433,7 +434,7 @@ Module modMain
     ''' Values start at 1, so a default eMode of 0, such as LastParent before it is assigned,
     ''' matches no mode.
     ''' </summary>
-    Public Enum eMode : FrontOffice = 1 : Accounting = 2 : Housekeeping = 3 : Maintenance = 4 : SalesMarket = 5 : Management = 6 : RevManagement = 7 : POS = 8
+    Public Enum eMode : NA = 0 : FrontOffice = 1 : Accounting = 2 : Housekeeping = 3 : Maintenance = 4 : SalesMarket = 5 : Management = 6 : RevManagement = 7 : POS = 8 : Source = 9 : Close = 10
     End Enum
     ''' <summary>
     ''' Values are implicit from 0 and follow member order. The trailing numbers only mirror that
@@ -522,6 +523,8 @@ Module modMain
         ResRoomMember       '79
         ResBook             '80
         SupGueReq           '81
+        Person              '82
+        Account             '83
     End Enum
     ''' <summary>
     ''' Numbered implicitly from 0 in member order; new members belong at the end to keep existing
@@ -563,6 +566,7 @@ Module modMain
         SetupWarrantyItems           '10
         Help                         '11
         Close                        '12
+        Info                         '13
     End Enum
     Public Enum SAM
         Source                      '0
@@ -610,6 +614,7 @@ Module modMain
         ReportsDemographicForecast  '42
         ReportsDemographicHistory   '43
         SourceOfBusiness            '44
+        Info                        '45
     End Enum
     ''' <summary>
     ''' Starts at 1, so 0 is not a valid status.
@@ -621,6 +626,16 @@ Module modMain
         Guaranteed = 3
         Hold = 4
         Canceled = 5
+        'names other forms use for the same statuses: a new reservation starts at Hold, a deposit makes it Guaranteed
+        Reserved = Hold
+        Confirmed = Guaranteed
+        New_ = Hold
+        Checked_In = CheckedIn
+        Cancelled = Canceled
+        'no status row of the given code carries these
+        Waitlisted = 6
+        RoomConvert = 7
+        ConfirmedNotIn = 8
     End Enum
     ''' <summary>
     ''' Values are explicit, so reordering the lines does not change them.
@@ -659,6 +674,10 @@ Module modMain
     ''' Implicit values 0 to 3 in the order written.
     ''' </summary>
     Public Enum PBXMode : Guest : Group : Arrival : Departure : End Enum
+    'frmFroGro.Mode: the values frmFrontOffice sets for a new group, a group, its deposits, its changes and its activities
+    Public Enum ObjMode : AddMode = 0 : EditMode = 1 : GuestTrackingMode = 4 : ChangeMode = 5 : GroupActivation = 6 : End Enum
+    'LastOption when a module closes to the main window (-1, as the other close paths write)
+    Public Enum Parent_Options : CloseSystem_Menu = -1 : End Enum
 #End Region
 
 End Module
