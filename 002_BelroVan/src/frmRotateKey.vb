@@ -277,7 +277,7 @@ Public Class frmRotateKey
                 ' The shared connection is disposed first, so this program holds no session on the
                 ' catalog that REPLACE overwrites.
                 SQLServer.Dispose()
-                Dim tmpSQL = New BelroVan.Data.SQLServer
+                Dim tmpSQL = New BelroVan.Data.SQLServerDatabase
                 tmpSQL.Init(0, "master", mstrDBDataSource, mstrDBUserName, mstrDBPassword)
                 ' The backup password is read over the master connection, because the catalog that
                 ' normally supplies it is being replaced.

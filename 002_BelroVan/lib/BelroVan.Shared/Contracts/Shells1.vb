@@ -1,0 +1,9 @@
+Namespace Contracts
+
+    Public Class BlackListCountry
+    End Class
+
+    Public Class SplitPaymentConfigInfo
+    End Class
+
+End Namespace

@@ -1,0 +1,6 @@
+Namespace Contracts.Models.RevMan
+
+    Public Class RateLevelToOpenClose
+    End Class
+
+End Namespace

@@ -1,0 +1,6 @@
+Namespace Services.POS
+
+    Public Class POS_Service
+    End Class
+
+End Namespace
