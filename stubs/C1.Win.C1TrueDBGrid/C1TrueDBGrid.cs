@@ -1,0 +1,880 @@
+// Stand-in for the ComponentOne True DBGrid controls (C1.Win.C1TrueDBGrid.C1TrueDBGrid and C1TrueDBDropdown), written from
+// the callers in 002_BelroVan. Each hosts a .NET DataGridView that binds to the DataTable/DataView/list set as DataSource,
+// shows and edits its rows; the grid turns the DataGridView's events into the ones the forms handle (BeforeColEdit,
+// BeforeColUpdate, AfterColUpdate, BeforeUpdate, BeforeDelete, RowColChange, ...). A column with a drop-down or with
+// ValueItems shown as a combo box is edited in a ComboBox over the cell.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Globalization;
+using System.Windows.Forms;
+
+namespace C1.Win.C1TrueDBGrid
+{
+    public class C1DataColumn
+    {
+        internal BaseGrid _grid;
+        internal PropertyDescriptor _pd;
+        internal DataGridViewColumn _dgvCol;
+        string _caption;
+        public C1DataColumn() { }
+
+        public string Caption
+        {
+            get { return _caption ?? DataField ?? ""; }
+            set { _caption = value; if (_dgvCol != null) _dgvCol.HeaderText = value; }
+        }
+        public string DataField { get; set; }
+        public Type DataType { get; set; }
+        public string NumberFormat { get { return _numberFormat; } set { _numberFormat = value; _grid?.Invalidate(true); } }
+        string _numberFormat = "";
+        public string EditMask { get; set; } = "";
+        public bool EditMaskUpdate { get; set; }
+        public int DataWidth { get; set; }
+        public bool EnableDateTimeEditor { get; set; }
+        public object DefaultValue { get; set; }
+        public ValueItems ValueItems { get; } = new ValueItems();
+        public C1TrueDBDropdown DropDown { get; set; }
+        public int Index { get { return _grid == null ? -1 : _grid.Columns.IndexOf(this); } }
+
+        /// <summary>The value in the current row (while the cell is being edited, the edited value).</summary>
+        public object Value
+        {
+            get
+            {
+                if (_grid == null) return null;
+                object pending; if (_grid.Pending(this, out pending)) return pending;
+                return CellValue(_grid.CurrentRow);
+            }
+            set { if (_grid != null) _grid.SetValue(_grid.CurrentRow, this, value); }
+        }
+        /// <summary>The shown text in the current row (while the cell is being edited, the editor's text).</summary>
+        public string Text
+        {
+            get
+            {
+                if (_grid == null) return "";
+                string pending; if (_grid.PendingText(this, out pending)) return pending;
+                return CellText(_grid.CurrentRow);
+            }
+            set { if (_grid != null) _grid.SetValue(_grid.CurrentRow, this, Parse(value)); }
+        }
+        public object CellValue(int row) { return _grid == null ? null : _grid.GetValue(row, this); }
+        public string CellText(int row) { return Format(CellValue(row)); }
+
+        internal string Format(object v)
+        {
+            if (v == null || v is DBNull) return "";
+            if (ValueItems.Translate) { var vi = ValueItems.ByValue(v); if (vi != null) return Convert.ToString(vi.DisplayValue); }
+            if (DropDown != null && DropDown.ValueTranslate) { var t = DropDown.TextOf(v); if (t != null) return t; }
+            var f = v as IFormattable;
+            var fmt = NumberFormat;
+            if (f != null && !string.IsNullOrEmpty(fmt))
+            {
+                if (fmt == "Currency") fmt = "C"; else if (fmt == "Standard") fmt = "N2"; else if (fmt == "Percent") fmt = "P"; else if (fmt == "Short Date") fmt = "d"; else if (fmt == "General Number") fmt = "G";
+                return f.ToString(fmt, CultureInfo.CurrentCulture);
+            }
+            return Convert.ToString(v, CultureInfo.CurrentCulture);
+        }
+
+        internal object Parse(string text)
+        {
+            if (ValueItems.Translate) { var vi = ValueItems.ByText(text); if (vi != null) return vi.Value; }
+            if (DropDown != null) { var v = DropDown.ValueOf(text); if (v != null) return v; }
+            var t = DataType ?? _pd?.PropertyType;
+            if (t == null || t == typeof(string) || t == typeof(object)) return text;
+            if (string.IsNullOrEmpty(text)) return DBNull.Value;
+            t = Nullable.GetUnderlyingType(t) ?? t;
+            try { return Convert.ChangeType(text, t, CultureInfo.CurrentCulture); }
+            catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is OverflowException)
+            {
+                decimal d;
+                if (decimal.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, out d)) return Convert.ChangeType(d, t, CultureInfo.CurrentCulture);
+                throw;
+            }
+        }
+    }
+
+    /// <summary>A column the code adds to a bound grid; with no DataField its cells come from UnboundColumnFetch.</summary>
+    public class C1DropDataColumn : C1DataColumn
+    {
+        public C1DropDataColumn() { }
+    }
+
+    public class C1DataColumnCollection : CollectionBase
+    {
+        readonly BaseGrid _grid;
+        internal C1DataColumnCollection(BaseGrid grid) { _grid = grid; }
+        public C1DataColumn this[int index] { get { return (C1DataColumn)List[index]; } }
+        public C1DataColumn this[string name]
+        {
+            get
+            {
+                foreach (C1DataColumn c in List) if (string.Equals(c.DataField, name, StringComparison.OrdinalIgnoreCase)) return c;
+                foreach (C1DataColumn c in List) if (string.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase)) return c;
+                throw new ArgumentException("Column '" + name + "' is not in the grid.");
+            }
+        }
+        public int Add(C1DataColumn column) { int i = List.Add(column); _grid.ColumnAdded(column, -1); return i; }
+        public void Insert(int index, C1DataColumn column) { List.Insert(index, column); _grid.ColumnAdded(column, index); }
+        public int IndexOf(C1DataColumn column) { return List.IndexOf(column); }
+        public int IndexOf(string name) { for (int i = 0; i < Count; i++) if (string.Equals(this[i].DataField, name, StringComparison.OrdinalIgnoreCase) || string.Equals(this[i].Caption, name, StringComparison.OrdinalIgnoreCase)) return i; return -1; }
+        internal void AddQuiet(C1DataColumn column) { List.Add(column); }
+    }
+
+    public class C1DisplayColumn
+    {
+        readonly BaseGrid _grid;
+        internal C1DisplayColumn(BaseGrid grid, C1DataColumn column)
+        {
+            _grid = grid; DataColumn = column;
+            Style.Changed += (s, e) => _grid.Invalidate(true);
+            HeadingStyle.Changed += (s, e) => _grid.ApplyHeading(this);
+        }
+        public C1DataColumn DataColumn { get; }
+        public string Name { get { return DataColumn.Caption; } }
+        public int Width
+        {
+            get { return DataColumn._dgvCol?.Width ?? _width; }
+            set { _width = value; if (DataColumn._dgvCol != null) DataColumn._dgvCol.Width = Math.Max(2, value); }
+        }
+        int _width = 75;
+        public bool Visible
+        {
+            get { return _visible; }
+            set { _visible = value; if (DataColumn._dgvCol != null) DataColumn._dgvCol.Visible = value; }
+        }
+        bool _visible = true;
+        public bool Locked
+        {
+            get { return _locked; }
+            set { _locked = value; if (DataColumn._dgvCol != null) DataColumn._dgvCol.ReadOnly = value; }
+        }
+        bool _locked;
+        public bool AllowSizing { get; set; } = true;
+        public bool DropDownList { get; set; }
+        public bool FetchStyle { get; set; }
+        public Style Style { get; } = new Style();
+        public Style HeadingStyle { get; } = new Style();
+        public Style EditorStyle { get; } = new Style();
+        /// <summary>Lays the set parts of the style over the column's cells.</summary>
+        public void AddCellStyle(CellStyleFlag condition, Style style) { Merge(Style, style); }
+        internal static void Merge(Style into, Style from)
+        {
+            if (from._back.HasValue) into.BackColor = from._back.Value;
+            if (from._fore.HasValue) into.ForeColor = from._fore.Value;
+            if (from._font != null) into.Font = from._font;
+            if (from._horz.HasValue) into.HorizontalAlignment = from._horz.Value;
+            if (from._vert.HasValue) into.VerticalAlignment = from._vert.Value;
+            if (from._wrap.HasValue) into.WrapText = from._wrap.Value;
+        }
+    }
+
+    public class C1DisplayColumnCollection : IEnumerable
+    {
+        readonly BaseGrid _grid;
+        internal C1DisplayColumnCollection(BaseGrid grid) { _grid = grid; }
+        public int Count { get { return _grid._order.Count; } }
+        /// <summary>Columns in the order they are shown.</summary>
+        public C1DisplayColumn this[int index] { get { return _grid.Display(_grid._order[index]); } }
+        public C1DisplayColumn this[string name] { get { return _grid.Display(_grid.Columns[name]); } }
+        public C1DisplayColumn this[C1DataColumn column] { get { return _grid.Display(column); } }
+        public int IndexOf(C1DisplayColumn column) { return _grid._order.IndexOf(column.DataColumn); }
+        public void RemoveAt(int index) { _grid._order.RemoveAt(index); _grid.ApplyOrder(); }
+        public void Insert(int index, C1DisplayColumn column) { _grid._order.Remove(column.DataColumn); _grid._order.Insert(index, column.DataColumn); _grid.ApplyOrder(); }
+        public IEnumerator GetEnumerator() { foreach (C1DataColumn c in _grid._order) yield return _grid.Display(c); }
+    }
+
+    /// <summary>The row indexes of the split, the add-new row included.</summary>
+    public class SplitRowCollection : CollectionBase
+    {
+        internal SplitRowCollection(DataGridView dgv) { foreach (DataGridViewRow r in dgv.Rows) InnerList.Add(r.Index); }
+        public int this[int index] { get { return (int)InnerList[index]; } }
+    }
+
+    public class Split
+    {
+        readonly BaseGrid _grid;
+        internal Split(BaseGrid grid) { _grid = grid; DisplayColumns = new C1DisplayColumnCollection(grid); }
+        public SplitRowCollection Rows { get { return new SplitRowCollection(_grid._dgv); } }
+        public void AddCellStyle(CellStyleFlag condition, Style style) { C1DisplayColumn.Merge(_grid.Style, style); }
+        public C1DisplayColumnCollection DisplayColumns { get; }
+        public int ColumnCaptionHeight { get; set; } = 17;
+        public Style HeadingStyle { get; } = new Style();
+    }
+
+    public class SplitCollection
+    {
+        readonly Split _split;
+        internal SplitCollection(BaseGrid grid) { _split = new Split(grid); }
+        public int Count { get { return 1; } }
+        /// <summary>The grid has one split.</summary>
+        public Split this[int index] { get { if (index != 0) throw new ArgumentOutOfRangeException(nameof(index)); return _split; } }
+        public Split this[int row, int col] { get { return this[col]; } }
+    }
+
+    public class SelectedRowCollection : IEnumerable
+    {
+        readonly BaseGrid _grid;
+        internal SelectedRowCollection(BaseGrid grid) { _grid = grid; }
+        public int Count { get { return _grid._dgv.SelectedRows.Count; } }
+        public int this[int index] { get { return _grid._dgv.SelectedRows[index].Index; } }
+        public int Add(int row) { if (row >= 0 && row < _grid._dgv.Rows.Count) _grid._dgv.Rows[row].Selected = true; return row; }
+        public void Clear() { _grid._dgv.ClearSelection(); }
+        public bool Contains(int row) { return row >= 0 && row < _grid._dgv.Rows.Count && _grid._dgv.Rows[row].Selected; }
+        public IEnumerator GetEnumerator() { foreach (DataGridViewRow r in _grid._dgv.SelectedRows) yield return r.Index; }
+    }
+
+    /// <summary>What the grid and the drop-down share: the hosted DataGridView, the columns, the binding and the look.</summary>
+    public class BaseGrid : Control, ISupportInitialize
+    {
+        internal readonly DataGridView _dgv;
+        readonly Dictionary<C1DataColumn, C1DisplayColumn> _display = new Dictionary<C1DataColumn, C1DisplayColumn>();
+        internal readonly List<C1DataColumn> _order = new List<C1DataColumn>();
+        object _dataSource; string _dataMember = "";
+        internal IList _list;
+
+        public BaseGrid()
+        {
+            _dgv = new DataGridView
+            {
+                Dock = DockStyle.Fill, AutoGenerateColumns = false, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
+                RowHeadersWidth = 20, BackgroundColor = SystemColors.AppWorkspace, EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2,
+                SelectionMode = DataGridViewSelectionMode.CellSelect, MultiSelect = false,
+            };
+            Controls.Add(_dgv);
+            Columns = new C1DataColumnCollection(this);
+            Splits = new SplitCollection(this);
+            _dgv.CellFormatting += Dgv_CellFormatting;
+            _dgv.DataError += (s, e) => { e.ThrowException = false; };
+            _dgv.Click += (s, e) => OnClick(e);
+            _dgv.DoubleClick += (s, e) => OnDoubleClick(e);
+            _dgv.MouseDown += (s, e) => OnMouseDown(e);
+            _dgv.MouseUp += (s, e) => OnMouseUp(e);
+            _dgv.MouseMove += (s, e) => OnMouseMove(e);
+            _dgv.KeyDown += (s, e) => OnKeyDown(e);
+            _dgv.KeyUp += (s, e) => OnKeyUp(e);
+            _dgv.KeyPress += (s, e) => OnKeyPress(e);
+            foreach (var st in new[] { Style, EvenRowStyle, OddRowStyle, HeadingStyle, HighLightRowStyle, SelectedStyle })
+                st.Changed += (s, e) => ApplyLook();
+        }
+
+        // ----- columns and binding -----
+        public C1DataColumnCollection Columns { get; }
+        public SplitCollection Splits { get; }
+        public C1DisplayColumnCollection DisplayColumns { get { return Splits[0].DisplayColumns; } }
+
+        internal C1DisplayColumn Display(C1DataColumn c)
+        {
+            C1DisplayColumn d;
+            if (!_display.TryGetValue(c, out d)) { d = new C1DisplayColumn(this, c); _display[c] = d; }
+            return d;
+        }
+
+        public object DataSource { get { return _dataSource; } set { _dataSource = value; Bind(); } }
+        public string DataMember { get { return _dataMember; } set { _dataMember = value ?? ""; if (_dataSource != null) Bind(); } }
+
+        void Bind() { Bind(false); }
+        void Bind(bool holdFields)
+        {
+            _list = _dataSource == null ? null : Binding.List(_dataSource, _dataMember);
+            var props = Binding.Properties(_list);
+            var keep = new Dictionary<string, C1DataColumn>(StringComparer.OrdinalIgnoreCase);
+            foreach (C1DataColumn c in Columns) if (!string.IsNullOrEmpty(c.DataField) && !keep.ContainsKey(c.DataField)) keep[c.DataField] = c;
+            _dgv.DataSource = null;
+            _dgv.Columns.Clear();
+            var old = new List<C1DataColumn>(); foreach (C1DataColumn c in Columns) old.Add(c);
+            Columns.Clear();
+            if (holdFields && old.Count > 0)
+                foreach (var c in old) { c._pd = props.Find(c.DataField ?? "", true); Columns.AddQuiet(c); }
+            else
+                foreach (PropertyDescriptor pd in props)
+                {
+                    C1DataColumn c;
+                    if (!keep.TryGetValue(pd.Name, out c)) c = new C1DataColumn { DataField = pd.Name, DataType = pd.PropertyType };
+                    c._pd = pd; c.DataType = c.DataType ?? pd.PropertyType;
+                    Columns.AddQuiet(c);
+                }
+            _order.Clear();
+            foreach (C1DataColumn c in Columns) { MakeDgvColumn(c); _order.Add(c); }
+            if (_list != null) _dgv.DataSource = _list;
+            ApplyLook();
+            OnBound();
+        }
+        internal virtual void OnBound() { }
+
+        internal void ColumnAdded(C1DataColumn c, int index)
+        {
+            if (_list != null) c._pd = Binding.Properties(_list).Find(c.DataField ?? "", true);
+            MakeDgvColumn(c);
+            if (index < 0 || index > _order.Count) _order.Add(c); else _order.Insert(index, c);
+            ApplyOrder();
+        }
+
+        internal void ApplyOrder()
+        {
+            int i = 0;
+            foreach (var c in _order) if (c._dgvCol != null && c._dgvCol.DataGridView != null) c._dgvCol.DisplayIndex = i++;
+        }
+
+        /// <summary>The current row, 0-based; -1 for none.</summary>
+        public int Row
+        {
+            get { return CurrentRow; }
+            set
+            {
+                if (value < 0 || value >= _dgv.Rows.Count) { if (value < 0) try { _dgv.CurrentCell = null; } catch (InvalidOperationException) { } return; }
+                int col = _dgv.CurrentCell?.ColumnIndex ?? -1;
+                if (col < 0 || !_dgv.Columns[col].Visible) { col = -1; foreach (DataGridViewColumn dc in _dgv.Columns) if (dc.Visible) { col = dc.Index; break; } }
+                if (col >= 0) _dgv.CurrentCell = _dgv.Rows[value].Cells[col];
+            }
+        }
+
+        /// <summary>Takes back the styles laid over the cells.</summary>
+        public void ClearCellStyle(CellStyleFlag condition)
+        {
+            foreach (var d in _display.Values) { var s = d.Style; s._back = null; s._fore = null; s._font = null; s._horz = null; s._vert = null; s._wrap = null; }
+            Invalidate(true);
+        }
+
+        void MakeDgvColumn(C1DataColumn c)
+        {
+            c._grid = this;
+            var d = Display(c);
+            var dc = new DataGridViewTextBoxColumn
+            {
+                HeaderText = c.Caption, Name = c.DataField ?? c.Caption, DataPropertyName = c._pd?.Name ?? "",
+                Width = Math.Max(2, d.Width), Visible = d.Visible, ReadOnly = d.Locked || (c._pd != null && c._pd.IsReadOnly),
+                SortMode = AllowSort ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.NotSortable,
+            };
+            c._dgvCol = dc;
+            _dgv.Columns.Add(dc);
+            ApplyHeading(d);
+        }
+
+        internal C1DataColumn ColumnOf(int dgvIndex)
+        {
+            foreach (C1DataColumn c in Columns) if (c._dgvCol != null && c._dgvCol.Index == dgvIndex) return c;
+            return null;
+        }
+
+        internal int CurrentRow { get { return _rowOverride >= 0 ? _rowOverride : _dgv.CurrentCell?.RowIndex ?? -1; } }
+        /// <summary>The row being left while its BeforeUpdate runs.</summary>
+        internal int _rowOverride = -1;
+
+        internal object GetValue(int row, C1DataColumn c)
+        {
+            var item = Item(row);
+            if (item != null && c._pd != null) return c._pd.GetValue(item);
+            if (row >= 0 && row < _dgv.Rows.Count && c._dgvCol != null) return _dgv.Rows[row].Cells[c._dgvCol.Index].Value;
+            return null;
+        }
+
+        internal virtual void SetValue(int row, C1DataColumn c, object value)
+        {
+            var item = Item(row);
+            if (item != null && c._pd != null) c._pd.SetValue(item, value ?? DBNull.Value);
+            else if (row >= 0 && row < _dgv.Rows.Count && c._dgvCol != null) _dgv.Rows[row].Cells[c._dgvCol.Index].Value = value;
+            else throw new InvalidOperationException("The grid has no current row.");
+            _dgv.InvalidateRow(row);
+        }
+
+        internal object Item(int row)
+        {
+            if (row < 0 || row >= _dgv.Rows.Count || _dgv.Rows[row].IsNewRow) return null;
+            return _dgv.Rows[row].DataBoundItem;
+        }
+
+        internal virtual bool Pending(C1DataColumn c, out object value) { value = null; return false; }
+        internal virtual bool PendingText(C1DataColumn c, out string text) { text = null; return false; }
+
+        public void ClearFields() { _dgv.Columns.Clear(); Columns.Clear(); _display.Clear(); _order.Clear(); }
+        public void Rebind() { Bind(true); }
+        public void Rebind(bool holdFields) { Bind(holdFields); }
+
+        // ----- look -----
+        public Style Style { get; set; } = new Style();
+        public Style CaptionStyle { get; set; } = new Style();
+        public Style EvenRowStyle { get; set; } = new Style();
+        public Style OddRowStyle { get; set; } = new Style();
+        public Style FooterStyle { get; set; } = new Style();
+        public Style HeadingStyle { get; set; } = new Style();
+        public Style HighLightRowStyle { get; set; } = new Style();
+        public Style RecordSelectorStyle { get; set; } = new Style();
+        public Style SelectedStyle { get; set; } = new Style();
+        public Style EditorStyle { get; set; } = new Style();
+        public Style FilterBarStyle { get; set; } = new Style();
+        public Style GroupStyle { get; set; } = new Style();
+        public Style InactiveStyle { get; set; } = new Style();
+        public Util.GridLines RowDivider { get; set; } = new Util.GridLines();
+        public Color RowSubDividerColor { get; set; } = Color.DarkGray;
+        public GridImages Images { get; } = new GridImages();
+        /// <summary>The layout string the designer kept; any string (also "") is accepted and kept; columns come from the data source.</summary>
+        public string PropBag { get; set; } = "";
+        public bool AlternatingRows { get { return _alt; } set { _alt = value; ApplyLook(); } }
+        bool _alt;
+        public int CaptionHeight { get; set; } = 17;
+        public int ColumnCaptionHeight { get { return Splits[0].ColumnCaptionHeight; } set { Splits[0].ColumnCaptionHeight = value; if (value > 4) _dgv.ColumnHeadersHeight = value + 4; } }
+        public int ColumnFooterHeight { get; set; } = 17;
+        public int RowHeight { get { return _dgv.RowTemplate.Height; } set { _dgv.RowTemplate.Height = Math.Max(value + 4, 4); } }
+        public bool ColumnHeaders { get { return _dgv.ColumnHeadersVisible; } set { _dgv.ColumnHeadersVisible = value; } }
+        public bool AllowColMove { get { return _dgv.AllowUserToOrderColumns; } set { _dgv.AllowUserToOrderColumns = value; } }
+        public bool AllowColSelect { get; set; } = true;
+        public RowSizingEnum AllowRowSizing { get { return _dgv.AllowUserToResizeRows ? RowSizingEnum.AllRows : RowSizingEnum.None; } set { _dgv.AllowUserToResizeRows = value != RowSizingEnum.None; } }
+        public bool AllowSort
+        {
+            get { return _allowSort; }
+            set { _allowSort = value; foreach (DataGridViewColumn c in _dgv.Columns) c.SortMode = value ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.NotSortable; }
+        }
+        bool _allowSort = true;
+        public bool ScrollTips { get; set; }
+        public bool FetchRowStyles { get; set; }
+        public bool ExtendRightColumn { get; set; }
+        public PrintInfo PrintInfo { get; } = new PrintInfo();
+        public PreviewInfo PreviewInfo { get; } = new PreviewInfo();
+        public HScrollBarInfo HScrollBar { get; } = new HScrollBarInfo();
+
+        internal void ApplyLook()
+        {
+            var d = _dgv.DefaultCellStyle;
+            if (Style._back.HasValue) d.BackColor = Style._back.Value;
+            if (Style._fore.HasValue) d.ForeColor = Style._fore.Value;
+            if (Style._font != null) d.Font = Style._font;
+            if (HighLightRowStyle._back.HasValue) d.SelectionBackColor = HighLightRowStyle._back.Value;
+            if (HighLightRowStyle._fore.HasValue) d.SelectionForeColor = HighLightRowStyle._fore.Value;
+            if (_alt && OddRowStyle._back.HasValue) _dgv.AlternatingRowsDefaultCellStyle.BackColor = OddRowStyle._back.Value;
+            if (HeadingStyle._font != null) _dgv.ColumnHeadersDefaultCellStyle.Font = HeadingStyle._font;
+            Invalidate(true);
+        }
+
+        internal void ApplyHeading(C1DisplayColumn d)
+        {
+            var col = d.DataColumn._dgvCol;
+            if (col == null) return;
+            var h = d.HeadingStyle;
+            if (h._horz.HasValue) col.HeaderCell.Style.Alignment = Align(h.HorizontalAlignment, AlignVertEnum.Center);
+            if (h._back.HasValue) col.HeaderCell.Style.BackColor = h.BackColor;
+            if (h._fore.HasValue) col.HeaderCell.Style.ForeColor = h.ForeColor;
+        }
+
+        internal static DataGridViewContentAlignment Align(AlignHorzEnum h, AlignVertEnum v)
+        {
+            int baseV = v == AlignVertEnum.Top ? 1 : v == AlignVertEnum.Bottom ? 256 : 16;
+            int mul = h == AlignHorzEnum.Center ? 2 : h == AlignHorzEnum.Far ? 4 : 1;
+            return (DataGridViewContentAlignment)(baseV * mul);
+        }
+
+        internal virtual Style DoFetchCellStyle(int row, int col, C1DisplayColumn d, Style s) { return s; }
+
+        void Dgv_CellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
+        {
+            if (e.RowIndex < 0) return;
+            var c = ColumnOf(e.ColumnIndex);
+            if (c == null) return;
+            var d = Display(c);
+            var s = d.Style;
+            if (d.FetchStyle) s = DoFetchCellStyle(e.RowIndex, e.ColumnIndex, d, new Style { _back = s._back, _fore = s._fore, _font = s._font, _horz = s._horz, _wrap = s._wrap });
+            if (s._back.HasValue) e.CellStyle.BackColor = s.BackColor;
+            if (s._fore.HasValue) e.CellStyle.ForeColor = s.ForeColor;
+            if (s._font != null) e.CellStyle.Font = s._font;
+            if (s._wrap.HasValue) e.CellStyle.WrapMode = s._wrap.Value ? DataGridViewTriState.True : DataGridViewTriState.False;
+            if (s._horz.HasValue || s._vert.HasValue) e.CellStyle.Alignment = Align(s.HorizontalAlignment, s.VerticalAlignment);
+            if (e.Value != null && !(e.Value is DBNull) && (c.ValueItems.Translate || !string.IsNullOrEmpty(c.NumberFormat) || c.DropDown != null && c.DropDown.ValueTranslate))
+            {
+                e.Value = c.Format(e.Value);
+                e.FormattingApplied = true;
+            }
+        }
+
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
+    public class C1TrueDBGrid : BaseGrid
+    {
+        C1DataColumn _editCol; string _editText; bool _inValidate;
+        ComboBox _combo; int _comboRow = -1; C1DataColumn _comboCol;
+        int _lastRow = -1, _lastCol = -1;
+
+        public C1TrueDBGrid()
+        {
+            _dgv.CellBeginEdit += Dgv_CellBeginEdit;
+            _dgv.CellValidating += Dgv_CellValidating;
+            _dgv.CellEndEdit += Dgv_CellEndEdit;
+            _dgv.CellParsing += Dgv_CellParsing;
+            _dgv.RowValidating += Dgv_RowValidating;
+            _dgv.UserDeletingRow += (s, e) => { var ce = new CancelEventArgs(); OnBeforeDelete(ce); e.Cancel = ce.Cancel; };
+            _dgv.UserDeletedRow += (s, e) => OnAfterDelete(EventArgs.Empty);
+            _dgv.UserAddedRow += (s, e) => { _newRow = e.Row.Index - 1; _rowDirty = true; OnAddNew?.Invoke(this, EventArgs.Empty); };
+            _dgv.CurrentCellChanged += Dgv_CurrentCellChanged;
+            _dgv.SelectionChanged += (s, e) => OnSelChange(new CancelEventArgs());
+            _dgv.Scroll += (s, e) => EndCombo(true);
+            _dgv.CellMouseDown += (s, e) => { _destRow = e.RowIndex; };
+            _dgv.KeyDown += (s, e) => { _destRow = e.KeyCode == Keys.Up ? CurrentRow - 1 : e.KeyCode == Keys.Down ? CurrentRow + 1 : CurrentRow; };
+            _dgv.CellFormatting += (s, e) =>
+            {
+                var c = e.RowIndex < 0 ? null : ColumnOf(e.ColumnIndex);
+                if (c == null || c._pd != null || UnboundColumnFetch == null) return;
+                var u = new UnboundColumnFetchEventArgs(e.RowIndex, Columns.IndexOf(c), c);
+                UnboundColumnFetch(this, u);
+                e.Value = c.Format(u.Value); e.FormattingApplied = true;
+            };
+        }
+
+        // ----- settings -----
+        public bool AllowAddNew { get { return _dgv.AllowUserToAddRows; } set { _dgv.AllowUserToAddRows = value; } }
+        public bool AllowDelete { get { return _dgv.AllowUserToDeleteRows; } set { _dgv.AllowUserToDeleteRows = value; } }
+        public bool AllowUpdate { get { return !_dgv.ReadOnly; } set { _dgv.ReadOnly = !value; } }
+        public bool AllowFilter { get; set; }
+        public bool AllowRowSelect { get { return _dgv.RowHeadersVisible; } set { _dgv.RowHeadersVisible = value; } }
+        public bool AllowUpdateOnBlur { get; set; } = true;
+        public bool EditDropDown { get; set; }
+        public bool TabAcrossSplits { get; set; }
+        public bool WrapCellPointer { get; set; }
+        public TabActionEnum TabAction { get { return _tabAction; } set { _tabAction = value; _dgv.StandardTab = value == TabActionEnum.ControlNavigation; } }
+        TabActionEnum _tabAction;
+        public DirectionAfterEnterEnum DirectionAfterEnter { get; set; } = DirectionAfterEnterEnum.MoveRight;
+        public AddNewModeEnum AddNewMode { get; set; }
+        public CellTipEnum CellTips { get; set; }
+        public string GroupByCaption { get; set; } = "";
+        public Color ExpandColor { get; set; } = Color.Black;
+        public Color CollapseColor { get; set; } = Color.Black;
+        public bool RecordSelectors { get { return _dgv.RowHeadersVisible; } set { _dgv.RowHeadersVisible = value; } }
+        public int RecordSelectorWidth { get { return _dgv.RowHeadersWidth; } set { _dgv.RowHeadersWidth = Math.Max(4, value); } }
+        public MarqueeEnum MarqueeStyle
+        {
+            get { return _marquee; }
+            set { _marquee = value; _dgv.SelectionMode = value == MarqueeEnum.HighlightRow || value == MarqueeEnum.HighlightRowRaiseCell ? DataGridViewSelectionMode.FullRowSelect : DataGridViewSelectionMode.CellSelect; }
+        }
+        MarqueeEnum _marquee = MarqueeEnum.DottedCellBorder;
+        public MultiSelectEnum MultiSelect { get { return _multi; } set { _multi = value; _dgv.MultiSelect = value != MultiSelectEnum.None; } }
+        MultiSelectEnum _multi = MultiSelectEnum.Simple;
+        public SelectedRowCollection SelectedRows { get { return new SelectedRowCollection(this); } }
+        public int VisibleRows { get { return _dgv.DisplayedRowCount(false); } }
+
+        // ----- cursor -----
+        /// <summary>The row the cursor goes to (in BeforeRowColChange) or is on.</summary>
+        public int DestinationRow { get { return _destRow >= 0 ? _destRow : CurrentRow; } }
+        int _destRow = -1;
+        /// <summary>The current column, its index in Columns.</summary>
+        public int Col
+        {
+            get { var c = _dgv.CurrentCell == null ? null : ColumnOf(_dgv.CurrentCell.ColumnIndex); return c == null ? -1 : Columns.IndexOf(c); }
+            set { var c = Columns[value]; MoveTo(Math.Max(0, CurrentRow), c._dgvCol.Index); }
+        }
+        int FirstVisibleCol() { foreach (DataGridViewColumn c in _dgv.Columns) if (c.Visible) return c.Index; return 0; }
+
+        void MoveTo(int row, int dgvCol)
+        {
+            if (row < 0 || row >= _dgv.Rows.Count || dgvCol < 0 || dgvCol >= _dgv.Columns.Count) return;
+            if (!_dgv.Columns[dgvCol].Visible) dgvCol = FirstVisibleCol();
+            _dgv.CurrentCell = _dgv.Rows[row].Cells[dgvCol];
+        }
+        public void MoveFirst() { Row = 0; }
+        public void MoveNext() { Row = Row + 1; }
+        public void MoveRelative(int offset) { Row = Row + offset; }
+        public void MoveRelative(int offset, int row) { Row = row + offset; }
+        public int RowCount { get { return _dgv.Rows.Count - (_dgv.AllowUserToAddRows ? 1 : 0); } }
+
+        public bool EditActive
+        {
+            get { return _dgv.IsCurrentCellInEditMode || _combo != null; }
+            set { if (value) _dgv.BeginEdit(true); else { EndCombo(false); _dgv.EndEdit(); } }
+        }
+        /// <summary>True while the current row has changes not yet written to the data source.</summary>
+        public bool DataChanged
+        {
+            get { return _rowDirty || _dgv.IsCurrentCellDirty; }
+            set { if (!value) { _dgv.CancelEdit(); (Item(CurrentRow) as IEditableObject)?.CancelEdit(); _rowDirty = false; } }
+        }
+        bool _rowDirty;
+
+        /// <summary>Ends the edit and writes the current row to the data source (BeforeUpdate may refuse it).</summary>
+        public void UpdateData()
+        {
+            EndCombo(false);
+            if (_dgv.IsCurrentCellInEditMode && !_dgv.EndEdit()) return;
+            if (!CommitRow(CurrentRow)) return;
+            (Item(CurrentRow) as IEditableObject)?.EndEdit();
+        }
+
+        /// <summary>Deletes the current row (BeforeDelete may refuse it).</summary>
+        public void Delete()
+        {
+            int r = CurrentRow;
+            if (r < 0 || _dgv.Rows[r].IsNewRow) return;
+            var e = new CancelEventArgs(); OnBeforeDelete(e);
+            if (e.Cancel) return;
+            EndCombo(true);
+            _dgv.CancelEdit();
+            _dgv.Rows.RemoveAt(r);
+            OnAfterDelete(EventArgs.Empty);
+        }
+
+        /// <summary>The data source's item behind the row (a DataRowView for a table).</summary>
+        public object this[int row] { get { return Item(row); } }
+        public object this[int row, int col] { get { return Columns[col].CellValue(row); } set { SetValue(row, Columns[col], value); } }
+        public object this[int row, string colName] { get { return Columns[colName].CellValue(row); } set { SetValue(row, Columns[colName], value); } }
+
+        internal override void SetValue(int row, C1DataColumn c, object value)
+        {
+            base.SetValue(row, c, value);
+            if (row == CurrentRow) _rowDirty = true;
+        }
+
+        internal override void OnBound() { _lastRow = CurrentRow; _lastCol = Col; _rowDirty = false; }
+
+        internal override bool Pending(C1DataColumn c, out object value)
+        {
+            string t; value = null;
+            if (!PendingText(c, out t)) return false;
+            try { value = c.Parse(t); } catch (FormatException) { value = t; }
+            return true;
+        }
+        internal override bool PendingText(C1DataColumn c, out string text)
+        {
+            text = null;
+            if (_combo != null && c == _comboCol) { text = _combo.Text; return true; }
+            if (c != _editCol) return false;
+            if (_inValidate) { text = _editText; return true; }
+            var ec = _dgv.EditingControl;
+            if (ec == null) return false;
+            text = ec.Text; return true;
+        }
+
+        // ----- DataGridView events -> grid events -----
+        char _keyChar;
+
+        void Dgv_CellBeginEdit(object sender, DataGridViewCellCancelEventArgs e)
+        {
+            var c = ColumnOf(e.ColumnIndex);
+            if (c == null) return;
+            var be = new BeforeColEditEventArgs(Columns.IndexOf(c), Display(c), _keyChar);
+            _keyChar = (char)0;
+            OnBeforeColEdit(be);
+            if (be.Cancel) { e.Cancel = true; return; }
+            if (c.DropDown != null || c.ValueItems.Presentation == PresentationEnum.ComboBox || c.ValueItems.Presentation == PresentationEnum.SortedComboBox)
+            {
+                e.Cancel = true;
+                BeginInvoke((Action)(() => StartCombo(e.RowIndex, c)));
+                return;
+            }
+            _editCol = c;
+            _beginText = Convert.ToString(_dgv.Rows[e.RowIndex].Cells[e.ColumnIndex].FormattedValue);
+        }
+        string _beginText;
+
+        void Dgv_CellValidating(object sender, DataGridViewCellValidatingEventArgs e)
+        {
+            if (_dgv.Focused || _dgv.ContainsFocus)
+            {
+                var rc = new CancelEventArgs(); OnBeforeRowColChange(rc);
+                if (rc.Cancel) { e.Cancel = true; _destRow = -1; return; }
+            }
+            var c = ColumnOf(e.ColumnIndex);
+            if (c == null || c != _editCol || !_dgv.IsCurrentCellInEditMode) return;
+            if (!_dgv.IsCurrentCellDirty && Convert.ToString(e.FormattedValue) == _beginText) return;
+            _inValidate = true; _editCol = c; _editText = Convert.ToString(e.FormattedValue);
+            try
+            {
+                var bu = new BeforeColUpdateEventArgs(Columns.IndexOf(c), Display(c), c.CellValue(e.RowIndex));
+                OnBeforeColUpdate(bu);
+                if (bu.Cancel) { e.Cancel = true; return; }
+                _updatedCol = c; _rowDirty = true;
+            }
+            finally { _inValidate = false; }
+        }
+        C1DataColumn _updatedCol;
+
+        void Dgv_CellParsing(object sender, DataGridViewCellParsingEventArgs e)
+        {
+            var c = ColumnOf(e.ColumnIndex);
+            if (c == null || e.Value == null) return;
+            try { e.Value = c.Parse(Convert.ToString(e.Value)); e.ParsingApplied = true; }
+            catch (FormatException) { }
+        }
+
+        void Dgv_CellEndEdit(object sender, DataGridViewCellEventArgs e)
+        {
+            var c = ColumnOf(e.ColumnIndex);
+            _editCol = null;
+            if (c == null) return;
+            int idx = Columns.IndexOf(c);
+            if (_updatedCol == c) { _updatedCol = null; OnAfterColUpdate(new ColEventArgs(idx, Display(c))); }
+            OnAfterColEdit(new ColEventArgs(idx, Display(c)));
+        }
+
+        void Dgv_RowValidating(object sender, DataGridViewCellCancelEventArgs e)
+        {
+            if (!CommitRow(e.RowIndex)) e.Cancel = true;
+        }
+
+        /// <summary>Writes a changed row to the data source once BeforeUpdate lets it; false when refused.</summary>
+        bool CommitRow(int row)
+        {
+            if (!_rowDirty) return true;
+            bool insert = row == _newRow;
+            var ce = new CancelEventArgs();
+            if (insert) BeforeInsert?.Invoke(this, ce); else OnBeforeUpdate(ce);
+            if (ce.Cancel) return false;
+            _rowDirty = false; _newRow = -1;
+            (Item(row) as IEditableObject)?.EndEdit();
+            if (insert) AfterInsert?.Invoke(this, EventArgs.Empty); else OnAfterUpdate(EventArgs.Empty);
+            return true;
+        }
+        int _newRow = -1;
+        bool _movingBack;
+
+        void Dgv_CurrentCellChanged(object sender, EventArgs e)
+        {
+            EndCombo(false);
+            if (_dgv.CurrentCell == null || _movingBack) return;
+            int row = CurrentRow, col = Col;
+            if (row == _lastRow && col == _lastCol) return;
+            bool committed = true;
+            if (row != _lastRow && _lastRow >= 0 && _lastRow < _dgv.Rows.Count)
+            {
+                _rowOverride = _lastRow;
+                try { committed = CommitRow(_lastRow); } finally { _rowOverride = -1; }
+            }
+            if (!committed)
+            {
+                _movingBack = true;
+                try { BeginInvoke((Action)(() => { try { MoveTo(_lastRow, Columns[Math.Max(0, _lastCol)]._dgvCol.Index); } finally { _movingBack = false; } })); }
+                catch (InvalidOperationException) { _movingBack = false; }
+                return;
+            }
+            var args = new RowColChangeEventArgs(_lastRow);
+            _lastRow = row; _lastCol = col;
+            OnRowColChange(args);
+            _destRow = -1;
+        }
+
+        protected override void OnKeyPress(KeyPressEventArgs e) { _keyChar = e.KeyChar; base.OnKeyPress(e); }
+
+        // ----- combo editing for drop-down and value-item columns -----
+        void StartCombo(int row, C1DataColumn c)
+        {
+            if (row < 0 || row >= _dgv.Rows.Count) return;
+            EndCombo(false);
+            var cb = new ComboBox { DropDownStyle = c.DropDown != null && !EditDropDown ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList, IntegralHeight = false };
+            if (c.DropDown != null) foreach (var t in c.DropDown.Texts()) cb.Items.Add(t);
+            else
+            {
+                var items = new List<string>(); foreach (ValueItem vi in c.ValueItems.Values) items.Add(Convert.ToString(c.ValueItems.Translate ? vi.DisplayValue : vi.Value));
+                if (c.ValueItems.Presentation == PresentationEnum.SortedComboBox) items.Sort(StringComparer.CurrentCultureIgnoreCase);
+                foreach (var t in items) cb.Items.Add(t);
+            }
+            var rc = _dgv.GetCellDisplayRectangle(c._dgvCol.Index, row, false);
+            cb.Bounds = new Rectangle(rc.X, rc.Y, Math.Max(40, rc.Width), rc.Height);
+            var text = c.CellText(row);
+            if (cb.DropDownStyle == ComboBoxStyle.DropDownList) cb.SelectedItem = text; else cb.Text = text;
+            _combo = cb; _comboRow = row; _comboCol = c;
+            cb.SelectedIndexChanged += (s, e) => { if (_combo == s && cb.Focused) OnComboSelect(new ColEventArgs(Columns.IndexOf(_comboCol), Display(_comboCol))); };
+            cb.KeyDown += (s, e) => { if (e.KeyCode == Keys.Escape) { e.Handled = true; EndCombo(true); _dgv.Focus(); } else if (e.KeyCode == Keys.Enter) { e.Handled = true; EndCombo(false); _dgv.Focus(); } };
+            cb.Leave += (s, e) => { if (_combo == s) EndCombo(false); };
+            _dgv.Controls.Add(cb);
+            cb.BringToFront(); cb.Focus();
+        }
+
+        void EndCombo(bool cancel)
+        {
+            var cb = _combo;
+            if (cb == null) return;
+            var c = _comboCol; int row = _comboRow;
+            if (!cancel && cb.Text != c.CellText(row))
+            {
+                var bu = new BeforeColUpdateEventArgs(Columns.IndexOf(c), Display(c), c.CellValue(row));
+                OnBeforeColUpdate(bu);
+                if (bu.Cancel) { cb.Focus(); return; }
+                object v;
+                try { v = c.Parse(cb.Text); } catch (FormatException) { v = cb.Text; }
+                _combo = null;
+                SetValue(row, c, v);
+                OnAfterColUpdate(new ColEventArgs(Columns.IndexOf(c), Display(c)));
+            }
+            _combo = null;
+            _dgv.Controls.Remove(cb); cb.Dispose();
+            OnAfterColEdit(new ColEventArgs(Columns.IndexOf(c), Display(c)));
+        }
+
+        internal override Style DoFetchCellStyle(int row, int col, C1DisplayColumn d, Style s)
+        {
+            var e = new FetchCellStyleEventArgs(row, Columns.IndexOf(d.DataColumn), d, s);
+            FetchCellStyle?.Invoke(this, e);
+            return e.CellStyle;
+        }
+
+        // ----- events -----
+        public event BeforeColEditEventHandler BeforeColEdit;
+        public event ColEventHandler AfterColEdit;
+        public event BeforeColUpdateEventHandler BeforeColUpdate;
+        public event ColEventHandler AfterColUpdate;
+        public event CancelEventHandler BeforeUpdate;
+        public event EventHandler AfterUpdate;
+        public event CancelEventHandler BeforeDelete;
+        public event EventHandler AfterDelete;
+        public event CancelEventHandler BeforeInsert;
+        public event EventHandler AfterInsert;
+        public event EventHandler OnAddNew;
+        public event RowColChangeEventHandler RowColChange;
+        public event CancelEventHandler BeforeRowColChange;
+        public event CancelEventHandler SelChange;
+        public event ColEventHandler ComboSelect;
+        public event UnboundColumnFetchEventHandler UnboundColumnFetch;
+        public event FetchCellStyleEventHandler FetchCellStyle;
+
+        protected virtual void OnBeforeColEdit(BeforeColEditEventArgs e) { BeforeColEdit?.Invoke(this, e); }
+        protected virtual void OnAfterColEdit(ColEventArgs e) { AfterColEdit?.Invoke(this, e); }
+        protected virtual void OnBeforeColUpdate(BeforeColUpdateEventArgs e) { BeforeColUpdate?.Invoke(this, e); }
+        protected virtual void OnAfterColUpdate(ColEventArgs e) { AfterColUpdate?.Invoke(this, e); }
+        protected virtual void OnBeforeUpdate(CancelEventArgs e) { BeforeUpdate?.Invoke(this, e); }
+        protected virtual void OnAfterUpdate(EventArgs e) { AfterUpdate?.Invoke(this, e); }
+        protected virtual void OnBeforeDelete(CancelEventArgs e) { BeforeDelete?.Invoke(this, e); }
+        protected virtual void OnAfterDelete(EventArgs e) { AfterDelete?.Invoke(this, e); }
+        protected virtual void OnBeforeRowColChange(CancelEventArgs e) { BeforeRowColChange?.Invoke(this, e); }
+        protected virtual void OnRowColChange(RowColChangeEventArgs e) { RowColChange?.Invoke(this, e); }
+        protected virtual void OnSelChange(CancelEventArgs e) { SelChange?.Invoke(this, e); }
+        protected virtual void OnComboSelect(ColEventArgs e) { ComboSelect?.Invoke(this, e); }
+    }
+
+    /// <summary>A list of rows that a grid column opens to pick a value; hidden until used.</summary>
+    public class C1TrueDBDropdown : BaseGrid
+    {
+        public C1TrueDBDropdown() { Visible = false; _dgv.ReadOnly = true; _dgv.SelectionMode = DataGridViewSelectionMode.FullRowSelect; }
+        public string ValueMember { get; set; } = "";
+        public string DisplayMember { get; set; } = "";
+        /// <summary>When true, a grid column that uses this drop-down shows the DisplayMember for the stored ValueMember.</summary>
+        public bool ValueTranslate { get; set; }
+
+        PropertyDescriptor Prop(string name)
+        {
+            if (_dataSource() == null || string.IsNullOrEmpty(name)) return null;
+            return Binding.Properties(_list).Find(name, true);
+        }
+        object _dataSource() { return DataSource; }
+
+        internal IEnumerable<string> Texts()
+        {
+            var pd = Prop(DisplayMember) ?? Prop(ValueMember);
+            if (_list == null) yield break;
+            foreach (var item in _list) yield return pd == null ? Convert.ToString(item) : Convert.ToString(pd.GetValue(item));
+        }
+        internal string TextOf(object value)
+        {
+            var vp = Prop(ValueMember); var dp = Prop(DisplayMember);
+            if (_list == null || vp == null || dp == null) return null;
+            foreach (var item in _list) if (string.Equals(Convert.ToString(vp.GetValue(item)), Convert.ToString(value), StringComparison.OrdinalIgnoreCase)) return Convert.ToString(dp.GetValue(item));
+            return null;
+        }
+        internal object ValueOf(string text)
+        {
+            var vp = Prop(ValueMember); var dp = Prop(DisplayMember) ?? vp;
+            if (_list == null || vp == null) return null;
+            foreach (var item in _list) if (string.Equals(Convert.ToString(dp.GetValue(item)), text, StringComparison.OrdinalIgnoreCase)) return vp.GetValue(item);
+            return null;
+        }
+    }
+}
