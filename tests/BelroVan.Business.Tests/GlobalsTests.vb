@@ -3,6 +3,7 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Threading
 Imports System.Windows.Forms
+Imports Autofac
 Imports BelroVan.Business
 Imports BelroVan.Business.Globals
 Imports Xunit
@@ -52,6 +53,13 @@ Public Class GlobalsTests
         LicenseKey.CRBestWestern2 = True
         SQLServer.ExecSQL("UPDATE SystemParam SET SerialNum = '1001', ProductKey = NULL")
         LicenseKey.sbParseLicKey()
+
+        ' SetUpDi registers this library's module with the others.
+        Dim builder As New Autofac.ContainerBuilder()
+        builder.RegisterModule(New BusinessModule())
+        Using container As Autofac.IContainer = builder.Build()
+            Assert.True(container.IsRegistered(Of TranslationModel)())
+        End Using
 
         Assert.Equal(#8/11/2009#, gdatExpireDate)
         Assert.Equal("$", VM_Format.CurrSymb(True))

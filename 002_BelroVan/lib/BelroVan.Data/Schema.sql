@@ -176,3 +176,414 @@ CREATE TABLE Translation (
     Phrase nvarchar(500) NOT NULL,
     TranslatedText nvarchar(500) NOT NULL
 );
+
+-- The tables of the BelroVan.Data repositories and the BelroVan.Shared services.
+
+-- Italy electronic invoice: the property's settings and each city ledger account's, as name/value rows
+CREATE TABLE ItalyEI_Config (
+    Name TEXT NOT NULL PRIMARY KEY,
+    Value TEXT
+);
+CREATE TABLE ItalyEI_CLConfig (
+    CLID INTEGER NOT NULL,
+    Name TEXT NOT NULL,
+    Value TEXT,
+    PRIMARY KEY (CLID, Name)
+);
+-- The invoice elements values can be configured for (Section: 1 Invoice, 2 DownloadInvoice, 3 Reservation)
+CREATE TABLE ItalyEI_Element (
+    ElementID INTEGER PRIMARY KEY,
+    Code TEXT NOT NULL,
+    Name TEXT NOT NULL,
+    Section INTEGER NOT NULL,
+    MaximumLength INTEGER NOT NULL DEFAULT 0,
+    IsNumeric INTEGER NOT NULL DEFAULT 0
+);
+CREATE TABLE ItalyEI_AcctCodeElement (
+    AcctCodeID INTEGER NOT NULL,
+    ElementID INTEGER NOT NULL,
+    ElementValue TEXT,
+    ElementSequence INTEGER NOT NULL
+);
+CREATE TABLE ItalyEI_CustomElement (
+    OwnerID INTEGER NOT NULL,
+    Section INTEGER NOT NULL,
+    ElementID INTEGER NOT NULL,
+    ElementValue TEXT,
+    ElementSequence INTEGER NOT NULL
+);
+
+-- Mexican tax (CFDI): the settings, the guests' tax data per sub-folio (FolioType 1 reservation,
+-- 2 group, 3 house account), the stamped receipts and the INE complement
+CREATE TABLE MexTaxConfig (
+    MexTaxConfigID INTEGER PRIMARY KEY,
+    ProviderID int NOT NULL DEFAULT 0,
+    WebserviceUsername nvarchar(100) NULL,
+    WebservicePassword nvarchar(100) NULL,
+    CertificatePassword nvarchar(100) NULL,
+    CertificateNumber nvarchar(30) NULL,
+    RegimenFiscal nvarchar(10) NULL,
+    GeneralRfc nvarchar(20) NULL,
+    LogDebugFiles bit NOT NULL DEFAULT 0
+);
+CREATE TABLE MexTaxFolio (
+    SubFolioID int NOT NULL,
+    FolioType int NOT NULL,
+    Rfc nvarchar(20) NULL,
+    SerialNumber nvarchar(30) NULL,
+    Localizador nvarchar(30) NULL,
+    Addr1 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    State nvarchar(50) NULL,
+    PRIMARY KEY (SubFolioID, FolioType)
+);
+CREATE TABLE MexTaxCfdi (
+    MexTaxCfdiID INTEGER PRIMARY KEY,
+    SubFolioID int NOT NULL,
+    FolioType int NOT NULL,
+    Uuid nvarchar(40) NOT NULL,
+    Created datetime NOT NULL,
+    Sent datetime NULL,
+    CertificateNumber nvarchar(30) NULL,
+    CfdiSeal ntext NULL,
+    SatSeal ntext NULL,
+    CfdiUse nvarchar(5) NULL,
+    CfdiXml ntext NULL
+);
+CREATE TABLE MexTaxGenInfo (
+    AuditDate datetime NOT NULL PRIMARY KEY,
+    Uuid nvarchar(40) NOT NULL,
+    Created datetime NOT NULL,
+    CfdiXml ntext NULL
+);
+CREATE TABLE MexIne (
+    SubFolioID int NOT NULL,
+    FolioType int NOT NULL,
+    TipoProceso nvarchar(20) NULL,
+    TipoComite nvarchar(30) NULL,
+    IdContabilidad int NULL,
+    PRIMARY KEY (SubFolioID, FolioType)
+);
+CREATE TABLE MexIneEntidad (
+    MexIneEntidadID INTEGER PRIMARY KEY,
+    SubFolioID int NOT NULL,
+    FolioType int NOT NULL,
+    ClaveEntidad nvarchar(5) NULL,
+    Ambito nvarchar(10) NULL,
+    IdContabilidad int NULL
+);
+
+-- Room members: the guests staying in a reservation's room, and who issued their documents
+CREATE TABLE Issuer (
+    IssuerID INTEGER PRIMARY KEY,
+    Description nvarchar(100) NOT NULL
+);
+CREATE TABLE RoomMember (
+    RoomMemberID INTEGER PRIMARY KEY,
+    GuestHistoryID int NULL,
+    FirstName nvarchar(50) NULL,
+    LastName nvarchar(50) NULL,
+    Address1 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    ZipCode nvarchar(20) NULL,
+    Country nvarchar(50) NULL,
+    DateOfBirth datetime NULL,
+    Gender nvarchar(1) NULL,
+    GuestTypeID int NULL,
+    IssuerID int NULL
+);
+CREATE TABLE ResRoomMember (
+    ResRoomMemberID INTEGER PRIMARY KEY,
+    ResID int NOT NULL,
+    RoomMemberID int NOT NULL
+);
+
+-- Italy: the running numbers of invoices, receipts and electronic invoices; the invoices issued
+-- (FolioType 1 reservation, 2 group) and the earlier invoice a credit refers to
+CREATE TABLE ItalyDocumentNumber (
+    DocumentType nvarchar(20) NOT NULL PRIMARY KEY,
+    CurrentNumber int NOT NULL DEFAULT 0
+);
+CREATE TABLE ItalyInvoice (
+    ItalyInvoiceID INTEGER PRIMARY KEY,
+    SubFolioID int NOT NULL,
+    FolioType int NOT NULL,
+    InvoiceNumber int NOT NULL,
+    InvoiceDate datetime NOT NULL,
+    GuestHistoryID int NULL,
+    InvoiceCharges decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE ItalyInvoiceReference (
+    SubFolioID int NOT NULL,
+    FolioType int NOT NULL,
+    RefSubFolioID int NOT NULL,
+    PRIMARY KEY (SubFolioID, FolioType)
+);
+-- Spesometro (Italian VAT communication) settings, one row
+CREATE TABLE Spesometro (
+    SpesometroID INTEGER PRIMARY KEY,
+    InvoiceMax decimal(19,4) NULL,
+    InvoiceNet bit NOT NULL DEFAULT 0,
+    ReceiptMax decimal(19,4) NULL,
+    ReceiptNet bit NOT NULL DEFAULT 0,
+    ReceiptExcludeCC bit NOT NULL DEFAULT 0,
+    CashMax decimal(19,4) NULL,
+    CashNotEU bit NOT NULL DEFAULT 0,
+    BlackListMax decimal(19,4) NULL,
+    BlackListNet bit NOT NULL DEFAULT 0,
+    InvComMax decimal(19,4) NULL,
+    InvComNet bit NOT NULL DEFAULT 0,
+    SP_AcctCodeID int NULL,
+    SP_CreditAcctCodeID int NULL
+);
+-- Tourist tax settings (one row)
+CREATE TABLE TouristTaxGeneralInfo (
+    TouristTaxGeneralInfoID INTEGER PRIMARY KEY,
+    Active bit NOT NULL DEFAULT 0,
+    DefaultTax decimal(19,4) NOT NULL DEFAULT 0,
+    AcctCodeID int NULL,
+    RateActive bit NOT NULL DEFAULT 0,
+    NetRate bit NOT NULL DEFAULT 0,
+    RateOrder int NOT NULL DEFAULT 1,
+    SeasonActive bit NOT NULL DEFAULT 0,
+    SeasonOrder int NOT NULL DEFAULT 2,
+    AgeActive bit NOT NULL DEFAULT 0,
+    AgeOrder int NOT NULL DEFAULT 3,
+    LOSActive bit NOT NULL DEFAULT 0,
+    LOSOrder int NOT NULL DEFAULT 4
+);
+
+-- Point of sale: settings, revenue centers, their locations, items and pay codes, tickets, and
+-- the POS data of a ticket's postings (MonitorStatus 0 entered, 1 pending, 2 complete)
+CREATE TABLE POS_Config (
+    AllowCash bit NOT NULL DEFAULT 0,
+    NumColumns int NOT NULL DEFAULT 4,
+    Refresh int NOT NULL DEFAULT 30,
+    WarnAfterMins int NOT NULL DEFAULT 15
+);
+CREATE TABLE POS_RevenueCenter (
+    RevenueCenterID INTEGER PRIMARY KEY,
+    RevenueCenterDescription nvarchar(50) NOT NULL DEFAULT '',
+    HouseAcctID int NULL,
+    TipAcctCodeID int NULL,
+    TipPercent decimal(9,4) NULL,
+    LocationRequired bit NOT NULL DEFAULT 0,
+    AllowMultipleTickets bit NOT NULL DEFAULT 0,
+    ReceiptFooter nvarchar(255) NULL,
+    Active bit NOT NULL DEFAULT 1
+);
+CREATE TABLE POS_Location (
+    LocationID INTEGER PRIMARY KEY,
+    RevenueCenterID int NOT NULL,
+    LocationDescription nvarchar(50) NOT NULL DEFAULT '',
+    Active bit NOT NULL DEFAULT 1
+);
+CREATE TABLE POS_AcctCode (
+    POS_AcctCodeID INTEGER PRIMARY KEY,
+    RevenueCenterID int NOT NULL,
+    POS_AcctCode nvarchar(20) NOT NULL DEFAULT '',
+    POS_AcctCodeDescription nvarchar(50) NULL,
+    AcctCodeID int NULL,
+    BarCode nvarchar(50) NULL,
+    Price decimal(19,4) NULL,
+    MonitorStatus bit NOT NULL DEFAULT 0,
+    Active bit NOT NULL DEFAULT 1
+);
+CREATE TABLE POS_PayCode (
+    POS_PayCodeID INTEGER PRIMARY KEY,
+    RevenueCenterID int NOT NULL,
+    AcctCodeID int NULL
+);
+CREATE TABLE POS_Ticket (
+    TicketID INTEGER PRIMARY KEY,
+    RevenueCenterID int NOT NULL,
+    LocationID int NULL,
+    TicketBy int NOT NULL DEFAULT 0,
+    TicketOpened datetime NOT NULL,
+    TicketStatus int NOT NULL DEFAULT 0
+);
+CREATE TABLE POS_Item (
+    CashTransLogID int NOT NULL PRIMARY KEY,
+    TicketID int NULL,
+    POS_AcctCodeID int NULL,
+    Instructions nvarchar(255) NULL,
+    MonitorStatus int NULL,
+    ItemSent datetime NULL,
+    ItemComplete datetime NULL
+);
+
+-- Tables of the program's core that the services above read and write, with the columns they
+-- use (made only when the core schema above has not made them: a fuller definition of one of
+-- them belongs above this block, not after it). Accounting codes: AcctTypeID 1
+-- revenue, 2 payment; AcctRevTypeID 1 tax. Reservations: ResStatusID 2 checked in.
+CREATE TABLE IF NOT EXISTS AccountingCode (
+    AcctCodeID INTEGER PRIMARY KEY,
+    AcctCode nvarchar(20) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL,
+    Description2 nvarchar(50) NULL,
+    Description3 nvarchar(50) NULL,
+    AcctTypeID int NOT NULL DEFAULT 1,
+    AcctRevTypeID int NULL,
+    AcctPostingTypeID int NULL,
+    IsDebit bit NOT NULL DEFAULT 1,
+    GuestLedger bit NOT NULL DEFAULT 1,
+    AllowVoid bit NOT NULL DEFAULT 1,
+    AllowVoidSup bit NOT NULL DEFAULT 0,
+    CreditCardTypeID int NULL,
+    Active bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS CashieringTransLog (
+    CashTransLogID INTEGER PRIMARY KEY,
+    AcctCodeID int NULL,
+    Description nvarchar(100) NULL,
+    Reference nvarchar(50) NULL,
+    PostingAmount decimal(19,4) NULL,
+    PostedDate datetime NULL,
+    PostedByID int NULL,
+    ParentTransLogID int NULL,
+    OriginalTransLogID int NULL,
+    BillFromTransLogID int NULL,
+    ResSubFolioID int NULL,
+    GroupSubFolioID int NULL,
+    HouseAcctID int NULL,
+    CityLedgerID int NULL,
+    TransferSubFolioID int NULL,
+    OverrideAmt decimal(19,4) NULL,
+    OverrideBy int NULL,
+    OverrideDate datetime NULL,
+    Void bit NOT NULL DEFAULT 0,
+    VoidDate datetime NULL,
+    VoidByID int NULL,
+    VoidReason nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS CCAuth (
+    CCAuthID INTEGER PRIMARY KEY,
+    CashTransLogID int NULL,
+    CCAuthStatus int NULL,
+    AccountNumber nvarchar(255) NULL,
+    AuthCode nvarchar(20) NULL,
+    CreditCardTypeID int NULL,
+    CardHolderName nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS Room (
+    RoomID INTEGER PRIMARY KEY,
+    RoomNumber nvarchar(10) NOT NULL
+);
+CREATE TABLE IF NOT EXISTS GuestHistory (
+    GuestHistoryID INTEGER PRIMARY KEY,
+    FirstName nvarchar(50) NULL,
+    LastName nvarchar(50) NULL,
+    Address1 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    Zip nvarchar(20) NULL,
+    Country nvarchar(50) NULL,
+    BirthDate datetime NULL
+);
+CREATE TABLE IF NOT EXISTS Reservation (
+    ResID INTEGER PRIMARY KEY,
+    GuestHistoryID int NULL,
+    RoomID int NULL,
+    ArrivalDate datetime NOT NULL,
+    DepartureDate datetime NOT NULL,
+    NumAdults int NOT NULL DEFAULT 1,
+    NumKids int NULL,
+    ResStatusID int NOT NULL DEFAULT 1,
+    DoNotDisturb bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS ResSubFolio (
+    ResSubFolioID INTEGER PRIMARY KEY,
+    ResID int NOT NULL
+);
+CREATE TABLE IF NOT EXISTS GroupSubFolio (
+    GroupSubFolioID INTEGER PRIMARY KEY,
+    GroupID int NOT NULL,
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS HouseAccount (
+    HouseAcctID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS CLInvoice (
+    CLInvoiceID INTEGER PRIMARY KEY,
+    CLID int NOT NULL,
+    InvoiceNumber nvarchar(20) NULL
+);
+-- Italy: the property's police report registration
+CREATE TABLE ItalyPoliceReportConfig (
+    RegistrationID int NOT NULL DEFAULT 0
+);
+
+-- Central reservation / channel interfaces: one row of settings for each interface type
+-- (CR2 Best Western TwoWay, CRE Expedia, CRY SynXis, CRT Travel Click, CRG GenaRes, CRI InnLink,
+-- CRS SiteMinder, CRZ EZ Yield, CRP Pegasus, CRM MakeRes, CRN ReservIT, CRV RateTiger, CRF
+-- WindSurfer). The interfaces stay off unless the licence grants them.
+CREATE TABLE IF NOT EXISTS DeviceInterface_CR (
+    DEVID INTEGER PRIMARY KEY,
+    [TYPE] nvarchar(5) NOT NULL,
+    hotel_id nvarchar(50) NOT NULL DEFAULT '',
+    ip_address nvarchar(100) NOT NULL DEFAULT '',
+    ip_port nvarchar(10) NOT NULL DEFAULT '',
+    hold_policy int NOT NULL DEFAULT 0,
+    RouterIP nvarchar(50) NULL,
+    RouterMAC nvarchar(50) NULL,
+    Username nvarchar(100) NULL,
+    Password nvarchar(100) NULL,
+    URL_Request nvarchar(255) NULL,
+    URL_Update nvarchar(255) NULL,
+    URL_Confirm nvarchar(255) NULL,
+    MinsToBR int NOT NULL DEFAULT 0,
+    MinsToUpdate int NOT NULL DEFAULT 0,
+    MaxGDSDays int NOT NULL DEFAULT 0,
+    MaxRateDays int NOT NULL DEFAULT 365,
+    MaxStayDays int NOT NULL DEFAULT 0,
+    XMLVersion int NOT NULL DEFAULT 0,
+    Sync_Rates_Nightly bit NOT NULL DEFAULT 0,
+    SendResToCRS bit NOT NULL DEFAULT 0,
+    SendInventory bit NOT NULL DEFAULT 0,
+    MinDiscount decimal(19,4) NOT NULL DEFAULT 0,
+    MarginAmt decimal(19,4) NOT NULL DEFAULT 0,
+    EMailLogs bit NOT NULL DEFAULT 0,
+    EmailErrorsTo nvarchar(255) NULL,
+    GroupSyncAfterAudit bit NOT NULL DEFAULT 0,
+    GroupOverlay bit NOT NULL DEFAULT 0,
+    SSL bit NOT NULL DEFAULT 0,
+    WS_PORT nvarchar(10) NOT NULL DEFAULT '',
+    WS_URL nvarchar(255) NOT NULL DEFAULT '',
+    WS_ClientID nvarchar(50) NOT NULL DEFAULT '',
+    OB_Enabled bit NOT NULL DEFAULT 0,
+    OB_MaxRooms int NOT NULL DEFAULT 0,
+    EnrollPopUp_Enabled bit NOT NULL DEFAULT 0,
+    EnableOnReservation bit NOT NULL DEFAULT 0,
+    EnforceLocalRateLevel bit NOT NULL DEFAULT 0,
+    EnablePlanPkgMap bit NOT NULL DEFAULT 0,
+    LORDATIXUpdateArrivals bit NOT NULL DEFAULT 0,
+    LORDATIXUpdateInHouse bit NOT NULL DEFAULT 0,
+    EmailReq4LORDATIXCheckIn bit NOT NULL DEFAULT 0,
+    EmailReq4LORDATIXEnroll bit NOT NULL DEFAULT 0,
+    IsSureStay bit NOT NULL DEFAULT 0,
+    JS_URL nvarchar(255) NOT NULL DEFAULT '',
+    JS_Enabled bit NOT NULL DEFAULT 0,
+    MCI_Interval int NOT NULL DEFAULT 0
+);
+
+INSERT INTO DeviceInterface_CR (DEVID, [TYPE]) VALUES
+    (14, 'CR2'), (15, 'CRE'), (16, 'CRY'), (18, 'CRT'), (20, 'CRG'), (21, 'CRI'), (22, 'CRS'),
+    (23, 'CRZ'), (24, 'CRP'), (25, 'CRM'), (26, 'CRN'), (27, 'CRV'), (28, 'CRF');
+
+-- The currencies; SystemParam.HomeCurrencyID names the hotel's own (its CountryCode is the
+-- code the interfaces send, e.g. USD).
+CREATE TABLE IF NOT EXISTS Currency (
+    CurrencyID INTEGER PRIMARY KEY,
+    CountryCode nvarchar(5) NOT NULL DEFAULT '',
+    CountryName nvarchar(50) NULL,
+    ConversionRateFrom decimal(19,6) NULL,
+    ConversionRateTo decimal(19,6) NULL,
+    Symbol nvarchar(5) NULL,
+    CurrencyName nvarchar(50) NULL
+);
+
+INSERT INTO Currency (CurrencyID, CountryCode, CountryName, ConversionRateFrom, ConversionRateTo, Symbol, CurrencyName)
+VALUES (1, 'USD', 'United States', 1, 1, '$', 'US Dollar');
+
+-- Whether CRS amounts in the interface's currency are converted at SystemParam.CurrencyFactor.
+ALTER TABLE SystemParam ADD COLUMN ConvertCurrency bit NOT NULL DEFAULT 0;

@@ -53,6 +53,17 @@ Partial Public Module Globals
         Public Shared Function IsMexicoLocal() As Boolean
             Return SystemFlag("IsMexTax")
         End Function
+
+        ''' <summary>Mexican rules with DataExpress as the invoice provider (MexTaxConfig.ProviderID 1).</summary>
+        Public Shared Function IsDataExpress() As Boolean
+            Return IsMexicoLocal() AndAlso New BelroVan.Data.Mexico.MexTaxConfigRepository().Retrieve().ProviderID = 1
+        End Function
+
+        ''' <summary>The property's country (PropertyInfo.Country) is France, compared without case.</summary>
+        Public Shared Function IsFranceLocal() As Boolean
+            Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT [Country] FROM PropertyInfo", "PropertyInfo")
+            Return dt.Rows.Count > 0 AndAlso String.Equals(Trim(dt.Rows(0)("Country") & ""), "France", StringComparison.OrdinalIgnoreCase)
+        End Function
     End Class
 
 End Module

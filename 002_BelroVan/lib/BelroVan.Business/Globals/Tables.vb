@@ -270,6 +270,10 @@ Partial Public Module Globals
             Return SelectFrom("AirportSchedule", sWhere)
         End Function
 
+        Public Shared Function TravelAgentType(Optional ByVal sWhere As String = "") As DataTable
+            Return SelectFrom("TravelAgentType", sWhere)
+        End Function
+
     End Class
 
 End Module

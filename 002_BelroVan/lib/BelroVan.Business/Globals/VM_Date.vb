@@ -108,4 +108,11 @@ Partial Public Module Globals
 
     End Class
 
+    ''' <summary>The date formats of VM_Date, for the screens that name them without the class.</summary>
+    Public ReadOnly Property VM_DateInfo As VM_Date.dtFormatInfo
+        Get
+            Return VM_Date.VM_DateInfo
+        End Get
+    End Property
+
 End Module

@@ -28,6 +28,7 @@ Partial Public Module Globals
 
     ''' <summary>SynXis.</summary>
     Public Class VM_SY
+        Public Shared URL_Request As String = ""
         Public Shared HID As String = ""
         Public Shared CentralResTypeID As Integer
         Public Shared CurrencyCode As String = ""
@@ -57,6 +58,7 @@ Partial Public Module Globals
 
     ''' <summary>InnLink.</summary>
     Public Class VM_IL
+        Public Shared URL_Request As String = ""
         Public Shared HID As String = ""
         Public Shared CentralResTypeID As Integer
         Public Shared CurrencyCode As String = ""
@@ -66,6 +68,7 @@ Partial Public Module Globals
 
     ''' <summary>EZ Yield.</summary>
     Public Class VM_EY
+        Public Shared URL_Request As String = ""
         Public Shared HID As String = ""
         Public Shared CentralResTypeID As Integer
         Public Shared CurrencyCode As String = ""
