@@ -412,6 +412,153 @@ CREATE TABLE POS_Item (
     ItemComplete datetime NULL
 );
 
+-- Front office: reservations (ResStatusID 1 checked in, 2 checked out, 3 guaranteed, 4 hold,
+-- 5 canceled), their guests and the rooms. The columns are those the reservation screens read and
+-- write; NumAdults, NumKids, Address1, BirthDate and Country are the ones the room-member
+-- repository reads.
+CREATE TABLE Reservation (
+    ResID INTEGER PRIMARY KEY,
+    GuestHistoryID int NULL,
+    ArrivalDate datetime NOT NULL,
+    DepartureDate datetime NOT NULL,
+    Adults int NOT NULL DEFAULT 1,
+    Kids int NOT NULL DEFAULT 0,
+    NumAdults int NOT NULL DEFAULT 1,
+    NumKids int NULL,
+    RoomTypeID int NULL,
+    RoomID int NULL,
+    RateTypeID int NULL,
+    ResStatusID int NOT NULL DEFAULT 4,
+    NoRoomResvd int NOT NULL DEFAULT 1,
+    NumberRooms int NULL,
+    MultiRoomResID int NULL,
+    MultiRoomRes bit NOT NULL DEFAULT 0,
+    GroupID int NULL,
+    AllocationDropDate datetime NULL,
+    GuaranteeType int NULL,
+    OverrideWkdayRate decimal(19,4) NULL,
+    OverrideWkendRate decimal(19,4) NULL,
+    RatePrivate bit NULL,
+    DiscountCodeDayID int NULL,
+    DiscountCodeWkndID int NULL,
+    MinNightStay int NULL,
+    ConPrefID int NULL,
+    Confletter int NULL,
+    ResLanguage int NULL,
+    ReasonForStayID int NULL,
+    ReferralMethodID int NULL,
+    SourceCodeID int NULL,
+    MarketSegmentID int NULL,
+    TravelAgentID int NULL,
+    TACommission decimal(19,4) NULL,
+    ExtraOneID int NULL,
+    ExtraTwoID int NULL,
+    TaxStatus int NULL,
+    ExemptTaxReason nvarchar(100) NULL,
+    ExemptFixedFee int NULL,
+    ExemptFlatTax int NULL,
+    CurrencyFactor decimal(19,4) NULL,
+    Comments nvarchar(120) NULL,
+    InternalComment nvarchar(120) NULL,
+    HSKPInstructions nvarchar(255) NULL,
+    CarMake nvarchar(30) NULL,
+    CarYear nvarchar(10) NULL,
+    CarLicense nvarchar(20) NULL,
+    CarState nvarchar(10) NULL,
+    DateMade datetime NULL,
+    MadeByID int NULL,
+    Clerk nvarchar(50) NULL,
+    MadeByName nvarchar(50) NULL,
+    MadeByCountryCode nvarchar(5) NULL,
+    MadeByAreaCode nvarchar(10) NULL,
+    MadeByTelephone nvarchar(30) NULL,
+    CentralConfNumber nvarchar(50) NULL,
+    AltConfNumber nvarchar(50) NULL,
+    CentralResTypeID int NULL,
+    CRS_PREPAID bit NULL,
+    TWGuaranteeType nvarchar(50) NULL,
+    BW_ConfirmCodeID int NULL,
+    BW_CXLCodeID int NULL,
+    BW_SOBChannel nvarchar(20) NULL,
+    BW_SOBPrimary nvarchar(20) NULL,
+    BW_SOBSecondary nvarchar(20) NULL,
+    LORDATIXEliteRecognition nvarchar(50) NULL,
+    NoShow bit NOT NULL DEFAULT 0,
+    PreRegistered bit NOT NULL DEFAULT 0,
+    DoNotMove bit NOT NULL DEFAULT 0,
+    DoNotDisturb bit NOT NULL DEFAULT 0,
+    ExpressCO bit NOT NULL DEFAULT 0,
+    Reactivated bit NOT NULL DEFAULT 0,
+    PackageID int NULL
+);
+CREATE TABLE GuestHistory (
+    GuestHistoryID INTEGER PRIMARY KEY,
+    LastName nvarchar(50) NULL,
+    FirstName nvarchar(50) NULL,
+    Company nvarchar(100) NULL,
+    Addr1 nvarchar(100) NULL,
+    Addr2 nvarchar(100) NULL,
+    Address1 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    State nvarchar(50) NULL,
+    Zip nvarchar(20) NULL,
+    CountryID int NULL,
+    Country nvarchar(50) NULL,
+    CountryCode nvarchar(5) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    PhoneTypeID1 int NULL,
+    PhoneTypeID2 int NULL,
+    FaxAreaCode nvarchar(10) NULL,
+    Fax nvarchar(30) NULL,
+    Email nvarchar(100) NULL,
+    EMailOptIn bit NULL,
+    AllowNotification bit NULL,
+    BWOptIn bit NULL,
+    PartnerOptIn bit NULL,
+    BirthDay datetime NULL,
+    BirthDate datetime NULL,
+    DriverLicense nvarchar(30) NULL,
+    DriverLicenseState nvarchar(10) NULL,
+    TaxNumber nvarchar(30) NULL,
+    GuestTypeID int NULL,
+    GuestIncentiveCode nvarchar(30) NULL,
+    GuestIncentiveEffDate datetime NULL,
+    FranchiseMemberCode nvarchar(30) NULL,
+    GCCITier nvarchar(20) NULL,
+    LORDATIX_PromotionID int NULL,
+    PaymentMethodID int NULL,
+    AccountNumber nvarchar(255) NULL,
+    ExpirationDate nvarchar(10) NULL,
+    CLID int NULL,
+    CLAcct nvarchar(20) NULL,
+    ConPrefID int NULL,
+    MarketSegmentID int NULL,
+    ReasonForStayID int NULL,
+    ReferralMethodID int NULL,
+    SourceCodeID int NULL,
+    TravelAgentID int NULL,
+    GroupHistory bit NULL,
+    Comments nvarchar(255) NULL,
+    FirstDate datetime NULL,
+    LastDate datetime NULL,
+    NumberOfNights int NULL,
+    TotalRoomRevenue decimal(19,4) NULL
+);
+-- CleanStatus: HSKP.eCleanStatus (1 vacant clean, 2 vacant dirty, 3 occupied clean, 4 occupied
+-- dirty, 5 inspected); OutOfService rooms are not sold.
+CREATE TABLE Room (
+    RoomID INTEGER PRIMARY KEY,
+    RoomNumber nvarchar(10) NOT NULL,
+    RoomTypeID int NULL,
+    Description nvarchar(50) NULL,
+    CleanStatus int NOT NULL DEFAULT 1,
+    Occupied bit NOT NULL DEFAULT 0,
+    OutOfService bit NOT NULL DEFAULT 0,
+    SectionID int NULL,
+    SortOrder int NULL
+);
+
 -- Tables of the program's core that the services above read and write, with the columns they
 -- use (made only when the core schema above has not made them: a fuller definition of one of
 -- them belongs above this block, not after it). Accounting codes: AcctTypeID 1
@@ -587,3 +734,440 @@ VALUES (1, 'USD', 'United States', 1, 1, '$', 'US Dollar');
 
 -- Whether CRS amounts in the interface's currency are converted at SystemParam.CurrencyFactor.
 ALTER TABLE SystemParam ADD COLUMN ConvertCurrency bit NOT NULL DEFAULT 0;
+
+-- The plan (rate) codes of each central reservation channel, mapped to the hotel's discount codes;
+-- UpdateCRSStatus / UpdateCRSRates / UpdateCRSGuarantee say what is sent to the channel for the plan.
+CREATE TABLE IF NOT EXISTS TW_PlanCode (
+    TW_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SY_PlanCode (
+    SY_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TC_PlanCode (
+    TC_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS GR_PlanCode (
+    GR_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IL_PlanCode (
+    IL_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS WI_PlanCode (
+    WI_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SM_PlanCode (
+    SM_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EY_PlanCode (
+    EY_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS PG_PlanCode (
+    PG_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS MR_PlanCode (
+    MR_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IP_PlanCode (
+    IP_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS VM_RT_PlanCode (
+    VM_RT_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EX_PlanCode (
+    EX_PlanCodeID INTEGER PRIMARY KEY,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    PlanCodeDesc nvarchar(100) NULL,
+    DiscountCodeID int NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ParticipationReq bit NOT NULL DEFAULT 0,
+    LastRoomInvReq bit NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    ReferralMethodID int NULL,
+    ReasonCodeID int NULL,
+    UpdateCRSStatus bit NOT NULL DEFAULT 0,
+    UpdateCRSRates bit NOT NULL DEFAULT 0,
+    UpdateCRSGuarantee bit NOT NULL DEFAULT 0,
+    PackageCode nvarchar(20) NULL,
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    PostDaily bit NOT NULL DEFAULT 0
+);
+
+-- Front office: a reservation's folios (A the reservation's own, B… shares and extras; X is a
+-- new reservation's A), its change log and lock, the statuses, room types, groups, the nights
+-- of its rate, discount (plan) codes, the wait list and the guests' telephone messages.
+CREATE TABLE ReservationSubFolio (
+    ResSubFolioID INTEGER PRIMARY KEY,
+    ResID int NOT NULL,
+    FolioNumber nvarchar(2) NOT NULL DEFAULT 'A',
+    FolioName nvarchar(50) NULL,
+    GuestHistoryID int NULL,
+    RoomID int NULL,
+    ResStatusID int NULL,
+    SubFolioTypeID int NOT NULL DEFAULT 1,
+    SubFolioOptionID int NULL,
+    PaymentMethodID int NULL,
+    CLID int NULL,
+    CurrentCCAuthID int NULL,
+    FolioAddID int NULL,
+    DocType int NULL
+);
+CREATE TABLE ResModLog (
+    ResModLogID INTEGER PRIMARY KEY,
+    ResID int NOT NULL,
+    ModDate datetime NOT NULL,
+    FieldName nvarchar(40) NULL,
+    OldValue nvarchar(40) NULL,
+    NewValue nvarchar(40) NULL,
+    ModByID int NULL
+);
+CREATE TABLE ResLock (
+    ResID INTEGER PRIMARY KEY,
+    FolioNumber nvarchar(2) NULL,
+    EmpLogIn nvarchar(50) NOT NULL,
+    Workstation nvarchar(100) NOT NULL,
+    LockDate datetime NOT NULL,
+    CentralResTypeID int NULL
+);
+CREATE TABLE ResStatus (
+    ResStatusID INTEGER PRIMARY KEY,
+    ResStatus nvarchar(5) NOT NULL,
+    Description nvarchar(30) NULL
+);
+INSERT INTO ResStatus (ResStatusID, ResStatus, Description) VALUES (1, 'IN', 'Checked In'), (2, 'OUT', 'Checked Out'),
+    (3, 'GTD', 'Guaranteed'), (4, 'HLD', 'Hold'), (5, 'CXL', 'Canceled');
+-- OverbookCount: rooms of the type that may be sold beyond its rooms with the override password.
+CREATE TABLE RoomTypeConfig (
+    RoomTypeID INTEGER PRIMARY KEY,
+    RoomType nvarchar(10) NOT NULL,
+    Description nvarchar(50) NULL,
+    IncludeInOcc bit NOT NULL DEFAULT 1,
+    MaxOccupancy int NULL,
+    OverbookCount int NOT NULL DEFAULT 0,
+    SortOrder int NULL
+);
+CREATE TABLE GroupAllocation (
+    GroupAllocationID INTEGER PRIMARY KEY,
+    GroupName nvarchar(50) NOT NULL,
+    GuestHistoryID int NULL,
+    ArrivalDate datetime NULL,
+    DepartureDate datetime NULL,
+    AllocationDropDate datetime NULL,
+    ResStatusID int NULL,
+    GuaranteeType int NULL
+);
+-- The nights of a reservation's rate: the rack rate of its tier, an override and the discount.
+CREATE TABLE ResRateTier (
+    ResRateTierID INTEGER PRIMARY KEY,
+    ResID int NOT NULL,
+    TierDate datetime NOT NULL,
+    TierLevel int NULL,
+    RoomRateID int NULL,
+    RoomRate decimal(19,4) NULL,
+    OverrideRate decimal(19,4) NULL,
+    DiscountCodeID int NULL,
+    DiscountPercentage decimal(19,4) NULL,
+    DiscountAmount decimal(19,4) NULL
+);
+-- The rack rate of a room type by night and tier (Closed: not sold that night).
+CREATE TABLE RoomRate (
+    RoomRateID INTEGER PRIMARY KEY,
+    RoomTypeID int NOT NULL,
+    RateDate datetime NOT NULL,
+    TierLevel int NOT NULL DEFAULT 1,
+    Rate decimal(19,4) NOT NULL DEFAULT 0,
+    ExtraPerson decimal(19,4) NULL,
+    Closed bit NOT NULL DEFAULT 0
+);
+-- DiscountType: 1 percentage, 2 flat amount, 3 override rates (Reservation.enDiscountType).
+CREATE TABLE DiscountCode (
+    DiscountCodeID INTEGER PRIMARY KEY,
+    DiscountCode nvarchar(10) NOT NULL,
+    Description nvarchar(50) NULL,
+    DiscountType int NOT NULL DEFAULT 1,
+    DiscountPercentage decimal(19,4) NULL,
+    DiscountAmount decimal(19,4) NULL,
+    Weekend bit NOT NULL DEFAULT 0,
+    Private bit NOT NULL DEFAULT 0,
+    Active bit NOT NULL DEFAULT 1
+);
+-- Stay rules of a night by room type (and plan code): RestrictionType 1 stay through, 4 minimum
+-- stay from that arrival, 5 closed to arrival; StatusID is the rule's state with the central
+-- reservation system (TwoWay.eTW_STATUS).
+CREATE TABLE MinNightStay (
+    MinNightStayID INTEGER PRIMARY KEY,
+    MinNightStayDate datetime NOT NULL,
+    RoomTypeID int NULL,
+    DiscountCodeID int NULL,
+    RateLevel int NULL,
+    MinNumberNights int NULL,
+    RestrictionType int NOT NULL DEFAULT 4,
+    StatusID int NOT NULL DEFAULT 0
+);
+CREATE TABLE ResWaitListStatus (
+    ResWaitStatusID INTEGER PRIMARY KEY,
+    WaitStatus nvarchar(20) NOT NULL
+);
+INSERT INTO ResWaitListStatus (ResWaitStatusID, WaitStatus) VALUES (1, 'Waiting'), (2, 'Filled'), (3, 'Canceled');
+CREATE TABLE ResWaitList (
+    ResWaitListID INTEGER PRIMARY KEY,
+    RequestDate datetime NOT NULL,
+    ArrivalDate datetime NOT NULL,
+    DepartureDate datetime NOT NULL,
+    ResWaitStatusID int NOT NULL DEFAULT 1,
+    GuestLName nvarchar(50) NULL,
+    GuestFName nvarchar(50) NULL,
+    CountryCode nvarchar(5) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    Email nvarchar(100) NULL,
+    NumberAdults int NULL,
+    NumberKids int NULL,
+    NumberRooms int NULL,
+    RoomTypeID int NULL,
+    Comment nvarchar(255) NULL,
+    FilledDate datetime NULL,
+    FilledByID int NULL
+);
+CREATE TABLE PBXMessages (
+    PBXMessageID INTEGER PRIMARY KEY,
+    ResID int NULL,
+    RoomID int NULL,
+    MessageDate datetime NOT NULL,
+    MessageFrom nvarchar(50) NULL,
+    Message nvarchar(500) NULL,
+    TakenByID int NULL,
+    Delivered bit NOT NULL DEFAULT 0,
+    DeliveredDate datetime NULL,
+    DeliveredByID int NULL
+);
+
+-- Minimum night stays kept per room type; restrictions applied at rate level (both for the CRS interfaces).
+ALTER TABLE SystemParam ADD COLUMN MinNightByRT bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RateLevelEnabled bit NOT NULL DEFAULT 0;
+
+-- The sale status each central reservation channel ([TYPE] as in DeviceInterface_CR) holds for a
+-- day, room type (-1 all) and discount code (-1 the rack rate): 0 open, 1 soft close, 2 close,
+-- 3 hard close, 4 minimum length of stay, 5 closed to arrival; no row is open.
+CREATE TABLE IF NOT EXISTS CRS_AvailStatus (
+    CRSAvailStatusID INTEGER PRIMARY KEY,
+    [TYPE] nvarchar(5) NOT NULL,
+    AvailDate datetime NOT NULL,
+    RoomTypeID int NOT NULL DEFAULT -1,
+    DiscountCodeID int NOT NULL DEFAULT -1,
+    StatusID int NOT NULL DEFAULT 0,
+    MinNights int NOT NULL DEFAULT 0
+);
+
+-- The rights that the security screen (frmAdmSec) grants: an area (1 front office, 2 housekeeping, 3 maintenance,
+-- 4 accounting, 5 sales and marketing, 6 management, 7 concierge, 8 point of sale) and a function of that area.
+CREATE TABLE SecEmployeePermission (
+    SecEmployeePermissionID INTEGER PRIMARY KEY AUTOINCREMENT,
+    EmployeeID int NOT NULL,
+    SystemAreaID int NOT NULL,
+    FunctionID int NULL,
+    OptionID int NULL
+);
+
+-- The administrator (EmployeeID 1, login ADMIN, no password until one is set in Management, Security) with every right.
+INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, FirstName, LastName, StatusActive, Supervisor, LanguagePrefID)
+VALUES (1, 'ADMIN', '', 'System', 'Administrator', 1, 1, 1);
+INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES
+    (1, 1, 1), (1, 1, 2), (1, 1, 3), (1, 1, 4), (1, 1, 5), (1, 1, 6), (1, 1, 7), (1, 1, 8),
+    (1, 2, 10), (1, 2, 11), (1, 2, 12), (1, 2, 13), (1, 2, 14),
+    (1, 3, 24), (1, 3, 25), (1, 3, 26), (1, 3, 27), (1, 3, 28),
+    (1, 4, 32), (1, 4, 33), (1, 4, 34), (1, 4, 35),
+    (1, 5, 42), (1, 5, 43), (1, 5, 44), (1, 5, 45), (1, 5, 46), (1, 5, 47), (1, 5, 48), (1, 5, 49),
+    (1, 6, 64), (1, 6, 65), (1, 6, 66), (1, 8, 81);

@@ -22,6 +22,11 @@ Namespace Contracts
     Public Class Issuer
         Public Property IssuerID As Integer
         Public Property Description As String
+
+        ''' <summary>The text a list of issuers shows.</summary>
+        Public Overrides Function ToString() As String
+            Return If(Description, "")
+        End Function
     End Class
 
     ''' <summary>A guest found in the room members and guest history; the search grid shows the properties in this order.</summary>

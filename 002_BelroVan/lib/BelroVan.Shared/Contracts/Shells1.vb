@@ -1,9 +1,0 @@
-Namespace Contracts
-
-    Public Class BlackListCountry
-    End Class
-
-    Public Class SplitPaymentConfigInfo
-    End Class
-
-End Namespace

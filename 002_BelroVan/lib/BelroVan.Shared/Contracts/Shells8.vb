@@ -1,6 +1,0 @@
-Namespace Contracts.Models.RevMan
-
-    Public Class RateLevelToOpenClose
-    End Class
-
-End Namespace

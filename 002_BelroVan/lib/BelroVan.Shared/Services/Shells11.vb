@@ -1,6 +1,0 @@
-Namespace Services.POS
-
-    Public Class POS_Service
-    End Class
-
-End Namespace
