@@ -680,8 +680,8 @@ Partial Public Class frmFroCasDet
                                 intParentID = drTransLog.Item("CashTransLogID")
                                 '*** Taxes have to be adjusted as well
                                 Dim ddRevTax As DataTable
-                                Dim dtRevTax As Data.DataTable
-                                Dim dtSalesTax As Data.DataTable = Nothing
+                                Dim dtRevTax As DataTable
+                                Dim dtSalesTax As DataTable = Nothing
                                 Dim decRevTotalAmount As Decimal        '*** To post the same total tax amount if the overall tax amount is partially given including non tax-able amount
 
                                 '*** Check for existing revenue tax

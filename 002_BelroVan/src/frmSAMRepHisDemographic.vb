@@ -1,6 +1,5 @@
 Option Compare Text
 
-Imports Microsoft.VisualBasic
 Imports System.Data
 Imports BelroVan.Business
 Imports CrystalDecisions.CrystalReports.Engine

@@ -1079,7 +1079,7 @@ Public Class frmSetInt
 
     Private Sub btnShowDevSRVlog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShowDevSRVlog.Click
         Dim frmSRV_LOG As New frmSetIntAccMon
-        frmSRV_LOG.LogFileName = Globals.DeviceServer.get_LogFilePath("SRV", True)                         '  LogFile
+        frmSRV_LOG.LogFileName = Globals.DeviceServer.LogFilePath("SRV", True)                         '  LogFile
         frmSRV_LOG.ShowDialog(Me)
     End Sub
 

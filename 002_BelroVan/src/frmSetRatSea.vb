@@ -1,7 +1,6 @@
 Option Compare Text
 Option Explicit On 
 
-Imports Microsoft.VisualBasic
 Imports System
 Imports System.Collections
 Imports System.Data
