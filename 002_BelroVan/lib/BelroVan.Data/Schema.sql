@@ -545,15 +545,14 @@ CREATE TABLE GuestHistory (
     NumberOfNights int NULL,
     TotalRoomRevenue decimal(19,4) NULL
 );
--- CleanStatus: HSKP.eCleanStatus (1 vacant clean, 2 vacant dirty, 3 occupied clean, 4 occupied
--- dirty, 5 inspected); OutOfService rooms are not sold.
+-- HskpStatus: HSKP.eCleanStatus (1 clean, 2 dirty, 3 clean and inspected, 4 out of order);
+-- OutOfService rooms are not sold.
 CREATE TABLE Room (
     RoomID INTEGER PRIMARY KEY,
     RoomNumber nvarchar(10) NOT NULL,
     RoomTypeID int NULL,
     Description nvarchar(50) NULL,
-    CleanStatus int NOT NULL DEFAULT 1,
-    Occupied bit NOT NULL DEFAULT 0,
+    HskpStatus int NOT NULL DEFAULT 1,
     OutOfService bit NOT NULL DEFAULT 0,
     SectionID int NULL,
     SortOrder int NULL
@@ -987,7 +986,7 @@ CREATE TABLE IF NOT EXISTS EX_PlanCode (
 
 -- Front office: a reservation's folios (A the reservation's own, B… shares and extras; X is a
 -- new reservation's A), its change log and lock, the statuses, room types, groups, the nights
--- of its rate, discount (plan) codes, the wait list and the guests' telephone messages.
+-- of its rate, discount (plan) codes, the wait list, the guests' telephone messages and wake-up calls.
 CREATE TABLE ReservationSubFolio (
     ResSubFolioID INTEGER PRIMARY KEY,
     ResID int NOT NULL,
@@ -1046,7 +1045,8 @@ CREATE TABLE GroupAllocation (
     DepartureDate datetime NULL,
     AllocationDropDate datetime NULL,
     ResStatusID int NULL,
-    GuaranteeType int NULL
+    GuaranteeType int NULL,
+    InternalComment nvarchar(255) NULL
 );
 -- The nights of a reservation's rate: the rack rate of its tier, an override and the discount.
 CREATE TABLE ResRateTier (
@@ -1121,17 +1121,23 @@ CREATE TABLE ResWaitList (
     FilledDate datetime NULL,
     FilledByID int NULL
 );
-CREATE TABLE PBXMessages (
-    PBXMessageID INTEGER PRIMARY KEY,
+CREATE TABLE ResMessages (
+    ResMsgID INTEGER PRIMARY KEY,
+    ResFolioID int NULL,
     ResID int NULL,
-    RoomID int NULL,
-    MessageDate datetime NOT NULL,
-    MessageFrom nvarchar(50) NULL,
+    MsgDate datetime NOT NULL,
+    EnteredByID int NULL,
     Message nvarchar(500) NULL,
-    TakenByID int NULL,
-    Delivered bit NOT NULL DEFAULT 0,
-    DeliveredDate datetime NULL,
-    DeliveredByID int NULL
+    ReadDate datetime NULL,
+    ReadByID int NULL
+);
+CREATE TABLE PBXWakeupCalls (
+    WakeUpCallID INTEGER PRIMARY KEY,
+    RoomID int NULL,
+    ResID int NULL,
+    WakeUpDate datetime NULL,
+    EnteredBy int NULL,
+    EnteredDate datetime NULL
 );
 
 -- Minimum night stays kept per room type; restrictions applied at rate level (both for the CRS interfaces).
@@ -1171,3 +1177,1094 @@ INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES
     (1, 4, 32), (1, 4, 33), (1, 4, 34), (1, 4, 35),
     (1, 5, 42), (1, 5, 43), (1, 5, 44), (1, 5, 45), (1, 5, 46), (1, 5, 47), (1, 5, 48), (1, 5, 49),
     (1, 6, 64), (1, 6, 65), (1, 6, 66), (1, 8, 81);
+
+-- The room types of each central reservation channel (code and qualifier), mapped to the hotel's room types.
+CREATE TABLE IF NOT EXISTS TW_RoomType (
+    TW_RoomTypeID INTEGER PRIMARY KEY,
+    TW_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS SY_RoomType (
+    SY_RoomTypeID INTEGER PRIMARY KEY,
+    SY_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS TC_RoomType (
+    TC_RoomTypeID INTEGER PRIMARY KEY,
+    TC_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS GR_RoomType (
+    GR_RoomTypeID INTEGER PRIMARY KEY,
+    GR_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS IL_RoomType (
+    IL_RoomTypeID INTEGER PRIMARY KEY,
+    IL_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS WI_RoomType (
+    WI_RoomTypeID INTEGER PRIMARY KEY,
+    WI_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS SM_RoomType (
+    SM_RoomTypeID INTEGER PRIMARY KEY,
+    SM_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS EY_RoomType (
+    EY_RoomTypeID INTEGER PRIMARY KEY,
+    EY_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS PG_RoomType (
+    PG_RoomTypeID INTEGER PRIMARY KEY,
+    PG_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS MR_RoomType (
+    MR_RoomTypeID INTEGER PRIMARY KEY,
+    MR_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS IP_RoomType (
+    IP_RoomTypeID INTEGER PRIMARY KEY,
+    IP_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS VM_RT_RoomType (
+    VM_RT_RoomTypeID INTEGER PRIMARY KEY,
+    VM_RT_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+CREATE TABLE IF NOT EXISTS EX_RoomType (
+    EX_RoomTypeID INTEGER PRIMARY KEY,
+    EX_RoomType nvarchar(20) NOT NULL DEFAULT '',
+    RoomQualifier nvarchar(20) NULL,
+    MealCode nvarchar(10) NULL,
+    MaxAdults int NOT NULL DEFAULT 2,
+    VM_RoomTypeID int NULL
+);
+-- A reservation's or group's special requests (RequestStatus 1 open, 2 filled) and the payment
+-- methods.
+CREATE TABLE SpecialRequest (
+    SpRequestID INTEGER PRIMARY KEY,
+    ResID int NULL,
+    GroupID int NULL,
+    RequestStatus int NOT NULL DEFAULT 1,
+    Request nvarchar(255) NULL,
+    RequestDate datetime NULL,
+    RequestedByDate datetime NULL,
+    RequestedByID int NULL,
+    FilledDate datetime NULL,
+    FilledByID int NULL,
+    DeptID int NULL
+);
+CREATE TABLE PaymentMethod (
+    PaymentMethodID INTEGER PRIMARY KEY,
+    PaymentMethod nvarchar(30) NOT NULL
+);
+
+-- The Cendyn interface's settings (one row).
+CREATE TABLE IF NOT EXISTS DeviceInterface_CD (
+    DeviceInterface_CDID INTEGER PRIMARY KEY,
+    ws_url nvarchar(255) NOT NULL DEFAULT '',
+    subscription_id nvarchar(100) NOT NULL DEFAULT '',
+    property_id nvarchar(50) NOT NULL DEFAULT '',
+    sso_url nvarchar(255) NOT NULL DEFAULT '',
+    application_id nvarchar(100) NOT NULL DEFAULT '',
+    application_key nvarchar(4000) NULL,
+    loyalty_signup bit NOT NULL DEFAULT 0
+);
+
+INSERT INTO DeviceInterface_CD (DeviceInterface_CDID) VALUES (1);
+-- Housekeeping: each change of a room's status, the maids' rooms by day and the alerts about
+-- reservations' rooms (a move, an early departure).
+CREATE TABLE RoomStatusHistory (
+    RoomStatusHistoryID INTEGER PRIMARY KEY,
+    RoomID int NOT NULL,
+    HskpStatus int NOT NULL,
+    ChangedDate datetime NOT NULL,
+    ChangedByID int NULL
+);
+CREATE TABLE HSKPMaidAssignment (
+    MaidAssignmentID INTEGER PRIMARY KEY,
+    RoomID int NOT NULL,
+    MaidID int NOT NULL,
+    AssignDate datetime NOT NULL
+);
+CREATE TABLE HSKPAlert (
+    HSKPAlertID INTEGER PRIMARY KEY,
+    ResID int NULL,
+    AlertDate datetime NOT NULL,
+    AlertType nvarchar(50) NULL,
+    RoomFrom nvarchar(10) NULL,
+    RoomTo nvarchar(10) NULL,
+    EnteredByID int NULL
+);
+
+-- BelroVan.Controls: the guest types the room member panel offers and the photo files of the
+-- rooms (PhotoFile: a file in the share's Photos folder). Made only when the schema above has
+-- not made them; a fuller definition belongs above this block.
+CREATE TABLE IF NOT EXISTS GuestType (
+    GuestTypeID INTEGER PRIMARY KEY,
+    GuestType nvarchar(50) NOT NULL
+);
+
+CREATE TABLE IF NOT EXISTS RoomPhoto (
+    RoomPhotoID INTEGER PRIMARY KEY,
+    RoomID int NOT NULL,
+    PhotoFile nvarchar(255) NOT NULL
+);
+-- The activities booked for a reservation or a group (ResID 0), in the columns of the
+-- reservation's activity grid.
+CREATE TABLE ResActivityDetail (
+    ResActivityDetailID INTEGER PRIMARY KEY,
+    ResID int NOT NULL DEFAULT 0,
+    ActivityID int NOT NULL,
+    AcctCodeID int NULL,
+    StartDate datetime NULL,
+    EndDate datetime NULL,
+    StartTime nvarchar(10) NULL,
+    EndTime nvarchar(10) NULL,
+    Items int NULL,
+    Adults int NULL,
+    Children int NULL,
+    ChargeItem decimal(19,4) NULL,
+    ChargeAdult decimal(19,4) NULL,
+    ChargeChild decimal(19,4) NULL,
+    SubTotal decimal(19,4) NULL,
+    Tax decimal(19,4) NULL,
+    TotalAmount decimal(19,4) NULL,
+    Comments nvarchar(255) NULL,
+    PostedDate datetime NULL,
+    CashTransLogID int NULL,
+    GroupID int NULL
+);
+
+-- Management, Maintenance, SAM, revenue management and device interface setup
+-- (BelroVan.Business Management folder). Rate limits of the rate screens:
+ALTER TABLE SystemParam ADD COLUMN FixedDiscountMax decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN FixedDiscountMin decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN FixedDiscountDelta decimal(19,4) NOT NULL DEFAULT 50;
+-- The guest's loyalty (frequent member) number.
+ALTER TABLE GuestHistory ADD COLUMN FMNum nvarchar(30) NULL;
+CREATE TABLE IF NOT EXISTS SysModLog (
+    SysModLogID INTEGER PRIMARY KEY AUTOINCREMENT,
+    RecordID int NOT NULL DEFAULT 0,
+    TableName nvarchar(50) NOT NULL,
+    FieldName nvarchar(50) NOT NULL,
+    FieldOldValue nvarchar(255) NULL,
+    FieldNewValue nvarchar(255) NULL,
+    ModifiedDate datetime NOT NULL,
+    ModifiedByID int NOT NULL,
+    ModifiedBy nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS AcctPostingType (
+    AcctPostingTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL DEFAULT ''
+);
+-- Whether a posting type is included in the revenue summary.
+CREATE TABLE IF NOT EXISTS AcctPostingTypeInclude (
+    AcctPostingTypeID INTEGER PRIMARY KEY,
+    IncludeInRep bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS AcctRevType (
+    AcctRevTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS AcctType (
+    AcctTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+INSERT OR IGNORE INTO AcctType (AcctTypeID, Description) VALUES (1, 'Revenue'), (2, 'Payment');
+CREATE TABLE IF NOT EXISTS GLAccount (
+    GLAccountID INTEGER PRIMARY KEY,
+    GLAccount nvarchar(30) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL,
+    ReportCategoryID int NULL,
+    ReportSubCategoryID int NULL
+);
+CREATE TABLE IF NOT EXISTS ReportCategory (
+    ReportCategoryID INTEGER PRIMARY KEY,
+    ReportCategory nvarchar(50) NOT NULL DEFAULT '',
+    categoryType int NULL
+);
+CREATE TABLE IF NOT EXISTS ReportSubCategory (
+    ReportSubCategoryID INTEGER PRIMARY KEY,
+    ReportCategoryID int NULL,
+    ReportSubCategory nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS RevTaxReportOrder (
+    RTOrderID INTEGER PRIMARY KEY,
+    AcctCodeID int NULL,
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS TaxExemptCode (
+    TaxExemptCodeID INTEGER PRIMARY KEY,
+    TaxExemptCode nvarchar(10) NOT NULL DEFAULT '',
+    TaxExemptCodeDesc nvarchar(50) NULL,
+    TaxExemptNature nvarchar(10) NULL
+);
+CREATE TABLE IF NOT EXISTS TaxExemptNatureCode (
+    TaxExemptNatureCodeID INTEGER PRIMARY KEY,
+    NatureCode nvarchar(10) NOT NULL,
+    NatureCodeDesc nvarchar(100) NULL
+);
+-- City ledger account changes (credit limit, terms) awaiting or past approval.
+CREATE TABLE IF NOT EXISTS CLModDetail (
+    CLModDetailID INTEGER PRIMARY KEY,
+    CLID int NULL,
+    FieldName nvarchar(50) NULL,
+    OldValue nvarchar(100) NULL,
+    NewValue nvarchar(100) NULL,
+    ModifiedDate datetime NULL,
+    ModifiedByID int NULL
+);
+-- How a room type's rate is split over accounting codes (revenue distribution).
+CREATE TABLE IF NOT EXISTS RateDistribution (
+    RateDistributionID INTEGER PRIMARY KEY,
+    RoomTypeID int NOT NULL,
+    AcctCodeID int NOT NULL,
+    Amount decimal(19,4) NOT NULL DEFAULT 0,
+    IsPercent bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterfaces (
+    DevID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT '',
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterfacePostingCodes (
+    INTID INTEGER PRIMARY KEY,
+    local int NULL, long_distance int NULL, international int NULL, toll_free int NULL, calls_900 int NULL,
+    directory_assistance int NULL, credit_card int NULL, admin int NULL, admin_house int NULL,
+    lost int NULL, lost_house int NULL, movie_charges int NULL
+);
+CREATE TABLE IF NOT EXISTS DevicePortAssignment (
+    DevicePortAssignmentID INTEGER PRIMARY KEY,
+    DevID int NOT NULL,
+    Port nvarchar(20) NULL,
+    Settings nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS RoomTypeStatistic (
+    RoomTypeStatisticID INTEGER PRIMARY KEY,
+    RoomTypeID int NOT NULL,
+    StatDate datetime NOT NULL,
+    RoomsSold int NOT NULL DEFAULT 0,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS RoomQualifier (
+    RoomQualifierID INTEGER PRIMARY KEY,
+    RoomID int NOT NULL,
+    QualifierTypeID int NOT NULL
+);
+CREATE TABLE IF NOT EXISTS Season (
+    SeasonID INTEGER PRIMARY KEY,
+    Season nvarchar(20) NULL,
+    Description nvarchar(50) NULL,
+    StartDate datetime NOT NULL,
+    EndDate datetime NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL
+);
+-- A room type's rates in a season, and its discount code rates.
+CREATE TABLE IF NOT EXISTS SeasonRate (
+    SeasonRateID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    RatePerOne decimal(19,4) NULL, RatePerTwo decimal(19,4) NULL, RatePerThree decimal(19,4) NULL,
+    RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL
+);
+CREATE TABLE IF NOT EXISTS SeasonDiscountRate (
+    SeasonDiscountRateID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    DiscountCodeID int NOT NULL,
+    RatePerOne decimal(19,4) NULL, RatePerTwo decimal(19,4) NULL, RatePerThree decimal(19,4) NULL,
+    RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL
+);
+CREATE TABLE IF NOT EXISTS Package (
+    PackageID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    PackageCode nvarchar(10) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL,
+    Price decimal(19,4) NOT NULL DEFAULT 0,
+    Active bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS PackageDetail (
+    PackageDetailID INTEGER PRIMARY KEY,
+    PackageID int NOT NULL,
+    AcctCodeID int NULL,
+    Description nvarchar(50) NULL,
+    Amount decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS ReservationPackage (
+    ReservationPackageID INTEGER PRIMARY KEY,
+    ResID int NOT NULL,
+    PackageID int NOT NULL
+);
+CREATE TABLE IF NOT EXISTS DiscountBlockOut (
+    DiscountBlockOutID INTEGER PRIMARY KEY,
+    DiscountCodeID int NOT NULL,
+    BlockOutDate datetime NOT NULL
+);
+-- Maintenance
+CREATE TABLE IF NOT EXISTS MaintWorkOrder (
+    MaintWorkOrderID INTEGER PRIMARY KEY,
+    RoomID int NULL,
+    CommonAreaCodeID int NULL,
+    MaintItemID int NULL,
+    WorkOrderDetail nvarchar(500) NULL,
+    ReportedByID int NULL,
+    ReportedDate datetime NULL,
+    AssignedToID int NULL,
+    OutOfServiceDate datetime NULL,
+    BackInServiceDate datetime NULL,
+    ReferredTo nvarchar(50) NULL,
+    ReferralComment nvarchar(255) NULL,
+    MaterialCost decimal(19,4) NULL,
+    LaborCost decimal(19,4) NULL,
+    MiscCost decimal(19,4) NULL,
+    CompletedDate datetime NULL,
+    CompletedByID int NULL
+);
+CREATE TABLE IF NOT EXISTS MaintItem (
+    MaintItemID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS MaintCommonArea (
+    CommonAreaCodeID INTEGER PRIMARY KEY,
+    CommonAreaCode nvarchar(20) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS MaintPreventativeItem (
+    PreventativeItemID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT '',
+    UnitMaterialCost decimal(19,4) NOT NULL DEFAULT 0,
+    UnitLaborCost decimal(19,4) NOT NULL DEFAULT 0,
+    UnitMiscCost decimal(19,4) NOT NULL DEFAULT 0
+);
+-- A preventative item assigned to every room of a room type or to a common area, every
+-- FrequencyToChange days from RefStartDate.
+CREATE TABLE IF NOT EXISTS MaintPreventativeAssignment (
+    PAssignmentID INTEGER PRIMARY KEY,
+    PreventativeItemID int NOT NULL,
+    RoomTypeID int NULL,
+    CommonAreaCodeID int NULL,
+    FrequencyToChange int NOT NULL DEFAULT 0,
+    Quantity int NOT NULL DEFAULT 1,
+    RefStartDate datetime NULL
+);
+CREATE TABLE IF NOT EXISTS MaintPreventativeWorkOrder (
+    PWorkOrderID INTEGER PRIMARY KEY,
+    PAssignmentID int NOT NULL,
+    RoomID int NULL,
+    CommonAreaCodeID int NULL,
+    DateAssigned datetime NULL,
+    AssignedToID int NULL,
+    MaterialCost decimal(19,4) NULL,
+    LaborCost decimal(19,4) NULL,
+    MiscCost decimal(19,4) NULL,
+    CompletedDate datetime NULL,
+    CompletedByID int NULL
+);
+CREATE TABLE IF NOT EXISTS MaintWarrantyItem (
+    WarrantyItemID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT '',
+    CompanyName nvarchar(50) NULL,
+    Contact nvarchar(50) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    TelExt nvarchar(10) NULL,
+    CountryCode nvarchar(5) NULL,
+    CustomerNumber nvarchar(30) NULL,
+    InvoiceNumber nvarchar(30) NULL,
+    PurchaseDate datetime NULL,
+    WarrantyExpires datetime NULL
+);
+CREATE TABLE IF NOT EXISTS MaintWarrantyList (
+    MaintWarrantyListID INTEGER PRIMARY KEY,
+    WarrantyItemID int NOT NULL,
+    RoomID int NULL,
+    CommonAreaCodeID int NULL,
+    SerialNumber nvarchar(50) NOT NULL DEFAULT ''
+);
+-- The nights a room is out of service for a work order, and the room type availability changes.
+CREATE TABLE IF NOT EXISTS MaintRoomBlock (
+    MaintRoomBlockID INTEGER PRIMARY KEY,
+    RoomID int NOT NULL,
+    BlockDate datetime NOT NULL
+);
+CREATE TABLE IF NOT EXISTS RoomTypeAvailUsage (
+    RoomTypeAvailUsageID INTEGER PRIMARY KEY,
+    RoomTypeID int NOT NULL,
+    AvailDate datetime NOT NULL,
+    AvailAdjust int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS Owner (
+    OwnerID INTEGER PRIMARY KEY,
+    RoomID int NULL,
+    FirstName nvarchar(50) NULL,
+    LastName nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS OwnerHistoryDetail (
+    OwnerHistoryDetailID INTEGER PRIMARY KEY,
+    OwnerID int NOT NULL,
+    RoomNumber nvarchar(10) NULL,
+    DetailDate datetime NOT NULL,
+    Description nvarchar(100) NULL,
+    Amount decimal(19,4) NOT NULL DEFAULT 0,
+    MaintWorkOrderID int NOT NULL DEFAULT 0,
+    PWorkOrderID int NOT NULL DEFAULT 0
+);
+-- Sales and marketing
+CREATE TABLE IF NOT EXISTS SAMReportForecast (
+    SAMReportForecastID INTEGER PRIMARY KEY,
+    grid int NOT NULL,
+    Description nvarchar(50) NULL,
+    Value decimal(19,4) NULL
+);
+CREATE TABLE IF NOT EXISTS SalesSourceCode (
+    SourceCodeID INTEGER PRIMARY KEY,
+    SourceCode nvarchar(20) NOT NULL DEFAULT '',
+    Description nvarchar(100) NULL,
+    SourceCategoryID int NULL,
+    TaxStatus int NULL,
+    ContactFName nvarchar(50) NULL,
+    ContactLName nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS SalesSourceTotal (
+    SalesSourceTotalID INTEGER PRIMARY KEY,
+    SourceCodeID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    CurrentYearNights int NOT NULL DEFAULT 0,
+    CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearNights int NOT NULL DEFAULT 0,
+    LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SalesMarketSegmentStats (
+    SalesMarketSegmentStatsID INTEGER PRIMARY KEY,
+    MarketSegmentID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    RoomNights int NOT NULL DEFAULT 0,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SalesReasonForStayStats (
+    SalesReasonForStayStatsID INTEGER PRIMARY KEY,
+    ReasonForStayID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    RoomNights int NOT NULL DEFAULT 0,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SalesReferralCodeStats (
+    SalesReferralCodeStatsID INTEGER PRIMARY KEY,
+    ReferralCodeID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    RoomNights int NOT NULL DEFAULT 0,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
+);
+-- Revenue management
+CREATE TABLE IF NOT EXISTS tblRevMgmtSetupGeneralSettings (
+    GeneralSettingID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL,
+    ParamValue nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS RevMgmtHighOccAlerts (
+    HighOccAlertID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NULL,
+    OccPercent decimal(9,2) NULL,
+    StartDate nvarchar(10) NULL,
+    EndDate nvarchar(10) NULL
+);
+CREATE TABLE IF NOT EXISTS RevMgmtPacingThresholdAlerts (
+    PacingThresholdAlertID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NULL,
+    DaysOut int NULL,
+    Threshold decimal(9,2) NULL
+);
+CREATE TABLE IF NOT EXISTS RevMgmtHotels (
+    HotelID INTEGER PRIMARY KEY,
+    HotelName nvarchar(100) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS RevMgmtSetupCompetitors (
+    CompetitorID INTEGER PRIMARY KEY,
+    HotelID int NOT NULL,
+    Monitor bit NOT NULL DEFAULT 1,
+    RateLevelID int NULL,
+    IncludeInAvg bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS RevMgmtCompetitorRates (
+    CompetitorRateID INTEGER PRIMARY KEY,
+    ReportDate datetime NOT NULL,
+    RateDate datetime NOT NULL,
+    HotelID int NOT NULL,
+    RateIndex int NOT NULL DEFAULT 0,
+    Rate decimal(19,4) NULL
+);
+CREATE TABLE IF NOT EXISTS RevMgmtRateLevelTiering (
+    RateLevelTieringID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NULL,
+    OccLevel int NULL,
+    Hotel1 int NULL, Hotel2 int NULL, Hotel3 int NULL, Hotel4 int NULL, Hotel5 int NULL,
+    AllOrOne nvarchar(5) NULL,
+    TierLevel int NULL,
+    RateLevel1 int NULL, RateLevel2 int NULL, RateLevel3 int NULL, RateLevel4 int NULL, RateLevel5 int NULL,
+    Restriction nvarchar(20) NULL
+);
+CREATE TABLE IF NOT EXISTS RateLevel (
+    RateLevelID INTEGER PRIMARY KEY,
+    RateLevel nvarchar(10) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS RevMgmtHighOcc (
+    HighOccID INTEGER PRIMARY KEY,
+    HighOccDate datetime NOT NULL,
+    Reason nvarchar(100) NULL,
+    OneTime bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS RevMgmtBudget (
+    BudgetID INTEGER PRIMARY KEY,
+    BudgetDate datetime NOT NULL,
+    Budget decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS RevMgmtCTAConfig (
+    CTAConfigID INTEGER PRIMARY KEY,
+    CTAOccPer decimal(9,2) NOT NULL DEFAULT 0,
+    CTANumDaysAdv int NOT NULL DEFAULT 0,
+    CTADowSun bit NOT NULL DEFAULT 0, CTADowMon bit NOT NULL DEFAULT 0, CTADowTue bit NOT NULL DEFAULT 0,
+    CTADowWed bit NOT NULL DEFAULT 0, CTADowThu bit NOT NULL DEFAULT 0, CTADowFri bit NOT NULL DEFAULT 0,
+    CTADowSat bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS YieldRateLevelOpenClose (
+    YieldRateLevelOpenCloseID INTEGER PRIMARY KEY,
+    YieldAvdDaysID int NOT NULL,
+    ColumnIndex int NOT NULL,
+    RateLevelID int NOT NULL,
+    IsOpen bit NOT NULL DEFAULT 0,
+    IsClose bit NOT NULL DEFAULT 0
+);
+-- The revenue data of each projected day as computed on each report date.
+CREATE TABLE IF NOT EXISTS RevMng_Data (
+    RevMngDataID INTEGER PRIMARY KEY,
+    ReportDate datetime NOT NULL,
+    ProjectedDate datetime NOT NULL,
+    ProjectedOcc decimal(9,2) NULL,
+    ManualProjectedOcc decimal(9,2) NULL,
+    RoomRevenue decimal(19,4) NULL,
+    RackRate decimal(19,4) NULL,
+    TierLevelRecommendation int NULL,
+    NewTier int NULL,
+    NewTierRate decimal(19,4) NULL,
+    AppliedType nvarchar(1) NULL,
+    AppliedStatus int NULL,
+    RateLevelsIDClosed1 int NULL, RateLevelsIDClosed2 int NULL, RateLevelsIDClosed3 int NULL,
+    RateLevelsIDClosed4 int NULL, RateLevelsIDClosed5 int NULL,
+    AlertMessage1 nvarchar(100) NULL, AlertMessage2 nvarchar(100) NULL, AlertMessage3 nvarchar(100) NULL,
+    AlertMessage4 nvarchar(100) NULL, AlertMessage5 nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS RevMgmtRateTierHistory (
+    RateTieringHistoryID INTEGER PRIMARY KEY,
+    RateTieringHistoryDateTime datetime NULL,
+    ProjectedDate datetime NULL,
+    TierLevelRecommendation int NULL,
+    NewTier int NULL,
+    NewTierRate decimal(19,4) NULL,
+    AppliedType nvarchar(1) NULL,
+    AppliedStatus int NULL,
+    RateLevelsIDClosed1 int NULL, RateLevelsIDClosed2 int NULL, RateLevelsIDClosed3 int NULL,
+    RateLevelsIDClosed4 int NULL, RateLevelsIDClosed5 int NULL,
+    AlertMessage1 nvarchar(100) NULL, AlertMessage2 nvarchar(100) NULL, AlertMessage3 nvarchar(100) NULL,
+    AlertMessage4 nvarchar(100) NULL, AlertMessage5 nvarchar(100) NULL,
+    EmployeeID int NULL
+);
+CREATE TABLE IF NOT EXISTS RateTierByDate (
+    RateTierByDateID INTEGER PRIMARY KEY,
+    TierDate datetime NOT NULL,
+    RoomTypeID int NOT NULL DEFAULT 0,
+    TierLevel int NOT NULL
+);
+CREATE TABLE IF NOT EXISTS RateLevelStatus (
+    RateLevelStatusID INTEGER PRIMARY KEY,
+    StatusDate datetime NOT NULL,
+    RoomTypeID int NOT NULL,
+    RateLevelID int NOT NULL,
+    IsClosed bit NOT NULL DEFAULT 0
+);
+-- ActionType: 1 auto tier, 2 rate level close, 3 rate level open, 4 set CTA.
+CREATE TABLE IF NOT EXISTS RevMgmtActionLog (
+    ActionLogID INTEGER PRIMARY KEY AUTOINCREMENT,
+    LogDate datetime NOT NULL,
+    StayDate datetime NULL,
+    ActionType int NOT NULL,
+    RoomTypeID int NULL,
+    RateLevelID int NULL,
+    TierLevel int NULL,
+    Description nvarchar(100) NULL,
+    EmployeeID int NULL
+);
+CREATE TABLE IF NOT EXISTS RevMgmtProjOccOverride (
+    RevMgmtProjOccOverrideID INTEGER PRIMARY KEY,
+    OverrideDate datetime NOT NULL,
+    OCCLevels int NULL
+);
+-- Device interface settings read by the interface list (one row for each configured interface).
+CREATE TABLE IF NOT EXISTS DeviceInterface_CA (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_ICA (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_ICA_WU (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_CC (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_PBX (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_VM (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_IRM (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_IRM_LN (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_IC (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_R (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_MB (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_MB_LN (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_DA (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0
+);
+
+-- Reports: the texts of the printed forms and letters by language (Form: GTD, NONGTD, CXL, ADVDEP,
+-- NOSHOW, PROMO, CUSTOM, REGCARDFOOTER, FOLIOFOOTER, OTHERFOOTER, INVOICE, STATEMENT, ...;
+-- 'Registration Card' and 'Cashiering Folio' hold their copies), the header formats of the forms
+-- (ReportFormatID: 1 pre-printed paper, 2 user selected logo, 3 print the hotel's address), the
+-- letterhead logos, the reports' header texts by language, the guests' signatures and the
+-- commission check numbers given (PayeeType TA or OWNER).
+CREATE TABLE FormText (
+    FormTextID INTEGER PRIMARY KEY,
+    Form nvarchar(30) NOT NULL,
+    Description nvarchar(100) NULL,
+    LanguageID int NOT NULL DEFAULT 1,
+    Text nvarchar(4000) NULL,
+    HTMLFileName nvarchar(255) NULL,
+    ReportFormatID int NULL,
+    DefNumCopies int NULL,
+    IncludeDriverLic int NOT NULL DEFAULT 0,
+    IncludeSummary int NOT NULL DEFAULT 0,
+    IncludeDetails int NOT NULL DEFAULT 0
+);
+
+CREATE TABLE FormTextFormat (
+    FormatID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL
+);
+
+INSERT INTO FormTextFormat (FormatID, Description) VALUES (1, 'Pre-printed paper'), (2, 'User selected logo'), (3, 'Print hotel address');
+
+CREATE TABLE PropertyLogo (
+    LogoID INTEGER PRIMARY KEY,
+    Logo nvarchar(20) NOT NULL,
+    AlignID int NULL,
+    FormatID int NULL,
+    LogoFileName nvarchar(255) NULL,
+    LogoImage image NULL,
+    LogoHeight int NULL,
+    LogoWidth int NULL,
+    DisplayLogo int NULL,
+    DisplayAddress bit NULL,
+    DisplayPhone bit NULL,
+    PrintGuestCountry bit NOT NULL DEFAULT 0,
+    PrintPropertyCountry bit NOT NULL DEFAULT 0,
+    SuppressPrintingComanyName bit NOT NULL DEFAULT 0
+);
+
+CREATE TABLE ReportHeaderText (
+    ReportHeaderTextID INTEGER PRIMARY KEY,
+    ReportName nvarchar(50) NOT NULL,
+    LanguageID int NOT NULL,
+    ParamName nvarchar(50) NOT NULL,
+    HeaderText nvarchar(200) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE FolioSignature (
+    FolioSignatureID INTEGER PRIMARY KEY,
+    ResSubFolioID int NOT NULL,
+    Signature image NULL,
+    SignedDate datetime NULL
+);
+
+CREATE TABLE CheckLog (
+    CheckLogID INTEGER PRIMARY KEY AUTOINCREMENT,
+    PayeeType nvarchar(10) NOT NULL,
+    DetailID int NOT NULL,
+    CheckNumber int NOT NULL,
+    ClerkID int NULL,
+    UpdateTime datetime NULL
+);
+
+-- Night audit: its progress by business day (Status: NightAudit.AuditStatus, 99 finished), the
+-- accounting code totals of each audited day, the operators' cash-out figures, the audit reports
+-- with each employee's copies, e-mail and format (0 PDF, 1 Word, 2 Excel), and the settings it
+-- keeps in SystemParam.
+CREATE TABLE NightAuditStatus (
+    NightAuditStatusID INTEGER PRIMARY KEY,
+    AuditDate datetime NOT NULL UNIQUE,
+    Status int NOT NULL DEFAULT 0,
+    StatusDate datetime NULL,
+    CompletedDate datetime NULL
+);
+
+CREATE TABLE NightAuditAcctTotal (
+    NightAuditAcctTotalID INTEGER PRIMARY KEY,
+    AcctCodeID int NOT NULL,
+    AuditDate datetime NOT NULL,
+    AmtToday decimal(19,4) NOT NULL DEFAULT 0,
+    AmtMTD decimal(19,4) NOT NULL DEFAULT 0,
+    AmtYTD decimal(19,4) NOT NULL DEFAULT 0
+);
+
+CREATE TABLE OperatorCashOut (
+    OperatorCashOutID INTEGER PRIMARY KEY,
+    AuditDate datetime NOT NULL,
+    EmployeeID int NOT NULL,
+    RepCash decimal(19,4) NOT NULL DEFAULT 0,
+    RepChecks decimal(19,4) NOT NULL DEFAULT 0,
+    RepCards decimal(19,4) NOT NULL DEFAULT 0,
+    SysCash decimal(19,4) NOT NULL DEFAULT 0,
+    SysChecks decimal(19,4) NOT NULL DEFAULT 0,
+    SysCards decimal(19,4) NOT NULL DEFAULT 0
+);
+
+CREATE TABLE AuditReport (
+    ReportID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL
+);
+
+INSERT INTO AuditReport (ReportID, Description) VALUES (1, 'Operator Transactions'), (2, 'Tender Ledger'), (3, 'Room and Tax'),
+    (4, 'Credit Card / Check Batch'), (5, 'Daily Report'), (6, 'General Ledger Journal'), (7, 'Market Segment'),
+    (8, 'Reason for Stay'), (9, 'Referrals');
+
+CREATE TABLE AuditReportFormat (
+    FormatID INTEGER PRIMARY KEY,
+    Description nvarchar(20) NOT NULL
+);
+
+INSERT INTO AuditReportFormat (FormatID, Description) VALUES (0, 'PDF'), (1, 'MS Word'), (2, 'MS Excel');
+
+CREATE TABLE SecEmpAuditRepPref (
+    SecEmpAuditRepPrefID INTEGER PRIMARY KEY,
+    EmployeeID int NOT NULL,
+    ReportID int NOT NULL,
+    Copies int NOT NULL DEFAULT 1,
+    Email bit NOT NULL DEFAULT 0,
+    FormatID int NOT NULL DEFAULT 1
+);
+
+ALTER TABLE SystemParam ADD COLUMN SuppressMtdYtd bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN NAVarFormat int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN NightCounter int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DaysWOConn int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DaysToUpgrade int NULL;
+ALTER TABLE SystemParam ADD COLUMN wsURL nvarchar(255) NULL;
+
+-- Italy: the electronic invoices and receipts issued for folios (FolioType 1 reservation, 2 group)
+-- and the fiscal invoices of city ledger invoices (FolioType 4); DocumentType EI, ER, CL.
+CREATE TABLE ItalyFiscalDocument (
+    ItalyFiscalDocumentID INTEGER PRIMARY KEY,
+    SubFolioID int NOT NULL,
+    FolioType int NOT NULL,
+    DocumentType nvarchar(2) NOT NULL,
+    DocumentNumber int NOT NULL,
+    DocumentDate datetime NOT NULL,
+    Amount decimal(19,4) NULL,
+    IssuedByID int NULL,
+    UNIQUE (SubFolioID, FolioType)
+);
+ALTER TABLE CCAuth ADD COLUMN SpecialProgCode nvarchar(10) NULL;
+
+-- The hotel's seasons (Season.SeasonID) as each central reservation channel has them: tier, the
+-- confirmation and cancellation codes for weekdays (WD) and weekends (WE), and whether to reopen.
+CREATE TABLE IF NOT EXISTS TW_Season (
+    TW_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SY_Season (
+    SY_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    SyCommandSeq nvarchar(50) NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TC_Season (
+    TC_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS GR_Season (
+    GR_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IL_Season (
+    IL_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS WI_Season (
+    WI_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SM_Season (
+    SM_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EY_Season (
+    EY_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS PG_Season (
+    PG_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS MR_Season (
+    MR_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IP_Season (
+    IP_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS VM_RT_Season (
+    VM_RT_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EX_Season (
+    EX_SeasonID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    TierLevelID int NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Reopen bit NOT NULL DEFAULT 0
+);
+-- Special rates of an account by room type (none: all types) and period: OverRideTypeID 1 a city
+-- ledger account (AccountID its CLID), 2 a company's sales source code.
+CREATE TABLE RateOverRide (
+    RateOverRideID INTEGER PRIMARY KEY,
+    OverRideTypeID int NOT NULL,
+    AccountID int NOT NULL,
+    RoomTypeID int NULL,
+    BeginDate datetime NOT NULL,
+    EndDate datetime NOT NULL,
+    OverRideRate decimal(19,4) NOT NULL
+);
+
+-- The discount codes a season and room type offer to the central reservation channels, with their
+-- own discount or rates (weekday WD, weekend WE, by number of guests) and minimum stay.
+CREATE TABLE IF NOT EXISTS VM_YieldSeasonDisc (
+    VM_YieldSeasonDiscID INTEGER PRIMARY KEY,
+    SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    DiscountCodeID int NOT NULL,
+    DiscountPercentage decimal(19,4) NULL,
+    DiscountAmount decimal(19,4) NULL,
+    RatePerOne_WD decimal(19,4) NULL,
+    RatePerTwo_WD decimal(19,4) NULL,
+    RatePerThree_WD decimal(19,4) NULL,
+    RatePerFour_WD decimal(19,4) NULL,
+    RatePerFive_WD decimal(19,4) NULL,
+    RatePerSix_WD decimal(19,4) NULL,
+    RatePerOne_WE decimal(19,4) NULL,
+    RatePerTwo_WE decimal(19,4) NULL,
+    RatePerThree_WE decimal(19,4) NULL,
+    RatePerFour_WE decimal(19,4) NULL,
+    RatePerFive_WE decimal(19,4) NULL,
+    RatePerSix_WE decimal(19,4) NULL,
+    MinNightStay int NULL
+);
+
+-- The rate changes of single days (peak dates) by room type and discount code, as the rate
+-- override screens keep them (rates per 1 to 6 persons; _WD week days, _WE weekends).
+CREATE TABLE IF NOT EXISTS TWRateChange (
+    TW_RateChangeID INTEGER PRIMARY KEY,
+    AvailDate datetime NOT NULL,
+    RoomTypeID int NOT NULL,
+    DiscountCodeID int NULL,
+    DiscountTypeID int NULL,
+    Description nvarchar(50) NULL,
+    DiscountAmount decimal(19,4) NULL,
+    DiscountPercentage decimal(19,4) NULL,
+    TierLevelID int NULL,
+    RatePerOne decimal(19,4) NULL, RatePerTwo decimal(19,4) NULL, RatePerThree decimal(19,4) NULL,
+    RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL,
+    RatePerOne_WD decimal(19,4) NULL, RatePerTwo_WD decimal(19,4) NULL, RatePerThree_WD decimal(19,4) NULL,
+    RatePerFour_WD decimal(19,4) NULL, RatePerFive_WD decimal(19,4) NULL, RatePerSix_WD decimal(19,4) NULL,
+    RatePerOne_WE decimal(19,4) NULL, RatePerTwo_WE decimal(19,4) NULL, RatePerThree_WE decimal(19,4) NULL,
+    RatePerFour_WE decimal(19,4) NULL, RatePerFive_WE decimal(19,4) NULL, RatePerSix_WE decimal(19,4) NULL,
+    UserOverride bit NOT NULL DEFAULT 0,
+    Status int NULL,
+    Modified bit NOT NULL DEFAULT 0
+);
