@@ -561,7 +561,7 @@ CREATE TABLE Room (
 -- Tables of the program's core that the services above read and write, with the columns they
 -- use (made only when the core schema above has not made them: a fuller definition of one of
 -- them belongs above this block, not after it). Accounting codes: AcctTypeID 1
--- revenue, 2 payment; AcctRevTypeID 1 tax. Reservations: ResStatusID 2 checked in.
+-- revenue, 2 payment; AcctRevTypeID 1 tax. Reservations: ResStatusID 1 checked in.
 CREATE TABLE IF NOT EXISTS AccountingCode (
     AcctCodeID INTEGER PRIMARY KEY,
     AcctCode nvarchar(20) NOT NULL DEFAULT '',
@@ -635,10 +635,6 @@ CREATE TABLE IF NOT EXISTS Reservation (
     NumKids int NULL,
     ResStatusID int NOT NULL DEFAULT 1,
     DoNotDisturb bit NOT NULL DEFAULT 0
-);
-CREATE TABLE IF NOT EXISTS ResSubFolio (
-    ResSubFolioID INTEGER PRIMARY KEY,
-    ResID int NOT NULL
 );
 CREATE TABLE IF NOT EXISTS GroupSubFolio (
     GroupSubFolioID INTEGER PRIMARY KEY,
@@ -1046,7 +1042,8 @@ CREATE TABLE GroupAllocation (
     AllocationDropDate datetime NULL,
     ResStatusID int NULL,
     GuaranteeType int NULL,
-    InternalComment nvarchar(255) NULL
+    InternalComment nvarchar(255) NULL,
+    HSP_GroupID int NULL
 );
 -- The nights of a reservation's rate: the rack rate of its tier, an override and the discount.
 CREATE TABLE ResRateTier (
@@ -2268,3 +2265,813 @@ CREATE TABLE IF NOT EXISTS TWRateChange (
     Status int NULL,
     Modified bit NOT NULL DEFAULT 0
 );
+
+-- The confirmation and cancellation policy codes each central reservation channel knows.
+CREATE TABLE IF NOT EXISTS TW_ConfirmationCode (
+    TW_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS TW_CXLCode (
+    TW_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SY_ConfirmationCode (
+    SY_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS SY_CXLCode (
+    SY_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TC_ConfirmationCode (
+    TC_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS TC_CXLCode (
+    TC_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS GR_ConfirmationCode (
+    GR_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS GR_CXLCode (
+    GR_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IL_ConfirmationCode (
+    IL_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS IL_CXLCode (
+    IL_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS WI_ConfirmationCode (
+    WI_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS WI_CXLCode (
+    WI_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SM_ConfirmationCode (
+    SM_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS SM_CXLCode (
+    SM_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EY_ConfirmationCode (
+    EY_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS EY_CXLCode (
+    EY_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS PG_ConfirmationCode (
+    PG_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS PG_CXLCode (
+    PG_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS MR_ConfirmationCode (
+    MR_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS MR_CXLCode (
+    MR_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IP_ConfirmationCode (
+    IP_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS IP_CXLCode (
+    IP_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS VM_RT_ConfirmationCode (
+    VM_RT_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS VM_RT_CXLCode (
+    VM_RT_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EX_ConfirmationCode (
+    EX_ConfirmationCodeID INTEGER PRIMARY KEY,
+    ConfCode nvarchar(10) NOT NULL DEFAULT '',
+    ConfCodeDesc nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS EX_CXLCode (
+    EX_CXLCodeID INTEGER PRIMARY KEY,
+    CodeDesc nvarchar(100) NOT NULL DEFAULT '',
+    ListOrderID int NOT NULL DEFAULT 0
+);
+
+-- The cutoff (days before arrival) and threshold each channel season keeps for a room type.
+CREATE TABLE IF NOT EXISTS TW_Cutoff (
+    TW_CutoffID INTEGER PRIMARY KEY,
+    TW_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SY_Cutoff (
+    SY_CutoffID INTEGER PRIMARY KEY,
+    SY_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TC_Cutoff (
+    TC_CutoffID INTEGER PRIMARY KEY,
+    TC_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS GR_Cutoff (
+    GR_CutoffID INTEGER PRIMARY KEY,
+    GR_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IL_Cutoff (
+    IL_CutoffID INTEGER PRIMARY KEY,
+    IL_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS WI_Cutoff (
+    WI_CutoffID INTEGER PRIMARY KEY,
+    WI_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SM_Cutoff (
+    SM_CutoffID INTEGER PRIMARY KEY,
+    SM_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EY_Cutoff (
+    EY_CutoffID INTEGER PRIMARY KEY,
+    EY_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS PG_Cutoff (
+    PG_CutoffID INTEGER PRIMARY KEY,
+    PG_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS MR_Cutoff (
+    MR_CutoffID INTEGER PRIMARY KEY,
+    MR_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IP_Cutoff (
+    IP_CutoffID INTEGER PRIMARY KEY,
+    IP_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS VM_RT_Cutoff (
+    VM_RT_CutoffID INTEGER PRIMARY KEY,
+    VM_RT_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EX_Cutoff (
+    EX_CutoffID INTEGER PRIMARY KEY,
+    EX_SeasonID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    RTCutoff int NOT NULL DEFAULT 0,
+    Threshold int NOT NULL DEFAULT 0
+);
+-- The banquet and catering (HSP) and revenue-management interfaces' accounts.
+CREATE TABLE DeviceInterface_BC (
+    INTID INTEGER PRIMARY KEY,
+    acnt_type nvarchar(50) NULL,
+    Keycode nvarchar(100) NULL,
+    PC nvarchar(100) NULL,
+    Opt nvarchar(100) NULL,
+    url nvarchar(255) NULL,
+    is_used bit NOT NULL DEFAULT 0
+);
+CREATE TABLE DeviceInterface_RM (
+    INTID INTEGER PRIMARY KEY,
+    acnt_type nvarchar(50) NULL,
+    url nvarchar(255) NULL,
+    UserID nvarchar(100) NULL,
+    Password nvarchar(100) NULL,
+    PollingInterval int NOT NULL DEFAULT 10,
+    is_used bit NOT NULL DEFAULT 0
+);
+
+-- Internet charges providers' settings and the code internet charges post to.
+ALTER TABLE DeviceInterface_IC ADD COLUMN ip_address nvarchar(50) NULL;
+ALTER TABLE DeviceInterface_IC ADD COLUMN ip_port nvarchar(10) NULL;
+ALTER TABLE DeviceInterface_IC ADD COLUMN allowcash bit NOT NULL DEFAULT 0;
+ALTER TABLE DeviceInterface_IC ADD COLUMN username nvarchar(50) NULL;
+ALTER TABLE DeviceInterface_IC ADD COLUMN password nvarchar(50) NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN guest_charges int NULL;
+
+-- The plan codes each channel season offers for a room type (RoomTypeID of the hotel), with the
+-- rooms allocated to them and their confirmation and cancellation codes.
+CREATE TABLE IF NOT EXISTS TW_Discount (
+    TW_DiscountID INTEGER PRIMARY KEY,
+    TW_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SY_Discount (
+    SY_DiscountID INTEGER PRIMARY KEY,
+    SY_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TC_Discount (
+    TC_DiscountID INTEGER PRIMARY KEY,
+    TC_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS GR_Discount (
+    GR_DiscountID INTEGER PRIMARY KEY,
+    GR_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IL_Discount (
+    IL_DiscountID INTEGER PRIMARY KEY,
+    IL_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS WI_Discount (
+    WI_DiscountID INTEGER PRIMARY KEY,
+    WI_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SM_Discount (
+    SM_DiscountID INTEGER PRIMARY KEY,
+    SM_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EY_Discount (
+    EY_DiscountID INTEGER PRIMARY KEY,
+    EY_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS PG_Discount (
+    PG_DiscountID INTEGER PRIMARY KEY,
+    PG_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS MR_Discount (
+    MR_DiscountID INTEGER PRIMARY KEY,
+    MR_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS IP_Discount (
+    IP_DiscountID INTEGER PRIMARY KEY,
+    IP_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS VM_RT_Discount (
+    VM_RT_DiscountID INTEGER PRIMARY KEY,
+    VM_RT_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS EX_Discount (
+    EX_DiscountID INTEGER PRIMARY KEY,
+    EX_SeasonID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    PlanCodeID int NOT NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
+
+-- Payments: card authorizations and their requests (CCAuthDtl), the processor settings in use
+-- (DeviceInterface_CC), the pin pad lanes, settlement batches, folio postings and their taxes,
+-- city ledger accounts, invoices and payments, travel agent commissions and room owners.
+CREATE TABLE IF NOT EXISTS CCAuthDtl (
+    CCAuthDtlID INTEGER PRIMARY KEY,
+    CCAuthID int NOT NULL,
+    CCTransReqID int NOT NULL DEFAULT 0,
+    AuthAmount decimal(19,4) NOT NULL DEFAULT 0,
+    ChargeAmount decimal(19,4) NOT NULL DEFAULT 0,
+    ResponseCode nvarchar(10) NULL,
+    ResponseText nvarchar(255) NULL,
+    AuthCode nvarchar(20) NULL,
+    VoiceAuth bit NOT NULL DEFAULT 0,
+    MLTranID nvarchar(50) NULL,
+    TxnNumber nvarchar(50) NULL,
+    RetrievalRefNum nvarchar(50) NULL,
+    Duration int NOT NULL DEFAULT 0,
+    Offline bit NOT NULL DEFAULT 0,
+    DatePosted datetime NULL,
+    EmployeeID int NULL,
+    TransLogID int NULL,
+    CCBatchID int NULL
+);
+CREATE TABLE IF NOT EXISTS CCTransSeq (
+    SeqType INTEGER PRIMARY KEY,
+    SeqNum int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS CCLane (
+    CCLaneID INTEGER PRIMARY KEY,
+    WorkStation nvarchar(100) NULL,
+    TL_Lane nvarchar(50) NULL,
+    ML_Lane nvarchar(50) NULL,
+    ClientMAC nvarchar(50) NULL,
+    IsDefault bit NOT NULL DEFAULT 0,
+    PinPadID int NULL,
+    SigCapture bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS CCBatch (
+    CCBatchID INTEGER PRIMARY KEY,
+    BatchDate datetime NOT NULL,
+    Settled bit NOT NULL DEFAULT 0,
+    ItemCount int NOT NULL DEFAULT 0,
+    TotalAmount decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS CCSigCapture (
+    CCSigCaptureID INTEGER PRIMARY KEY,
+    CCAuthID int NULL,
+    SignatureImage image NULL,
+    CaptureDate datetime NULL
+);
+CREATE TABLE IF NOT EXISTS CashTransLogDtl (
+    CashTransLogDtlID INTEGER PRIMARY KEY,
+    CashTransLogID int NOT NULL,
+    AcctCodeID int NOT NULL,
+    Amount decimal(19,4) NOT NULL DEFAULT 0,
+    PostedDate datetime NULL
+);
+CREATE TABLE IF NOT EXISTS PostFlags (
+    PostFlagsID INTEGER PRIMARY KEY,
+    RoomAcctCodeID int NULL,
+    TaxExemptDays int NULL,
+    RevTaxInclusive bit NOT NULL DEFAULT 0,
+    SalesTaxInclusive bit NOT NULL DEFAULT 0,
+    PointsAcctCodeID int NULL,
+    IncentiveRoomAcctCodeID int NULL,
+    IncentiveResAcctCodeID int NULL
+);
+CREATE TABLE IF NOT EXISTS RevTax (
+    RevTaxID INTEGER PRIMARY KEY,
+    RevAcctCodeID int NULL,
+    AcctCodeID int NOT NULL,
+    TaxPercent decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS YieldSeasonalDiscount (
+    YieldSeasonalDiscountID INTEGER PRIMARY KEY,
+    DiscountCodeID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    StartDate datetime NOT NULL,
+    EndDate datetime NOT NULL,
+    DiscountPercentage decimal(19,4) NULL,
+    DiscountAmount decimal(19,4) NULL
+);
+CREATE TABLE IF NOT EXISTS ResActivity (
+    ResActivityID INTEGER PRIMARY KEY,
+    ResID int NULL,
+    GroupID int NULL,
+    ActivityDate datetime NOT NULL,
+    AcctCodeID int NOT NULL,
+    Description nvarchar(100) NULL,
+    Amount decimal(19,4) NOT NULL DEFAULT 0,
+    Posted bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS ECOReason (
+    ECOReasonID INTEGER PRIMARY KEY,
+    ResSubFolioID int NOT NULL,
+    Reason nvarchar(255) NULL,
+    EmployeeID int NULL,
+    ReasonDate datetime NULL
+);
+CREATE TABLE IF NOT EXISTS GuestIncentive (
+    GuestIncentiveID INTEGER PRIMARY KEY,
+    GuestHistoryID int NOT NULL,
+    CashTransLogID int NULL,
+    Points decimal(19,4) NOT NULL DEFAULT 0,
+    Redeemed bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS FolioSerialNumber (
+    FolioSerialNumberID INTEGER PRIMARY KEY,
+    SubFolioID int NOT NULL,
+    FolioType int NOT NULL,
+    SerialNumber nvarchar(30) NOT NULL,
+    IssueDate datetime NULL
+);
+CREATE TABLE IF NOT EXISTS RevTaxValue (
+    RevTaxValueID INTEGER PRIMARY KEY,
+    CLID int NULL,
+    ResID int NULL,
+    AcctCodeID int NULL,
+    RevTaxExemptValue decimal(19,4) NULL,
+    Country nvarchar(50) NULL,
+    TaxStatus int NULL
+);
+CREATE TABLE IF NOT EXISTS CLMemberCode (
+    MemberCodeID INTEGER PRIMARY KEY,
+    MemberCode nvarchar(20) NOT NULL,
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS CLInvoiceDetail (
+    CLInvoiceDetailID INTEGER PRIMARY KEY,
+    CLID int NOT NULL,
+    CLInvoiceID int NULL,
+    CashTransLogID int NULL,
+    HouseAcctID int NULL,
+    AcctCodeID int NULL,
+    PostingDate datetime NULL,
+    InvoiceAmt decimal(19,4) NOT NULL DEFAULT 0,
+    Description nvarchar(100) NULL,
+    PostedByID int NULL
+);
+CREATE TABLE IF NOT EXISTS CLPayment (
+    CLPaymentID INTEGER PRIMARY KEY,
+    CLID int NOT NULL,
+    CashTransLogID int NULL,
+    Amount decimal(19,4) NOT NULL DEFAULT 0,
+    PaymentDate datetime NULL,
+    Reference nvarchar(50) NULL,
+    AcctCodeID int NULL,
+    Void bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS CLPayDis (
+    CLPayDisID INTEGER PRIMARY KEY,
+    CLPaymentID int NOT NULL,
+    CLInvoiceID int NOT NULL,
+    Amount decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS CLTransactionLog (
+    CLTransactionLogID INTEGER PRIMARY KEY,
+    PostingDate datetime NULL,
+    PostedByID int NULL,
+    EventTypeID int NULL,
+    MemberCodeID int NULL,
+    AcctCodeID int NULL,
+    MemberAmount decimal(19,4) NULL,
+    StartInvoiceID int NULL,
+    EndInvoiceID int NULL
+);
+CREATE TABLE IF NOT EXISTS CLSettings (
+    AgingBase int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS CLStatistic (
+    CLStatisticID INTEGER PRIMARY KEY,
+    CLID int NOT NULL,
+    CurrentYearNights int NOT NULL DEFAULT 0,
+    LastYearNights int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TravelAgent (
+    TravelAgentID INTEGER PRIMARY KEY,
+    IATA nvarchar(20) NOT NULL DEFAULT '',
+    AgencyName nvarchar(100) NULL,
+    Addr1 nvarchar(100) NULL,
+    Addr2 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    State nvarchar(50) NULL,
+    Zip nvarchar(20) NULL,
+    CountryID int NULL,
+    ContactFName nvarchar(50) NULL,
+    ContactLName nvarchar(50) NULL,
+    CountryCode nvarchar(5) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    TelExt nvarchar(10) NULL,
+    Fax nvarchar(30) NULL,
+    FedID nvarchar(30) NULL,
+    CommissionPercent decimal(19,4) NULL,
+    TASourceID int NULL
+);
+CREATE TABLE IF NOT EXISTS TACurrentDetail (
+    TACurrentDetailID INTEGER PRIMARY KEY,
+    TravelAgentID int NOT NULL,
+    ResID int NULL,
+    ConfNumber nvarchar(20) NULL,
+    ArrivalDate datetime NULL,
+    DepartureDate datetime NULL,
+    RoomNumber nvarchar(10) NULL,
+    GuestName nvarchar(100) NULL,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    CommPercent decimal(19,4) NOT NULL DEFAULT 0,
+    Commission decimal(19,4) NOT NULL DEFAULT 0,
+    CheckNumber nvarchar(20) NULL,
+    CheckDate datetime NULL,
+    Reconciled bit NOT NULL DEFAULT 0,
+    ModifiedByID int NULL,
+    ModifiedDate datetime NULL,
+    Void bit NOT NULL DEFAULT 0,
+    CashTransLogID int NULL
+);
+CREATE TABLE IF NOT EXISTS TALog (
+    TALogID INTEGER PRIMARY KEY,
+    ActionID int NOT NULL,
+    StartCheck int NULL,
+    EndCheck int NULL,
+    EmployeeID int NULL,
+    TransDate datetime NULL
+);
+CREATE TABLE IF NOT EXISTS OwnerFeeDetail (
+    OwnerFeeDetailID INTEGER PRIMARY KEY,
+    OwnerHistoryDetailID int NOT NULL,
+    AcctCodeID int NULL,
+    FeePercent decimal(19,4) NULL,
+    FlatAmount decimal(19,4) NULL,
+    FeeAmount decimal(19,4) NULL
+);
+CREATE TABLE IF NOT EXISTS OwnerLog (
+    OwnerLogID INTEGER PRIMARY KEY,
+    ActionID int NOT NULL,
+    StartCheck int NULL,
+    CheckCount int NULL,
+    EmployeeID int NULL,
+    PostingDate datetime NULL
+);
+ALTER TABLE DeviceInterface_CC ADD COLUMN authtype int NOT NULL DEFAULT 0;
+ALTER TABLE DeviceInterface_CC ADD COLUMN fa_days int NOT NULL DEFAULT 0;
+ALTER TABLE DeviceInterface_CC ADD COLUMN per_day decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE DeviceInterface_CC ADD COLUMN maxdaystoauth int NOT NULL DEFAULT 0;
+ALTER TABLE DeviceInterface_CC ADD COLUMN one_time bit NOT NULL DEFAULT 0;
+ALTER TABLE DeviceInterface_CC ADD COLUMN PartialAuths bit NOT NULL DEFAULT 0;
+ALTER TABLE DeviceInterface_CC ADD COLUMN IsHybrid bit NOT NULL DEFAULT 0;
+ALTER TABLE DeviceInterface_CC ADD COLUMN TokenFlag bit NOT NULL DEFAULT 0;
+ALTER TABLE CCAuth ADD COLUMN DatePosted datetime NULL;
+ALTER TABLE CCAuth ADD COLUMN CCNum nvarchar(255) NULL;
+ALTER TABLE CCAuth ADD COLUMN ExpDate nvarchar(10) NULL;
+ALTER TABLE CCAuth ADD COLUMN TrackOne nvarchar(255) NULL;
+ALTER TABLE CCAuth ADD COLUMN AuxData nvarchar(255) NULL;
+ALTER TABLE CCAuth ADD COLUMN CCAuthStatusID int NOT NULL DEFAULT 1;
+ALTER TABLE CCAuth ADD COLUMN ResSubFolioID int NULL;
+ALTER TABLE CCAuth ADD COLUMN GroupSubFolioID int NULL;
+ALTER TABLE CCAuth ADD COLUMN HouseAcctID int NULL;
+ALTER TABLE CCAuth ADD COLUMN TicketID int NULL;
+ALTER TABLE CCAuth ADD COLUMN NameOnCard nvarchar(100) NULL;
+ALTER TABLE CCAuth ADD COLUMN IsOverride bit NOT NULL DEFAULT 0;
+ALTER TABLE CCAuth ADD COLUMN DriverLicense nvarchar(50) NULL;
+ALTER TABLE CCAuth ADD COLUMN POSDataCode nvarchar(50) NULL;
+ALTER TABLE CCAuth ADD COLUMN EmployeeID int NULL;
+ALTER TABLE CCAuth ADD COLUMN ParentID int NULL;
+ALTER TABLE CCAuth ADD COLUMN Token nvarchar(100) NULL;
+ALTER TABLE CCAuth ADD COLUMN Elavon_COF nvarchar(10) NULL;
+ALTER TABLE CCAuth ADD COLUMN CCSigCaptureID int NULL;
+ALTER TABLE CCAuth ADD COLUMN TransDate nvarchar(20) NULL;
+ALTER TABLE CCAuth ADD COLUMN TransTime nvarchar(20) NULL;
+ALTER TABLE CCAuth ADD COLUMN TransID nvarchar(50) NULL;
+ALTER TABLE CCAuth ADD COLUMN RetrievalRefNum nvarchar(50) NULL;
+ALTER TABLE CCAuth ADD COLUMN ACI nvarchar(10) NULL;
+ALTER TABLE CCAuth ADD COLUMN MLTranID nvarchar(50) NULL;
+ALTER TABLE CCAuth ADD COLUMN TxnNumber nvarchar(50) NULL;
+ALTER TABLE CCAuth ADD COLUMN Compliance nvarchar(50) NULL;
+ALTER TABLE CashieringTransLog ADD COLUMN CLID int NULL;
+ALTER TABLE CashieringTransLog ADD COLUMN CheckNumber nvarchar(20) NULL;
+ALTER TABLE CashieringTransLog ADD COLUMN CLInvoiceID int NULL;
+ALTER TABLE AccountingCode ADD COLUMN DetailDailyCategory int NULL;
+ALTER TABLE AccountingCode ADD COLUMN PaymentMethodID int NULL;
+ALTER TABLE AccountingCode ADD COLUMN IsMgmtFee bit NOT NULL DEFAULT 0;
+ALTER TABLE GroupSubFolio ADD COLUMN FolioNumber nvarchar(2) NULL;
+ALTER TABLE GroupSubFolio ADD COLUMN ResStatusID int NULL;
+ALTER TABLE GroupSubFolio ADD COLUMN CurrentCCAuthID int NULL;
+ALTER TABLE GroupSubFolio ADD COLUMN PaymentMethodID int NULL;
+ALTER TABLE Reservation ADD COLUMN EarlyCheckOut bit NOT NULL DEFAULT 0;
+ALTER TABLE Reservation ADD COLUMN EarlyCheckOutDate datetime NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN CashTransLogID int NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN OverrideAmt decimal(19,4) NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN OverrideReason int NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN CheckNumber nvarchar(20) NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN CheckDate datetime NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN ConfNumber nvarchar(20) NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN ArrivalDate datetime NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN DepartureDate datetime NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN GuestName nvarchar(100) NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN RoomRevenue decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN FeeAmount decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN Nights int NOT NULL DEFAULT 0;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN PostedByID int NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN AcctPeriodID int NULL;
+ALTER TABLE OwnerHistoryDetail ADD COLUMN DetailCatID int NULL;
+ALTER TABLE Owner ADD COLUMN OwnerFName nvarchar(50) NULL;
+ALTER TABLE Owner ADD COLUMN OwnerLName nvarchar(50) NULL;
+ALTER TABLE Owner ADD COLUMN Addr1 nvarchar(100) NULL;
+ALTER TABLE Owner ADD COLUMN Addr2 nvarchar(100) NULL;
+ALTER TABLE Owner ADD COLUMN City nvarchar(50) NULL;
+ALTER TABLE Owner ADD COLUMN State nvarchar(50) NULL;
+ALTER TABLE Owner ADD COLUMN Zip nvarchar(20) NULL;
+ALTER TABLE Owner ADD COLUMN CountryID int NULL;
+ALTER TABLE Owner ADD COLUMN CountryCode nvarchar(5) NULL;
+ALTER TABLE Owner ADD COLUMN AreaCode nvarchar(10) NULL;
+ALTER TABLE Owner ADD COLUMN Telephone nvarchar(30) NULL;
+ALTER TABLE Owner ADD COLUMN TelExt nvarchar(10) NULL;
+ALTER TABLE Owner ADD COLUMN Fax nvarchar(30) NULL;
+ALTER TABLE Owner ADD COLUMN FaxExt nvarchar(10) NULL;
+ALTER TABLE Owner ADD COLUMN Email nvarchar(100) NULL;
+ALTER TABLE Owner ADD COLUMN FedID nvarchar(30) NULL;
+ALTER TABLE Owner ADD COLUMN Form1099 bit NOT NULL DEFAULT 0;
+ALTER TABLE Owner ADD COLUMN OwnerCatCodeID int NULL;
+ALTER TABLE Owner ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE Owner ADD COLUMN PhoneTypeID2 int NULL;
+ALTER TABLE CityLedger ADD COLUMN CLAcct nvarchar(20) NULL;
+ALTER TABLE CityLedger ADD COLUMN Company nvarchar(100) NULL;
+ALTER TABLE CityLedger ADD COLUMN Addr1 nvarchar(100) NULL;
+ALTER TABLE CityLedger ADD COLUMN Addr2 nvarchar(100) NULL;
+ALTER TABLE CityLedger ADD COLUMN City nvarchar(50) NULL;
+ALTER TABLE CityLedger ADD COLUMN State nvarchar(50) NULL;
+ALTER TABLE CityLedger ADD COLUMN Zip nvarchar(20) NULL;
+ALTER TABLE CityLedger ADD COLUMN CountryID int NULL;
+ALTER TABLE CityLedger ADD COLUMN CountryCode nvarchar(5) NULL;
+ALTER TABLE CityLedger ADD COLUMN AreaCode nvarchar(10) NULL;
+ALTER TABLE CityLedger ADD COLUMN Telephone nvarchar(30) NULL;
+ALTER TABLE CityLedger ADD COLUMN TelExt nvarchar(10) NULL;
+ALTER TABLE CityLedger ADD COLUMN Fax nvarchar(30) NULL;
+ALTER TABLE CityLedger ADD COLUMN FaxAreaCode nvarchar(10) NULL;
+ALTER TABLE CityLedger ADD COLUMN FaxExt nvarchar(10) NULL;
+ALTER TABLE CityLedger ADD COLUMN Email nvarchar(100) NULL;
+ALTER TABLE CityLedger ADD COLUMN ContactFName nvarchar(50) NULL;
+ALTER TABLE CityLedger ADD COLUMN ContactLName nvarchar(50) NULL;
+ALTER TABLE CityLedger ADD COLUMN BillAddr1 nvarchar(100) NULL;
+ALTER TABLE CityLedger ADD COLUMN BillAddr2 nvarchar(100) NULL;
+ALTER TABLE CityLedger ADD COLUMN BillCity nvarchar(50) NULL;
+ALTER TABLE CityLedger ADD COLUMN BillState nvarchar(50) NULL;
+ALTER TABLE CityLedger ADD COLUMN BillZip nvarchar(20) NULL;
+ALTER TABLE CityLedger ADD COLUMN BillCountryID int NULL;
+ALTER TABLE CityLedger ADD COLUMN BillAll bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN CreditLimit decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN EMailInvoices bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN MemberCodeID int NULL;
+ALTER TABLE CityLedger ADD COLUMN StatusActive bit NOT NULL DEFAULT 1;
+ALTER TABLE CityLedger ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN TaxStatus int NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN TaxNumber nvarchar(30) NULL;
+ALTER TABLE CityLedger ADD COLUMN VATNumber nvarchar(30) NULL;
+ALTER TABLE CityLedger ADD COLUMN DocType int NULL;
+ALTER TABLE CityLedger ADD COLUMN CLLanguage int NULL;
+ALTER TABLE CityLedger ADD COLUMN Remarks nvarchar(500) NULL;
+ALTER TABLE CityLedger ADD COLUMN EndOfMonth bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN TermTypeID int NULL;
+ALTER TABLE CityLedger ADD COLUMN NetDiscount decimal(19,4) NULL;
+ALTER TABLE CityLedger ADD COLUMN DiscWithinDays int NULL;
+ALTER TABLE CityLedger ADD COLUMN SplitPayment bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN AllowOverRide bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN OverrideRateWkday decimal(19,4) NULL;
+ALTER TABLE CityLedger ADD COLUMN OverrideRateWkEnd decimal(19,4) NULL;
+ALTER TABLE CityLedger ADD COLUMN AllowedtoBook1 bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN AllowedtoBook2 bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN AllowedtoBook3 bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE CityLedger ADD COLUMN PhoneTypeID2 int NULL;
+ALTER TABLE CityLedger ADD COLUMN RevTaxExemptCodeID int NULL;
+ALTER TABLE CityLedger ADD COLUMN SalesTaxExemptCodeID int NULL;
+ALTER TABLE CityLedger ADD COLUMN ExemptFixedFee bit NOT NULL DEFAULT 0;
+ALTER TABLE CityLedger ADD COLUMN ExemptFlatTax bit NOT NULL DEFAULT 0;
+ALTER TABLE CLInvoice ADD COLUMN InvoiceDate datetime NULL;
+-- Front office settings: the supervisor password that overrides availability and stay rules
+-- (none: no override) and whether the first night is posted at check-in.
+ALTER TABLE SystemParam ADD COLUMN OverridePassword nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN PostRoomTaxOnCheckIn bit NOT NULL DEFAULT 0;
+
+-- Settings kept as one serialized value under a key (the electronic locks configuration), and
+-- the key cards made for reservations.
+CREATE TABLE IF NOT EXISTS GeneralStorage (
+    StorageKey nvarchar(100) PRIMARY KEY,
+    StorageValue ntext NULL
+);
+CREATE TABLE IF NOT EXISTS ElectronicLockKey (
+    ElectronicLockKeyID INTEGER PRIMARY KEY,
+    ResID int NOT NULL,
+    RoomNumber nvarchar(10) NULL,
+    Encoder nvarchar(50) NULL,
+    IsDuplicate bit NOT NULL DEFAULT 0,
+    CreatedDate datetime NOT NULL,
+    EmployeeID int NULL
+);
+ALTER TABLE MaintPreventativeWorkOrder ADD COLUMN OwnerID int NULL;
+
+-- The loyalty program's tier codes with the description shown on the reservation.
+CREATE TABLE IF NOT EXISTS LORDATIX_Tier (
+    LORDATIX_TierID INTEGER PRIMARY KEY,
+    Tier nvarchar(10) NOT NULL DEFAULT '',
+    Description nvarchar(255) NULL
+);
+-- System settings the screens read through Management.GetSystemParam.
+ALTER TABLE SystemParam ADD COLUMN TaxInclusive bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TaxName nvarchar(20) NULL;
+ALTER TABLE SystemParam ADD COLUMN NumberAcctPeriods int NOT NULL DEFAULT 12;
+ALTER TABLE SystemParam ADD COLUMN SetRoomDirtyOnCheckOut bit NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN SMTP_Server nvarchar(100) NULL;
+ALTER TABLE SystemParam ADD COLUMN SystemDate datetime NULL;

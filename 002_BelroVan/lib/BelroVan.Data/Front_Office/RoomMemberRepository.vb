@@ -98,12 +98,12 @@ Namespace Front_Office.RoomMember
         End Function
 
         ''' <summary>
-        ''' Whether every reservation in house on the date (checked in, ResStatusID 2) has a room
+        ''' Whether every reservation in house on the date (checked in, ResStatusID 1) has a room
         ''' member for each of its guests (adults and children).
         ''' </summary>
         Public Function AreAllRoomMembersRegistered(auditDate As Date) As Boolean
             Return CInt(DataAccess.Current.Scalar(
-                "SELECT COUNT(*) FROM Reservation r WHERE r.ResStatusID = 2 AND date(r.ArrivalDate) <= date(@p0) AND date(r.DepartureDate) > date(@p0) " &
+                "SELECT COUNT(*) FROM Reservation r WHERE r.ResStatusID = 1 AND date(r.ArrivalDate) <= date(@p0) AND date(r.DepartureDate) > date(@p0) " &
                 "AND (SELECT COUNT(*) FROM ResRoomMember rm WHERE rm.ResID = r.ResID) < IFNULL(r.NumAdults, 0) + IFNULL(r.NumKids, 0)", auditDate)) = 0
         End Function
 

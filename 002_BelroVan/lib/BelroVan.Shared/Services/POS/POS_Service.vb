@@ -287,8 +287,8 @@ Namespace Services.POS
                 Case 1
                     Return RowMapper.Map(Of POS_BillToFolio)(Db.Query(
                         "SELECT f.ResSubFolioID AS FolioID, rm.RoomNumber || ' - ' || IFNULL(g.LastName, '') || ' (' || f.ResSubFolioID || ')' AS FolioDescription " &
-                        "FROM ResSubFolio f INNER JOIN Reservation r ON r.ResID = f.ResID INNER JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
-                        "WHERE rm.RoomNumber = @p0 AND r.ResStatusID = 2 ORDER BY f.ResSubFolioID", If(account, "").Trim()))
+                        "FROM ReservationSubFolio f INNER JOIN Reservation r ON r.ResID = f.ResID INNER JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
+                        "WHERE rm.RoomNumber = @p0 AND r.ResStatusID = 1 ORDER BY f.ResSubFolioID", If(account, "").Trim()))
                 Case 2
                     Return RowMapper.Map(Of POS_BillToFolio)(Db.Query(
                         "SELECT HouseAcctID AS FolioID, Description AS FolioDescription FROM HouseAccount WHERE HouseAcctID = @p0", Val(account)))
