@@ -45,7 +45,7 @@ Public Class frmAccTra_AccDet
 
     Private Sub frmAccTra_AccDet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim translate As Business.Translate = Business.Globals.Translate()
+        Dim translate As Business.Translate = New Business.Globals.Translate()
         translate.TranslateForm(Me)
 
         LoadCombo()

@@ -238,7 +238,7 @@ Cont:
 
     Private Sub frmAdmForOcc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        With BelroVan.Business.Globals.Translate
+        With New BelroVan.Business.Globals.Translate
             .TranslateForm(Me)
         End With
 

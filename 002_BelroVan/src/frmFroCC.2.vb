@@ -374,7 +374,7 @@ Partial Public Class frmFroCC
     Private Sub MyOnNew()
         Dim dtParms As DataTable = CreditCard.GetCCParms
         Dim drParms As DataRow
-        Dim tr As Business.Translate = Globals.Translate
+        Dim tr As Business.Translate = New Globals.Translate
 
         tr.TranslateForm(Me)
 

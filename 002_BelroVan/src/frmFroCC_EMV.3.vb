@@ -427,7 +427,7 @@ Partial Public Class frmFroCC_EMV
                                                  intCCTransReq,
                                                  decAuthAmount, 0, "", "", 0, Not mblnOnLine)
 
-                    With CC_Interface
+                    With New CC_Interface
                         .CC_Clear()
 
                         .CC_AuthCodeID = mintCCAuthDtlID

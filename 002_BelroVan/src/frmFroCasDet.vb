@@ -289,7 +289,7 @@ Partial Public Class frmFroCasDet
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        Dim translator As BelroVan.Business.Translate = BelroVan.Business.Globals.Translate
+        Dim translator As BelroVan.Business.Translate = New BelroVan.Business.Globals.Translate
         Dim frm As System.Windows.Forms.Form = Me
         translator.TranslateForm(frm)
         OnFormNew()

@@ -150,7 +150,7 @@ Partial Public Class frmFroResMulti
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        Dim oTranslate As Business.Translate = Business.Globals.Translate
+        Dim oTranslate As Business.Translate = New Business.Globals.Translate
         oTranslate.TranslateForm(Me)
         ' The country and SureStay flags are read once, here. A later change in Business.Globals
         ' does not reach a form that is already open.
@@ -171,7 +171,7 @@ Partial Public Class frmFroResMulti
         miTaxStatus6 = intExemptFixedFee
         miTaxStatus7 = intExemptFlatTax
         m_sExemptTaxReason = sExemptTaxReason
-        Dim oTranslate As Business.Translate = Business.Globals.Translate
+        Dim oTranslate As Business.Translate = New Business.Globals.Translate
         oTranslate.TranslateForm(Me)
         ' The suffix is added after TranslateForm, so it is appended to whatever caption the form
         ' holds at that point, and the suffix itself is not translated. For plan "BAR", a caption
@@ -199,7 +199,7 @@ Partial Public Class frmFroResMulti
         m_sExemptTaxReason = sExemptTaxReason
         mSalesTaxExemptCode = SalesTaxExemptCode
         mRevTaxExemptCode = RevTaxExemptCode
-        Dim oTranslate As Business.Translate = Business.Globals.Translate
+        Dim oTranslate As Business.Translate = New Business.Globals.Translate
         oTranslate.TranslateForm(Me)
         mItalyLocal = Business.Globals.Country.IsItalyLocal
         mMexicoLocal = Business.Globals.Country.IsMexicoLocal

@@ -75,7 +75,7 @@ Public Class frmFroResResWai
     Private Sub frmFroResResWai_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' LOAD THIS FIRST
-        With Globals.Translate
+        With New Globals.Translate
             ' populate translations
             .TranslateForm(Me)
 

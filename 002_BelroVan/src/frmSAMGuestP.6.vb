@@ -407,7 +407,7 @@ Partial Public Class frmSAMGuestP
     ' ***************************************************************************
     Private Sub txtAreaCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAreaCode.KeyUp
 
-        With Business.Globals.VM_App
+        With New Business.Globals.VM_App
             ' Focus moves on only when the area code reaches iTelephonePart1 characters and is all
             ' digits.
             If Len(Trim(txtAreaCode.Text)) = .iTelephonePart1 Then
@@ -433,7 +433,7 @@ Partial Public Class frmSAMGuestP
     ' ***************************************************************************
     Private Sub txtPhone_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPhone.KeyUp
 
-        With Business.Globals.VM_App
+        With New Business.Globals.VM_App
             ' Back or Delete at exactly iTelephonePart2 characters means the user has just removed
             ' the dash, so one more character is dropped. With iTelephonePart2 = 3, deleting the
             ' dash from "555-" leaves "555", which becomes "55". Without this, the check below
@@ -469,7 +469,7 @@ Partial Public Class frmSAMGuestP
     ' ***************************************************************************
     Private Sub txtFaxAreaCode_KeyUp(sender As Object, e As KeyEventArgs) Handles txtFaxAreaCode.KeyUp
 
-        With Business.Globals.VM_App
+        With New Business.Globals.VM_App
             ' The fax area code follows the same rule as the phone area code: it advances at
             ' iTelephonePart1 digits.
             If Len(Trim(txtFaxAreaCode.Text)) = .iTelephonePart1 Then
@@ -497,7 +497,7 @@ Partial Public Class frmSAMGuestP
     ' ***************************************************************************
     Private Sub txtFax_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFax.KeyUp
 
-        With Business.Globals.VM_App
+        With New Business.Globals.VM_App
             ' Same dash rule as txtPhone: with iTelephonePart2 = 3, deleting the dash from "555-"
             ' leaves "55", so the dash is not re-sent at once.
             If e.KeyValue = System.Windows.Forms.Keys.Back Or e.KeyValue = System.Windows.Forms.Keys.Delete Then

@@ -17,7 +17,7 @@ Partial Public Class frmSetProGen
 
         ' Translation runs before sbGetData, so the values loaded from the tables are written to
         ' the controls after any text the translation sets.
-        Dim oTrans As Translate = Globals.Translate
+        Dim oTrans As Translate = New Globals.Translate
         oTrans.TranslateForm(CType(Me, System.Windows.Forms.Form))
 
         ' m_bBWTWEnabled starts False and is only ever set to True here; nothing on this form

@@ -57,7 +57,7 @@ Public Class frmSetRatRev
 
     Private Sub frmSetRatRoo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Translate the form
-        Dim oTranslate As Business.Translate = Globals.Translate
+        Dim oTranslate As Business.Translate = New Globals.Translate
         oTranslate.TranslateForm(Me)
 
         ' The flag keeps the grid update and edit handlers from changing rows while the grids are

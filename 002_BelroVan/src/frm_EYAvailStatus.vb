@@ -118,7 +118,7 @@ Public Class frm_EYAvailStatus
     Private Sub frm_EYAvailStatus_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim dToday As Date
         Dim oTranslate As BelroVan.Business.Translate = _
-               BelroVan.Business.Globals.Translate
+               New BelroVan.Business.Globals.Translate
         oTranslate.TranslateForm(Me)
 
         m_bLoading = True

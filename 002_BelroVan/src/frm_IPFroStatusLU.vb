@@ -34,7 +34,7 @@ Public Class frm_IPFroStatusLU
     End Enum
 
     Private Sub frm_IPFroStatusLU_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        With Globals.Translate
+        With New Globals.Translate
             .TranslateForm(Me)
         End With
 
