@@ -205,9 +205,9 @@ Public Class clAuditReports
 
         ' The period count comes from the first system parameter row and replaces the default of
         ' 12.
-        iNumberAcctPeriods = CInt(GetSystemParam().Tables(0).Rows(0).Item("NumberAcctPeriods"))
+        iNumberAcctPeriods = CInt(Business.Management.GetSystemParam().Tables(0).Rows(0).Item("NumberAcctPeriods"))
         ' Tax-inclusive setups pass 0 to the history query, others pass 1.
-        If CBool(GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")) Then iTaxID = 0 Else iTaxID = 1
+        If CBool(Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive")) Then iTaxID = 0 Else iTaxID = 1
         Select Case sRepName
             Case "SOURCE"
                 sAcctID = "ACCT"

@@ -377,7 +377,7 @@ Public Class frmSAMRepHistOth
 
     ' The tax option is offered only when the system is tax-inclusive. Otherwise it stays hidden
     ' and unchecked, so reports run tax-exclusive.
-    If CBool(GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive")) Then
+    If CBool(Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive")) Then
       ChkIncludeTax.Visible = True
       ChkIncludeTax.Checked = True
     Else

@@ -394,16 +394,16 @@ Partial Public Class frmSetPCRate
                             ' ValidateRateLimits returns one result. Any result other than enValid
                             ' produces a warning that the user may override.
                             Select Case Business.Management.ValidateRateLimits(CDec(strTmp1), mdecPrevRate)
-                                Case Management.enRateValidResult.enGreaterThanLimit
+                                Case Business.Management.enRateValidResult.enGreaterThanLimit
                                     strTmp = m_sMsg_Amount_IsGreaterThan_Fixed_Exception_Limit
 
-                                Case Management.enRateValidResult.enLessThanLimit
+                                Case Business.Management.enRateValidResult.enLessThanLimit
                                     strTmp = m_sMsg_Amount_IsLessThan_Fixed_Exception_Limit
 
-                                Case Management.enRateValidResult.enChangeGreaterLimit
+                                Case Business.Management.enRateValidResult.enChangeGreaterLimit
                                     strTmp = m_sMsg_Amount_HasChangedMoreThan_Fixed_Exception_
 
-                                Case Management.enRateValidResult.enValid
+                                Case Business.Management.enRateValidResult.enValid
                                     strTmp = ""
 
                             End Select

@@ -1,5 +1,6 @@
 Option Compare Text
 Imports System.Windows.Forms
+Imports BelroVan.Business
 Imports BelroVan.Business.Management
 
 ''' <summary>

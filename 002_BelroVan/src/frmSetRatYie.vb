@@ -217,17 +217,17 @@ Public Class frmSetRatYie
       ' its id in column 0.
       If cbUseRT.Checked Then
          marrTier.Add(New ComboArray(m_sMsg_4_Base & _
-                  " -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 0), _
+                  " -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 0), _
                   0))
-         marrTier.Add(New ComboArray("1 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 1), 1))
-         marrTier.Add(New ComboArray("2 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 2), 2))
-         marrTier.Add(New ComboArray("3 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 3), 3))
-         marrTier.Add(New ComboArray("4 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 4), 4))
-         marrTier.Add(New ComboArray("5 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 5), 5))
-         marrTier.Add(New ComboArray("6 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 6), 6))
-         marrTier.Add(New ComboArray("7 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 7), 7))
-         marrTier.Add(New ComboArray("8 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 8), 8))
-         marrTier.Add(New ComboArray("9 -" & Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 9), 9))
+         marrTier.Add(New ComboArray("1 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 1), 1))
+         marrTier.Add(New ComboArray("2 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 2), 2))
+         marrTier.Add(New ComboArray("3 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 3), 3))
+         marrTier.Add(New ComboArray("4 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 4), 4))
+         marrTier.Add(New ComboArray("5 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 5), 5))
+         marrTier.Add(New ComboArray("6 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 6), 6))
+         marrTier.Add(New ComboArray("7 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 7), 7))
+         marrTier.Add(New ComboArray("8 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 8), 8))
+         marrTier.Add(New ComboArray("9 -" & Business.Management.StrRatesTierSeasonAndRoomType(CInt(grdSeason.Item(grdSeason.Row, 0)), CInt(grdRoomTypeConfig.Item(grdRoomTypeConfig.Row, 0)), 9), 9))
       Else
          marrTier.Add(New ComboArray(m_sMsg_4_Base, 0))
          marrTier.Add(New ComboArray("1", 1))

@@ -207,10 +207,10 @@ Partial Public Class frmSetTWOverrideRate
                                             ' itself (enter 120 with no previous rate and 120 is
                                             ' checked against 120).
                                             Select Case Business.Management.ValidateRateLimits(grdDiscounts(e.Row, e.Col), mdecPrevRate)
-                                                Case Management.enRateValidResult.AmountIsGreater : sMsg = m_sMsg_Amount_IsGreaterThan_Fixed_Exception_Limit
-                                                Case Management.enRateValidResult.AmountIsLess : sMsg = m_sMsg_Amount_IsLessThan_Fixed_Exception_Limit
-                                                Case Management.enRateValidResult.AmountHasChanged : sMsg = m_sMsg_Amount_HasChangedMoreThan_Fixed_Exception_
-                                                Case Management.enRateValidResult.AmountIsValid : sMsg = ""
+                                                Case Business.Management.enRateValidResult.AmountIsGreater : sMsg = m_sMsg_Amount_IsGreaterThan_Fixed_Exception_Limit
+                                                Case Business.Management.enRateValidResult.AmountIsLess : sMsg = m_sMsg_Amount_IsLessThan_Fixed_Exception_Limit
+                                                Case Business.Management.enRateValidResult.AmountHasChanged : sMsg = m_sMsg_Amount_HasChangedMoreThan_Fixed_Exception_
+                                                Case Business.Management.enRateValidResult.AmountIsValid : sMsg = ""
                                             End Select
                                         Else
                                             sMsg = m_sMsg_27_Invalid_Peak_Override_Rate

@@ -207,11 +207,11 @@ Partial Public Class frmSetTWOverrideRate
                     End If
 
                     Select Case Business.Management.ValidateRateLimits(CDec(grdRoomTypeConfig(e.Row, e.Col)), mdecRTRatePerOne)
-                        Case Management.enRateValidResult.rvrGreaterThan
+                        Case Business.Management.enRateValidResult.rvrGreaterThan
                             sMsg = m_sMsg_Amount_IsGreaterThan_Fixed_Exception_Limit
-                        Case Management.enRateValidResult.rvrLessThan
+                        Case Business.Management.enRateValidResult.rvrLessThan
                             sMsg = m_sMsg_Amount_IsLessThan_Fixed_Exception_Limit
-                        Case Management.enRateValidResult.rvrChangeMoreThan
+                        Case Business.Management.enRateValidResult.rvrChangeMoreThan
                             sMsg = m_sMsg_Amount_HasChangedMoreThan_Fixed_Exception_
                         Case Else
                             sMsg = ""

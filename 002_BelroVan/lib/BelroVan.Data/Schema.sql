@@ -1761,10 +1761,25 @@ CREATE TABLE IF NOT EXISTS RevMgmtHighOcc (
     Reason nvarchar(100) NULL,
     OneTime bit NOT NULL DEFAULT 0
 );
+-- The budget targets of each day (RevMgmtBudget) or month (RevMgmtBudgetMonthly): occupancy
+-- percent and ADR for week days and weekends.
 CREATE TABLE IF NOT EXISTS RevMgmtBudget (
     BudgetID INTEGER PRIMARY KEY,
     BudgetDate datetime NOT NULL,
-    Budget decimal(19,4) NOT NULL DEFAULT 0
+    DOW nvarchar(3) NULL,
+    WeekdayOcc decimal(9,2) NOT NULL DEFAULT 0,
+    WeekendOcc decimal(9,2) NOT NULL DEFAULT 0,
+    WeekdayADR decimal(19,4) NOT NULL DEFAULT 0,
+    WeekendADR decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS RevMgmtBudgetMonthly (
+    BudgetMonthlyID INTEGER PRIMARY KEY,
+    BudgetMonth datetime NOT NULL,
+    DOW nvarchar(3) NULL,
+    WeekdayOcc decimal(9,2) NOT NULL DEFAULT 0,
+    WeekendOcc decimal(9,2) NOT NULL DEFAULT 0,
+    WeekdayADR decimal(19,4) NOT NULL DEFAULT 0,
+    WeekendADR decimal(19,4) NOT NULL DEFAULT 0
 );
 CREATE TABLE IF NOT EXISTS RevMgmtCTAConfig (
     CTAConfigID INTEGER PRIMARY KEY,
@@ -3075,3 +3090,12 @@ ALTER TABLE SystemParam ADD COLUMN NumberAcctPeriods int NOT NULL DEFAULT 12;
 ALTER TABLE SystemParam ADD COLUMN SetRoomDirtyOnCheckOut bit NOT NULL DEFAULT 1;
 ALTER TABLE SystemParam ADD COLUMN SMTP_Server nvarchar(100) NULL;
 ALTER TABLE SystemParam ADD COLUMN SystemDate datetime NULL;
+
+-- The rate levels a TW season offers, for one room type (RoomTypeID) or all of them (NULL), with the rooms allocated.
+CREATE TABLE IF NOT EXISTS TW_RateLevel (
+    TW_RateLevelID INTEGER PRIMARY KEY,
+    TW_SeasonID int NOT NULL,
+    RoomTypeID int NULL,
+    RateLevelID int NOT NULL,
+    Allocated int NOT NULL DEFAULT 0
+);
