@@ -3099,3 +3099,5 @@ CREATE TABLE IF NOT EXISTS TW_RateLevel (
     RateLevelID int NOT NULL,
     Allocated int NOT NULL DEFAULT 0
 );
+-- A house account on the guest ledger (its folio shows as a guest's).
+ALTER TABLE HouseAccount ADD COLUMN GuestLedger bit NOT NULL DEFAULT 0;

@@ -1,0 +1,205 @@
+Imports BelroVan.Business.Globals
+
+''' <summary>
+''' The WindSurfer interface (type CRF of DeviceInterface_CR; plan codes in WI_PlanCode). Licensed
+''' (LicenseKey); its messages go through the device server's CRF adapter, and a send fails
+''' (False) when that adapter cannot be reached.
+''' </summary>
+Public NotInheritable Class WindSurfer
+    Private Const AdapterType As String = "CRF"
+    Private Const PlanCodeTable As String = "WI_PlanCode"
+    Private Const SeasonTable As String = "WI_Season"
+    Private Const RoomTypeTable As String = "WI_RoomType"
+
+    Private Sub New()
+    End Sub
+
+    ''' <summary>The hotel's ID at WindSurfer (hotel_id).</summary>
+    Public Shared Function GetHotelID() As String
+        Return SettingText(AdapterType, "hotel_id")
+    End Function
+
+    ''' <summary>How many days ahead WindSurfer takes rates and availability (MaxGDSDays).</summary>
+    Public Shared Function MaxGDSDays() As Integer
+        Return SettingInt(AdapterType, "MaxGDSDays")
+    End Function
+
+    ''' <summary>Fills VM_WI from the settings.</summary>
+    Public Shared Sub Load_VM_WI()
+        VM_WI.URL_Request = SettingText(AdapterType, "URL_Request")
+    End Sub
+
+    ''' <summary>Whether the device server's CRF adapter answers within iWaitMs.</summary>
+    Public Shared Function IsCRActive(ByVal iWaitMs As Integer) As Boolean
+        Return DeviceServer.isDevActive(AdapterType, iWaitMs)
+    End Function
+
+    ''' <summary>Writes the changes of dt back to its table (TableName); Nothing writes nothing.</summary>
+    Public Shared Function UpdateTable(ByVal dt As DataTable) As Integer
+        Return CRSData.UpdateTable(dt)
+    End Function
+
+    ''' <summary>The plan codes; sWhere is a WHERE clause ("" for all).</summary>
+    Public Shared Function GetPlanCodes(ByVal sWhere As String) As DataTable
+        Return PlanCodes(PlanCodeTable, sWhere)
+    End Function
+
+    ''' <summary>Whether the status (open/closed) of the plan code sPlanCode is sent to WindSurfer.</summary>
+    Public Shared Function UpdateCRSStatus(ByVal sPlanCode As String) As Boolean
+        Return PlanCodeFlag(PlanCodeTable, "UpdateCRSStatus", sPlanCode)
+    End Function
+
+    ''' <summary>Whether the rates of the plan code sPlanCode are sent to WindSurfer.</summary>
+    Public Shared Function UpdateCRSRates(ByVal sPlanCode As String) As Boolean
+        Return PlanCodeFlag(PlanCodeTable, "UpdateCRSRates", sPlanCode)
+    End Function
+
+    ''' <summary>The plan code mapped to the discount code iDCID; "" when none is.</summary>
+    Public Shared Function GetWIPlanCodeByDCID(ByVal iDCID As Integer) As String
+        Return PlanCodeByDCID(PlanCodeTable, iDCID)
+    End Function
+
+    Public Shared Function GetDiscountCodeIDByPlanCodeID(ByVal iPlanCodeID As Integer) As Integer
+        Return DiscountCodeIDByPlanCodeID(PlanCodeTable, iPlanCodeID)
+    End Function
+
+    Public Shared Function GetPlanCodeByPlanCodeID(ByVal iPlanCodeID As Integer) As String
+        Return PlanCodeByPlanCodeID(PlanCodeTable, iPlanCodeID)
+    End Function
+
+    ''' <summary>The sale statuses of a day, as CRS_AvailStatus keeps them.</summary>
+    Public Enum eWI_STATUS
+        OTA_OPEN = 0
+        OTA_SOFT_CLOSE = 1
+        OTA_CLOSE = 2
+        OTA_MLOS = 4
+        OTA_CTA = 5
+    End Enum
+
+    ''' <summary>
+    ''' The message that sets sStatus (OPEN, SOFT_CLOSE, CLOSE, MLOS, CTA) with iNights for the room
+    ''' type and plan code over dStart..dEnd; "" when there is nothing to send.
+    ''' </summary>
+    Public Shared Function WI_PSTATUS_1Up(ByVal dStart As Date, ByVal dEnd As Date, ByVal iRoomTypeID As Integer, ByVal sPlanCode As String, ByVal sStatus As String, ByVal iNights As Integer) As String
+        Return StatusMessage(AdapterType, dStart, dEnd, iRoomTypeID, sPlanCode, sStatus, iNights)
+    End Function
+
+    ''' <summary>Keeps iStatus (0 open ... 5 closed to arrival) for the day, room type and discount code (-1 the rack rate).</summary>
+    Public Shared Sub UpdateWIAvailStatus(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, ByVal iStatus As Integer)
+        CRSData.SetAvailStatus(AdapterType, dDate, iRoomTypeID, iDCID, iStatus, 0)
+    End Sub
+
+    ''' <summary>The kept status of the day for the room type and discount code; 0 (open) when none is kept.</summary>
+    Public Shared Function GetAvailStatusByDate(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer) As Integer
+        Return AvailStatus(AdapterType, dDate, iRoomTypeID, iDCID)
+    End Function
+
+    ''' <summary>How many nights in a row from dDate are closed (close, hard close or minimum stay); bAnyPlan counts any discount code.</summary>
+    Public Shared Function GetNumNightsClose(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, Optional ByVal bAnyPlan As Boolean = False) As Integer
+        Return NightsInStatus(AdapterType, dDate, iRoomTypeID, iDCID, bAnyPlan, 2, 3, 4)
+    End Function
+
+    ''' <summary>How many nights in a row from dDate are soft closed; bAnyPlan counts any discount code.</summary>
+    Public Shared Function GetNumNightsSoftClose(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, Optional ByVal bAnyPlan As Boolean = False) As Integer
+        Return NightsInStatus(AdapterType, dDate, iRoomTypeID, iDCID, bAnyPlan, 1)
+    End Function
+
+    ''' <summary>Drops the kept statuses of the day; a room type, discount code or status of -1 matches any.</summary>
+    Public Shared Function RemoveWIAvailRecords(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, ByVal iStatusID As Integer) As Integer
+        Return RemoveAvail(AdapterType, dDate, iRoomTypeID, iDCID, iStatusID)
+    End Function
+
+    ''' <summary>
+    ''' Keeps a minimum-stay status (iStatusID) of the day for the room type and discount code
+    ''' (DBNull or -1: the rack rate), with its minimum nights.
+    ''' </summary>
+    Public Shared Sub SetAvailStatus(ByVal iRoomTypeID As Integer, ByVal dDate As Date, ByVal iStatusID As Integer, ByVal oDCID As Object, ByVal iMinNights As Integer)
+        Dim iDCID As Integer = If(oDCID Is Nothing OrElse IsDBNull(oDCID), -1, CInt(oDCID))
+        CRSData.SetAvailStatus(AdapterType, dDate, iRoomTypeID, iDCID, iStatusID, iMinNights)
+    End Sub
+
+    ''' <summary>The hotel's room type mapped to the WindSurfer room type iWIRoomTypeID; 0 when none is.</summary>
+    Public Shared Function GetVMRoomTypeID(ByVal iWIRoomTypeID As Integer) As Integer
+        Return VMRoomTypeID(RoomTypeTable, iWIRoomTypeID)
+    End Function
+
+    ''' <summary>The WindSurfer room type code mapped to the hotel's room type; "" when none is.</summary>
+    Public Shared Function GetWIRoomTypeByVMID(ByVal iVMRoomTypeID As Integer) As String
+        Return RoomTypeCodeByVMID(RoomTypeTable, iVMRoomTypeID)
+    End Function
+
+    ''' <summary>
+    ''' The WindSurfer room types with the number of the hotel's rooms of each. The mapping is the same in
+    ''' every season, so iSeasonID (0 for none) gives the same rows.
+    ''' </summary>
+    Public Shared Function GetWIRoomTypes(ByVal iSeasonID As Integer) As DataTable
+        Return RoomTypes(RoomTypeTable)
+    End Function
+
+    ''' <summary>The room type rows to edit and hand to UpdateTable: the one with key iWIRoomTypeID, or all for 0.</summary>
+    Public Shared Function GetWIRoomTypeUpdate(ByVal iWIRoomTypeID As Integer) As DataTable
+        Return RoomTypeUpdate(RoomTypeTable, iWIRoomTypeID)
+    End Function
+
+    ''' <summary>The WindSurfer seasons with their dates (VMSeasonID, StartDate, EndDate); iWISeasonID 0 for all.</summary>
+    Public Shared Function GetWISeasonView(ByVal iWISeasonID As Integer) As DataTable
+        Return SeasonView(SeasonTable, iWISeasonID)
+    End Function
+
+    ''' <summary>The season rows to edit and hand to UpdateTable: the one with key iWISeasonID, or all for 0.</summary>
+    Public Shared Function GetWISeasonUpdate(ByVal iWISeasonID As Integer) As DataTable
+        Return SeasonUpdate(SeasonTable, iWISeasonID)
+    End Function
+
+    Public Shared Function GetWIPlanCodeID(ByVal sPlanCode As String) As Integer
+        Return PlanCodeID(PlanCodeTable, sPlanCode)
+    End Function
+
+    ''' <summary>Offers the discount code to WindSurfer for the hotel's season and room type (VM_YieldSeasonDisc).</summary>
+    Public Shared Sub AddYieldSeasonalDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer)
+        AddSeasonDiscount(iSeasonID, iRoomTypeID, iDCID)
+    End Sub
+
+    ''' <summary>Stops offering the discount code for the hotel's season and room type.</summary>
+    Public Shared Sub DeleteYieldSeasonalDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer)
+        DeleteSeasonDiscount(iSeasonID, iRoomTypeID, iDCID)
+    End Sub
+
+    ''' <summary>Gives the hotel's season iDestSeasonID the WindSurfer season (and its policy codes) that iSourceSeasonID has.</summary>
+    Public Shared Sub CopySeason(ByVal iSourceSeasonID As Integer, ByVal iDestSeasonID As Integer)
+        CopyChannelSeason(SeasonTable, iSourceSeasonID, iDestSeasonID, 0, 0, 0, 0)
+    End Sub
+
+    ''' <summary>Whether the night audit sends the rates of the whole period every night (Sync_Rates_Nightly).</summary>
+    Public Shared Function SyncRatesNightly() As Boolean
+        Return SettingFlag(AdapterType, "Sync_Rates_Nightly")
+    End Function
+
+    ''' <summary>The cutoff and threshold rows (WI_Cutoff) of the WindSurfer season iSeasonID.</summary>
+    Public Shared Function GetCutoffBySeason(ByVal iSeasonID As Integer) As DataTable
+        Return CutoffBySeason("WI", iSeasonID)
+    End Function
+
+    ''' <summary>The allocation rows (WI_Discount) of the WindSurfer season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
+        Return SeasonDiscounts("WI", iSeasonID, iRoomTypeID, iKind)
+    End Function
+
+    ''' <summary>
+    ''' Every active WindSurfer plan code with what the WindSurfer season iSeasonID offers for the room type
+    ''' (allocation, rooms, policy codes). iMode is 0 at every caller and selects nothing else.
+    ''' </summary>
+    Public Shared Function GetPlanCodesBySeasonRT(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iMode As Integer) As DataTable
+        Return PlanCodesBySeasonRT("WI", iSeasonID, iRoomTypeID)
+    End Function
+
+    ''' <summary>The active plan code of the discount code that the hotel's season iVMSeasonID offers WindSurfer for the room type; "" when none.</summary>
+    Public Shared Function GetActiveWIPlanCodeByDCID(ByVal iDCID As Integer, ByVal iVMSeasonID As Integer, ByVal iRoomTypeID As Integer) As String
+        Return ActivePlanCodeByDCID("WI", iDCID, iVMSeasonID, iRoomTypeID)
+    End Function
+
+    ''' <summary>Drops the allocations of the WindSurfer room type iWIRoomTypeID: those of the plan iPlanCodeID, or all for 0.</summary>
+    Public Shared Function RemoveWIRoomTypeDependencies(ByVal iWIRoomTypeID As Integer, ByVal iPlanCodeID As Integer) As Integer
+        Return RemoveRoomTypeAllocations("WI", RoomTypeTable, iWIRoomTypeID, iPlanCodeID)
+    End Function
+End Class
