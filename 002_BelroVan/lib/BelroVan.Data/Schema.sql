@@ -3101,3 +3101,19 @@ CREATE TABLE IF NOT EXISTS TW_RateLevel (
 );
 -- A house account on the guest ledger (its folio shows as a guest's).
 ALTER TABLE HouseAccount ADD COLUMN GuestLedger bit NOT NULL DEFAULT 0;
+-- Folio printing (serial numbers, clerk code), the card resettle password and the default travel agent commissions.
+ALTER TABLE SystemParam ADD COLUMN UseSerialNumbers bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN AppendFolioToSerialNumber bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SupressCodeClerk bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN CCResettlePwd nvarchar(255) NULL;
+ALTER TABLE SystemParam ADD COLUMN TADefCommRegular decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TADefCommInHouse decimal(19,4) NOT NULL DEFAULT 0;
+-- The pin pad lanes: whether a lane is in use and the address of its TransactionLink client.
+ALTER TABLE CCLane ADD COLUMN Active bit NOT NULL DEFAULT 1;
+ALTER TABLE CCLane ADD COLUMN TL_IP_Address nvarchar(50) NULL;
+ALTER TABLE CCLane ADD COLUMN TL_IP_Port nvarchar(10) NULL;
+-- Travel agents: the agent type and source code, e-mail and company.
+ALTER TABLE TravelAgent ADD COLUMN TravelAgentTypeID int NULL;
+ALTER TABLE TravelAgent ADD COLUMN TASourceCodeID int NULL;
+ALTER TABLE TravelAgent ADD COLUMN Email nvarchar(100) NULL;
+ALTER TABLE TravelAgent ADD COLUMN Company nvarchar(100) NULL;

@@ -1,0 +1,381 @@
+Imports System.Data.SqlClient
+Imports BelroVan.Business.Globals
+
+''' <summary>
+''' The city ledger (direct bill) accounts: the CityLedger rows (the account and its payment
+''' terms), the postings moved to an account (CashieringTransLog rows with its CLID), its
+''' invoices (CLInvoice, lines CLInvoiceDetail), the payments received (CLPayment) and how they
+''' are applied to invoices (CLPayDis), and the log of changes to an account (CLModDetail).
+''' </summary>
+Public Class CityLedger
+
+    Private Sub New()
+    End Sub
+
+    Private Shared Function DS(ByVal ParamArray dts() As DataTable) As DataSet
+        Dim d As New DataSet
+        For Each dt As DataTable In dts
+            d.Tables.Add(dt)
+        Next
+        Return d
+    End Function
+
+    ''' <summary>A filter text the screens build ("WHERE ..." or a bare condition) as a WHERE clause.</summary>
+    Private Shared Function AsWhere(ByVal sFilter As String) As String
+        Dim s As String = Trim(sFilter & "")
+        If s = "" Then Return ""
+        If s.StartsWith("WHERE ", StringComparison.OrdinalIgnoreCase) OrElse s.StartsWith("ORDER ", StringComparison.OrdinalIgnoreCase) Then Return " " & s
+        Return " WHERE " & s
+    End Function
+
+    ''' <summary>The open balance of the accounts (postings not void), as a sub-query per CLID.</summary>
+    Private Const BALANCE_SQL As String = "(SELECT IFNULL(SUM(T.PostingAmount), 0) FROM CashieringTransLog T WHERE T.CLID = CityLedger.CLID AND T.Void = 0)"
+
+#Region "Accounts"
+
+    Public Shared Function GetCityledgerByCLID(ByVal iCLID As Integer) As DataTable
+        Return QueryDT("SELECT * FROM CityLedger WHERE CLID = @ID", "CityLedger", P("@ID", iCLID))
+    End Function
+
+    Public Shared Function GetCityledgerByCLAcct(ByVal sCLAcct As String) As DataTable
+        Return QueryDT("SELECT * FROM CityLedger WHERE CLAcct = @A", "CityLedger", P("@A", sCLAcct & ""))
+    End Function
+
+    ''' <summary>The account (table CityLedger) the invoice, payment and detail screens show.</summary>
+    Public Shared Function GetPriInv_Acct(ByVal iCLID As Integer) As DataSet
+        Return DS(GetCityledgerByCLID(iCLID))
+    End Function
+
+    ''' <summary>The account with its country (CityLedger) and the tax exemptions of its country (RevTaxValue).</summary>
+    Public Shared Function dsCLHomeCountry(ByVal iCLID As Integer) As DataSet
+        Dim dtCL As DataTable = QueryDT("SELECT L.*, IFNULL(C.CountryName, '') AS Country FROM CityLedger L LEFT JOIN Country C ON C.CountryID = L.CountryID WHERE L.CLID = @ID", "CityLedger", P("@ID", iCLID))
+        Dim dtTax As DataTable = QueryDT("SELECT * FROM RevTaxValue WHERE CLID = @ID", "RevTaxValue", P("@ID", iCLID))
+        Return DS(dtCL, dtTax)
+    End Function
+
+    ''' <summary>An empty CityLedger table to add a new account to.</summary>
+    Public Shared Function dsCitLed4New() As DataSet
+        Return DS(QueryDT("SELECT * FROM CityLedger WHERE 1 = 0", "CityLedger"))
+    End Function
+
+    ''' <summary>The active accounts (CityLedger) with their member codes (CLMemberCode), for member billing.</summary>
+    Public Shared Function dsCitLed() As DataSet
+        Return DS(QueryDT("SELECT * FROM CityLedger WHERE StatusActive = 1 ORDER BY Company", "CityLedger"), QueryDT("SELECT * FROM CLMemberCode ORDER BY MemberCode", "CLMemberCode"))
+    End Function
+
+    ''' <summary>True when another account (not iExceptCLID) has the account number.</summary>
+    Public Shared Function IsDupCLAcct(ByVal sCLAcct As String, ByVal iExceptCLID As Integer) As Boolean
+        Return ScalarInt("SELECT COUNT(*) FROM CityLedger WHERE CLAcct = @A AND CLID <> @ID", P("@A", sCLAcct & ""), P("@ID", iExceptCLID)) > 0
+    End Function
+
+    ''' <summary>
+    ''' The account listing: account number, member code, company, contact, city, telephone,
+    ''' e-mail (the listing's columns), then the ID and open balance; sFilter is the listing
+    ''' screen's clause (" WHERE ..." and/or " ORDER BY ..." on these names).
+    ''' </summary>
+    Public Shared Function dtAccLis(ByVal sFilter As String) As DataTable
+        Return QueryDT("SELECT * FROM (SELECT CityLedger.CLAcct, IFNULL(M.MemberCode, '') AS MemberCode, CityLedger.Company, " &
+                       "TRIM(IFNULL(CityLedger.ContactFName, '') || ' ' || IFNULL(CityLedger.ContactLName, '')) AS ContactName, CityLedger.City, " &
+                       "TRIM(IFNULL(CityLedger.AreaCode, '') || ' ' || IFNULL(CityLedger.Telephone, '')) AS Telephone, CityLedger.Email, CityLedger.CLID, " & BALANCE_SQL & " AS Balance " &
+                       "FROM CityLedger LEFT JOIN CLMemberCode M ON M.MemberCodeID = CityLedger.MemberCodeID) CityLedger" & AsWhere(sFilter), "CityLedger")
+    End Function
+
+    ''' <summary>The accounts whose open balance is above their credit limit.</summary>
+    Public Shared Function dtOveCre() As DataTable
+        Return QueryDT("SELECT * FROM (SELECT CityLedger.CLID, CLAcct, Company, CreditLimit, IFNULL(M.MemberCode, '') AS MemberCode, " & BALANCE_SQL & " AS Balance " &
+                       "FROM CityLedger LEFT JOIN CLMemberCode M ON M.MemberCodeID = CityLedger.MemberCodeID) X WHERE Balance > IFNULL(CreditLimit, 0) AND IFNULL(CreditLimit, 0) > 0 ORDER BY CLAcct", "OverCredit")
+    End Function
+
+    ''' <summary>True when postings were ever moved to the account (it cannot be deleted then).</summary>
+    Public Shared Function HasCashTransLogEntries(ByVal iCLID As Integer) As Boolean
+        Return ScalarInt("SELECT COUNT(*) FROM CashieringTransLog WHERE CLID = @ID", P("@ID", iCLID)) > 0
+    End Function
+
+    ''' <summary>The yearly statistics of an account (CLStatistic: nights this year and last year).</summary>
+    Public Shared Function dsCLStatistic_Del(ByVal iCLID As Integer) As DataSet
+        Return DS(QueryDT("SELECT * FROM CLStatistic WHERE CLID = @ID", "CLStatistic", P("@ID", iCLID)))
+    End Function
+
+    ''' <summary>Deletes an account with its statistics and change log.</summary>
+    Public Shared Sub DeleteAccount(ByVal iCLID As Integer)
+        FrontOfficeDb.Exec("DELETE FROM CLStatistic WHERE CLID = @ID", P("@ID", iCLID))
+        FrontOfficeDb.Exec("DELETE FROM CLModDetail WHERE CLID = @ID", P("@ID", iCLID))
+        FrontOfficeDb.Exec("DELETE FROM CityLedger WHERE CLID = @ID", P("@ID", iCLID))
+    End Sub
+
+    Public Shared Function EMailInvoices(ByVal iCLID As Integer) As Boolean
+        Dim o As Object = Scalar("SELECT EMailInvoices FROM CityLedger WHERE CLID = @ID", P("@ID", iCLID))
+        Return o IsNot Nothing AndAlso CBool(o)
+    End Function
+
+    ''' <summary>The accounts of a member code (CityLedger).</summary>
+    Public Shared Function GetCLIDbyMemCoID(ByVal iMemberCodeID As Integer) As DataSet
+        Return DS(QueryDT("SELECT CLID, CLAcct, Company FROM CityLedger WHERE MemberCodeID = @M AND StatusActive = 1", "CityLedger", P("@M", iMemberCodeID)))
+    End Function
+
+    ''' <summary>The house account the city ledger postings are made on (HouseAccount, the city ledger one first).</summary>
+    Public Shared Function GetCLED() As DataSet
+        Return DS(QueryDT("SELECT * FROM HouseAccount ORDER BY CASE WHEN Description LIKE '%CITY LEDGER%' THEN 0 ELSE 1 END, HouseAcctID LIMIT 1", "HouseAccount"))
+    End Function
+
+    Public Shared Function GetCLPay_HouAcctID() As DataSet
+        Return DS(QueryDT("SELECT HouseAcctID FROM HouseAccount ORDER BY CASE WHEN Description LIKE '%CITY LEDGER%' THEN 0 ELSE 1 END, HouseAcctID LIMIT 1", "Pay_HouAcctID"))
+    End Function
+
+#End Region
+
+#Region "Change log"
+
+    ''' <summary>Records a change of an account (what changed, the old and the new value, when and by whom).</summary>
+    Public Shared Sub AddModDetail(ByVal iCLID As Integer, ByVal sDescription As String, ByVal sOldValue As Object, ByVal sNewValue As Object, ByVal dDate As Date, ByVal iEmployeeID As Integer)
+        FrontOfficeDb.Exec("INSERT INTO CLModDetail (CLID, FieldName, OldValue, NewValue, ModifiedDate, ModifiedByID) VALUES (@CL, @D, @O, @N, @Dt, @E)",
+             P("@CL", iCLID), P("@D", sDescription & ""), P("@O", sOldValue & ""), P("@N", sNewValue & ""), P("@Dt", dDate), P("@E", iEmployeeID))
+    End Sub
+
+    ''' <summary>An empty change log table (CLModDetail) to add rows to.</summary>
+    Public Shared Function dsModDetail() As DataSet
+        Return DS(QueryDT("SELECT * FROM CLModDetail WHERE 1 = 0", "CLModDetail"))
+    End Function
+
+    ''' <summary>The change log of an account, newest first (ModDetail).</summary>
+    Public Shared Function GetCLModDetail(ByVal iCLID As Integer) As DataSet
+        Return DS(QueryDT("SELECT M.ModifiedDate, M.FieldName, M.OldValue, M.NewValue, IFNULL(E.EmpLogIn, '') AS EmpLogIn FROM CLModDetail M " &
+                          "LEFT JOIN SecEmployee E ON E.EmployeeID = M.ModifiedByID WHERE M.CLID = @ID ORDER BY M.ModifiedDate DESC", "ModDetail", P("@ID", iCLID)))
+    End Function
+
+#End Region
+
+#Region "Postings"
+
+    ''' <summary>The postings of all accounts (TransLog), newest first.</summary>
+    Public Shared Function dsTransLog() As DataSet
+        Return DS(QueryDT("SELECT T.*, L.CLAcct, L.Company FROM CashieringTransLog T JOIN CityLedger L ON L.CLID = T.CLID ORDER BY T.PostedDate DESC, T.CashTransLogID DESC", "TransLog"))
+    End Function
+
+    ''' <summary>The postings of an account between two dates, with whether each can still be voided or adjusted (CityLedger).</summary>
+    Public Shared Function GetVoidAjustTransLog(ByVal iCLID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataSet
+        Return DS(QueryDT("SELECT T.*, C.AcctCode, C.AllowVoid FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
+                          "WHERE T.CLID = @ID AND date(T.PostedDate) BETWEEN date(@S) AND date(@E) ORDER BY T.PostedDate", "CityLedger",
+                          P("@ID", iCLID), P("@S", dStart), P("@E", dEnd)))
+    End Function
+
+    ''' <summary>The account a folio posting was moved to: the posting (CashieringTransLog) and its invoice line (CLInvoiceDetail).</summary>
+    Public Shared Function GetChangeCLIDByTrans(ByVal iTransLogID As Integer) As DataSet
+        Return DS(QueryDT("SELECT * FROM CashieringTransLog WHERE CashTransLogID = @ID", "CashieringTransLog", P("@ID", iTransLogID)),
+                  QueryDT("SELECT * FROM CLInvoiceDetail WHERE CashTransLogID = @ID", "CLInvoiceDetail", P("@ID", iTransLogID)))
+    End Function
+
+    ''' <summary>Empty tables (CLInvoiceDetail, CashieringTransLog, CLPayDis) to add postings to and write back with UpdateDataset.</summary>
+    Public Shared Function GetCLInvDet_CashTransLog_CLPayDis_daUp() As DataSet
+        Return DS(QueryDT("SELECT * FROM CLInvoiceDetail WHERE 1 = 0", "CLInvoiceDetail"), QueryDT("SELECT * FROM CashieringTransLog WHERE 1 = 0", "CashieringTransLog"),
+                  QueryDT("SELECT * FROM CLPayDis WHERE 1 = 0", "CLPayDis"))
+    End Function
+
+    ''' <summary>An empty CashieringTransLog table to add a payment posting to.</summary>
+    Public Shared Function GetNewCashierTransLog() As DataSet
+        Return DS(QueryDT("SELECT * FROM CashieringTransLog WHERE 1 = 0", "CashieringTransLog"))
+    End Function
+
+    ''' <summary>An empty CLTransactionLog table (member billing events).</summary>
+    Public Shared Function dsUp_CLTransLog() As DataSet
+        Return DS(QueryDT("SELECT * FROM CLTransactionLog WHERE 1 = 0", "CLTransactionLog"))
+    End Function
+
+    ''' <summary>The accounting code's debit kind (AccountingCode).</summary>
+    Public Shared Function GetIsDebitStatus(ByVal iAcctCodeID As Integer) As DataSet
+        Return DS(QueryDT("SELECT AcctCodeID, IsDebit FROM AccountingCode WHERE AcctCodeID = @ID", "AccountingCode", P("@ID", iAcctCodeID)))
+    End Function
+
+    Public Shared Function GetDescriptionByAcctCode(ByVal iAcctCodeID As Integer) As DataSet
+        Return DS(QueryDT("SELECT AcctCodeID, AcctCode, Description FROM AccountingCode WHERE AcctCodeID = @ID", "AccountingCode", P("@ID", iAcctCodeID)))
+    End Function
+
+    ''' <summary>The member codes (CLMemberCode) and the codes member billing can post (AccountingCode).</summary>
+    Public Shared Function dsMemBilling() As DataSet
+        Return DS(QueryDT("SELECT * FROM CLMemberCode ORDER BY MemberCode", "CLMemberCode"),
+                  QueryDT("SELECT AcctCodeID, AcctCode, Description, IsDebit FROM AccountingCode WHERE Active = 1 AND GuestLedger = 0 ORDER BY AcctCode", "AccountingCode"))
+    End Function
+
+#End Region
+
+#Region "Invoices"
+
+    Private Const INVOICE_SQL As String = "SELECT I.CLInvoiceID, I.CLID, I.InvoiceNumber, I.InvoiceDate, " &
+        "(SELECT IFNULL(SUM(D.InvoiceAmt), 0) FROM CLInvoiceDetail D WHERE D.CLInvoiceID = I.CLInvoiceID) AS InvoiceAmt, " &
+        "(SELECT IFNULL(SUM(P.Amount), 0) FROM CLPayDis P WHERE P.CLInvoiceID = I.CLInvoiceID) AS PaidAmt FROM CLInvoice I"
+
+    ''' <summary>The invoices of an account with their amount, paid amount and balance (CLInvoice), newest first.</summary>
+    Public Shared Function GetCLAccDetInvoice_sp(ByVal iCLID As Integer) As DataSet
+        Return DS(QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate DESC, X.CLInvoiceID DESC", "CLInvoice", P("@ID", iCLID)))
+    End Function
+
+    ''' <summary>The first (oldest) invoice of an account (1stCLInvoice).</summary>
+    Public Shared Function GetCLAccDetInvoice_sp_first(ByVal iCLID As Integer) As DataSet
+        Return DS(QueryDT(INVOICE_SQL & " WHERE I.CLID = @ID ORDER BY I.InvoiceDate, I.CLInvoiceID LIMIT 1", "1stCLInvoice", P("@ID", iCLID)))
+    End Function
+
+    ''' <summary>The lines of an invoice of an account (InvDet).</summary>
+    Public Shared Function GetCLAccDetInvDet(ByVal iCLID As Integer, ByVal iInvoiceID As Integer) As DataSet
+        Return DS(QueryDT("SELECT * FROM CLInvoiceDetail WHERE CLID = @CL AND CLInvoiceID = @I ORDER BY PostingDate", "InvDet", P("@CL", iCLID), P("@I", iInvoiceID)))
+    End Function
+
+    ''' <summary>The payments applied to an invoice of an account (InvPay).</summary>
+    Public Shared Function GetCLAccDetInvPay(ByVal iCLID As Integer, ByVal iInvoiceID As Integer) As DataSet
+        Return DS(QueryDT("SELECT D.*, P.PaymentDate, P.Reference FROM CLPayDis D JOIN CLPayment P ON P.CLPaymentID = D.CLPaymentID WHERE P.CLID = @CL AND D.CLInvoiceID = @I",
+                          "InvPay", P("@CL", iCLID), P("@I", iInvoiceID)))
+    End Function
+
+    ''' <summary>The invoice history of an account (InvHis).</summary>
+    Public Shared Function GetCLInvLisHis_Acct(ByVal iCLID As Integer) As DataSet
+        Return DS(QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate DESC", "InvHis", P("@ID", iCLID)),
+                  GetCityledgerByCLID(iCLID))
+    End Function
+
+    Public Shared Function GetCLInvLisHis_InvDet(ByVal iInvoiceID As Integer) As DataSet
+        Return DS(QueryDT("SELECT * FROM CLInvoiceDetail WHERE CLInvoiceID = @I ORDER BY PostingDate", "InvLisHis_InvDet", P("@I", iInvoiceID)))
+    End Function
+
+    Public Shared Function GetCLInvLisHis_PayApplied(ByVal iInvoiceID As Integer) As DataSet
+        Return DS(QueryDT("SELECT D.*, P.PaymentDate, P.Reference FROM CLPayDis D JOIN CLPayment P ON P.CLPaymentID = D.CLPaymentID WHERE D.CLInvoiceID = @I", "InvLisHis_PayApp", P("@I", iInvoiceID)))
+    End Function
+
+    ''' <summary>The invoice lines not yet on an invoice, by account (CLInvoiceDetail), and the accounts (cityLedger), to print invoices.</summary>
+    Public Shared Function dsPriInv() As DataSet
+        Return DS(QueryDT("SELECT D.*, L.CLAcct, L.Company FROM CLInvoiceDetail D JOIN CityLedger L ON L.CLID = D.CLID WHERE D.CLInvoiceID IS NULL ORDER BY L.CLAcct, D.PostingDate", "CLInvoiceDetail"),
+                  QueryDT("SELECT * FROM CityLedger ORDER BY CLAcct", "cityLedger"))
+    End Function
+
+    ''' <summary>As dsPriInv, for the Italian invoices (each line with its document type).</summary>
+    Public Shared Function DsPriInvItaly() As DataSet
+        Return DS(QueryDT("SELECT D.*, L.CLAcct, L.Company, L.DocType FROM CLInvoiceDetail D JOIN CityLedger L ON L.CLID = D.CLID WHERE D.CLInvoiceID IS NULL ORDER BY L.CLAcct, D.PostingDate", "CLInvoiceDetail"),
+                  QueryDT("SELECT * FROM CityLedger ORDER BY CLAcct", "cityLedger"))
+    End Function
+
+    ''' <summary>Creates a new invoice (dated the business date, numbered by its ID) and returns its ID.</summary>
+    Public Shared Function AddANewToCLInvoiceTbl() As Integer
+        Dim iID As Integer = InsertRow("INSERT INTO CLInvoice (CLID, InvoiceDate) VALUES (0, @D)", P("@D", Utility.AccountingTimeStamp().Date))
+        FrontOfficeDb.Exec("UPDATE CLInvoice SET InvoiceNumber = @N WHERE CLInvoiceID = @ID", P("@N", CStr(iID)), P("@ID", iID))
+        Return iID
+    End Function
+
+    ''' <summary>Puts an invoice line on an invoice (the invoice takes the line's account).</summary>
+    Public Shared Sub UpdateDetailWithInvoiceID(ByVal iInvoiceDetailID As Integer, ByVal iInvoiceID As Integer)
+        FrontOfficeDb.Exec("UPDATE CLInvoiceDetail SET CLInvoiceID = @I WHERE CLInvoiceDetailID = @D", P("@I", iInvoiceID), P("@D", iInvoiceDetailID))
+        FrontOfficeDb.Exec("UPDATE CLInvoice SET CLID = IFNULL((SELECT CLID FROM CLInvoiceDetail WHERE CLInvoiceDetailID = @D), 0) WHERE CLInvoiceID = @I AND CLID = 0", P("@I", iInvoiceID), P("@D", iInvoiceDetailID))
+    End Sub
+
+    ''' <summary>Records the printing of the invoices iStartID to iEndID in the account log (CLTransactionLog, event 4).</summary>
+    Public Shared Sub AddToCLTansLog(ByVal iStartID As Integer, ByVal iEndID As Integer)
+        FrontOfficeDb.Exec("INSERT INTO CLTransactionLog (PostingDate, PostedByID, EventTypeID, StartInvoiceID, EndInvoiceID) VALUES (@D, @E, 4, @S, @X)",
+             P("@D", Utility.AccountingTimeStamp()), P("@E", VM_EmpLogIn.EmployeeID), P("@S", iStartID), P("@X", iEndID))
+    End Sub
+
+    ''' <summary>True when payments are applied to the invoice (which can then be unapplied).</summary>
+    Public Shared Function CanUnapplyInvoices(ByVal iInvoiceID As Integer) As Boolean
+        Return ScalarInt("SELECT COUNT(*) FROM CLPayDis WHERE CLInvoiceID = @I", P("@I", iInvoiceID)) > 0
+    End Function
+
+    ''' <summary>Takes the payments applied to an invoice off it (they become unapplied credit).</summary>
+    Public Shared Sub UnApplyInvoice(ByVal iInvoiceID As Integer)
+        FrontOfficeDb.Exec("DELETE FROM CLPayDis WHERE CLInvoiceID = @I", P("@I", iInvoiceID))
+    End Sub
+
+#End Region
+
+#Region "Payments"
+
+    ''' <summary>The payment methods of city ledger payments (payment accounting codes).</summary>
+    Public Shared Function GetCLPayMethod() As DataTable
+        Return QueryDT("SELECT AcctCodeID, AcctCode, Description, CreditCardTypeID, AcctPostingTypeID, IsDebit FROM AccountingCode WHERE AcctTypeID = 2 AND Active = 1 ORDER BY AcctCode", "AccountingCode")
+    End Function
+
+    ''' <summary>The payments of an account with their unapplied amount (CLPayment) and its open invoices (CLInvoices_summary).</summary>
+    Public Shared Function GetCLPayments(ByVal iCLID As Integer) As DataSet
+        Dim dtPay As DataTable = QueryDT("SELECT P.*, P.Amount - (SELECT IFNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLPaymentID = P.CLPaymentID) AS Unapplied " &
+                                         "FROM CLPayment P WHERE P.CLID = @ID AND IFNULL(P.Void, 0) = 0 ORDER BY P.PaymentDate", "CLPayment", P("@ID", iCLID))
+        Dim dtInv As DataTable = QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X WHERE X.InvoiceAmt - X.PaidAmt <> 0 ORDER BY X.InvoiceDate",
+                                         "CLInvoices_summary", P("@ID", iCLID))
+        Return DS(dtPay, dtInv, GetCityledgerByCLID(iCLID))
+    End Function
+
+    ''' <summary>The invoices of an account with what the payment applied to each (CLInvoiceDetail).</summary>
+    Public Shared Function GetCLPaymentsDetail_forPayGrd(ByVal iCLID As Integer, ByVal iPaymentID As Integer) As DataSet
+        Return DS(QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance, (SELECT IFNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLInvoiceID = X.CLInvoiceID AND D.CLPaymentID = @P) AS Applied " &
+                          "FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate", "CLInvoiceDetail", P("@ID", iCLID), P("@P", iPaymentID)))
+    End Function
+
+    ''' <summary>Applies decAmount of a payment to an invoice (added to what it already applied there).</summary>
+    Public Shared Sub DistributePayment(ByVal iPaymentID As Integer, ByVal iInvoiceID As Integer, ByVal decAmount As Decimal)
+        If FrontOfficeDb.Exec("UPDATE CLPayDis SET Amount = Amount + @A WHERE CLPaymentID = @P AND CLInvoiceID = @I", P("@A", decAmount), P("@P", iPaymentID), P("@I", iInvoiceID)) = 0 Then
+            FrontOfficeDb.Exec("INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (@P, @I, @A)", P("@P", iPaymentID), P("@I", iInvoiceID), P("@A", decAmount))
+        End If
+    End Sub
+
+    ''' <summary>Takes a payment off all invoices, or (iInvoiceID not 0) off one invoice.</summary>
+    Public Shared Sub DelDistribution(ByVal iPaymentID As Integer, Optional ByVal iInvoiceID As Integer = 0)
+        FrontOfficeDb.Exec("DELETE FROM CLPayDis WHERE CLPaymentID = @P AND (@I = 0 OR CLInvoiceID = @I)", P("@P", iPaymentID), P("@I", iInvoiceID))
+    End Sub
+
+    ''' <summary>Voids a payment (kept, marked void).</summary>
+    Public Shared Sub DelPayment(ByVal iPaymentID As Integer)
+        FrontOfficeDb.Exec("UPDATE CLPayment SET Void = 1 WHERE CLPaymentID = @P", P("@P", iPaymentID))
+    End Sub
+
+    Public Shared Function HasPaymentDistribution(ByVal iPaymentID As Integer) As Boolean
+        Return ScalarInt("SELECT COUNT(*) FROM CLPayDis WHERE CLPaymentID = @P", P("@P", iPaymentID)) > 0
+    End Function
+
+#End Region
+
+#Region "Aging"
+
+    ''' <summary>What the aging counts from: 0 the invoice date, 1 the posting date (CLSettings).</summary>
+    Public Shared Function GetAgingBase() As Integer
+        Return ScalarInt("SELECT IFNULL(AgingBase, 0) FROM CLSettings LIMIT 1")
+    End Function
+
+    Public Shared Sub SetAgingBase(ByVal iAgingBase As Integer)
+        If FrontOfficeDb.Exec("UPDATE CLSettings SET AgingBase = @A", P("@A", iAgingBase)) = 0 Then FrontOfficeDb.Exec("INSERT INTO CLSettings (AgingBase) VALUES (@A)", P("@A", iAgingBase))
+    End Sub
+
+    ''' <summary>The aging text of one open amount's date against dEnd, as the columns of the aging tables.</summary>
+    Private Const AGE_SQL As String = "SELECT L.CLID, L.CLAcct, L.Company, L.CreditLimit, T.PostingAmount AS Amt, " &
+        "julianday(date(@End)) - julianday(date(CASE WHEN @Base = 0 THEN IFNULL(I.InvoiceDate, T.PostedDate) ELSE T.PostedDate END)) AS Age " &
+        "FROM CashieringTransLog T JOIN CityLedger L ON L.CLID = T.CLID LEFT JOIN CLInvoiceDetail D ON D.CashTransLogID = T.CashTransLogID " &
+        "LEFT JOIN CLInvoice I ON I.CLInvoiceID = D.CLInvoiceID WHERE T.Void = 0 AND date(T.PostedDate) <= date(@End)"
+
+    Private Const AGE_COLUMNS As String = "SUM(Amt) AS BALANCE, SUM(CASE WHEN Age <= 0 THEN Amt ELSE 0 END) AS [CURRENT], " &
+        "SUM(CASE WHEN Age <= 30 THEN Amt ELSE 0 END) AS CurrentTo30, SUM(CASE WHEN Age > 30 AND Age <= 60 THEN Amt ELSE 0 END) AS ThirtyToSixty, " &
+        "SUM(CASE WHEN Age > 60 AND Age <= 90 THEN Amt ELSE 0 END) AS SixtyToNinety, SUM(CASE WHEN Age > 90 THEN Amt ELSE 0 END) AS NinetyPlus"
+
+    ''' <summary>The aging of the accounts' open amounts at dEnd, one row per account (CLID, CLAcct, Company, BALANCE, CURRENT and the 30/60/90 columns).</summary>
+    Public Shared Function GetSpCLAgiRep(ByVal dEnd As Date, ByVal iAgingBase As Integer) As DataTable
+        If dEnd = Date.MinValue OrElse dEnd = VM_Date.gdatDefaultDate Then dEnd = Utility.AccountingTimeStamp().Date
+        Return QueryDT("SELECT CLID, CLAcct, Company, " & AGE_COLUMNS & " FROM (" & AGE_SQL & ") A GROUP BY CLID, CLAcct, Company HAVING SUM(Amt) <> 0 ORDER BY CLAcct",
+                       "AgingReport", P("@End", dEnd.Date), P("@Base", iAgingBase))
+    End Function
+
+    ''' <summary>The aging of every account today (CLPriSta_AccList), for the account detail screen.</summary>
+    Public Shared Function GetCLPriSta_AccList_Aging() As DataSet
+        Dim dt As DataTable = GetSpCLAgiRep(Utility.AccountingTimeStamp().Date, GetAgingBase())
+        dt.TableName = "CLPriSta_AccList"
+        Return DS(dt)
+    End Function
+
+    ''' <summary>
+    ''' The accounts a statement is printed for (a member code, 0 all; a range of account numbers;
+    ''' the postings between two dates), with their address, balance and aging.
+    ''' </summary>
+    Public Shared Function GetCLPriSta_AccList(ByVal iMemberCodeID As Integer, ByVal sStartAcct As String, ByVal sEndAcct As String, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return QueryDT("SELECT L.*, IFNULL(C.CountryName, '') AS Country, IFNULL(A.BALANCE, 0) AS Balance, IFNULL(A.CurrentTo30, 0) AS CurrentTo30, IFNULL(A.ThirtyToSixty, 0) AS ThirtyToSixty, " &
+                       "IFNULL(A.SixtyToNinety, 0) AS SixtyToNinety, IFNULL(A.NinetyPlus, 0) AS NinetyPlus, " &
+                       "(SELECT IFNULL(SUM(P.Amount), 0) - IFNULL((SELECT SUM(D.Amount) FROM CLPayDis D JOIN CLPayment Q ON Q.CLPaymentID = D.CLPaymentID WHERE Q.CLID = L.CLID), 0) FROM CLPayment P WHERE P.CLID = L.CLID AND IFNULL(P.Void, 0) = 0) AS UnappliedCredits " &
+                       "FROM CityLedger L LEFT JOIN Country C ON C.CountryID = L.CountryID LEFT JOIN (SELECT CLID, " & AGE_COLUMNS & " FROM (" & AGE_SQL & ") X GROUP BY CLID) A ON A.CLID = L.CLID " &
+                       "WHERE (@M = 0 OR L.MemberCodeID = @M) AND (@SA = '' OR L.CLAcct >= @SA) AND (@EA = '' OR L.CLAcct <= @EA) " &
+                       "AND EXISTS (SELECT 1 FROM CashieringTransLog T WHERE T.CLID = L.CLID AND date(T.PostedDate) BETWEEN date(@S) AND date(@End)) ORDER BY L.CLAcct",
+                       "CLPriSta_AccList", P("@M", iMemberCodeID), P("@SA", sStartAcct & ""), P("@EA", sEndAcct & ""), P("@S", dStart), P("@End", dEnd), P("@Base", GetAgingBase()))
+    End Function
+
+#End Region
+
+End Class

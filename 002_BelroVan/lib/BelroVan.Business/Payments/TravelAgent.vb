@@ -1,0 +1,184 @@
+Imports System.Data.SqlClient
+Imports BelroVan.Business.Globals
+
+''' <summary>
+''' The travel agents (TravelAgent rows, by IATA number) and the commissions they earn on the
+''' stays they booked (TACurrentDetail rows: the stay, its room revenue, the commission and the
+''' check it was paid with), with the log of check runs (TALog).
+''' </summary>
+Public Class TravelAgent
+
+    Private Shared Function AsWhere(ByVal sFilter As String) As String
+        Dim s As String = Trim(sFilter & "")
+        If s = "" Then Return ""
+        If s.StartsWith("WHERE ", StringComparison.OrdinalIgnoreCase) OrElse s.StartsWith("ORDER ", StringComparison.OrdinalIgnoreCase) Then Return " " & s
+        Return " WHERE " & s
+    End Function
+
+    ''' <summary>The commission lines with their agent: ID, detail ID, IATA, confirmation or group, arrival, departure, agency, city, revenue, %, commission, pay flag.</summary>
+    Private Const COMMISSION_SQL As String = "SELECT * FROM (SELECT D.TACurrentDetailID, D.TravelAgentID, T.IATA, IFNULL(D.ConfNumber, '') AS ConfNumber, D.ArrivalDate, D.DepartureDate, " &
+        "T.AgencyName, T.City, D.RoomRevenue, D.CommPercent, D.Commission, 0 AS Pay, D.CheckNumber, D.CheckDate, D.ModifiedByID, D.Void FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID) TACommission"
+
+    ''' <summary>
+    ''' The agents: ID, type, IATA number ([IATA #]), agency ([Agency Name]), source, type, contact,
+    ''' address, city, state, zip, telephone, e-mail, company and the names of the contact;
+    ''' sFilter is the listing's clause (WHERE on TravelAgentTypeID, TASourceCodeID and these names,
+    ''' and/or ORDER BY).
+    ''' </summary>
+    Public Shared Function GetTAListing(Optional ByVal sFilter As String = "") As DataTable
+        Dim sSQL As String = "SELECT * FROM (SELECT TravelAgentID, TravelAgentTypeID, IATA AS [IATA #], AgencyName AS [Agency Name], IFNULL(TASourceCodeID, '') AS Source, " &
+                             "IFNULL(TravelAgentTypeID, '') AS Type, TRIM(IFNULL(ContactFName, '') || ' ' || IFNULL(ContactLName, '')) AS Contact, Addr1 AS Address, City, State, Zip, " &
+                             "TRIM(IFNULL(AreaCode, '') || ' ' || IFNULL(Telephone, '')) AS Telephone, Email, Company, ContactLName, ContactFName, TASourceCodeID FROM TravelAgent) TravelAgent" & AsWhere(sFilter)
+        If Not (sFilter & "").ToUpper().Contains("ORDER BY") Then sSQL &= " ORDER BY [Agency Name]"
+        Return QueryDT(sSQL, "TravelAgent")
+    End Function
+
+    ''' <summary>The commission lines to pay (sFilter, e.g. "WHERE CheckNumber IS NULL").</summary>
+    Public Shared Function GetTACommission(ByVal sFilter As String) As DataTable
+        Return QueryDT(COMMISSION_SQL & AsWhere(sFilter), "TACommission")
+    End Function
+
+    ''' <summary>Removes the commission lines of no commission among those of the filter.</summary>
+    Public Shared Sub RemoveZeroCommDetail(ByVal sFilter As String)
+        FrontOfficeDb.Exec("DELETE FROM TACurrentDetail WHERE IFNULL(Commission, 0) = 0 AND TACurrentDetailID IN (SELECT TACurrentDetailID FROM (" & COMMISSION_SQL & AsWhere(sFilter) & "))")
+    End Sub
+
+    ''' <summary>The agents' commissions to pay: IATA, federal ID, agency, contact, phone, fax, commission.</summary>
+    Public Shared Function GetTAWorksheet(ByVal sFilter As String) As DataTable
+        Return QueryDT("SELECT * FROM (SELECT T.TravelAgentID, T.IATA, IFNULL(T.FedID, '') AS FedID, T.AgencyName, TRIM(IFNULL(T.ContactFName, '') || ' ' || IFNULL(T.ContactLName, '')) AS ContactName, " &
+                       "T.Telephone, T.Fax, SUM(D.Commission) AS CommAmt FROM TravelAgent T JOIN TACurrentDetail D ON D.TravelAgentID = T.TravelAgentID WHERE D.CheckNumber IS NULL AND IFNULL(D.Void, 0) = 0 " &
+                       "GROUP BY T.TravelAgentID, T.IATA, T.FedID, T.AgencyName, T.ContactFName, T.ContactLName, T.Telephone, T.Fax) Worksheet" & AsWhere(sFilter), "Worksheet")
+    End Function
+
+    ''' <summary>
+    ''' The checks paid to agents between two dates (one agent, or 0 all), not yet reconciled
+    ''' (iReconciled 0) or reconciled (1), in the order sSort names.
+    ''' </summary>
+    Public Shared Function GetTAReconcileChecks(ByVal dStart As Date, ByVal dEnd As Date, ByVal iTAID As Integer, ByVal iReconciled As Integer, ByVal sSort As String) As DataTable
+        Dim sOrder As String = If(Trim(sSort & "") = "", "CheckDate", sSort)
+        Return QueryDT("SELECT * FROM (SELECT MIN(D.TACurrentDetailID) AS TACurrentDetailID, IFNULL(MAX(D.Reconciled), 0) AS Reconcile, D.CheckDate, D.CheckNumber, T.IATA, T.AgencyName, T.City, " &
+                       "MAX(D.ModifiedDate) AS PostedDate, D.TravelAgentID, IFNULL(E.EmpLogIn, '') AS PostedBy, SUM(D.Commission) AS Amount FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID " &
+                       "LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID WHERE D.CheckNumber IS NOT NULL AND date(D.CheckDate) BETWEEN date(@S) AND date(@E) AND (@TA = 0 OR D.TravelAgentID = @TA) " &
+                       "GROUP BY D.CheckNumber, D.CheckDate, D.TravelAgentID, T.IATA, T.AgencyName, T.City, E.EmpLogIn) X WHERE Reconcile = @R ORDER BY " & sOrder,
+                       "Checks", P("@S", dStart), P("@E", dEnd), P("@TA", iTAID), P("@R", iReconciled))
+    End Function
+
+    ''' <summary>The commissions not paid at dEnd by agent, aged from the departure (30/60/90 days).</summary>
+    Public Shared Function GetTAAgiRep(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return QueryDT("SELECT T.IATA, T.AgencyName, SUM(D.Commission) AS Balance, " &
+                       "SUM(CASE WHEN julianday(date(@E)) - julianday(date(D.DepartureDate)) <= 30 THEN D.Commission ELSE 0 END) AS CurrentTo30, " &
+                       "SUM(CASE WHEN julianday(date(@E)) - julianday(date(D.DepartureDate)) > 30 AND julianday(date(@E)) - julianday(date(D.DepartureDate)) <= 60 THEN D.Commission ELSE 0 END) AS ThirtyToSixty, " &
+                       "SUM(CASE WHEN julianday(date(@E)) - julianday(date(D.DepartureDate)) > 60 AND julianday(date(@E)) - julianday(date(D.DepartureDate)) <= 90 THEN D.Commission ELSE 0 END) AS SixtyToNinety, " &
+                       "SUM(CASE WHEN julianday(date(@E)) - julianday(date(D.DepartureDate)) > 90 THEN D.Commission ELSE 0 END) AS NinetyPlus " &
+                       "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID WHERE D.CheckNumber IS NULL AND IFNULL(D.Void, 0) = 0 AND date(D.DepartureDate) BETWEEN date(@S) AND date(@E) " &
+                       "GROUP BY T.IATA, T.AgencyName ORDER BY T.AgencyName", "Aging", P("@S", dStart), P("@E", dEnd))
+    End Function
+
+    ''' <summary>The stays of an agent: confirmation, arrival, departure, room, guest, revenue, commission, modified by and when, the folio.</summary>
+    Public Shared Function GetTAAccountDetail(ByVal iTAID As Integer) As DataTable
+        Return QueryDT("SELECT D.ConfNumber, D.ArrivalDate, D.DepartureDate, D.RoomNumber, D.GuestName, D.RoomRevenue, D.Commission, IFNULL(E.EmpLogIn, '') AS ModBy, D.ModifiedDate, " &
+                       "IFNULL(D.CashTransLogID, 0) AS FolioID FROM TACurrentDetail D LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID WHERE D.TravelAgentID = @TA ORDER BY D.ArrivalDate DESC",
+                       "TAAccountDetail", P("@TA", iTAID))
+    End Function
+
+    ''' <summary>The agent's commission percentage (0 when none).</summary>
+    Public Shared Function GetTACommissionPercent(ByVal iTAID As Integer) As Decimal
+        Return ScalarDec("SELECT IFNULL(CommissionPercent, 0) FROM TravelAgent WHERE TravelAgentID = @ID", P("@ID", iTAID))
+    End Function
+
+    Public Shared Function GetTAIDFromIATA(ByVal sIATA As String) As Integer
+        Return ScalarInt("SELECT TravelAgentID FROM TravelAgent WHERE IATA = @I", P("@I", sIATA & ""))
+    End Function
+
+    Public Shared Function GetTAIDFromAgency(ByVal sAgencyName As String) As Integer
+        Return ScalarInt("SELECT TravelAgentID FROM TravelAgent WHERE AgencyName = @A", P("@A", sAgencyName & ""))
+    End Function
+
+    ''' <summary>The number of agents with the IATA number (0: none).</summary>
+    Public Shared Function VerifyDuplicateIATA(ByVal sIATA As String) As Integer
+        Return ScalarInt("SELECT COUNT(*) FROM TravelAgent WHERE IATA = @I", P("@I", sIATA & ""))
+    End Function
+
+    ''' <summary>Writes a new agent (the rows of a TravelAgent table).</summary>
+    Public Shared Function InserTravelAgent(ByVal dt As DataTable) As Integer
+        Return SaveTable(dt, "TravelAgent", "TravelAgentID")
+    End Function
+
+    ''' <summary>Removes an agent's stays not paid (its commission history) when the agent is removed.</summary>
+    Public Shared Sub RemoveTravelAgentHistory(ByVal iTAID As Integer)
+        FrontOfficeDb.Exec("DELETE FROM TACurrentDetail WHERE TravelAgentID = @ID AND CheckNumber IS NULL", P("@ID", iTAID))
+    End Sub
+
+    ''' <summary>The number of commission lines of the agent still to pay (an agent with some cannot be deleted).</summary>
+    Public Shared Function VerifyAllowDelete(ByVal iTAID As Integer) As Integer
+        Return ScalarInt("SELECT COUNT(*) FROM TACurrentDetail WHERE TravelAgentID = @ID AND CheckNumber IS NULL AND IFNULL(Void, 0) = 0", P("@ID", iTAID))
+    End Function
+
+    ''' <summary>
+    ''' The agent's nights, room revenue and average rate (ADR) of the period's month and of the
+    ''' year to date, this year (Cur) and the year before (Last), from the stays it booked.
+    ''' </summary>
+    Public Shared Function GetRevenueDetails(ByVal iTAID As Integer, ByVal iAcctPeriodID As Integer) As DataTable
+        Dim sNights As String = "MAX(0, julianday(date(D.DepartureDate)) - julianday(date(D.ArrivalDate)))"
+        Dim sSum As String = ""
+        For Each sYear As String In {"Cur", "Last"}
+            Dim sShift As String = If(sYear = "Cur", "", ", '-1 year'")
+            Dim sMonth As String = "date(D.ArrivalDate) BETWEEN date(C.StartDate" & sShift & ") AND date(C.EndDate" & sShift & ")"
+            Dim sYTD As String = "date(D.ArrivalDate) BETWEEN date(C.StartDate" & sShift & ", 'start of year') AND date(C.EndDate" & sShift & ")"
+            sSum &= ", IFNULL(SUM(CASE WHEN " & sMonth & " THEN " & sNights & " ELSE 0 END), 0) AS " & sYear & "MTDNights, IFNULL(SUM(CASE WHEN " & sMonth & " THEN D.RoomRevenue ELSE 0 END), 0) AS " & sYear & "MTDRev" &
+                    ", IFNULL(SUM(CASE WHEN " & sYTD & " THEN " & sNights & " ELSE 0 END), 0) AS " & sYear & "YTDNights, IFNULL(SUM(CASE WHEN " & sYTD & " THEN D.RoomRevenue ELSE 0 END), 0) AS " & sYear & "YTDRev"
+        Next
+        Dim dt As DataTable = QueryDT("SELECT " & sSum.Substring(2) & " FROM AccountingPeriod C LEFT JOIN TACurrentDetail D ON D.TravelAgentID = @TA AND IFNULL(D.Void, 0) = 0 WHERE C.AcctPeriodID = @P",
+                                      "Revenue", P("@TA", iTAID), P("@P", iAcctPeriodID))
+        For Each sCol As String In {"CurMTD", "CurYTD", "LastMTD", "LastYTD"}
+            dt.Columns.Add(sCol & "_ADR", GetType(Decimal))
+            For Each dr As DataRow In dt.Rows
+                Dim decNights As Decimal = Dec(dr(sCol & "Nights"))
+                dr(sCol & "_ADR") = If(decNights = 0, 0D, Math.Round(Dec(dr(sCol & "Rev")) / decNights, 2))
+            Next
+        Next
+        Return dt
+    End Function
+
+    ''' <summary>The commission percentage a new agent gets (SystemParam.TADefCommRegular).</summary>
+    Public Shared Function GetDefaultCommissionRegular() As Decimal
+        Return Dec(SystemParamValue("TADefCommRegular", 0D))
+    End Function
+
+    ''' <summary>The commission percentage of an in-house agent (SystemParam.TADefCommInHouse).</summary>
+    Public Shared Function GetDefaultCommissionInHouse() As Decimal
+        Return Dec(SystemParamValue("TADefCommInHouse", 0D))
+    End Function
+
+    ''' <summary>True when no agent uses the agent source code (it can be deleted).</summary>
+    Public Shared Function VerifyDeleteSource(ByVal iSourceID As Integer) As Boolean
+        Return ScalarInt("SELECT COUNT(*) FROM TravelAgent WHERE TASourceCodeID = @ID", P("@ID", iSourceID)) = 0
+    End Function
+
+    ''' <summary>The agent's address and contact for its check and statement.</summary>
+    Public Shared Function GetTravelAgentContactInfo(ByVal iTAID As Integer) As DataTable
+        Return QueryDT("SELECT T.*, IFNULL(C.CountryName, '') AS Country FROM TravelAgent T LEFT JOIN Country C ON C.CountryID = T.CountryID WHERE T.TravelAgentID = @ID", "TravelAgent", P("@ID", iTAID))
+    End Function
+
+    ''' <summary>Voids the checks iStart to iEnd: their commission lines are open to pay again.</summary>
+    Public Shared Sub TAVoidChecks(ByVal iStartCheck As Integer, ByVal iEndCheck As Integer)
+        FrontOfficeDb.Exec("UPDATE TACurrentDetail SET CheckNumber = NULL, CheckDate = NULL WHERE CAST(CheckNumber AS INTEGER) BETWEEN @S AND @E", P("@S", iStartCheck), P("@E", iEndCheck))
+    End Sub
+
+    ''' <summary>Records a check run or void (eAction, the checks iStart to iEnd) in the log.</summary>
+    Public Shared Sub TALogAction(ByVal eAction As Integer, ByVal iStartCheck As Integer, ByVal iEndCheck As Integer, ByVal iEmployeeID As Integer, ByVal dDate As Date)
+        FrontOfficeDb.Exec("INSERT INTO TALog (ActionID, StartCheck, EndCheck, EmployeeID, TransDate) VALUES (@A, @S, @E, @Emp, @D)",
+             P("@A", CInt(eAction)), P("@S", iStartCheck), P("@E", iEndCheck), P("@Emp", iEmployeeID), P("@D", dDate))
+    End Sub
+
+    ''' <summary>The log of check runs (sOrder, e.g. " ORDER BY TransDate DESC").</summary>
+    Public Shared Function TravelAgentTransLogDisplay(ByVal sOrder As String) As DataTable
+        Return QueryDT("SELECT * FROM (SELECT L.TransDate, L.ActionID, L.StartCheck, L.EndCheck, IFNULL(E.EmpLogIn, '') AS EmpLogIn FROM TALog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) TALog " & sOrder, "TALog")
+    End Function
+
+    ''' <summary>The current accounting period (AccountingPeriod row holding the business date).</summary>
+    Public Shared Function GetCurrentAcctPD() As DataTable
+        Return QueryDT("SELECT * FROM AccountingPeriod WHERE date(@D) BETWEEN date(StartDate) AND date(EndDate)", "AccountingPeriod", P("@D", Utility.AccountingTimeStamp().Date))
+    End Function
+
+End Class
