@@ -1194,7 +1194,7 @@ Partial Public Class frmAccNig_OneBut
 									' Each web service call waits up to 30000 ms.
 									If LORDATIX_Interface.ProcessLORDATIX_WS(enFNCodesToTW.LORDATIX_WebServiceCall, enQuePrio.LORDATIX_WebServiceCall_Pri, 30000) Then
 										If InStr(LORDATIX_Interface.LORDATIX_WS_RET_XML, "<Success", CompareMethod.Text) > 0 Then
-											LORDATIX_Interface.SecurityToken = GetXML(LORDATIX_Interface.LORDATIX_WS_RET_XML, "<bwi:BwiInfo", "<bwi:SessionToken", ">", 1, False)
+											LORDATIX_Interface.SecurityToken = VM_Xml.GetXML(LORDATIX_Interface.LORDATIX_WS_RET_XML, "<bwi:BwiInfo", "<bwi:SessionToken", ">", 1, False)
 											LORDATIX_Interface.SecTokenTimeStamp = Now
 										Else
 											LORDATIX_Interface.SecurityToken = "" 'reset securiy token

@@ -120,7 +120,7 @@ Partial Public Class frmAccOwn_HistoryCheck
         Translate.TranslateForm(Me)
         Select Case intFlagFee
             Case 0
-                mdtOwnerChecks = Owner.GetAccOwnerHistoryCheckDetail(intCheckNumber)
+                mdtOwnerChecks = Business.Owner.GetAccOwnerHistoryCheckDetail(intCheckNumber)
                 subLoadGrid()
             Case 1
                 ' Printing works only on mdtOwnerChecks, which is filled only in check mode, so
@@ -143,7 +143,7 @@ Partial Public Class frmAccOwn_HistoryCheck
 
         GroupBox1.Text = m_sMsg_0x140424ae_FEES_DETAIL
         With grdOwnerCheck
-            .DataSource = Owner.GetFeeDetail(intOwnerHistoryDetailID)
+            .DataSource = Business.Owner.GetFeeDetail(intOwnerHistoryDetailID)
 
             .Cols(0).Caption = m_sMsg_0x54645962_Acct_Code
             .Cols(0).Width = 70

@@ -502,7 +502,7 @@ Partial Public Class frmAccOwn_Home
                 ChangeAddNewSetting()
                 If cboRoom.SelectedValue > 0 Then
                     gOwnerRoomID = cboRoom.SelectedValue
-                    dtOwnerID = Owner.GetOwnerID(gOwnerRoomID)
+                    dtOwnerID = Business.Owner.GetOwnerID(gOwnerRoomID)
                     ' Expects GetOwnerID to return at least one row. A DBNull OwnerID means the
                     ' room has no owner, and the cleared form stays blank.
                     If Not dtOwnerID Is Nothing AndAlso dtOwnerID.Rows(0).Item("OwnerID") IsNot System.DBNull.Value Then
@@ -645,7 +645,7 @@ Partial Public Class frmAccOwn_Home
         Try
             ' Below 1 means no owner is selected, or the last sync found no matching row.
             If gOwnerID < 1 Then Exit Sub
-            iRet = Owner.VerifyAllowDelete(gOwnerID)
+            iRet = Business.Owner.VerifyAllowDelete(gOwnerID)
             ' A positive count means records still refer to this owner. The exception is shown by
             ' the catch below.
             If iRet > 0 Then
@@ -653,7 +653,7 @@ Partial Public Class frmAccOwn_Home
             Else
                 sIn = m_sMsg_Do_you_wish_to_delete_this_Owner_Account
                 If MsgBox(sIn, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
-                    Owner.DeleteOwner(gOwnerID)
+                    Business.Owner.DeleteOwner(gOwnerID)
                     gOwnerID = 0
                     m_Mode = eMode.LOOKUP
                     ReloadCombo()
@@ -894,7 +894,7 @@ Partial Public Class frmAccOwn_Home
 
             End If
 
-            mdtRev = Owner.GetRevenueDetails(gOwnerID, miAcctPeriodID)
+            mdtRev = Business.Owner.GetRevenueDetails(gOwnerID, miAcctPeriodID)
             ' With no row returned, the twelve boxes keep what they showed before.
             If Not mdtRev Is Nothing AndAlso mdtRev.Rows.Count > 0 Then
                 dr = mdtRev.Rows(0)
@@ -1023,7 +1023,7 @@ Partial Public Class frmAccOwn_Home
             dr.Item("PhoneTypeID1") = cboPhoneType1.SelectedValue
             dr.Item("PhoneTypeID2") = cboPhoneType2.SelectedValue
 
-            Owner.UpdateOwner(mdtOwner)
+            Business.Owner.UpdateOwner(mdtOwner)
 
         Catch ex As Exception
             ' Validation failures and save errors come back to pbSave_Click. Its catch shows the
@@ -1044,9 +1044,9 @@ Partial Public Class frmAccOwn_Home
                 ' Choosing the blank room (ID 0) detaches the owner from the room it had when
                 ' editing began.
                 If CInt(cboRoom.SelectedValue) = 0 Then
-                    Owner.UpdateRoomOwner(mRoomID, 0)
+                    Business.Owner.UpdateRoomOwner(mRoomID, 0)
                 Else
-                    Owner.UpdateRoomOwner(cboRoom.SelectedValue, gOwnerID)
+                    Business.Owner.UpdateRoomOwner(cboRoom.SelectedValue, gOwnerID)
                 End If
             End If
 
@@ -1112,11 +1112,11 @@ Partial Public Class frmAccOwn_Home
             trRow.Item("PhoneTypeID2") = cboPhoneType2.SelectedValue
 
             dtOwner.Rows.Add(trRow)
-            Owner.InsertOwner(mdtOwner)
+            Business.Owner.InsertOwner(mdtOwner)
             ' The new owner's ID is read back by first and last name, using the first column of
             ' the first row. If several owners share the name, that first row decides which owner
             ' gets the room.
-            gOwnerID = Owner.GetOwnerID(txtFName.Text, txtLName.Text).Rows(0).Item(0)
+            gOwnerID = Business.Owner.GetOwnerID(txtFName.Text, txtLName.Text).Rows(0).Item(0)
             Dim iRoomID As Integer = cboRoom.SelectedValue
             If gOwnerID > 0 Then
                 ownerObj.SetRoom(iRoomID, gOwnerID)

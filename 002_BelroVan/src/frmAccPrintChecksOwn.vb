@@ -369,11 +369,11 @@ Public Class frmAccPrintChecksOwn
             Else
                 SaveChanges = False
                 'void these unposted checks
-                Owner.OwnerVoidChecks(CInt(Me.txtStartChkNum.Text), CInt(Me.txtStartChkNum.Text) + m_aOwnID.Count)
+                Business.Owner.OwnerVoidChecks(CInt(Me.txtStartChkNum.Text), CInt(Me.txtStartChkNum.Text) + m_aOwnID.Count)
             End If
         Else
             'void these unposted checks
-            Owner.OwnerVoidChecks(CInt(Me.txtStartChkNum.Text), CInt(Me.txtStartChkNum.Text) + m_aOwnID.Count)
+            Business.Owner.OwnerVoidChecks(CInt(Me.txtStartChkNum.Text), CInt(Me.txtStartChkNum.Text) + m_aOwnID.Count)
         End If
 
     End Sub
@@ -431,7 +431,7 @@ Public Class frmAccPrintChecksOwn
             If PrintChecks(m_aRoomsList, iCheckNumber, pMode) Then
                 If MsgBox(m_sMsg_Update_the_printed_owner_fees_as_paid, vbQuestion + vbYesNo) = vbYes Then
                     AssignCheckNumToOwner(sUpdateChk)
-                    Owner.OwnerLogAction(eOwnAction.PRINT_CHECKS, CInt(txtStartChkNum.Text), iRowCount, Globals.VM_EmpLogIn.EmployeeID, Utility.AccountingTimeStamp.ToShortDateString)
+                    Business.Owner.OwnerLogAction(eOwnAction.PRINT_CHECKS, CInt(txtStartChkNum.Text), iRowCount, Globals.VM_EmpLogIn.EmployeeID, Utility.AccountingTimeStamp.ToShortDateString)
                     SaveChanges = True
                 Else
                     SaveChanges = False
@@ -546,7 +546,7 @@ Public Class frmAccPrintChecksOwn
             dCheckTotal = GetCheckTotal(aUsedCheckNumbers)
             'If Owner Doesn't Have Contact Info - Don't Process A Check
 
-            dtStatementData = Owner.GetOwnerContactInfo(aUsedCheckNumbers.Rows(0).Item("OwnerID"))
+            dtStatementData = Business.Owner.GetOwnerContactInfo(aUsedCheckNumbers.Rows(0).Item("OwnerID"))
 
             If dtStatementData.Rows.Count > 0 And aUsedCheckNumbers.Rows.Count > 0 Then
                 ' fill the report
@@ -1060,7 +1060,7 @@ Public Class frmAccPrintChecksOwn
         If w_CheckNum = "-1" Then
             w_CheckNum = CStr(Reports.GetNextCheckNumberOwner)
         End If
-        aStatementData = Owner.GetOwnerContactInfo(iOwnerRecord)
+        aStatementData = Business.Owner.GetOwnerContactInfo(iOwnerRecord)
         Reports.CLOwnerStatementText()
         'If Owner Doesn't Have Contact Info - Don't Process A Check
 

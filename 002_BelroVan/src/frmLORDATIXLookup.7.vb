@@ -8,6 +8,8 @@ Imports System.Windows.Forms
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports BelroVan.Business
+Imports BelroVan.Business.VM_Xml
+Imports BelroVan.Business.TwoWay
 
 
 Partial Public Class frmLORDATIXLookup

@@ -159,6 +159,7 @@ Partial Public Class frmSetIntAccBWTW
     Private mblnRLAllocGridLoad As Boolean = False
     Private mblnRateLevelEnabled As Boolean = False
     Private mblnIsLormeRel As Boolean = False
+    Private mblnIsSureStay As Boolean
     ''' <summary>
     ''' Created empty at construction, so items can be added without a Nothing check.
     ''' </summary>

@@ -2,6 +2,7 @@ Option Compare Text
 
 Imports BelroVan.Business.CreditCard
 Imports BelroVan.Business
+Imports BelroVan.Business.Management
 
 Partial Public Class frmSetIntAccCC
     Inherits System.Windows.Forms.Form

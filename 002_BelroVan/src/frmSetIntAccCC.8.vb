@@ -161,7 +161,7 @@ Partial Public Class frmSetIntAccCC
                                         CC_Interface.CCD_ClientMAC = GetCLientMACByLane(CC_Interface.CCD_TL_Lane)
                                     ElseIf CCProcessorType() = MerchantLink OrElse IsHybrid() = True Then
                                         CC_Interface.CCD_InvoiceNum = strInvoice
-                                        CC_Interface.CCD_TransDate = VB2OTADate(Utility.ServerTimeStamp())
+                                        CC_Interface.CCD_TransDate = VM_Xml.VB2OTADate(Utility.ServerTimeStamp())
                                         CC_Interface.CCD_ML_Lane = GetCCLaneByWorkStation(CC_Interface.CCD_WorkStation, True, False)
                                     End If
                                     ' For Vital and MerchantLink, the request goes out only when

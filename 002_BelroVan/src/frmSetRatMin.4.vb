@@ -179,7 +179,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "MLOS"
                                 End Select
 
-                                sQry = SY_PSTATUS_1Up(MyArray(0), _
+                                sQry = SynXis.SY_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _
@@ -223,7 +223,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "MLOS"
                                 End Select
 
-                                sQry = TC_PSTATUS_1Up(MyArray(0), _
+                                sQry = TravelClick.TC_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _
@@ -266,7 +266,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "MLOS"
                                 End Select
 
-                                sQry = GR_PSTATUS_1Up(MyArray(0), _
+                                sQry = GenaRes.GR_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _
@@ -309,7 +309,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "MLOS"
                                 End Select
 
-                                sQry = IL_PSTATUS_1Up(MyArray(0), _
+                                sQry = InnLink.IL_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _
@@ -351,13 +351,13 @@ Partial Public Class frmSetRatMin
                                 ' soft close and 0 for CTA.
                                 Select Case CType(MyArray(4), WindSurfer.eWI_STATUS)
                                     Case WindSurfer.eWI_STATUS.OTA_MLOS
-                                        sQry = WI_PSTATUS_1Up(MyArray(0), MyArray(1), MyArray(2), MyArray(3), "MLOS", 1)
+                                        sQry = WindSurfer.WI_PSTATUS_1Up(MyArray(0), MyArray(1), MyArray(2), MyArray(3), "MLOS", 1)
                                     Case WindSurfer.eWI_STATUS.OTA_SOFT_CLOSE
-                                        sQry = WI_PSTATUS_1Up(MyArray(0), MyArray(1), MyArray(2), MyArray(3), "SOFT_CLOSE", 1)
+                                        sQry = WindSurfer.WI_PSTATUS_1Up(MyArray(0), MyArray(1), MyArray(2), MyArray(3), "SOFT_CLOSE", 1)
                                     Case WindSurfer.eWI_STATUS.OTA_CTA
                                         ' For this channel, closed to arrival is sent with the
                                         ' "OPEN" message.
-                                        sQry = WI_PSTATUS_1Up(MyArray(0), MyArray(1), MyArray(2), MyArray(3), "OPEN", 0)
+                                        sQry = WindSurfer.WI_PSTATUS_1Up(MyArray(0), MyArray(1), MyArray(2), MyArray(3), "OPEN", 0)
                                 End Select
 
                                 If sQry <> "" Then DeviceServer.sbSendWI(6022, sQry)
@@ -399,7 +399,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "CTA"
                                 End Select
 
-                                sQry = SM_PSTATUS_1Up(MyArray(0), MyArray(1), MyArray(2), MyArray(3), sAdditionalMessages, MyArray(5)) 'Pass Cancel Penalty For ReservationGuaranteeInformation
+                                sQry = SiteMinder.SM_PSTATUS_1Up(MyArray(0), MyArray(1), MyArray(2), MyArray(3), sAdditionalMessages, MyArray(5)) 'Pass Cancel Penalty For ReservationGuaranteeInformation
 
                                 If sQry <> "" Then DeviceServer.sbSendSM(6022, sQry)
                             Else
@@ -436,7 +436,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "MLOS"
                                 End Select
 
-                                sQry = EY_PSTATUS_1Up(MyArray(0), _
+                                sQry = EZ_Yield.EY_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _
@@ -480,7 +480,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "MLOS"
                                 End Select
 
-                                sQry = PG_PSTATUS_1Up(MyArray(0), _
+                                sQry = Pegasus.PG_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _
@@ -531,7 +531,7 @@ Partial Public Class frmSetRatMin
                                 ' This builder returns a list of messages rather than one string.
                                 ' Each entry is sent separately below, and an empty list sends
                                 ' nothing.
-                                slist = MR_PSTATUS_1Up(MyArray(0), _
+                                slist = MakeRes.MR_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _
@@ -582,7 +582,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "MLOS"
                                 End Select
 
-                                sQry = IP_PSTATUS_1Up(MyArray(0), _
+                                sQry = InnPoints.IP_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _
@@ -627,7 +627,7 @@ Partial Public Class frmSetRatMin
                                         sAdditionalMessages = "MLOS"
                                 End Select
 
-                                sQry = VM_PSTATUS_1Up(MyArray(0), _
+                                sQry = RateTiger.VM_PSTATUS_1Up(MyArray(0), _
                                                       MyArray(1), _
                                                       MyArray(2), _
                                                       MyArray(3), _

@@ -357,7 +357,7 @@ Partial Public Class frm_ILSetIntAcc
         If e.Col = 8 Then
             ' Column 8 can be edited only when UpdateCRSStatus returns True for the value in
             ' column 2 of that row.
-            If UpdateCRSStatus(grdILAlloc(e.Row, 2)) = False Then
+            If InnLink.UpdateCRSStatus(grdILAlloc(e.Row, 2)) = False Then
                 e.Cancel = True
             End If
         End If

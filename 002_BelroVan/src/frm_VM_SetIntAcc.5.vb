@@ -137,22 +137,22 @@ Partial Public Class frm_VM_SetIntAcc
 
                         Case eCmdType.PGUARANTEE
                             strFunDescript = "PGUARANTEE  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PGUARANTEE, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PGUARANTEE, cmd.Description)
 
                         Case eCmdType.POVERALL
                             strFunDescript = "POVERALL  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.POVERALL, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.POVERALL, cmd.Description)
 
                         Case eCmdType.PRATE
                             strFunDescript = "PRATE  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PRATE, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PRATE, cmd.Description)
 
                         Case eCmdType.PSPECIFIC
                             strFunDescript = "PSPECIFIC  " & cmd.Description
 
                         Case eCmdType.PSTATUS
                             strFunDescript = "PSTATUS  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PSTATUS, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PSTATUS, cmd.Description)
 
                     End Select
                 Catch ex As Exception
@@ -237,23 +237,23 @@ Partial Public Class frm_VM_SetIntAcc
 
                         Case eCmdType.PGUARANTEE
                             strFunDescript = "PGUARANTEE  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PGUARANTEE, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PGUARANTEE, cmd.Description)
 
                         Case eCmdType.POVERALL
                             strFunDescript = "POVERALL  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.POVERALL, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.POVERALL, cmd.Description)
 
                         Case eCmdType.PRATE
                             strFunDescript = "PRATE  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PRATE, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PRATE, cmd.Description)
 
                         Case eCmdType.PSPECIFIC
                             strFunDescript = "PSPECIFIC  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PSPECIFIC, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PSPECIFIC, cmd.Description)
 
                         Case eCmdType.PSTATUS
                             strFunDescript = "PSTATUS  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PSTATUS, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PSTATUS, cmd.Description)
 
                     End Select
                 Catch ex As Exception
@@ -300,22 +300,22 @@ Partial Public Class frm_VM_SetIntAcc
 
                         Case eCmdType.PGUARANTEE
                             strFunDescript = "PGUARANTEE  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PGUARANTEE, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PGUARANTEE, cmd.Description)
 
                         Case eCmdType.POVERALL
                             strFunDescript = "POVERALL  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.POVERALL, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.POVERALL, cmd.Description)
 
                         Case eCmdType.PRATE
                             strFunDescript = "PRATE  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PRATE, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PRATE, cmd.Description)
 
                         Case eCmdType.PSPECIFIC
                             strFunDescript = "PSPECIFIC  " & cmd.Description
 
                         Case eCmdType.PSTATUS
                             strFunDescript = "PSTATUS  " & cmd.Description
-                            Globals.DeviceServer.sbSendVM(eFNCodesToVM.PSTATUS, cmd.Description)
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PSTATUS, cmd.Description)
 
                     End Select
                 Catch ex As Exception

@@ -153,7 +153,7 @@ Partial Public Class frm_WISetIntAcc
 
         Try
 
-            XmlRequest = "<OTA_HotelGetMsgRQ xmlns=" & _postBack & "http://www.opentravel.org/OTA/2003/05" & _postBack & " TimeStamp=" & _postBack & InnLinkXMLAuditDate() & _postBack & _return
+            XmlRequest = "<OTA_HotelGetMsgRQ xmlns=" & _postBack & "http://www.opentravel.org/OTA/2003/05" & _postBack & " TimeStamp=" & _postBack & VM_Xml.InnLinkXMLAuditDate() & _postBack & _return
             XmlRequest = XmlRequest & "Version=" & _postBack & "1.100" & _postBack & " xmlns:xsi=" & _postBack & "http://www.w3.org/2001/XMLSchema-instance" & _postBack & ">" & _return
             XmlRequest = XmlRequest & "<Messages>" & _return
             XmlRequest = XmlRequest & "<Message HotelCode=" & _postBack & WindSurfer.GetHotelID() & _postBack & " ReasonForRequest=" & _postBack & "Reservation Retrieval" & _postBack & " EndSeqNmbr=" & _postBack & "9" & _postBack & "/>" & _return
