@@ -3117,3 +3117,73 @@ ALTER TABLE TravelAgent ADD COLUMN TravelAgentTypeID int NULL;
 ALTER TABLE TravelAgent ADD COLUMN TASourceCodeID int NULL;
 ALTER TABLE TravelAgent ADD COLUMN Email nvarchar(100) NULL;
 ALTER TABLE TravelAgent ADD COLUMN Company nvarchar(100) NULL;
+
+-- Activities offered with a stay (BelroVan.Business Activity, frmSetActv, the reservation's and
+-- the group's activity tabs). Times are kept as the setup form's text ("09:00 AM").
+CREATE TABLE IF NOT EXISTS ActivityFrequency (
+    ActivityFrequencyID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL
+);
+INSERT OR IGNORE INTO ActivityFrequency (ActivityFrequencyID, Description) VALUES (1, 'Daily'), (2, 'Set Times'), (3, 'Revolving'), (4, 'Open Times');
+CREATE TABLE IF NOT EXISTS ActivityChargeType (
+    ActivityChargeTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL
+);
+INSERT OR IGNORE INTO ActivityChargeType (ActivityChargeTypeID, Description) VALUES (1, 'Item'), (2, 'Person');
+CREATE TABLE IF NOT EXISTS Activity (
+    ActivityID INTEGER PRIMARY KEY,
+    ActivityCode nvarchar(20) NOT NULL,
+    Description nvarchar(100) NULL,
+    AcctCodeID int NULL,
+    ActivityFrequencyID int NULL,
+    ActivityChargeTypeID int NULL,
+    StartDate datetime NULL,
+    EndDate datetime NULL,
+    StartTime nvarchar(10) NULL,
+    EndTime nvarchar(10) NULL,
+    StartTime2 nvarchar(10) NULL,
+    EndTime2 nvarchar(10) NULL,
+    StartTime3 nvarchar(10) NULL,
+    EndTime3 nvarchar(10) NULL,
+    StartTime4 nvarchar(10) NULL,
+    EndTime4 nvarchar(10) NULL,
+    StartTime5 nvarchar(10) NULL,
+    EndTime5 nvarchar(10) NULL,
+    RevolvingDuration int NULL,
+    TotalQty int NULL,
+    PerItemCharge decimal(19,4) NULL,
+    PerAdultCharge decimal(19,4) NULL,
+    PerChildCharge decimal(19,4) NULL,
+    MinRentalPeriodInMins int NULL,
+    MinRentalCharge decimal(19,4) NULL,
+    AdditionalIncrementPeriodInMins int NULL,
+    AdditionalIncrementCharge decimal(19,4) NULL,
+    InternalComment nvarchar(255) NULL,
+    AllowCashCustomers bit NOT NULL DEFAULT 0,
+    ActivityAllowedOnSunday bit NOT NULL DEFAULT 1,
+    ActivityAllowedOnMonday bit NOT NULL DEFAULT 1,
+    ActivityAllowedOnTueday bit NOT NULL DEFAULT 1,
+    ActivityAllowedOnWednesday bit NOT NULL DEFAULT 1,
+    ActivityAllowedOnThrusday bit NOT NULL DEFAULT 1,
+    ActivityAllowedOnFriday bit NOT NULL DEFAULT 1,
+    ActivityAllowedOnSaturday bit NOT NULL DEFAULT 1
+);
+
+-- Packages of a group (frmFroRes.21 reads them with their date) and the regrets the front office records.
+CREATE TABLE IF NOT EXISTS GroupPackage (
+    GroupPackageID INTEGER PRIMARY KEY AUTOINCREMENT,
+    GroupID int NOT NULL,
+    PackageID int NOT NULL,
+    PackageDate datetime NULL
+);
+CREATE TABLE IF NOT EXISTS ResRegret (
+    ResRegretID INTEGER PRIMARY KEY AUTOINCREMENT,
+    EnteredDate datetime NOT NULL,
+    EnteredTime nvarchar(10) NULL,
+    RegretReasonID int NOT NULL,
+    EnteredByID int NOT NULL
+);
+CREATE TABLE IF NOT EXISTS RegretReason (
+    RegretReasonID INTEGER PRIMARY KEY,
+    RegretReason nvarchar(50) NOT NULL
+);
