@@ -393,7 +393,7 @@ Partial Public Class frmManagement
     ''' switches to code setup mode, highlights pbAccSetup and passes the chosen account code to
     ''' NewSetAccSet.
     ''' </summary>
-    Private Sub NewSetAccAcc_SelectSearchID(ByVal sender As System.Object, ByVal e As Controls.SelectSearchIDEventArgs) Handles NewSetAccAcc.SelectSearchID, NewSetAccGla.SelectSearchID
+    Private Sub NewSetAccAcc_SelectSearchID(ByVal sender As System.Object, ByVal e As SelectSearchIDEventArgs) Handles NewSetAccAcc.SelectSearchID, NewSetAccGla.SelectSearchID
 
         ScreenSettings(BelroVan.Management.AccountingCodeSetupMode)
         If m_bSeasonErrorExists = True Then Exit Sub

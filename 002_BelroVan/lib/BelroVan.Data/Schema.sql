@@ -3187,3 +3187,105 @@ CREATE TABLE IF NOT EXISTS RegretReason (
     RegretReasonID INTEGER PRIMARY KEY,
     RegretReason nvarchar(50) NOT NULL
 );
+-- Room rates screen: one SeasonRate row per rate tier (0 the base rate, 1..9 the tiers).
+ALTER TABLE SeasonRate ADD COLUMN TierLevel int NOT NULL DEFAULT 0;
+-- Allocation overrides of the central reservation channels: rooms offered for a code, room type and night.
+CREATE TABLE IF NOT EXISTS TW_PCOverrideAlloc (
+    TW_PCOverrideAllocID INTEGER PRIMARY KEY,
+    TW_PlanCodeID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    AllocDate datetime NOT NULL,
+    Allocation int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TW_RLOverrideAlloc (
+    TW_RLOverrideAllocID INTEGER PRIMARY KEY,
+    RateLevelID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    AllocDate datetime NOT NULL,
+    Allocation int NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS VM_RT_PCOverrideAlloc (
+    VM_RT_PCOverrideAllocID INTEGER PRIMARY KEY,
+    VM_RT_PlanCodeID int NOT NULL,
+    VM_RoomTypeID int NOT NULL,
+    AllocDate datetime NOT NULL,
+    Allocation int NOT NULL DEFAULT 0
+);
+
+-- The reservation screens' company, travel agent and room qualifier lists
+-- (BelroVan.Business Reservation lookups).
+CREATE TABLE IF NOT EXISTS RoomQualifierType (
+    QualifierTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS TravelAgentType (
+    TravelAgentTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS TravelAgentSourceCode (
+    TASourceCodeID INTEGER PRIMARY KEY,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+ALTER TABLE TravelAgent ADD COLUMN FaxAreaCode nvarchar(10) NULL;
+ALTER TABLE TravelAgent ADD COLUMN FaxExt nvarchar(10) NULL;
+ALTER TABLE TravelAgent ADD COLUMN Commission decimal(19,4) NULL;
+ALTER TABLE TravelAgent ADD COLUMN EnableTAIncentive bit NOT NULL DEFAULT 0;
+ALTER TABLE TravelAgent ADD COLUMN Form1099 bit NOT NULL DEFAULT 0;
+ALTER TABLE TravelAgent ADD COLUMN TaxNumber nvarchar(30) NULL;
+ALTER TABLE TravelAgent ADD COLUMN VATNumber nvarchar(30) NULL;
+ALTER TABLE TravelAgent ADD COLUMN Remarks nvarchar(255) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN CompanyName nvarchar(100) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN SourceActive bit NOT NULL DEFAULT 1;
+ALTER TABLE SalesSourceCode ADD COLUMN Addr1 nvarchar(100) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN Addr2 nvarchar(100) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN City nvarchar(50) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN State nvarchar(50) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN Zip nvarchar(20) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN CountryID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN CountryCode nvarchar(5) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN AreaCode nvarchar(10) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN Telephone nvarchar(30) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN TelExt nvarchar(10) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN Fax nvarchar(30) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN FaxAreaCode nvarchar(10) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN FaxExt nvarchar(10) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN Email nvarchar(100) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN MarketSegmentID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN ReferralCodeID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN DiscountCodeWkDayID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN DiscountCodeWkEndID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN RateOverride bit NOT NULL DEFAULT 0;
+ALTER TABLE SalesSourceCode ADD COLUMN OverrideRateWkDay decimal(19,4) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN OverrideRateWkEnd decimal(19,4) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN Remarks nvarchar(255) NULL;
+
+-- Housekeeping: the room status names (Room.HskpStatus, RoomStatusHistory.HskpStatus), the
+-- occupancy and clean statuses a discrepancy compares (the names as the screens spell them), the
+-- recorded discrepancies and the maid's special instructions.
+CREATE TABLE IF NOT EXISTS RoomStatus (
+    RoomStatusID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL
+);
+INSERT OR IGNORE INTO RoomStatus (RoomStatusID, Description) VALUES (1, 'Clean'), (2, 'Dirty'), (3, 'Clean and Inspected'), (4, 'Out of Order');
+CREATE TABLE IF NOT EXISTS HSKPRoomStatus (
+    HSKPRoomStatusID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL
+);
+INSERT OR IGNORE INTO HSKPRoomStatus (HSKPRoomStatusID, Description) VALUES (1, 'Vacant'), (2, 'Occupied');
+CREATE TABLE IF NOT EXISTS HSKPCleanSatus (
+    HSKPCleanStatusID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL
+);
+INSERT OR IGNORE INTO HSKPCleanSatus (HSKPCleanStatusID, Description) VALUES (1, 'Clean'), (2, 'Dirty'), (3, 'Inspected');
+CREATE TABLE IF NOT EXISTS HSKPDiscrepancy (
+    HSKPDiscrepancyID INTEGER PRIMARY KEY,
+    PostedDate datetime NOT NULL,
+    RoomID int NOT NULL,
+    FDRoomStatusID int NOT NULL DEFAULT 1,
+    HSKPRoomStatusID int NOT NULL DEFAULT 1,
+    FDCleanStatusID int NOT NULL DEFAULT 1,
+    HSKPCleanStatusID int NOT NULL DEFAULT 1,
+    Comment nvarchar(255) NULL,
+    ReportedByID int NULL
+);
+ALTER TABLE HSKPMaidAssignment ADD COLUMN SpecialInst nvarchar(255) NULL;
