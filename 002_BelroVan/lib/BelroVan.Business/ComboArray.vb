@@ -12,8 +12,9 @@ Partial Public Module Utility
             Me.New("", 0)
         End Sub
 
+        ''' <summary>An entry with no value of its own (a blank or "All" line): its ID is 0.</summary>
         Public Sub New(ByVal sDescription As String)
-            Me.New(sDescription, sDescription)
+            Me.New(sDescription, 0)
         End Sub
 
         Public Sub New(ByVal sDescription As String, ByVal oID As Object)

@@ -3289,3 +3289,10 @@ CREATE TABLE IF NOT EXISTS HSKPDiscrepancy (
     ReportedByID int NULL
 );
 ALTER TABLE HSKPMaidAssignment ADD COLUMN SpecialInst nvarchar(255) NULL;
+
+-- The reasons for stay a reservation is given (Reservation.ReasonForStayID).
+CREATE TABLE IF NOT EXISTS SalesReasonForStay (
+    ReasonCodeID INTEGER PRIMARY KEY,
+    ReasonCode nvarchar(20) NOT NULL DEFAULT '',
+    Description nvarchar(100) NULL
+);

@@ -5,7 +5,7 @@ Imports BelroVan.Business.Globals
 ''' Housekeeping: the rooms' status (Room.HskpStatus), its history, the maids' rooms of the day
 ''' (HSKPMaidAssignment) and the alerts sent to housekeeping (HSKPAlert).
 ''' </summary>
-Public NotInheritable Class HSKP
+Partial Public NotInheritable Class HSKP
 
     Private Sub New()
     End Sub

@@ -4,7 +4,7 @@ Imports BelroVan.Business.Globals
 ''' The front-office supervisor's screens: the property's settings, the employees, a supervisor's
 ''' approval, and the reservations the supervisor follows up.
 ''' </summary>
-Public NotInheritable Class Supervisor
+Partial Public NotInheritable Class Supervisor
 
     Private Sub New()
     End Sub
