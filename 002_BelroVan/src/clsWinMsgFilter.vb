@@ -2,6 +2,7 @@ Option Compare Text
 
 Imports System.Windows.Forms
 Imports BelroVan.Business
+Imports BelroVan.Business.Reservation
 Imports BelroVan.Business.Globals.Translate
 
 ''' <summary>

@@ -16,6 +16,7 @@ Partial Public NotInheritable Class Reservation
         inhouseStatus = 1
         CheckIn = 1
         checkedOutStatus = 2
+        CheckedOut = 2
         CheckOut = 2
         reservedStatus = 3
         Cancel = 5
