@@ -431,7 +431,7 @@ Partial Public Class frmFroCC_EMV
                         .CC_Clear()
 
                         .CC_AuthCodeID = mintCCAuthDtlID
-                        .set_CC_CardNum(False, strCCNum)
+                        .CC_CardNum(False) = strCCNum
                         .CC_Exp = strExpDate
                         ' A new amount of 0.00 releases the whole authorized amount.
                         .CC_NewAmount = "0.00"

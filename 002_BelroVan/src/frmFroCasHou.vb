@@ -26,12 +26,12 @@ Public Class frmFroCasHou
     Private Sub SubFolio1_LoadSubFolios(ByVal sender As Object, ByVal e As Controls.CasFolioEventArgs) Handles SubFolio1.LoadSubFolios, SubFolio2.LoadSubFolios, SubFolio3.LoadSubFolios, SubFolio4.LoadSubFolios
 
         Select Case e.InformType
-            Case Controls.CasSubFolio.InformType.ParentalRelation
+            Case BelroVan.Controls.CasSubFolio.InformType.ParentalRelation
                 ' A relation change with FolioID 0 is never passed to the parent.
                 If e.FolioID = 0 Then Exit Sub
 
                 sbInformParent(e)
-            Case Controls.CasSubFolio.InformType.RoomNum
+            Case BelroVan.Controls.CasSubFolio.InformType.RoomNum
                 ' The room number is kept per panel so Load can reopen the same account later; a
                 ' FolioIndex outside 1 to 4 is ignored.
                 Select Case e.FolioIndex

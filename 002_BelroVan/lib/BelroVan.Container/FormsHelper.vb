@@ -13,7 +13,7 @@ Public Module FormsHelper
         _container = container
     End Sub
 
-    Private ReadOnly Property Container As IContainer
+    Private ReadOnly Property BuiltContainer As IContainer
         Get
             If _container Is Nothing Then
                 Throw New InvalidOperationException("FormsHelper.SetupDi has not been called.")
@@ -23,17 +23,17 @@ Public Module FormsHelper
     End Property
 
     Public Function Create(Of T)(ParamArray parameters As Parameter()) As T
-        Return Container.Resolve(Of T)(parameters)
+        Return BuiltContainer.Resolve(Of T)(parameters)
     End Function
 
     Public Sub WithDependency(Of T)(action As Action(Of T))
-        Using scope As ILifetimeScope = Container.BeginLifetimeScope()
+        Using scope As ILifetimeScope = BuiltContainer.BeginLifetimeScope()
             action(scope.Resolve(Of T)())
         End Using
     End Sub
 
     Public Sub WithDependency(Of T, U)(action As Action(Of T, U))
-        Using scope As ILifetimeScope = Container.BeginLifetimeScope()
+        Using scope As ILifetimeScope = BuiltContainer.BeginLifetimeScope()
             action(scope.Resolve(Of T)(), scope.Resolve(Of U)())
         End Using
     End Sub
