@@ -47,7 +47,7 @@ Public Class frmRateTierOffset
 
     Private Sub okButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles applyButton.Click
 
-        Container.FormsHelper.WithDependency(Of Helpers.FormsInfrastructure)(
+        BelroVan.Container.FormsHelper.WithDependency(Of Helpers.FormsInfrastructure)(
             Sub(infr)
                 infr.Execute(
                     Sub()

@@ -3296,3 +3296,184 @@ CREATE TABLE IF NOT EXISTS SalesReasonForStay (
     ReasonCode nvarchar(20) NOT NULL DEFAULT '',
     Description nvarchar(100) NULL
 );
+
+-- The information screen: departments, employees' internal mail, the vendors' rolodex and the
+-- hotel log book (BelroVan.Business Supervisor).
+CREATE TABLE IF NOT EXISTS Department (
+    DeptID INTEGER PRIMARY KEY,
+    DeptCode nvarchar(5) NULL,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS SupervisorInternalMail (
+    SupervisorInternalMailID INTEGER PRIMARY KEY,
+    DateSent datetime NOT NULL,
+    ToID int NOT NULL,
+    FromID int NOT NULL,
+    Message nvarchar(4000) NULL,
+    DateRead datetime NULL,
+    ToDeleted bit NOT NULL DEFAULT 0,
+    FromDeleted bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS SupervisorRolodexCategory (
+    CategoryID INTEGER PRIMARY KEY,
+    DeptID int NOT NULL,
+    Description nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS SupervisorRolodex (
+    RolodexID INTEGER PRIMARY KEY,
+    CategoryID int NOT NULL,
+    DeptID int NULL,
+    VendorName nvarchar(100) NOT NULL DEFAULT '',
+    Addr1 nvarchar(100) NULL,
+    Addr2 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    State nvarchar(50) NULL,
+    Zip nvarchar(20) NULL,
+    CountryID int NULL,
+    ContactFName nvarchar(50) NULL,
+    ContactLName nvarchar(50) NULL,
+    CountryCode nvarchar(5) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    TelExt nvarchar(10) NULL,
+    PhoneTypeID1 int NULL,
+    FaxAreaCode nvarchar(10) NULL,
+    Fax nvarchar(30) NULL,
+    FaxExt nvarchar(10) NULL,
+    PhoneTypeID2 int NULL,
+    Email nvarchar(100) NULL,
+    Comments nvarchar(1000) NULL,
+    EmployeeID int NULL
+);
+CREATE TABLE IF NOT EXISTS SupervisorHotelLogBook (
+    HotelLogBookID INTEGER PRIMARY KEY,
+    PostedDate datetime NOT NULL,
+    EnteredByID int NOT NULL,
+    DeptID int NULL,
+    Comments nvarchar(1000) NULL
+);
+-- The telephone extension of a room (room phone extensions screen).
+CREATE TABLE IF NOT EXISTS RoomPhone (
+    RoomPhoneID INTEGER PRIMARY KEY,
+    RoomID int NOT NULL,
+    PhoneExt nvarchar(10) NOT NULL
+);
+
+-- The revenue-management service's recommendations (BelroVan.Business Concierge, EasyRMS):
+-- type 1 BAR, 2 STAY; DiscountCodeID -1 the rack rate; StatusID a TW_Status.
+CREATE TABLE IF NOT EXISTS RMSRecommendation (
+    RecommendationID INTEGER PRIMARY KEY,
+    RecommendationTypeID int NOT NULL DEFAULT 1,
+    PostedDate datetime NOT NULL,
+    EffectiveFrom datetime NOT NULL,
+    EffectiveThru datetime NOT NULL,
+    DiscountCodeID int NOT NULL DEFAULT -1,
+    RoomTypeID int NULL,
+    TierLevel int NULL,
+    StatusID int NULL,
+    Nights int NULL,
+    Applied bit NOT NULL DEFAULT 0
+);
+-- The rate levels' code at the two-way channel and whether a level is in use (the rate level allocation screens read both).
+ALTER TABLE RateLevel ADD COLUMN CodeTW nvarchar(10) NULL;
+ALTER TABLE RateLevel ADD COLUMN Active bit NOT NULL DEFAULT 1;
+
+-- Housekeeping setup: supply items and their use by room type, the minutes a room type takes
+-- and its service schedule (BelroVan.Business HSKP).
+CREATE TABLE IF NOT EXISTS HSKPItem (
+    HSKPItemID INTEGER PRIMARY KEY,
+    HSKPItem nvarchar(50) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS HSKPSupplyUsage (
+    HSKPSupplyUsageID INTEGER PRIMARY KEY,
+    HSKPItemID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    NumberForStayOver decimal(19,4) NULL,
+    NumberForCO decimal(19,4) NULL
+);
+CREATE TABLE IF NOT EXISTS HSKPTimeUsage (
+    HSKPTimeUsageID INTEGER PRIMARY KEY,
+    RoomTypeID int NOT NULL,
+    MinForStayOver int NULL,
+    MinForCO int NULL
+);
+CREATE TABLE IF NOT EXISTS HSKPServiceSchedule (
+    ServiceScheduleID INTEGER PRIMARY KEY,
+    RoomTypeID int NOT NULL,
+    DailyDaysChange int NOT NULL DEFAULT 0,
+    WeekDayOneID int NULL,
+    WeekDayTwoID int NULL,
+    WeekDayThreeID int NULL,
+    WeekDayFourID int NULL,
+    WeekDayFiveID int NULL,
+    WeekDaySixID int NULL,
+    WeekDaySevenID int NULL
+);
+
+-- The staff schedule: each department's shifts and the shift an employee works on a day.
+CREATE TABLE IF NOT EXISTS Shift (
+    ShiftID INTEGER PRIMARY KEY,
+    ShiftCode nvarchar(2) NOT NULL DEFAULT '',
+    DeptID int NULL,
+    StartTime1 nvarchar(10) NULL,
+    EndTime1 nvarchar(10) NULL,
+    StartTime2 nvarchar(10) NULL,
+    EndTime2 nvarchar(10) NULL
+);
+CREATE TABLE IF NOT EXISTS StaffSchedule (
+    StaffScheduleID INTEGER PRIMARY KEY,
+    EmployeeID int NOT NULL,
+    ShiftDate datetime NOT NULL,
+    ShiftID int NOT NULL
+);
+-- The employee's department (the staff schedule, the log book, the department lists).
+ALTER TABLE SecEmployee ADD COLUMN DeptID int NULL;
+
+-- The hotel's own web booking pages: their settings (one row), closed days, style sheet file
+-- and arrival times (BelroVan.Business WebRes, WebLinkRes).
+CREATE TABLE IF NOT EXISTS WebConfig (
+    WebConfigID INTEGER PRIMARY KEY,
+    AllowChange bit NOT NULL DEFAULT 0,
+    AllowCancel bit NOT NULL DEFAULT 0,
+    AllowCash bit NOT NULL DEFAULT 0,
+    IncludeAddress bit NOT NULL DEFAULT 0,
+    IncludePhones bit NOT NULL DEFAULT 0,
+    ShowExtras bit NOT NULL DEFAULT 0,
+    ShowHeaderFooterHTML bit NOT NULL DEFAULT 0,
+    ShowFixedFeesInRateDetail bit NOT NULL DEFAULT 0,
+    HdrHeight int NULL,
+    HdrWidth int NULL,
+    MaxRooms int NULL,
+    MaxNights int NULL,
+    Disclaimer nvarchar(4000) NULL,
+    ChangeCancelPolicy nvarchar(4000) NULL,
+    DefMarketSegmentID int NULL,
+    DefReferralCodeID int NULL,
+    DefReasonCodeID int NULL,
+    HeaderHTML nvarchar(4000) NULL,
+    FooterHTML nvarchar(4000) NULL,
+    SortRatesBy nvarchar(20) NULL,
+    ForeColor nvarchar(20) NULL,
+    BackColor nvarchar(20) NULL,
+    CCTypesAllowed nvarchar(100) NULL,
+    StyleSheetID int NULL,
+    SessionTimeout int NULL,
+    AllowGroups nvarchar(10) NULL
+);
+CREATE TABLE IF NOT EXISTS WebCloseDay (
+    CloseDate datetime PRIMARY KEY,
+    Description nvarchar(100) NULL
+);
+CREATE TABLE IF NOT EXISTS WebStyleSheet (
+    StyleSheetID INTEGER PRIMARY KEY,
+    FileName nvarchar(255) NOT NULL
+);
+CREATE TABLE IF NOT EXISTS WebArrivalTime (
+    ArrivalTimeID INTEGER PRIMARY KEY,
+    Hour nvarchar(5) NOT NULL DEFAULT '',
+    AMPM nvarchar(2) NOT NULL DEFAULT 'AM'
+);
+-- Special requests a guest sent (listed apart on the supervisor's request screen) and the
+-- event a group comes for.
+ALTER TABLE SpecialRequest ADD COLUMN GuestRequest bit NOT NULL DEFAULT 0;
+ALTER TABLE GroupAllocation ADD COLUMN EventName nvarchar(100) NULL;

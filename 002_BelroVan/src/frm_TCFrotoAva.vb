@@ -1,0 +1,61 @@
+''' <summary>TravelClick's availability screen (channel CRT; see frmCRSFrotoAva).</summary>
+Public Class frm_TCFrotoAva
+    Inherits frmCRSFrotoAva
+
+    Protected Overrides ReadOnly Property RoomTypeIDColumn As String = "TC_RoomTypeID"
+    Protected Overrides ReadOnly Property PlanCodeView As String = "vw_VM_TCPlanCodeDisp"
+    Protected Overrides ReadOnly Property PlanCodeIDColumn As String = "TC_PlanCodeID"
+    Protected Overrides ReadOnly Property StatusTable As String = "TC_Status"
+
+    Protected Overrides Function GetAvailDisplay(ByVal dBegin As Date) As DataTable
+        Return Business.TravelClick.GetAvailDisplay(dBegin)
+    End Function
+    Protected Overrides Function GetAvailDisplayPlanCode(ByVal dBegin As Date, ByVal iPlanCodeID As Integer) As DataTable
+        Return Business.TravelClick.GetAvailDisplayPlanCode(dBegin, iPlanCodeID)
+    End Function
+    Protected Overrides Function GetDiscountCodeIDByPlanCodeID(ByVal iPlanCodeID As Integer) As Integer
+        Return Business.TravelClick.GetDiscountCodeIDByPlanCodeID(iPlanCodeID)
+    End Function
+    Protected Overrides Function GetPlanCodeByPlanCodeID(ByVal iPlanCodeID As Integer) As String
+        Return Business.TravelClick.GetPlanCodeByPlanCodeID(iPlanCodeID)
+    End Function
+    Protected Overrides Function UpdateCRSStatus(ByVal sPlanCode As String) As Boolean
+        Return Business.TravelClick.UpdateCRSStatus(sPlanCode)
+    End Function
+    Protected Overrides Sub UpdateAvailStatus(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, ByVal iStatus As Integer)
+        Business.TravelClick.UpdateTCAvailStatus(dDate, iRoomTypeID, iDCID, iStatus)
+    End Sub
+    Protected Overrides Function GetAvailStatusByDate(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer) As Integer
+        Return Business.TravelClick.GetAvailStatusByDate(dDate, iRoomTypeID, iDCID)
+    End Function
+    Protected Overrides Function GetNumNightsClose(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer) As Integer
+        Return Business.TravelClick.GetNumNightsClose(dDate, iRoomTypeID, iDCID)
+    End Function
+    Protected Overrides Function GetNumNightsSoftClose(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer) As Integer
+        Return Business.TravelClick.GetNumNightsSoftClose(dDate, iRoomTypeID, iDCID)
+    End Function
+    Protected Overrides Sub SendStatus(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal sPlanCode As String, ByVal sStatus As String, ByVal iNights As Integer)
+        Dim sMsg As String = Business.TravelClick.TC_PSTATUS_1Up(dDate, dDate, iRoomTypeID, sPlanCode, sStatus, iNights)
+        If sMsg <> "" Then Business.Globals.DeviceServer.sbSendTC(6022, sMsg)
+    End Sub
+    Protected Overrides Function InterfaceReady() As Boolean
+        ' The device check runs only under the channel's licence flag.
+        Return Not (Business.Globals.LicenseKey.CRTravelClick) OrElse Business.Globals.DeviceServer.isDevActive("CRT", 15000)
+    End Function
+    Protected Overrides Function AskStatus(ByVal iStatus As Integer) As Integer?
+        Using fStatus As New frm_TCFroStatusLU
+            fStatus.Status = iStatus
+            If fStatus.ShowDialog() <> DialogResult.OK Then Return Nothing
+            Return fStatus.Status
+        End Using
+    End Function
+    Protected Overrides Sub ShowRangeStatus(ByVal dStart As Date, ByVal dEnd As Date, ByVal iPlanCodeID As Integer)
+        Using fAvailStatus As New frm_TCAvailStatus
+            fAvailStatus.StartDate = dStart
+            fAvailStatus.EndDate = dEnd
+            fAvailStatus.StartingPlanCodeID = iPlanCodeID
+            fAvailStatus.ShowDialog()
+        End Using
+    End Sub
+
+End Class
