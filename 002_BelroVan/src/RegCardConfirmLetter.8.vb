@@ -267,7 +267,7 @@ Partial Public Class RegCardConfirmLetter
                 dtDataForPrint = Reports.PromoLetters_Arrival(BeginDate, EndDate, PromoLetterID, OptInOnly, False)
             Case SearchByOption.DepartureDate
                 dtDataForPrint = Reports.PromoLetters_Departure(BeginDate, EndDate, PromoLetterID, OptInOnly, False)
-            Case SearchByOption.CheckedInDate
+            Case SearchByOption.DateMade
                 dtDataForPrint = Reports.PromoLetters_DateMade(BeginDate, EndDate, PromoLetterID, OptInOnly, False)
         End Select
         'Delete all records with conpref 2

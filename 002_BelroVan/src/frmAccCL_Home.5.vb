@@ -300,7 +300,7 @@ Partial Public Class frmAccCL_Home
                             Else
                                 ' Inserts a dash after the first iTelephonePart2 digits. For
                                 ' example, with 3, "5551234" becomes "555-1234".
-                                txtTel_ConInf.Text = Left(odrDV.Item(iRow), Globals.VM_App.iTelephonePart2) & "-" & Mid(odrDV.Item(iRow), Globals.VM_App.iTelephonePart2 + 1)
+                                txtTel_ConInf.Text = Strings.Left(odrDV.Item(iRow), Globals.VM_App.iTelephonePart2) & "-" & Mid(odrDV.Item(iRow), Globals.VM_App.iTelephonePart2 + 1)
                             End If
 
                         Case 25
@@ -310,7 +310,7 @@ Partial Public Class frmAccCL_Home
                             txtFaxArea_ConInf.Text = odrDV.Item(iRow)
 
                         Case 27
-                            txtFax_ConInf.Text = Left(odrDV.Item(iRow), Globals.VM_App.iTelephonePart2) & "-" & Mid(odrDV.Item(iRow), Globals.VM_App.iTelephonePart2 + 1)
+                            txtFax_ConInf.Text = Strings.Left(odrDV.Item(iRow), Globals.VM_App.iTelephonePart2) & "-" & Mid(odrDV.Item(iRow), Globals.VM_App.iTelephonePart2 + 1)
 
                         Case 28
                             txtFaxExt_ConInf.Text = odrDV.Item(iRow)
@@ -521,7 +521,7 @@ Partial Public Class frmAccCL_Home
         frmAccModDetail = New BelroVan.frmAccModDetail
 
         ' The detail dialog is modal and works on the current gCLID.
-        frmAccModDetail.mintCLID = gCLID
+        frmAccModDetail.mCLID = gCLID
         frmAccModDetail.ShowDialog(Me)
 
 

@@ -17,7 +17,7 @@ Public Class frmAccModDetail
 
 #Region "Form Level Properties and Declarations"
 
-    Private mCLID As Integer
+    Friend mCLID As Integer
     Private mdsCLModDetail As New DataSet
 
 #End Region

@@ -6,14 +6,14 @@ Partial Public Class frmAccounting
 #Region "Form Variables"
 
     'State Variables
-    Public LastCitLedTab As modMain.Accounting = modMain.Accounting.CityLedger
+    Friend LastCitLedTab As modMain.Accounting = modMain.Accounting.CityLedger
     ''' <summary>
     ''' Each section's last tab starts at that section's own enum value until another tab is
     ''' recorded.
     ''' </summary>
-    Public LastTraAgeTab As modMain.Accounting = modMain.Accounting.TravelAgents
-    Public LastOwnStaTab As modMain.Accounting = modMain.Accounting.OwnerStatement
-    Public LastNigAudTab As modMain.Accounting = modMain.Accounting.NightAudit
+    Friend LastTraAgeTab As modMain.Accounting = modMain.Accounting.TravelAgents
+    Friend LastOwnStaTab As modMain.Accounting = modMain.Accounting.OwnerStatement
+    Friend LastNigAudTab As modMain.Accounting = modMain.Accounting.NightAudit
 
 
     'VM-521, messages were incorrectly decalred local (not class) it was already implemented using a LKUP table

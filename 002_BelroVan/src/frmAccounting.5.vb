@@ -450,7 +450,7 @@ Partial Public Class frmAccounting
 
             ' For a moved folio, check-out, post, redeem and split are hidden. Void, preview and
             ' close stay available.
-            If e.FolioStatus = FolioStatus.Moved Then
+            If e.FolioStatus = BelroVan.Controls.CasSubFolio.FolioStatus.Moved Then
                 btnCasDetCheckOut.Visible = False
                 btnCasDetPost.Visible = False
                 btnCasDetRedeem.Visible = False

@@ -45,7 +45,7 @@ Partial Public Class frmFroCC_EMV
                 End If
 
                 'parse response code, status message, appended auth code
-                mstrRespCode = Left(strResult, m_intRespCodeLen)
+                mstrRespCode = Strings.Left(strResult, m_intRespCodeLen)
                 ' The auth code starts after the response code and status segment. If those
                 ' lengths were 2 and 1, it would start at position 4 and take m_intAuthCodeLen
                 ' characters. Strings no longer than both segments give an empty auth code.
@@ -397,9 +397,9 @@ Partial Public Class frmFroCC_EMV
     Private Sub txtCCNum_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCCNum.TextChanged
         Dim strText As String = ""
 
-        If Left(mstrCCMask_NAmx, 1).ToUpper = "A" Then
+        If Strings.Left(mstrCCMask_NAmx, 1).ToUpper = "A" Then
             With txtCCNum
-                If Left(.Text, 1).ToUpper = "A" Then
+                If Strings.Left(.Text, 1).ToUpper = "A" Then
                     If Mid(.Mask, mdashChar, 1) <> "-" Then
                         strText = .Text
                         .Mask = mstrCCMask_Amex

@@ -19,7 +19,7 @@ Imports BelroVan.Shared.Contracts.Interfaces
 Imports BelroVan.Container
 Imports BelroVan.Business.Models
 
-Partial Friend Class frmFroCasDet
+Partial Class frmFroCasDet
     Inherits System.Windows.Forms.Form
     'Global variables
 	

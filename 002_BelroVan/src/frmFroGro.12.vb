@@ -371,7 +371,7 @@ Partial Public Class frmFroGro
                     ' Only Hold or Guaranteed groups can be cancelled. The first three characters
                     ' of the status display are compared to the cancel text as a second check
                     ' before asking the user.
-                    If Left(txtGroupStatus.Text, 3) <> m_sMsg_0x000046cc_CXL AndAlso MsgBox(m_sMsg_The_Group_Allocation_will, MsgBoxStyle.OkCancel, m_sMsg_Group_Cancel) = MsgBoxResult.Ok Then
+                    If Strings.Left(txtGroupStatus.Text, 3) <> m_sMsg_0x000046cc_CXL AndAlso MsgBox(m_sMsg_The_Group_Allocation_will, MsgBoxStyle.OkCancel, m_sMsg_Group_Cancel) = MsgBoxResult.Ok Then
                         ' gFolioNumber is shared state that each cancel dialog reads, so it is
                         ' switched to every folio with an advance deposit and restored once the
                         ' loop ends.

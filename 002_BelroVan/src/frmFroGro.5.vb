@@ -126,7 +126,7 @@ Partial Public Class frmFroGro
                                         ' eAllocDropCodeBW here and eAllocDropCode in the other
                                         ' branch.
                                         Select Case cboAllocDropCode.SelectedIndex()
-                                            Case eAllocDropCodeBW.DAYS_BEFORE_ARRIVAL, eAllocDropCodeBW.DAYS_FROM_AUDIT_DATE
+                                            Case eAllocDropCode.DAYS_BEFORE_ARRIVAL, eAllocDropCode.DAYS_FROM_AUDIT_DATE
                                                 If e.Start > CDate(txtDeparture.Text) Then
                                                     Me.txtAllocDropDays.Text = miOriginal_AllocDropDays
                                                     Throw New Exception(m_sMsg_Invalid_Date)

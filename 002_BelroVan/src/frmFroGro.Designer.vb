@@ -292,9 +292,9 @@ Partial Class frmFroGro
     Private m_sMsg_GTD As String = "GTD"
 
     Private mbNewGroup As Boolean = True
-    Private mbNewResGro As Boolean = True
-    Private mbRetainScreenData As Boolean = False
-    Private miGuaranteeTypeID As Integer = 2
+    Friend mbNewResGro As Boolean = True
+    Friend mbRetainScreenData As Boolean = False
+    Friend miGuaranteeTypeID As Integer = 2
     Private mbLoaded As Boolean = False
     Private miNumRooms As Integer = 0
     Private miRoomType As Integer = 0

@@ -29,9 +29,9 @@ Partial Public Class frmFroRes
             ' past arrival always moves the start date to today, even if a date was already
             ' entered. For example, an arrival three days ago gives a DateDiff of 3, which is
             ' above 0, so today is used.
-            If txtSDDate.Text.Trim = "" And DateDiff(DateInterval.Day, txtArrival.Text, maDate) <= 0 Then
+            If txtSDDate.Text.Trim = "" And DateDiff(DateInterval.Day, CDate(txtArrival.Text), maDate) <= 0 Then
                 txtSDDate.Text = txtArrival.Text
-            ElseIf DateDiff(DateInterval.Day, txtArrival.Text, maDate) > 0 Then
+            ElseIf DateDiff(DateInterval.Day, CDate(txtArrival.Text), maDate) > 0 Then
                 txtSDDate.Text = maDate.ToShortDateString
             End If
             mdsResActvDetails = Activity.GetResActivityDetails(gResID, gResGroupID)

@@ -178,7 +178,7 @@ Partial Public Class frmFroRes
     ''' Adds one ResModLog row, skipped when all three strings are empty. Values are cut to 40
     ''' characters. An iResID of 0 or less logs against gResID.
     ''' </summary>
-    Private Sub AddNewModDetailRow(ByVal sFieldAction As String, ByVal sOldValue As String, ByVal sNewValue As String, Optional ByVal iResID As Integer = 0)
+    Private Sub AddNewModDetailRow(ByVal sFieldAction As String, Optional ByVal sOldValue As String = "", Optional ByVal sNewValue As String = "", Optional ByVal iResID As Integer = 0)
         If sFieldAction <> "" OrElse sOldValue <> "" OrElse sNewValue <> "" Then
             Dim dr As DataRow
             dr = mdsFroRes.Tables("ResModLog").NewRow
@@ -312,7 +312,7 @@ Partial Public Class frmFroRes
                         If grdResActivityDetail.Rows.Count >= 2 Then
                             grdResActivityDetail.Select(1, 0)
                         End If
-                        If grdResActivityDetail.Rows.Count > 1 AndAlso Not ValidateResActivityAvail() Then
+                        If grdResActivityDetail.Rows.Count > 1 AndAlso Not ValidateResActivityAvail(False) Then
                             Exit Sub
                         End If
                         SaveResActivityData()
@@ -323,15 +323,15 @@ Partial Public Class frmFroRes
                             UpdateRateInfo()
                         Catch ex As Exception
                         End Try
-                        LoadResActivityDetails()
-                        LoadActivity()
-                        LoadActivityDetails()
+                        LoadResActivityDetails(False)
+                        LoadActivity(False)
+                        LoadActivityDetails(False)
                     Else
                         mblnEditMode = False
                         blnActivityModified = False
-                        LoadResActivityDetails()
-                        LoadActivity()
-                        LoadActivityDetails()
+                        LoadResActivityDetails(False)
+                        LoadActivity(False)
+                        LoadActivityDetails(False)
                     End If
                 Catch ex As Exception
                     MsgBox(ex.Message)

@@ -185,12 +185,12 @@ Public Property ResWaitListID() As Integer
       rbtPartnerOfferN.Checked = False
       ' Left keeps the first iTelephonePart2 characters and Mid takes the rest from position
       ' iTelephonePart3 on, joined by a dash. With 3 and 4, "5551234" shows as "555-1234".
-      txtFax.Text = Left(.Item("Fax") & "", BelroVan.Business.Globals.VM_App.iTelephonePart2) & "-" & Mid(.Item("Fax") & "", BelroVan.Business.Globals.VM_App.iTelephonePart3)
+      txtFax.Text = Strings.Left(.Item("Fax") & "", BelroVan.Business.Globals.VM_App.iTelephonePart2) & "-" & Mid(.Item("Fax") & "", BelroVan.Business.Globals.VM_App.iTelephonePart3)
       ' The fax prefixes come from the AreaCode and CountryCode columns, the same ones used for
       ' the telephone.
       txtFaxArea.Text = .Item("AreaCode") & ""
       txtFaxCountry.Text = .Item("CountryCode") & ""
-      txtTelephone.Text = Left(.Item("Telephone") & "", BelroVan.Business.Globals.VM_App.iTelephonePart2) & "-" & Mid(.Item("Telephone") & "", BelroVan.Business.Globals.VM_App.iTelephonePart3)
+      txtTelephone.Text = Strings.Left(.Item("Telephone") & "", BelroVan.Business.Globals.VM_App.iTelephonePart2) & "-" & Mid(.Item("Telephone") & "", BelroVan.Business.Globals.VM_App.iTelephonePart3)
       chkAllowSMS.Checked = False
     End With
     'If the lastname textbox has something in it load the grid with all the 

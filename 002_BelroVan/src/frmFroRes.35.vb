@@ -48,11 +48,11 @@ Partial Public Class frmFroRes
                 ' The status comes from the first Reservation row. If the table is missing or
                 ' empty, the status checks are skipped.
                 miResStatus = CInt(mdsFroRes.Tables("Reservation").Rows(0)("ResStatusID"))
-                If miResStatus = ResStatus.Cancelled Then
+                If miResStatus = ReservationStatus.Cancelled Then
                     MsgBox(m_sMsg_Reservation_is_Cancelled_cannot_add_a_activity)
                     Exit Sub
                 End If
-                If miResStatus = ResStatus.CheckedOut Then
+                If miResStatus = ReservationStatus.CheckedOut Then
                     MsgBox(m_sMsg_Reservation_is_CheckedOut_cannot_add_a_activity)
                     Exit Sub
                 End If

@@ -306,7 +306,7 @@ Partial Public Class frmFroRes
     ''' Tier dates with no match keep their current values. For example, saved tiers for the 10th
     ''' and 11th against current tiers for the 11th and 12th update only the 11th.
     ''' </summary>
-    Private Sub RetainOldResRateTiers(ByVal dtSaveRates As DataTable, ByVal bOverRide As Boolean, Optional ByVal intResID As Integer = 0)
+    Private Sub RetainOldResRateTiers(ByVal dtSaveRates As DataTable, Optional ByVal bOverRide As Boolean = True, Optional ByVal intResID As Integer = 0)
         Dim RateRows() As DataRow
         Dim dtToday As Date
         If intResID = 0 Then intResID = gResID

@@ -131,7 +131,7 @@ Partial Public Class frmFroResMulti
     Private mItalyLocal As Boolean = False
     Private mMexicoLocal As Boolean = False
     Private mIsSureStay As Boolean = False
-    Private mintSourceID As Integer = 0
+    Friend mintSourceID As Integer = 0
     Private mblnFromBW_WS As Boolean = False
     Private mbIsDirty As Boolean = False
     Private mintResID As Integer = 0

@@ -31,6 +31,11 @@ Partial Public Class frmFroResMulti
         SourceCodeProfile = 9
         ReasonForStayGroup = 10
         SpecialReqRes = 11
+        SpecialRequest = 12
+        GuestTextReq = 13
+        'the source and city ledger screens open these modes by their view names
+        ViewSourceDetail = SourceCodeProfile
+        ViewCL = CLProfile
     End Enum
 
 #End Region

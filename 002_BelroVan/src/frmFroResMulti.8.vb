@@ -59,7 +59,7 @@ Partial Public Class frmFroResMulti
 
             ' Pending mode shows the mark-as-read column 6. Read mode instead shows read date and
             ' read-by in columns 7 and 8 and narrows the message column to make room.
-            If MsgType = eMsgType.ePending Then
+            If MsgType = eMsgType.PENDING Then
                 .Cols(2).Width = 390
                 .Cols(6).Width = 120
                 .Cols(6).Visible = True
@@ -73,7 +73,7 @@ Partial Public Class frmFroResMulti
         End With
 
         Select Case MsgType
-            Case eMsgType.ePending
+            Case eMsgType.PENDING
                 If Not IsNothing(m_dtPBXMessages_Pending) Then
                     m_dtPBXMessages_Pending.Clear()
                 Else

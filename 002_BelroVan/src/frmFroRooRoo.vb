@@ -154,6 +154,18 @@ Partial Public Class frmFroRooRoo
         OUT_OF_SERVICE = 4
     End Enum
 
+    ''' <summary>The housekeeping dialog's modes: set dirty (on change) and set clean.</summary>
+    Private Enum eHskpMode As Integer
+        Dirty = frmFroRooHSKP.HSKP_Mode.SetOnChange
+        Clean = frmFroRooHSKP.HSKP_Mode.SetClean
+    End Enum
+
+    ''' <summary>The work order dialog's modes, in the order of its own WO_Mode.</summary>
+    Private Enum eWorkOrder As Integer
+        TAKE_OUT_OF_SERVICE = 0
+        BACK_IN_SERVICE = 1
+    End Enum
+
 #End Region
 #Region " Events "
 
@@ -1365,7 +1377,7 @@ Partial Public Class frmFroRooRoo
                 ' A condition cell gets guest items only for a due-out reservation, or when the
                 ' room has more than one reservation; in that case AddGuestContextMenu switches to
                 ' the second one.
-                If (dvRoom.Count = 1 AndAlso dvRoom.Item(0).Item("ResStatusID") = eResStatus.DUE_OUT) OrElse dvRoom.Count > 1 Then
+                If (dvRoom.Count = 1 AndAlso dvRoom.Item(0).Item("ResStatusID") = eRoomStatus.DUE_OUT) OrElse dvRoom.Count > 1 Then
                     AddGuestContextMenu(dvRoom)
                     m_grdRightClickContextMenu.MenuItems.Add(m_MenuItemSpReq)
                     m_grdRightClickContextMenu.MenuItems.Add(m_MenuItemAirportSched)
@@ -1378,7 +1390,7 @@ Partial Public Class frmFroRooRoo
     Private Sub AddGuestContextMenu(ByRef dv As DataView)
 
         If dv.Count = 1 Then
-            If dv(0).Item("ResStatusID") = eResStatus.GUEST_IN Then
+            If dv(0).Item("ResStatusID") = eRoomStatus.GUEST_IN Then
                 m_MenuItemGuestName.Text = dv.Item(0).Item("GuestName")
             Else
                 m_MenuItemGuestName.Text = dv.Item(0).Item("RoomBlock")

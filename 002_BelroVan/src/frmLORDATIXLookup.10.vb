@@ -12,6 +12,9 @@ Partial Public Class frmLORDATIXLookup
 		LORDATIX_Error = -1
 		LORDATIX_Lookup = 0
 		LORDATIX_Enroll = 1
+		'the reservation screen's result cases for these take no action; this form sets neither
+		LORDATIX_OK = 2
+		LORDATIX_Create = 3
 	End Enum
 
 

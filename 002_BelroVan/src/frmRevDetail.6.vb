@@ -12,6 +12,9 @@ Partial Public Class frmRevDetail
         None = 0
         PrevMonth = 1
         NextMonth = 2
+        'compared in LoadGeneralSettings and the calendar handler; nothing in this form sets them
+        Current = 3
+        Cal = 4
     End Enum
 
 #End Region

@@ -434,7 +434,7 @@ Partial Public Class frmSAMCitLed
                 ' of the OnlyNumeric result; with parts of 3 and 4 that is 7 characters. The test
                 ' above compares the raw text, so a change in formatting alone still produces an
                 ' entry.
-                NewValue = Left(Utility.OnlyNumeric(txtPhone.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3)
+                NewValue = Strings.Left(Utility.OnlyNumeric(txtPhone.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3)
                 AddNewCLModDetail(field, OldValue, NewValue)
 
             End If
@@ -457,7 +457,7 @@ Partial Public Class frmSAMCitLed
             If Trim(m_sFax) <> Trim(txtFax.Text) Then
                 field = "Fax number"
                 OldValue = m_sFax
-                NewValue = Left(Utility.OnlyNumeric(txtFax.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3)
+                NewValue = Strings.Left(Utility.OnlyNumeric(txtFax.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3)
                 AddNewCLModDetail(field, OldValue, NewValue)
             End If
 

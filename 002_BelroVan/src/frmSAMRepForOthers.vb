@@ -23,6 +23,18 @@ Public Class frmSAMRepForOthers
         DISCOUNTCODE
         DEMOGRAPHIC
     End Enum
+    ''' <summary>Callers' names for the eMode values (set through Mode).</summary>
+    Public Enum ExecutionMode
+        Source = eMode.SOURCE
+        Travel = eMode.TRAVELAGENT
+        City = eMode.CITYLEDGER
+        Market = eMode.MARKETSEGMENT
+        Referal = eMode.REFCODE
+        Reason = eMode.REASONFORSTAY
+        Guest = eMode.GUESTINCENTIVE
+        Discount = eMode.DISCOUNTCODE
+        Demographic = eMode.DEMOGRAPHIC
+    End Enum
 
     Public m_sMsg_Company As String = "Company"
     Public m_sMsg_Travel_Agent As String = "Travel Agent"

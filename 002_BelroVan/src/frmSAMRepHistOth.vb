@@ -54,6 +54,16 @@ Public Class frmSAMRepHistOth
     ROOMTYPE = 7
     DISCOUNTCODE = 8
   End Enum
+  ''' <summary>Callers' names for the eMode values (set through Mode).</summary>
+  Public Enum ExecutionMode
+    Source = eMode.SOURCE
+    Travel = eMode.TRAVELAGENT
+    City = eMode.CITYLEDGER
+    Market = eMode.MARKETSEGMENT
+    Referal = eMode.REFCODE
+    Reason = eMode.REASONFORSTAY
+    Discount = eMode.DISCOUNTCODE
+  End Enum
 
 #Region "MEMBERS"
 

@@ -11,6 +11,10 @@ Partial Public Class frmSAMSource
         BROWSE_SOURCE_SELECTED
         UPDATE_SOURCE_SELECTED
         INSERT
+        'the new/delete icon's name for the new-record (INSERT) state
+        New_DataMode = INSERT
+        'compared in UpdateSaveCancelButtons; nothing in this form sets it
+        INACTIVE
     End Enum
 
     Private Enum eDeleteResult

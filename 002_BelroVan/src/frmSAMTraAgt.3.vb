@@ -387,7 +387,7 @@ Partial Public Class frmSAMTraAgt
                 End If
                 ' The screen is cleared only after a successful delete. A cancelled or failed
                 ' delete leaves the agent shown.
-                If lDeleteResult = eDeleteResult.SUCCESS Then
+                If lDeleteResult = eDeleteResult.DELETED Then
                     m_FormState = eFormMode.BROWSE_NO_SOURCE_SELECTED
                     ClearAgent(m_FormState)
                 End If
@@ -406,7 +406,7 @@ Partial Public Class frmSAMTraAgt
                     'Delete whole agent
                     lDeleteResult = OnDelete()
                 End If
-                If lDeleteResult = eDeleteResult.SUCCESS Then
+                If lDeleteResult = eDeleteResult.DELETED Then
                     m_FormState = eFormMode.BROWSE_NO_SOURCE_SELECTED
                     ClearAgent(m_FormState)
                 End If

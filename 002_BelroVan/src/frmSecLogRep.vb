@@ -191,7 +191,7 @@ Public Class frmSecLogRep
                 ' four, e.g. a decrypted "4111111111111111" becomes "1111"; shorter values and
                 ' DBNull are left as stored.
                 If Len(row("CCNum")) > 4 Then
-                    row("CCNum") = Right(Crypto2011.DecryptData(row("CCNum")), 4)
+                    row("CCNum") = Strings.Right(Crypto2011.DecryptData(row("CCNum")), 4)
                 End If
             End If
         Next

@@ -178,7 +178,7 @@ Partial Public Class frmSetIntAccBWTW
             sbSaveData()
 
             form.SourceSeasonID = m_iSelectedVMSeasonID
-            form.ZalriTroSetup = True
+            form.BestWesternSetup = True
             form.WDConfirmID = m_iWDConfirmID
             form.WEConfirmID = m_iWEConfirmID
             form.WDCXLID = m_iWDCXLID

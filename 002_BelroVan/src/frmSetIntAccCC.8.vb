@@ -81,7 +81,7 @@ Partial Public Class frmSetIntAccCC
                                             mstrMLTranID1 = CStr(dataRow2("MLTranID"))
                                         Case Hold
                                             curAmt += CDec(dataRow2("AuthAmount"))
-                                        Case Void, Settlement : curAmt -= CDec(dataRow2("AuthAmount"))
+                                        Case CCTransReq.Void, Settlement : curAmt -= CDec(dataRow2("AuthAmount"))
                                     End Select
                                 End If
                             Next
@@ -100,7 +100,7 @@ Partial Public Class frmSetIntAccCC
                                     CC_Interface.CC_NewAmount = "0.00"
                                     CC_Interface.CC_AuthAux = dataRow1("AuxData")
                                     CC_Interface.CC_AuthCode = dataRow1("AuthCode")
-                                    CC_Interface.CC_Amount = Format(curAmt, "0.00")
+                                    CC_Interface.CC_Amount = Strings.Format(curAmt, "0.00")
                                     CC_Interface.Ret_v_RetACI = dataRow1("ACI")
                                     CC_Interface.Ret_v_RevTACode = "10"
                                     If CCProcessorType() = Vital OrElse CCProcessorType() = MerchantLink Then
@@ -108,9 +108,9 @@ Partial Public Class frmSetIntAccCC
                                         ' sequence and other processors get 4 digits. For example,
                                         ' 57 becomes "000000000057" or "0057". Values above 9999
                                         ' are not cut to 4 digits.
-                                        CC_Interface.Ret_v_TransSeqNum = Format(GetNextTransSeqNum(1), "000000000000")
+                                        CC_Interface.Ret_v_TransSeqNum = Strings.Format(GetNextTransSeqNum(1), "000000000000")
                                     Else
-                                        CC_Interface.Ret_v_TransSeqNum = Format(GetNextTransSeqNum(1), "0000")
+                                        CC_Interface.Ret_v_TransSeqNum = Strings.Format(GetNextTransSeqNum(1), "0000")
                                     End If
                                     ' The entry mode comes from the marker text stored in
                                     ' TrackOne. Any other non-empty text, or no track data at all,
@@ -171,7 +171,7 @@ Partial Public Class frmSetIntAccCC
                                     VMGlobals.CC_Interface.CC_Clear()
                                     VMGlobals.CC_Interface.CC_AuthCodeID = iCCAuthDtlID
                                     VMGlobals.CC_Interface.CCD_InvoiceNum = strInvoice
-                                    VMGlobals.CC_Interface.CCD_TransAmount = Format(0D, "0.00")
+                                    VMGlobals.CC_Interface.CCD_TransAmount = Strings.Format(0D, "0.00")
                                     VMGlobals.CC_Interface.CCD_TxnNumber = txNum
                                     VMGlobals.CC_Interface.ProcessCC(enFNCodesToCLI.CCOnVoidPending, True, enQuePrio.Normal, 30000)
                                 End If

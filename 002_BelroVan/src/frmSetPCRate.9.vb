@@ -36,7 +36,7 @@ Partial Public Class frmSetPCRate
         Cursor.Current = Cursors.WaitCursor
         If m_SelectedSeasonID > 0 Then
             frm.SourceSeasonID = m_SelectedSeasonID
-            frm.ZalriTroSetup = False
+            frm.BestWesternSetup = False
             If frm.ShowDialog() = DialogResult.OK Then
                 Dim nSeason As Integer = frm.DestSeasonID
                 ' Reloads the whole screen so the copied season appears.

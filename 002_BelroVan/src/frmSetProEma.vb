@@ -251,8 +251,8 @@ Public Class frmSetProEma
                     If CType(grdEmail(iRow, 0), Integer) = -1 Or grdEmail(iRow, 0) Is Nothing Then
                         oRow = dtEmailDirectory.NewRow()
                         ' Name is cut to 40 characters and address to 50 before storing.
-                        oRow("EmailName") = Left(CType(grdEmail(iRow, 1), String), 40)
-                        oRow("EmailAdd") = Left(CType(grdEmail(iRow, 2), String), 50)
+                        oRow("EmailName") = Strings.Left(CType(grdEmail(iRow, 1), String), 40)
+                        oRow("EmailAdd") = Strings.Left(CType(grdEmail(iRow, 2), String), 50)
                         oRow("OpTran") = CType(grdEmail(iRow, 3), Boolean)
                         oRow("TransLog") = CType(grdEmail(iRow, 4), Boolean)
                         oRow("RmTax") = CType(grdEmail(iRow, 5), Boolean)
@@ -274,8 +274,8 @@ Public Class frmSetProEma
                         For Each drv As DataRowView In dv
                             drv.BeginEdit()
 
-                            drv("EmailName") = Left(CType(grdEmail(iRow, 1), String), 40)
-                            drv("EmailAdd") = Left(CType(grdEmail(iRow, 2), String), 50)
+                            drv("EmailName") = Strings.Left(CType(grdEmail(iRow, 1), String), 40)
+                            drv("EmailAdd") = Strings.Left(CType(grdEmail(iRow, 2), String), 50)
                             drv("OpTran") = CType(grdEmail(iRow, 3), Boolean)
                             drv("TransLog") = CType(grdEmail(iRow, 4), Boolean)
                             drv("RmTax") = CType(grdEmail(iRow, 5), Boolean)

@@ -74,7 +74,7 @@ Partial Public Class frmSetProGen
 			' iTelephonePart3 characters; the area code is kept in its own column. For example,
 			' with parts of 3 and 4, only the first 7 characters are kept. Left returns a shorter
 			' value whole. The blank test looks at the raw text, not the filtered value.
-			mdtPropertyInfo.Rows(0)("telephone") = Left(OnlyNumeric(txtPhone1.Text), CInt(VM_App.iTelephonePart2 + VM_App.iTelephonePart3))
+			mdtPropertyInfo.Rows(0)("telephone") = Strings.Left(OnlyNumeric(txtPhone1.Text), CInt(VM_App.iTelephonePart2 + VM_App.iTelephonePart3))
 		Else
 			mdtPropertyInfo.Rows(0)("telephone") = DBNull.Value
 		End If
@@ -89,7 +89,7 @@ Partial Public Class frmSetProGen
 			mdtPropertyInfo.Rows(0)("faxareacode") = DBNull.Value
 		End If
 		If Trim(txtPhone2.Text) <> "" Then
-			mdtPropertyInfo.Rows(0)("fax") = Left(OnlyNumeric(txtPhone2.Text), CInt(VM_App.iTelephonePart2 + VM_App.iTelephonePart3))
+			mdtPropertyInfo.Rows(0)("fax") = Strings.Left(OnlyNumeric(txtPhone2.Text), CInt(VM_App.iTelephonePart2 + VM_App.iTelephonePart3))
 		Else
 			mdtPropertyInfo.Rows(0)("fax") = DBNull.Value
 		End If
@@ -145,7 +145,7 @@ Partial Public Class frmSetProGen
 			mdtPropertyInfo.Rows(0)("dealerareacode") = DBNull.Value
 		End If
 		If Trim(txtPhone3.Text) <> "" Then
-			mdtPropertyInfo.Rows(0)("dealertel") = Left(OnlyNumeric(txtPhone3.Text), CInt(VM_App.iTelephonePart2 + VM_App.iTelephonePart3))
+			mdtPropertyInfo.Rows(0)("dealertel") = Strings.Left(OnlyNumeric(txtPhone3.Text), CInt(VM_App.iTelephonePart2 + VM_App.iTelephonePart3))
 		Else
 			mdtPropertyInfo.Rows(0)("dealertel") = DBNull.Value
 		End If
@@ -160,7 +160,7 @@ Partial Public Class frmSetProGen
 			mdtPropertyInfo.Rows(0)("dealerfaxareacode") = DBNull.Value
 		End If
 		If Trim(txtPhone4.Text) <> "" Then
-			mdtPropertyInfo.Rows(0)("dealerfax") = Left(OnlyNumeric(txtPhone4.Text), CInt(VM_App.iTelephonePart2 + VM_App.iTelephonePart3))
+			mdtPropertyInfo.Rows(0)("dealerfax") = Strings.Left(OnlyNumeric(txtPhone4.Text), CInt(VM_App.iTelephonePart2 + VM_App.iTelephonePart3))
 		Else
 			mdtPropertyInfo.Rows(0)("dealerfax") = DBNull.Value
 		End If

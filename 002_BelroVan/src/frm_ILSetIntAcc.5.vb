@@ -393,7 +393,7 @@ Partial Public Class frm_ILSetIntAcc
         sbSaveData()
 
         Form.SourceSeasonID = m_iSelectedVMSeasonID
-        Form.BestWesternSetup = True
+        Form.ZalriTroSetup = True
         'update confirm/cxl ids
         Form.WDConfirmID = m_iWDConfirmID
         Form.WEConfirmID = m_iWEConfirmID

@@ -372,7 +372,7 @@ Partial Public Class frm_IPSetIntAcc
             Call ApplySeasons()
             Call sbSaveData()
             frmChild.SourceSeasonID = m_iSelectedVMSeasonID
-            frmChild.BestWesternSetup = True
+            frmChild.ZalriTroSetup = True
             frmChild.WDConfirmID = m_iWDConfirmID
             frmChild.WEConfirmID = m_iWEConfirmID
             frmChild.WDCXLID = m_iWDCXLID

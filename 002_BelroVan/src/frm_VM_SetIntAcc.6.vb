@@ -164,7 +164,7 @@ Partial Public Class frm_VM_SetIntAcc
             ApplySeasons()
             sbSaveData()
             oForm.SourceSeasonID = m_iSelectedVMSeasonID
-            oForm.BestWesternSetup = True
+            oForm.ZalriTroSetup = True
             oForm.WDConfirmID = m_iWDConfirmID
             oForm.WEConfirmID = m_iWEConfirmID
             oForm.WDCXLID = m_iWDCXLID

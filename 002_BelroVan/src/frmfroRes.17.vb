@@ -178,10 +178,10 @@ Partial Public Class frmFroRes
         End If
 
         If txtFax.Text <> "" Then
-            row_New("Fax") = Left(Business.Utility.OnlyNumeric(txtFax.Text), VM_App.iTelephonePart2 + VM_App.iTelephonePart3)
+            row_New("Fax") = Strings.Left(Business.Utility.OnlyNumeric(txtFax.Text), VM_App.iTelephonePart2 + VM_App.iTelephonePart3)
         End If
         If txtTelephone.Text <> "" Then
-            row_New("Telephone") = Left(Business.Utility.OnlyNumeric(txtTelephone.Text), VM_App.iTelephonePart2 + VM_App.iTelephonePart3)
+            row_New("Telephone") = Strings.Left(Business.Utility.OnlyNumeric(txtTelephone.Text), VM_App.iTelephonePart2 + VM_App.iTelephonePart3)
         End If
         row_New("AllowNotification") = chkAllowSMS.Checked
         If cboPhoneType1.Text <> "" Then

@@ -3477,3 +3477,24 @@ CREATE TABLE IF NOT EXISTS WebArrivalTime (
 -- event a group comes for.
 ALTER TABLE SpecialRequest ADD COLUMN GuestRequest bit NOT NULL DEFAULT 0;
 ALTER TABLE GroupAllocation ADD COLUMN EventName nvarchar(100) NULL;
+
+-- The reservations a central reservation interface ([TYPE] of DeviceInterface_CR) could not sync,
+-- as its adapter logs them (the sync log screens read them).
+CREATE TABLE IF NOT EXISTS CRS_ResSyncError (
+    CRS_ResSyncErrorID INTEGER PRIMARY KEY,
+    [TYPE] nvarchar(5) NOT NULL,
+    ResID int NOT NULL,
+    ErrorDesc nvarchar(255) NULL,
+    LogTime datetime NULL
+);
+
+-- A group's change log (the group screen's GroupModLog rows).
+CREATE TABLE IF NOT EXISTS GroupModLog (
+    GroupModLogID INTEGER PRIMARY KEY,
+    GroupID int NOT NULL,
+    ModDate datetime NOT NULL,
+    FieldName nvarchar(100) NULL,
+    OldValue nvarchar(255) NULL,
+    NewValue nvarchar(255) NULL,
+    ModByID int NULL
+);

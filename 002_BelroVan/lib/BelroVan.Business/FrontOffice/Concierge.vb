@@ -1,7 +1,7 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>The revenue-management interface's accounts (DeviceInterface_RM).</summary>
-Public NotInheritable Class Concierge
+Partial Public NotInheritable Class Concierge
 
     Private Sub New()
     End Sub

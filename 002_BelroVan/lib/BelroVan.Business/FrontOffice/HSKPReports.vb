@@ -22,6 +22,12 @@ Partial Public NotInheritable Class HSKP
     ''' with UpdateDT), the rate, adults/children, the stay and the reservation's extras.
     ''' </summary>
     Public Shared Function HSKPMaidInstructions(ByVal iMaidID As Integer) As DataTable
+        Return HSKPMaidInstToPrint(Today(), iMaidID)
+    End Function
+
+    ''' <summary>The maids' instructions (as HSKPMaidInstructions) of the day dDate, for one maid or all (0 or less).</summary>
+    Public Shared Function HSKPMaidInstToPrint(ByVal dDate As Date, ByVal iMaidID As Object) As DataTable
+        Dim iMaid As Integer = If(iMaidID Is Nothing OrElse IsDBNull(iMaidID) OrElse Not IsNumeric(iMaidID), 0, Math.Max(0, CInt(iMaidID)))
         Return QueryDT("SELECT A.MaidAssignmentID, A.MaidAssignmentID AS HSKPMaidAssignmentID, A.SpecialInst, Room.RoomNumber AS Room, " & STATUS_LETTER & " AS Status, " &
                        "TRIM(IFNULL(E.FirstName, '') || ' ' || IFNULL(E.LastName, '')) AS Maid, " &
                        "CASE WHEN R.ResID IS NULL THEN '' WHEN date(R.DepartureDate) <= date(@D) THEN 'Check Out' ELSE 'Stay Over' END AS Service, " &
@@ -32,7 +38,7 @@ Partial Public NotInheritable Class HSKP
                        "LEFT JOIN Reservation R ON R.ResID = (SELECT R2.ResID FROM Reservation R2 WHERE R2.RoomID = A.RoomID AND R2.ResStatusID = 1 ORDER BY R2.ArrivalDate DESC LIMIT 1) " &
                        "LEFT JOIN AccountingCode X1 ON X1.AcctCodeID = R.ExtraOneID LEFT JOIN AccountingCode X2 ON X2.AcctCodeID = R.ExtraTwoID " &
                        "WHERE date(A.AssignDate) = date(@D) AND (@Maid = 0 OR A.MaidID = @Maid) ORDER BY Room.RoomNumber", "HSKPMaidAssignment",
-                       P("@D", SqlDate(Today())), P("@Maid", iMaidID))
+                       P("@D", SqlDate(dDate)), P("@Maid", iMaid))
     End Function
 
     ''' <summary>The rooms the maids were given from sStart to sEnd (one maid, one room, or 0 for all), by date and room.</summary>

@@ -4,7 +4,7 @@ Imports BelroVan.Business.Globals
 ''' The language letters and folios are printed in: the reservation's language
 ''' (Reservation.ResLanguage), else the property's (SystemParam.LangID).
 ''' </summary>
-Public NotInheritable Class LanguagePreference
+Partial Public NotInheritable Class LanguagePreference
 
     Private Sub New()
     End Sub
