@@ -2,6 +2,7 @@ Option Compare Text
 Option Explicit On
 
 Imports BelroVan.Business
+Imports BelroVan.Business.Pegasus
 Imports C1.Win.C1FlexGrid
 
 Public Class frm_PG_SetPCPop

@@ -231,4 +231,74 @@ Public NotInheritable Class RateTiger
     Public Shared Function RemoveVMRoomTypeDependencies(ByVal iVMRoomTypeID As Integer, ByVal iPlanCodeID As Integer) As Integer
         Return RemoveRoomTypeAllocations("VM_RT", RoomTypeTable, iVMRoomTypeID, iPlanCodeID)
     End Function
+
+#Region "Set-up screens and messages"
+    Private Const TablePrefix As String = "VM_RT"
+
+    ''' <summary>
+    ''' The RateTiger room types mapped to a hotel room type, with an unticked Selected column; with a
+    ''' plan (iPlanCodeID above 0) only those the RateTiger season holding dDate allocates to it.
+    ''' </summary>
+    Public Shared Function RoomTypeSelectGrid(Optional ByVal iPlanCodeID As Integer = -1, Optional ByVal dDate As Date = Nothing) As DataTable
+        Return CRSSetup.RoomTypeSelectGrid(TablePrefix, iPlanCodeID, dDate)
+    End Function
+
+    ''' <summary>The rows of the plan code population screen for the plan iPlanCodeID (see CRSSetup.PCPopulateSelectGrid).</summary>
+    Public Shared Function PCPopulateSelectGrid(ByVal iPlanCodeID As Integer) As DataTable
+        Return CRSSetup.PCPopulateSelectGrid(TablePrefix, iPlanCodeID)
+    End Function
+
+    ''' <summary>
+    ''' Populates the plan iPlanCodeID for the hotel room type in the RateTiger season iSeasonID
+    ''' (allocation, policy codes, and the rate of its discount code in the hotel's season), or
+    ''' with bRemove drops its allocation (see CRSSetup.PCPopulateUpdate).
+    ''' </summary>
+    Public Shared Sub PCPopulateUpdate(ByVal iPlanCodeID As Integer, ByVal iDCID As Integer, ByVal iSeasonID As Integer, ByVal iVMSeasonID As Integer, ByVal iVMRoomTypeID As Integer,
+                                       ByVal iAllocated As Integer, ByVal iWDConfirmID As Integer, ByVal iWEConfirmID As Integer, ByVal iWDCXLID As Integer, ByVal iWECXLID As Integer,
+                                       ByVal decRate As Decimal, ByVal iGuests As Integer, ByVal decAddl As Decimal, ByVal bRemove As Boolean)
+        CRSSetup.PCPopulateUpdate(TablePrefix, iPlanCodeID, iDCID, iSeasonID, iVMSeasonID, iVMRoomTypeID, iAllocated, iWDConfirmID, iWEConfirmID, iWDCXLID, iWECXLID, decRate, iGuests, decAddl, bRemove)
+    End Sub
+
+    ''' <summary>The statuses kept for the rack rate of each mapped room type over 14 nights from dBegin (Day1 to Day14).</summary>
+    Public Shared Function GetAvailDisplay(ByVal dBegin As Date) As DataTable
+        Return CRSSetup.GetAvailDisplay(TablePrefix, AdapterType, dBegin, -1)
+    End Function
+
+    ''' <summary>The statuses kept for the discount code of the plan iPlanCodeID of each mapped room type over 14 nights from dBegin.</summary>
+    Public Shared Function GetAvailDisplayPlanCode(ByVal dBegin As Date, ByVal iPlanCodeID As Integer) As DataTable
+        Return CRSSetup.GetAvailDisplay(TablePrefix, AdapterType, dBegin, iPlanCodeID)
+    End Function
+
+    ''' <summary>Drops repeated RateTiger settings rows (DeviceInterface_CR), keeping the first; the number dropped.</summary>
+    Public Shared Function RemoveVMDuplicateRecs() As Integer
+        Return CRSSetup.RemoveDuplicateRecs(AdapterType)
+    End Function
+
+    ''' <summary>
+    ''' Adds to lRates (made when Nothing) the rate message of each room type (iRoomTypeID, 0 for
+    ''' every mapped one) over dStart..dEnd for the plan sPlanCode ("" or RACK: the rack rate); 0
+    ''' when built, 1 when the hotel has no RateTiger ID or the dates are reversed. The group and the
+    ''' last flag change nothing in a rate message (every caller passes 0 and False).
+    ''' </summary>
+    Public Shared Function VM_PRATE(ByRef lRates As ArrayList, ByVal dStart As Date, ByVal dEnd As Date, Optional ByVal iRoomTypeID As Integer = 0,
+                                  Optional ByVal sPlanCode As String = "", Optional ByVal iGroupID As Integer = 0, Optional ByVal bResend As Boolean = False) As Integer
+        Return If(CRSSetup.RateMessages(TablePrefix, AdapterType, lRates, dStart, dEnd, iRoomTypeID, sPlanCode), 0, 1)
+    End Function
+
+    ''' <summary>The rooms left to sell each night of dStart..dEnd for the room type (0 for all mapped ones) under the plan (see CRSSetup.SpecificTable).</summary>
+    Public Shared Function PSPECIFIC(ByVal dStart As Date, ByVal dEnd As Date, ByVal iRoomTypeID As Integer, ByVal sPlanCode As String) As DataTable
+        Return CRSSetup.SpecificTable(TablePrefix, dStart, dEnd, iRoomTypeID, sPlanCode)
+    End Function
+
+    ''' <summary>The guarantee terms of the season holding dStart for each plan whose guarantee goes to the interface (see CRSSetup.GuaranteeTable); the flag changes nothing (every caller passes False).</summary>
+    Public Shared Function PGUARANTEE(ByVal dStart As Date, ByVal dEnd As Date, Optional ByVal bFlag As Boolean = False) As DataTable
+        Return CRSSetup.GuaranteeTable(TablePrefix, dStart, dEnd)
+    End Function
+
+
+    ''' <summary>The reservation sync errors RateTiger logged for the reservations staying in dStart..dEnd (see CRSSetup.ResSyncErrorLogGrid).</summary>
+    Public Shared Function VM_ResSyncErrorLogGrid(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return CRSSetup.ResSyncErrorLogGrid(AdapterType, dStart, dEnd)
+    End Function
+#End Region
 End Class

@@ -202,4 +202,52 @@ Public NotInheritable Class WindSurfer
     Public Shared Function RemoveWIRoomTypeDependencies(ByVal iWIRoomTypeID As Integer, ByVal iPlanCodeID As Integer) As Integer
         Return RemoveRoomTypeAllocations("WI", RoomTypeTable, iWIRoomTypeID, iPlanCodeID)
     End Function
+
+#Region "Set-up screens and messages"
+    Private Const TablePrefix As String = "WI"
+
+    ''' <summary>
+    ''' The WindSurfer room types mapped to a hotel room type, with an unticked Selected column; with a
+    ''' plan (iPlanCodeID above 0) only those the WindSurfer season holding dDate allocates to it.
+    ''' </summary>
+    Public Shared Function RoomTypeSelectGrid(Optional ByVal iPlanCodeID As Integer = -1, Optional ByVal dDate As Date = Nothing) As DataTable
+        Return CRSSetup.RoomTypeSelectGrid(TablePrefix, iPlanCodeID, dDate)
+    End Function
+
+    ''' <summary>The rows of the plan code population screen for the plan iPlanCodeID (see CRSSetup.PCPopulateSelectGrid).</summary>
+    Public Shared Function PCPopulateSelectGrid(ByVal iPlanCodeID As Integer) As DataTable
+        Return CRSSetup.PCPopulateSelectGrid(TablePrefix, iPlanCodeID)
+    End Function
+
+    ''' <summary>
+    ''' Populates the plan iPlanCodeID for the hotel room type in the WindSurfer season iSeasonID
+    ''' (allocation, policy codes, and the rate of its discount code in the hotel's season), or
+    ''' with bRemove drops its allocation (see CRSSetup.PCPopulateUpdate).
+    ''' </summary>
+    Public Shared Sub PCPopulateUpdate(ByVal iPlanCodeID As Integer, ByVal iDCID As Integer, ByVal iSeasonID As Integer, ByVal iVMSeasonID As Integer, ByVal iVMRoomTypeID As Integer,
+                                       ByVal iAllocated As Integer, ByVal iWDConfirmID As Integer, ByVal iWEConfirmID As Integer, ByVal iWDCXLID As Integer, ByVal iWECXLID As Integer,
+                                       ByVal decRate As Decimal, ByVal iGuests As Integer, ByVal decAddl As Decimal, ByVal bRemove As Boolean)
+        CRSSetup.PCPopulateUpdate(TablePrefix, iPlanCodeID, iDCID, iSeasonID, iVMSeasonID, iVMRoomTypeID, iAllocated, iWDConfirmID, iWEConfirmID, iWDCXLID, iWECXLID, decRate, iGuests, decAddl, bRemove)
+    End Sub
+
+    ''' <summary>The statuses kept for the rack rate of each mapped room type over 14 nights from dBegin (Day1 to Day14).</summary>
+    Public Shared Function GetAvailDisplay(ByVal dBegin As Date) As DataTable
+        Return CRSSetup.GetAvailDisplay(TablePrefix, AdapterType, dBegin, -1)
+    End Function
+
+    ''' <summary>The statuses kept for the discount code of the plan iPlanCodeID of each mapped room type over 14 nights from dBegin.</summary>
+    Public Shared Function GetAvailDisplayPlanCode(ByVal dBegin As Date, ByVal iPlanCodeID As Integer) As DataTable
+        Return CRSSetup.GetAvailDisplay(TablePrefix, AdapterType, dBegin, iPlanCodeID)
+    End Function
+
+    ''' <summary>Drops repeated WindSurfer settings rows (DeviceInterface_CR), keeping the first; the number dropped.</summary>
+    Public Shared Function RemoveWIDuplicateRecs() As Integer
+        Return CRSSetup.RemoveDuplicateRecs(AdapterType)
+    End Function
+
+    ''' <summary>The WindSurfer plan code of the reservation: the one mapped to its weekday (else weekend) discount code; "" when neither is mapped.</summary>
+    Public Shared Function GetWIPromoCode(ByVal iResID As Integer) As String
+        Return TwoWay.ResPlanCode(PlanCodeTable, iResID)
+    End Function
+#End Region
 End Class
