@@ -192,7 +192,7 @@ Partial Public Class frmAccCL_Home
             ' The dialog opens with the account's current tax values. No exempt reason is passed,
             ' and the reason box and its label are hidden.
             Dim frmT = New frmFroResMulti(miTaxStatus, miExemptFixedFee, miExemptFlatTax, mSalesTaxExemptCode, mRevTaxExemptCode, "")
-            frmT.Mode = frmFroResMulti.enumFormLoadMode.AsDetails
+            frmT.Mode = frmFroResMulti.FormMode.RevenueTax
             frmT.txtTaxExemptReason.Visible = False
             frmT.Label28.Visible = False
             If frmT.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then

@@ -186,7 +186,7 @@ Partial Public Class frmAccOwn_AccDet
             ' Hidden column 11 holds the folio ID the host screen opens.
             objCasFolioEventArgs.FolioID = CInt(grdOwner(grdOwner.Row, 11))
             objCasFolioEventArgs.FolioType = enumFolioType.Cash
-            objCasFolioEventArgs.FolioStatus = enumStatusFlag.Active
+            objCasFolioEventArgs.FolioStatus = BelroVan.Controls.CasSubFolio.FolioStatus.InHouse
             sbLoadCashDtl(objCasFolioEventArgs)
         End If
 

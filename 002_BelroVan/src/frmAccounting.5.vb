@@ -416,7 +416,7 @@ Partial Public Class frmAccounting
             gGuestHistoryID = e.GuestHistoryID
 
             gFolioNumber = e.FolioNum
-            .Mode = EditingMode.Edit
+            .Mode = 1
             .NewResSearched = True
             .ResumeLayout()
         End With

@@ -334,7 +334,7 @@ Partial Public Class frmAdmSec
         m_EmployeeID = CType(m_dtEmployees.Rows(m_dtEmployees.Rows.Count - 1)(0), Integer)
         ' Concatenating an empty string turns a null EmpLogin into an empty string, so the log
         ' text can still be built.
-        SetSecurityLog(EnumDescription(eSecMsg.NEW_USER) & ": " & CStr(m_dtEmployees.Rows(m_dtEmployees.Rows.Count - 1).Item("EmpLogin") & ""), Globals.VM_EmpLogIn.EmployeeID, Globals.VM_EmpLogIn.EmployeeID, 0, True, eSecLog.EMPLOYEES)
+        SetSecurityLog(m_sMsg_New_User & ": " & CStr(m_dtEmployees.Rows(m_dtEmployees.Rows.Count - 1).Item("EmpLogin") & ""), Globals.VM_EmpLogIn.EmployeeID, Globals.VM_EmpLogIn.EmployeeID, 0, True, eSecLog.EMPLOYEES)
         ' Marks the saved row unchanged so the close handler does not send it again, even if the
         ' reload below fails.
         m_dtEmployees.AcceptChanges()

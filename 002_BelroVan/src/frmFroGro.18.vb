@@ -385,7 +385,7 @@ Partial Public Class frmFroGro
 
         intSourceCodeID = cboSource.SelectedValue
         frmSub.SourceCodeID = intSourceCodeID
-        frmSub.Mode = Modes.QuikBook
+        frmSub.Mode = frmFroResMulti.FormMode.ViewSourceDetail
         frmSub.Width = 776
         cboSource.Focus()
 

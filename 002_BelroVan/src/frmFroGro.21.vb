@@ -133,7 +133,7 @@ Partial Public Class frmFroGro
         ' cannot be typed. All other columns are unfiltered.
         If e.Col = 11 OrElse e.Col = 12 OrElse e.Col = 13 Then
             Select Case e.KeyChar
-                Case "0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c, vbBack, vbDel, "."c
+                Case "0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c, vbBack, ChrW(127), "."c
                 Case Else
                     e.Handled = True
             End Select

@@ -77,7 +77,7 @@ Partial Public Class frmFroGro
                                     ' Only a credit-card reduction code needs the card
                                     ' authorisation reversed below. All other codes go to the
                                     ' reason dialog.
-                                    If CInt(dr("AcctTypeID")) = AccountingType.Reduction AndAlso CInt(dr("AcctPostingTypeID")) = AccountingPostingType.CreditCard Then
+                                    If CInt(dr("AcctTypeID")) = 2 AndAlso CInt(dr("AcctPostingTypeID")) = 16 Then
                                         blnCCTips = True
                                     End If
 

@@ -139,7 +139,7 @@ Partial Public Class frmFroRes
 
         MinNightStayVerification = False
 
-        If datStartDate <> gdatDefaultDate Then
+        If datStartDate <> VM_Date.gdatDefaultDate Then
             datStayDate = datStartDate
         Else
             If txtArrival.Text <> "" AndAlso IsDate(txtArrival.Text) Then

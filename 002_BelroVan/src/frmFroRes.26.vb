@@ -127,7 +127,7 @@ Partial Public Class frmFroRes
         Dim iCodeIndex As Integer = 0
         Dim TravelAgents As frmFroResMulti = New frmFroResMulti()
 
-        TravelAgents.Mode = frmFroResMulti.MultiMode.ViewTravelAgent
+        TravelAgents.Mode = frmFroResMulti.FormMode.TAList
         TravelAgents.txtCode.Focus()
 
         With TravelAgents

@@ -43,7 +43,7 @@ Partial Public Class frmFroRes
     ''' <summary>
     ''' A new form starts with this tax status until code changes it.
     ''' </summary>
-    Private miTaxStatus As VMTAXSTATUS = VMTAXSTATUS.VM_FREETAX
+    Private miTaxStatus As Integer = 0
     Private miRevTaxValue As Integer = 0
     Dim bLoaded As Boolean = False
     Private mbGuestIDLoad As Boolean = False

@@ -435,7 +435,7 @@ Partial Public Class frmFroRes
         ' Any nonzero reservation ID opens the request form.
         If gResID Then
             Dim frmReq As New frmFroResMulti
-            frmReq.Mode = frmFroResMulti.RequestFormMode.AddNew
+            frmReq.Mode = frmFroResMulti.FormMode.SpecialReqRes
             frmReq.ShowDialog()
             ' Refreshed after the dialog closes, whatever its result.
             CheckForSpecialRequestStatus()

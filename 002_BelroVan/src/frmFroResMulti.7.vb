@@ -3,6 +3,7 @@ Option Compare Text
 Imports VB = Microsoft.VisualBasic
 Imports C1.Win.C1FlexGrid
 Imports BelroVan.Business
+Imports BelroVan.Business.Reservation
 Imports BelroVan.Container
 
 Partial Public Class frmFroResMulti

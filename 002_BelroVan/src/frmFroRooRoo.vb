@@ -160,6 +160,12 @@ Partial Public Class frmFroRooRoo
         Clean = frmFroRooHSKP.HSKP_Mode.SetClean
     End Enum
 
+    ''' <summary>The All/One choice as the 1/0 flag that GetRoomRackSummary takes.</summary>
+    Private Enum eValue As Integer
+        [FALSE] = 0
+        [TRUE] = 1
+    End Enum
+
     ''' <summary>The work order dialog's modes, in the order of its own WO_Mode.</summary>
     Private Enum eWorkOrder As Integer
         TAKE_OUT_OF_SERVICE = 0

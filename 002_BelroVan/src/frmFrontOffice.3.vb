@@ -116,6 +116,7 @@ Partial Public Class frmFrontOffice
     Private m_sMsg_Cannot_obtain_current_lock As String = "Cannot obtain current lock!"
     Private m_sMsg_Advance_Deposit As String = "Advance Deposit"
     Private m_sMsg_Can_not_process_Advanced_Deposit_for_this_reservation As String = "Can not process Advanced Deposit for this reservation"
+    Private m_sSpace As String = " "
     Private m_sMsg_Invalid_Status As String = "Invalid Status"
     Private m_sMsg_Cancel_Reservation As String = "Cancel Reservation"
     Private m_sMsg_Can_not_Cancel_this_Reservation_Invalid_Status As String = "Can not Cancel this Reservation. Invalid Status"

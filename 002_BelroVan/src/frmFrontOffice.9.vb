@@ -193,7 +193,7 @@ Partial Public Class frmFrontOffice
             gGuestHistoryID = e.GuestID
             gFolioNumber = e.FolioNum
 
-            .Mode = Mode.Edit
+            .Mode = 1
             .NewResSearched = True
             .ResumeLayout()
             ResetReservationTabs(picGuest_G)

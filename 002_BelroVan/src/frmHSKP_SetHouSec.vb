@@ -2,6 +2,7 @@ Option Compare Text
 
 Imports System.ComponentModel
 Imports BelroVan.Business
+Imports BelroVan.Business.HSKP
 Public Class frmHSKP_SetHouSec
     Public m_sMsg_CODE As String = "CODE"
     Public m_sMsg_DESCRIPTION As String = "DESCRIPTION"

@@ -99,7 +99,7 @@ Public Class frmManWorOrd
 
         Dim sSendStr As String
         Dim iRoomType As Integer
-        Dim cCodes As IDeviceServer = Globals.DeviceServer
+        Dim cCodes As New Globals.DeviceServer
         Const SleepTime As Single = 1000
         ' The pause happens even when the range has already ended and nothing is sent.
         cCodes.MySleep(SleepTime)

@@ -230,7 +230,7 @@ Partial Public Class frmSAMTraAgt
     ''' other state.
     ''' </summary>
     Private Sub UpdateSaveCancelButtons()
-        If m_FormState = eFormState.DISPLAY Then
+        If m_FormState = eFormMode.DISPLAY Then
             If pbCancel.Enabled = True Then
                 pbCancel.Enabled = False
                 pbCancel.Visible = False

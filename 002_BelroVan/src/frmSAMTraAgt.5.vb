@@ -20,6 +20,8 @@ Partial Public Class frmSAMTraAgt
         BROWSE_SOURCE_SELECTED
         UPDATE_SOURCE_SELECTED
         INSERT
+        'compared in UpdateSaveCancelButtons; nothing in this form sets it
+        DISPLAY
     End Enum
 
 #Region "Messages and Properties for Multiple Languages"

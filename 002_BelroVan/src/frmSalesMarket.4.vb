@@ -84,6 +84,7 @@ Partial Public Class frmSalesMarket
 
         End Try
     End Sub
+    Delegate Sub SetGuestRequestAlertCallback(ByVal bEnable As Boolean)
 
     ''' <summary>
     ''' The first screen setup runs on the logo's first paint, when the form is visible, rather than

@@ -1054,6 +1054,7 @@ Public Class frmSetInt
         End Try
 
     End Sub
+    Private Delegate Sub DSetSubItem()
     Private Sub sbShowStatusActive(ByVal sDev As String, ByVal bStatus As Boolean)
 
         Try

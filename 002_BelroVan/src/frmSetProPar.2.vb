@@ -175,7 +175,7 @@ Partial Public Class frmSetProPar
         cbSun.DataBindings.Add(New Binding("Checked", mdsSystemParam, "SystemParam.IsWkndSun"))
         cbMon.DataBindings.Add(New Binding("Checked", mdsSystemParam, "SystemParam.IsWkndMon"))
         cbTues.DataBindings.Add(New Binding("Checked", mdsSystemParam, "SystemParam.IsWkndTue"))
-        tordaRex.DataBindings.Add(New Binding("Checked", mdsSystemParam, "SystemParam.IsWkndWed"))
+        cbWed.DataBindings.Add(New Binding("Checked", mdsSystemParam, "SystemParam.IsWkndWed"))
         cbThurs.DataBindings.Add(New Binding("Checked", mdsSystemParam, "SystemParam.IsWkndThu"))
         cbFri.DataBindings.Add(New Binding("Checked", mdsSystemParam, "SystemParam.IsWkndFri"))
         cbSat.DataBindings.Add(New Binding("Checked", mdsSystemParam, "SystemParam.IsWkndSat"))
@@ -233,7 +233,7 @@ Partial Public Class frmSetProPar
             mdsSystemParam.Tables(0).Rows(0)("IsWkndSun") = cbSun.Checked
             mdsSystemParam.Tables(0).Rows(0)("IsWkndMon") = cbMon.Checked
             mdsSystemParam.Tables(0).Rows(0)("IsWkndTue") = cbTues.Checked
-            mdsSystemParam.Tables(0).Rows(0)("IsWkndWed") = tordaRex.Checked
+            mdsSystemParam.Tables(0).Rows(0)("IsWkndWed") = cbWed.Checked
             mdsSystemParam.Tables(0).Rows(0)("IsWkndThu") = cbThurs.Checked
             mdsSystemParam.Tables(0).Rows(0)("IsWkndFri") = cbFri.Checked
             mdsSystemParam.Tables(0).Rows(0)("IsWkndSat") = cbSat.Checked

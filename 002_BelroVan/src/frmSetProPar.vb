@@ -138,7 +138,7 @@ Partial Public Class frmSetProPar
         AddHandler cbSun.MouseDown, AddressOf AddedMouseDownHandler
         AddHandler cbMon.MouseDown, AddressOf AddedMouseDownHandler
         AddHandler cbTues.MouseDown, AddressOf AddedMouseDownHandler
-        AddHandler tordaRex.MouseDown, AddressOf AddedMouseDownHandler
+        AddHandler cbWed.MouseDown, AddressOf AddedMouseDownHandler
         AddHandler cbThurs.MouseDown, AddressOf AddedMouseDownHandler
         AddHandler cbFri.MouseDown, AddressOf AddedMouseDownHandler
         AddHandler cbSat.MouseDown, AddressOf AddedMouseDownHandler

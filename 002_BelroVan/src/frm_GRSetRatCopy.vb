@@ -231,11 +231,11 @@ Public Class frm_GRSetRatCopy
         ' A chain setup copies the season with the four codes first, then the rates. Any other
         ' setup copies only the rates.
         If m_bZalriTroSetup = True Then
-            TorvaTix.GRCopySeason(m_SourceSeasonID, m_DestSeasonID, m_WDConfirmID, m_WEConfirmID, m_WDCXLID, m_WECXLID)
-            TorvaTix.CopyYieldSeasonalRates(m_SourceSeasonID, m_DestSeasonID)
+            GenaRes.GRCopySeason(m_SourceSeasonID, m_DestSeasonID, m_WDConfirmID, m_WEConfirmID, m_WDCXLID, m_WECXLID)
+            GenaRes.CopyYieldSeasonalRates(m_SourceSeasonID, m_DestSeasonID)
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
-            TorvaTix.CopyYieldSeasonalRates(m_SourceSeasonID, m_DestSeasonID)
+            GenaRes.CopyYieldSeasonalRates(m_SourceSeasonID, m_DestSeasonID)
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
 

@@ -3,6 +3,7 @@ Option Compare Text
 Imports BelroVan.Business
 Imports BelroVan.Business.Globals
 Imports BelroVan.Business.Utility
+Imports DalveTias = BelroVan.Business.InnPoints
 
 Public Class frm_IPFrotoAva
 

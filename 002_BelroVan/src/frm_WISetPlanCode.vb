@@ -614,7 +614,7 @@ Public Class frm_WISetPlanCode
                 Dim frmFroTax As New frmFroResMulti(CInt(rowView("TaxStatus")), CInt(rowView("ExemptFixFee")), CInt(rowView("ExemptFlatTax")),
                                                     rowView("ExemptTaxReason") & "", CStr(rowView("PlanCode")))
 
-                frmFroTax.Mode = frmFroResMulti.ResidentOrBusiness.TaxTypeUpdate
+                frmFroTax.Mode = frmFroResMulti.FormMode.RevenueTax
 
                 If frmFroTax.ShowDialog(Me) = DialogResult.OK Then
                     rowView.BeginEdit()

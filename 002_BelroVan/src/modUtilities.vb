@@ -37,7 +37,7 @@ Friend Module modUtilities
             GetCCExpDate = DateAdd(DateInterval.Day, -1, CDate(CStr(iTempMM) & "/" & CStr(1) & "/" & CStr(iYY)))
         Catch exc As Exception
             MsgBox(exc.Message)
-            GetCCExpDate = gdatDefaultDate
+            GetCCExpDate = VM_Date.gdatDefaultDate
         End Try
     End Function
 
