@@ -3498,3 +3498,282 @@ CREATE TABLE IF NOT EXISTS GroupModLog (
     NewValue nvarchar(255) NULL,
     ModByID int NULL
 );
+
+-- Text message (SMS) settings: each provider's credentials (keyed by Format), the guest text
+-- templates (one row) and the extra number the on-call texts also go to (one row).
+CREATE TABLE IF NOT EXISTS SmsConfiguration (
+    Format nvarchar(50) NOT NULL PRIMARY KEY,
+    Active bit NOT NULL DEFAULT 0,
+    Sid nvarchar(100) NULL,
+    AuthToken nvarchar(100) NULL,
+    PhoneNumber nvarchar(30) NULL
+);
+CREATE TABLE IF NOT EXISTS SmsTemplateSettings (
+    SmsTemplateSettingsID INTEGER PRIMARY KEY,
+    AllowGuestTextRequests bit NOT NULL DEFAULT 0,
+    IsSendWelcomeTextEnabled bit NOT NULL DEFAULT 0,
+    WelcomeTextTemplate nvarchar(500) NULL,
+    UnSubscribeTextTemplate nvarchar(500) NULL,
+    ReSubscribeTextTemplate nvarchar(500) NULL,
+    GuestTextRequestTemplate nvarchar(500) NULL,
+    GuestTextRequestFilledTextTemplate nvarchar(500) NULL,
+    IsSendRoomReadyTextEnabled bit NOT NULL DEFAULT 0,
+    RoomReadyTextTemplate nvarchar(500) NULL,
+    IsSendRoomCheckOutTextEnabled bit NOT NULL DEFAULT 0,
+    RoomCheckOutTextTemplate nvarchar(500) NULL,
+    DefaultReplayTextTemplate nvarchar(500) NULL
+);
+CREATE TABLE IF NOT EXISTS SmsAlsoNotifyNumber (
+    SmsAlsoNotifyNumberID INTEGER PRIMARY KEY,
+    IsAlsoNotifyEnabled bit NOT NULL DEFAULT 0,
+    AlsoNotifyNumber nvarchar(30) NULL
+);
+
+-- Tourist tax rules: ranges by rate, season ("MM/dd"), age and length of stay, and the
+-- exemptions by age, person and maximum nights. DelInd = 1 marks a deleted row.
+CREATE TABLE IF NOT EXISTS TouristTaxRateRange (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(20) NULL,
+    [From] decimal(19,4) NULL,
+    Thru decimal(19,4) NULL,
+    [Percent] decimal(19,4) NULL,
+    Amount decimal(19,4) NULL,
+    PlusMinus nvarchar(1) NULL,
+    TaxAmount decimal(19,4) NULL,
+    DelInd bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TouristTaxSeasonRange (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(20) NULL,
+    [From] nvarchar(5) NULL,
+    Thru nvarchar(5) NULL,
+    [Percent] decimal(19,4) NULL,
+    Amount decimal(19,4) NULL,
+    PlusMinus nvarchar(1) NULL,
+    TaxAmount decimal(19,4) NULL,
+    DelInd bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TouristTaxAgeRange (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(20) NULL,
+    [From] int NULL,
+    Thru int NULL,
+    [Percent] decimal(19,4) NULL,
+    Amount decimal(19,4) NULL,
+    PlusMinus nvarchar(1) NULL,
+    TaxAmount decimal(19,4) NULL,
+    DelInd bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TouristTaxLOSRange (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(20) NULL,
+    [From] int NULL,
+    Thru int NULL,
+    [Percent] decimal(19,4) NULL,
+    Amount decimal(19,4) NULL,
+    PlusMinus nvarchar(1) NULL,
+    TaxAmount decimal(19,4) NULL,
+    DelInd bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TouristTaxExemptionAge (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(20) NULL,
+    Oper nvarchar(1) NULL,
+    Value int NULL,
+    DelInd bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TouristTaxExemptionPersonal (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(20) NULL,
+    [Desc] nvarchar(100) NULL,
+    [Percent] decimal(19,4) NULL,
+    DelInd bit NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TouristTaxExemptionMaxNights (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(20) NULL,
+    Nights int NULL,
+    [From] nvarchar(5) NULL,
+    Thru nvarchar(5) NULL,
+    DelInd bit NOT NULL DEFAULT 0
+);
+
+-- A group's rooms by night and room type (the group screen's allocation grid) and the rooms its
+-- reservations take of them.
+CREATE TABLE IF NOT EXISTS GroupAllocationDetail (
+    GroupDetailID INTEGER PRIMARY KEY,
+    GroupID int NOT NULL,
+    RoomTypeID int NOT NULL,
+    DateReserved datetime NOT NULL,
+    RoomRate decimal(19,4) NULL,
+    RateNumberAdults int NULL,
+    ExtraPerAdult decimal(19,4) NULL,
+    NumberRoomsAllocated int NOT NULL DEFAULT 0,
+    NumberRoomsReserved int NOT NULL DEFAULT 0
+);
+-- The plan code the TwoWay CRS gave a group (written from the adapter's answer).
+CREATE TABLE IF NOT EXISTS TW_GroupPlanCode (
+    TW_GroupPlanCodeID INTEGER PRIMARY KEY,
+    GroupID int NOT NULL,
+    PlanCode nvarchar(20) NOT NULL DEFAULT '',
+    SyncDate datetime NULL
+);
+-- A group's TwoWay information and restrictions (the group screen's TW_GroupInfo and
+-- TW_GroupRestriction rows; PMSGroupID the GroupAllocationID).
+CREATE TABLE IF NOT EXISTS TW_GroupInfo (
+    TW_GroupInfoID INTEGER PRIMARY KEY,
+    PMSGroupID int NOT NULL,
+    CRSGroupID nvarchar(20) NULL,
+    GroupTypeID int NULL,
+    GroupPlannerAddrTypeID int NULL,
+    BookingChannel int NULL,
+    GroupGtyMethod int NULL,
+    GroupCxlPolicy int NULL,
+    GroupComments nvarchar(255) NULL,
+    eLeadID nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS TW_GroupRestriction (
+    TW_GroupRestrictionID INTEGER PRIMARY KEY,
+    PMSGroupID int NOT NULL,
+    RoomTypeID int NULL,
+    RestrictionDate datetime NULL,
+    TW_StatusID int NOT NULL DEFAULT 0,
+    NumNights int NOT NULL DEFAULT 0
+);
+-- The loyalty promotions (program codes) a guest may be enrolled under.
+CREATE TABLE IF NOT EXISTS LORDATIX_PromotionCode (
+    PromotionID INTEGER PRIMARY KEY,
+    PromotionCode nvarchar(20) NOT NULL DEFAULT '',
+    PromotionDescription nvarchar(100) NULL
+);
+-- An employee's front desk ID at the TwoWay CRS; a source's rate and tax settings.
+ALTER TABLE SecEmployee ADD COLUMN BW_FDI nvarchar(3) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
+ALTER TABLE SalesSourceCode ADD COLUMN ExemptFixedFee int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN ExemptFlatTax int NULL;
+-- Housekeeping's lost and found lots, and the reservation's folio link (arrivals detail).
+CREATE TABLE IF NOT EXISTS HSKPLostFound (
+    LotNumberID INTEGER PRIMARY KEY,
+    RoomID int NULL,
+    PublicArea nvarchar(50) NULL,
+    PublicLocation nvarchar(50) NULL,
+    LastName nvarchar(20) NULL,
+    FirstName nvarchar(15) NULL,
+    Addr1 nvarchar(30) NULL,
+    Addr2 nvarchar(30) NULL,
+    City nvarchar(30) NULL,
+    State nvarchar(30) NULL,
+    Country nvarchar(30) NULL,
+    Zip nvarchar(10) NULL,
+    CountryCode nvarchar(5) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    TelExt nvarchar(10) NULL,
+    Fax nvarchar(30) NULL,
+    FaxExt nvarchar(10) NULL,
+    Email nvarchar(30) NULL,
+    KeyItem1 nvarchar(30) NULL,
+    KeyItem2 nvarchar(30) NULL,
+    KeyItem3 nvarchar(30) NULL,
+    KeyItem4 nvarchar(30) NULL,
+    GeneralDescription nvarchar(150) NULL,
+    ItemFoundByID int NULL,
+    FoundDate datetime NULL,
+    ReportFiledByID int NULL,
+    ClaimedByID int NULL,
+    ClaimedDate datetime NULL
+);
+ALTER TABLE Reservation ADD COLUMN FolioUUID nvarchar(50) NULL;
+-- A minimum-stay rule's description and the policy codes the CRS gets with it.
+ALTER TABLE MinNightStay ADD COLUMN MinNightStayDesc nvarchar(100) NULL;
+ALTER TABLE MinNightStay ADD COLUMN WD_ConfirmCodeID int NULL;
+ALTER TABLE MinNightStay ADD COLUMN WE_ConfirmCodeID int NULL;
+ALTER TABLE MinNightStay ADD COLUMN WD_CXLCodeID int NULL;
+ALTER TABLE MinNightStay ADD COLUMN WE_CXLCodeID int NULL;
+-- Yield management: the occupancy at which each of nine tiers starts, for a season and room type
+-- (none: every one), and for each tier the rate tier levels by days booked in advance.
+CREATE TABLE IF NOT EXISTS YieldMgtTier (
+    YieldMgtTierID INTEGER PRIMARY KEY,
+    SeasonID int NULL,
+    RoomTypeID int NULL,
+    TierOccPercent1 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent2 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent3 decimal(9,2) NOT NULL DEFAULT 0,
+    TierOccPercent4 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent5 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent6 decimal(9,2) NOT NULL DEFAULT 0,
+    TierOccPercent7 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent8 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent9 decimal(9,2) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS YieldAvdDays (
+    YieldAvdDaysID INTEGER PRIMARY KEY,
+    YieldMgtTierID int NOT NULL,
+    NumDaysAdv int NOT NULL DEFAULT 0,
+    TierLevelID1 int NOT NULL DEFAULT 0, TierLevelID2 int NOT NULL DEFAULT 0, TierLevelID3 int NOT NULL DEFAULT 0,
+    TierLevelID4 int NOT NULL DEFAULT 0, TierLevelID5 int NOT NULL DEFAULT 0, TierLevelID6 int NOT NULL DEFAULT 0,
+    TierLevelID7 int NOT NULL DEFAULT 0, TierLevelID8 int NOT NULL DEFAULT 0, TierLevelID9 int NOT NULL DEFAULT 0
+);
+-- A loyalty member's profile as the loyalty web service last gave it (one row a guest).
+CREATE TABLE IF NOT EXISTS LORDATIX_GuestInfo (
+    GuestHistoryID INTEGER PRIMARY KEY,
+    Title nvarchar(50) NULL,
+    GivenName nvarchar(50) NULL,
+    MiddleName nvarchar(50) NULL,
+    SurName nvarchar(50) NULL,
+    Suffix nvarchar(50) NULL,
+    PointsBalance int NULL,
+    PointsExpireDate datetime NULL,
+    NightsToNextTier int NULL,
+    NightsToMaintainTier int NULL,
+    LastUpdated datetime NULL
+);
+
+-- The pin pad models that a credit card lane (CCLane.PinPadID) can have.
+CREATE TABLE IF NOT EXISTS CCPinPad (
+    PinPadID INTEGER PRIMARY KEY,
+    PinPadDesc nvarchar(50) NULL
+);
+-- The folio types of a sub-folio (ReservationSubFolio.SubFolioTypeID), the reservation's right to
+-- alter its group's allocation, the stock of an extra and who is on call for each alert text.
+CREATE TABLE IF NOT EXISTS SubFolioType (
+    SubFolioTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL
+);
+INSERT OR IGNORE INTO SubFolioType (SubFolioTypeID, Description) VALUES (1, 'Regular'), (2, 'Roomless'), (3, 'Name Only'), (4, 'Incidental');
+ALTER TABLE SystemParam ADD COLUMN RsToAlterGrpAlloc bit NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN ExtraQty int NULL;
+ALTER TABLE SecEmployee ADD COLUMN ONCALL_GuestTexts bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN ONCALL_SpecialRequests bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN ONCALL_Management bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN ONCALL_911 bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN ONCALL_HouseKeeping bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN ONCALL_Maintenance bit NOT NULL DEFAULT 0;
+
+-- The comments that came with a reservation from a central reservation system, and its
+-- pre-registration notes. CommentType: RES, CC, PROD (ServProd names the service or product),
+-- MISC or PREREG; OrigCode is the code the system sent.
+CREATE TABLE IF NOT EXISTS ResCrsComment (
+    CommentID INTEGER PRIMARY KEY,
+    ResID int NOT NULL,
+    CommentType nvarchar(10) NOT NULL DEFAULT 'MISC',
+    OrigCode nvarchar(20) NULL,
+    ServProd nvarchar(50) NULL,
+    Comment nvarchar(2000) NULL
+);
+-- The banquet interface's account codes and the hotel account code each posts to.
+CREATE TABLE IF NOT EXISTS DeviceInterface_BC_AcctCode (
+    BCMapID INTEGER PRIMARY KEY,
+    INTID int NOT NULL,
+    AcctCodeBC nvarchar(20) NOT NULL DEFAULT '',
+    AcctCodeID int NULL
+);
+
+-- The codes of the countries for the Italian tax office (IRCode) and police reports, and
+-- whether a country is black-listed (Spesometro) or in the European Union.
+ALTER TABLE Country ADD COLUMN ISOCode nvarchar(3) NULL;
+ALTER TABLE Country ADD COLUMN IRCode nvarchar(10) NULL;
+ALTER TABLE Country ADD COLUMN ItalyPoliceCode nvarchar(20) NULL;
+ALTER TABLE Country ADD COLUMN IsBlackListed bit NOT NULL DEFAULT 0;
+ALTER TABLE Country ADD COLUMN IsEU bit NOT NULL DEFAULT 0;
+
+-- The deduction code of each VAT tax code: its postings take the tax back off the folio of a
+-- tax-exempt reservation.
+CREATE TABLE IF NOT EXISTS VatDeductionCode (
+    TaxAcctCodeID INTEGER PRIMARY KEY,
+    DeductionAcctCodeID int NOT NULL
+);

@@ -301,5 +301,10 @@ Public NotInheritable Class EZ_Yield
     Public Shared Function EY_ResSyncErrorLogGrid(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return CRSSetup.ResSyncErrorLogGrid(AdapterType, dStart, dEnd)
     End Function
+
+    ''' <summary>The sync errors EZ Yield logged for group reservations staying in dStart..dEnd (see CRSGroups.ResSyncGroupErrors).</summary>
+    Public Shared Function EY_ResSyncGroupErrors(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return CRSGroups.ResSyncGroupErrors(AdapterType, dStart, dEnd)
+    End Function
 #End Region
 End Class

@@ -200,6 +200,16 @@ Public NotInheritable Class GenaRes
         CopyChannelSeason(SeasonTable, iSourceSeasonID, iDestSeasonID, 0, 0, 0, 0)
     End Sub
 
+    ''' <summary>Gives the hotel's season iDestSeasonID the GenaRes season that iSourceSeasonID has, with the four policy codes chosen.</summary>
+    Public Shared Sub GRCopySeason(ByVal iSourceSeasonID As Integer, ByVal iDestSeasonID As Integer, ByVal iWDConfirmID As Integer, ByVal iWEConfirmID As Integer, ByVal iWDCXLID As Integer, ByVal iWECXLID As Integer)
+        CopyChannelSeason(SeasonTable, iSourceSeasonID, iDestSeasonID, iWDConfirmID, iWEConfirmID, iWDCXLID, iWECXLID)
+    End Sub
+
+    ''' <summary>Gives the destination season the discount codes and rates the source season offers.</summary>
+    Public Shared Sub CopyYieldSeasonalRates(ByVal iSourceSeasonID As Integer, ByVal iDestSeasonID As Integer)
+        CopySeasonDiscounts(iSourceSeasonID, iDestSeasonID)
+    End Sub
+
     ''' <summary>Whether the night audit sends the rates of the whole period every night (Sync_Rates_Nightly).</summary>
     Public Shared Function SyncRatesNightly() As Boolean
         Return SettingFlag(AdapterType, "Sync_Rates_Nightly")
@@ -300,6 +310,11 @@ Public NotInheritable Class GenaRes
     ''' <summary>The reservation sync errors GenaRes logged for the reservations staying in dStart..dEnd (see CRSSetup.ResSyncErrorLogGrid).</summary>
     Public Shared Function GR_ResSyncErrorLogGrid(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return CRSSetup.ResSyncErrorLogGrid(AdapterType, dStart, dEnd)
+    End Function
+
+    ''' <summary>The sync errors GenaRes logged for group reservations staying in dStart..dEnd (see CRSGroups.ResSyncGroupErrors).</summary>
+    Public Shared Function GR_ResSyncGroupErrors(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return CRSGroups.ResSyncGroupErrors(AdapterType, dStart, dEnd)
     End Function
 #End Region
 End Class

@@ -307,5 +307,10 @@ Public NotInheritable Class InnLink
     Public Shared Function IL_ResSyncErrorLogGrid(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return CRSSetup.ResSyncErrorLogGrid(AdapterType, dStart, dEnd)
     End Function
+
+    ''' <summary>The sync errors InnLink logged for group reservations staying in dStart..dEnd (see CRSGroups.ResSyncGroupErrors).</summary>
+    Public Shared Function IL_ResSyncGroupErrors(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return CRSGroups.ResSyncGroupErrors(AdapterType, dStart, dEnd)
+    End Function
 #End Region
 End Class

@@ -274,5 +274,10 @@ Public NotInheritable Class InnPoints
     Public Shared Function IP_ResSyncErrorLogGrid(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return CRSSetup.ResSyncErrorLogGrid(AdapterType, dStart, dEnd)
     End Function
+
+    ''' <summary>The sync errors InnPoints logged for group reservations staying in dStart..dEnd (see CRSGroups.ResSyncGroupErrors).</summary>
+    Public Shared Function IP_ResSyncGroupErrors(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return CRSGroups.ResSyncGroupErrors(AdapterType, dStart, dEnd)
+    End Function
 #End Region
 End Class

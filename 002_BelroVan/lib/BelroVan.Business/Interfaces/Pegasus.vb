@@ -297,5 +297,10 @@ Public NotInheritable Class Pegasus
     Public Shared Function PG_ResSyncErrorLogGrid(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return CRSSetup.ResSyncErrorLogGrid(AdapterType, dStart, dEnd)
     End Function
+
+    ''' <summary>The sync errors Pegasus logged for group reservations staying in dStart..dEnd (see CRSGroups.ResSyncGroupErrors).</summary>
+    Public Shared Function PG_ResSyncGroupErrors(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return CRSGroups.ResSyncGroupErrors(AdapterType, dStart, dEnd)
+    End Function
 #End Region
 End Class
