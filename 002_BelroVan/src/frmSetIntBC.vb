@@ -1,5 +1,6 @@
 Option Compare Text
 Imports BelroVan.Business
+Imports BelroVan.Business.Catering
 Imports System.Collections.Specialized
 Imports C1.Win.C1FlexGrid
 Imports System.ComponentModel

@@ -1,5 +1,6 @@
 Option Compare Text
 Imports BelroVan.Business
+Imports BelroVan.Business.TwoWay
 Imports System.Windows.Forms
 Partial Public Class frmSetTWOverrideRate
     Inherits System.Windows.Forms.Form

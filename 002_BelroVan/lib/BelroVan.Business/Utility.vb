@@ -178,11 +178,11 @@ Partial Public Module Utility
 #End Region
 
 #Region "Colours"
-    Public ReadOnly GridHeaderBkgrColor As Color = Color.FromArgb(0, 51, 102)
-    Public ReadOnly GridHeaderTextColor As Color = Color.White
-    Public ReadOnly GridBkgrColor As Color = Color.FromArgb(236, 241, 247)
+    Public ReadOnly Property GridHeaderBkgrColor As Color = Color.FromArgb(0, 51, 102)
+    Public ReadOnly Property GridHeaderTextColor As Color = Color.White
+    Public ReadOnly Property GridBkgrColor As Color = Color.FromArgb(236, 241, 247)
     Public ReadOnly GridFrozenColColor As Color = Color.FromArgb(214, 223, 236)
-    Public ReadOnly GridIndicatorColColor As Color = Color.FromArgb(0, 51, 102)
+    Public ReadOnly Property GridIndicatorColColor As Color = Color.FromArgb(0, 51, 102)
     Public ReadOnly GridCellBkgrColor As Color = Color.White
     Public ReadOnly GridTextColor As Color = Color.Black
 #End Region

@@ -3777,3 +3777,8 @@ CREATE TABLE IF NOT EXISTS VatDeductionCode (
     TaxAcctCodeID INTEGER PRIMARY KEY,
     DeductionAcctCodeID int NOT NULL
 );
+-- Whether a room type is still sold, and whether the front desk may pick up a group's rooms.
+ALTER TABLE RoomTypeConfig ADD COLUMN Active bit NOT NULL DEFAULT 1;
+ALTER TABLE GroupAllocation ADD COLUMN AllowFDPickUp bit NOT NULL DEFAULT 1;
+-- The last night of a group's package.
+ALTER TABLE GroupPackage ADD COLUMN Duration datetime NULL;

@@ -578,11 +578,9 @@ Partial Public NotInheritable Class Reservation
 #Region "Settings"
 
     ''' <summary>The supervisor password that overrides availability and stay rules (SystemParam.OverridePassword); "" when none is set.</summary>
-    Public Shared ReadOnly Property OverridePassword As String
-        Get
-            Return Trim(SystemParamValue("OverridePassword", "") & "")
-        End Get
-    End Property
+    Public Shared Function OverridePassword() As String
+        Return Trim(SystemParamValue("OverridePassword", "") & "")
+    End Function
 
     ''' <summary>The property's revenue tax exemption (the RevTaxValue row of no account and no reservation).</summary>
     Private Const REV_TAX_SELECT As String = "SELECT * FROM RevTaxValue WHERE CLID IS NULL AND ResID IS NULL"

@@ -16,7 +16,7 @@ Partial Public Module Globals
         Public Shared CC_NewAmount As String = ""
         Public Shared CC_Swipe As String = ""
         Public Shared CC_Track1 As String = ""
-        Public Shared CC_CustPresent As String = ""
+        Public Shared Property CC_CustPresent As String = ""
         Public Shared CC_Duration As String = ""
         Public Shared CC_AuthCode As String = ""
         Public Shared CC_AuthCodeID As String = ""
@@ -25,12 +25,12 @@ Partial Public Module Globals
         Public Shared CCS_FDMS_VendorID As String = ""
         Public Shared Elavon_COF As String = ""
 
-        Public Shared CCD_TransDate As String = ""
+        Public Shared Property CCD_TransDate As String = ""
         Public Shared CCD_WorkStation As String = ""
         Public Shared CCD_TL_Lane As String = ""
         Public Shared CCD_TL_IP_Address As String = ""
         Public Shared CCD_TL_IP_Port As String = ""
-        Public Shared CCD_ML_Lane As String = ""
+        Public Shared Property CCD_ML_Lane As String = ""
         Public Shared CCD_ML_EncryptedData As String = ""
         Public Shared CCD_MLTranID As String = ""
         Public Shared CCD_CardEntryMode As String = ""
@@ -59,13 +59,13 @@ Partial Public Module Globals
         Public Shared Ret_AuthCode As String = ""
         Public Shared Ret_AuthCodeXTRA As String = ""
         Public Shared Ret_v_TransSeqNum As String = ""
-        Public Shared Ret_v_AcntDataSrc As String = ""
-        Public Shared Ret_v_TransactionID As String = ""
-        Public Shared Ret_v_RevTACode As String = ""
-        Public Shared Ret_v_RetrievalRefNum As String = ""
+        Public Shared Property Ret_v_AcntDataSrc As String = ""
+        Public Shared Property Ret_v_TransactionID As String = ""
+        Public Shared Property Ret_v_RevTACode As String = ""
+        Public Shared Property Ret_v_RetrievalRefNum As String = ""
         Public Shared Ret_v_RetACI As String = ""
-        Public Shared Ret_v_LocalTransDate As String = ""
-        Public Shared Ret_v_LocalTransTime As String = ""
+        Public Shared Property Ret_v_LocalTransDate As String = ""
+        Public Shared Property Ret_v_LocalTransTime As String = ""
         Public Shared Ret_v_PartialAuth As Boolean
         Public Shared Ret_v_PartialAuthAmt As Decimal
 
@@ -85,6 +85,9 @@ Partial Public Module Globals
         Public Shared Sub CC_Clear()
             For Each fi As FieldInfo In GetType(CC_Interface).GetFields(BindingFlags.Public Or BindingFlags.Static)
                 If fi.FieldType Is GetType(String) Then fi.SetValue(Nothing, "")
+            Next
+            For Each pi As PropertyInfo In GetType(CC_Interface).GetProperties(BindingFlags.Public Or BindingFlags.Static)
+                If pi.PropertyType Is GetType(String) AndAlso pi.CanWrite AndAlso pi.GetIndexParameters().Length = 0 Then pi.SetValue(Nothing, "")
             Next
             CCLaneID = 0
             Ret_v_PartialAuth = False
@@ -119,6 +122,9 @@ Partial Public Module Globals
             Dim sb As New StringBuilder
             For Each fi As FieldInfo In GetType(CC_Interface).GetFields(BindingFlags.Public Or BindingFlags.Static)
                 If fi.Name.StartsWith("CC") Then sb.Append(fi.Name).Append("=").Append(CStr(fi.GetValue(Nothing))).Append("`")
+            Next
+            For Each pi As PropertyInfo In GetType(CC_Interface).GetProperties(BindingFlags.Public Or BindingFlags.Static)
+                If pi.Name.StartsWith("CC") AndAlso pi.GetIndexParameters().Length = 0 Then sb.Append(pi.Name).Append("=").Append(CStr(pi.GetValue(Nothing))).Append("`")
             Next
             sb.Append("CC_CardNum=").Append(mCardNum)
             Dim sAnswer As String = DeviceServer.Exchange(iFunction, "CC", sb.ToString(), iWaitMs)

@@ -17,7 +17,7 @@ Partial Public Module Globals
         Public Shared SecurityToken As String = ""
         Public Shared SecTokenTimeStamp As Date
 
-        Public Shared MemberNumber As String = ""
+        Public Shared Property MemberNumber As String = ""
         Public Shared ProgramCode As String = ""
         Public Shared ClubTier As String = ""
         Public Shared Title As String = ""
@@ -64,6 +64,7 @@ Partial Public Module Globals
                     fi.SetValue(Nothing, Activator.CreateInstance(fi.FieldType))
                 End If
             Next
+            MemberNumber = ""
         End Sub
 
         ''' <summary>
@@ -75,6 +76,7 @@ Partial Public Module Globals
             For Each fi As FieldInfo In GetType(LORDATIX_Interface).GetFields(BindingFlags.Public Or BindingFlags.Static)
                 If Not fi.Name.StartsWith("LORDATIX_") Then sb.Append(fi.Name).Append("=").Append(CStr(fi.GetValue(Nothing))).Append("`")
             Next
+            sb.Append("MemberNumber=").Append(MemberNumber).Append("`")
             Dim sAnswer As String = DeviceServer.Exchange(iFunction, "CR2", sb.ToString(), iWaitMs)
             LORDATIX_XML = If(sAnswer, "")
             Return sAnswer IsNot Nothing

@@ -42,6 +42,14 @@ Partial Public Module Globals
             Return SelectFrom("SecEmployee", sWhere)
         End Function
 
+        ''' <summary>
+        ''' The employees, as the security screen (iOption 1) and the interface logs (0) ask for
+        ''' them; both get every column of the rows of sWhere.
+        ''' </summary>
+        Public Shared Function SecEmployee(ByVal sWhere As String, ByVal iOption As Integer) As DataTable
+            Return SelectFrom("SecEmployee", sWhere)
+        End Function
+
         Public Shared Function DeviceInterface_CR(Optional ByVal sWhere As String = "") As DataTable
             Return SelectFrom("DeviceInterface_CR", sWhere)
         End Function
@@ -51,6 +59,15 @@ Partial Public Module Globals
         End Function
 
         Public Shared Function CashieringTransLog(Optional ByVal sWhere As String = "") As DataTable
+            Return SelectFrom("CashieringTransLog", sWhere)
+        End Function
+
+        ''' <summary>
+        ''' The postings of sWhere, as the interface logs ask for them (bAllCodes True when all the
+        ''' post codes of the interface are shown); sWhere2 is the date filter of the interface's
+        ''' own log, which those callers read themselves.
+        ''' </summary>
+        Public Shared Function CashieringTransLog(ByVal sWhere As String, ByVal bAllCodes As Boolean, ByVal sWhere2 As String) As DataTable
             Return SelectFrom("CashieringTransLog", sWhere)
         End Function
 

@@ -6,7 +6,7 @@ Partial Public Module Globals
     ''' </summary>
     Public Class VM_EmpLogIn
         Public Shared EmployeeID As Integer
-        Public Shared EmpLogIn As String = ""
+        Public Shared Property EmpLogIn As String = ""
         Public Shared Firstname As String = ""
         Public Shared LastName As String = ""
         Public Shared DeptID As Integer

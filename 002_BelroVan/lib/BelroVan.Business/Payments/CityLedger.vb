@@ -153,8 +153,8 @@ Public Class CityLedger
     End Function
 
     ''' <summary>The postings of an account between two dates, with whether each can still be voided or adjusted (CityLedger).</summary>
-    Public Shared Function GetVoidAjustTransLog(ByVal iCLID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataSet
-        Return DS(QueryDT("SELECT T.*, C.AcctCode, C.AllowVoid FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
+    Public Shared Function GetVoidAjustTransLog(ByVal iCLID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
+        Return (QueryDT("SELECT T.*, C.AcctCode, C.AllowVoid FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
                           "WHERE T.CLID = @ID AND date(T.PostedDate) BETWEEN date(@S) AND date(@E) ORDER BY T.PostedDate", "CityLedger",
                           P("@ID", iCLID), P("@S", dStart), P("@E", dEnd)))
     End Function

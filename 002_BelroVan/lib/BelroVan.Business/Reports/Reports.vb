@@ -216,10 +216,10 @@ Partial Public Module Reports
     End Function
 
     ''' <summary>Shows the signature of dtSignature in the report's Signature subreport; without one the signature box is hidden.</summary>
-    Public Sub SetUpSignatureImage(ByVal dtSignature As DataTable, ByVal rpt As ReportDocument)
+    Public Sub SetUpSignatureImage(ByVal dtSignature As DataTable, ByVal rpt As ReportDocument, Optional ByVal sSubreportName As String = "Signature")
         Dim bHasSignature As Boolean = dtSignature IsNot Nothing AndAlso dtSignature.Rows.Count > 0
         rpt.SetParameterValue("DisplaySignature", bHasSignature)
-        If bHasSignature Then rpt.OpenSubreport("Signature").SetDataSource(dtSignature)
+        If bHasSignature Then rpt.OpenSubreport(sSubreportName).SetDataSource(dtSignature)
     End Sub
 #End Region
 
