@@ -78,7 +78,7 @@ Public Class RepDownTime
             .SetDataSource(ArrivalsGroups)
         End With
 
-        Dim dtCrsComments As DataTable = frmFroResCrsComments.getCrsCommentsDataTable()
+        Dim dtCrsComments As DataTable = frmFroResCrsComments.getCrsCommentsDataTable(arrivals.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("ResID"))).ToList())
         ' The CRS comments table is bound both to the subreport and to its first table.
         With ReportView.OpenSubreport("FroRepCrsComments")
             .SetDataSource(dtCrsComments)

@@ -3782,3 +3782,17 @@ ALTER TABLE RoomTypeConfig ADD COLUMN Active bit NOT NULL DEFAULT 1;
 ALTER TABLE GroupAllocation ADD COLUMN AllowFDPickUp bit NOT NULL DEFAULT 1;
 -- The last night of a group's package.
 ALTER TABLE GroupPackage ADD COLUMN Duration datetime NULL;
+
+-- The tourist tax rules a posting (CashTransLogID) of a guest (ResRoomMemberID) was charged by.
+CREATE TABLE IF NOT EXISTS TouristTaxChargeBasis (
+    CashTransLogID INTEGER PRIMARY KEY,
+    ResRoomMemberID int NULL,
+    TT_RR_ID int NULL,
+    TT_SR_ID int NULL,
+    TT_AR_ID int NULL,
+    TT_LR_ID int NULL,
+    TT_EP_ID int NULL,
+    TT_EA_ID int NULL,
+    TT_EM_ID int NULL,
+    RefuseToPay bit NOT NULL DEFAULT 0
+);

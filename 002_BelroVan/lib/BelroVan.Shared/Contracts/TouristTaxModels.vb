@@ -3,7 +3,7 @@ Namespace Contracts
     ''' <summary>The tourist tax settings: the posting code and which rule kinds apply in which order.</summary>
     Public Class TouristTaxGeneralInfo
         Public Property Active As Boolean
-        Public Property DefaultTax As Decimal
+        Public Property DefaultTax As Decimal?
         Public Property AcctCodeID As Integer?
         Public Property AcctCodeDesc As String
         Public Property AcctCodeDesc2 As String
