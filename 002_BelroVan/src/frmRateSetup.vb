@@ -278,7 +278,7 @@ Public Class frmRateSetup
         grdPromoCodes.AllowSorting = AllowSortingEnum.None
         '-- Add row to the end of the grid:
         grdPromoCodes.Rows.Add()
-        SetGridColor(grdPromoCodes)
+        Common2011.SetGridColor(grdPromoCodes)
 
 
         '-- Setup 2-way Corp Code grid
@@ -321,7 +321,7 @@ Public Class frmRateSetup
         grdCorpCodes.AllowSorting = AllowSortingEnum.None
         '-- Add row to the end of the grid:
         grdCorpCodes.Rows.Add()
-        SetGridColor(grdCorpCodes)
+        Common2011.SetGridColor(grdCorpCodes)
 
         ' Runs after binding and column setup so the DataMaps attach to columns that already
         ' exist.

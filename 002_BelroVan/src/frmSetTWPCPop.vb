@@ -321,9 +321,9 @@ Public Class frmSetTWPCPop
                 ' checked against the limits.
                 If grdTWRT.GetDataDisplay(iLoop, 7) <> "" AndAlso IsNumeric(grdTWRT.GetDataDisplay(iLoop, 7)) AndAlso CDec(grdTWRT.GetDataDisplay(iLoop, 7)) > 0 Then   ' nightly rate 
                     Select Case Business.Management.ValidateRateLimits(grdTWRT.GetDataDisplay(iLoop, 7), 0)
-                        Case Business.Management.enRateValidResult.rverGreaterThanLimit
+                        Case Business.Management.enRateValidResult.enGreaterThanLimit
                             strMsg &= "RoomType: " & grdTWRT.GetDataDisplay(iLoop, 2) & " - " & "Rate > Limit" & vbCrLf
-                        Case Business.Management.enRateValidResult.rverLessThanLimit
+                        Case Business.Management.enRateValidResult.enLessThanLimit
                             strMsg &= "RoomType: " & grdTWRT.GetDataDisplay(iLoop, 2) & " - " & "Rate < Limit" & vbCrLf
                     End Select
                 End If

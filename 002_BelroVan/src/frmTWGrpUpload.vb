@@ -348,7 +348,7 @@ Public Class frmTWGrpUpload
             File.Delete(strFileName)
         End If
 
-        strBWHotelID = GetHotelID(TWAdapter.CR2)
+        strBWHotelID = GetHotelID(VM_TW.TWAdapter.CR2)
 
         ' datStart starts as the window start but is reused in the loop as the last block's start
         ' date. That is why the second pass recomputes the audit date.

@@ -3796,3 +3796,107 @@ CREATE TABLE IF NOT EXISTS TouristTaxChargeBasis (
     TT_EM_ID int NULL,
     RefuseToPay bit NOT NULL DEFAULT 0
 );
+
+-- Housekeeping sections and the rooms in each (Room.SectionID follows HSKPRoomSection).
+CREATE TABLE IF NOT EXISTS HSKPSection (
+    HSKPSectionID INTEGER PRIMARY KEY,
+    Code nvarchar(2) NULL,
+    Description nvarchar(30) NULL
+);
+CREATE TABLE IF NOT EXISTS HSKPRoomSection (
+    HSKPRoomSectionID INTEGER PRIMARY KEY,
+    RoomID int NOT NULL,
+    HSKPSectionID int NOT NULL
+);
+CREATE TRIGGER IF NOT EXISTS trHSKPRoomSection_Ins AFTER INSERT ON HSKPRoomSection
+BEGIN UPDATE Room SET SectionID = NEW.HSKPSectionID WHERE RoomID = NEW.RoomID; END;
+CREATE TRIGGER IF NOT EXISTS trHSKPRoomSection_Upd AFTER UPDATE ON HSKPRoomSection
+BEGIN UPDATE Room SET SectionID = NEW.HSKPSectionID WHERE RoomID = NEW.RoomID; END;
+CREATE TRIGGER IF NOT EXISTS trHSKPRoomSection_Del AFTER DELETE ON HSKPRoomSection
+BEGIN UPDATE Room SET SectionID = NULL WHERE RoomID = OLD.RoomID; END;
+
+-- The packages offered on the web booking pages (frmWebPackageSetup: ID, code, title, description).
+CREATE TABLE IF NOT EXISTS WebPackages (
+    WebPackageID INTEGER PRIMARY KEY,
+    WebPackageCode nvarchar(20) NULL,
+    WebPackageTitle nvarchar(100) NULL,
+    WebPackageDesc nvarchar(1000) NULL
+);
+
+-- The room types offered on the web booking pages (frmWebRoomType, frmSetIntAccII); AmenitiesFromMaster
+-- holds the descriptions of the room qualifiers linked in WebRoomTypeQualifiers.
+CREATE TABLE IF NOT EXISTS WebRoomType (
+    RoomTypeID INTEGER PRIMARY KEY,
+    CutOff int NULL,
+    Adults int NULL,
+    Children int NULL,
+    Description nvarchar(1000) NULL,
+    AmenitiesFromMaster nvarchar(1000) NULL,
+    Images nvarchar(1000) NULL,
+    MaxAdults int NULL,
+    Amenities nvarchar(1000) NULL,
+    RoomTypeDesc nvarchar(1000) NULL
+);
+CREATE TABLE IF NOT EXISTS WebRoomTypeQualifiers (
+    RoomTypeID int NOT NULL,
+    QualifierTypeID int NOT NULL,
+    PRIMARY KEY (RoomTypeID, QualifierTypeID)
+);
+-- The web promo codes, one a source and discount code (0 the rack rate), and the corporate codes (frmRateSetup).
+CREATE TABLE IF NOT EXISTS WebPromoCode (
+    SourceID int NOT NULL,
+    DiscountCodeID int NOT NULL DEFAULT 0,
+    PromoCode nvarchar(20) NULL,
+    MarketSegID int NULL,
+    ReferralCodeID int NULL,
+    ReasonCodeID int NULL,
+    ShowDiscount bit NOT NULL DEFAULT 0,
+    Description nvarchar(1000) NULL,
+    MinNightStay int NULL,
+    DaysInAdvance int NULL,
+    PRIMARY KEY (SourceID, DiscountCodeID)
+);
+CREATE TABLE IF NOT EXISTS WebCorpCode (
+    WebCorpCodeID INTEGER PRIMARY KEY,
+    CorpCode nvarchar(6) NOT NULL,
+    SourceCodeID int NULL
+);
+
+-- The room assignment screen: the service (1 Change, 2 Make, 3 No Serv), who gave the room and
+-- the maid's times on an assignment; the housekeepers (employees with the housekeeping area);
+-- each housekeeper's stored pick criteria; and the assignments in the screen's column names.
+ALTER TABLE HSKPMaidAssignment ADD COLUMN ServiceTypeID int NULL;
+ALTER TABLE HSKPMaidAssignment ADD COLUMN AssignedByID int NULL;
+ALTER TABLE HSKPMaidAssignment ADD COLUMN ResID int NULL;
+ALTER TABLE HSKPMaidAssignment ADD COLUMN MaidTimeIn datetime NULL;
+ALTER TABLE HSKPMaidAssignment ADD COLUMN MaidTimeOut datetime NULL;
+CREATE VIEW IF NOT EXISTS vw_VM_HSKPMaid AS
+SELECT EmployeeID, TRIM(IFNULL(FirstName, '') || ' ' || IFNULL(LastName, '')) AS Name, StatusActive FROM SecEmployee
+WHERE EmployeeID IN (SELECT EmployeeID FROM SecEmployeePermission WHERE SystemAreaID = 2);
+CREATE TABLE IF NOT EXISTS HSKPMaidDefault (
+    EmployeeID INTEGER PRIMARY KEY,
+    NumRooms int NULL,
+    SectionID int NULL,
+    RoomTypeID int NULL,
+    RmFrom nvarchar(10) NULL,
+    RmThru nvarchar(10) NULL,
+    Seq nvarchar(10) NULL
+);
+CREATE VIEW IF NOT EXISTS HSKPMaidAssignmentPrimary AS
+SELECT MaidAssignmentID, AssignDate AS AssignmentDate, MaidID AS AssignedToID, RoomID, ServiceTypeID, AssignedByID, SpecialInst, ResID, MaidTimeIn, MaidTimeOut
+FROM HSKPMaidAssignment;
+CREATE TRIGGER IF NOT EXISTS trHSKPMaidAssignmentPrimary_Ins INSTEAD OF INSERT ON HSKPMaidAssignmentPrimary
+BEGIN
+    INSERT INTO HSKPMaidAssignment (MaidAssignmentID, AssignDate, MaidID, RoomID, ServiceTypeID, AssignedByID, SpecialInst, ResID, MaidTimeIn, MaidTimeOut)
+    VALUES (NEW.MaidAssignmentID, NEW.AssignmentDate, NEW.AssignedToID, NEW.RoomID, NEW.ServiceTypeID, NEW.AssignedByID, NEW.SpecialInst, NEW.ResID, NEW.MaidTimeIn, NEW.MaidTimeOut);
+END;
+CREATE TRIGGER IF NOT EXISTS trHSKPMaidAssignmentPrimary_Upd INSTEAD OF UPDATE ON HSKPMaidAssignmentPrimary
+BEGIN
+    UPDATE HSKPMaidAssignment SET AssignDate = NEW.AssignmentDate, MaidID = NEW.AssignedToID, RoomID = NEW.RoomID, ServiceTypeID = NEW.ServiceTypeID,
+        AssignedByID = NEW.AssignedByID, SpecialInst = NEW.SpecialInst, ResID = NEW.ResID, MaidTimeIn = NEW.MaidTimeIn, MaidTimeOut = NEW.MaidTimeOut
+    WHERE MaidAssignmentID = OLD.MaidAssignmentID;
+END;
+CREATE TRIGGER IF NOT EXISTS trHSKPMaidAssignmentPrimary_Del INSTEAD OF DELETE ON HSKPMaidAssignmentPrimary
+BEGIN
+    DELETE FROM HSKPMaidAssignment WHERE MaidAssignmentID = OLD.MaidAssignmentID;
+END;

@@ -5,7 +5,7 @@ Imports BelroVan.Business.Globals
 ''' (LicenseKey); its messages go through the device server's CRE adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
-Public NotInheritable Class Expedia
+Partial Public NotInheritable Class Expedia
     Private Const AdapterType As String = "CRE"
     Private Const PlanCodeTable As String = "EX_PlanCode"
     Private Const SeasonTable As String = "EX_Season"

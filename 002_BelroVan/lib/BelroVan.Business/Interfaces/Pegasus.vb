@@ -5,7 +5,7 @@ Imports BelroVan.Business.Globals
 ''' (LicenseKey); its messages go through the device server's CRP adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
-Public NotInheritable Class Pegasus
+Partial Public NotInheritable Class Pegasus
     Private Const AdapterType As String = "CRP"
     Private Const PlanCodeTable As String = "PG_PlanCode"
     Private Const SeasonTable As String = "PG_Season"

@@ -4,7 +4,7 @@ Imports BelroVan.Business.Globals
 ''' The settings of the hotel's own web booking pages (WebConfig, one row), the days the pages
 ''' take no bookings (WebCloseDay). The screen saves the tables it is given.
 ''' </summary>
-Public NotInheritable Class WebRes
+Partial Public NotInheritable Class WebRes
 
     Private Sub New()
     End Sub
@@ -22,7 +22,7 @@ Public NotInheritable Class WebRes
 End Class
 
 ''' <summary>The web booking pages' style sheet file (WebStyleSheet) and the arrival times guests choose from (WebArrivalTime).</summary>
-Public NotInheritable Class WebLinkRes
+Partial Public NotInheritable Class WebLinkRes
 
     Private Sub New()
     End Sub
