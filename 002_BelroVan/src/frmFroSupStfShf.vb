@@ -92,7 +92,7 @@ Public Class frmFroSupStfShf
             Dim vItm As ValueItem
             voArrayObject = CType(marrDepartment(intIndex), ComboArray)
             ' ID 0 is the ALL entry, left out so a shift cannot be given department 0.
-            If voArrayObject.ID <> 0 Then
+            If CInt(voArrayObject.ID) <> 0 Then
                 vItm = New ValueItem
 
                 vItm.DisplayValue = voArrayObject.Description

@@ -36,7 +36,7 @@ Public Class frmHSKP_LosFouSea
             Exit Sub
         End If
         Cursor.Current = Cursors.WaitCursor
-        mdvLots = New DataView(HSKPLostFoundSearch(dtpFrom.Value.Date, dtpTo.Value.Date, ""))
+        mdvLots = New DataView(HSKP.HSKPLostFoundSearch(dtpFrom.Value.Date, dtpTo.Value.Date, ""))
         grdLots.DataSource = mdvLots
         ApplyFilter()
         Cursor.Current = Cursors.Default

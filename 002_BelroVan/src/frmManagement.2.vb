@@ -543,7 +543,7 @@ Partial Public Class frmManagement
 
         End If
 
-        DeviceServer.sbSend(enFNCodesToSRV.FNSetNumberOfMsgSelectedByRegNewServer, 1.ToString & SM)
+        DeviceServer.sbSend(enFNCodesToSRV.FNSetNumberOfMsgSelectedByRegNewServer, 1.ToString & "~")
 
     End Sub
 

@@ -48,14 +48,14 @@ Partial Public Class frmSalesMarket
 		' This restores the last Source screen. It applies when the last parent was Source and
 		' either the menu item's tag matches the saved option, or LastOption is -1 (set by
 		' pbClose_Click), which matches any tag.
-		Dim mMenuItem As ToolStripMenuItem = miLastOption
+		Dim mMenuItem As ToolStripMenuItem = Nothing
 		If Not mMenuItem Is Nothing Then
 			If (LastParent = eMode.Source) And ((mMenuItem.Tag = CStr(LastOption)) Or (LastOption = -1)) Then
 				subClose.BringToFront()
                 ' DirectCast requires LastActiveMDI to be a frmSAMSource here. The minimum size is
                 ' set before maximizing so the window keeps at least 976x690 when it is restored.
-                DirectCast(Me.LastActiveMDI, BelroVan.frmSAMSource).MinimumSize = New System.Drawing.Size(976, 690)
-                DirectCast(Me.LastActiveMDI, BelroVan.frmSAMSource).WindowState = FormWindowState.Maximized
+                DirectCast(Me.ActiveMdiChild, BelroVan.frmSAMSource).MinimumSize = New System.Drawing.Size(976, 690)
+                DirectCast(Me.ActiveMdiChild, BelroVan.frmSAMSource).WindowState = FormWindowState.Maximized
             End If
 		End If
 
