@@ -119,7 +119,7 @@ Public Class frmFroRoomMembers
             .ShowDialog(Me)
             ' Only a single picked member is returned. Any other choice leaves guest as Nothing,
             ' and both handlers then do nothing.
-            If .GuestList = Guests.Member Then
+            If .GuestList = frmFroRoomMemberSearch.GuestListResult.OK Then
                 guest = .Member
             Else
                 Dim selectedGuests = .GuestList
@@ -241,7 +241,7 @@ Public Class frmFroRoomMembers
         ' The phone system is touched only for checked-in stays, and only when its do-not-disturb
         ' state differs from the reservation's flag.
         If memberSrvc.IsDoNotDisturb(gResID) Then
-            If bDNDStatus = False AndAlso _roomInfo.ResStatus = DBO.ResStatus.CheckedIn Then
+            If bDNDStatus = False AndAlso _roomInfo.ResStatus = ResStatus.CheckedIn Then
                 ' The server message that follows is PBX~UpdateDND~room~flag~last name. The fourth
                 ' field is 1 in this branch and 0 in the other.
                 PBX.UpdateDNDStatusByRoomNumber(Trim(_roomInfo.RoomNumber), False)
@@ -253,7 +253,7 @@ Public Class frmFroRoomMembers
                                             & "~" & Utility.OnlyAlphaNumeric(Trim(_roomInfo.LastName), True, False))
             End If
         Else
-            If bDNDStatus = True AndAlso _roomInfo.ResStatus = DBO.ResStatus.CheckedIn Then
+            If bDNDStatus = True AndAlso _roomInfo.ResStatus = ResStatus.CheckedIn Then
                 PBX.UpdateDNDStatusByRoomNumber(Trim(_roomInfo.RoomNumber), False)
                 ' All Calls to PBX are tracked thru the server (ElectronicLocks)
                 Globals.DeviceServer.sbSend(Business.enFNCodesToSRV.Server, _

@@ -637,6 +637,12 @@ Module modMain
         RoomConvert = 7
         ConfirmedNotIn = 8
     End Enum
+    'a group's status: a saved group is held, a pre-registered one guaranteed
+    Public Enum ResStatus
+        CheckedIn = ReservationStatus.CheckedIn
+        PreRegistered = ReservationStatus.Guaranteed
+        Saved = ReservationStatus.Hold
+    End Enum
     ''' <summary>
     ''' Values are explicit, so reordering the lines does not change them.
     ''' </summary>

@@ -6,7 +6,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 ''' "&lt;name&gt;.rpt" in the Reports folder beside the program. PaperSize is SystemParam.PaperSizeID,
 ''' set at the start and in the property parameters screen.
 ''' </summary>
-Public Class ReportFactory
+Partial Public Class ReportFactory
 
     Public Shared PaperSize As Integer = 1
 
