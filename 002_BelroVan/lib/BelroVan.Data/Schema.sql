@@ -286,7 +286,7 @@ CREATE TABLE RoomMember (
     Address1 nvarchar(100) NULL,
     City nvarchar(50) NULL,
     ZipCode nvarchar(20) NULL,
-    Country nvarchar(50) NULL,
+    Country int NULL,
     DateOfBirth datetime NULL,
     Gender nvarchar(1) NULL,
     GuestTypeID int NULL,
@@ -3900,3 +3900,38 @@ CREATE TRIGGER IF NOT EXISTS trHSKPMaidAssignmentPrimary_Del INSTEAD OF DELETE O
 BEGIN
     DELETE FROM HSKPMaidAssignment WHERE MaidAssignmentID = OLD.MaidAssignmentID;
 END;
+
+-- The group screen's group (frmFroGro: contact, codes, tax exemption, deposit, drop rule) and its folio's guest, city ledger account and folio address.
+ALTER TABLE GroupAllocation ADD COLUMN AllocDropCode int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN AllocDropDays int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN TaxStatus int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ExemptFixedFee int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ExemptFlatTax int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ExemptTaxReason nvarchar(100) NULL;
+ALTER TABLE GroupAllocation ADD COLUMN SourceCodeID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN TravelAgentID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ConPrefID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ContactFName nvarchar(50) NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ContactLName nvarchar(50) NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ReasonForStayID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ReferralCodeID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN MarketSegmentID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN DiscountCodeID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN LanguageID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN DateMade datetime NULL;
+ALTER TABLE GroupAllocation ADD COLUMN MadeByID int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN Comments nvarchar(255) NULL;
+ALTER TABLE GroupAllocation ADD COLUMN DepositRequired decimal(19,4) NULL;
+ALTER TABLE GroupAllocation ADD COLUMN DepositDueDate datetime NULL;
+ALTER TABLE GroupSubFolio ADD COLUMN GuestHistoryID int NULL;
+ALTER TABLE GroupSubFolio ADD COLUMN CLID int NULL;
+ALTER TABLE GroupSubFolio ADD COLUMN FolioAddID int NULL;
+
+-- The events of the event calendar by day and time, with the group they belong to (0 none).
+CREATE TABLE IF NOT EXISTS EventCalendarInf (
+    EventCalendarID INTEGER PRIMARY KEY,
+    EventDate datetime NULL,
+    EventTime datetime NULL,
+    EventName nvarchar(100) NULL,
+    GroupID int NULL
+);

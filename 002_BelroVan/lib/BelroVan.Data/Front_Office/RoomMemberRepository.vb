@@ -22,7 +22,7 @@ Namespace Front_Office.RoomMember
                 .Address1 = DataAccess.Field(Of String)(dr, "Address1"),
                 .City = DataAccess.Field(Of String)(dr, "City"),
                 .ZipCode = DataAccess.Field(Of String)(dr, "ZipCode"),
-                .Country = DataAccess.Field(Of String)(dr, "Country"),
+                .Country = DataAccess.Field(Of Integer?)(dr, "Country"),
                 .DateOfBirth = DataAccess.Field(Of Date?)(dr, "DateOfBirth"),
                 .Gender = DataAccess.Field(Of String)(dr, "Gender"),
                 .GuestTypeID = DataAccess.Field(Of Integer?)(dr, "GuestTypeID")}
@@ -56,7 +56,7 @@ Namespace Front_Office.RoomMember
 
         ''' <summary>A new room member made from a guest-history profile (not stored yet).</summary>
         Public Function LookupRoomMemberByGuestHistoryID(guestHistoryId As Integer) As Contracts.RoomMember
-            Dim dt As DataTable = DataAccess.Current.Query("SELECT GuestHistoryID, FirstName, LastName, Address1, City, Zip, Country, BirthDate FROM GuestHistory WHERE GuestHistoryID = @p0", guestHistoryId)
+            Dim dt As DataTable = DataAccess.Current.Query("SELECT GuestHistoryID, FirstName, LastName, Address1, City, Zip, CountryID AS Country, BirthDate FROM GuestHistory WHERE GuestHistoryID = @p0", guestHistoryId)
             If dt.Rows.Count = 0 Then Return Nothing
             Dim dr As DataRow = dt.Rows(0)
             Return New Contracts.RoomMember With {
@@ -66,7 +66,7 @@ Namespace Front_Office.RoomMember
                 .Address1 = DataAccess.Field(Of String)(dr, "Address1"),
                 .City = DataAccess.Field(Of String)(dr, "City"),
                 .ZipCode = DataAccess.Field(Of String)(dr, "Zip"),
-                .Country = DataAccess.Field(Of String)(dr, "Country"),
+                .Country = DataAccess.Field(Of Integer?)(dr, "Country"),
                 .DateOfBirth = DataAccess.Field(Of Date?)(dr, "BirthDate")}
         End Function
 
@@ -78,7 +78,7 @@ Namespace Front_Office.RoomMember
             Dim last As String = If(lastName, "").Trim() & "%"
             Dim first As String = If(firstName, "").Trim() & "%"
             Dim dt As DataTable = DataAccess.Current.Query(
-                "SELECT RoomMemberID, GuestHistoryID, LastName, FirstName, DateOfBirth, Address1, City, Gender, ZipCode, Country FROM RoomMember " &
+                "SELECT RoomMemberID, GuestHistoryID, LastName, FirstName, DateOfBirth, Address1, City, Gender, ZipCode, (SELECT CountryName FROM Country c WHERE c.CountryID = RoomMember.Country) AS Country FROM RoomMember " &
                 "WHERE IFNULL(LastName, '') LIKE @p0 AND IFNULL(FirstName, '') LIKE @p1 " &
                 "UNION ALL SELECT NULL, GuestHistoryID, LastName, FirstName, BirthDate, Address1, City, NULL, Zip, Country FROM GuestHistory g " &
                 "WHERE IFNULL(LastName, '') LIKE @p0 AND IFNULL(FirstName, '') LIKE @p1 " &

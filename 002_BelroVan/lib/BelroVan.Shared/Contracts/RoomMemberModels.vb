@@ -11,7 +11,7 @@ Namespace Contracts
         Public Property Address1 As String
         Public Property City As String
         Public Property ZipCode As String
-        Public Property Country As String
+        Public Property Country As Integer?
         Public Property DateOfBirth As Date?
         Public Property Gender As String
         Public Property GuestTypeID As Integer?

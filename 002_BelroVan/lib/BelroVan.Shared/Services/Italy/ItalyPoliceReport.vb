@@ -28,10 +28,10 @@ Namespace Services.Italy
         ''' <summary>The guests arriving on the date, in reservation and member order.</summary>
         Public Function Records(reportDate As Date) As List(Of PoliceRecord)
             Dim dt As DataTable = DataAccess.Current.Query(
-                "SELECT r.ResID, r.ArrivalDate, r.DepartureDate, m.FirstName, m.LastName, m.Gender, m.DateOfBirth, m.Country, i.Description AS Issuer, " &
+                "SELECT r.ResID, r.ArrivalDate, r.DepartureDate, m.FirstName, m.LastName, m.Gender, m.DateOfBirth, c.CountryName AS Country, i.Description AS Issuer, " &
                 "(SELECT COUNT(*) FROM ResRoomMember x WHERE x.ResID = r.ResID) AS Members " &
                 "FROM Reservation r INNER JOIN ResRoomMember rm ON rm.ResID = r.ResID INNER JOIN RoomMember m ON m.RoomMemberID = rm.RoomMemberID " &
-                "LEFT JOIN Issuer i ON i.IssuerID = m.IssuerID WHERE date(r.ArrivalDate) = date(@p0) ORDER BY r.ResID, rm.ResRoomMemberID", reportDate.Date)
+                "LEFT JOIN Issuer i ON i.IssuerID = m.IssuerID LEFT JOIN Country c ON c.CountryID = m.Country WHERE date(r.ArrivalDate) = date(@p0) ORDER BY r.ResID, rm.ResRoomMemberID", reportDate.Date)
             Dim result As New List(Of PoliceRecord)
             Dim lastResId As Integer = -1
             For Each dr As DataRow In dt.Rows
