@@ -53,7 +53,7 @@ namespace CrystalDecisions.CrystalReports.Engine
         public bool EnableSuppress { get; set; }
     }
 
-    public class ReportObjects
+    public class ReportObjects : IEnumerable<ReportObject>
     {
         private readonly Dictionary<string, ReportObject> _objects = new Dictionary<string, ReportObject>(StringComparer.OrdinalIgnoreCase);
 
@@ -66,6 +66,10 @@ namespace CrystalDecisions.CrystalReports.Engine
                 return o;
             }
         }
+
+        public IEnumerator<ReportObject> GetEnumerator() { return _objects.Values.GetEnumerator(); }
+
+        System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator() { return GetEnumerator(); }
     }
 
     public abstract class ReportObject
@@ -92,6 +96,14 @@ namespace CrystalDecisions.CrystalReports.Engine
         public bool EnableSuppress { get; set; }
 
         public Alignment HorizontalAlignment { get; set; }
+    }
+
+    /// <summary>A text of the layout; with no .rpt layout a report holds none.</summary>
+    public class TextObject : ReportObject
+    {
+        internal TextObject(string name) : base(name) { }
+
+        public string Text { get; set; }
     }
 
     public class FieldObject : ReportObject

@@ -68,6 +68,18 @@ Partial Public Module Globals
         End Function
 
         ''' <summary>
+        ''' Translates the text objects of a report's layout. The layouts (.rpt) are not here, so a report
+        ''' holds only the objects the code names, which are fields, and nothing changes.
+        ''' </summary>
+        Public Shared Sub TranslateReport(ByVal rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument, Optional ByVal bAddNew As Boolean = True)
+            For Each obj As CrystalDecisions.CrystalReports.Engine.ReportObject In rpt.ReportDefinition.ReportObjects
+                If TypeOf obj Is CrystalDecisions.CrystalReports.Engine.TextObject Then
+                    CType(obj, CrystalDecisions.CrystalReports.Engine.TextObject).Text = Translate_sStr(CType(obj, CrystalDecisions.CrystalReports.Engine.TextObject).Text, bAddNew)
+                End If
+            Next
+        End Sub
+
+        ''' <summary>
         ''' Translates the texts of a form or control and of all its child controls, menu and tool
         ''' strip items, and the texts its m_sMsg_ fields hold. Texts with no translation stay.
         ''' </summary>
