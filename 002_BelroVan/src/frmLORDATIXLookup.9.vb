@@ -443,7 +443,7 @@ Partial Public Class frmLORDATIXLookup
             givenName = IIf(IsDBNull(guestInfoDT.Rows(0).Item("GivenName")), "", guestInfoDT.Rows(0).Item("GivenName"))
             middleName = IIf(IsDBNull(guestInfoDT.Rows(0).Item("MiddleName")), "", guestInfoDT.Rows(0).Item("MiddleName"))
             surName = IIf(IsDBNull(guestInfoDT.Rows(0).Item("SurName")), "", guestInfoDT.Rows(0).Item("SurName"))
-            pointsExpire = IIf(IsDBNull(guestInfoDT.Rows(0).Item("PointsExpireDat")), "", guestInfoDT.Rows(0).Item("PointsExpireDat"))
+            pointsExpire = IIf(IsDBNull(guestInfoDT.Rows(0).Item("PointsExpireDate")), "", guestInfoDT.Rows(0).Item("PointsExpireDate"))
             pointsBalance = IIf(IsDBNull(guestInfoDT.Rows(0).Item("PointsBalance")), "", guestInfoDT.Rows(0).Item("PointsBalance"))
             lastUpdated = IIf(IsDBNull(guestInfoDT.Rows(0).Item("LastUpdated")), "", guestInfoDT.Rows(0).Item("LastUpdated"))
             nightsToNextTier = IIf(IsDBNull(guestInfoDT.Rows(0).Item("NightsToNextTier")), "", guestInfoDT.Rows(0).Item("NightsToNextTier"))

@@ -684,6 +684,9 @@ Module modMain
     Public Enum ObjMode : AddMode = 0 : EditMode = 1 : GuestTrackingMode = 4 : ChangeMode = 5 : GroupActivation = 6 : End Enum
     'LastOption when a module closes to the main window (-1, as the other close paths write)
     Public Enum Parent_Options : CloseSystem_Menu = -1 : End Enum
+    'frmFroGro: where the pointer is taken to be when the group's activities open (the activity grid's header row
+    'and its internal comments column), so the next move over a grid cell builds a new tooltip
+    Public Enum ActivestateColumns : ActvYear = 0 : ActvNotes = 16 : End Enum
 #End Region
 
 End Module

@@ -53,6 +53,26 @@ Partial Public Module Utility
 #End Region
 
 #Region "Validation"
+    ''' <summary>The countries (CountryID) whose states and postal codes the loyalty enrolment checks.</summary>
+    Public Enum enCountryCode
+        USA = 1
+        AUS = 10
+        CAN = 31
+    End Enum
+
+    ''' <summary>Whether the loyalty enrolment needs the member's state: in the countries whose states it checks (enCountryCode).</summary>
+    Public Function IsLORDATIXStateRequired(ByVal iCountryID As Integer) As Boolean
+        Return [Enum].IsDefined(GetType(enCountryCode), iCountryID)
+    End Function
+
+    ''' <summary>
+    ''' Whether the loyalty enrolment needs the member's title: in every country but those whose
+    ''' states it checks (enCountryCode), whose members enrol without one.
+    ''' </summary>
+    Public Function IsLORDATIXTitleRequired(ByVal iCountryID As Integer) As Boolean
+        Return iCountryID > 0 AndAlso Not IsLORDATIXStateRequired(iCountryID)
+    End Function
+
     Private ReadOnly msUSStates() As String = {"AL", "AK", "AZ", "AR", "CA", "CO", "CT", "DE", "DC", "FL", "GA", "HI", "ID", "IL", "IN", "IA", "KS", "KY", "LA", "ME",
         "MD", "MA", "MI", "MN", "MS", "MO", "MT", "NE", "NV", "NH", "NJ", "NM", "NY", "NC", "ND", "OH", "OK", "OR", "PA", "RI", "SC", "SD", "TN", "TX", "UT", "VT",
         "VA", "WA", "WV", "WI", "WY", "AS", "GU", "MP", "PR", "VI", "AA", "AE", "AP"}

@@ -3935,3 +3935,8 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     EventName nvarchar(100) NULL,
     GroupID int NULL
 );
+
+-- The TwoWay set-up comparison with the CRS (TwoWay.GetTWRateHeaderData): a rate level's code in the program (LVL and
+-- the level) and the rate level of a discount code.
+ALTER TABLE RateLevel ADD COLUMN CodeVM nvarchar(10) NULL;
+ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;

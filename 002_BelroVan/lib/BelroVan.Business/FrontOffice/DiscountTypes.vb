@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The kind of a discount code (DiscountCode.DiscountType): 1 a percentage off the rate, 2 an
-''' amount off, 3 fixed (override, seasonal) rates per number of people. The rate screens name the kinds
+''' amount off, 3 fixed (override, seasonal) rates per number of people, 4 a stay-period discount
+''' (a percentage, no rates), 5 a gift certificate (an amount, no rates). The rate screens name the kinds
 ''' differently; the names of one kind share its value.
 ''' </summary>
 Public Enum enDiscountType As Integer
@@ -12,6 +13,8 @@ Public Enum enDiscountType As Integer
     Fixed_Rate = 3
     Rate = 3
     Seasonal = 3
+    Stay_Period = 4
+    Gift_Certificate = 5
 End Enum
 
 ''' <summary>

@@ -69,7 +69,7 @@ Partial Public Module Globals
 
         ''' <summary>
         ''' Sends the member fields (function iFunction) and waits up to iWaitMs for the answer in
-        ''' LORDATIX_XML. False when no answer came.
+        ''' LORDATIX_XML. False when no answer came or the user cancelled the wait (DeviceEvent).
         ''' </summary>
         Public Shared Function ProcessLORDATIX(ByVal iFunction As Integer, ByVal iPriority As Integer, ByVal iWaitMs As Integer) As Boolean
             Dim sb As New StringBuilder
@@ -77,17 +77,21 @@ Partial Public Module Globals
                 If Not fi.Name.StartsWith("LORDATIX_") Then sb.Append(fi.Name).Append("=").Append(CStr(fi.GetValue(Nothing))).Append("`")
             Next
             sb.Append("MemberNumber=").Append(MemberNumber).Append("`")
+            DeviceEvent.ResetEvent(enEvents.evCancel)
             Dim sAnswer As String = DeviceServer.Exchange(iFunction, "CR2", sb.ToString(), iWaitMs)
+            If DeviceEvent.WaitEvent(enEvents.evCancel, 0) Then sAnswer = Nothing
             LORDATIX_XML = If(sAnswer, "")
             Return sAnswer IsNot Nothing
         End Function
 
         ''' <summary>
         ''' Sends the web-service request LORDATIX_WS_XML (function iFunction) and waits up to
-        ''' iWaitMs for the answer in LORDATIX_WS_RET_XML. False when no answer came.
+        ''' iWaitMs for the answer in LORDATIX_WS_RET_XML. False when no answer came or the wait was cancelled.
         ''' </summary>
         Public Shared Function ProcessLORDATIX_WS(ByVal iFunction As Integer, ByVal iPriority As Integer, ByVal iWaitMs As Integer) As Boolean
+            DeviceEvent.ResetEvent(enEvents.evCancel)
             Dim sAnswer As String = DeviceServer.Exchange(iFunction, "CR2", LORDATIX_WS_XML, iWaitMs)
+            If DeviceEvent.WaitEvent(enEvents.evCancel, 0) Then sAnswer = Nothing
             LORDATIX_WS_RET_XML = If(sAnswer, "")
             Return sAnswer IsNot Nothing
         End Function

@@ -81,6 +81,9 @@ Public Enum enFNCodesToTW
     PC_GuestReservationInfoAdded = 70
     RESERVED_ACK = 71
     UPDGNRResNo = 72
+    FolioDetail2MobileApp = 73
+    ProcessCentralRes = 74
+    UpdateCentralConfNum = 75
 End Enum
 
 ''' <summary>Function codes of messages to the device server itself.</summary>
@@ -294,6 +297,21 @@ Public Enum enFNCodesToMR
     MRS_Season = 18
     MRS_RatePlan = 19
     MRS_CRSInfo = 20
+End Enum
+
+''' <summary>
+''' The card processing client's message numbers are a block base (FNCodesToCLI) plus the host
+''' operation (DCtoHOSTOprCd): the data-capture block starts at 5000, so ending an authorization
+''' is message 5011 and reversing one 5020 (enFNCodesToCLI.Msg_5011, Msg_5020).
+''' </summary>
+Public Enum FNCodesToCLI
+    DCnn_Begin = 5000
+End Enum
+
+''' <summary>The host operations of the card processing client's data-capture block (added to FNCodesToCLI.DCnn_Begin).</summary>
+Public Enum DCtoHOSTOprCd
+    DCtoHOST_EndAuth = 11
+    DCtoHOST_ReverseChargeAuth = 20
 End Enum
 
 ''' <summary>Function codes of messages to the card processing client (CC).</summary>
