@@ -79,8 +79,8 @@ Public Class frmMain
     ''' that module.
     ''' </summary>
     Private Sub SignIn(ByVal iEmployeeID As Integer)
-        Dim dtEmp As DataTable = Globals.Tables.SecEmployee("EmployeeID = " & iEmployeeID)
-        Dim dtRights As DataTable = Globals.Tables.SecEmployeePermission("EmployeeID = " & iEmployeeID)
+        Dim dtEmp As DataTable = Globals.Tables.SecEmployee("WHERE EmployeeID = " & iEmployeeID)
+        Dim dtRights As DataTable = Globals.Tables.SecEmployeePermission("WHERE EmployeeID = " & iEmployeeID)
         Dim Has = Function(iArea As Integer, iFunction As Integer) dtRights.Select("SystemAreaID = " & iArea & IIf(iFunction > 0, " AND FunctionID = " & iFunction, "")).Length > 0
 
         VM_EmpLogIn.EmployeeID = iEmployeeID
@@ -145,13 +145,12 @@ Public Class frmMain
             MsgBox(m_sMsg_Please_Log_In)
             Exit Sub
         End If
-        With CObj(frmModule)
-            If eModule <> eMode.RevManagement AndAlso eModule <> eMode.POS Then
-                .lblUser.Text = Globals.VM_EmpLogIn.EmpLogIn
-                .lblCS.Text = lblCLISRV.Text
-            End If
-            If eModule <> eMode.FrontOffice AndAlso eModule < eMode.RevManagement Then .LastOption = -1
-        End With
+        If eModule <> eMode.RevManagement AndAlso eModule <> eMode.POS Then
+            ' The labels are Friend fields, which late binding does not reach.
+            frmModule.Controls.Find("lblUser", True)(0).Text = Globals.VM_EmpLogIn.EmpLogIn
+            frmModule.Controls.Find("lblCS", True)(0).Text = lblCLISRV.Text
+        End If
+        If eModule <> eMode.FrontOffice AndAlso eModule < eMode.RevManagement Then CObj(frmModule).LastOption = -1
         NewParent = frmModule
         LastParent = eModule
         Try

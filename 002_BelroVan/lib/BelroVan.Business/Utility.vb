@@ -30,7 +30,8 @@ Partial Public Module Utility
     ''' Reads a combo list from a table, view or table function (sTable is used as it is). Each row
     ''' gives Description from sDescField (after sCodeField and sCode2Field when given, joined with
     ''' " - ") and ID from sIDField, as read (the description when no ID field is given).
-    ''' sWhere and sOrderBy are SQL without their keywords. bDistinct leaves out repeated rows.
+    ''' sWhere and sOrderBy are SQL without their keywords; sOrderBy "*Free*" leaves the rows in the
+    ''' order the table gives them. bDistinct leaves out repeated rows.
     ''' </summary>
     Public Function BuildComboArray(ByVal sTable As String, ByVal sDescField As String, Optional ByVal sIDField As String = "",
                                            Optional ByVal sCodeField As String = "", Optional ByVal sCode2Field As String = "",
@@ -42,7 +43,7 @@ Partial Public Module Utility
         Next
         Dim sSQL As String = "SELECT " & If(bDistinct, "DISTINCT ", "") & String.Join(", ", oFields.ConvertAll(Function(f) "[" & f & "]")) & " FROM " & sTable
         If sWhere <> "" Then sSQL &= " WHERE " & sWhere
-        If sOrderBy <> "" Then sSQL &= " ORDER BY " & sOrderBy
+        If sOrderBy <> "" AndAlso sOrderBy <> "*Free*" Then sSQL &= " ORDER BY " & sOrderBy
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT(sSQL, sTable)
         Dim arr As New ArrayList
         For Each dr As DataRow In dt.Rows

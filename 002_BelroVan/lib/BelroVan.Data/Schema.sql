@@ -3940,3 +3940,43 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
 -- the level) and the rate level of a discount code.
 ALTER TABLE RateLevel ADD COLUMN CodeVM nvarchar(10) NULL;
 ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
+
+-- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the first commit names
+-- only there, each with the key and text columns they read; languages 1 to 3 are the three of 001_Lang1.
+CREATE TABLE IF NOT EXISTS SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
+CREATE TABLE IF NOT EXISTS SalesReferralCode (ReferralCodeID INTEGER PRIMARY KEY, ReferralCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, ReferralActive bit NOT NULL DEFAULT 1);
+CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE IF NOT EXISTS ConfirmationPref (ConPrefID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS RateType (RateTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS LanguagePreference (LanguagePrefID INTEGER PRIMARY KEY, LanguageDescription nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS PhoneType (PhoneTypeID INTEGER PRIMARY KEY, PhoneTypeDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TermType (TermTypeID INTEGER PRIMARY KEY, TermType nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE IF NOT EXISTS MailingList (MailingListID INTEGER PRIMARY KEY, MailingList nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS OwnerCategoryCode (OwnerCatCodeID INTEGER PRIMARY KEY, CategoryCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE IF NOT EXISTS AcctCreditCardType (CreditCardTypeID INTEGER PRIMARY KEY, Description nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS AutoPostType (AutoPostTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS CrystalFormat (FormatID INTEGER PRIMARY KEY, FormatDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS PaperSize (PaperSizeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS SMSDomains (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS LORDATIX_Partners (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS Italy_Province (ProvinceCode nvarchar(2) PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS DeviceInterface_R_RevCenter (IntID INTEGER PRIMARY KEY, RevCenterDesc nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS EY_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS IL_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS IP_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
+INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
+-- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
+INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT OR IGNORE INTO EY_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT OR IGNORE INTO IL_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT OR IGNORE INTO IP_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT OR IGNORE INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+-- The posting types the code names (AccountingCode.AcctPostingTypeID), charges (AcctTypeID 1) and payments (2): 1 room,
+-- 2 tax, 5 movies and 8 mini bar (the interfaces' revenue codes), and the payment methods of Business.PaymentMethod.
+ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NOT NULL DEFAULT 1;
+INSERT OR IGNORE INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
+    (12, 'Cash', 2), (16, 'Credit Card', 2), (17, 'City Ledger', 2), (18, 'EMV', 2), (19, 'Credit Card Fax', 2);
