@@ -613,6 +613,8 @@ Partial Public Class frmAccounting
                     End If
                 End With
             End If
+            ' The layout suspended at the start resumes on every path, so the MDI area is laid out.
+            ResumeLayout()
         End Try
     End Sub
     ''' <summary>Help</summary>

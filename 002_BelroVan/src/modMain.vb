@@ -97,6 +97,9 @@ Module modMain
 
         ' Add a call back when ANY unhandled exception is encountered
         AddHandler NewDomain.UnhandledException, New UnhandledExceptionEventHandler(AddressOf FatalErrorHandler)
+        ' An exception a screen leaves unhandled on the window thread gets the same error window and the
+        ' program goes on, as under .NET; Mono otherwise lets it end the open windows' message loops.
+        AddHandler Application.ThreadException, Sub(sender, e) FatalErrorHandler(sender, New UnhandledExceptionEventArgs(e.Exception, False))
 
         gdatExpireDate = VM_Date.ParseUS("8/11/2009")
         ' The text after the first "-" anywhere in the full command line is compared, including

@@ -3968,6 +3968,10 @@ CREATE TABLE IF NOT EXISTS IP_Status (StatusID INTEGER PRIMARY KEY, StatusDesc n
 CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
+-- A group's guarantee at the CRS (the group screen selects the first when it opens).
+INSERT OR IGNORE INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Group Master'), (2, 'Individual');
+INSERT OR IGNORE INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, 'Group Master'), (2, 'Individual');
 INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
 -- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
 INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
@@ -3980,3 +3984,5 @@ INSERT OR IGNORE INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, '
 ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NOT NULL DEFAULT 1;
 INSERT OR IGNORE INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
     (12, 'Cash', 2), (16, 'Credit Card', 2), (17, 'City Ledger', 2), (18, 'EMV', 2), (19, 'Credit Card Fax', 2);
+-- The code of a travel agent's source, which the travel agent screens list (Description stays its text).
+ALTER TABLE TravelAgentSourceCode ADD COLUMN SourceCode nvarchar(10) NULL;
