@@ -6,10 +6,11 @@ Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' One connection to the program's database. The program was written for SQL Server; here the
-''' database is a SQLite file reached through Mono.Data.Sqlite. The given SQL is run as it is
-''' (SQLite reads [bracketed] names), the callers' SqlParameters are copied into the command, and
-''' stored procedures and table functions (usp_..., udf_...), which belong to the SQL Server
-''' database, are not here: calling one fails with the SQLite error.
+''' database is a SQLite file reached through Mono.Data.Sqlite. Every statement is run as SQL
+''' Server would run it (SqlBatch, SqlDialect, SqlServerFunctions: SQL Server's functions on the
+''' connection, the statement rewritten where SQLite needs it, one stored form for dates), the
+''' callers' SqlParameters are the batch's variables, and the server's logins live in the
+''' "master" catalog (SQLServerLogins.vb).
 ''' </summary>
 ''' <remarks>
 ''' The class is named SQLServerDatabase and not SQLServer: a type named SQLServer directly in
@@ -18,9 +19,9 @@ Imports Mono.Data.Sqlite
 ''' The program's own database file is DatabasePath: the environment variable BELROVAN_DB, else
 ''' the appSettings key "BelroVan.Database", else BelroVan.db beside the program. It is created
 ''' from Schema.sql when it is missing. Any other catalog named at Init (e.g. "master") is the file
-''' "&lt;catalog&gt;.db" in the same folder and must already exist.
+''' "&lt;catalog&gt;.db" in the same folder and must already exist (master: see SQLServerLogins.vb).
 ''' </remarks>
-Public Class SQLServerDatabase
+Partial Public Class SQLServerDatabase
     Implements IDisposable
 
     Public Const DatabasePathVariable As String = "BELROVAN_DB"
@@ -77,15 +78,20 @@ Public Class SQLServerDatabase
     ''' file has no logins: the user and password are kept for DBUserID and GetVMPassword.
     ''' </summary>
     Public Sub Init(ByVal iConnection As Integer, ByVal sCatalog As String, ByVal sServer As String, ByVal sUserID As String, ByVal sPassword As String)
-        Dim sMain As String = DatabasePath()
-        If String.IsNullOrEmpty(sCatalog) OrElse String.Equals(sCatalog, Path.GetFileNameWithoutExtension(sMain), StringComparison.OrdinalIgnoreCase) Then
-            Open(sMain, True, sUserID, sPassword)
-        Else
-            Open(Path.Combine(Path.GetDirectoryName(sMain), sCatalog & Path.GetExtension(sMain)), False, sUserID, sPassword)
-        End If
+        Dim sFile As String = CatalogFile(sCatalog)
+        CheckLogin(sFile, sUserID, sPassword)
+        Open(sFile, String.Equals(sFile, DatabasePath(), StringComparison.Ordinal), sUserID, sPassword)
     End Sub
 
+    ''' <summary>The file of a catalog: the program's database for "" or its own name, else "&lt;catalog&gt;.db" beside it.</summary>
+    Private Shared Function CatalogFile(ByVal sCatalog As String) As String
+        Dim sMain As String = DatabasePath()
+        If String.IsNullOrEmpty(sCatalog) OrElse String.Equals(sCatalog, Path.GetFileNameWithoutExtension(sMain), StringComparison.OrdinalIgnoreCase) Then Return sMain
+        Return Path.Combine(Path.GetDirectoryName(sMain), sCatalog & Path.GetExtension(sMain))
+    End Function
+
     Private Sub Open(ByVal sFile As String, ByVal bCreate As Boolean, ByVal sUserID As String, ByVal sPassword As String)
+        SqlServerFunctions.Register()
         SyncLock mLock
             CloseConnection()
             Dim bNew As Boolean = bCreate AndAlso Not File.Exists(sFile)
@@ -115,11 +121,11 @@ Public Class SQLServerDatabase
         End Using
     End Function
 
+    ''' <summary>Runs a script as SQL Server would, then adds the triggers that keep its date columns in the stored form.</summary>
     Private Shared Sub RunScript(ByVal oConn As SqliteConnection, ByVal sScript As String)
         Using oTrans As SqliteTransaction = oConn.BeginTransaction()
-            Using oCmd As New SqliteCommand(sScript, oConn, oTrans)
-                oCmd.ExecuteNonQuery()
-            End Using
+            SqlBatch.Run(oConn, oTrans, sScript, Nothing, SqlBatch.RunMode.NonQuery, Nothing)
+            SqlServerDates.AddTriggers(oConn, oTrans)
             oTrans.Commit()
         End Using
     End Sub
@@ -134,19 +140,41 @@ Public Class SQLServerDatabase
         Return mConnection
     End Function
 
-    Private Function NewCommand(ByVal sSQL As String, ByVal oParams As IEnumerable) As SqliteCommand
-        Dim oCmd As New SqliteCommand(sSQL, Connection())
+    ''' <summary>The callers' parameters as the batch's variables (name, value).</summary>
+    Private Shared Function Variables(ByVal oParams As IEnumerable) As List(Of KeyValuePair(Of String, Object))
+        Dim list As New List(Of KeyValuePair(Of String, Object))
         If oParams IsNot Nothing Then
             For Each p As Object In oParams
                 If p Is Nothing Then Continue For
                 Dim oPar As DbParameter = CType(p, DbParameter)
-                Dim oNew As New SqliteParameter(oPar.ParameterName, If(oPar.Value, DBNull.Value))
-                oNew.Direction = oPar.Direction
-                oCmd.Parameters.Add(oNew)
+                list.Add(New KeyValuePair(Of String, Object)(oPar.ParameterName, If(oPar.Value, DBNull.Value)))
             Next
         End If
-        Return oCmd
+        Return list
     End Function
+
+    ''' <summary>Runs a batch on the connection as SQL Server would (SqlBatch).</summary>
+    Private Function RunBatch(ByVal sSQL As String, ByVal oParams As IEnumerable, ByVal mode As SqlBatch.RunMode, Optional ByVal dt As DataTable = Nothing) As Object
+        Return SqlBatch.Run(Connection(), Nothing, sSQL, Variables(oParams), mode, Me, dt)
+    End Function
+
+    ''' <summary>The adapter of UpdateByDataTable and UpdateDataset, for its SELECT as SQLite runs it.</summary>
+    Private Function NewAdapter(ByVal sSelect As String) As SqliteDataAdapter
+        Return New SqliteDataAdapter(New SqliteCommand(SqlBatch.Translate(Connection(), sSelect), Connection()))
+    End Function
+
+    ''' <summary>The rows' dates are bound in the stored form (added after the command builder's own handler, which sets the values).</summary>
+    Private Shared Sub StoreDates(ByVal da As SqliteDataAdapter)
+        AddHandler da.RowUpdating, Sub(sender As Object, e As RowUpdatingEventArgs)
+                                       If e.Command Is Nothing Then Return
+                                       For Each p As SqliteParameter In e.Command.Parameters
+                                           If TypeOf p.Value Is Date Then
+                                               p.DbType = DbType.String
+                                               p.Value = SqlServerDates.ParameterValue(p.Value)
+                                           End If
+                                       Next
+                                   End Sub
+    End Sub
 
     ''' <summary>The text that calls a stored procedure with the given parameters.</summary>
     Private Shared Function ProcedureCall(ByVal sProcedure As String, ByVal oParams As IEnumerable) As String
@@ -156,7 +184,7 @@ Public Class SQLServerDatabase
                 If p IsNot Nothing Then sNames.Add(CType(p, DbParameter).ParameterName)
             Next
         End If
-        Return "EXEC " & sProcedure & " " & String.Join(", ", sNames)
+        Return "EXEC " & sProcedure & " " & String.Join(", ", sNames.Select(Function(n) n & " = " & n))
     End Function
 
     ''' <summary>Runs a statement; returns the number of rows changed.</summary>
@@ -167,9 +195,7 @@ Public Class SQLServerDatabase
     ''' <summary>Runs a statement with parameters; returns the number of rows changed.</summary>
     Public Function ExecSQL(ByVal sSQL As String, ByVal oParams As IEnumerable) As Integer
         SyncLock mLock
-            Using oCmd As SqliteCommand = NewCommand(sSQL, oParams)
-                Return oCmd.ExecuteNonQuery()
-            End Using
+            Return CInt(RunBatch(sSQL, oParams, SqlBatch.RunMode.NonQuery))
         End SyncLock
     End Function
 
@@ -182,11 +208,7 @@ Public Class SQLServerDatabase
     Public Function ExecSQLReturnDT(ByVal sSQL As String, ByVal oParams As IEnumerable, ByVal sTableName As String) As DataTable
         Dim dt As New DataTable(sTableName)
         SyncLock mLock
-            Using oCmd As SqliteCommand = NewCommand(sSQL, oParams)
-                Using da As New SqliteDataAdapter(oCmd)
-                    da.Fill(dt)
-                End Using
-            End Using
+            RunBatch(sSQL, oParams, SqlBatch.RunMode.Table, dt)
         End SyncLock
         Return dt
     End Function
@@ -203,11 +225,7 @@ Public Class SQLServerDatabase
         Dim dt As New DataTable(sTableName)
         SyncLock mLock
             Try
-                Using oCmd As SqliteCommand = NewCommand(ProcedureCall(sProcedure, oParams), oParams)
-                    Using da As New SqliteDataAdapter(oCmd)
-                        da.Fill(dt)
-                    End Using
-                End Using
+                RunBatch(ProcedureCall(sProcedure, oParams), oParams, SqlBatch.RunMode.Table, dt)
             Catch ex As SqliteException
                 Throw New SqliteException(sProcedure & ": " & ex.Message)
             End Try
@@ -225,9 +243,7 @@ Public Class SQLServerDatabase
     Public Function ExecSPReturnValue(ByVal sProcedure As String, ByVal oParams As IEnumerable) As Object
         SyncLock mLock
             Try
-                Using oCmd As SqliteCommand = NewCommand(ProcedureCall(sProcedure, oParams), oParams)
-                    Return oCmd.ExecuteScalar()
-                End Using
+                Return RunBatch(ProcedureCall(sProcedure, oParams), oParams, SqlBatch.RunMode.Scalar)
             Catch ex As SqliteException
                 Throw New SqliteException(sProcedure & ": " & ex.Message)
             End Try
@@ -238,9 +254,7 @@ Public Class SQLServerDatabase
     Public Function ExecSPNoQuery(ByVal sProcedure As String, ByVal oParams As IEnumerable) As Integer
         SyncLock mLock
             Try
-                Using oCmd As SqliteCommand = NewCommand(ProcedureCall(sProcedure, oParams), oParams)
-                    Return oCmd.ExecuteNonQuery()
-                End Using
+                Return CInt(RunBatch(ProcedureCall(sProcedure, oParams), oParams, SqlBatch.RunMode.NonQuery))
             Catch ex As SqliteException
                 Throw New SqliteException(sProcedure & ": " & ex.Message)
             End Try
@@ -258,8 +272,9 @@ Public Class SQLServerDatabase
     Public Function UpdateByDataTable(ByVal dt As DataTable, Optional ByVal sSelect As String = "") As Integer
         If String.IsNullOrEmpty(sSelect) Then sSelect = "SELECT * FROM [" & dt.TableName & "]"
         SyncLock mLock
-            Using da As New SqliteDataAdapter(NewCommand(sSelect, Nothing))
+            Using da As SqliteDataAdapter = NewAdapter(sSelect)
                 Using cb As New SqliteCommandBuilder(da)
+                    StoreDates(da)
                     Return da.Update(dt)
                 End Using
             End Using
@@ -269,8 +284,9 @@ Public Class SQLServerDatabase
     ''' <summary>Writes the changes of the data set's table sTableName back to that table.</summary>
     Public Function UpdateDataset(ByVal ds As DataSet, ByVal sTableName As String) As Integer
         SyncLock mLock
-            Using da As New SqliteDataAdapter(NewCommand("SELECT * FROM [" & sTableName & "]", Nothing))
+            Using da As SqliteDataAdapter = NewAdapter("SELECT * FROM [" & sTableName & "]")
                 Using cb As New SqliteCommandBuilder(da)
+                    StoreDates(da)
                     Return da.Update(ds, sTableName)
                 End Using
             End Using

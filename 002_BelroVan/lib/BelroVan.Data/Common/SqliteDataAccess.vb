@@ -3,7 +3,8 @@ Imports BelroVan.Shared.Services.Common
 
 ''' <summary>
 ''' Parameterised SQL on the file of the program's connection (DataGlobals.SQLServer): each call
-''' opens a short connection of its own, so the values never go into the SQL text.
+''' opens a short connection of its own, so the values never go into the SQL text. The SQL is
+''' SQL Server's and runs as the program's connection runs it (SqlBatch).
 ''' </summary>
 Public Class SqliteDataAccess
     Implements IDataAccess
@@ -26,25 +27,21 @@ Public Class SqliteDataAccess
         Return oConn
     End Function
 
-    Private Shared Function NewCommand(oConn As SqliteConnection, sql As String, values As Object()) As SqliteCommand
-        Dim oCmd As New SqliteCommand(sql, oConn)
+    Private Shared Function Variables(values As Object()) As List(Of KeyValuePair(Of String, Object))
+        Dim list As New List(Of KeyValuePair(Of String, Object))
         If values IsNot Nothing Then
             For i As Integer = 0 To values.Length - 1
-                oCmd.Parameters.Add(New SqliteParameter("@p" & i, If(values(i), DBNull.Value)))
+                list.Add(New KeyValuePair(Of String, Object)("@p" & i, If(values(i), DBNull.Value)))
             Next
         End If
-        Return oCmd
+        Return list
     End Function
 
     Public Function Query(sql As String, ParamArray values As Object()) As DataTable Implements IDataAccess.Query
         Dim dt As New DataTable("Table")
         SyncLock mLock
             Using oConn As SqliteConnection = Open()
-                Using oCmd As SqliteCommand = NewCommand(oConn, sql, values)
-                    Using da As New SqliteDataAdapter(oCmd)
-                        da.Fill(dt)
-                    End Using
-                End Using
+                SqlBatch.Run(oConn, Nothing, sql, Variables(values), SqlBatch.RunMode.Table, Nothing, dt)
             End Using
         End SyncLock
         Return dt
@@ -53,9 +50,7 @@ Public Class SqliteDataAccess
     Public Function Execute(sql As String, ParamArray values As Object()) As Integer Implements IDataAccess.Execute
         SyncLock mLock
             Using oConn As SqliteConnection = Open()
-                Using oCmd As SqliteCommand = NewCommand(oConn, sql, values)
-                    Return oCmd.ExecuteNonQuery()
-                End Using
+                Return CInt(SqlBatch.Run(oConn, Nothing, sql, Variables(values), SqlBatch.RunMode.NonQuery, Nothing))
             End Using
         End SyncLock
     End Function
@@ -63,10 +58,8 @@ Public Class SqliteDataAccess
     Public Function Scalar(sql As String, ParamArray values As Object()) As Object Implements IDataAccess.Scalar
         SyncLock mLock
             Using oConn As SqliteConnection = Open()
-                Using oCmd As SqliteCommand = NewCommand(oConn, sql, values)
-                    Dim o As Object = oCmd.ExecuteScalar()
-                    Return If(o Is DBNull.Value, Nothing, o)
-                End Using
+                Dim o As Object = SqlBatch.Run(oConn, Nothing, sql, Variables(values), SqlBatch.RunMode.Scalar, Nothing)
+                Return If(o Is DBNull.Value, Nothing, o)
             End Using
         End SyncLock
     End Function
@@ -74,9 +67,7 @@ Public Class SqliteDataAccess
     Public Function Insert(sql As String, ParamArray values As Object()) As Integer Implements IDataAccess.Insert
         SyncLock mLock
             Using oConn As SqliteConnection = Open()
-                Using oCmd As SqliteCommand = NewCommand(oConn, sql, values)
-                    oCmd.ExecuteNonQuery()
-                End Using
+                SqlBatch.Run(oConn, Nothing, sql, Variables(values), SqlBatch.RunMode.NonQuery, Nothing)
                 Using oCmd As New SqliteCommand("SELECT last_insert_rowid()", oConn)
                     Return CInt(oCmd.ExecuteScalar())
                 End Using
