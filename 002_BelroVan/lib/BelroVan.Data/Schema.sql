@@ -3935,3 +3935,6 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     EventName nvarchar(100) NULL,
     GroupID int NULL
 );
+
+-- The internet charges provider the setup screen lists (device 7, Internet Access/Charges): the HTNG 2008A interface of 005.
+INSERT INTO DeviceInterface_IC (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 7, 'HTNG 2008A', 0);

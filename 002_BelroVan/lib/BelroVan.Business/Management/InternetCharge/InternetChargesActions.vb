@@ -66,7 +66,7 @@ Namespace Managements.InternetCharge
         Public Function GetInternetChargesProviderModel(ByVal id As Integer) As InternetChargesModel
             Dim dt As DataTable
             If id = 0 Then
-                dt = Management.ReadDT("SELECT * FROM [DeviceInterface_IC] ORDER BY Is_Used DESC, INTID LIMIT 1", "DeviceInterface_IC")
+                dt = Management.ReadDT("SELECT * FROM [DeviceInterface_IC] ORDER BY Is_Used DESC, INTID", "DeviceInterface_IC")
             Else
                 dt = Management.ReadDT("SELECT * FROM [DeviceInterface_IC] WHERE INTID = @ID", "DeviceInterface_IC", P("@ID", id))
             End If
