@@ -3940,3 +3940,6 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
 -- the level) and the rate level of a discount code.
 ALTER TABLE RateLevel ADD COLUMN CodeVM nvarchar(10) NULL;
 ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
+
+-- The internet charges provider the setup screen lists (device 7, Internet Access/Charges): the HTNG 2008A interface of 005.
+INSERT INTO DeviceInterface_IC (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 7, 'HTNG 2008A', 0);
