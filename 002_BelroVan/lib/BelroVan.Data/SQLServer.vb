@@ -8,8 +8,8 @@ Imports Mono.Data.Sqlite
 ''' One connection to the program's database. The program was written for SQL Server; here the
 ''' database is a SQLite file reached through Mono.Data.Sqlite. The given SQL is run as it is
 ''' (SQLite reads [bracketed] names), the callers' SqlParameters are copied into the command, and
-''' stored procedures and table functions (usp_..., udf_...), which belong to the SQL Server
-''' database, are not here: calling one fails with the SQLite error.
+''' the stored procedures and functions of the SQL Server database (usp_..., udf_...) are run from
+''' DatabaseObjects where the code calls them (see the DatabaseObjects folder).
 ''' </summary>
 ''' <remarks>
 ''' The class is named SQLServerDatabase and not SQLServer: a type named SQLServer directly in
@@ -166,6 +166,7 @@ Public Class SQLServerDatabase
 
     ''' <summary>Runs a statement with parameters; returns the number of rows changed.</summary>
     Public Function ExecSQL(ByVal sSQL As String, ByVal oParams As IEnumerable) As Integer
+        If HasDbObject(sSQL) Then Return ExecWithDbObjects(sSQL, oParams)
         SyncLock mLock
             Using oCmd As SqliteCommand = NewCommand(sSQL, oParams)
                 Return oCmd.ExecuteNonQuery()
@@ -180,6 +181,7 @@ Public Class SQLServerDatabase
 
     ''' <summary>Runs a query with parameters into a new table named sTableName.</summary>
     Public Function ExecSQLReturnDT(ByVal sSQL As String, ByVal oParams As IEnumerable, ByVal sTableName As String) As DataTable
+        If HasDbObject(sSQL) Then Return RunWithDbObjects(sSQL, oParams, sTableName)
         Dim dt As New DataTable(sTableName)
         SyncLock mLock
             Using oCmd As SqliteCommand = NewCommand(sSQL, oParams)
@@ -200,6 +202,7 @@ Public Class SQLServerDatabase
 
     ''' <summary>Runs a stored procedure of the SQL Server database and returns its first result.</summary>
     Public Function ExecSPReturnDT(ByVal sProcedure As String, ByVal oParams As IEnumerable, Optional ByVal sTableName As String = "Table") As DataTable
+        If IsDbObject(sProcedure) Then Return DbObjectTable(sProcedure, oParams, sTableName)
         Dim dt As New DataTable(sTableName)
         SyncLock mLock
             Try
@@ -223,6 +226,7 @@ Public Class SQLServerDatabase
 
     ''' <summary>Runs a stored procedure and returns the first column of its first row.</summary>
     Public Function ExecSPReturnValue(ByVal sProcedure As String, ByVal oParams As IEnumerable) As Object
+        If IsDbObject(sProcedure) Then Return DbObjectValue(sProcedure, oParams)
         SyncLock mLock
             Try
                 Using oCmd As SqliteCommand = NewCommand(ProcedureCall(sProcedure, oParams), oParams)
@@ -236,6 +240,7 @@ Public Class SQLServerDatabase
 
     ''' <summary>Runs a stored procedure that returns no rows; returns the number of rows changed.</summary>
     Public Function ExecSPNoQuery(ByVal sProcedure As String, ByVal oParams As IEnumerable) As Integer
+        If IsDbObject(sProcedure) Then Return DbObjectNoQuery(sProcedure, oParams)
         SyncLock mLock
             Try
                 Using oCmd As SqliteCommand = NewCommand(ProcedureCall(sProcedure, oParams), oParams)

@@ -3935,3 +3935,35 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     EventName nvarchar(100) NULL,
     GroupID int NULL
 );
+
+-- What the database's procedures and functions (DatabaseObjects) read that no table above holds: source code categories, market segments, travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
+CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(10) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS SalesMarketSegment (
+    MarketSegID INTEGER PRIMARY KEY,
+    MarketSegment nvarchar(10) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL,
+    SegmentActive bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS TravelAgentStatistic (
+    TravelAgentStatisticID INTEGER PRIMARY KEY,
+    TravelAgentID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    CurrentYearNights int NOT NULL DEFAULT 0,
+    CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearNights int NOT NULL DEFAULT 0,
+    LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TW_GNRSync (
+    TW_GNRSyncID INTEGER PRIMARY KEY,
+    CentralConfNumber nvarchar(50) NOT NULL DEFAULT '',
+    LocalConf int NULL,
+    LocalLeg nvarchar(10) NULL
+);
+ALTER TABLE SystemParam ADD COLUMN merch_id nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
