@@ -90,8 +90,8 @@ Public Class DatabaseTests
     <Fact>
     Public Sub StoredProcedureIsNotInThisDatabase()
         Dim p() As SqlParameter = {New SqlParameter("@intResID", 1), New SqlParameter("@intGroupID", 2)}
-        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() SQLServer.ExecSPReturnDT("usp_VM_GetResActivityDetails", p, "Table"))
-        Assert.StartsWith("usp_VM_GetResActivityDetails", ex.Message)
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() SQLServer.ExecSPReturnDT("usp_VM_NotInThisDatabase", p, "Table"))
+        Assert.StartsWith("usp_VM_NotInThisDatabase", ex.Message)
     End Sub
 
     <Fact>
