@@ -10,7 +10,9 @@ Imports Mono.Data.Sqlite
 ''' Server would run it (SqlBatch, SqlDialect, SqlServerFunctions: SQL Server's functions on the
 ''' connection, the statement rewritten where SQLite needs it, one stored form for dates), the
 ''' callers' SqlParameters are the batch's variables, and the server's logins live in the
-''' "master" catalog (SQLServerLogins.vb).
+''' "master" catalog (SQLServerLogins.vb). The stored procedures and functions of the SQL Server
+''' database (usp_..., udf_...) are run from DatabaseObjects where the code calls them (see the
+''' DatabaseObjects folder).
 ''' </summary>
 ''' <remarks>
 ''' The class is named SQLServerDatabase and not SQLServer: a type named SQLServer directly in
@@ -194,6 +196,7 @@ Partial Public Class SQLServerDatabase
 
     ''' <summary>Runs a statement with parameters; returns the number of rows changed.</summary>
     Public Function ExecSQL(ByVal sSQL As String, ByVal oParams As IEnumerable) As Integer
+        If HasDbObject(sSQL) Then Return ExecWithDbObjects(sSQL, oParams)
         SyncLock mLock
             Return CInt(RunBatch(sSQL, oParams, SqlBatch.RunMode.NonQuery))
         End SyncLock
@@ -206,6 +209,7 @@ Partial Public Class SQLServerDatabase
 
     ''' <summary>Runs a query with parameters into a new table named sTableName.</summary>
     Public Function ExecSQLReturnDT(ByVal sSQL As String, ByVal oParams As IEnumerable, ByVal sTableName As String) As DataTable
+        If HasDbObject(sSQL) Then Return RunWithDbObjects(sSQL, oParams, sTableName)
         Dim dt As New DataTable(sTableName)
         SyncLock mLock
             RunBatch(sSQL, oParams, SqlBatch.RunMode.Table, dt)
@@ -222,6 +226,7 @@ Partial Public Class SQLServerDatabase
 
     ''' <summary>Runs a stored procedure of the SQL Server database and returns its first result.</summary>
     Public Function ExecSPReturnDT(ByVal sProcedure As String, ByVal oParams As IEnumerable, Optional ByVal sTableName As String = "Table") As DataTable
+        If IsDbObject(sProcedure) Then Return DbObjectTable(sProcedure, oParams, sTableName)
         Dim dt As New DataTable(sTableName)
         SyncLock mLock
             Try
@@ -241,6 +246,7 @@ Partial Public Class SQLServerDatabase
 
     ''' <summary>Runs a stored procedure and returns the first column of its first row.</summary>
     Public Function ExecSPReturnValue(ByVal sProcedure As String, ByVal oParams As IEnumerable) As Object
+        If IsDbObject(sProcedure) Then Return DbObjectValue(sProcedure, oParams)
         SyncLock mLock
             Try
                 Return RunBatch(ProcedureCall(sProcedure, oParams), oParams, SqlBatch.RunMode.Scalar)
@@ -252,6 +258,7 @@ Partial Public Class SQLServerDatabase
 
     ''' <summary>Runs a stored procedure that returns no rows; returns the number of rows changed.</summary>
     Public Function ExecSPNoQuery(ByVal sProcedure As String, ByVal oParams As IEnumerable) As Integer
+        If IsDbObject(sProcedure) Then Return DbObjectNoQuery(sProcedure, oParams)
         SyncLock mLock
             Try
                 Return CInt(RunBatch(ProcedureCall(sProcedure, oParams), oParams, SqlBatch.RunMode.NonQuery))

@@ -115,9 +115,24 @@ Partial Public Class SQLServerDatabase
         Open(sFile, False, mUserID, mPassword)
     End Sub
 
-    ''' <summary>The server's own procedures (sp_password); False for any other name.</summary>
-    Friend Function RunServerProcedure(ByVal sName As String, ByVal named As IDictionary(Of String, Object), ByVal positional As IList(Of Object)) As Boolean
-        If Not String.Equals(sName, "sp_password", StringComparison.OrdinalIgnoreCase) Then Return False
+    ''' <summary>
+    ''' EXEC inside a batch: the server's own procedures (sp_password) and the database's
+    ''' (DatabaseObjects). Returns what the procedure gives (its rows, a count), or Nothing when the
+    ''' name is neither.
+    ''' </summary>
+    Friend Function RunServerProcedure(ByVal sName As String, ByVal named As IDictionary(Of String, Object), ByVal positional As IList(Of Object)) As Object
+        Dim oObject As DbObject = DatabaseObjects.Find(sName)
+        If oObject IsNot Nothing Then
+            Dim a As New DbObjectArgs
+            For i As Integer = 0 To positional.Count - 1
+                a.Add(If(i < oObject.Parameters.Length, oObject.Parameters(i), "@" & (i + 1).ToString()), positional(i))
+            Next
+            For Each kv As KeyValuePair(Of String, Object) In named
+                a.Add(kv.Key, kv.Value)
+            Next
+            Return If(Run(oObject, a), -1)
+        End If
+        If Not String.Equals(sName, "sp_password", StringComparison.OrdinalIgnoreCase) Then Return Nothing
         Dim arg = Function(sParam As String, i As Integer) As Object
                       Dim v As Object = Nothing
                       If named.TryGetValue(sParam, v) Then Return v
@@ -128,7 +143,7 @@ Partial Public Class SQLServerDatabase
         Dim oLogin As Object = arg("@loginame", 2)
         Dim sLogin As String = If(oLogin Is Nothing OrElse TypeOf oLogin Is DBNull, mUserID, CStr(oLogin))
         ChangePassword(If(oOld Is Nothing OrElse TypeOf oOld Is DBNull, Nothing, CStr(oOld)), If(oNew Is Nothing OrElse TypeOf oNew Is DBNull, Nothing, CStr(oNew)), sLogin)
-        Return True
+        Return 0
     End Function
 
     ''' <summary>

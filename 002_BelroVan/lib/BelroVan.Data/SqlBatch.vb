@@ -405,8 +405,24 @@ Friend NotInheritable Class SqlBatch
                 End If
             Next
         End If
-        If mServer IsNot Nothing AndAlso mServer.RunServerProcedure(sName, named, positional) Then Return
-        Throw New SqliteException("Could not find stored procedure '" & sName & "'.")
+        Dim result As Object = If(mServer Is Nothing, Nothing, mServer.RunServerProcedure(sName, named, positional))
+        If result Is Nothing Then Throw New SqliteException("Could not find stored procedure '" & sName & "'.")
+        If TypeOf result Is DataTable Then
+            Dim dt As DataTable = CType(result, DataTable)
+            If Not mHasResult AndAlso mMode = RunMode.Table Then
+                dt.TableName = mResult.TableName
+                mResult.Merge(dt, False, MissingSchemaAction.Add)
+                mHasResult = True
+            ElseIf Not mHasResult AndAlso mMode = RunMode.Scalar Then
+                mScalar = If(dt.Rows.Count > 0 AndAlso dt.Columns.Count > 0, dt.Rows(0)(0), Nothing)
+                mHasResult = True
+            End If
+        ElseIf TypeOf result Is Integer AndAlso CInt(result) > 0 Then
+            mChanges += CInt(result)
+        ElseIf Not mHasResult AndAlso mMode = RunMode.Scalar Then
+            mScalar = result
+            mHasResult = True
+        End If
     End Sub
 #End Region
 
