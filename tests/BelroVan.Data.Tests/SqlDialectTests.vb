@@ -133,4 +133,13 @@ Public Class SqlDialectTests
         Assert.Equal(1, Globals.SQLServer.UpdateByDataTable(dt))
         Assert.Equal({"3"}, Column(Rows("SELECT RoomID FROM PBXWakeupCalls WHERE WakeUpDate = '12/14/2026 6:30 AM' AND EnteredDate = '2026-12-13 20:00'"), "RoomID"))
     End Sub
+    <Fact>
+    Public Sub GuestLookUpFindsGuestsByTheFirstLettersOfTheLastName()
+        Globals.SQLServer.ExecSQL("INSERT INTO GuestHistory (LastName, FirstName, Addr1, City, State) VALUES ('Rossi', 'Anna', 'Via Roma 1', 'Milano', 'MI'), " &
+                                  "('rossini', 'Bruno', NULL, 'Pesaro', 'PU'), ('Bianchi', 'Carla', NULL, NULL, NULL)")
+        ' frmLU_Guest, the last name's first letters as typed.
+        Dim dv As DataView = BelroVan.Data.DataGlobals.Views.vw_VM_GuestHistoryLU("WHERE LastName LIKE '" & Replace(RTrim("ROSS "), "'", "''") & "%' ORDER BY LastName, FirstName")
+        Assert.Equal({"Rossi", "rossini"}, dv.Cast(Of DataRowView)().Select(Function(r) CStr(r(2))).ToArray())
+        Assert.Equal({"Via Roma 1", "Milano", "MI"}, {CStr(dv(0)(4)), CStr(dv(0)(5)), CStr(dv(0)(6))})
+    End Sub
 End Class

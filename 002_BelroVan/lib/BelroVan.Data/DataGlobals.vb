@@ -1,7 +1,6 @@
 ''' <summary>
-''' The program's shared database connection, and the reads of whole tables and views that the
-''' program makes through it. The views (vw_VM_...) belong to the SQL Server database and are not
-''' in Schema.sql: reading one fails with the SQLite error.
+''' The program's shared database connection, and the reads of whole tables and views (vw_VM_...,
+''' in Schema.sql) that the program makes through it.
 ''' </summary>
 Public NotInheritable Class DataGlobals
 
@@ -48,7 +47,7 @@ Public NotInheritable Class DataGlobals
 
         ''' <summary>An export reads every row, or only the first with bShowOnlyOneRecord.</summary>
         Private Shared Function Export(ByVal sView As String, ByVal sWhere As String, ByVal bShowOnlyOneRecord As Boolean) As DataTable
-            Return SQLServer.ExecSQLReturnDT("SELECT * FROM [" & sView & "] " & sWhere & If(bShowOnlyOneRecord, " LIMIT 1", ""), sView)
+            Return SQLServer.ExecSQLReturnDT("SELECT " & If(bShowOnlyOneRecord, "TOP 1 ", "") & "* FROM [" & sView & "] " & sWhere, sView)
         End Function
 
         Public Shared Function vw_VM_SAMGuest(ByVal sWhere As String) As DataTable

@@ -3975,3 +3975,284 @@ CREATE TABLE IF NOT EXISTS TW_GNRSync (
 );
 ALTER TABLE SystemParam ADD COLUMN merch_id nvarchar(50) NULL;
 ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
+
+-- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
+-- the database), with the tables and columns they need that the schema above lacks.
+CREATE TABLE IF NOT EXISTS SalesReferralCode (
+    ReferralCodeID INTEGER PRIMARY KEY,
+    ReferralCode nvarchar(20) NOT NULL DEFAULT '',
+    Description nvarchar(100) NULL,
+    ReferralActive bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS MailingList (
+    MailingListID INTEGER PRIMARY KEY,
+    MailingList nvarchar(50) NOT NULL DEFAULT ''
+);
+ALTER TABLE GuestHistory ADD COLUMN MailingListID1 int NULL;
+ALTER TABLE GuestHistory ADD COLUMN MailingListID2 int NULL;
+ALTER TABLE GuestHistory ADD COLUMN MailingListID3 int NULL;
+ALTER TABLE GuestHistory ADD COLUMN MailingListID4 int NULL;
+-- Who made a reservation (Reservation.CentralResTypeID): the hotel's web booking and the central reservation channels.
+CREATE TABLE IF NOT EXISTS CentralResType (
+    CentralResTypeID INTEGER PRIMARY KEY,
+    CentralResType nvarchar(5) NOT NULL,
+    Description nvarchar(50) NULL
+);
+INSERT INTO CentralResType (CentralResTypeID, CentralResType, Description) VALUES (1, 'CR1', 'Web'), (2, 'CR2', 'Best Western'),
+    (3, 'CRE', 'Expedia'), (4, 'CRY', 'SynXis'), (6, 'CRT', 'Travel Click'), (7, 'CRG', 'GenaRes'), (8, 'CRI', 'InnLink'),
+    (9, 'CRF', 'WindSurfer'), (10, 'CRS', 'SiteMinder'), (11, 'CRZ', 'EZ Yield'), (12, 'CRP', 'Pegasus'), (13, 'CRM', 'MakeRes'),
+    (14, 'CRN', 'ReservIT'), (15, 'CRV', 'RateTiger');
+-- A posting type's category (AcctType: 1 revenue, 2 payment), and the settings of an accounting code that its set-up lists.
+ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NULL;
+ALTER TABLE AccountingCode ADD COLUMN AllowDesc bit NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
+ALTER TABLE AccountingCode ADD COLUMN TaxableTypeID int NULL;
+ALTER TABLE AccountingCode ADD COLUMN SalesTaxID int NULL;
+ALTER TABLE AccountingCode ADD COLUMN BudgetPercentage decimal(19,4) NULL;
+ALTER TABLE AccountingCode ADD COLUMN TaxExemptCodeID int NULL;
+ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
+ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
+ALTER TABLE AccountingCode ADD COLUMN OperatorRepCategory int NULL;
+
+CREATE VIEW vw_VM_CasRoomList AS
+SELECT RoomID, RoomNumber, RoomTypeID, SortOrder FROM Room;
+CREATE VIEW vw_VM_GenRooms AS
+SELECT R.RoomID, R.RoomNumber, R.RoomTypeID, T.RoomType, R.HskpStatus, R.OutOfService, R.SortOrder FROM Room R LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = R.RoomTypeID;
+CREATE VIEW vw_VM_GenRoomTypes AS
+SELECT RoomTypeID, RoomType, Description, Active, SortOrder AS Priority, MaxOccupancy FROM RoomTypeConfig;
+CREATE VIEW vw_VM_WebAmenityRoom AS
+SELECT T.RoomTypeID, T.RoomType, T.Description, W.Amenities FROM RoomTypeConfig T INNER JOIN WebRoomType W ON W.RoomTypeID = T.RoomTypeID;
+CREATE VIEW vw_VM_GenStates AS
+SELECT State FROM ZipCode WHERE State IS NOT NULL AND RTRIM(State) <> ''
+UNION SELECT State FROM GuestHistory WHERE State IS NOT NULL AND RTRIM(State) <> '';
+CREATE VIEW vw_VM_ConfLetter AS
+SELECT FormTextID, Description, LanguageID, HTMLFileName FROM FormText WHERE Form = 'CUSTOM';
+CREATE VIEW vw_VM_GroupAllocNames AS
+SELECT GroupAllocationID AS GroupID, GroupName, ArrivalDate, DepartureDate, ResStatusID FROM GroupAllocation;
+
+-- Sales: sources, market segments, referrals, reasons for stay, discount codes.
+CREATE VIEW vw_VM_GenSalesSource AS
+SELECT SourceCodeID, SourceCode, CompanyName, Description, SourceActive, SourceCategoryID FROM SalesSourceCode;
+CREATE VIEW vw_VM_GetSourceCode AS
+SELECT SourceCodeID, SourceCode, CompanyName FROM SalesSourceCode WHERE SourceActive = 1;
+CREATE VIEW vw_VM_GetSourceCompany AS
+SELECT SourceCodeID, CompanyName, SourceCode FROM SalesSourceCode WHERE SourceActive = 1 AND CompanyName IS NOT NULL AND RTRIM(CompanyName) <> '';
+CREATE VIEW vw_VM_GenSalesMarketSeg AS
+SELECT MarketSegID, MarketSegment, Description, SegmentActive FROM SalesMarketSegment;
+CREATE VIEW vw_VM_GenSalesReferral AS
+SELECT ReferralCodeID, ReferralCode, Description, ReferralActive FROM SalesReferralCode;
+CREATE VIEW vw_VM_GenSalesReason AS
+SELECT ReasonCodeID, ReasonCode, Description FROM SalesReasonForStay;
+CREATE VIEW vw_VM_genDiscountCodes AS
+SELECT DiscountCodeID, DiscountCode, Description, DiscountType, Private, RateLevelID FROM DiscountCode WHERE Active = 1 AND Weekend = 0;
+CREATE VIEW vw_VM_genDiscountWkndCodes AS
+SELECT DiscountCodeID, DiscountCode, Description, DiscountType, Private, RateLevelID FROM DiscountCode WHERE Active = 1 AND Weekend = 1;
+CREATE VIEW vw_VM_UpdDiscountCode AS
+SELECT * FROM DiscountCode;
+
+-- Accounting codes: payment types, city ledger payment methods, extras, the set-up lists and the night audit's pick lists
+-- (OCO: the payment codes, which an operator's cash-out counts).
+CREATE VIEW vw_VM_genPaymentTypes AS
+SELECT AcctPostingTypeID, Description FROM AcctPostingType WHERE AcctTypeID = 2;
+CREATE VIEW vw_VM_CLPaymentMethods AS
+SELECT AcctCodeID, AcctCode, Description, AcctPostingTypeID, PaymentMethodID FROM AccountingCode WHERE AcctTypeID = 2 AND Active = 1;
+CREATE VIEW vw_VM_genExtras AS
+SELECT AcctCodeID, AcctCode, Description, ExtraQty FROM AccountingCode WHERE Active = 1 AND ExtraQty > 0;
+CREATE VIEW vw_VM_GetAcctCode AS
+SELECT AcctCodeID, AcctCode, AcctCode + ' - ' + ISNULL(Description, '') AS AcctCodeDesc FROM AccountingCode WHERE AcctTypeID = 1 AND Active = 1;
+CREATE VIEW vw_VM_SetPostingCategories AS
+SELECT AcctPostingTypeID, Description, AcctTypeID FROM AcctPostingType;
+CREATE VIEW vw_VM_SetAccAccDisplay AS
+SELECT C.AcctCodeID, C.AcctCode, C.GuestLedger, C.IsDebit, C.Description, C.AllowDesc, T.Description AS PostingCategory,
+       P.Description AS PostingSubCategory, C.ChargeAmount, C.TaxableTypeID, C.SalesTaxID, C.BudgetPercentage, C.AllowVoid,
+       C.AllowVoidSup, C.Active, X.TaxExemptCode
+FROM AccountingCode C LEFT JOIN AcctType T ON T.AcctTypeID = C.AcctTypeID LEFT JOIN AcctPostingType P ON P.AcctPostingTypeID = C.AcctPostingTypeID
+LEFT JOIN TaxExemptCode X ON X.TaxExemptCodeID = C.TaxExemptCodeID;
+CREATE VIEW vw_VM_SetAccAcc AS
+SELECT C.AcctCodeID, C.AcctCode, C.GuestLedger, C.IsDebit, C.Description, C.AllowDesc, C.AcctTypeID, C.AcctPostingTypeID, C.ChargeAmount,
+       C.TaxableTypeID, C.SalesTaxID, C.BudgetPercentage, C.AllowVoid, C.AllowVoidSup, C.Active, C.GL1, C.GL2, C.OperatorRepCategory,
+       C.DetailDailyCategory, C.AcctRevTypeID, C.TaxExemptCodeID
+FROM AccountingCode C;
+CREATE VIEW vw_VM_NA_AcctCodes AS
+SELECT AcctCodeID, AcctCode + ' - ' + ISNULL(Description, '') AS ComboDescription, AcctTypeID, AcctPostingTypeID,
+       CASE WHEN AcctTypeID = 2 THEN 1 ELSE 0 END AS OCO
+FROM AccountingCode;
+CREATE VIEW vw_VM_NA_AcctType AS
+SELECT AcctTypeID, Description AS ComboDescription, CASE WHEN AcctTypeID = 2 THEN 1 ELSE 0 END AS OCO FROM AcctType;
+CREATE VIEW vw_VM_NA_AcctPostingType AS
+SELECT AcctPostingTypeID, Description AS ComboDescription, AcctTypeID, CASE WHEN AcctTypeID = 2 THEN 1 ELSE 0 END AS OCO FROM AcctPostingType;
+
+-- Employees: everyone, and the operators (by log-in) of the night audit's and supervisor's lists.
+CREATE VIEW vw_VM_Employee AS
+SELECT EmployeeID, LTRIM(ISNULL(FirstName, '') + ' ' + ISNULL(LastName, '')) AS Name, EmpLogIn, StatusActive, DeptID FROM SecEmployee;
+CREATE VIEW vw_VM_NA_Operators AS
+SELECT EmployeeID, EmpLogIn + ' - ' + LTRIM(ISNULL(FirstName, '') + ' ' + ISNULL(LastName, '')) AS ComboDescription, EmpLogIn, DeptID, StatusActive
+FROM SecEmployee;
+
+-- Owners and their rooms.
+CREATE VIEW vw_VM_GenOwners AS
+SELECT OwnerID, ISNULL(LastName, '') + ', ' + ISNULL(FirstName, '') AS Owners, RoomID FROM Owner;
+CREATE VIEW vw_VM_GenRoomsOwners AS
+SELECT R.RoomID, R.RoomNumber + ' - ' + ISNULL(O.LastName, '') + ', ' + ISNULL(O.FirstName, '') AS Owners, O.OwnerID, R.RoomNumber
+FROM Room R INNER JOIN Owner O ON O.RoomID = R.RoomID;
+
+-- Rates: seasons, the room types that have rates in a season (with the offsets a copy starts from), each channel's plan codes.
+CREATE VIEW vw_VM_Seasons AS
+SELECT SeasonID, Season, Description, StartDate, EndDate,
+       Season + ' - ' + ISNULL(Description, '') + ' (' + CONVERT(varchar(10), StartDate, 101) + ' - ' + CONVERT(varchar(10), EndDate, 101) + ')' AS ComboDesc
+FROM Season;
+CREATE VIEW vw_VM_RoomTypeOfSeason AS
+SELECT DISTINCT S.SeasonID, T.RoomTypeID, T.RoomType, T.Description, 0 AS Weekday_OFFSET, 0 AS Weekend_OFFSET
+FROM SeasonRate S INNER JOIN RoomTypeConfig T ON T.RoomTypeID = S.RoomTypeID;
+CREATE VIEW vw_VM_EXPlanCodeDisp AS SELECT EX_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM EX_PlanCode;
+CREATE VIEW vw_VM_EYPlanCodeDisp AS SELECT EY_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM EY_PlanCode;
+CREATE VIEW vw_VM_GRPlanCodeDisp AS SELECT GR_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM GR_PlanCode;
+CREATE VIEW vw_VM_ILPlanCodeDisp AS SELECT IL_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM IL_PlanCode;
+CREATE VIEW vw_VM_IPPlanCodeDisp AS SELECT IP_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM IP_PlanCode;
+CREATE VIEW vw_VM_MRPlanCodeDisp AS SELECT MR_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM MR_PlanCode;
+CREATE VIEW vw_VM_PGPlanCodeDisp AS SELECT PG_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM PG_PlanCode;
+CREATE VIEW vw_VM_SMPlanCodeDisp AS SELECT SM_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM SM_PlanCode;
+CREATE VIEW vw_VM_SYPlanCodeDisp AS SELECT SY_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM SY_PlanCode;
+CREATE VIEW vw_VM_TCPlanCodeDisp AS SELECT TC_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM TC_PlanCode;
+CREATE VIEW vw_VM_VM_RTPlanCodeDisp AS SELECT VM_RT_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM VM_RT_PlanCode;
+CREATE VIEW vw_VM_WIPlanCodeDisp AS SELECT WI_PlanCodeID, PlanCode, PlanCodeDesc, PlanCode + ' - ' + ISNULL(PlanCodeDesc, '') AS PlanCodeDisp, DiscountCodeID, Active, UpdateCRSStatus, UpdateCRSRates FROM WI_PlanCode;
+
+-- Reservations: the guest look-up, the day's figures of the front office (occupied rooms, arrivals, departures on the
+-- accounting date, the day after the last audit), the central reservations to verify, a group's rooming list labels.
+CREATE VIEW vw_VM_GuestHistoryLU AS
+SELECT GuestHistoryID, GuestIncentiveCode, LastName, FirstName, ISNULL(Addr1, Address1) AS Address, City, State FROM GuestHistory;
+CREATE VIEW vw_VM_ReservationStats AS
+SELECT X.RoomsOccupied, X.Arrivals, X.Departures, X.Rooms,
+       CASE WHEN X.Rooms = 0 THEN 0 ELSE ROUND(100.0 * X.RoomsOccupied / X.Rooms, 2) END AS PercentOccupied,
+       CASE WHEN X.Rooms = 0 THEN 0 ELSE ROUND(100.0 * (X.RoomsOccupied - X.Departures + X.Arrivals) / X.Rooms, 2) END AS ForecastOccPercent
+FROM (SELECT (SELECT COUNT(*) FROM Reservation WHERE ResStatusID = 1) AS RoomsOccupied,
+             (SELECT COUNT(*) FROM Reservation WHERE ResStatusID IN (3, 4) AND CONVERT(date, ArrivalDate) = D.Today) AS Arrivals,
+             (SELECT COUNT(*) FROM Reservation WHERE ResStatusID = 1 AND CONVERT(date, DepartureDate) <= D.Today) AS Departures,
+             (SELECT COUNT(*) FROM Room R LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = R.RoomTypeID WHERE ISNULL(T.IncludeInOcc, 1) = 1) AS Rooms
+      FROM (SELECT CONVERT(date, DATEADD(day, 1, AuditDate)) AS Today FROM SystemParam WHERE SystemParamID = 1) D) X;
+CREATE VIEW vw_VM_Verify_CR_Lookup AS
+SELECT R.ResID, R.DateMade, R.CentralConfNumber, R.AltConfNumber, R.ArrivalDate, R.DepartureDate, G.LastName, G.FirstName,
+       T.CentralResType, S.ResStatus, R.ResStatusID, R.CentralResTypeID
+FROM Reservation R INNER JOIN CentralResType T ON T.CentralResTypeID = R.CentralResTypeID
+LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN ResStatus S ON S.ResStatusID = R.ResStatusID;
+CREATE VIEW vw_VM_Rpt_GroGetRoomingListLabel AS
+SELECT R.GroupID AS [Group ID], A.GroupName, R.ResID, M.RoomNumber AS Room, T.RoomType,
+       CASE WHEN ISNULL(G.FirstName, '') = '' THEN ISNULL(G.LastName, '') ELSE ISNULL(G.LastName, '') + ', ' + G.FirstName END AS GuestName,
+       G.LastName, G.FirstName, R.ArrivalDate, R.DepartureDate, R.ResStatusID
+FROM Reservation R INNER JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID
+LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room M ON M.RoomID = R.RoomID
+LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = R.RoomTypeID
+WHERE R.ResStatusID <> 5;
+
+-- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog), a posting's
+-- taxes, and the advance deposits of a reservation and of a group (payments made on it before the arrival; a deposit is a
+-- payment, a refund gives it back), by position: date, time, status, folio, code, amount, account, description.
+CREATE VIEW vw_VM_UpdCashTransLog AS
+SELECT T.*, C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
+FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID;
+CREATE VIEW vw_VM_UpdChildTaxes AS
+SELECT T.* FROM CashieringTransLog T WHERE T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RevTax);
+CREATE VIEW vw_VM_ResAdvDeposit AS
+SELECT CONVERT(date, T.PostedDate) AS [Date], T.PostedDate AS [Time], CASE WHEN T.PostingAmount > 0 THEN 'REFUND' ELSE 'DEPOSIT' END AS Status,
+       F.FolioNumber AS Folio, C.AcctCode AS Code, -T.PostingAmount AS Amount, ISNULL(T.Reference, '') AS [Account Info], T.Description,
+       F.ResID, T.ResSubFolioID, T.CashTransLogID
+FROM CashieringTransLog T INNER JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID
+INNER JOIN ReservationSubFolio F ON F.ResSubFolioID = T.ResSubFolioID INNER JOIN Reservation R ON R.ResID = F.ResID
+WHERE C.AcctTypeID = 2 AND T.Void = 0 AND CONVERT(date, T.PostedDate) < CONVERT(date, R.ArrivalDate);
+CREATE VIEW vw_VM_GroAdvDeposit AS
+SELECT CONVERT(date, T.PostedDate) AS [Date], T.PostedDate AS [Time], CASE WHEN T.PostingAmount > 0 THEN 'REFUND' ELSE 'DEPOSIT' END AS Status,
+       F.FolioNumber AS Folio, C.AcctCode AS Code, -T.PostingAmount AS Amount, ISNULL(T.Reference, '') AS [Account Info], T.Description,
+       F.GroupID, T.GroupSubFolioID, T.CashTransLogID
+FROM CashieringTransLog T INNER JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID
+INNER JOIN GroupSubFolio F ON F.GroupSubFolioID = T.GroupSubFolioID
+WHERE C.AcctTypeID = 2 AND T.Void = 0;
+
+-- Sales and marketing: each stay (nights and room revenue of the reservations checked in or out, this year: the year of the
+-- accounting date), and the guests, travel agents, city ledger accounts and sources with their last reservation and their
+-- nights and revenue, this year (Rev, Nights) and in all (TotalRev, TotalNights); a guest's also since the incentive's start.
+CREATE VIEW vw_VM_SAMStay AS
+SELECT R.ResID, R.GuestHistoryID, R.TravelAgentID, R.SourceCodeID, R.ArrivalDate, R.DepartureDate, R.DateMade, R.ResStatusID,
+       (SELECT MIN(F.CLID) FROM ReservationSubFolio F WHERE F.ResID = R.ResID AND F.CLID > 0) AS CLID,
+       CASE WHEN R.ResStatusID IN (1, 2) THEN DATEDIFF(day, R.ArrivalDate, R.DepartureDate) ELSE 0 END AS Nights,
+       CASE WHEN R.ResStatusID IN (1, 2) THEN ISNULL((SELECT SUM(T.PostingAmount) FROM CashieringTransLog T
+            INNER JOIN ReservationSubFolio F ON F.ResSubFolioID = T.ResSubFolioID INNER JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID
+            WHERE F.ResID = R.ResID AND T.Void = 0 AND C.AcctTypeID = 1 AND C.AcctPostingTypeID = 1), 0) ELSE 0 END AS RoomRev,
+       CASE WHEN YEAR(R.ArrivalDate) = (SELECT YEAR(DATEADD(day, 1, AuditDate)) FROM SystemParam WHERE SystemParamID = 1) THEN 1 ELSE 0 END AS ThisYear
+FROM Reservation R;
+CREATE VIEW vw_VM_SAMGuest AS
+SELECT CASE WHEN ISNULL(G.FirstName, '') = '' THEN ISNULL(G.LastName, '') ELSE ISNULL(G.LastName, '') + ', ' + G.FirstName END AS Name,
+       GT.GuestType, G.GuestIncentiveCode AS GID, G.GuestIncentiveEffDate AS EffDate,
+       LTRIM(ISNULL(G.AreaCode + ' ', '') + ISNULL(G.Telephone, '')) AS Phone, G.State, G.FirstDate AS FirstStay, G.LastDate AS LastStay,
+       G.GuestHistoryID, G.LastName, G.FirstName, G.Company, G.Addr1, G.Addr2, G.City, G.Zip, CN.CountryName, G.AreaCode, G.Telephone,
+       G.FaxAreaCode, G.Fax, G.Email AS EMail, G.BirthDay AS Birthday, G.FranchiseMemberCode,
+       M1.MailingList AS ML1, M2.MailingList AS ML2, M3.MailingList AS ML3, M4.MailingList AS ML4,
+       SC.SourceCode, MS.MarketSegment, RF.ReferralCode, RS.ReasonCode, DC.DiscountCode,
+       L.ResID, L.ArrivalDate, L.DepartureDate, L.DateMade, L.ResStatusID,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID AND S.ThisYear = 1) AS YTDRev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID AND S.ThisYear = 1) AS YTDNights,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID) AS TotalRev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID) AS TotalNights,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID AND S.ArrivalDate >= G.GuestIncentiveEffDate) AS IRev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID AND S.ArrivalDate >= G.GuestIncentiveEffDate) AS INights
+FROM GuestHistory G LEFT JOIN GuestType GT ON GT.GuestTypeID = G.GuestTypeID LEFT JOIN Country CN ON CN.CountryID = G.CountryID
+LEFT JOIN SalesSourceCode SC ON SC.SourceCodeID = G.SourceCodeID LEFT JOIN SalesMarketSegment MS ON MS.MarketSegID = G.MarketSegmentID
+LEFT JOIN SalesReferralCode RF ON RF.ReferralCodeID = G.ReferralMethodID LEFT JOIN SalesReasonForStay RS ON RS.ReasonCodeID = G.ReasonForStayID
+LEFT JOIN MailingList M1 ON M1.MailingListID = G.MailingListID1 LEFT JOIN MailingList M2 ON M2.MailingListID = G.MailingListID2
+LEFT JOIN MailingList M3 ON M3.MailingListID = G.MailingListID3 LEFT JOIN MailingList M4 ON M4.MailingListID = G.MailingListID4
+LEFT JOIN Reservation L ON L.ResID = (SELECT MAX(X.ResID) FROM Reservation X WHERE X.GuestHistoryID = G.GuestHistoryID)
+LEFT JOIN DiscountCode DC ON DC.DiscountCodeID = L.DiscountCodeDayID;
+CREATE VIEW vw_VM_SAMGuestExport AS
+SELECT * FROM vw_VM_SAMGuest;
+CREATE VIEW vw_VM_SAMGuestFinancials AS
+SELECT G.GuestHistoryID AS GHID, G.GuestIncentiveCode AS GID, G.GuestIncentiveEffDate AS EffDate,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID) AS ONights,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID) AS ORev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID AND S.ArrivalDate >= G.GuestIncentiveEffDate) AS EffYTDNights,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.GuestHistoryID = G.GuestHistoryID AND S.ArrivalDate >= G.GuestIncentiveEffDate) AS EffYTDRev
+FROM GuestHistory G;
+CREATE VIEW vw_VM_SAMAgent AS
+SELECT T.IATA, T.AgencyName, T.TravelAgentID AS ID, TT.Description AS TATypeCode,
+       LTRIM(ISNULL(T.ContactFName, '') + ' ' + ISNULL(T.ContactLName, '')) AS ContactName,
+       LTRIM(ISNULL(T.AreaCode + ' ', '') + ISNULL(T.Telephone, '')) AS Telephone, T.Fax, T.Email,
+       T.TravelAgentID, T.TASourceCodeID, TS.Description AS TASourceCode, T.Addr1, T.Addr2, T.City, T.State, T.Zip, CN.CountryName,
+       T.CommissionPercent, L.ArrivalDate, L.DateMade,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.TravelAgentID = T.TravelAgentID AND S.ThisYear = 1) AS Rev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.TravelAgentID = T.TravelAgentID AND S.ThisYear = 1) AS Nights,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.TravelAgentID = T.TravelAgentID) AS TotalRev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.TravelAgentID = T.TravelAgentID) AS TotalNights
+FROM TravelAgent T LEFT JOIN TravelAgentType TT ON TT.TravelAgentTypeID = T.TravelAgentTypeID
+LEFT JOIN TravelAgentSourceCode TS ON TS.TASourceCodeID = T.TASourceCodeID LEFT JOIN Country CN ON CN.CountryID = T.CountryID
+LEFT JOIN Reservation L ON L.ResID = (SELECT MAX(X.ResID) FROM Reservation X WHERE X.TravelAgentID = T.TravelAgentID);
+CREATE VIEW vw_VM_SAMAgentExport AS
+SELECT * FROM vw_VM_SAMAgent;
+CREATE VIEW vw_VM_SAMCLAcct AS
+SELECT CL.CLAcct, MC.MemberCode AS Code, CL.Company AS AccountName,
+       LTRIM(ISNULL(CL.ContactFName, '') + ' ' + ISNULL(CL.ContactLName, '')) AS ContactName,
+       LTRIM(ISNULL(CL.AreaCode + ' ', '') + ISNULL(CL.Telephone, '')) AS Telephone, CL.Fax, CL.Email,
+       CL.CLID, MC.MemberCode, CL.Addr1, CL.Addr2, CL.City, CL.State, CL.Zip, CN.CountryName,
+       CASE WHEN CL.StatusActive = 1 THEN 'YES' ELSE 'NO' END AS Active,
+       (SELECT MAX(S.ArrivalDate) FROM vw_VM_SAMStay S WHERE S.CLID = CL.CLID) AS ArrivalDate,
+       (SELECT MAX(S.DateMade) FROM vw_VM_SAMStay S WHERE S.CLID = CL.CLID) AS DateMade,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.CLID = CL.CLID AND S.ThisYear = 1) AS Rev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.CLID = CL.CLID AND S.ThisYear = 1) AS Nights,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.CLID = CL.CLID) AS TotalRev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.CLID = CL.CLID) AS TotalNights
+FROM CityLedger CL LEFT JOIN CLMemberCode MC ON MC.MemberCodeID = CL.MemberCodeID LEFT JOIN Country CN ON CN.CountryID = CL.CountryID;
+CREATE VIEW vw_VM_SAMCLAcctExport AS
+SELECT * FROM vw_VM_SAMCLAcct;
+CREATE VIEW vw_VM_SAMSource AS
+SELECT SC.SourceCode, SCC.Code, SC.CompanyName,
+       LTRIM(ISNULL(SC.ContactFName, '') + ' ' + ISNULL(SC.ContactLName, '')) AS ContactName,
+       LTRIM(ISNULL(SC.AreaCode + ' ', '') + ISNULL(SC.Telephone, '')) AS Telephone, SC.Fax, SC.Email,
+       SC.SourceCodeID, SC.Description, MS.MarketSegment, RF.ReferralCode, DC.DiscountCode, SC.Addr1, SC.Addr2, SC.City, SC.State, SC.Zip,
+       CN.CountryName, SC.SourceActive AS Status, L.ArrivalDate, L.DateMade,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID AND S.ThisYear = 1) AS Rev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID AND S.ThisYear = 1) AS Nights,
+       (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID) AS TotalRev,
+       (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID) AS TotalNights
+FROM SalesSourceCode SC LEFT JOIN SalesSourceCategoryCode SCC ON SCC.ID = SC.SourceCategoryID
+LEFT JOIN SalesMarketSegment MS ON MS.MarketSegID = SC.MarketSegmentID LEFT JOIN SalesReferralCode RF ON RF.ReferralCodeID = SC.ReferralCodeID
+LEFT JOIN DiscountCode DC ON DC.DiscountCodeID = SC.DiscountCodeWkDayID LEFT JOIN Country CN ON CN.CountryID = SC.CountryID
+LEFT JOIN Reservation L ON L.ResID = (SELECT MAX(X.ResID) FROM Reservation X WHERE X.SourceCodeID = SC.SourceCodeID);
+CREATE VIEW vw_VM_SAMSourceExport AS
+SELECT * FROM vw_VM_SAMSource;

@@ -516,13 +516,13 @@ Friend NotInheritable Class SqlBatch
     Private Shared ReadOnly mCacheLock As New Object
 
     ''' <summary>
-    ''' The class of each column name of the database's tables and views (text, number, date), for
+    ''' The class of each column name of the database's tables (text, number, date), for
     ''' the rewriting of + and of dates; a name with different classes in different tables is not
-    ''' known. Kept by database file while its schema does not change.
+    ''' known. Kept by database file while its tables do not change (their count and declarations).
     ''' </summary>
     Public Shared Function ColumnClasses(ByVal oConn As SqliteConnection, ByVal oTrans As SqliteTransaction) As IDictionary(Of String, SqlClass)
         Dim version As Long
-        Using oCmd As New SqliteCommand("PRAGMA schema_version", oConn, oTrans)
+        Using oCmd As New SqliteCommand("SELECT COUNT(*) * 1000000000 + IFNULL(SUM(LENGTH(sql)), 0) FROM sqlite_master WHERE type = 'table'", oConn, oTrans)
             version = Convert.ToInt64(oCmd.ExecuteScalar())
         End Using
         Dim key As String = oConn.ConnectionString
@@ -533,7 +533,7 @@ Friend NotInheritable Class SqlBatch
         Dim classes As New Dictionary(Of String, SqlClass)(StringComparer.OrdinalIgnoreCase)
         Dim conflicts As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         Dim names As New List(Of String)
-        Using oCmd As New SqliteCommand("SELECT name FROM sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite%'", oConn, oTrans)
+        Using oCmd As New SqliteCommand("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%'", oConn, oTrans)
             Using r As SqliteDataReader = oCmd.ExecuteReader()
                 While r.Read()
                     names.Add(r.GetString(0))
@@ -562,7 +562,7 @@ Friend NotInheritable Class SqlBatch
                     End Using
                 End Using
             Catch ex As SqliteException
-                ' A view that no longer reads (a table it names is missing) has no columns to give.
+                ' A table whose declaration names a collation or function this connection lacks gives none.
             End Try
         Next
         For Each sName As String In conflicts

@@ -55,8 +55,8 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>
     ''' The data set the reservation screen edits: Reservation (one row, none for iResID -1),
     ''' ReservationSubFolio (the folio sFolioNumber), GuestHistory (the reservation's guest, or
-    ''' iGuestHistoryID when given), ResModLog, CCAuth, CLAccount, RevTaxValue (the property's) and
-    ''' PendingMessages.
+    ''' iGuestHistoryID when given), ResModLog, CCAuth, CLAccount, RevTaxValue (the property's),
+    ''' PendingMessages and vw_VM_ResAdvDeposit (its advance deposits).
     ''' </summary>
     Public Shared Function GetReservationGuestInfoDS(ByVal iResID As Integer, ByVal iGuestHistoryID As Integer, ByVal sFolioNumber As String) As DataSet
         Dim ds As New DataSet("Reservation")
@@ -87,6 +87,7 @@ Partial Public NotInheritable Class Reservation
         ds.Tables.Add(QueryDT(REV_TAX_SELECT, "RevTaxValue"))
 
         ds.Tables.Add(QueryDT("SELECT * FROM ResMessages WHERE ResID = @ResID AND ReadDate IS NULL AND ReadByID IS NULL ORDER BY MsgDate", "PendingMessages", P("@ResID", iResID)))
+        ds.Tables.Add(QueryDT("SELECT * FROM vw_VM_ResAdvDeposit WHERE ResID = @ResID ORDER BY [Time]", "vw_VM_ResAdvDeposit", P("@ResID", iResID)))
         Return ds
     End Function
 

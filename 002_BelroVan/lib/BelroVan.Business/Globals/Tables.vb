@@ -156,7 +156,7 @@ Partial Public Module Globals
         End Function
 
         Public Shared Function Verify_CR_Lookup(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("Verify_CR_Lookup", sWhere)
+            Return SelectFrom("vw_VM_Verify_CR_Lookup", sWhere)
         End Function
 
         Public Shared Function TravelAgentCurrentDetail(Optional ByVal sWhere As String = "") As DataTable

@@ -107,7 +107,7 @@ Public Class Cashiering
 
     ''' <summary>The tax postings (children) of a posting.</summary>
     Public Shared Function GetChildTaxes(ByVal iTransLogID As Integer) As DataTable
-        Return QueryDT("SELECT T.* FROM CashieringTransLog T WHERE T.ParentTransLogID = @ID AND T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RevTax)",
+        Return QueryDT("SELECT * FROM vw_VM_UpdChildTaxes WHERE ParentTransLogID = @ID",
                        "vw_VM_UpdChildTaxes", P("@ID", iTransLogID))
     End Function
 
@@ -327,8 +327,7 @@ Public Class Cashiering
 
     ''' <summary>The postings of a folio with their code, oldest first (vw_VM_UpdCashTransLog, written back by UpdateSubFolio).</summary>
     Public Shared Function GetPostTransLog(ByVal iFolioID As Integer, ByVal iFolioType As Integer) As DataTable
-        Return QueryDT("SELECT T.*, C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger FROM CashieringTransLog T " &
-                       "LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE T." & FolioColumn(iFolioType) & " = @ID ORDER BY T.PostedDate, T.CashTransLogID",
+        Return QueryDT("SELECT * FROM vw_VM_UpdCashTransLog WHERE " & FolioColumn(iFolioType) & " = @ID ORDER BY PostedDate, CashTransLogID",
                        "vw_VM_UpdCashTransLog", P("@ID", iFolioID))
     End Function
 
