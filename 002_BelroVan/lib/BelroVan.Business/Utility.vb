@@ -68,7 +68,7 @@ Partial Public Module Utility
 #Region "System dates"
     ''' <summary>The database's clock.</summary>
     Public Function ServerTimeStamp() As Date
-        Return CDate(SQLServer.ExecSQLReturnDT("SELECT datetime('now', 'localtime')", "Now").Rows(0)(0))
+        Return CDate(SQLServer.ExecSQLReturnDT("SELECT GETDATE()", "Now").Rows(0)(0))
     End Function
 
     ''' <summary>The date of the last night audit (SystemParam.AuditDate).</summary>
@@ -110,7 +110,7 @@ Partial Public Module Utility
 
 #Region "Property and system settings"
     Private Function PropertyInfoValue(ByVal sColumn As String) As String
-        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT [" & sColumn & "] FROM PropertyInfo ORDER BY PropertyInfoID LIMIT 1", "PropertyInfo")
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT TOP 1 [" & sColumn & "] FROM PropertyInfo ORDER BY PropertyInfoID", "PropertyInfo")
         If dt.Rows.Count = 0 Then Return ""
         Return Convert.ToString(dt.Rows(0)(0))
     End Function
@@ -125,7 +125,7 @@ Partial Public Module Utility
 
     ''' <summary>The name of the machine that runs the device server.</summary>
     Public Function GetDeviceServer() As String
-        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT ServerIP FROM DeviceSRV ORDER BY DeviceSRVID LIMIT 1", "DeviceSRV")
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT TOP 1 ServerIP FROM DeviceSRV ORDER BY DeviceSRVID", "DeviceSRV")
         If dt.Rows.Count = 0 Then Return ""
         Return Convert.ToString(dt.Rows(0)(0))
     End Function
@@ -143,7 +143,7 @@ Partial Public Module Utility
     Public Sub SetSecurityLog(ByVal sDescription As String, ByVal iEmployeeID As Integer, ByVal iSupervisorID As Integer,
                                      ByVal iRefID As Integer, ByVal bSuccess As Boolean, ByVal eType As eSecLog)
         Dim sSQL As String = "INSERT INTO SecurityLog (LogDateTime, Description, EmployeeID, SupervisorID, RefID, IsSuccess, SecLogType, MachineName) " &
-                             "VALUES (datetime('now', 'localtime'), @Description, @EmployeeID, @SupervisorID, @RefID, @IsSuccess, @SecLogType, @MachineName)"
+                             "VALUES (GETDATE(), @Description, @EmployeeID, @SupervisorID, @RefID, @IsSuccess, @SecLogType, @MachineName)"
         Dim p() As SqlClient.SqlParameter = {New SqlClient.SqlParameter("@Description", sDescription),
                                              New SqlClient.SqlParameter("@EmployeeID", iEmployeeID),
                                              New SqlClient.SqlParameter("@SupervisorID", iSupervisorID),

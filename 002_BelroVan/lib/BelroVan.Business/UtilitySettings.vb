@@ -205,7 +205,7 @@ Partial Public Module Utility
 
     ''' <summary>The subject (item 0) and body (item 1) of an e-mail in a language.</summary>
     Public Function GetSubjectEndBody(ByVal iLangID As Integer, ByVal sMailType As String) As ArrayList
-        Dim dt As DataTable = Lookup("SELECT Subject, Body FROM MailText WHERE MailType = @MailType ORDER BY (LangID <> @LangID), LangID LIMIT 1", "MailText",
+        Dim dt As DataTable = Lookup("SELECT TOP 1 Subject, Body FROM MailText WHERE MailType = @MailType ORDER BY (LangID <> @LangID), LangID", "MailText",
                                      New SqlClient.SqlParameter("@MailType", sMailType), New SqlClient.SqlParameter("@LangID", iLangID))
         Dim arr As New ArrayList
         If dt.Rows.Count = 0 Then

@@ -42,7 +42,7 @@ Friend NotInheritable Class FolioData
         Select Case eType
             Case CasSubFolio.FolioType.Group
                 Return ControlData.Query("SELECT GroupSubFolioID AS SubFolioID, Description AS Name FROM GroupSubFolio " &
-                                         "WHERE GroupID = @ID ORDER BY GroupSubFolioID LIMIT 1 OFFSET @Pos", "SubFolio",
+                                         "WHERE GroupID = @ID ORDER BY GroupSubFolioID OFFSET @Pos ROWS FETCH NEXT 1 ROWS ONLY", "SubFolio",
                                          "@ID", iOwnerID, "@Pos", Math.Max(0, AscW(If(String.IsNullOrEmpty(sFolioNum), "A", sFolioNum.ToUpper())(0)) - AscW("A"c)))
             Case CasSubFolio.FolioType.House
                 Return ControlData.Query("SELECT HouseAcctID AS SubFolioID, Description AS Name FROM HouseAccount WHERE HouseAcctID = @ID", "SubFolio", "@ID", iOwnerID)

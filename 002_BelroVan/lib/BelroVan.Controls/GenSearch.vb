@@ -76,7 +76,7 @@ Public Class GenSearch
                 Case SearchMode.ResInHouse
                     lblCaption.Text = "CHECKED IN ROOMS"
                     mdtSearch = ControlData.Query("SELECT sf.ResSubFolioID AS SubFolioID, rm.RoomNumber AS Room, sf.FolioNumber AS Folio, " &
-                                                  "COALESCE(g.LastName, '') || ', ' || COALESCE(g.FirstName, '') AS Guest, sf.FolioName AS Name " &
+                                                  "COALESCE(g.LastName, '') + ', ' + COALESCE(g.FirstName, '') AS Guest, sf.FolioName AS Name " &
                                                   "FROM ReservationSubFolio sf JOIN Reservation r ON r.ResID = sf.ResID " &
                                                   "JOIN Room rm ON rm.RoomID = COALESCE(sf.RoomID, r.RoomID) " &
                                                   "LEFT JOIN GuestHistory g ON g.GuestHistoryID = COALESCE(sf.GuestHistoryID, r.GuestHistoryID) " &
@@ -93,7 +93,7 @@ Public Class GenSearch
                 Case SearchMode.Groups
                     lblCaption.Text = "GROUPS " & datArrDate.ToShortDateString() & " - " & datDepDate.ToShortDateString()
                     mdtSearch = ControlData.Query("SELECT GroupAllocationID AS GroupID, GroupName AS [Group], ArrivalDate AS Arrival, DepartureDate AS Departure " &
-                                                  "FROM GroupAllocation WHERE date(ArrivalDate) < date(@Dep) AND date(DepartureDate) > date(@Arr) " &
+                                                  "FROM GroupAllocation WHERE CONVERT(date, ArrivalDate) < CONVERT(date, @Dep) AND CONVERT(date, DepartureDate) > CONVERT(date, @Arr) " &
                                                   "AND COALESCE(ResStatusID, 0) <> @Canceled ORDER BY GroupName", "Search",
                                                   "@Arr", datArrDate.ToString("yyyy-MM-dd"), "@Dep", datDepDate.ToString("yyyy-MM-dd"), "@Canceled", CInt(HotelStatus.ResStatus.Canceled))
                 Case SearchMode.CCInfoDetail

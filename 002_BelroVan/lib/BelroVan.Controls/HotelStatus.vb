@@ -219,11 +219,11 @@ Public Class HotelStatus
         Dim iRooms As Integer = CInt(ControlData.Scalar("SELECT COUNT(*) FROM Room"))
         Dim iOOS As Integer = CInt(ControlData.Scalar("SELECT COUNT(*) FROM Room WHERE OutOfService <> 0"))
         mdtRes = ControlData.Query("SELECT ResID, ArrivalDate, DepartureDate, ResStatusID, NoShow, DateMade FROM Reservation " &
-                                   "WHERE date(DepartureDate) >= date(@From) AND date(ArrivalDate) <= date(@Today)", "Reservation",
+                                   "WHERE CONVERT(date, DepartureDate) >= CONVERT(date, @From) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @Today)", "Reservation",
                                    "@From", sFrom, "@Today", sToday)
         mRates.Clear()
-        For Each dr As DataRow In ControlData.Query("SELECT ResID, TierDate, IFNULL(NULLIF(OverrideRate, 0), RoomRate) AS Rate, TierLevel FROM ResRateTier " &
-                                                    "WHERE date(TierDate) >= date(@From) AND date(TierDate) <= date(@Today)", "ResRateTier",
+        For Each dr As DataRow In ControlData.Query("SELECT ResID, TierDate, ISNULL(NULLIF(OverrideRate, 0), RoomRate) AS Rate, TierLevel FROM ResRateTier " &
+                                                    "WHERE CONVERT(date, TierDate) >= CONVERT(date, @From) AND CONVERT(date, TierDate) <= CONVERT(date, @Today)", "ResRateTier",
                                                     "@From", sFrom, "@Today", sToday).Rows
             mRates(Key(CInt(dr("ResID")), DateOf(dr("TierDate")))) = New NightRate With {.Rate = If(IsDBNull(dr("Rate")), 0D, CDec(dr("Rate"))),
                                                                                       .TierLevel = If(IsDBNull(dr("TierLevel")), 1, CInt(dr("TierLevel")))}
@@ -272,7 +272,7 @@ Public Class HotelStatus
         txtWalkIns_C.Text = CStr(iWalkIns)
 
         Dim pY As Period = Count(dYesterday, dYesterday)
-        Dim decAdjY As Decimal = CDec(If(ControlData.Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE Void = 0 AND PostingAmount < 0 AND date(PostedDate) = date(@Day)",
+        Dim decAdjY As Decimal = CDec(If(ControlData.Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE Void = 0 AND PostingAmount < 0 AND CONVERT(date, PostedDate) = CONVERT(date, @Day)",
                                                              "@Day", dYesterday.ToString("yyyy-MM-dd")), 0D))
         txtOccupied_Y.Text = CStr(pY.Nights)
         txtNoShows_Y.Text = CStr(iNoShowsY)

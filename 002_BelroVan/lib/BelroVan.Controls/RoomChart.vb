@@ -96,7 +96,7 @@ Public Class RoomChart
         Dim dtRes As DataTable = ControlData.Query("SELECT r.ResID, r.RoomID, r.ArrivalDate, r.DepartureDate, r.ResStatusID, g.LastName, g.FirstName FROM Reservation r " &
                                                    "LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
                                                    "WHERE r.RoomID IS NOT NULL AND r.ResStatusID IN (@In, @Gtd, @Hold) " &
-                                                   "AND date(r.ArrivalDate) <= date(@End) AND date(r.DepartureDate) > date(@Begin)", "Reservation",
+                                                   "AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @End) AND CONVERT(date, r.DepartureDate) > CONVERT(date, @Begin)", "Reservation",
                                                    "@In", CInt(HotelStatus.ResStatus.CheckedIn), "@Gtd", CInt(HotelStatus.ResStatus.Guaranteed), "@Hold", CInt(HotelStatus.ResStatus.Hold),
                                                    "@Begin", mdBegin.ToString("yyyy-MM-dd"), "@End", mdEnd.ToString("yyyy-MM-dd"))
         Dim rowIndex As New Dictionary(Of Integer, Integer)

@@ -40,7 +40,7 @@ Public Class RoomPhoto
 
     ''' <summary>The full path of the room's photo, or "" when the room has none.</summary>
     Public Function PhotoFile() As String
-        Dim oFile As Object = ControlData.Scalar("SELECT PhotoFile FROM RoomPhoto WHERE RoomID = @RoomID ORDER BY RoomPhotoID LIMIT 1", "@RoomID", miRoomID)
+        Dim oFile As Object = ControlData.Scalar("SELECT TOP 1 PhotoFile FROM RoomPhoto WHERE RoomID = @RoomID ORDER BY RoomPhotoID", "@RoomID", miRoomID)
         If oFile Is Nothing OrElse CStr(oFile).Trim() = "" Then Return ""
         Dim sShare As String = CStr(If(ControlData.Scalar("SELECT SharePath FROM SystemParam"), ""))
         Return Path.Combine(Path.Combine(sShare, "Photos"), CStr(oFile).Trim())

@@ -442,6 +442,15 @@ Friend NotInheritable Class SqlDialect
 
     Private Shared ReadOnly SqliteOwnTypes As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {"TEXT", "INTEGER", "REAL", "NUMERIC", "BLOB", "INT", "BIGINT", "FLOAT"}
 
+    ''' <summary>SQL Server's catalog views of the tables and columns, as SQLite reads its own catalog.</summary>
+    Private Shared ReadOnly InformationSchema As New Dictionary(Of String, String) From {
+        {"TABLES", "(SELECT name AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite%')"},
+        {"COLUMNS", "(SELECT m.name AS TABLE_NAME, p.name AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.type AS DATA_TYPE, " &
+                    "CASE p.""notnull"" WHEN 0 THEN 'YES' ELSE 'NO' END AS IS_NULLABLE, p.dflt_value AS COLUMN_DEFAULT " &
+                    "FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type IN ('table', 'view') AND m.name NOT LIKE 'sqlite%')"},
+        {"KEY_COLUMN_USAGE", "(SELECT 'PK_' || m.name AS CONSTRAINT_NAME, m.name AS TABLE_NAME, p.name AS COLUMN_NAME, p.pk AS ORDINAL_POSITION " &
+                             "FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table' AND p.pk > 0)"}}
+
     Private Shared ReadOnly DatePartFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {"DATEADD", "DATEDIFF", "DATEPART", "DATENAME", "DATEDIFF_BIG"}
 
     ''' <summary>Names, hints and functions, each where it stands.</summary>
@@ -477,7 +486,12 @@ Friend NotInheritable Class SqlDialect
             Select Case t.Kind
                 Case SqlTokenKind.Word
                     Dim w As String = t.Word
-                    If w.StartsWith("#") Then
+                    If w = "INFORMATION_SCHEMA" AndAlso nextNode IsNot Nothing AndAlso nextNode.IsOp(".") AndAlso InformationSchema.ContainsKey(WordAt(nodes, NextSig(nodes, j + 1))) Then
+                        Dim k As Integer = NextSig(nodes, j + 1)
+                        Dim view As List(Of SqlNode) = Nest(Tokenize(InformationSchema(nodes(k).Word)))
+                        nodes.RemoveRange(i, k - i + 1)
+                        nodes.InsertRange(i, view)
+                    ElseIf w.StartsWith("#") Then
                         nodes(i) = SqlNode.Leaf(SqlTokenKind.Name, "[" & t.Text & "]")
                     ElseIf w = "WITH" AndAlso nextNode IsNot Nothing AndAlso IsHintGroup(nextNode, True) Then
                         nodes.RemoveRange(i, j - i + 1)
@@ -644,8 +658,36 @@ Friend NotInheritable Class SqlDialect
         nodes.InsertRange(s, {SqlNode.Leaf(SqlTokenKind.Word, If(bTemp, "CREATE TEMP TABLE", "CREATE TABLE")), Sp(), target, Sp(), SqlNode.Leaf(SqlTokenKind.Word, "AS"), Sp()})
     End Sub
 
-    ''' <summary>SELECT TOP n ... becomes SELECT ... LIMIT n, at the end of the SELECT's level.</summary>
+    ''' <summary>
+    ''' SELECT TOP n ... becomes SELECT ... LIMIT n, at the end of the SELECT's level; ORDER BY ...
+    ''' OFFSET n ROWS [FETCH NEXT m ROWS ONLY] becomes LIMIT m (-1: all) OFFSET n.
+    ''' </summary>
     Private Shared Sub TopPass(ByVal nodes As List(Of SqlNode))
+        Dim o As Integer = nodes.FindIndex(Function(x) x.Word = "OFFSET")
+        If o >= 0 Then
+            Dim r As Integer = nodes.FindIndex(o, Function(x) x.Word = "ROWS" OrElse x.Word = "ROW")
+            If r > o Then
+                Dim skip As List(Of SqlNode) = nodes.GetRange(o + 1, r - o - 1)
+                Dim take As New List(Of SqlNode) From {SqlNode.Leaf(SqlTokenKind.Num, "-1")}
+                Dim e As Integer = r
+                Dim f As Integer = NextSig(nodes, r + 1)
+                If WordAt(nodes, f) = "FETCH" Then
+                    Dim n1 As Integer = NextSig(nodes, NextSig(nodes, f + 1) + 1)
+                    Dim r2 As Integer = nodes.FindIndex(n1, Function(x) x.Word = "ROWS" OrElse x.Word = "ROW")
+                    Dim only As Integer = NextSig(nodes, r2 + 1)
+                    If r2 > n1 AndAlso WordAt(nodes, only) = "ONLY" Then
+                        take = nodes.GetRange(n1, r2 - n1)
+                        e = only
+                    End If
+                End If
+                nodes.RemoveRange(o, e - o + 1)
+                Dim ins As New List(Of SqlNode) From {SqlNode.Leaf(SqlTokenKind.Word, "LIMIT"), Sp()}
+                ins.AddRange(take)
+                ins.AddRange({Sp(), SqlNode.Leaf(SqlTokenKind.Word, "OFFSET"), Sp()})
+                ins.AddRange(skip)
+                nodes.InsertRange(o, ins)
+            End If
+        End If
         For i As Integer = 0 To nodes.Count - 1
             If nodes(i).Word <> "SELECT" Then Continue For
             Dim k As Integer = NextSig(nodes, i + 1)

@@ -7,8 +7,8 @@ Public Class TouristTaxGeneralInfoRepository
     ''' <summary>The settings, or Nothing when the tourist tax was never set up.</summary>
     Public Function GetGeneralInfo() As TouristTaxGeneralInfo
         Dim dt As DataTable = DataAccess.Current.Query(
-            "SELECT g.*, a.Description AS AcctCodeDesc, a.Description2 AS AcctCodeDesc2, a.Description3 AS AcctCodeDesc3 " &
-            "FROM TouristTaxGeneralInfo g LEFT JOIN AccountingCode a ON a.AcctCodeID = g.AcctCodeID LIMIT 1")
+            "SELECT TOP 1 g.*, a.Description AS AcctCodeDesc, a.Description2 AS AcctCodeDesc2, a.Description3 AS AcctCodeDesc3 " &
+            "FROM TouristTaxGeneralInfo g LEFT JOIN AccountingCode a ON a.AcctCodeID = g.AcctCodeID")
         If dt.Rows.Count = 0 Then Return Nothing
         Dim dr As DataRow = dt.Rows(0)
         Return New TouristTaxGeneralInfo With {

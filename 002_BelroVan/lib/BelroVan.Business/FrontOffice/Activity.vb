@@ -75,12 +75,12 @@ Public NotInheritable Class Activity
         Return QueryDT("SELECT A.ActivityID, A.AcctCodeID, A.ActivityCode, A.Description, F.Description AS Frequency, A.StartDate, A.EndDate, " &
                        "T.Description AS Type, A.PerItemCharge AS ChargeItem, A.PerAdultCharge AS ChargeAdult, A.PerChildCharge AS ChargeChild, " &
                        "A.MinRentalPeriodInMins, A.MinRentalCharge, A.AdditionalIncrementPeriodInMins, A.AdditionalIncrementCharge, " &
-                       "CASE WHEN A.ActivityChargeTypeID = 2 THEN printf('%.2f / %.2f', IFNULL(A.PerAdultCharge, 0), IFNULL(A.PerChildCharge, 0)) " &
-                       "WHEN A.ActivityFrequencyID = 4 THEN printf('%.2f', IFNULL(A.MinRentalCharge, 0)) ELSE printf('%.2f', IFNULL(A.PerItemCharge, 0)) END AS Charge, " &
+                       "CASE WHEN A.ActivityChargeTypeID = 2 THEN FORMAT(ISNULL(A.PerAdultCharge, 0), '0.00') + ' / ' + FORMAT(ISNULL(A.PerChildCharge, 0), '0.00') " &
+                       "WHEN A.ActivityFrequencyID = 4 THEN FORMAT(ISNULL(A.MinRentalCharge, 0), '0.00') ELSE FORMAT(ISNULL(A.PerItemCharge, 0), '0.00') END AS Charge, " &
                        "A.InternalComment, A.RevolvingDuration, A.AllowCashCustomers " &
                        "FROM Activity A LEFT JOIN ActivityFrequency F ON F.ActivityFrequencyID = A.ActivityFrequencyID " &
                        "LEFT JOIN ActivityChargeType T ON T.ActivityChargeTypeID = A.ActivityChargeTypeID " &
-                       "WHERE (A.StartDate IS NULL OR date(A.StartDate) <= date(@To)) AND (A.EndDate IS NULL OR date(A.EndDate) >= date(@From)) " &
+                       "WHERE (A.StartDate IS NULL OR CONVERT(date, A.StartDate) <= CONVERT(date, @To)) AND (A.EndDate IS NULL OR CONVERT(date, A.EndDate) >= CONVERT(date, @From)) " &
                        "ORDER BY A.Description", "Activity", P("@From", dArrival.Date), P("@To", dDeparture.Date))
     End Function
 
@@ -135,8 +135,8 @@ Public NotInheritable Class Activity
         If dTo = Date.MinValue OrElse dTo <= dFrom Then dTo = If(ToDate(dEndDate) > dFrom, ToDate(dEndDate), dFrom.Date.AddDays(1))
         If Not OfferedOn(drAct, dFrom.Date) Then Return 0
         Dim iBooked As Integer = 0
-        Dim dtBooked As DataTable = QueryDT("SELECT ResActivityDetailID, StartDate, EndDate, StartTime, EndTime, IFNULL(Items, 0) AS Items, " &
-                                            "IFNULL(Adults, 0) AS Adults, IFNULL(Children, 0) AS Children FROM ResActivityDetail " &
+        Dim dtBooked As DataTable = QueryDT("SELECT ResActivityDetailID, StartDate, EndDate, StartTime, EndTime, ISNULL(Items, 0) AS Items, " &
+                                            "ISNULL(Adults, 0) AS Adults, ISNULL(Children, 0) AS Children FROM ResActivityDetail " &
                                             "WHERE ActivityID = @A AND ResActivityDetailID <> @D", "ResActivityDetail",
                                             P("@A", iActivityID), P("@D", iResActivityDetailID))
         For Each dr As DataRow In dtBooked.Rows
@@ -227,7 +227,7 @@ Public NotInheritable Class Activity
     ''' (RevTax); none for a tax-exempt reservation (TaxStatus not 0).
     ''' </summary>
     Public Shared Function CalcActivityTax(ByVal iActivityID As Integer, ByVal dSubTotal As Double, ByVal iResID As Integer, ByVal iGroupID As Integer) As Double
-        If iResID > 0 AndAlso ScalarInt("SELECT IFNULL(TaxStatus, 0) FROM Reservation WHERE ResID = @R", P("@R", iResID)) <> 0 Then Return 0
+        If iResID > 0 AndAlso ScalarInt("SELECT ISNULL(TaxStatus, 0) FROM Reservation WHERE ResID = @R", P("@R", iResID)) <> 0 Then Return 0
         Dim o As Object = Scalar("SELECT SUM(T.TaxPercent) FROM RevTax T JOIN Activity A ON T.RevAcctCodeID = A.AcctCodeID WHERE A.ActivityID = @A", P("@A", iActivityID))
         If o Is Nothing Then Return 0
         Return Math.Round(dSubTotal * CDbl(o) / 100, 2, MidpointRounding.AwayFromZero)
@@ -235,8 +235,8 @@ Public NotInheritable Class Activity
 
     ''' <summary>The most units booked in one slot of the activity by the bookings not yet posted (0 when none).</summary>
     Public Shared Function GetMaxReservedCountForActv(ByVal iActivityID As Integer) As Integer
-        Dim dtBooked As DataTable = QueryDT("SELECT StartDate, EndDate, StartTime, EndTime, IFNULL(Items, 0) AS Items, IFNULL(Adults, 0) AS Adults, " &
-                                            "IFNULL(Children, 0) AS Children FROM ResActivityDetail WHERE ActivityID = @A AND PostedDate IS NULL",
+        Dim dtBooked As DataTable = QueryDT("SELECT StartDate, EndDate, StartTime, EndTime, ISNULL(Items, 0) AS Items, ISNULL(Adults, 0) AS Adults, " &
+                                            "ISNULL(Children, 0) AS Children FROM ResActivityDetail WHERE ActivityID = @A AND PostedDate IS NULL",
                                             "ResActivityDetail", P("@A", iActivityID))
         Dim iMax As Integer = 0
         For Each dr As DataRow In dtBooked.Rows

@@ -15,11 +15,11 @@ Partial Public NotInheritable Class Concierge
         Dim sWhere As New List(Of String)
         Dim lst As New List(Of SqlClient.SqlParameter)
         If dPostFrom.Year > 1 Then
-            sWhere.Add("date(PostedDate) BETWEEN date(@PF) AND date(@PT)")
+            sWhere.Add("CONVERT(date, PostedDate) BETWEEN CONVERT(date, @PF) AND CONVERT(date, @PT)")
             lst.Add(P("@PF", SqlDate(dPostFrom))) : lst.Add(P("@PT", SqlDate(dPostThru)))
         End If
         If dEffFrom.Year > 1 Then
-            sWhere.Add("date(EffectiveFrom) <= date(@ET) AND date(EffectiveThru) >= date(@EF)")
+            sWhere.Add("CONVERT(date, EffectiveFrom) <= CONVERT(date, @ET) AND CONVERT(date, EffectiveThru) >= CONVERT(date, @EF)")
             lst.Add(P("@EF", SqlDate(dEffFrom))) : lst.Add(P("@ET", SqlDate(dEffThru)))
         End If
         If iRecmTypeID > 0 Then sWhere.Add("RecommendationTypeID = @Type") : lst.Add(P("@Type", iRecmTypeID))

@@ -55,7 +55,7 @@ Friend Module FrontOfficeDb
     ''' <summary>The column names of a table of the database.</summary>
     Friend Function TableColumns(ByVal sTable As String) As List(Of String)
         Dim lst As New List(Of String)
-        For Each r As DataRow In Db.ExecSQLReturnDT("PRAGMA table_info([" & sTable & "])", Nothing, "Columns").Rows
+        For Each r As DataRow In Db.ExecSQLReturnDT("SELECT COLUMN_NAME AS name FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = '" & sTable & "' ORDER BY ORDINAL_POSITION", Nothing, "Columns").Rows
             lst.Add(CStr(r("name")))
         Next
         Return lst
@@ -97,7 +97,7 @@ Friend Module FrontOfficeDb
                     End If
                     SyncLock Db
                         Exec(sSQL, oPars.ToArray())
-                        Dim lNew As Long = CLng(Scalar("SELECT last_insert_rowid()"))
+                        Dim lNew As Long = CLng(Scalar("SELECT @@IDENTITY"))
                         If dt.Columns.Contains(sKey) AndAlso (IsDBNull(r(sKey)) OrElse CLng(r(sKey)) <= 0) Then
                             Dim bRO As Boolean = dt.Columns(sKey).ReadOnly
                             dt.Columns(sKey).ReadOnly = False
@@ -128,7 +128,9 @@ Friend Module FrontOfficeDb
 
     ''' <summary>The key column of a table: its INTEGER PRIMARY KEY, else the first column.</summary>
     Friend Function KeyColumn(ByVal sTable As String) As String
-        Dim dt As DataTable = Db.ExecSQLReturnDT("PRAGMA table_info([" & sTable & "])", Nothing, "Columns")
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT C.COLUMN_NAME AS name, CASE WHEN K.COLUMN_NAME IS NULL THEN 0 ELSE K.ORDINAL_POSITION END AS pk FROM INFORMATION_SCHEMA.COLUMNS C " &
+                                                 "LEFT JOIN INFORMATION_SCHEMA.KEY_COLUMN_USAGE K ON K.TABLE_NAME = C.TABLE_NAME AND K.COLUMN_NAME = C.COLUMN_NAME " &
+                                                 "WHERE C.TABLE_NAME = '" & sTable & "' ORDER BY C.ORDINAL_POSITION", Nothing, "Columns")
         For Each r As DataRow In dt.Rows
             If CInt(r("pk")) = 1 Then Return CStr(r("name"))
         Next

@@ -34,8 +34,8 @@ Partial Public NotInheritable Class HSKP
         Exec("UPDATE Room SET HskpStatus = 1 WHERE HskpStatus IS NULL OR HskpStatus = 0")
         Dim sDay As String = SqlDate(Today())
         For Each r As DataRow In QueryDT("SELECT DISTINCT R.RoomID FROM Reservation R JOIN Room ON Room.RoomID = R.RoomID WHERE R.ResStatusID = 1 " &
-                                         "AND date(R.ArrivalDate) < date(@D) AND Room.HskpStatus IN (1, 3) AND NOT EXISTS (SELECT 1 FROM RoomStatusHistory H " &
-                                         "WHERE H.RoomID = R.RoomID AND date(H.ChangedDate) = date(@D))", "Room", P("@D", sDay)).Rows
+                                         "AND CONVERT(date, R.ArrivalDate) < CONVERT(date, @D) AND Room.HskpStatus IN (1, 3) AND NOT EXISTS (SELECT 1 FROM RoomStatusHistory H " &
+                                         "WHERE H.RoomID = R.RoomID AND CONVERT(date, H.ChangedDate) = CONVERT(date, @D))", "Room", P("@D", sDay)).Rows
             HSKPUpdateCleanStatus(CInt(r("RoomID")), eCleanStatus.Dirty)
         Next
     End Sub
@@ -66,8 +66,8 @@ Partial Public NotInheritable Class HSKP
         Dim sSQL As String =
             "SELECT Room.RoomID, Room.RoomNumber AS Room, " & STATUS_LETTER & " AS CleanStatus, " &
             "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1) THEN 1 ELSE 0 END AS StayOverFlag, " &
-            "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND date(R.DepartureDate) <= date(@D)) THEN 1 ELSE 0 END AS DueOutFlag, " &
-            "IFNULL((SELECT A.MaidID FROM HSKPMaidAssignment A WHERE A.RoomID = Room.RoomID AND date(A.AssignDate) = date(@D) LIMIT 1), 0) AS MaidID, " &
+            "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND CONVERT(date, R.DepartureDate) <= CONVERT(date, @D)) THEN 1 ELSE 0 END AS DueOutFlag, " &
+            "ISNULL((SELECT TOP 1 A.MaidID FROM HSKPMaidAssignment A WHERE A.RoomID = Room.RoomID AND CONVERT(date, A.AssignDate) = CONVERT(date, @D)), 0) AS MaidID, " &
             "Room.RoomTypeID, Room.SectionID FROM Room"
         If iMaidID > 0 Then sSQL = "SELECT * FROM (" & sSQL & ") WHERE MaidID = @Maid"
         Return QueryDT(sSQL & " ORDER BY Room", "HSKPRoomStatus", P("@D", SqlDate(Today())), P("@Maid", iMaidID))
@@ -80,12 +80,12 @@ Partial Public NotInheritable Class HSKP
 
     ''' <summary>The reservation checked in to the room (0 when it is vacant).</summary>
     Public Shared Function ResIDFromRoomID(ByVal iRoomID As Integer) As Integer
-        Return ScalarInt("SELECT ResID FROM Reservation WHERE RoomID = @Room AND ResStatusID = 1 ORDER BY ArrivalDate DESC LIMIT 1", P("@Room", iRoomID))
+        Return ScalarInt("SELECT TOP 1 ResID FROM Reservation WHERE RoomID = @Room AND ResStatusID = 1 ORDER BY ArrivalDate DESC", P("@Room", iRoomID))
     End Function
 
     ''' <summary>The reservation that arrives in the room today and is not checked in yet (0 when none).</summary>
     Public Shared Function ArrivingResIDFromRoomID(ByVal iRoomID As Integer) As Integer
-        Return ScalarInt("SELECT ResID FROM Reservation WHERE RoomID = @Room AND ResStatusID IN (3, 4) AND date(ArrivalDate) = date(@D) LIMIT 1",
+        Return ScalarInt("SELECT TOP 1 ResID FROM Reservation WHERE RoomID = @Room AND ResStatusID IN (3, 4) AND CONVERT(date, ArrivalDate) = CONVERT(date, @D)",
                          P("@Room", iRoomID), P("@D", SqlDate(Today())))
     End Function
 
@@ -99,13 +99,13 @@ Partial Public NotInheritable Class HSKP
 
     ''' <summary>Whether a maid has the room today.</summary>
     Public Shared Function HSKPIsMaidAssignedToday(ByVal iRoomID As Integer) As Boolean
-        Return ScalarInt("SELECT COUNT(*) FROM HSKPMaidAssignment WHERE RoomID = @Room AND date(AssignDate) = date(@D)",
+        Return ScalarInt("SELECT COUNT(*) FROM HSKPMaidAssignment WHERE RoomID = @Room AND CONVERT(date, AssignDate) = CONVERT(date, @D)",
                          P("@Room", iRoomID), P("@D", SqlDate(Today()))) > 0
     End Function
 
     ''' <summary>The assignment of the room to the maid today (0 when there is none).</summary>
     Public Shared Function HSKPMaidAssignmentID(ByVal iRoomID As Integer, ByVal iMaidID As Integer) As Integer
-        Return ScalarInt("SELECT MaidAssignmentID FROM HSKPMaidAssignment WHERE RoomID = @Room AND MaidID = @Maid AND date(AssignDate) = date(@D)",
+        Return ScalarInt("SELECT MaidAssignmentID FROM HSKPMaidAssignment WHERE RoomID = @Room AND MaidID = @Maid AND CONVERT(date, AssignDate) = CONVERT(date, @D)",
                          P("@Room", iRoomID), P("@Maid", iMaidID), P("@D", SqlDate(Today())))
     End Function
 

@@ -47,23 +47,23 @@ Partial Public NotInheritable Class HSKP
     Public Shared Function HSKPMaidInstToPrint(ByVal dDate As Date, ByVal iMaidID As Object) As DataTable
         Dim iMaid As Integer = If(iMaidID Is Nothing OrElse IsDBNull(iMaidID) OrElse Not IsNumeric(iMaidID), 0, Math.Max(0, CInt(iMaidID)))
         Return QueryDT("SELECT A.MaidAssignmentID, A.MaidAssignmentID AS HSKPMaidAssignmentID, A.SpecialInst, Room.RoomNumber AS Room, " & STATUS_LETTER & " AS Status, " &
-                       "TRIM(IFNULL(E.FirstName, '') || ' ' || IFNULL(E.LastName, '')) AS Maid, " &
-                       "CASE WHEN R.ResID IS NULL THEN '' WHEN date(R.DepartureDate) <= date(@D) THEN 'Check Out' ELSE 'Stay Over' END AS Service, " &
-                       "(SELECT IFNULL(T.OverrideRate, T.RoomRate) FROM ResRateTier T WHERE T.ResID = R.ResID AND date(T.TierDate) = date(@D)) AS Rate, " &
-                       "CASE WHEN R.ResID IS NULL THEN '' ELSE IFNULL(R.Adults, 0) || '/' || IFNULL(R.Kids, 0) END AS AC, " &
+                       "LTRIM(RTRIM(ISNULL(E.FirstName, '') + ' ' + ISNULL(E.LastName, ''))) AS Maid, " &
+                       "CASE WHEN R.ResID IS NULL THEN '' WHEN CONVERT(date, R.DepartureDate) <= CONVERT(date, @D) THEN 'Check Out' ELSE 'Stay Over' END AS Service, " &
+                       "(SELECT ISNULL(T.OverrideRate, T.RoomRate) FROM ResRateTier T WHERE T.ResID = R.ResID AND CONVERT(date, T.TierDate) = CONVERT(date, @D)) AS Rate, " &
+                       "CASE WHEN R.ResID IS NULL THEN '' ELSE CONVERT(varchar(5), ISNULL(R.Adults, 0)) + '/' + CONVERT(varchar(5), ISNULL(R.Kids, 0)) END AS AC, " &
                        "R.ArrivalDate, R.DepartureDate, X1.Description AS ExtraOne, X2.Description AS ExtraTwo " &
                        "FROM HSKPMaidAssignment A JOIN Room ON Room.RoomID = A.RoomID LEFT JOIN SecEmployee E ON E.EmployeeID = A.MaidID " &
-                       "LEFT JOIN Reservation R ON R.ResID = (SELECT R2.ResID FROM Reservation R2 WHERE R2.RoomID = A.RoomID AND R2.ResStatusID = 1 ORDER BY R2.ArrivalDate DESC LIMIT 1) " &
+                       "LEFT JOIN Reservation R ON R.ResID = (SELECT TOP 1 R2.ResID FROM Reservation R2 WHERE R2.RoomID = A.RoomID AND R2.ResStatusID = 1 ORDER BY R2.ArrivalDate DESC) " &
                        "LEFT JOIN AccountingCode X1 ON X1.AcctCodeID = R.ExtraOneID LEFT JOIN AccountingCode X2 ON X2.AcctCodeID = R.ExtraTwoID " &
-                       "WHERE date(A.AssignDate) = date(@D) AND (@Maid = 0 OR A.MaidID = @Maid) ORDER BY Room.RoomNumber", "HSKPMaidAssignment",
+                       "WHERE CONVERT(date, A.AssignDate) = CONVERT(date, @D) AND (@Maid = 0 OR A.MaidID = @Maid) ORDER BY Room.RoomNumber", "HSKPMaidAssignment",
                        P("@D", SqlDate(dDate)), P("@Maid", iMaid))
     End Function
 
     ''' <summary>The rooms the maids were given from sStart to sEnd (one maid, one room, or 0 for all), by date and room.</summary>
     Public Shared Function HSKP_ServiceHistoryReport(ByVal sStart As String, ByVal sEnd As String, ByVal iMaidID As Integer, ByVal iRoomID As Integer) As DataTable
-        Return QueryDT("SELECT A.AssignDate, Room.RoomNumber, TRIM(IFNULL(E.FirstName, '') || ' ' || IFNULL(E.LastName, '')) AS Maid, A.SpecialInst " &
+        Return QueryDT("SELECT A.AssignDate, Room.RoomNumber, LTRIM(RTRIM(ISNULL(E.FirstName, '') + ' ' + ISNULL(E.LastName, ''))) AS Maid, A.SpecialInst " &
                        "FROM HSKPMaidAssignment A JOIN Room ON Room.RoomID = A.RoomID LEFT JOIN SecEmployee E ON E.EmployeeID = A.MaidID " &
-                       "WHERE date(A.AssignDate) BETWEEN date(@From) AND date(@To) AND (@Maid = 0 OR A.MaidID = @Maid) AND (@Room = 0 OR A.RoomID = @Room) " &
+                       "WHERE CONVERT(date, A.AssignDate) BETWEEN CONVERT(date, @From) AND CONVERT(date, @To) AND (@Maid = 0 OR A.MaidID = @Maid) AND (@Room = 0 OR A.RoomID = @Room) " &
                        "ORDER BY A.AssignDate, Room.RoomNumber", "HSKPServiceHistory",
                        P("@From", SqlDate(CDate(sStart))), P("@To", SqlDate(CDate(sEnd))), P("@Maid", iMaidID), P("@Room", iRoomID))
     End Function
@@ -73,7 +73,7 @@ Partial Public NotInheritable Class HSKP
         Return QueryDT("SELECT H.ChangedDate, Room.RoomNumber, S.Description AS Status, E.EmpLogIn AS ChangedBy " &
                        "FROM RoomStatusHistory H JOIN Room ON Room.RoomID = H.RoomID LEFT JOIN RoomStatus S ON S.RoomStatusID = H.HskpStatus " &
                        "LEFT JOIN SecEmployee E ON E.EmployeeID = H.ChangedByID " &
-                       "WHERE date(H.ChangedDate) BETWEEN date(@From) AND date(@To) AND (@Status = 0 OR H.HskpStatus = @Status) AND (@Room = 0 OR H.RoomID = @Room) " &
+                       "WHERE CONVERT(date, H.ChangedDate) BETWEEN CONVERT(date, @From) AND CONVERT(date, @To) AND (@Status = 0 OR H.HskpStatus = @Status) AND (@Room = 0 OR H.RoomID = @Room) " &
                        "ORDER BY H.ChangedDate, Room.RoomNumber", "HSKPRoomStatusHistory",
                        P("@From", SqlDate(CDate(sStart))), P("@To", SqlDate(CDate(sEnd)).Substring(0, 10) & " 23:59:59"), P("@Status", iStatusID), P("@Room", iRoomID))
     End Function
@@ -84,12 +84,12 @@ Partial Public NotInheritable Class HSKP
     ''' </summary>
     Public Shared Function HSKPRoomStatusReport(ByVal dDate As Date, ByVal iMaidID As Integer) As DataTable
         Return QueryDT("SELECT Room.RoomNumber AS Room, T.RoomType, " & STATUS_LETTER & " AS CleanStatus, " &
-                       "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND date(R.ArrivalDate) <= date(@D) AND date(R.DepartureDate) > date(@D)) THEN 'O' ELSE 'V' END AS Occupancy, " &
-                       "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND date(R.DepartureDate) = date(@D)) THEN 1 ELSE 0 END AS DueOut, " &
-                       "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID IN (3, 4) AND date(R.ArrivalDate) = date(@D)) THEN 1 ELSE 0 END AS Arriving, " &
-                       "TRIM(IFNULL(E.FirstName, '') || ' ' || IFNULL(E.LastName, '')) AS Maid " &
+                       "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, R.DepartureDate) > CONVERT(date, @D)) THEN 'O' ELSE 'V' END AS Occupancy, " &
+                       "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND CONVERT(date, R.DepartureDate) = CONVERT(date, @D)) THEN 1 ELSE 0 END AS DueOut, " &
+                       "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID IN (3, 4) AND CONVERT(date, R.ArrivalDate) = CONVERT(date, @D)) THEN 1 ELSE 0 END AS Arriving, " &
+                       "LTRIM(RTRIM(ISNULL(E.FirstName, '') + ' ' + ISNULL(E.LastName, ''))) AS Maid " &
                        "FROM Room LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = Room.RoomTypeID " &
-                       "LEFT JOIN HSKPMaidAssignment A ON A.RoomID = Room.RoomID AND date(A.AssignDate) = date(@D) LEFT JOIN SecEmployee E ON E.EmployeeID = A.MaidID " &
+                       "LEFT JOIN HSKPMaidAssignment A ON A.RoomID = Room.RoomID AND CONVERT(date, A.AssignDate) = CONVERT(date, @D) LEFT JOIN SecEmployee E ON E.EmployeeID = A.MaidID " &
                        "WHERE (@Maid = 0 OR A.MaidID = @Maid) ORDER BY Room.RoomNumber", "HSKPRoomStatus", P("@D", SqlDate(dDate)), P("@Maid", iMaidID))
     End Function
 

@@ -15,7 +15,7 @@ Partial Public NotInheritable Class HSKP
 
     ''' <summary>The room types (RoomTypeID, RoomType, Description), in their order.</summary>
     Public Shared Function HSKPSetup_RoomType() As DataTable
-        Return QueryDT("SELECT RoomTypeID, RoomType, Description FROM RoomTypeConfig ORDER BY IFNULL(SortOrder, RoomTypeID), RoomType", "RoomTypeConfig")
+        Return QueryDT("SELECT RoomTypeID, RoomType, Description FROM RoomTypeConfig ORDER BY ISNULL(SortOrder, RoomTypeID), RoomType", "RoomTypeConfig")
     End Function
 
     ''' <summary>
@@ -25,7 +25,7 @@ Partial Public NotInheritable Class HSKP
     Public Shared Function HSKPSetup_SupplyUsage() As DataTable
         Return QueryDT("SELECT T.RoomTypeID, T.RoomType, I.HSKPItemID, I.HSKPItem, U.HSKPSupplyUsageID, U.NumberForStayOver, U.NumberForCO " &
                        "FROM RoomTypeConfig T CROSS JOIN HSKPItem I LEFT JOIN HSKPSupplyUsage U ON U.RoomTypeID = T.RoomTypeID AND U.HSKPItemID = I.HSKPItemID " &
-                       "ORDER BY I.HSKPItem, IFNULL(T.SortOrder, T.RoomTypeID)", "HSKPSupplyUsage")
+                       "ORDER BY I.HSKPItem, ISNULL(T.SortOrder, T.RoomTypeID)", "HSKPSupplyUsage")
     End Function
 
     ''' <summary>The usage rows themselves, to change and save with UpdateDT.</summary>
@@ -39,7 +39,7 @@ Partial Public NotInheritable Class HSKP
     ''' </summary>
     Public Shared Function HSKPSetup_TimeUsageDisplay() As DataTable
         Return QueryDT("SELECT U.HSKPTimeUsageID, T.RoomTypeID, T.RoomType, U.MinForStayOver, U.MinForCO FROM RoomTypeConfig T " &
-                       "LEFT JOIN HSKPTimeUsage U ON U.RoomTypeID = T.RoomTypeID ORDER BY IFNULL(T.SortOrder, T.RoomTypeID), T.RoomType", "HSKPTimeUsage")
+                       "LEFT JOIN HSKPTimeUsage U ON U.RoomTypeID = T.RoomTypeID ORDER BY ISNULL(T.SortOrder, T.RoomTypeID), T.RoomType", "HSKPTimeUsage")
     End Function
 
     ''' <summary>The minutes rows themselves, to change and save with UpdateDT.</summary>

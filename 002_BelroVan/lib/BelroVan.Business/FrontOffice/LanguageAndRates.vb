@@ -22,7 +22,7 @@ Partial Public NotInheritable Class Reservation
     ''' plus the extra person charge for each person above two. 0 when the night has no rate.
     ''' </summary>
     Public Shared Function GetRateByTier(ByVal dDate As Object, ByVal iRoomTypeID As Integer, ByVal iPersons As Integer, ByVal iTierLevel As Object) As Decimal
-        Dim dt As DataTable = QueryDT("SELECT Rate, IFNULL(ExtraPerson, 0) AS ExtraPerson FROM RoomRate WHERE RoomTypeID = @RT AND date(RateDate) = date(@D) AND TierLevel = @Tier",
+        Dim dt As DataTable = QueryDT("SELECT Rate, ISNULL(ExtraPerson, 0) AS ExtraPerson FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D) AND TierLevel = @Tier",
                                       "RoomRate", P("@RT", iRoomTypeID), P("@D", SqlDate(CDate(dDate))), P("@Tier", CInt(iTierLevel)))
         If dt.Rows.Count = 0 Then Return 0
         Return CDec(dt.Rows(0)("Rate")) + CDec(dt.Rows(0)("ExtraPerson")) * Math.Max(0, iPersons - 2)

@@ -18,7 +18,7 @@ Public NotInheritable Class PBX
     ''' </summary>
     Public Shared Function PBXMessages(ByVal sResFolioID As Object, ByVal sWhere As String) As DataTable
         Dim sSQL As String =
-            "SELECT * FROM (SELECT M.ResMsgID, M.ResFolioID, M.Message, M.MsgDate, strftime('%H:%M', M.MsgDate) AS [Time], E.EmpLogIn AS Clerk, " &
+            "SELECT * FROM (SELECT M.ResMsgID, M.ResFolioID, M.Message, M.MsgDate, CONVERT(varchar(5), M.MsgDate, 108) AS [Time], E.EmpLogIn AS Clerk, " &
             "CAST(0 AS bit) AS MarkAsRead, M.ReadDate, R.EmpLogIn AS ReadBy, M.ResID, M.EnteredByID, M.ReadByID FROM ResMessages M " &
             "LEFT JOIN SecEmployee E ON E.EmployeeID = M.EnteredByID LEFT JOIN SecEmployee R ON R.EmployeeID = M.ReadByID) " &
             If(Trim(sWhere & "") = "", "WHERE", Trim(sWhere) & " AND") & " ResFolioID = @RSF ORDER BY MsgDate"
@@ -31,7 +31,7 @@ Public NotInheritable Class PBX
     End Sub
 
     Private Const WAKEUP_SELECT As String =
-        "SELECT W.WakeUpCallID, W.RoomID, W.ResID, W.WakeUpDate, strftime('%H:%M', W.WakeUpDate) AS WakeUpTime, R.RoomNumber, W.EnteredBy, " &
+        "SELECT W.WakeUpCallID, W.RoomID, W.ResID, W.WakeUpDate, CONVERT(varchar(5), W.WakeUpDate, 108) AS WakeUpTime, R.RoomNumber, W.EnteredBy, " &
         "E.EmpLogIn AS EnteredByName, W.EnteredDate FROM PBXWakeupCalls W LEFT JOIN Room R ON R.RoomID = W.RoomID LEFT JOIN SecEmployee E ON E.EmployeeID = W.EnteredBy"
 
     ''' <summary>
@@ -45,7 +45,7 @@ Public NotInheritable Class PBX
     ''' <summary>The wake-up calls for the summary list: date, time, room, who entered them and when, then the IDs.</summary>
     Public Shared Function PBXWakeUpCallsFormatted(ByVal iRoomID As Integer, ByVal sWhere As String) As DataTable
         Dim sSelect As String =
-            "SELECT date(W.WakeUpDate) AS WakeUpDay, strftime('%H:%M', W.WakeUpDate) AS WakeUpTime, R.RoomNumber, W.EnteredDate, E.EmpLogIn AS EnteredByName, " &
+            "SELECT CONVERT(date, W.WakeUpDate) AS WakeUpDay, CONVERT(varchar(5), W.WakeUpDate, 108) AS WakeUpTime, R.RoomNumber, W.EnteredDate, E.EmpLogIn AS EnteredByName, " &
             "W.WakeUpCallID, W.RoomID, W.ResID, W.WakeUpDate FROM PBXWakeupCalls W LEFT JOIN Room R ON R.RoomID = W.RoomID LEFT JOIN SecEmployee E ON E.EmployeeID = W.EnteredBy"
         Return QueryDT(WakeUpSQL(sSelect, iRoomID, sWhere), "PBXWakeUpCalls", P("@Room", iRoomID))
     End Function
@@ -66,7 +66,7 @@ Public NotInheritable Class PBX
     Public Shared Function AddNewWakeUpCall(ByVal dWakeUp As Date, ByVal iRoomID As Integer, ByVal iEmployeeID As Integer, ByVal dEntered As Date, ByVal iResID As Integer) As Integer
         If Exec("INSERT INTO PBXWakeupCalls (WakeUpDate, RoomID, EnteredBy, EnteredDate, ResID) VALUES (@Wake, @Room, @Emp, @Entered, @ResID)",
                 P("@Wake", dWakeUp), P("@Room", iRoomID), P("@Emp", iEmployeeID), P("@Entered", dEntered), P("@ResID", iResID)) = 0 Then Return 0
-        Return ScalarInt("SELECT last_insert_rowid()")
+        Return ScalarInt("SELECT @@IDENTITY")
     End Function
 
     ''' <summary>Whether the guest checked in to the room asked not to be disturbed.</summary>
@@ -91,7 +91,7 @@ Public NotInheritable Class PBX
 
     ''' <summary>The guests' folios with the columns the filters name (LastName, ConfirmationNumber, GroupName, GroupID).</summary>
     Private Const FOLIO_SOURCE As String =
-        "SELECT G.LastName || ', ' || IFNULL(G.FirstName, '') AS [Name], R.ArrivalDate, R.DepartureDate, R.ResID AS ConfirmationNumber, R.GroupID, GA.GroupName, " &
+        "SELECT G.LastName + ', ' + ISNULL(G.FirstName, '') AS [Name], R.ArrivalDate, R.DepartureDate, R.ResID AS ConfirmationNumber, R.GroupID, GA.GroupName, " &
         "R.MultiRoomRes, CASE WHEN S.FolioNumber = 'A' THEN 0 ELSE 1 END AS Share, R.Comments, RT.RoomType, Room.RoomNumber, S.FolioNumber, ST.ResStatus AS Status, " &
         "R.ResID, G.LastName, S.ResStatusID FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN GuestHistory G ON G.GuestHistoryID = S.GuestHistoryID " &
         "LEFT JOIN Room ON Room.RoomID = R.RoomID LEFT JOIN RoomTypeConfig RT ON RT.RoomTypeID = R.RoomTypeID LEFT JOIN ResStatus ST ON ST.ResStatusID = S.ResStatusID " &
@@ -107,19 +107,19 @@ Public NotInheritable Class PBX
     ''' <summary>The folios arriving from dFrom to dTo that are not canceled.</summary>
     Public Shared Function PBXArrivalInfobyDate(ByVal dFrom As Date, ByVal dTo As Date, ByVal sFilter As String) As DataTable
         Return FolioList("[Name], ArrivalDate AS Arriving, ConfirmationNumber, GroupID, MultiRoomRes AS Multi, Share, Comments, RoomType, RoomNumber AS Room, FolioNumber AS Folio, Status, ResID",
-                         "date(ArrivalDate) >= date(@From) AND date(ArrivalDate) <= date(@To) AND ResStatusID <> 5", dFrom, dTo, sFilter, "LastName, ArrivalDate")
+                         "CONVERT(date, ArrivalDate) >= CONVERT(date, @From) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @To) AND ResStatusID <> 5", dFrom, dTo, sFilter, "LastName, ArrivalDate")
     End Function
 
     ''' <summary>The folios departing from dFrom to dTo that are in the house or still to come.</summary>
     Public Shared Function PBXDepartureInfobyDate(ByVal dFrom As Date, ByVal dTo As Date, ByVal sFilter As String) As DataTable
         Return FolioList("[Name], DepartureDate AS Departing, GroupID, MultiRoomRes AS Multi, Share, Comments, RoomType, RoomNumber AS Room, FolioNumber AS Folio, Status, ResID",
-                         "date(DepartureDate) >= date(@From) AND date(DepartureDate) <= date(@To) AND ResStatusID IN (1, 3, 4)", dFrom, dTo, sFilter, "LastName, DepartureDate")
+                         "CONVERT(date, DepartureDate) >= CONVERT(date, @From) AND CONVERT(date, DepartureDate) <= CONVERT(date, @To) AND ResStatusID IN (1, 3, 4)", dFrom, dTo, sFilter, "LastName, DepartureDate")
     End Function
 
     ''' <summary>The folios of the groups staying from dFrom to dTo.</summary>
     Public Shared Function PBXGroupInfobyDate(ByVal dFrom As Date, ByVal dTo As Date, ByVal sFilter As String) As DataTable
         Return FolioList("[Name], ArrivalDate AS Arriving, DepartureDate AS Departing, ConfirmationNumber, GroupID, Comments, Status, RoomNumber AS Room, FolioNumber AS Folio, ResID",
-                         "GroupID IS NOT NULL AND date(ArrivalDate) <= date(@To) AND date(DepartureDate) >= date(@From) AND ResStatusID <> 5", dFrom, dTo, sFilter, "GroupName, LastName")
+                         "GroupID IS NOT NULL AND CONVERT(date, ArrivalDate) <= CONVERT(date, @To) AND CONVERT(date, DepartureDate) >= CONVERT(date, @From) AND ResStatusID <> 5", dFrom, dTo, sFilter, "GroupName, LastName")
     End Function
 
 End Class

@@ -246,9 +246,9 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>" (by EmpLogIn on date)" of the log line that canceled the reservation; "" when none is logged.</summary>
     Public Shared Function ReverseRes(ByVal iResID As Integer) As String
-        Dim dt As DataTable = QueryDT("SELECT L.ModDate, E.EmpLogIn FROM ResModLog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.ModByID " &
+        Dim dt As DataTable = QueryDT("SELECT TOP 1 L.ModDate, E.EmpLogIn FROM ResModLog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.ModByID " &
                                       "WHERE L.ResID = @ResID AND (L.FieldName LIKE 'Cancel%' OR L.NewValue LIKE 'CXL%' OR L.NewValue LIKE 'Cancel%') " &
-                                      "ORDER BY L.ModDate DESC LIMIT 1", "ResModLog", P("@ResID", iResID))
+                                      "ORDER BY L.ModDate DESC", "ResModLog", P("@ResID", iResID))
         If dt.Rows.Count = 0 Then Return ""
         Return " (" & Trim(dt.Rows(0)("EmpLogIn") & "") & " " & Format(CDate(dt.Rows(0)("ModDate")), VM_Date.VM_DateInfo.dtShortFormat & " HH:mm") & ")"
     End Function
@@ -299,7 +299,7 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>The folios (ResSubFolioID, FolioNumber, ResID) staying in the room today: checked in, or arriving and not canceled.</summary>
     Public Shared Function ResSubFolioList(ByVal iRoomID As Integer) As DataTable
         Return QueryDT("SELECT S.ResSubFolioID, S.FolioNumber, S.ResID FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID " &
-                       "WHERE R.RoomID = @Room AND S.ResStatusID IN (1, 3, 4) AND date(R.ArrivalDate) <= date(@D) AND date(R.DepartureDate) > date(@D) " &
+                       "WHERE R.RoomID = @Room AND S.ResStatusID IN (1, 3, 4) AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, R.DepartureDate) > CONVERT(date, @D) " &
                        "ORDER BY S.ResID, S.FolioNumber", "ReservationSubFolio", P("@Room", iRoomID), P("@D", SqlDate(Utility.AccountingTimeStamp().Date)))
     End Function
 
@@ -413,7 +413,7 @@ Partial Public NotInheritable Class Reservation
 
     Private Const GUEST_LIST As String =
         "SELECT GuestHistoryID, LastName AS [Last Name], FirstName AS [First Name], Company, Addr1 AS Address, City, State, Zip, " &
-        "AreaCode || ' ' || Telephone AS Phone, Email, LastDate AS [Last Stay], GuestIncentiveCode AS [Guest ID] FROM GuestHistory "
+        "AreaCode + ' ' + Telephone AS Phone, Email, LastDate AS [Last Stay], GuestIncentiveCode AS [Guest ID] FROM GuestHistory "
 
     Public Shared Function GetGuestHistoryByID(ByVal iGuestHistoryID As Integer) As DataTable
         Return QueryDT("SELECT * FROM GuestHistory WHERE GuestHistoryID = @ID", "GuestHistory", P("@ID", iGuestHistoryID))
@@ -422,17 +422,17 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>The guests whose last name starts with sLastName (and first name with sFirstName), for the guest list.</summary>
     Public Shared Function GetGuestHistoryByLName(ByVal sLastName As String, ByVal sFirstName As String) As DataSet
         Dim ds As New DataSet
-        ds.Tables.Add(QueryDT(GUEST_LIST & "WHERE LastName LIKE @L AND IFNULL(FirstName, '') LIKE @F ORDER BY LastName, FirstName", "GuestHistory",
+        ds.Tables.Add(QueryDT(GUEST_LIST & "WHERE LastName LIKE @L AND ISNULL(FirstName, '') LIKE @F ORDER BY LastName, FirstName", "GuestHistory",
                               P("@L", Trim(sLastName) & "%"), P("@F", Trim(sFirstName) & "%")))
         Return ds
     End Function
 
     ''' <summary>The guest with this driver licence (or ID number) and state; with none, the one of this name and state.</summary>
     Public Shared Function GetGuestHistoryByDL(ByVal sDriverLicense As String, ByVal sState As String, ByVal sLastName As String, ByVal sFirstName As String) As DataTable
-        Dim dt As DataTable = QueryDT("SELECT * FROM GuestHistory WHERE DriverLicense = @DL AND IFNULL(DriverLicenseState, '') = @St", "GuestHistory",
+        Dim dt As DataTable = QueryDT("SELECT * FROM GuestHistory WHERE DriverLicense = @DL AND ISNULL(DriverLicenseState, '') = @St", "GuestHistory",
                                       P("@DL", Trim(sDriverLicense)), P("@St", Trim(sState)))
         If dt.Rows.Count = 0 AndAlso Trim(sLastName) <> "" Then
-            dt = QueryDT("SELECT * FROM GuestHistory WHERE LastName = @L AND FirstName = @F AND IFNULL(DriverLicense, '') = '' AND IFNULL(State, '') = @St", "GuestHistory",
+            dt = QueryDT("SELECT * FROM GuestHistory WHERE LastName = @L AND FirstName = @F AND ISNULL(DriverLicense, '') = '' AND ISNULL(State, '') = @St", "GuestHistory",
                          P("@L", Trim(sLastName)), P("@F", Trim(sFirstName)), P("@St", Trim(sState)))
         End If
         Return dt
@@ -450,7 +450,7 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>The guests whose incentive (guest ID) code or telephone number is sValue.</summary>
     Public Shared Function GetGuestHistoryByIncentiveOrPhone(ByVal sValue As String) As DataSet
         Dim ds As New DataSet
-        ds.Tables.Add(QueryDT(GUEST_LIST & "WHERE GuestIncentiveCode = @V OR Telephone = @Num OR (IFNULL(AreaCode, '') || IFNULL(Telephone, '')) = @Num ORDER BY LastDate DESC",
+        ds.Tables.Add(QueryDT(GUEST_LIST & "WHERE GuestIncentiveCode = @V OR Telephone = @Num OR (ISNULL(AreaCode, '') + ISNULL(Telephone, '')) = @Num ORDER BY LastDate DESC",
                               "GuestHistory", P("@V", Trim(sValue)), P("@Num", Utility.OnlyNumeric(sValue))))
         Return ds
     End Function
@@ -518,13 +518,13 @@ Partial Public NotInheritable Class Reservation
         Dim sSQL As String =
             "SELECT R.ResID AS Conf, S.FolioNumber AS Folio, S.GuestHistoryID AS [Guest ID], R.GroupID AS [Group ID], R.ArrivalDate AS Arrival, " &
             "R.DepartureDate AS Departure, Room.RoomNumber AS Room, RT.RoomType AS Type, " &
-            "(SELECT IFNULL(NULLIF(T.OverrideRate, 0), T.RoomRate) FROM ResRateTier T WHERE T.ResID = R.ResID ORDER BY T.TierDate LIMIT 1) AS Rate, " &
+            "(SELECT TOP 1 ISNULL(NULLIF(T.OverrideRate, 0), T.RoomRate) FROM ResRateTier T WHERE T.ResID = R.ResID ORDER BY T.TierDate) AS Rate, " &
             "(SELECT DiscountCode FROM DiscountCode D WHERE D.DiscountCodeID = R.DiscountCodeDayID) AS Discount, " &
             "ST.ResStatus AS Status, R.ResID, S.ResSubFolioID " &
             "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room ON Room.RoomID = R.RoomID " &
             "LEFT JOIN RoomTypeConfig RT ON RT.RoomTypeID = R.RoomTypeID LEFT JOIN ResStatus ST ON ST.ResStatusID = S.ResStatusID " &
             "WHERE " & sFilter & " AND " &
-            If(bOld, "(S.ResStatusID = 2 OR date(R.DepartureDate) < date(@Audit))", "(S.ResStatusID <> 2 AND date(R.DepartureDate) >= date(@Audit))")
+            If(bOld, "(S.ResStatusID = 2 OR CONVERT(date, R.DepartureDate) < CONVERT(date, @Audit))", "(S.ResStatusID <> 2 AND CONVERT(date, R.DepartureDate) >= CONVERT(date, @Audit))")
         Return QueryDT(sSQL, "ResHistory", oPar, P("@Audit", SqlDate(Utility.AccountingTimeStamp().Date)))
     End Function
 
@@ -543,18 +543,18 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function GetWaitList(ByVal iStatusID As Integer, ByVal sLastName As String, Optional ByVal dFrom As Date = Nothing, Optional ByVal dTo As Date = Nothing) As DataSet
         Dim sSQL As String =
-            "SELECT ArrivalDate AS Arrival, CAST(julianday(date(DepartureDate)) - julianday(date(ArrivalDate)) AS int) AS Nts, RequestDate, ResWaitStatusID, " &
-            "GuestLName || ', ' || IFNULL(GuestFName, '') AS Name, IFNULL(AreaCode, '') || ' ' || IFNULL(Telephone, '') AS Phone, " &
-            "IFNULL(NumberAdults, 0) + IFNULL(NumberKids, 0) AS Guests, NumberRooms, " &
+            "SELECT ArrivalDate AS Arrival, DATEDIFF(day, ArrivalDate, DepartureDate) AS Nts, RequestDate, ResWaitStatusID, " &
+            "GuestLName + ', ' + ISNULL(GuestFName, '') AS Name, ISNULL(AreaCode, '') + ' ' + ISNULL(Telephone, '') AS Phone, " &
+            "ISNULL(NumberAdults, 0) + ISNULL(NumberKids, 0) AS Guests, NumberRooms, " &
             "(SELECT RoomType FROM RoomTypeConfig RT WHERE RT.RoomTypeID = W.RoomTypeID) AS Type, Comment, ResWaitListID, FilledDate, FilledByID " &
-            "FROM ResWaitList W WHERE IFNULL(GuestLName, '') LIKE @L"
+            "FROM ResWaitList W WHERE ISNULL(GuestLName, '') LIKE @L"
         Dim oPars As New List(Of SqlParameter) From {P("@L", Trim(sLastName & "") & "%")}
         If iStatusID > 0 Then
             sSQL &= " AND ResWaitStatusID = @Status"
             oPars.Add(P("@Status", iStatusID))
         End If
         If dFrom <> Nothing Then
-            sSQL &= " AND date(ArrivalDate) >= date(@From) AND date(ArrivalDate) <= date(@To)"
+            sSQL &= " AND CONVERT(date, ArrivalDate) >= CONVERT(date, @From) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @To)"
             oPars.Add(P("@From", SqlDate(dFrom)))
             oPars.Add(P("@To", SqlDate(If(dTo = Nothing, dFrom, dTo))))
         End If

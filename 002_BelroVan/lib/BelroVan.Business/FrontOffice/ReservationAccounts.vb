@@ -24,7 +24,7 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function GetNewCompanyCode(ByVal iLength As Integer) As String
         Dim lMax As Long = 0
-        For Each r As DataRow In QueryDT("SELECT SourceCode FROM SalesSourceCode WHERE length(SourceCode) = @Len", "SalesSourceCode", P("@Len", iLength)).Rows
+        For Each r As DataRow In QueryDT("SELECT SourceCode FROM SalesSourceCode WHERE LEN(SourceCode) = @Len", "SalesSourceCode", P("@Len", iLength)).Rows
             Dim l As Long
             If Long.TryParse(CStr(r("SourceCode")), l) Then lMax = Math.Max(lMax, l)
         Next

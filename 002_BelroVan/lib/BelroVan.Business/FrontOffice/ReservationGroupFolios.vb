@@ -22,7 +22,7 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function CheckActiveReservation(ByVal iGroupID As Integer, ByVal dFrom As Date, ByVal dTo As Date) As Boolean
         Return ScalarInt("SELECT COUNT(*) FROM Reservation WHERE GroupID = @G AND ResStatusID IN " & ACTIVE_STATUS &
-                         " AND date(ArrivalDate) <= date(@To) AND date(DepartureDate) > date(@From)",
+                         " AND CONVERT(date, ArrivalDate) <= CONVERT(date, @To) AND CONVERT(date, DepartureDate) > CONVERT(date, @From)",
                          P("@G", iGroupID), P("@From", SqlDate(dFrom)), P("@To", SqlDate(dTo))) > 0
     End Function
 
@@ -35,7 +35,7 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>Sets the group's status (and that of its folios still open, for a cancellation).</summary>
     Public Shared Sub UpdateGroupStatus(ByVal iGroupID As Integer, ByVal iStatus As Integer)
         Exec("UPDATE GroupAllocation SET ResStatusID = @S WHERE GroupAllocationID = @G", P("@S", iStatus), P("@G", iGroupID))
-        Exec("UPDATE GroupSubFolio SET ResStatusID = @S WHERE GroupID = @G AND IFNULL(ResStatusID, 0) NOT IN (2, 5)", P("@S", iStatus), P("@G", iGroupID))
+        Exec("UPDATE GroupSubFolio SET ResStatusID = @S WHERE GroupID = @G AND ISNULL(ResStatusID, 0) NOT IN (2, 5)", P("@S", iStatus), P("@G", iGroupID))
     End Sub
 
     ''' <summary>
@@ -44,10 +44,10 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function GetAccountBalance(ByVal iResID As Integer, ByVal iGroupID As Integer) As DataTable
         If iResID > 0 Then
-            Return QueryDT("SELECT IFNULL(SUM(T.PostingAmount), 0) AS AccountBalance FROM CashieringTransLog T JOIN ReservationSubFolio S ON S.ResSubFolioID = T.ResSubFolioID " &
+            Return QueryDT("SELECT ISNULL(SUM(T.PostingAmount), 0) AS AccountBalance FROM CashieringTransLog T JOIN ReservationSubFolio S ON S.ResSubFolioID = T.ResSubFolioID " &
                            "WHERE S.ResID = @R AND T.Void = 0", "AccountBalance", P("@R", iResID))
         End If
-        Return QueryDT("SELECT IFNULL(SUM(T.PostingAmount), 0) AS AccountBalance FROM CashieringTransLog T JOIN GroupSubFolio S ON S.GroupSubFolioID = T.GroupSubFolioID " &
+        Return QueryDT("SELECT ISNULL(SUM(T.PostingAmount), 0) AS AccountBalance FROM CashieringTransLog T JOIN GroupSubFolio S ON S.GroupSubFolioID = T.GroupSubFolioID " &
                        "WHERE S.GroupID = @G AND T.Void = 0", "AccountBalance", P("@G", iGroupID))
     End Function
 

@@ -15,7 +15,7 @@ Partial Public NotInheritable Class Reservation
     Public Shared Function GetHTMLFileName(ByVal iID As Integer, ByVal bGroup As Boolean, ByVal iLetterID As Object) As String
         Dim iLetter As Integer = If(iLetterID Is Nothing OrElse IsDBNull(iLetterID) OrElse Trim(CStr(iLetterID)) = "", 0, CInt(iLetterID))
         If iLetter = 0 AndAlso Not bGroup AndAlso iID > 0 Then
-            Dim dt As DataTable = QueryDT("SELECT ResStatusID, IFNULL(ResLanguage, 1) AS ResLanguage FROM Reservation WHERE ResID = @R", "Reservation", P("@R", iID))
+            Dim dt As DataTable = QueryDT("SELECT ResStatusID, ISNULL(ResLanguage, 1) AS ResLanguage FROM Reservation WHERE ResID = @R", "Reservation", P("@R", iID))
             If dt.Rows.Count = 0 Then Return ""
             iLetter = Reports.GetConfLetterID(CInt(dt.Rows(0)("ResStatusID")), CInt(dt.Rows(0)("ResLanguage")), 0, iID)
         End If

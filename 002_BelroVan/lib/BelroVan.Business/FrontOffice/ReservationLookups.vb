@@ -30,7 +30,7 @@ Partial Public NotInheritable Class Reservation
     ''' then their address and phone. The list holds every agent whatever the flag the callers pass.
     ''' </summary>
     Public Shared Function GetTravelAgentList(ByVal bFlag As Boolean) As DataTable
-        Return QueryDT("SELECT A.TravelAgentID, A.IATA, A.AgencyName, TRIM(IFNULL(A.ContactFName, '') || ' ' || IFNULL(A.ContactLName, '')) AS Contact, " &
+        Return QueryDT("SELECT A.TravelAgentID, A.IATA, A.AgencyName, LTRIM(RTRIM(ISNULL(A.ContactFName, '') + ' ' + ISNULL(A.ContactLName, ''))) AS Contact, " &
                        "T.Description AS TAType, S.Description AS TASource, A.Addr1, A.City, A.State, A.Telephone " &
                        "FROM TravelAgent A LEFT JOIN TravelAgentType T ON T.TravelAgentTypeID = A.TravelAgentTypeID " &
                        "LEFT JOIN TravelAgentSourceCode S ON S.TASourceCodeID = A.TASourceCodeID ORDER BY A.AgencyName", "TravelAgent")
@@ -39,8 +39,8 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>The active city ledger accounts ("CLAccounts": CLID, CLAcct, Company, Contact, Phone, City, State).</summary>
     Public Shared Function GetActiveCityLedgerAccounts() As DataSet
         Dim ds As New DataSet
-        ds.Tables.Add(QueryDT("SELECT CLID, CLAcct, Company, TRIM(IFNULL(ContactFName, '') || ' ' || IFNULL(ContactLName, '')) AS Contact, " &
-                              "TRIM(IFNULL(AreaCode, '') || ' ' || IFNULL(Telephone, '')) AS Phone, City, State FROM CityLedger WHERE StatusActive = 1 ORDER BY Company",
+        ds.Tables.Add(QueryDT("SELECT CLID, CLAcct, Company, LTRIM(RTRIM(ISNULL(ContactFName, '') + ' ' + ISNULL(ContactLName, ''))) AS Contact, " &
+                              "LTRIM(RTRIM(ISNULL(AreaCode, '') + ' ' + ISNULL(Telephone, ''))) AS Phone, City, State FROM CityLedger WHERE StatusActive = 1 ORDER BY Company",
                               "CLAccounts"))
         Return ds
     End Function

@@ -30,7 +30,7 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>The rooms of the type sold on the night d, leaving out the reservation iExceptResID.</summary>
     Private Shared Function RoomsSold(ByVal iRoomTypeID As Integer, ByVal d As Date, Optional ByVal iExceptResID As Integer = 0) As Integer
         Return ScalarInt("SELECT COUNT(*) FROM Reservation WHERE RoomTypeID = @RT AND ResStatusID IN " & ACTIVE_STATUS &
-                         " AND date(ArrivalDate) <= date(@D) AND date(DepartureDate) > date(@D) AND ResID <> @Except",
+                         " AND CONVERT(date, ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, DepartureDate) > CONVERT(date, @D) AND ResID <> @Except",
                          P("@RT", iRoomTypeID), P("@D", SqlDate(d)), P("@Except", iExceptResID))
     End Function
 
@@ -81,7 +81,7 @@ Partial Public NotInheritable Class Reservation
         If dTo.Date <= dFrom.Date Then Return 3
         If iRoomID > 0 Then
             If ScalarInt("SELECT COUNT(*) FROM Reservation WHERE RoomID = @Room AND ResStatusID IN " & ACTIVE_STATUS &
-                         " AND date(ArrivalDate) < date(@To) AND date(DepartureDate) > date(@From) AND RoomTypeID = @RT AND @Num > 0",
+                         " AND CONVERT(date, ArrivalDate) < CONVERT(date, @To) AND CONVERT(date, DepartureDate) > CONVERT(date, @From) AND RoomTypeID = @RT AND @Num > 0",
                          P("@Room", iRoomID), P("@From", SqlDate(dFrom)), P("@To", SqlDate(dTo)), P("@RT", iRoomTypeID), P("@Num", iNumRooms)) > 0 Then Return 2
         End If
         Dim iTotal As Integer = RoomsOfType(iRoomTypeID)
@@ -93,14 +93,14 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>Whether a night of the stay has its room type's rate closed (RoomRate.Closed), for the plan codes given or none.</summary>
     Public Shared Function CheckIfClosed(ByVal dFrom As Date, ByVal dTo As Date, ByVal iRoomTypeID As Integer, ByVal iDiscountWD As Integer, ByVal iDiscountWE As Integer) As Boolean
-        Return ScalarInt("SELECT COUNT(*) FROM RoomRate WHERE RoomTypeID = @RT AND Closed = 1 AND date(RateDate) >= date(@From) AND date(RateDate) < date(@To)",
+        Return ScalarInt("SELECT COUNT(*) FROM RoomRate WHERE RoomTypeID = @RT AND Closed = 1 AND CONVERT(date, RateDate) >= CONVERT(date, @From) AND CONVERT(date, RateDate) < CONVERT(date, @To)",
                          P("@RT", iRoomTypeID), P("@From", SqlDate(dFrom)), P("@To", SqlDate(If(dTo.Date > dFrom.Date, dTo, dFrom.AddDays(1))))) > 0
     End Function
 
     ''' <summary>0 when the room type has a rate on every night of the stay, -1 when a night has none.</summary>
     Public Shared Function GetRateAvailabilityStatus(ByVal dFrom As Date, ByVal dTo As Date, ByVal iRoomTypeID As Integer) As Integer
         For Each d As Date In Nights(dFrom, dTo)
-            If ScalarInt("SELECT COUNT(*) FROM RoomRate WHERE RoomTypeID = @RT AND date(RateDate) = date(@D)", P("@RT", iRoomTypeID), P("@D", SqlDate(d))) = 0 Then Return -1
+            If ScalarInt("SELECT COUNT(*) FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D)", P("@RT", iRoomTypeID), P("@D", SqlDate(d))) = 0 Then Return -1
         Next
         Return 0
     End Function
@@ -108,7 +108,7 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>Whether a reservation that is in the house or coming is in the room on the date d.</summary>
     Public Shared Function IsRoomBlocked(ByVal iRoomID As Integer, ByVal d As Date) As Boolean
         Return ScalarInt("SELECT COUNT(*) FROM Reservation WHERE RoomID = @Room AND ResStatusID IN " & ACTIVE_STATUS &
-                         " AND date(ArrivalDate) <= date(@D) AND date(DepartureDate) > date(@D)", P("@Room", iRoomID), P("@D", SqlDate(d))) > 0
+                         " AND CONVERT(date, ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, DepartureDate) > CONVERT(date, @D)", P("@Room", iRoomID), P("@D", SqlDate(d))) > 0
     End Function
 
     ''' <summary>
@@ -120,7 +120,7 @@ Partial Public NotInheritable Class Reservation
         ds.Tables.Add(QueryDT(
             "SELECT R.RoomID, R.RoomNumber, CASE R.HskpStatus WHEN 1 THEN 'C' WHEN 2 THEN 'D' WHEN 3 THEN 'I' WHEN 4 THEN 'OOO' ELSE '' END AS RoomStatus " &
             "FROM Room R WHERE R.RoomTypeID = @RT AND R.OutOfService = 0 AND NOT EXISTS (SELECT 1 FROM Reservation X WHERE X.RoomID = R.RoomID AND X.ResID <> @ResID " &
-            "AND X.ResStatusID IN " & ACTIVE_STATUS & " AND date(X.ArrivalDate) < date(@To) AND date(X.DepartureDate) > date(@From)) ORDER BY R.RoomNumber",
+            "AND X.ResStatusID IN " & ACTIVE_STATUS & " AND CONVERT(date, X.ArrivalDate) < CONVERT(date, @To) AND CONVERT(date, X.DepartureDate) > CONVERT(date, @From)) ORDER BY R.RoomNumber",
             "Rooms", P("@RT", iRoomTypeID), P("@ResID", iResID), P("@From", SqlDate(dArrival)),
             P("@To", SqlDate(If(dDeparture.Date > dArrival.Date, dDeparture, dArrival.AddDays(1))))))
         Return ds
@@ -132,7 +132,7 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>The stay rules of the room type on the nights dFrom to dTo (MinNightStayDate, DiscountCodeID, RateLevel, MinNumberNights, RestrictionType, StatusID).</summary>
     Public Shared Function GetMinNightStays(ByVal dFrom As Date, ByVal dTo As Date, ByVal iRoomTypeID As Integer, ByVal iGroupID As Integer) As DataTable
-        Return QueryDT("SELECT * FROM MinNightStay WHERE (RoomTypeID = @RT OR RoomTypeID IS NULL) AND date(MinNightStayDate) >= date(@From) AND date(MinNightStayDate) <= date(@To) " &
+        Return QueryDT("SELECT * FROM MinNightStay WHERE (RoomTypeID = @RT OR RoomTypeID IS NULL) AND CONVERT(date, MinNightStayDate) >= CONVERT(date, @From) AND CONVERT(date, MinNightStayDate) <= CONVERT(date, @To) " &
                        "ORDER BY MinNightStayDate", "MinNightStay", P("@RT", iRoomTypeID), P("@From", SqlDate(dFrom)), P("@To", SqlDate(dTo)))
     End Function
 
@@ -180,8 +180,8 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>The stay rule of the night for the room type and plan code, as a tooltip ("" when none).</summary>
     Public Shared Function GetMinNightStayDesc(ByVal d As Date, ByVal iRoomTypeID As Integer, ByVal iDiscountCodeID As Object) As String
         Dim iCode As Integer = If(iDiscountCodeID Is Nothing OrElse IsDBNull(iDiscountCodeID), 0, CInt(iDiscountCodeID))
-        Dim dt As DataTable = QueryDT("SELECT RestrictionType, MinNumberNights FROM MinNightStay WHERE (RoomTypeID = @RT OR RoomTypeID IS NULL) AND date(MinNightStayDate) = date(@D) " &
-                                      "AND IFNULL(DiscountCodeID, 0) = @Code", "MinNightStay", P("@RT", iRoomTypeID), P("@D", SqlDate(d)), P("@Code", iCode))
+        Dim dt As DataTable = QueryDT("SELECT RestrictionType, MinNumberNights FROM MinNightStay WHERE (RoomTypeID = @RT OR RoomTypeID IS NULL) AND CONVERT(date, MinNightStayDate) = CONVERT(date, @D) " &
+                                      "AND ISNULL(DiscountCodeID, 0) = @Code", "MinNightStay", P("@RT", iRoomTypeID), P("@D", SqlDate(d)), P("@Code", iCode))
         Dim lst As New List(Of String)
         For Each r As DataRow In dt.Rows
             Select Case CInt(r("RestrictionType"))
@@ -230,7 +230,7 @@ Partial Public NotInheritable Class Reservation
     ''' account (iType 1, EnumOverRideType.Company) or a company's sales source code (2).
     ''' </summary>
     Public Shared Function CheckOverRide(ByVal iAccountID As Integer, ByVal iType As Integer) As Boolean
-        Return ScalarInt("SELECT COUNT(*) FROM RateOverRide WHERE AccountID = @ID AND OverRideTypeID = @Type AND date(EndDate) >= date(@Audit)",
+        Return ScalarInt("SELECT COUNT(*) FROM RateOverRide WHERE AccountID = @ID AND OverRideTypeID = @Type AND CONVERT(date, EndDate) >= CONVERT(date, @Audit)",
                          P("@ID", iAccountID), P("@Type", iType), P("@Audit", SqlDate(Utility.AccountingTimeStamp().Date))) > 0
     End Function
 
@@ -241,8 +241,8 @@ Partial Public NotInheritable Class Reservation
     Public Shared Sub UpdateResRateOverRide(ByVal iResID As Integer, ByVal iAccountID As Integer, ByVal iType As Integer)
         Const sMatch As String = "FROM RateOverRide O WHERE O.AccountID = @ID AND O.OverRideTypeID = @Type " &
             "AND (O.RoomTypeID IS NULL OR O.RoomTypeID = (SELECT RoomTypeID FROM Reservation WHERE ResID = @ResID)) " &
-            "AND date(ResRateTier.TierDate) BETWEEN date(O.BeginDate) AND date(O.EndDate)"
-        Exec("UPDATE ResRateTier SET OverrideRate = (SELECT O.OverRideRate " & sMatch & " ORDER BY O.RoomTypeID DESC LIMIT 1) " &
+            "AND CONVERT(date, ResRateTier.TierDate) BETWEEN CONVERT(date, O.BeginDate) AND CONVERT(date, O.EndDate)"
+        Exec("UPDATE ResRateTier SET OverrideRate = (SELECT TOP 1 O.OverRideRate " & sMatch & " ORDER BY O.RoomTypeID DESC) " &
              "WHERE ResID = @ResID AND EXISTS (SELECT 1 " & sMatch & ")",
              P("@ID", iAccountID), P("@Type", iType), P("@ResID", iResID))
     End Sub
@@ -297,7 +297,7 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function GetRoomRateID(ByVal iOldRoomRateID As Object, ByVal iNewRoomRateID As Object, ByVal d As Date) As Integer
         Dim i As Integer = ScalarInt("SELECT N.RoomRateID FROM RoomRate N WHERE N.RoomTypeID = (SELECT RoomTypeID FROM RoomRate WHERE RoomRateID = @New) " &
-                                     "AND date(N.RateDate) = date(@D) AND N.TierLevel = (SELECT TierLevel FROM RoomRate WHERE RoomRateID = @Old)",
+                                     "AND CONVERT(date, N.RateDate) = CONVERT(date, @D) AND N.TierLevel = (SELECT TierLevel FROM RoomRate WHERE RoomRateID = @Old)",
                                      P("@New", iNewRoomRateID), P("@D", SqlDate(d)), P("@Old", iOldRoomRateID))
         If i > 0 Then Return i
         Return If(iNewRoomRateID Is Nothing OrElse IsDBNull(iNewRoomRateID), 0, CInt(iNewRoomRateID))
@@ -316,18 +316,18 @@ Partial Public NotInheritable Class Reservation
         Dim r As DataRow = dtRes.Rows(0)
         Dim dArr As Date = CDate(r("ArrivalDate")).Date
         Dim dDep As Date = CDate(r("DepartureDate")).Date
-        Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND (date(TierDate) < date(@Arr) OR date(TierDate) >= date(@Dep) OR (RoomRate IS NULL AND OverrideRate IS NULL))",
+        Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND (CONVERT(date, TierDate) < CONVERT(date, @Arr) OR CONVERT(date, TierDate) >= CONVERT(date, @Dep) OR (RoomRate IS NULL AND OverrideRate IS NULL))",
              P("@ResID", iResID), P("@Arr", SqlDate(dArr)), P("@Dep", SqlDate(If(dDep > dArr, dDep, dArr.AddDays(1)))))
         For Each d As Date In Nights(dArr, dDep)
-            If ScalarInt("SELECT COUNT(*) FROM ResRateTier WHERE ResID = @ResID AND date(TierDate) = date(@D)", P("@ResID", iResID), P("@D", SqlDate(d))) > 0 Then Continue For
-            Dim dtRate As DataTable = QueryDT("SELECT RoomRateID, TierLevel, Rate FROM RoomRate WHERE RoomTypeID = @RT AND date(RateDate) = date(@D) ORDER BY TierLevel LIMIT 1",
+            If ScalarInt("SELECT COUNT(*) FROM ResRateTier WHERE ResID = @ResID AND CONVERT(date, TierDate) = CONVERT(date, @D)", P("@ResID", iResID), P("@D", SqlDate(d))) > 0 Then Continue For
+            Dim dtRate As DataTable = QueryDT("SELECT TOP 1 RoomRateID, TierLevel, Rate FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D) ORDER BY TierLevel",
                                               "RoomRate", P("@RT", r("RoomTypeID")), P("@D", SqlDate(d)))
             If dtRate.Rows.Count = 0 Then
                 ' No rate of the night: the season's rate of the room type for the stay's persons.
                 Dim iPersons As Integer = Math.Min(6, Math.Max(1, CInt(If(IsDBNull(r("Adults")), 1, r("Adults"))) + CInt(If(IsDBNull(r("Kids")), 0, r("Kids")))))
                 Dim sRateCol As String = New String() {"RatePerOne", "RatePerTwo", "RatePerThree", "RatePerFour", "RatePerFive", "RatePerSix"}(iPersons - 1)
-                dtRate = QueryDT("SELECT NULL AS RoomRateID, NULL AS TierLevel, R." & sRateCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
-                                 "WHERE R.RoomTypeID = @RT AND date(S.StartDate) <= date(@D) AND date(S.EndDate) >= date(@D) AND R." & sRateCol & " IS NOT NULL LIMIT 1",
+                dtRate = QueryDT("SELECT TOP 1 NULL AS RoomRateID, NULL AS TierLevel, R." & sRateCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
+                                 "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sRateCol & " IS NOT NULL",
                                  "RoomRate", P("@RT", r("RoomTypeID")), P("@D", SqlDate(d)))
             End If
             Dim oCode As Object = If(Utility.IsWeekEnd(d), r("DiscountCodeWkndID"), r("DiscountCodeDayID"))
@@ -348,9 +348,9 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>Moves the reservation's stay and its rate nights by iOffset days.</summary>
     Public Shared Sub OffSetResDates(ByVal iResID As Integer, ByVal iOffset As Integer)
         Dim sDays As String = If(iOffset >= 0, "+", "") & iOffset.ToString() & " days"
-        Exec("UPDATE Reservation SET ArrivalDate = datetime(ArrivalDate, @Days), DepartureDate = datetime(DepartureDate, @Days) WHERE ResID = @ResID",
+        Exec("UPDATE Reservation SET ArrivalDate = DATEADD(day, CONVERT(int, REPLACE(@Days, ' days', '')), ArrivalDate), DepartureDate = DATEADD(day, CONVERT(int, REPLACE(@Days, ' days', '')), DepartureDate) WHERE ResID = @ResID",
              P("@Days", sDays), P("@ResID", iResID))
-        Exec("UPDATE ResRateTier SET TierDate = datetime(TierDate, @Days) WHERE ResID = @ResID", P("@Days", sDays), P("@ResID", iResID))
+        Exec("UPDATE ResRateTier SET TierDate = DATEADD(day, CONVERT(int, REPLACE(@Days, ' days', '')), TierDate) WHERE ResID = @ResID", P("@Days", sDays), P("@ResID", iResID))
     End Sub
 
     ''' <summary>

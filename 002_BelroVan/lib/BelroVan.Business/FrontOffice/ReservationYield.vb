@@ -63,7 +63,7 @@ Partial Public NotInheritable Class Reservation
         Dim d As Date = dFrom.Date
         While d <= dTo.Date
             Dim bSoldOut As Boolean = RoomsSold(iRoomTypeID, d) >= iRooms
-            Exec("UPDATE RoomRate SET Closed = @C WHERE RoomTypeID = @RT AND date(RateDate) = date(@D)",
+            Exec("UPDATE RoomRate SET Closed = @C WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D)",
                  P("@C", bSoldOut), P("@RT", iRoomTypeID), P("@D", SqlDate(d)))
             d = d.AddDays(1)
         End While
@@ -84,7 +84,7 @@ Partial Public NotInheritable Class Reservation
         Dim d As Date = dFrom.Date
         While d <= dTo.Date
             Dim iSold As Integer = ScalarInt("SELECT COUNT(*) FROM Reservation WHERE ResStatusID IN " & ACTIVE_STATUS &
-                                             " AND date(ArrivalDate) <= date(@D) AND date(DepartureDate) > date(@D)", P("@D", SqlDate(d)))
+                                             " AND CONVERT(date, ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, DepartureDate) > CONVERT(date, @D)", P("@D", SqlDate(d)))
             Dim dOcc As Double = iSold * 100.0 / iTotal
             Dim iTier As Integer = 0
             For Each dr As DataRow In dtTiers.Rows
@@ -93,7 +93,7 @@ Partial Public NotInheritable Class Reservation
                     Exit For
                 End If
             Next
-            If iTier > 0 AndAlso ScalarInt("SELECT IFNULL(MAX(TierLevel), 0) FROM RateTierByDate WHERE RoomTypeID = @RT AND date(TierDate) = date(@D)",
+            If iTier > 0 AndAlso ScalarInt("SELECT ISNULL(MAX(TierLevel), 0) FROM RateTierByDate WHERE RoomTypeID = @RT AND CONVERT(date, TierDate) = CONVERT(date, @D)",
                                            P("@RT", iRoomTypeID), P("@D", SqlDate(d))) <> iTier Then
                 RevMan.SetNewTierLevel(d, iRoomTypeID, iTier)
             End If
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>Whether the city ledger account's guests get its private rate type.</summary>
     Public Shared Function CheckRatePrivate(ByVal iCLID As Integer) As Boolean
-        Return ScalarInt("SELECT IFNULL(RatePrivate, 0) FROM CityLedger WHERE CLID = @CL", P("@CL", iCLID)) <> 0
+        Return ScalarInt("SELECT ISNULL(RatePrivate, 0) FROM CityLedger WHERE CLID = @CL", P("@CL", iCLID)) <> 0
     End Function
 
 End Class

@@ -48,7 +48,7 @@ Partial Public NotInheritable Class Supervisor
         Dim iDept As Integer = If(iDeptID Is Nothing OrElse IsDBNull(iDeptID), -1, CInt(iDeptID))
         Dim iCat As Integer = If(iCategoryID Is Nothing OrElse IsDBNull(iCategoryID), -1, CInt(iCategoryID))
         Return QueryDT("SELECT R.RolodexID, R.CategoryID, C.DeptID, D.Description AS Dept, C.Description AS Category, R.VendorName, " &
-                       "TRIM(IFNULL(R.ContactFName, '') || ' ' || IFNULL(R.ContactLName, '')) AS Contact, TRIM(IFNULL(R.AreaCode, '') || ' ' || IFNULL(R.Telephone, '')) AS Phone " &
+                       "LTRIM(RTRIM(ISNULL(R.ContactFName, '') + ' ' + ISNULL(R.ContactLName, ''))) AS Contact, LTRIM(RTRIM(ISNULL(R.AreaCode, '') + ' ' + ISNULL(R.Telephone, ''))) AS Phone " &
                        "FROM SupervisorRolodex R LEFT JOIN SupervisorRolodexCategory C ON C.CategoryID = R.CategoryID LEFT JOIN Department D ON D.DeptID = C.DeptID " &
                        "WHERE (@Dept = -1 OR C.DeptID = @Dept) AND (@Cat = -1 OR R.CategoryID = @Cat) ORDER BY R.VendorName", "SupervisorRolodex",
                        P("@Dept", iDept), P("@Cat", iCat))
@@ -89,7 +89,7 @@ Partial Public NotInheritable Class Supervisor
         Dim d As Date = If(IsDate(sDate), CDate(sDate), Utility.AccountingTimeStamp())
         Dim iDept As Integer = If(iDeptID Is Nothing OrElse IsDBNull(iDeptID), -1, CInt(iDeptID))
         Return QueryDT("SELECT HotelLogBookID, PostedDate, EnteredByID, DeptID, Comments FROM SupervisorHotelLogBook " &
-                       "WHERE date(PostedDate) = date(@D) AND (@Dept = -1 OR DeptID = @Dept) ORDER BY PostedDate DESC", "SupervisorHotelLogBook",
+                       "WHERE CONVERT(date, PostedDate) = CONVERT(date, @D) AND (@Dept = -1 OR DeptID = @Dept) ORDER BY PostedDate DESC", "SupervisorHotelLogBook",
                        P("@D", SqlDate(d)), P("@Dept", iDept))
     End Function
 

@@ -25,15 +25,15 @@ Partial Public NotInheritable Class Supervisor
     ''' </summary>
     Public Shared Function GetNonGtdRes(ByVal dFrom As Date, ByVal dTo As Date, ByVal iOption As Object) As DataTable
         Dim iOpt As Integer = If(iOption Is Nothing OrElse IsDBNull(iOption), 0, CInt(iOption))
-        Dim dt As DataTable = QueryDT("SELECT R.ResID, R.ArrivalDate, R.DepartureDate, TRIM(IFNULL(G.LastName, '') || ', ' || IFNULL(G.FirstName, '')) AS GuestName, R.DateMade, " &
-                       "IFNULL(M.PaymentMethod, '') AS PayMethod, " &
+        Dim dt As DataTable = QueryDT("SELECT R.ResID, R.ArrivalDate, R.DepartureDate, LTRIM(RTRIM(ISNULL(G.LastName, '') + ', ' + ISNULL(G.FirstName, ''))) AS GuestName, R.DateMade, " &
+                       "ISNULL(M.PaymentMethod, '') AS PayMethod, " &
                        "CASE WHEN EXISTS (SELECT 1 FROM CashieringTransLog T JOIN ReservationSubFolio S ON S.ResSubFolioID = T.ResSubFolioID JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
                        "WHERE S.ResID = R.ResID AND C.AcctTypeID = 2 AND T.Void = 0) THEN 'Deposit' ELSE '' END AS PaymentStatus, " &
-                       "TRIM(IFNULL(G.AreaCode, '') || ' ' || IFNULL(G.Telephone, '')) AS Phone, R.GroupID " &
+                       "LTRIM(RTRIM(ISNULL(G.AreaCode, '') + ' ' + ISNULL(G.Telephone, ''))) AS Phone, R.GroupID " &
                        "FROM Reservation R LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
                        "LEFT JOIN ReservationSubFolio F ON F.ResID = R.ResID AND F.FolioNumber = 'A' LEFT JOIN PaymentMethod M ON M.PaymentMethodID = F.PaymentMethodID " &
-                       "WHERE R.ResStatusID = 4 AND date(R.ArrivalDate) BETWEEN date(@From) AND date(@To) " &
-                       "AND (@Opt = 0 OR (@Opt = 1 AND IFNULL(R.GroupID, 0) = 0) OR (@Opt = 2 AND IFNULL(R.GroupID, 0) > 0)) ORDER BY R.ArrivalDate, GuestName", "NonGtdRes",
+                       "WHERE R.ResStatusID = 4 AND CONVERT(date, R.ArrivalDate) BETWEEN CONVERT(date, @From) AND CONVERT(date, @To) " &
+                       "AND (@Opt = 0 OR (@Opt = 1 AND ISNULL(R.GroupID, 0) = 0) OR (@Opt = 2 AND ISNULL(R.GroupID, 0) > 0)) ORDER BY R.ArrivalDate, GuestName", "NonGtdRes",
                        P("@From", SqlDate(dFrom)), P("@To", SqlDate(dTo)), P("@Opt", iOpt))
         ' The tick the supervisor sets on the reservations to cancel (column 8), before GroupID.
         Dim col As DataColumn = dt.Columns.Add("Select", GetType(Boolean))

@@ -10,10 +10,10 @@ Partial Public NotInheritable Class Supervisor
     ''' <summary>The filters both lists share; sFrom/sTo are the dates the requests are wanted for ("" open).</summary>
     Private Shared Function RequestFilter(ByVal sFrom As String, ByVal sTo As String, ByVal iStatus As Integer, ByVal iDeptID As Integer,
                                           ByVal bGuestRequest As Boolean, ByVal lst As List(Of SqlClient.SqlParameter)) As String
-        Dim sWhere As String = "IFNULL(S.GuestRequest, 0) = @Guest"
+        Dim sWhere As String = "ISNULL(S.GuestRequest, 0) = @Guest"
         lst.Add(P("@Guest", bGuestRequest))
-        If IsDate(sFrom) Then sWhere &= " AND date(IFNULL(S.RequestedByDate, S.RequestDate)) >= date(@From)" : lst.Add(P("@From", SqlDate(CDate(sFrom))))
-        If IsDate(sTo) Then sWhere &= " AND date(IFNULL(S.RequestedByDate, S.RequestDate)) <= date(@To)" : lst.Add(P("@To", SqlDate(CDate(sTo))))
+        If IsDate(sFrom) Then sWhere &= " AND CONVERT(date, ISNULL(S.RequestedByDate, S.RequestDate)) >= CONVERT(date, @From)" : lst.Add(P("@From", SqlDate(CDate(sFrom))))
+        If IsDate(sTo) Then sWhere &= " AND CONVERT(date, ISNULL(S.RequestedByDate, S.RequestDate)) <= CONVERT(date, @To)" : lst.Add(P("@To", SqlDate(CDate(sTo))))
         If iStatus > 0 Then sWhere &= " AND S.RequestStatus = @Status" : lst.Add(P("@Status", iStatus))
         If iDeptID > 0 Then sWhere &= " AND S.DeptID = @Dept" : lst.Add(P("@Dept", iDeptID))
         Return sWhere
@@ -38,15 +38,15 @@ Partial Public NotInheritable Class Supervisor
             End Select
             lst.Add(P("@Search", Trim(sSearch) & "%"))
         End If
-        Return QueryDT("SELECT S.SpRequestID, IFNULL(S.RequestedByDate, S.RequestDate) AS RequestedByDate, S.RequestStatus, IFNULL(EF.EmpLogIn, '') AS FilledBy, " &
-                       "S.FilledDate, S.FilledDate AS FilledTime, TRIM(IFNULL(G.LastName, '') || ', ' || IFNULL(G.FirstName, '')) AS GuestName, IFNULL(RS.Description, '') AS ResStatus, " &
-                       "IFNULL(Room.RoomNumber, '') AS RoomNumber, S.Request, IFNULL(ER.EmpLogIn, '') AS EnteredBy, S.RequestDate, " &
-                       "S.ResID, S.GroupID, S.DeptID, S.FilledByID, S.RequestedByID, IFNULL(A.GroupName, '') AS GroupName, IFNULL(D.DeptCode, '') AS DeptCode " &
+        Return QueryDT("SELECT S.SpRequestID, ISNULL(S.RequestedByDate, S.RequestDate) AS RequestedByDate, S.RequestStatus, ISNULL(EF.EmpLogIn, '') AS FilledBy, " &
+                       "S.FilledDate, S.FilledDate AS FilledTime, LTRIM(RTRIM(ISNULL(G.LastName, '') + ', ' + ISNULL(G.FirstName, ''))) AS GuestName, ISNULL(RS.Description, '') AS ResStatus, " &
+                       "ISNULL(Room.RoomNumber, '') AS RoomNumber, S.Request, ISNULL(ER.EmpLogIn, '') AS EnteredBy, S.RequestDate, " &
+                       "S.ResID, S.GroupID, S.DeptID, S.FilledByID, S.RequestedByID, ISNULL(A.GroupName, '') AS GroupName, ISNULL(D.DeptCode, '') AS DeptCode " &
                        "FROM SpecialRequest S LEFT JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
                        "LEFT JOIN Room ON Room.RoomID = R.RoomID LEFT JOIN ResStatus RS ON RS.ResStatusID = R.ResStatusID " &
-                       "LEFT JOIN GroupAllocation A ON A.GroupAllocationID = IFNULL(S.GroupID, R.GroupID) LEFT JOIN Department D ON D.DeptID = S.DeptID " &
+                       "LEFT JOIN GroupAllocation A ON A.GroupAllocationID = ISNULL(S.GroupID, R.GroupID) LEFT JOIN Department D ON D.DeptID = S.DeptID " &
                        "LEFT JOIN SecEmployee EF ON EF.EmployeeID = S.FilledByID LEFT JOIN SecEmployee ER ON ER.EmployeeID = S.RequestedByID " &
-                       "WHERE " & sWhere & " ORDER BY IFNULL(S.RequestedByDate, S.RequestDate), S.SpRequestID", "SpecialRequests", lst.ToArray())
+                       "WHERE " & sWhere & " ORDER BY ISNULL(S.RequestedByDate, S.RequestDate), S.SpRequestID", "SpecialRequests", lst.ToArray())
     End Function
 
     ''' <summary>

@@ -96,7 +96,7 @@ Friend Module CRSData
 #Region "Sale status of a channel"
     ''' <summary>The status sType holds for the day, room type and discount code; 0 (open) when none is kept.</summary>
     Friend Function AvailStatus(ByVal sType As String, ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer) As Integer
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT StatusID FROM CRS_AvailStatus WHERE [TYPE] = @Type AND date(AvailDate) = date(@Date) AND RoomTypeID = @RT AND DiscountCodeID = @DC",
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT StatusID FROM CRS_AvailStatus WHERE [TYPE] = @Type AND CONVERT(date, AvailDate) = CONVERT(date, @Date) AND RoomTypeID = @RT AND DiscountCodeID = @DC",
                                                  {Param("@Type", sType), Param("@Date", dDate.Date), Param("@RT", iRoomTypeID), Param("@DC", iDCID)}, "CRS_AvailStatus")
         If dt.Rows.Count = 0 Then Return 0
         Return CInt(dt.Rows(0)(0))
@@ -104,7 +104,7 @@ Friend Module CRSData
 
     ''' <summary>Keeps iStatus (and the minimum nights) as the status sType holds for the day, room type and discount code.</summary>
     Friend Sub SetAvailStatus(ByVal sType As String, ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, ByVal iStatus As Integer, ByVal iMinNights As Integer)
-        If Db.ExecSQL("UPDATE CRS_AvailStatus SET StatusID = @Status, MinNights = @Nights WHERE [TYPE] = @Type AND date(AvailDate) = date(@Date) AND RoomTypeID = @RT AND DiscountCodeID = @DC",
+        If Db.ExecSQL("UPDATE CRS_AvailStatus SET StatusID = @Status, MinNights = @Nights WHERE [TYPE] = @Type AND CONVERT(date, AvailDate) = CONVERT(date, @Date) AND RoomTypeID = @RT AND DiscountCodeID = @DC",
                       AvailParams(sType, dDate, iRoomTypeID, iDCID, iStatus, iMinNights)) = 0 Then
             Db.ExecSQL("INSERT INTO CRS_AvailStatus ([TYPE], AvailDate, RoomTypeID, DiscountCodeID, StatusID, MinNights) VALUES (@Type, @Date, @RT, @DC, @Status, @Nights)",
                        AvailParams(sType, dDate, iRoomTypeID, iDCID, iStatus, iMinNights))
@@ -117,7 +117,7 @@ Friend Module CRSData
 
     ''' <summary>Drops what sType holds for the day; a room type, discount code or status of -1 matches any.</summary>
     Friend Function RemoveAvail(ByVal sType As String, ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, ByVal iStatus As Integer) As Integer
-        Return Db.ExecSQL("DELETE FROM CRS_AvailStatus WHERE [TYPE] = @Type AND date(AvailDate) = date(@Date) AND (@RT = -1 OR RoomTypeID = @RT) AND (@DC = -1 OR DiscountCodeID = @DC) AND (@Status = -1 OR StatusID = @Status)",
+        Return Db.ExecSQL("DELETE FROM CRS_AvailStatus WHERE [TYPE] = @Type AND CONVERT(date, AvailDate) = CONVERT(date, @Date) AND (@RT = -1 OR RoomTypeID = @RT) AND (@DC = -1 OR DiscountCodeID = @DC) AND (@Status = -1 OR StatusID = @Status)",
                           {Param("@Type", sType), Param("@Date", dDate.Date), Param("@RT", iRoomTypeID), Param("@DC", iDCID), Param("@Status", iStatus)})
     End Function
 
@@ -126,7 +126,7 @@ Friend Module CRSData
     ''' room type and discount code (bAnyPlan: for any discount code); 0 when dDate holds none of them.
     ''' </summary>
     Friend Function NightsInStatus(ByVal sType As String, ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, ByVal bAnyPlan As Boolean, ByVal ParamArray aStatuses() As Integer) As Integer
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT AvailDate, StatusID FROM CRS_AvailStatus WHERE [TYPE] = @Type AND date(AvailDate) >= date(@Date) AND RoomTypeID = @RT AND (@AnyPlan = 1 OR DiscountCodeID = @DC) ORDER BY AvailDate",
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT AvailDate, StatusID FROM CRS_AvailStatus WHERE [TYPE] = @Type AND CONVERT(date, AvailDate) >= CONVERT(date, @Date) AND RoomTypeID = @RT AND (@AnyPlan = 1 OR DiscountCodeID = @DC) ORDER BY AvailDate",
                                                  {Param("@Type", sType), Param("@Date", dDate.Date), Param("@RT", iRoomTypeID), Param("@AnyPlan", If(bAnyPlan, 1, 0)), Param("@DC", iDCID)}, "CRS_AvailStatus")
         Dim hDays As New HashSet(Of Date)
         For Each dr As DataRow In dt.Rows
@@ -176,7 +176,7 @@ Friend Module CRSData
         If iRoomTypeID > 0 Then
             lRoomTypes.Add(iRoomTypeID)
         Else
-            Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT DISTINCT RoomTypeID FROM CRS_AvailStatus WHERE [TYPE] = @Type AND date(AvailDate) >= date(@Start) AND date(AvailDate) <= date(@End)",
+            Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT DISTINCT RoomTypeID FROM CRS_AvailStatus WHERE [TYPE] = @Type AND CONVERT(date, AvailDate) >= CONVERT(date, @Start) AND CONVERT(date, AvailDate) <= CONVERT(date, @End)",
                                                      {Param("@Type", sType), Param("@Start", dStart.Date), Param("@End", dEnd.Date)}, "CRS_AvailStatus")
             For Each dr As DataRow In dt.Rows
                 lRoomTypes.Add(CInt(dr(0)))
@@ -246,14 +246,14 @@ Friend Module CRSData
 
     ''' <summary>The hotel's season (Season) that holds dDate; 0 when none does.</summary>
     Friend Function VMSeasonIDFromDate(ByVal dDate As Date) As Integer
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT SeasonID FROM Season WHERE date(StartDate) <= date(@Date) AND date(EndDate) >= date(@Date) ORDER BY StartDate DESC", {Param("@Date", dDate.Date)}, "Season")
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT SeasonID FROM Season WHERE CONVERT(date, StartDate) <= CONVERT(date, @Date) AND CONVERT(date, EndDate) >= CONVERT(date, @Date) ORDER BY StartDate DESC", {Param("@Date", dDate.Date)}, "Season")
         If dt.Rows.Count = 0 Then Return 0
         Return CInt(dt.Rows(0)(0))
     End Function
 
     ''' <summary>The channel season (key of sTable) of the hotel's season that holds dDate; 0 when there is none.</summary>
     Friend Function SeasonIDByDate(ByVal sTable As String, ByVal dDate As Date) As Integer
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT x.[" & sTable & "ID] FROM [" & sTable & "] x JOIN Season s ON s.SeasonID = x.SeasonID WHERE date(s.StartDate) <= date(@Date) AND date(s.EndDate) >= date(@Date) ORDER BY s.StartDate DESC",
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT x.[" & sTable & "ID] FROM [" & sTable & "] x JOIN Season s ON s.SeasonID = x.SeasonID WHERE CONVERT(date, s.StartDate) <= CONVERT(date, @Date) AND CONVERT(date, s.EndDate) >= CONVERT(date, @Date) ORDER BY s.StartDate DESC",
                                                  {Param("@Date", dDate.Date)}, sTable)
         If dt.Rows.Count = 0 Then Return 0
         Return CInt(dt.Rows(0)(0))
@@ -322,7 +322,7 @@ Friend Module CRSData
     ''' </summary>
     Friend Function SeasonPolicyCodeID(ByVal sTable As String, ByVal dArrival As Date, ByVal bWeekend As Boolean, ByVal bCancel As Boolean) As Integer
         Dim sColumn As String = If(bWeekend, "WE_", "WD_") & If(bCancel, "CXLCodeID", "ConfirmCodeID")
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT x.[" & sColumn & "] FROM [" & sTable & "] x JOIN Season s ON s.SeasonID = x.SeasonID WHERE date(s.StartDate) <= date(@Date) AND date(s.EndDate) >= date(@Date) ORDER BY s.StartDate DESC",
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT x.[" & sColumn & "] FROM [" & sTable & "] x JOIN Season s ON s.SeasonID = x.SeasonID WHERE CONVERT(date, s.StartDate) <= CONVERT(date, @Date) AND CONVERT(date, s.EndDate) >= CONVERT(date, @Date) ORDER BY s.StartDate DESC",
                                                  {Param("@Date", dArrival.Date)}, sTable)
         If dt.Rows.Count = 0 OrElse Not IsNumeric(dt.Rows(0)(0)) Then Return 0
         Return CInt(dt.Rows(0)(0))
@@ -371,10 +371,10 @@ Friend Module CRSData
     Friend Function PlanCodesBySeasonRT(ByVal sPrefix As String, ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer) As DataTable
         Dim sCodes As String = ""
         For Each sCode As String In {"WD_ConfirmCodeID", "WE_ConfirmCodeID", "WD_CXLCodeID", "WE_CXLCodeID"}
-            sCodes &= "IFNULL(d." & sCode & ", IFNULL(s." & sCode & ", 0)) AS " & sCode & ", "
+            sCodes &= "ISNULL(d." & sCode & ", ISNULL(s." & sCode & ", 0)) AS " & sCode & ", "
         Next
-        Return Db.ExecSQLReturnDT("SELECT p.*, IFNULL(dc.DiscountCode, '') AS DiscountCode, @Season AS [" & sPrefix & "_SeasonID], @RT AS RoomTypeID, " & sCodes &
-                                  "IFNULL(d.[" & sPrefix & "_DiscountID], -1) AS [" & sPrefix & "_DiscountID], IFNULL(d.Allocated, 0) AS Allocated " &
+        Return Db.ExecSQLReturnDT("SELECT p.*, ISNULL(dc.DiscountCode, '') AS DiscountCode, @Season AS [" & sPrefix & "_SeasonID], @RT AS RoomTypeID, " & sCodes &
+                                  "ISNULL(d.[" & sPrefix & "_DiscountID], -1) AS [" & sPrefix & "_DiscountID], ISNULL(d.Allocated, 0) AS Allocated " &
                                   "FROM [" & sPrefix & "_PlanCode] p " &
                                   "LEFT JOIN [" & sPrefix & "_Discount] d ON d.PlanCodeID = p.[" & sPrefix & "_PlanCodeID] AND d.[" & sPrefix & "_SeasonID] = @Season AND d.RoomTypeID = @RT " &
                                   "LEFT JOIN [" & sPrefix & "_Season] s ON s.[" & sPrefix & "_SeasonID] = @Season " &

@@ -31,7 +31,7 @@ Friend Module CRSGroups
     Friend Function NewGroups(ByVal dEnd As Date, ByVal sSentTable As String) As DataTable
         Dim sSent As String = If(sSentTable = "", "", " AND GroupAllocationID NOT IN (SELECT GroupID FROM " & sSentTable & ")")
         Return Db.ExecSQLReturnDT("SELECT GroupAllocationID AS GroupID, ArrivalDate, DepartureDate FROM GroupAllocation " &
-                                  "WHERE ResStatusID IN (3, 4) AND date(ArrivalDate) >= date(@Audit) AND date(ArrivalDate) <= date(@End)" & sSent & " ORDER BY ArrivalDate, GroupAllocationID",
+                                  "WHERE ResStatusID IN (3, 4) AND CONVERT(date, ArrivalDate) >= CONVERT(date, @Audit) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @End)" & sSent & " ORDER BY ArrivalDate, GroupAllocationID",
                                   {Param("@Audit", Utility.GetAuditDate().Date), Param("@End", EndOrOpen(dEnd))}, "GroupAllocation")
     End Function
 
@@ -41,9 +41,9 @@ Friend Module CRSGroups
     ''' (bGroup) or those of none. ResID, GroupID, ArrivalDate, DepartureDate.
     ''' </summary>
     Friend Function NewReservations(ByVal dEnd As Date, ByVal bGroup As Boolean) As DataTable
-        Return Db.ExecSQLReturnDT("SELECT ResID, IFNULL(GroupID, 0) AS GroupID, ArrivalDate, DepartureDate FROM Reservation " &
-                                  "WHERE ResStatusID IN (3, 4) AND TRIM(IFNULL(CentralConfNumber, '')) = '' AND date(ArrivalDate) >= date(@Audit) AND date(ArrivalDate) <= date(@End) " &
-                                  "AND (IFNULL(GroupID, 0) > 0) = @Group ORDER BY ArrivalDate, ResID",
+        Return Db.ExecSQLReturnDT("SELECT ResID, ISNULL(GroupID, 0) AS GroupID, ArrivalDate, DepartureDate FROM Reservation " &
+                                  "WHERE ResStatusID IN (3, 4) AND LTRIM(RTRIM(ISNULL(CentralConfNumber, ''))) = '' AND CONVERT(date, ArrivalDate) >= CONVERT(date, @Audit) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @End) " &
+                                  "AND (ISNULL(GroupID, 0) > 0) = @Group ORDER BY ArrivalDate, ResID",
                                   {Param("@Audit", Utility.GetAuditDate().Date), Param("@End", EndOrOpen(dEnd)), Param("@Group", If(bGroup, 1, 0))}, "Reservation")
     End Function
 
@@ -53,7 +53,7 @@ Friend Module CRSGroups
     ''' </summary>
     Friend Function GroupDrops() As DataTable
         Return Db.ExecSQLReturnDT("SELECT GroupAllocationID AS GroupID, ArrivalDate, DepartureDate FROM GroupAllocation " &
-                                  "WHERE ResStatusID IN (1, 3, 4) AND date(AllocationDropDate) = date(@Audit) AND date(DepartureDate) > date(@Audit) ORDER BY GroupAllocationID",
+                                  "WHERE ResStatusID IN (1, 3, 4) AND CONVERT(date, AllocationDropDate) = CONVERT(date, @Audit) AND CONVERT(date, DepartureDate) > CONVERT(date, @Audit) ORDER BY GroupAllocationID",
                                   {Param("@Audit", Utility.GetAuditDate().Date)}, "GroupAllocation")
     End Function
 
@@ -64,7 +64,7 @@ Friend Module CRSGroups
     Friend Function AllocationExists(ByVal iGroupID As Integer, ByVal iRoomTypeID As Integer, ByVal dFrom As Date, ByVal dTo As Date) As Boolean
         If dTo.Date < dFrom.Date Then Return False
         Dim iNights As Integer = CInt(DateDiff(DateInterval.Day, dFrom.Date, dTo.Date)) + 1
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT COUNT(DISTINCT date(DateReserved)) FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND date(DateReserved) >= date(@From) AND date(DateReserved) <= date(@To)",
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT COUNT(DISTINCT CONVERT(date, DateReserved)) FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND CONVERT(date, DateReserved) >= CONVERT(date, @From) AND CONVERT(date, DateReserved) <= CONVERT(date, @To)",
                                                  {Param("@G", iGroupID), Param("@RT", iRoomTypeID), Param("@From", dFrom.Date), Param("@To", dTo.Date)}, "GroupAllocationDetail")
         Return CInt(dt.Rows(0)(0)) >= iNights
     End Function
@@ -79,7 +79,7 @@ Friend Module CRSGroups
         Do While d <= dTo.Date
             Dim p As SqlParameter() = {Param("@G", iGroupID), Param("@RT", iRoomTypeID), Param("@D", d)}
             If Db.ExecSQL("UPDATE GroupAllocationDetail SET NumberRoomsAllocated = NumberRoomsAllocated + 1 WHERE GroupDetailID = " &
-                          "(SELECT MIN(GroupDetailID) FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND date(DateReserved) = date(@D))", p) = 0 Then
+                          "(SELECT MIN(GroupDetailID) FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND CONVERT(date, DateReserved) = CONVERT(date, @D))", p) = 0 Then
                 Db.ExecSQL("INSERT INTO GroupAllocationDetail (GroupID, RoomTypeID, DateReserved, NumberRoomsAllocated, NumberRoomsReserved) VALUES (@G, @RT, @D, 1, 0)",
                            {Param("@G", iGroupID), Param("@RT", iRoomTypeID), Param("@D", d)})
             End If
@@ -96,12 +96,12 @@ Friend Module CRSGroups
     ''' </summary>
     Friend Function ResSyncGroupErrors(ByVal sType As String, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return Db.ExecSQLReturnDT("SELECT e.ResID, r.CentralConfNumber, e.ErrorDesc, e.LogTime, r.ArrivalDate, r.DepartureDate, g.ArrivalDate AS GArrDate, g.DepartureDate AS GDepDate, " &
-                                  "IFNULL(d.NumberRoomsReserved, 0) AS NumberRoomsReserved, IFNULL(d.NumberRoomsAllocated, 0) AS NumberRoomsAllocated, IFNULL(s.ResStatus, '') AS ResStatus, IFNULL(t.RoomType, '') AS RoomType " &
+                                  "ISNULL(d.NumberRoomsReserved, 0) AS NumberRoomsReserved, ISNULL(d.NumberRoomsAllocated, 0) AS NumberRoomsAllocated, ISNULL(s.ResStatus, '') AS ResStatus, ISNULL(t.RoomType, '') AS RoomType " &
                                   "FROM CRS_ResSyncError e JOIN Reservation r ON r.ResID = e.ResID JOIN GroupAllocation g ON g.GroupAllocationID = r.GroupID " &
-                                  "LEFT JOIN (SELECT GroupID, RoomTypeID, date(DateReserved) AS Night, SUM(NumberRoomsReserved) AS NumberRoomsReserved, SUM(NumberRoomsAllocated) AS NumberRoomsAllocated " &
-                                  "FROM GroupAllocationDetail GROUP BY GroupID, RoomTypeID, date(DateReserved)) d ON d.GroupID = r.GroupID AND d.RoomTypeID = r.RoomTypeID AND d.Night = date(r.ArrivalDate) " &
+                                  "LEFT JOIN (SELECT GroupID, RoomTypeID, CONVERT(date, DateReserved) AS Night, SUM(NumberRoomsReserved) AS NumberRoomsReserved, SUM(NumberRoomsAllocated) AS NumberRoomsAllocated " &
+                                  "FROM GroupAllocationDetail GROUP BY GroupID, RoomTypeID, CONVERT(date, DateReserved)) d ON d.GroupID = r.GroupID AND d.RoomTypeID = r.RoomTypeID AND d.Night = CONVERT(date, r.ArrivalDate) " &
                                   "LEFT JOIN ResStatus s ON s.ResStatusID = r.ResStatusID LEFT JOIN RoomTypeConfig t ON t.RoomTypeID = r.RoomTypeID " &
-                                  "WHERE e.[TYPE] = @Type AND date(r.ArrivalDate) <= date(@End) AND date(r.DepartureDate) >= date(@Start) ORDER BY e.ResID, e.LogTime",
+                                  "WHERE e.[TYPE] = @Type AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @End) AND CONVERT(date, r.DepartureDate) >= CONVERT(date, @Start) ORDER BY e.ResID, e.LogTime",
                                   {Param("@Type", sType), Param("@Start", dStart.Date), Param("@End", dEnd.Date)}, "CRS_ResSyncError")
     End Function
 

@@ -41,10 +41,10 @@ Friend Module CRSSetup
     ''' </summary>
     Friend Function RoomTypeSelectGrid(ByVal sPrefix As String, ByVal iPlanCodeID As Integer, ByVal dDate As Date) As DataTable
         Dim sRT As String = sPrefix & "_RoomType"
-        Dim sSQL As String = "SELECT t.[" & sRT & "ID], t.[" & sRT & "], IFNULL(t.RoomQualifier, '') AS RoomQualifier, t.VM_RoomTypeID FROM [" & sRT & "] t WHERE t.VM_RoomTypeID IS NOT NULL"
+        Dim sSQL As String = "SELECT t.[" & sRT & "ID], t.[" & sRT & "], ISNULL(t.RoomQualifier, '') AS RoomQualifier, t.VM_RoomTypeID FROM [" & sRT & "] t WHERE t.VM_RoomTypeID IS NOT NULL"
         If iPlanCodeID > 0 Then
             sSQL &= " AND EXISTS (SELECT 1 FROM [" & sPrefix & "_Discount] d JOIN [" & sPrefix & "_Season] x ON x.[" & sPrefix & "_SeasonID] = d.[" & sPrefix & "_SeasonID] " &
-                    "JOIN Season s ON s.SeasonID = x.SeasonID WHERE d.PlanCodeID = @Plan AND d.RoomTypeID = t.VM_RoomTypeID AND date(s.StartDate) <= date(@Date) AND date(s.EndDate) >= date(@Date))"
+                    "JOIN Season s ON s.SeasonID = x.SeasonID WHERE d.PlanCodeID = @Plan AND d.RoomTypeID = t.VM_RoomTypeID AND CONVERT(date, s.StartDate) <= CONVERT(date, @Date) AND CONVERT(date, s.EndDate) >= CONVERT(date, @Date))"
         End If
         sSQL &= " ORDER BY t.[" & sRT & "]"
         Return WithSelected(Db.ExecSQLReturnDT(sSQL, {Param("@Plan", iPlanCodeID), Param("@Date", dDate.Date)}, sRT))
@@ -58,10 +58,10 @@ Friend Module CRSSetup
     Friend Function PCPopulateSelectGrid(ByVal sPrefix As String, ByVal iPlanCodeID As Integer) As DataTable
         Dim sRT As String = sPrefix & "_RoomType"
         Dim sDisc As String = "FROM [" & sPrefix & "_Discount] d WHERE d.RoomTypeID = t.VM_RoomTypeID AND d.PlanCodeID = @Plan"
-        Return WithSelected(Db.ExecSQLReturnDT("SELECT t.[" & sRT & "ID], t.[" & sRT & "], IFNULL(t.RoomQualifier, '') AS RoomQualifier, t.VM_RoomTypeID, " &
+        Return WithSelected(Db.ExecSQLReturnDT("SELECT t.[" & sRT & "ID], t.[" & sRT & "], ISNULL(t.RoomQualifier, '') AS RoomQualifier, t.VM_RoomTypeID, " &
                                                "(SELECT COUNT(*) FROM Room r WHERE r.RoomTypeID = t.VM_RoomTypeID) AS NumRooms, " &
                                                "CASE WHEN EXISTS (SELECT 1 " & sDisc & ") THEN 1 ELSE 0 END AS Assigned, " &
-                                               "IFNULL((SELECT MAX(d.Allocated) " & sDisc & "), 0) AS Allocated " &
+                                               "ISNULL((SELECT MAX(d.Allocated) " & sDisc & "), 0) AS Allocated " &
                                                "FROM [" & sRT & "] t WHERE t.VM_RoomTypeID IS NOT NULL ORDER BY t.[" & sRT & "]",
                                                {Param("@Plan", iPlanCodeID)}, sRT))
     End Function
@@ -178,12 +178,12 @@ Friend Module CRSSetup
     ''' </summary>
     Friend Function RackRate(ByVal dNight As Date, ByVal iRoomTypeID As Integer, ByVal iPersons As Integer) As Decimal
         Dim iP As Integer = Math.Min(6, Math.Max(1, iPersons))
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT Rate, IFNULL(ExtraPerson, 0) FROM RoomRate WHERE RoomTypeID = @RT AND date(RateDate) = date(@D) ORDER BY TierLevel LIMIT 1",
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT TOP 1 Rate, ISNULL(ExtraPerson, 0) FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D) ORDER BY TierLevel",
                                                  {Param("@RT", iRoomTypeID), Param("@D", dNight.Date)}, "RoomRate")
         If dt.Rows.Count > 0 Then Return CDec(dt.Rows(0)(0)) + CDec(dt.Rows(0)(1)) * Math.Max(0, iP - 2)
         Dim sCol As String = "RatePer" & PersonWords(iP - 1)
-        dt = Db.ExecSQLReturnDT("SELECT R." & sCol & " FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
-                                "WHERE R.RoomTypeID = @RT AND date(S.StartDate) <= date(@D) AND date(S.EndDate) >= date(@D) AND R." & sCol & " IS NOT NULL LIMIT 1",
+        dt = Db.ExecSQLReturnDT("SELECT TOP 1 R." & sCol & " FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
+                                "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sCol & " IS NOT NULL",
                                 {Param("@RT", iRoomTypeID), Param("@D", dNight.Date)}, "SeasonRate")
         If dt.Rows.Count = 0 Then Return 0D
         Return CDec(dt.Rows(0)(0))
@@ -332,10 +332,10 @@ Friend Module CRSSetup
     ''' its status (ResStatus) and room type (RoomType).
     ''' </summary>
     Friend Function ResSyncErrorLogGrid(ByVal sType As String, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return Db.ExecSQLReturnDT("SELECT e.ResID, e.ErrorDesc, e.LogTime, r.ArrivalDate, r.DepartureDate, IFNULL(s.ResStatus, '') AS ResStatus, IFNULL(t.RoomType, '') AS RoomType " &
+        Return Db.ExecSQLReturnDT("SELECT e.ResID, e.ErrorDesc, e.LogTime, r.ArrivalDate, r.DepartureDate, ISNULL(s.ResStatus, '') AS ResStatus, ISNULL(t.RoomType, '') AS RoomType " &
                                   "FROM CRS_ResSyncError e JOIN Reservation r ON r.ResID = e.ResID LEFT JOIN ResStatus s ON s.ResStatusID = r.ResStatusID " &
                                   "LEFT JOIN RoomTypeConfig t ON t.RoomTypeID = r.RoomTypeID " &
-                                  "WHERE e.[TYPE] = @Type AND date(r.ArrivalDate) <= date(@End) AND date(r.DepartureDate) >= date(@Start) ORDER BY e.ResID, e.LogTime",
+                                  "WHERE e.[TYPE] = @Type AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @End) AND CONVERT(date, r.DepartureDate) >= CONVERT(date, @Start) ORDER BY e.ResID, e.LogTime",
                                   {Param("@Type", sType), Param("@Start", dStart.Date), Param("@End", dEnd.Date)}, "CRS_ResSyncError")
     End Function
 #End Region

@@ -22,7 +22,7 @@ Public NotInheritable Class Cendyn
     ''' </summary>
     Public Shared Sub SyncReservations(ByVal dStart As Date, ByVal dEnd As Date, ByVal oProgBar As BelroVan.Shared.Contracts.IProgressBar)
         If Not LicenseKey.Cendyn Then Throw New InvalidOperationException("The Cendyn interface is not licensed.")
-        Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT ResID FROM Reservation WHERE date(ArrivalDate) >= date(@Start) AND date(ArrivalDate) <= date(@End) ORDER BY ArrivalDate, ResID",
+        Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT ResID FROM Reservation WHERE CONVERT(date, ArrivalDate) >= CONVERT(date, @Start) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @End) ORDER BY ArrivalDate, ResID",
             {New SqlClient.SqlParameter("@Start", dStart.Date), New SqlClient.SqlParameter("@End", dEnd.Date)}, "Reservation")
         If oProgBar IsNot Nothing Then
             oProgBar.Value = 0

@@ -218,7 +218,7 @@ Public NotInheritable Class TwoWay
     Public Shared Function GetTWRoomType(ByVal iSeasonID As Integer) As DataTable
         Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
             "SELECT t.*, rtc.RoomType, (SELECT COUNT(*) FROM Room r WHERE r.RoomTypeID = t.VM_RoomTypeID) AS TotalNumberRooms, " &
-            "IFNULL(c.RTCutoff, 0) AS Cutoff, IFNULL(c.TW_CutoffID, -1) AS CutoffID " &
+            "ISNULL(c.RTCutoff, 0) AS Cutoff, ISNULL(c.TW_CutoffID, -1) AS CutoffID " &
             "FROM TW_RoomType t LEFT JOIN RoomTypeConfig rtc ON rtc.RoomTypeID = t.VM_RoomTypeID " &
             "LEFT JOIN TW_Cutoff c ON c.TW_SeasonID = @Season AND c.VM_RoomTypeID = t.VM_RoomTypeID ORDER BY rtc.RoomType",
             {New SqlClient.SqlParameter("@Season", iSeasonID)}, "TW_RoomType")
@@ -465,7 +465,7 @@ Public NotInheritable Class TwoWay
     Public Shared Function TWPlanCodeAllocated(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iTWPlanCodeID As Integer) As Integer
         Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
             "SELECT SUM(d.Allocated) FROM TW_Discount d JOIN TW_Season x ON x.TW_SeasonID = d.TW_SeasonID JOIN Season s ON s.SeasonID = x.SeasonID " &
-            "WHERE date(s.StartDate) <= date(@Date) AND date(s.EndDate) >= date(@Date) AND d.RoomTypeID = @RT AND d.PlanCodeID = @Plan",
+            "WHERE CONVERT(date, s.StartDate) <= CONVERT(date, @Date) AND CONVERT(date, s.EndDate) >= CONVERT(date, @Date) AND d.RoomTypeID = @RT AND d.PlanCodeID = @Plan",
             {New SqlClient.SqlParameter("@Date", dDate.Date), New SqlClient.SqlParameter("@RT", iRoomTypeID), New SqlClient.SqlParameter("@Plan", iTWPlanCodeID)}, "TW_Discount")
         If dt.Rows.Count = 0 OrElse Not IsNumeric(dt.Rows(0)(0)) Then Return 0
         Return CInt(dt.Rows(0)(0))
@@ -681,8 +681,8 @@ Public NotInheritable Class TwoWay
         Dim iClean As Integer
         If Not MCI_IsRoomVacant(iRoomID, iResID, iClean) OrElse Not (iClean = HSKP.eCleanStatus.Clean OrElse iClean = HSKP.eCleanStatus.CleanAndInspected) Then Return False
         Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-            "SELECT r.ResID, IFNULL(r.CentralConfNumber, '') AS CentralConfNumber, m.RoomNumber FROM Reservation r JOIN Room m ON m.RoomID = r.RoomID " &
-            "WHERE r.RoomID = @RoomID AND ((@ResID > 0 AND r.ResID = @ResID) OR (@ResID <= 0 AND r.ResStatusID IN (3, 4) AND date(r.ArrivalDate) <= date(@Audit))) ORDER BY r.ArrivalDate",
+            "SELECT r.ResID, ISNULL(r.CentralConfNumber, '') AS CentralConfNumber, m.RoomNumber FROM Reservation r JOIN Room m ON m.RoomID = r.RoomID " &
+            "WHERE r.RoomID = @RoomID AND ((@ResID > 0 AND r.ResID = @ResID) OR (@ResID <= 0 AND r.ResStatusID IN (3, 4) AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @Audit))) ORDER BY r.ArrivalDate",
             {New SqlClient.SqlParameter("@RoomID", iRoomID), New SqlClient.SqlParameter("@ResID", iResID), New SqlClient.SqlParameter("@Audit", Utility.GetAuditDate().Date)}, "Reservation")
         If dt.Rows.Count = 0 OrElse Trim(dt.Rows(0)("CentralConfNumber") & "") = "" Then Return False
         Return SendCommand(enFNCodesToTW.ROOM_STATUS, CStr(dt.Rows(0)("ResID")) & "~" & Trim(dt.Rows(0)("CentralConfNumber") & "") & "~" & Trim(dt.Rows(0)("RoomNumber") & ""))
@@ -757,7 +757,7 @@ Public NotInheritable Class TwoWay
     ''' type, with each rate level's TwoWay code (CodeTW).
     ''' </summary>
     Public Shared Function GetRateLevelBySeasonRT(ByVal iSeasonID As Integer, ByVal iVMRoomTypeID As Integer) As DataTable
-        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT l.*, IFNULL(r.CodeTW, '') AS CodeTW FROM TW_RateLevel l LEFT JOIN RateLevel r ON r.RateLevelID = l.RateLevelID " &
+        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT l.*, ISNULL(r.CodeTW, '') AS CodeTW FROM TW_RateLevel l LEFT JOIN RateLevel r ON r.RateLevelID = l.RateLevelID " &
                                                                    "WHERE l.TW_SeasonID = @Season AND l.RoomTypeID = @RT ORDER BY r.RateLevel",
                                                                    {New SqlClient.SqlParameter("@Season", iSeasonID), New SqlClient.SqlParameter("@RT", iVMRoomTypeID)}, "TW_RateLevel")
     End Function
@@ -786,7 +786,7 @@ Public NotInheritable Class TwoWay
     ''' </summary>
     Public Shared Function GetMinNightStay(ByVal dArrival As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, Optional ByVal bFlag As Boolean = False) As Integer
         Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-            "SELECT MAX(MinNumberNights) FROM MinNightStay WHERE date(MinNightStayDate) = date(@D) AND IFNULL(RoomTypeID, -1) IN (-1, @RT) AND IFNULL(DiscountCodeID, -1) IN (-1, @DC)",
+            "SELECT MAX(MinNumberNights) FROM MinNightStay WHERE CONVERT(date, MinNightStayDate) = CONVERT(date, @D) AND ISNULL(RoomTypeID, -1) IN (-1, @RT) AND ISNULL(DiscountCodeID, -1) IN (-1, @DC)",
             {New SqlClient.SqlParameter("@D", dArrival.Date), New SqlClient.SqlParameter("@RT", iRoomTypeID), New SqlClient.SqlParameter("@DC", iDCID)}, "MinNightStay")
         If dt.Rows.Count = 0 OrElse Not IsNumeric(dt.Rows(0)(0)) Then Return 0
         Return CInt(dt.Rows(0)(0))
@@ -811,10 +811,10 @@ Public NotInheritable Class TwoWay
     ''' </summary>
     Public Shared Function RateOverrideRoomTypeList(ByVal dDate As Date) As DataTable
         Dim dt As DataTable = WithAvailDate(BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-            "SELECT rtc.RoomTypeID, rtc.RoomType, IFNULL(rtc.Description, '') AS Description, IFNULL(c.TW_RateChangeID, -1) AS TW_RateChangeID, " &
+            "SELECT rtc.RoomTypeID, rtc.RoomType, ISNULL(rtc.Description, '') AS Description, ISNULL(c.TW_RateChangeID, -1) AS TW_RateChangeID, " &
             "CASE WHEN c.TW_RateChangeID IS NULL THEN 'N/A' WHEN c.UserOverride = 1 THEN 'USER' ELSE 'SYSTEM' END AS Status, " &
-            "IFNULL(CAST(c.TierLevelID AS TEXT), 'N/A') AS TierLevelID, c.RatePerOne, c.RatePerTwo, c.RatePerThree, c.RatePerFour, c.RatePerFive, c.RatePerSix " &
-            "FROM RoomTypeConfig rtc LEFT JOIN TWRateChange c ON c.RoomTypeID = rtc.RoomTypeID AND date(c.AvailDate) = date(@D) AND IFNULL(c.DiscountCodeID, -1) = -1 " &
+            "ISNULL(CAST(c.TierLevelID AS nvarchar(50)), 'N/A') AS TierLevelID, c.RatePerOne, c.RatePerTwo, c.RatePerThree, c.RatePerFour, c.RatePerFive, c.RatePerSix " &
+            "FROM RoomTypeConfig rtc LEFT JOIN TWRateChange c ON c.RoomTypeID = rtc.RoomTypeID AND CONVERT(date, c.AvailDate) = CONVERT(date, @D) AND ISNULL(c.DiscountCodeID, -1) = -1 " &
             "ORDER BY rtc.RoomType", {New SqlClient.SqlParameter("@D", dDate.Date)}, "TWRateChange"), dDate)
         Dim aWords() As String = {"One", "Two", "Three", "Four", "Five", "Six"}
         For Each dr As DataRow In dt.Rows
@@ -837,8 +837,8 @@ Public NotInheritable Class TwoWay
             sRates &= ", c.RatePer" & sN & "_WD"
         Next
         Return WithAvailDate(BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-            "SELECT IFNULL(c.TW_RateChangeID, -1) AS TW_RateChangeID, dc.DiscountCodeID, dc.DiscountCode, @RT AS RoomTypeID, c.DiscountPercentage, c.DiscountAmount" & sRates & " " &
-            "FROM DiscountCode dc LEFT JOIN TWRateChange c ON c.DiscountCodeID = dc.DiscountCodeID AND c.RoomTypeID = @RT AND date(c.AvailDate) = date(@D) " &
+            "SELECT ISNULL(c.TW_RateChangeID, -1) AS TW_RateChangeID, dc.DiscountCodeID, dc.DiscountCode, @RT AS RoomTypeID, c.DiscountPercentage, c.DiscountAmount" & sRates & " " &
+            "FROM DiscountCode dc LEFT JOIN TWRateChange c ON c.DiscountCodeID = dc.DiscountCodeID AND c.RoomTypeID = @RT AND CONVERT(date, c.AvailDate) = CONVERT(date, @D) " &
             "WHERE dc.Active = 1 ORDER BY dc.DiscountCode", {New SqlClient.SqlParameter("@D", dDate.Date), New SqlClient.SqlParameter("@RT", iRoomTypeID)}, "TWRateChange"), dDate)
     End Function
 
@@ -854,7 +854,7 @@ Public NotInheritable Class TwoWay
 
     ''' <summary>Clears the central confirmation numbers of the reservations that left before dBefore; the number cleared.</summary>
     Public Shared Function RemoveOldConfNums(ByVal dBefore As Date) As Integer
-        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQL("UPDATE Reservation SET CentralConfNumber = NULL WHERE CentralConfNumber IS NOT NULL AND date(DepartureDate) < date(@D)",
+        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQL("UPDATE Reservation SET CentralConfNumber = NULL WHERE CentralConfNumber IS NOT NULL AND CONVERT(date, DepartureDate) < CONVERT(date, @D)",
                                                            {New SqlClient.SqlParameter("@D", dBefore.Date)})
     End Function
 #End Region
@@ -921,11 +921,11 @@ Public NotInheritable Class TwoWay
         For Each dr As DataRow In dt.Rows
             lFindings.Add("Room type " & Trim(dr(0) & "") & " is not mapped to a Two Way room type.")
         Next
-        dt = SQLServer.ExecSQLReturnDT("SELECT PlanCode FROM TW_PlanCode WHERE Active = 1 AND IFNULL(DiscountCodeID, 0) <= 0 ORDER BY PlanCode", PlanCodeTable)
+        dt = SQLServer.ExecSQLReturnDT("SELECT PlanCode FROM TW_PlanCode WHERE Active = 1 AND ISNULL(DiscountCodeID, 0) <= 0 ORDER BY PlanCode", PlanCodeTable)
         For Each dr As DataRow In dt.Rows
             lFindings.Add("Plan code " & Trim(dr(0) & "") & " has no discount code.")
         Next
-        dt = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT StartDate, EndDate FROM Season WHERE date(EndDate) >= date(@Audit) AND SeasonID NOT IN (SELECT SeasonID FROM TW_Season) ORDER BY StartDate",
+        dt = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT StartDate, EndDate FROM Season WHERE CONVERT(date, EndDate) >= CONVERT(date, @Audit) AND SeasonID NOT IN (SELECT SeasonID FROM TW_Season) ORDER BY StartDate",
                                                                  {New SqlClient.SqlParameter("@Audit", Utility.GetAuditDate().Date)}, "Season")
         For Each dr As DataRow In dt.Rows
             lFindings.Add("The season " & Format(CDate(dr(0)), "MM/dd/yy") & " - " & Format(CDate(dr(1)), "MM/dd/yy") & " has no Two Way season.")

@@ -81,8 +81,8 @@ Partial Public NotInheritable Class TwoWay
     ''' </summary>
     Public Shared Function IsGroupPlanCodeAvail(ByVal iGroupID As Integer, ByVal dArrival As Date, ByVal dDeparture As Date) As Boolean
         Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-            "SELECT DISTINCT RoomTypeID, DiscountCodeDayID AS DCID FROM Reservation WHERE GroupID = @G AND ResStatusID IN (1, 3, 4) AND IFNULL(DiscountCodeDayID, 0) > 0 " &
-            "UNION SELECT DISTINCT RoomTypeID, DiscountCodeWkndID FROM Reservation WHERE GroupID = @G AND ResStatusID IN (1, 3, 4) AND IFNULL(DiscountCodeWkndID, 0) > 0",
+            "SELECT DISTINCT RoomTypeID, DiscountCodeDayID AS DCID FROM Reservation WHERE GroupID = @G AND ResStatusID IN (1, 3, 4) AND ISNULL(DiscountCodeDayID, 0) > 0 " &
+            "UNION SELECT DISTINCT RoomTypeID, DiscountCodeWkndID FROM Reservation WHERE GroupID = @G AND ResStatusID IN (1, 3, 4) AND ISNULL(DiscountCodeWkndID, 0) > 0",
             {P("@G", iGroupID)}, "Reservation")
         Dim d As Date = dArrival.Date
         Do While d < dDeparture.Date
@@ -218,9 +218,9 @@ Partial Public NotInheritable Class TwoWay
     ''' </summary>
     Public Shared Function GetLORDATIXGuestUpdates(ByVal bArrivals As Boolean, ByVal bInHouse As Boolean) As DataTable
         Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-            "SELECT TRIM(gh.FMNum) AS LORDATIXNumber, gh.GuestHistoryID AS VM_GuestHistoryID, li.* FROM GuestHistory gh LEFT JOIN LORDATIX_GuestInfo li ON li.GuestHistoryID = gh.GuestHistoryID " &
-            "WHERE TRIM(IFNULL(gh.FMNum, '')) <> '' AND gh.GuestHistoryID IN (SELECT r.GuestHistoryID FROM Reservation r WHERE " &
-            "(@Arr = 1 AND r.ResStatusID IN (3, 4) AND date(r.ArrivalDate) = date(@Audit)) OR (@InHouse = 1 AND r.ResStatusID = 1)) ORDER BY gh.GuestHistoryID",
+            "SELECT LTRIM(RTRIM(gh.FMNum)) AS LORDATIXNumber, gh.GuestHistoryID AS VM_GuestHistoryID, li.* FROM GuestHistory gh LEFT JOIN LORDATIX_GuestInfo li ON li.GuestHistoryID = gh.GuestHistoryID " &
+            "WHERE LTRIM(RTRIM(ISNULL(gh.FMNum, ''))) <> '' AND gh.GuestHistoryID IN (SELECT r.GuestHistoryID FROM Reservation r WHERE " &
+            "(@Arr = 1 AND r.ResStatusID IN (3, 4) AND CONVERT(date, r.ArrivalDate) = CONVERT(date, @Audit)) OR (@InHouse = 1 AND r.ResStatusID = 1)) ORDER BY gh.GuestHistoryID",
             {P("@Arr", If(bArrivals, 1, 0)), P("@InHouse", If(bInHouse, 1, 0)), P("@Audit", Utility.GetAuditDate().Date)}, "LORDATIX_GuestInfo")
     End Function
 #End Region

@@ -14,24 +14,24 @@ Partial Public NotInheritable Class TwoWay
 
     ''' <summary>The rule rows from the night dFrom on, to edit and hand to UpdateTable.</summary>
     Public Shared Function MinNightStayUpdate(ByVal dFrom As Date) As DataTable
-        Return MnsDT("SELECT * FROM MinNightStay WHERE date(MinNightStayDate) >= date(@From) ORDER BY MinNightStayDate, MinNightStayID", {P("@From", dFrom.Date)}, "MinNightStay")
+        Return MnsDT("SELECT * FROM MinNightStay WHERE CONVERT(date, MinNightStayDate) >= CONVERT(date, @From) ORDER BY MinNightStayDate, MinNightStayID", {P("@From", dFrom.Date)}, "MinNightStay")
     End Function
 
     ''' <summary>The rules from the night dFrom on, one row for each night, number of nights and status, with the rule's description.</summary>
     Public Shared Function MinNightStayDisplay(ByVal dFrom As Date) As DataTable
-        Return MnsDT("SELECT MIN(MinNightStayDate) AS MinNightStayDate, IFNULL(MinNumberNights, 0) AS MinNumberNights, MAX(MinNightStayDesc) AS MinNightStayDesc, StatusID FROM MinNightStay " &
-                     "WHERE date(MinNightStayDate) >= date(@From) GROUP BY date(MinNightStayDate), IFNULL(MinNumberNights, 0), StatusID ORDER BY date(MinNightStayDate), StatusID, MinNumberNights",
+        Return MnsDT("SELECT MIN(MinNightStayDate) AS MinNightStayDate, ISNULL(MinNumberNights, 0) AS MinNumberNights, MAX(MinNightStayDesc) AS MinNightStayDesc, StatusID FROM MinNightStay " &
+                     "WHERE CONVERT(date, MinNightStayDate) >= CONVERT(date, @From) GROUP BY CONVERT(date, MinNightStayDate), ISNULL(MinNumberNights, 0), StatusID ORDER BY CONVERT(date, MinNightStayDate), StatusID, MinNumberNights",
                      {P("@From", dFrom.Date)}, "MinNightStay")
     End Function
 
-    Private Const RuleWhere As String = "date(m.MinNightStayDate) = date(@D) AND m.StatusID = @S AND IFNULL(m.MinNumberNights, 0) = @N"
+    Private Const RuleWhere As String = "CONVERT(date, m.MinNightStayDate) = CONVERT(date, @D) AND m.StatusID = @S AND ISNULL(m.MinNumberNights, 0) = @N"
 
     ''' <summary>
     ''' The hotel's room types, each ticked (Selected) when the rule of the night, status and number
     ''' of nights has rows for it.
     ''' </summary>
     Public Shared Function MinNightStayRoomTypeList(ByVal dDate As Date, ByVal iStatusID As Integer, ByVal iNights As Integer) As DataTable
-        Return MnsDT("SELECT t.RoomTypeID, t.RoomType, IFNULL(t.Description, '') AS Description, " &
+        Return MnsDT("SELECT t.RoomTypeID, t.RoomType, ISNULL(t.Description, '') AS Description, " &
                      "CASE WHEN EXISTS (SELECT 1 FROM MinNightStay m WHERE " & RuleWhere & " AND m.RoomTypeID = t.RoomTypeID) THEN 1 ELSE 0 END AS Selected " &
                      "FROM RoomTypeConfig t ORDER BY t.SortOrder, t.RoomType",
                      {P("@D", dDate.Date), P("@S", iStatusID), P("@N", iNights)}, "RoomTypeConfig")
@@ -43,10 +43,10 @@ Partial Public NotInheritable Class TwoWay
     ''' ticked when there is one, with its policy codes (0 when none).
     ''' </summary>
     Public Shared Function MinNightStayDCList(ByVal dDate As Date, ByVal iStatusID As Integer, ByVal iRoomTypeID As Integer, ByVal iNights As Integer) As DataTable
-        Return MnsDT("SELECT IFNULL(m.MinNightStayID, -1) AS MinNightStayID, dc.DiscountCodeID, dc.DiscountCode, IFNULL(dc.Description, '') AS Description, " &
-                     "CASE WHEN m.MinNightStayID IS NULL THEN 0 ELSE 1 END AS Selected, IFNULL(m.WD_ConfirmCodeID, 0) AS WD_ConfirmCodeID, IFNULL(m.WE_ConfirmCodeID, 0) AS WE_ConfirmCodeID, " &
-                     "IFNULL(m.WD_CXLCodeID, 0) AS WD_CXLCodeID, IFNULL(m.WE_CXLCodeID, 0) AS WE_CXLCodeID " &
-                     "FROM DiscountCode dc LEFT JOIN MinNightStay m ON m.DiscountCodeID = dc.DiscountCodeID AND " & RuleWhere & " AND IFNULL(m.RoomTypeID, -1) = @RT " &
+        Return MnsDT("SELECT ISNULL(m.MinNightStayID, -1) AS MinNightStayID, dc.DiscountCodeID, dc.DiscountCode, ISNULL(dc.Description, '') AS Description, " &
+                     "CASE WHEN m.MinNightStayID IS NULL THEN 0 ELSE 1 END AS Selected, ISNULL(m.WD_ConfirmCodeID, 0) AS WD_ConfirmCodeID, ISNULL(m.WE_ConfirmCodeID, 0) AS WE_ConfirmCodeID, " &
+                     "ISNULL(m.WD_CXLCodeID, 0) AS WD_CXLCodeID, ISNULL(m.WE_CXLCodeID, 0) AS WE_CXLCodeID " &
+                     "FROM DiscountCode dc LEFT JOIN MinNightStay m ON m.DiscountCodeID = dc.DiscountCodeID AND " & RuleWhere & " AND ISNULL(m.RoomTypeID, -1) = @RT " &
                      "WHERE dc.Active = 1 ORDER BY dc.DiscountCode",
                      {P("@D", dDate.Date), P("@S", iStatusID), P("@N", iNights), P("@RT", iRoomTypeID)}, "DiscountCode")
     End Function
@@ -57,7 +57,7 @@ Partial Public NotInheritable Class TwoWay
     ''' </summary>
     Public Shared Function DeleteMinNightStay(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, ByVal iStatusID As Integer, ByVal iNights As Integer) As Integer
         Return BelroVan.Data.DataGlobals.SQLServer.ExecSQL("DELETE FROM MinNightStay WHERE MinNightStayID IN (SELECT m.MinNightStayID FROM MinNightStay m WHERE " & RuleWhere &
-                                                           " AND (@RT = -1 OR IFNULL(m.RoomTypeID, -1) = @RT) AND (@DC = -1 OR IFNULL(m.DiscountCodeID, -1) = @DC))",
+                                                           " AND (@RT = -1 OR ISNULL(m.RoomTypeID, -1) = @RT) AND (@DC = -1 OR ISNULL(m.DiscountCodeID, -1) = @DC))",
                                                            {P("@D", dDate.Date), P("@S", iStatusID), P("@N", iNights), P("@RT", iRoomTypeID), P("@DC", iDCID)})
     End Function
 
@@ -83,7 +83,7 @@ Partial Public NotInheritable Class TwoWay
     ''' discount code; no row when there is none. The season already stands for the night.
     ''' </summary>
     Public Shared Function GetConfirmCodesBySeasonRtDiscount(ByVal iTWSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer, ByVal dDate As Date) As DataTable
-        Return MnsDT("SELECT IFNULL(d.WD_ConfirmCodeID, 0) AS WD_ConfirmCodeID, IFNULL(d.WE_ConfirmCodeID, 0) AS WE_ConfirmCodeID, IFNULL(d.WD_CXLCodeID, 0) AS WD_CXLCodeID, IFNULL(d.WE_CXLCodeID, 0) AS WE_CXLCodeID " &
+        Return MnsDT("SELECT ISNULL(d.WD_ConfirmCodeID, 0) AS WD_ConfirmCodeID, ISNULL(d.WE_ConfirmCodeID, 0) AS WE_ConfirmCodeID, ISNULL(d.WD_CXLCodeID, 0) AS WD_CXLCodeID, ISNULL(d.WE_CXLCodeID, 0) AS WE_CXLCodeID " &
                      "FROM TW_Discount d JOIN TW_PlanCode p ON p.TW_PlanCodeID = d.PlanCodeID WHERE d.TW_SeasonID = @S AND p.DiscountCodeID = @DC AND (@RT = -1 OR d.RoomTypeID = @RT) ORDER BY d.TW_DiscountID",
                      {P("@S", iTWSeasonID), P("@DC", iDCID), P("@RT", iRoomTypeID)}, "TW_Discount")
     End Function

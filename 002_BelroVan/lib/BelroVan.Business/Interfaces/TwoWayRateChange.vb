@@ -13,23 +13,23 @@ Partial Public NotInheritable Class TwoWay
 
     ''' <summary>The nights that have overrides, each with its description ("" when none), earliest first.</summary>
     Public Shared Function TWRateChangeList() As DataTable
-        Return SQLServer.ExecSQLReturnDT("SELECT MIN(AvailDate) AS AvailDate, IFNULL(MAX(Description), '') AS Description FROM TWRateChange GROUP BY date(AvailDate) ORDER BY date(AvailDate)", "TWRateChange")
+        Return SQLServer.ExecSQLReturnDT("SELECT MIN(AvailDate) AS AvailDate, ISNULL(MAX(Description), '') AS Description FROM TWRateChange GROUP BY CONVERT(date, AvailDate) ORDER BY CONVERT(date, AvailDate)", "TWRateChange")
     End Function
 
     ''' <summary>Gives every override of the night dDate the description sDescription. Returns the rows changed.</summary>
     Public Shared Function TW_UpdateDescInRateChange(ByVal sDescription As String, ByVal dDate As Date) As Integer
-        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQL("UPDATE TWRateChange SET Description = @Desc WHERE date(AvailDate) = date(@D)",
+        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQL("UPDATE TWRateChange SET Description = @Desc WHERE CONVERT(date, AvailDate) = CONVERT(date, @D)",
                                                            {P("@Desc", Left(sDescription & "", 50)), P("@D", dDate.Date)})
     End Function
 
     ''' <summary>Removes every override of the night dDate. Returns the rows removed.</summary>
     Public Shared Function RemoveTWRateChanges(ByVal dDate As Date) As Integer
-        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQL("DELETE FROM TWRateChange WHERE date(AvailDate) = date(@D)", {P("@D", dDate.Date)})
+        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQL("DELETE FROM TWRateChange WHERE CONVERT(date, AvailDate) = CONVERT(date, @D)", {P("@D", dDate.Date)})
     End Function
 
     ''' <summary>The active reservations (in house, guaranteed, held) arriving in dFrom..dTo, to send again.</summary>
     Public Shared Function GetResForPChangeSync(ByVal dFrom As Date, ByVal dTo As Date) As DataTable
-        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT ResID FROM Reservation WHERE ResStatusID IN (1, 3, 4) AND date(ArrivalDate) >= date(@From) AND date(ArrivalDate) <= date(@To) ORDER BY ArrivalDate, ResID",
+        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT ResID FROM Reservation WHERE ResStatusID IN (1, 3, 4) AND CONVERT(date, ArrivalDate) >= CONVERT(date, @From) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @To) ORDER BY ArrivalDate, ResID",
                                                                   {P("@From", dFrom.Date), P("@To", dTo.Date)}, "Reservation")
     End Function
 End Class

@@ -19,7 +19,7 @@ Partial Public NotInheritable Class TwoWay
 
     ''' <summary>The tier row of the season (0 or less: none) and room type (-1: none).</summary>
     Public Shared Function YieldMgtOcc(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer) As DataTable
-        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT * FROM YieldMgtTier WHERE IFNULL(SeasonID, 0) = @S AND IFNULL(RoomTypeID, -1) = @RT ORDER BY YieldMgtTierID",
+        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT * FROM YieldMgtTier WHERE ISNULL(SeasonID, 0) = @S AND ISNULL(RoomTypeID, -1) = @RT ORDER BY YieldMgtTierID",
                                                                   {P("@S", If(iSeasonID <= 0, 0, iSeasonID)), P("@RT", iRoomTypeID)}, "YieldMgtTier")
     End Function
 
@@ -38,13 +38,13 @@ Partial Public NotInheritable Class TwoWay
     Public Shared Function ConvertCurrencies(ByVal bConvert As Boolean) As Integer
         Dim dFactor As Decimal = GetCurrencyFactor()
         Dim db As BelroVan.Data.SQLServerDatabase = BelroVan.Data.DataGlobals.SQLServer
-        Const Unmarked As String = "SELECT ResID FROM Reservation WHERE CentralResTypeID = @BW AND ResStatusID IN (1, 3, 4) AND IFNULL(CurrencyFactor, 0) = 0"
+        Const Unmarked As String = "SELECT ResID FROM Reservation WHERE CentralResTypeID = @BW AND ResStatusID IN (1, 3, 4) AND ISNULL(CurrencyFactor, 0) = 0"
         If bConvert AndAlso dFactor <> 0 AndAlso dFactor <> 1 Then
             db.ExecSQL("UPDATE ResRateTier SET RoomRate = RoomRate * @F, OverrideRate = OverrideRate * @F WHERE ResID IN (" & Unmarked & ")",
                        {P("@F", dFactor), P("@BW", CInt(CentralResType.BestWestern))})
             db.ExecSQL("UPDATE Reservation SET OverrideWkdayRate = OverrideWkdayRate * @F, OverrideWkendRate = OverrideWkendRate * @F WHERE ResID IN (" & Unmarked & ")",
                        {P("@F", dFactor), P("@BW", CInt(CentralResType.BestWestern))})
         End If
-        Return db.ExecSQL("UPDATE Reservation SET CurrencyFactor = @F WHERE IFNULL(CurrencyFactor, 0) = 0", {P("@F", dFactor)})
+        Return db.ExecSQL("UPDATE Reservation SET CurrencyFactor = @F WHERE ISNULL(CurrencyFactor, 0) = 0", {P("@F", dFactor)})
     End Function
 End Class

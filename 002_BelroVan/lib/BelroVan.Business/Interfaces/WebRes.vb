@@ -44,12 +44,12 @@ Partial Public NotInheritable Class WebLinkRes
 
     ''' <summary>The file name of the style sheet the web settings name ("" for none).</summary>
     Public Shared Function GetSiteStyleSheetFileName() As String
-        Return ScalarStr("SELECT S.FileName FROM WebConfig C JOIN WebStyleSheet S ON S.StyleSheetID = C.StyleSheetID LIMIT 1")
+        Return ScalarStr("SELECT TOP 1 S.FileName FROM WebConfig C JOIN WebStyleSheet S ON S.StyleSheetID = C.StyleSheetID")
     End Function
 
     ''' <summary>The arrival times offered on the web pages (ArrivalTimeID, Hour, AMPM), in order.</summary>
     Public Shared Function GetWebArrivalTime() As DataTable
-        Return QueryDT("SELECT ArrivalTimeID, Hour, AMPM FROM WebArrivalTime ORDER BY AMPM, CAST(Hour AS INTEGER) % 12", "WebArrivalTime")
+        Return QueryDT("SELECT ArrivalTimeID, Hour, AMPM FROM WebArrivalTime ORDER BY AMPM, CAST(Hour AS int) % 12", "WebArrivalTime")
     End Function
 
 End Class

@@ -145,7 +145,7 @@ Public NotInheritable Class Management
         If iRecordID <> 0 Then sWhere.Add("RecordID = @RecordID") : oParams.Add(Param("@RecordID", iRecordID))
         If Not String.IsNullOrEmpty(sTableName) Then sWhere.Add("TableName = @TableName") : oParams.Add(Param("@TableName", sTableName))
         If Not String.IsNullOrEmpty(sFieldName) Then sWhere.Add("FieldName = @FieldName") : oParams.Add(Param("@FieldName", sFieldName))
-        If oModifiedDate IsNot Nothing AndAlso Not IsDBNull(oModifiedDate) Then sWhere.Add("date(ModifiedDate) = @ModifiedDate") : oParams.Add(Param("@ModifiedDate", SqlDay(CDate(oModifiedDate))))
+        If oModifiedDate IsNot Nothing AndAlso Not IsDBNull(oModifiedDate) Then sWhere.Add("CONVERT(date, ModifiedDate) = @ModifiedDate") : oParams.Add(Param("@ModifiedDate", SqlDay(CDate(oModifiedDate))))
         If iEmployeeID <> 0 Then sWhere.Add("ModifiedByID = @ModifiedByID") : oParams.Add(Param("@ModifiedByID", iEmployeeID))
         Dim sSQL As String = "SELECT * FROM [SysModLog]"
         If sWhere.Count > 0 Then sSQL &= " WHERE " & String.Join(" AND ", sWhere)
@@ -291,7 +291,7 @@ Public NotInheritable Class Management
 
     ''' <summary>The season that holds the date (0 when none does).</summary>
     Public Shared Function DateInSeason(ByVal dDate As Date) As Integer
-        Dim dt As DataTable = ReadDT("SELECT SeasonID FROM [Season] WHERE date(StartDate) <= @Day AND date(EndDate) >= @Day", "Season", Param("@Day", SqlDay(dDate)))
+        Dim dt As DataTable = ReadDT("SELECT SeasonID FROM [Season] WHERE CONVERT(date, StartDate) <= @Day AND CONVERT(date, EndDate) >= @Day", "Season", Param("@Day", SqlDay(dDate)))
         If dt.Rows.Count = 0 Then Return 0
         Return CInt(dt.Rows(0)(0))
     End Function
@@ -378,7 +378,7 @@ Public NotInheritable Class Management
             sNames.Add(p.ParameterName)
         Next
         Exec("INSERT INTO [" & sTable & "] ([" & String.Join("], [", sCols) & "]) VALUES (" & String.Join(", ", sNames) & ")", oParams.ToArray)
-        Return CInt(ReadDT("SELECT last_insert_rowid()", "Key").Rows(0)(0))
+        Return CInt(ReadDT("SELECT @@IDENTITY", "Key").Rows(0)(0))
     End Function
 
     ''' <summary>The discount codes, with the caller's ORDER BY (or WHERE) text.</summary>
@@ -415,7 +415,7 @@ Public NotInheritable Class Management
                                    ByVal dAvailDate As Date, ByVal bOverwrite As Boolean)
         For Each dr As DataRow In PeakRows(dFromDate, iRoomTypeID, iDiscountCodeID).Rows
             Dim oDiscount As Object = dr("DiscountCodeID")
-            Dim sSame As String = "date(AvailDate) = @Day AND RoomTypeID = @RoomTypeID AND " & If(IsDBNull(oDiscount), "DiscountCodeID IS NULL", "DiscountCodeID = @DiscountCodeID")
+            Dim sSame As String = "CONVERT(date, AvailDate) = @Day AND RoomTypeID = @RoomTypeID AND " & If(IsDBNull(oDiscount), "DiscountCodeID IS NULL", "DiscountCodeID = @DiscountCodeID")
             If Count("SELECT COUNT(*) FROM [TWRateChange] WHERE " & sSame, SameDayParams(dAvailDate, dr)) > 0 Then
                 If Not bOverwrite Then Continue For
                 Exec("DELETE FROM [TWRateChange] WHERE " & sSame, SameDayParams(dAvailDate, dr))
@@ -436,7 +436,7 @@ Public NotInheritable Class Management
     End Function
 
     Private Shared Function PeakRows(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDiscountCodeID As Integer) As DataTable
-        Dim sSQL As String = "SELECT * FROM [TWRateChange] WHERE date(AvailDate) = @Day"
+        Dim sSQL As String = "SELECT * FROM [TWRateChange] WHERE CONVERT(date, AvailDate) = @Day"
         Dim oParams As New List(Of SqlParameter) From {Param("@Day", SqlDay(dDate))}
         If iRoomTypeID <> -1 Then sSQL &= " AND RoomTypeID = @RoomTypeID" : oParams.Add(Param("@RoomTypeID", iRoomTypeID))
         If iDiscountCodeID <> -1 Then sSQL &= " AND DiscountCodeID = @DiscountCodeID" : oParams.Add(Param("@DiscountCodeID", iDiscountCodeID))

@@ -100,7 +100,7 @@ Public NotInheritable Class RevMan
 
     ''' <summary>The high occupancy dates of the range.</summary>
     Public Shared Function GetHighOcc(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return Management.ReadDT("SELECT HighOccID, HighOccDate, Reason, OneTime FROM [RevMgmtHighOcc] WHERE date(HighOccDate) >= @From AND date(HighOccDate) <= @To ORDER BY HighOccDate",
+        Return Management.ReadDT("SELECT HighOccID, HighOccDate, Reason, OneTime FROM [RevMgmtHighOcc] WHERE CONVERT(date, HighOccDate) >= @From AND CONVERT(date, HighOccDate) <= @To ORDER BY HighOccDate",
                                  "RevMgmtHighOcc", P("@From", Day(dStart)), P("@To", Day(dEnd)))
     End Function
 
@@ -109,7 +109,7 @@ Public NotInheritable Class RevMan
         Dim sDay As String = Day(CDate(oDate))
         Dim sReason As String = If(IsDBNull(oReason), "", CStr(oReason))
         Dim bOneTime As Boolean = Not IsDBNull(oOneTime) AndAlso CBool(oOneTime)
-        If Management.Exec("UPDATE [RevMgmtHighOcc] SET Reason = @Reason, OneTime = @OneTime WHERE date(HighOccDate) = @Day", P("@Reason", sReason), P("@OneTime", bOneTime), P("@Day", sDay)) = 0 Then
+        If Management.Exec("UPDATE [RevMgmtHighOcc] SET Reason = @Reason, OneTime = @OneTime WHERE CONVERT(date, HighOccDate) = @Day", P("@Reason", sReason), P("@OneTime", bOneTime), P("@Day", sDay)) = 0 Then
             Management.Exec("INSERT INTO [RevMgmtHighOcc] (HighOccDate, Reason, OneTime) VALUES (@Day, @Reason, @OneTime)", P("@Day", sDay), P("@Reason", sReason), P("@OneTime", bOneTime))
         End If
     End Sub
@@ -123,11 +123,11 @@ Public NotInheritable Class RevMan
         Dim dFirst As New Date(dMonth.Year, dMonth.Month, 1)
         Dim d As Date = dFirst
         While d < dFirst.AddMonths(1)
-            Management.Exec("INSERT INTO [RevMgmtBudget] (BudgetDate, DOW) SELECT @Day, @DOW WHERE NOT EXISTS (SELECT 1 FROM [RevMgmtBudget] WHERE date(BudgetDate) = @Day)",
+            Management.Exec("INSERT INTO [RevMgmtBudget] (BudgetDate, DOW) SELECT @Day, @DOW WHERE NOT EXISTS (SELECT 1 FROM [RevMgmtBudget] WHERE CONVERT(date, BudgetDate) = @Day)",
                             P("@Day", Day(d)), P("@DOW", d.ToString("ddd", Globalization.CultureInfo.InvariantCulture)))
             d = d.AddDays(1)
         End While
-        Return Management.ReadDT("SELECT * FROM [RevMgmtBudget] WHERE date(BudgetDate) >= @From AND date(BudgetDate) < @To ORDER BY BudgetDate", "RevMgmtBudget",
+        Return Management.ReadDT("SELECT * FROM [RevMgmtBudget] WHERE CONVERT(date, BudgetDate) >= @From AND CONVERT(date, BudgetDate) < @To ORDER BY BudgetDate", "RevMgmtBudget",
                                  P("@From", Day(dFirst)), P("@To", Day(dFirst.AddMonths(1))))
     End Function
 
@@ -135,7 +135,7 @@ Public NotInheritable Class RevMan
     Public Shared Function GetBudgetMonthly() As DataTable
         Dim iYear As Integer = Utility.AccountingTimeStamp().Year
         For iMonth As Integer = 1 To 12
-            Management.Exec("INSERT INTO [RevMgmtBudgetMonthly] (BudgetMonth) SELECT @Month WHERE NOT EXISTS (SELECT 1 FROM [RevMgmtBudgetMonthly] WHERE date(BudgetMonth) = @Month)",
+            Management.Exec("INSERT INTO [RevMgmtBudgetMonthly] (BudgetMonth) SELECT @Month WHERE NOT EXISTS (SELECT 1 FROM [RevMgmtBudgetMonthly] WHERE CONVERT(date, BudgetMonth) = @Month)",
                             P("@Month", Day(New Date(iYear, iMonth, 1))))
         Next
         Return SelectAll("RevMgmtBudgetMonthly", "BudgetMonth")
@@ -143,7 +143,7 @@ Public NotInheritable Class RevMan
 
     ''' <summary>The SQL of a day's budget occupancy target (weekend target on Friday and Saturday nights).</summary>
     Private Shared Function BudgetOccSQL(ByVal sDayColumn As String) As String
-        Return "(SELECT CASE WHEN strftime('%w', " & sDayColumn & ") IN ('5','6') THEN b.WeekendOcc ELSE b.WeekdayOcc END FROM [RevMgmtBudget] b WHERE date(b.BudgetDate) = date(" & sDayColumn & "))"
+        Return "(SELECT CASE WHEN DATEPART(weekday, " & sDayColumn & ") IN (6, 7) THEN b.WeekendOcc ELSE b.WeekdayOcc END FROM [RevMgmtBudget] b WHERE CONVERT(date, b.BudgetDate) = CONVERT(date, " & sDayColumn & "))"
     End Function
 
     Public Shared Function GetCTAConfig() As DataTable
@@ -213,7 +213,7 @@ Public NotInheritable Class RevMan
 #Region "Tiers and rate levels of a day"
     ''' <summary>Sets the rate tier of a day for a room type (0: every room type) and logs it.</summary>
     Public Shared Sub SetNewTierLevel(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iTierLevel As Integer)
-        If Management.Exec("UPDATE [RateTierByDate] SET TierLevel = @Tier WHERE date(TierDate) = @Day AND RoomTypeID = @RT", P("@Tier", iTierLevel), P("@Day", Day(dDate)), P("@RT", iRoomTypeID)) = 0 Then
+        If Management.Exec("UPDATE [RateTierByDate] SET TierLevel = @Tier WHERE CONVERT(date, TierDate) = @Day AND RoomTypeID = @RT", P("@Tier", iTierLevel), P("@Day", Day(dDate)), P("@RT", iRoomTypeID)) = 0 Then
             Management.Exec("INSERT INTO [RateTierByDate] (TierDate, RoomTypeID, TierLevel) VALUES (@Day, @RT, @Tier)", P("@Day", Day(dDate)), P("@RT", iRoomTypeID), P("@Tier", iTierLevel))
         End If
         LogAction(eAction.AutoTier, dDate, iRoomTypeID, 0, iTierLevel, "Tier " & iTierLevel.ToString)
@@ -231,7 +231,7 @@ Public NotInheritable Class RevMan
     End Sub
 
     Private Shared Sub SetRateLevelStatus(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iRateLevelID As Integer, ByVal bClosed As Boolean)
-        If Management.Exec("UPDATE [RateLevelStatus] SET IsClosed = @Closed WHERE date(StatusDate) = @Day AND RoomTypeID = @RT AND RateLevelID = @RL",
+        If Management.Exec("UPDATE [RateLevelStatus] SET IsClosed = @Closed WHERE CONVERT(date, StatusDate) = @Day AND RoomTypeID = @RT AND RateLevelID = @RL",
                            P("@Closed", bClosed), P("@Day", Day(dDate)), P("@RT", iRoomTypeID), P("@RL", iRateLevelID)) = 0 Then
             Management.Exec("INSERT INTO [RateLevelStatus] (StatusDate, RoomTypeID, RateLevelID, IsClosed) VALUES (@Day, @RT, @RL, @Closed)",
                             P("@Day", Day(dDate)), P("@RT", iRoomTypeID), P("@RL", iRateLevelID), P("@Closed", bClosed))
@@ -253,7 +253,7 @@ Public NotInheritable Class RevMan
     ''' <summary>Applies the recommended tier of every day from the accounting date on (latest revenue data).</summary>
     Public Shared Sub UpdateAllRateTiers(ByVal oProgress As IProgressBar)
         Dim dt As DataTable = Management.ReadDT("SELECT ProjectedDate, TierLevelRecommendation FROM [RevMng_Data] WHERE ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data]) " &
-                                                "AND date(ProjectedDate) >= @Day AND TierLevelRecommendation IS NOT NULL ORDER BY ProjectedDate", "RevMng_Data",
+                                                "AND CONVERT(date, ProjectedDate) >= @Day AND TierLevelRecommendation IS NOT NULL ORDER BY ProjectedDate", "RevMng_Data",
                                                 P("@Day", Day(Utility.AccountingTimeStamp())))
         If oProgress IsNot Nothing Then
             oProgress.Maximum = dt.Rows.Count
@@ -272,7 +272,7 @@ Public NotInheritable Class RevMan
 
     ''' <summary>The occupancy level set by hand for a day (OCCLevels: 1 low, 2 medium, 3 high).</summary>
     Public Shared Function GetProjectedOccupancyOverride(ByVal dDate As Date) As DataTable
-        Return Management.ReadDT("SELECT * FROM [RevMgmtProjOccOverride] WHERE date(OverrideDate) = @Day", "RevMgmtProjOccOverride", P("@Day", Day(dDate)))
+        Return Management.ReadDT("SELECT * FROM [RevMgmtProjOccOverride] WHERE CONVERT(date, OverrideDate) = @Day", "RevMgmtProjOccOverride", P("@Day", Day(dDate)))
     End Function
 #End Region
 
@@ -284,7 +284,7 @@ Public NotInheritable Class RevMan
             If sDays(i) = "1"c Then sIn.Add("'" & i.ToString & "'")
         Next
         If sIn.Count = 0 Then Return "1 = 0"
-        Return "strftime('%w', " & sColumn & ") IN (" & String.Join(",", sIn) & ")"
+        Return "CONVERT(varchar(1), DATEPART(weekday, " & sColumn & ") - 1) IN (" & String.Join(",", sIn) & ")"
     End Function
 
     ''' <summary>
@@ -300,10 +300,10 @@ Public NotInheritable Class RevMan
         End If
         Dim sCompare As String = If(iBudget = 1,
             BudgetOccSQL("d.ProjectedDate"),
-            "(SELECT SUM(l.RoomRevenue) FROM [RevMng_Data] l WHERE date(l.ProjectedDate) = date(d.ProjectedDate, '-1 year') AND l.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data] WHERE date(ProjectedDate) = date(d.ProjectedDate, '-1 year')))")
+            "(SELECT SUM(l.RoomRevenue) FROM [RevMng_Data] l WHERE CONVERT(date, l.ProjectedDate) = DATEADD(year, -1, CONVERT(date, d.ProjectedDate)) AND l.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data] WHERE CONVERT(date, ProjectedDate) = DATEADD(year, -1, CONVERT(date, d.ProjectedDate))))")
         Dim sSQL As String = "SELECT d.*, " & sCompare & " AS CompareValue, t.TierLevel AS CurrentTier FROM [RevMng_Data] d " &
-                             "LEFT JOIN [RateTierByDate] t ON date(t.TierDate) = date(d.ProjectedDate) AND t.RoomTypeID = 0 " &
-                             "WHERE date(d.ProjectedDate) >= @From AND date(d.ProjectedDate) <= @To AND " & DaysOfWeek("d.ProjectedDate", sDays)
+                             "LEFT JOIN [RateTierByDate] t ON CONVERT(date, t.TierDate) = CONVERT(date, d.ProjectedDate) AND t.RoomTypeID = 0 " &
+                             "WHERE CONVERT(date, d.ProjectedDate) >= @From AND CONVERT(date, d.ProjectedDate) <= @To AND " & DaysOfWeek("d.ProjectedDate", sDays)
         If Not bAllReports Then sSQL &= " AND d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data])"
         Return Management.ReadDT(sSQL & " ORDER BY d.ProjectedDate, d.ReportDate", "RevMng_Data", P("@From", Day(dStart)), P("@To", Day(dEnd)))
     End Function
@@ -314,8 +314,8 @@ Public NotInheritable Class RevMan
     ''' the competitors' rates.
     ''' </summary>
     Public Shared Function GetRevDetailsCompReport(ByVal sReportDate As String, ByVal sStartDate As String, ByVal iRate As Integer, ByVal sDays As String) As DataTable
-        Return Management.ReadDT("SELECT c.*, d.RackRate FROM [RevMgmtCompetitorRates] c LEFT JOIN [RevMng_Data] d ON date(d.ProjectedDate) = date(c.RateDate) AND date(d.ReportDate) = date(c.ReportDate) " &
-                                 "WHERE date(c.ReportDate) = @Report AND date(c.RateDate) >= @Start AND c.RateIndex = @Rate AND " & DaysOfWeek("c.RateDate", sDays) &
+        Return Management.ReadDT("SELECT c.*, d.RackRate FROM [RevMgmtCompetitorRates] c LEFT JOIN [RevMng_Data] d ON CONVERT(date, d.ProjectedDate) = CONVERT(date, c.RateDate) AND CONVERT(date, d.ReportDate) = CONVERT(date, c.ReportDate) " &
+                                 "WHERE CONVERT(date, c.ReportDate) = @Report AND CONVERT(date, c.RateDate) >= @Start AND c.RateIndex = @Rate AND " & DaysOfWeek("c.RateDate", sDays) &
                                  " ORDER BY c.RateDate, c.HotelID", "RevMgmtCompetitorRates",
                                  P("@Report", Day(CDate(sReportDate))), P("@Start", Day(CDate(sStartDate))), P("@Rate", iRate))
     End Function
@@ -324,15 +324,15 @@ Public NotInheritable Class RevMan
     Public Shared Function GetRptAnalysis(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return Management.ReadDT("SELECT d.ProjectedDate, d.ProjectedOcc, d.ManualProjectedOcc, d.RoomRevenue, d.RackRate, d.TierLevelRecommendation, d.NewTier, d.NewTierRate, " &
                                  BudgetOccSQL("d.ProjectedDate") & " AS Budget FROM [RevMng_Data] d " &
-                                 "WHERE d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data]) AND date(d.ProjectedDate) >= @From AND date(d.ProjectedDate) <= @To ORDER BY d.ProjectedDate",
+                                 "WHERE d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data]) AND CONVERT(date, d.ProjectedDate) >= @From AND CONVERT(date, d.ProjectedDate) <= @To ORDER BY d.ProjectedDate",
                                  "RptAnalysis", P("@From", Day(dStart)), P("@To", Day(dEnd)))
     End Function
 
     ''' <summary>The days from dStart to dEnd whose projected occupancy reaches decOccPer percent.</summary>
     Public Shared Function GetRptAnalysis2(ByVal dStart As Date, ByVal dEnd As Date, ByVal decOccPer As Decimal) As DataTable
-        Return Management.ReadDT("SELECT d.ProjectedDate, IFNULL(d.ManualProjectedOcc, d.ProjectedOcc) AS ProjectedOcc, d.RoomRevenue, d.RackRate, d.NewTier FROM [RevMng_Data] d " &
-                                 "WHERE d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data]) AND date(d.ProjectedDate) >= @From AND date(d.ProjectedDate) <= @To " &
-                                 "AND IFNULL(d.ManualProjectedOcc, d.ProjectedOcc) >= @Occ ORDER BY d.ProjectedDate",
+        Return Management.ReadDT("SELECT d.ProjectedDate, ISNULL(d.ManualProjectedOcc, d.ProjectedOcc) AS ProjectedOcc, d.RoomRevenue, d.RackRate, d.NewTier FROM [RevMng_Data] d " &
+                                 "WHERE d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data]) AND CONVERT(date, d.ProjectedDate) >= @From AND CONVERT(date, d.ProjectedDate) <= @To " &
+                                 "AND ISNULL(d.ManualProjectedOcc, d.ProjectedOcc) >= @Occ ORDER BY d.ProjectedDate",
                                  "RptAnalysis2", P("@From", Day(dStart)), P("@To", Day(dEnd)), P("@Occ", decOccPer))
     End Function
 
@@ -341,10 +341,10 @@ Public NotInheritable Class RevMan
     ''' LineNum column for the screen to number them.
     ''' </summary>
     Public Shared Function RevMgmt_Optimize(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return Management.ReadDT("SELECT 0 AS LineNum, d.ProjectedDate, IFNULL(d.ManualProjectedOcc, d.ProjectedOcc) AS ProjectedOcc, t.TierLevel AS CurrentTier, d.TierLevelRecommendation " &
-                                 "FROM [RevMng_Data] d LEFT JOIN [RateTierByDate] t ON date(t.TierDate) = date(d.ProjectedDate) AND t.RoomTypeID = 0 " &
-                                 "WHERE d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data]) AND date(d.ProjectedDate) >= @From AND date(d.ProjectedDate) <= @To " &
-                                 "AND d.TierLevelRecommendation IS NOT NULL AND IFNULL(t.TierLevel, -1) <> d.TierLevelRecommendation ORDER BY d.ProjectedDate",
+        Return Management.ReadDT("SELECT 0 AS LineNum, d.ProjectedDate, ISNULL(d.ManualProjectedOcc, d.ProjectedOcc) AS ProjectedOcc, t.TierLevel AS CurrentTier, d.TierLevelRecommendation " &
+                                 "FROM [RevMng_Data] d LEFT JOIN [RateTierByDate] t ON CONVERT(date, t.TierDate) = CONVERT(date, d.ProjectedDate) AND t.RoomTypeID = 0 " &
+                                 "WHERE d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data]) AND CONVERT(date, d.ProjectedDate) >= @From AND CONVERT(date, d.ProjectedDate) <= @To " &
+                                 "AND d.TierLevelRecommendation IS NOT NULL AND ISNULL(t.TierLevel, -1) <> d.TierLevelRecommendation ORDER BY d.ProjectedDate",
                                  "RevMgmt_Optimize", P("@From", Day(dStart)), P("@To", Day(dEnd)))
     End Function
 
@@ -354,7 +354,7 @@ Public NotInheritable Class RevMan
     ''' </summary>
     Public Shared Function GetRptActionLog(ByVal dStart As Date, ByVal dEnd As Date, ByVal iDateFilter As Integer, ByVal iActionFilter As Integer) As DataTable
         Dim sDate As String = If(iDateFilter = 1, "StayDate", "LogDate")
-        Dim sSQL As String = "SELECT l.*, e.EmpLogIn FROM [RevMgmtActionLog] l LEFT JOIN [SecEmployee] e ON e.EmployeeID = l.EmployeeID WHERE date(l." & sDate & ") >= @From AND date(l." & sDate & ") <= @To"
+        Dim sSQL As String = "SELECT l.*, e.EmpLogIn FROM [RevMgmtActionLog] l LEFT JOIN [SecEmployee] e ON e.EmployeeID = l.EmployeeID WHERE CONVERT(date, l." & sDate & ") >= @From AND CONVERT(date, l." & sDate & ") <= @To"
         Dim oParams As New List(Of SqlParameter) From {P("@From", Day(dStart)), P("@To", Day(dEnd))}
         If iActionFilter > 0 Then sSQL &= " AND l.ActionType = @Type" : oParams.Add(P("@Type", iActionFilter))
         Return Management.ReadDT(sSQL & " ORDER BY l." & sDate & ", l.ActionLogID", "RevMgmtActionLog", oParams.ToArray)

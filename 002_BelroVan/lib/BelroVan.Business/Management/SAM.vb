@@ -25,7 +25,7 @@ Public NotInheritable Class SAM
 
     ''' <summary>The accounting period that holds the accounting date (no row when none does).</summary>
     Public Shared Function GetCurAcctPeriod() As DataTable
-        Return Management.ReadDT("SELECT * FROM [AccountingPeriod] WHERE date(StartDate) <= @Day AND date(EndDate) >= @Day", "AccountingPeriod",
+        Return Management.ReadDT("SELECT * FROM [AccountingPeriod] WHERE CONVERT(date, StartDate) <= @Day AND CONVERT(date, EndDate) >= @Day", "AccountingPeriod",
                                  P("@Day", Management.SqlDay(Utility.AccountingTimeStamp())))
     End Function
 
@@ -36,9 +36,9 @@ Public NotInheritable Class SAM
     ''' </summary>
     Public Shared Function CalcRevenue_YTD(ByVal iSourceCodeID As Integer, ByVal iAcctPeriodID As Integer, ByVal bRoomRevenue As Boolean) As Decimal
         Dim sColumn As String = If(bRoomRevenue, "CurrentYearRoomRev", "CurrentYearRackRev")
-        Dim dt As DataTable = Management.ReadDT("SELECT IFNULL(SUM(t." & sColumn & "), 0) FROM [SalesSourceTotal] t JOIN [AccountingPeriod] ap ON ap.AcctPeriodID = t.AcctPeriodID " &
+        Dim dt As DataTable = Management.ReadDT("SELECT ISNULL(SUM(t." & sColumn & "), 0) FROM [SalesSourceTotal] t JOIN [AccountingPeriod] ap ON ap.AcctPeriodID = t.AcctPeriodID " &
                                                 "JOIN [AccountingPeriod] cur ON cur.AcctPeriodID = @Period WHERE t.SourceCodeID = @Source " &
-                                                "AND date(ap.EndDate) <= date(cur.EndDate) AND date(ap.EndDate) > date(cur.EndDate, '-12 months')", "SalesSourceTotal",
+                                                "AND CONVERT(date, ap.EndDate) <= CONVERT(date, cur.EndDate) AND CONVERT(date, ap.EndDate) > DATEADD(month, -12, CONVERT(date, cur.EndDate))", "SalesSourceTotal",
                                                 P("@Period", iAcctPeriodID), P("@Source", iSourceCodeID))
         Return CDec(dt.Rows(0)(0))
     End Function

@@ -48,11 +48,11 @@ Public Class Cashiering
 
     ''' <summary>The posting (accounting) codes that can be posted by hand, by code (PostingCodes; ComboDesc is "code - description").</summary>
     Public Shared Function GetPostingCodes() As DataTable
-        Return QueryDT("SELECT *, AcctCode || ' - ' || IFNULL(Description, '') AS ComboDesc FROM AccountingCode WHERE Active = 1 ORDER BY AcctCode", "PostingCodes")
+        Return QueryDT("SELECT *, AcctCode + ' - ' + ISNULL(Description, '') AS ComboDesc FROM AccountingCode WHERE Active = 1 ORDER BY AcctCode", "PostingCodes")
     End Function
 
     Public Shared Function GetDetailCategoryIDByAcctCode(ByVal sAcctCode As String) As Integer
-        Return ScalarInt("SELECT IFNULL(DetailDailyCategory, 0) FROM AccountingCode WHERE AcctCode = @Code", P("@Code", sAcctCode))
+        Return ScalarInt("SELECT ISNULL(DetailDailyCategory, 0) FROM AccountingCode WHERE AcctCode = @Code", P("@Code", sAcctCode))
     End Function
 
     ''' <summary>
@@ -80,12 +80,12 @@ Public Class Cashiering
 
     ''' <summary>True when the revenue taxes are included in the posted amounts (PostFlags).</summary>
     Public Shared Function IsRevTaxInclusive() As Boolean
-        Dim o As Object = Scalar("SELECT RevTaxInclusive FROM PostFlags LIMIT 1")
+        Dim o As Object = Scalar("SELECT TOP 1 RevTaxInclusive FROM PostFlags")
         Return o IsNot Nothing AndAlso CBool(o)
     End Function
 
     Public Shared Function IsSalesTaxInclusive() As Boolean
-        Dim o As Object = Scalar("SELECT SalesTaxInclusive FROM PostFlags LIMIT 1")
+        Dim o As Object = Scalar("SELECT TOP 1 SalesTaxInclusive FROM PostFlags")
         Return o IsNot Nothing AndAlso CBool(o)
     End Function
 
@@ -194,12 +194,12 @@ Public Class Cashiering
 
     ''' <summary>The override amount of a posting (0 when none).</summary>
     Public Shared Sub GetOverrideAmount(ByVal iTransLogID As Integer, ByRef decOverrideAmt As Decimal)
-        decOverrideAmt = ScalarDec("SELECT IFNULL(OverrideAmt, 0) FROM CashieringTransLog WHERE CashTransLogID = @ID", P("@ID", iTransLogID))
+        decOverrideAmt = ScalarDec("SELECT ISNULL(OverrideAmt, 0) FROM CashieringTransLog WHERE CashTransLogID = @ID", P("@ID", iTransLogID))
     End Sub
 
     ''' <summary>True when a check number was recorded for the posting (a printed check cannot be voided here).</summary>
     Public Shared Function NumberCheckExistsByTransLogID(ByVal iTransLogID As Integer) As Boolean
-        Return ScalarStr("SELECT IFNULL(CheckNumber, '') FROM CashieringTransLog WHERE CashTransLogID = @ID", P("@ID", iTransLogID)) <> ""
+        Return ScalarStr("SELECT ISNULL(CheckNumber, '') FROM CashieringTransLog WHERE CashTransLogID = @ID", P("@ID", iTransLogID)) <> ""
     End Function
 
     ''' <summary>True when a deposit was refunded (a refund posting refers to it).</summary>
@@ -301,7 +301,7 @@ Public Class Cashiering
 
     ''' <summary>The card authorization kind (CreditCardTypeID) of an authorization; 0 when none.</summary>
     Public Shared Function CreditCardTypeID(ByVal iCCAuthID As Integer) As Integer
-        Return ScalarInt("SELECT IFNULL(CreditCardTypeID, 0) FROM CCAuth WHERE CCAuthID = @ID", P("@ID", iCCAuthID))
+        Return ScalarInt("SELECT ISNULL(CreditCardTypeID, 0) FROM CCAuth WHERE CCAuthID = @ID", P("@ID", iCCAuthID))
     End Function
 
     ''' <summary>
@@ -311,14 +311,14 @@ Public Class Cashiering
     Public Shared Function GetPostFolio(ByVal iFolioID As Integer, ByVal iFolioType As Integer) As DataTable
         Select Case iFolioType
             Case 1
-                Return QueryDT("SELECT S.*, R.ArrivalDate, R.DepartureDate, IFNULL(S.ResStatusID, R.ResStatusID) AS SubFolioStatusID, IFNULL(ST.ResStatus, '') AS SubFolioStatus, " &
-                               "TRIM(IFNULL(G.FirstName, '') || ' ' || IFNULL(G.LastName, '')) AS GuestName, IFNULL(R.TaxStatus, 0) AS TaxStatus, IFNULL(R.GroupID, 0) AS GroupID, 1 AS GuestLedger " &
-                               "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN GuestHistory G ON G.GuestHistoryID = IFNULL(S.GuestHistoryID, R.GuestHistoryID) " &
-                               "LEFT JOIN ResStatus ST ON ST.ResStatusID = IFNULL(S.ResStatusID, R.ResStatusID) WHERE S.ResSubFolioID = @ID", "Folio", P("@ID", iFolioID))
+                Return QueryDT("SELECT S.*, R.ArrivalDate, R.DepartureDate, ISNULL(S.ResStatusID, R.ResStatusID) AS SubFolioStatusID, ISNULL(ST.ResStatus, '') AS SubFolioStatus, " &
+                               "LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, ISNULL(R.TaxStatus, 0) AS TaxStatus, ISNULL(R.GroupID, 0) AS GroupID, 1 AS GuestLedger " &
+                               "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(S.GuestHistoryID, R.GuestHistoryID) " &
+                               "LEFT JOIN ResStatus ST ON ST.ResStatusID = ISNULL(S.ResStatusID, R.ResStatusID) WHERE S.ResSubFolioID = @ID", "Folio", P("@ID", iFolioID))
             Case 2
-                Return QueryDT("SELECT S.*, A.ArrivalDate, A.DepartureDate, 0 AS ResID, IFNULL(S.ResStatusID, A.ResStatusID) AS SubFolioStatusID, IFNULL(ST.ResStatus, '') AS SubFolioStatus, " &
-                               "IFNULL(A.GroupName, '') AS GuestName, A.GuestHistoryID, 0 AS TaxStatus, 1 AS GuestLedger FROM GroupSubFolio S LEFT JOIN GroupAllocation A ON A.GroupAllocationID = S.GroupID " &
-                               "LEFT JOIN ResStatus ST ON ST.ResStatusID = IFNULL(S.ResStatusID, A.ResStatusID) WHERE S.GroupSubFolioID = @ID", "Folio", P("@ID", iFolioID))
+                Return QueryDT("SELECT S.*, A.ArrivalDate, A.DepartureDate, 0 AS ResID, ISNULL(S.ResStatusID, A.ResStatusID) AS SubFolioStatusID, ISNULL(ST.ResStatus, '') AS SubFolioStatus, " &
+                               "ISNULL(A.GroupName, '') AS GuestName, A.GuestHistoryID, 0 AS TaxStatus, 1 AS GuestLedger FROM GroupSubFolio S LEFT JOIN GroupAllocation A ON A.GroupAllocationID = S.GroupID " &
+                               "LEFT JOIN ResStatus ST ON ST.ResStatusID = ISNULL(S.ResStatusID, A.ResStatusID) WHERE S.GroupSubFolioID = @ID", "Folio", P("@ID", iFolioID))
             Case Else
                 Return QueryDT("SELECT H.*, 0 AS ResID, 0 AS GroupID, H.Description AS GuestName, 0 AS TaxStatus, 0 AS SubFolioStatusID, '' AS SubFolioStatus FROM HouseAccount H WHERE H.HouseAcctID = @ID",
                                "Folio", P("@ID", iFolioID))
@@ -357,7 +357,7 @@ Public Class Cashiering
         End If
         FrontOfficeDb.Exec("UPDATE ReservationSubFolio SET ResStatusID = 2 WHERE ResSubFolioID = @ID", P("@ID", iFolioID))
         Dim iResID As Integer = ScalarInt("SELECT ResID FROM ReservationSubFolio WHERE ResSubFolioID = @ID", P("@ID", iFolioID))
-        If ScalarInt("SELECT COUNT(*) FROM ReservationSubFolio WHERE ResID = @R AND IFNULL(ResStatusID, 0) <> 2", P("@R", iResID)) = 0 Then
+        If ScalarInt("SELECT COUNT(*) FROM ReservationSubFolio WHERE ResID = @R AND ISNULL(ResStatusID, 0) <> 2", P("@R", iResID)) = 0 Then
             FrontOfficeDb.Exec("UPDATE Reservation SET ResStatusID = 2 WHERE ResID = @R", P("@R", iResID))
         End If
         Utility.SetSecurityLog("Check out folio " & iFolioID, iEmployeeID, iEmployeeID, iFolioID, True, Utility.eSecLog.SecChange)
@@ -381,16 +381,16 @@ Public Class Cashiering
 
     ''' <summary>The in-house guests leaving today that can check out early (express check-out list).</summary>
     Public Shared Function GetECO() As DataTable
-        Return QueryDT("SELECT S.ResSubFolioID, M.RoomNumber, TRIM(IFNULL(G.FirstName, '') || ' ' || IFNULL(G.LastName, '')) AS GuestName, R.ArrivalDate, R.DepartureDate, S.FolioNumber " &
+        Return QueryDT("SELECT S.ResSubFolioID, M.RoomNumber, LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, R.ArrivalDate, R.DepartureDate, S.FolioNumber " &
                        "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room M ON M.RoomID = R.RoomID LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
-                       "WHERE R.ResStatusID = 1 AND IFNULL(S.ResStatusID, 1) = 1 AND date(R.DepartureDate) <= date(@D) ORDER BY M.RoomNumber", "ECO", P("@D", Utility.AccountingTimeStamp().Date))
+                       "WHERE R.ResStatusID = 1 AND ISNULL(S.ResStatusID, 1) = 1 AND CONVERT(date, R.DepartureDate) <= CONVERT(date, @D) ORDER BY M.RoomNumber", "ECO", P("@D", Utility.AccountingTimeStamp().Date))
     End Function
 
     ''' <summary>The in-house rooms leaving today whose folios are paid by card (express check-out).</summary>
     Public Shared Function GetExpressRooms() As DataTable
-        Return QueryDT("SELECT S.ResSubFolioID, M.RoomNumber, TRIM(IFNULL(G.FirstName, '') || ' ' || IFNULL(G.LastName, '')) AS GuestName, R.ArrivalDate, R.DepartureDate, S.FolioNumber, S.CurrentCCAuthID " &
+        Return QueryDT("SELECT S.ResSubFolioID, M.RoomNumber, LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, R.ArrivalDate, R.DepartureDate, S.FolioNumber, S.CurrentCCAuthID " &
                        "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room M ON M.RoomID = R.RoomID LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
-                       "WHERE R.ResStatusID = 1 AND S.CurrentCCAuthID IS NOT NULL AND date(R.DepartureDate) <= date(@D) ORDER BY M.RoomNumber", "Express", P("@D", Utility.AccountingTimeStamp().Date))
+                       "WHERE R.ResStatusID = 1 AND S.CurrentCCAuthID IS NOT NULL AND CONVERT(date, R.DepartureDate) <= CONVERT(date, @D) ORDER BY M.RoomNumber", "Express", P("@D", Utility.AccountingTimeStamp().Date))
     End Function
 
     ''' <summary>
@@ -401,16 +401,16 @@ Public Class Cashiering
     Public Shared Function GetSearchResults(ByVal iType As Integer, ByVal sParam As String, Optional ByVal dStart As Date = Nothing, Optional ByVal dEnd As Date = Nothing) As DataTable
         Dim sWhere As String
         Select Case iType
-            Case 0 : sWhere = "S.CLID IN (SELECT CLID FROM CityLedger WHERE CLAcct LIKE @P || '%')"
+            Case 0 : sWhere = "S.CLID IN (SELECT CLID FROM CityLedger WHERE CLAcct LIKE @P + '%')"
             Case 1 : sWhere = "CAST(R.ResID AS TEXT) = @P"
             Case 2 : sWhere = "A.CCNum IS NOT NULL"
-            Case 3 : sWhere = "G.LastName LIKE @P || '%'"
+            Case 3 : sWhere = "G.LastName LIKE @P + '%'"
             Case 4 : sWhere = "M.RoomNumber = @P"
-            Case Else : sWhere = "IFNULL(R.CentralConfNumber, '') = @P"
+            Case Else : sWhere = "ISNULL(R.CentralConfNumber, '') = @P"
         End Select
-        If dStart <> Nothing Then sWhere &= " AND date(R.ArrivalDate) BETWEEN date(@S) AND date(@E)"
+        If dStart <> Nothing Then sWhere &= " AND CONVERT(date, R.ArrivalDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E)"
         Dim dt As DataTable = QueryDT("SELECT S.ResSubFolioID, R.ArrivalDate, R.DepartureDate, R.ResID, M.RoomNumber, S.FolioNumber, " &
-                                      "TRIM(IFNULL(G.FirstName, '') || ' ' || IFNULL(G.LastName, '')) AS GuestName, IFNULL(A.CCNum, '') AS CCNum, S.ResStatusID " &
+                                      "LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, ISNULL(A.CCNum, '') AS CCNum, S.ResStatusID " &
                                       "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room M ON M.RoomID = R.RoomID " &
                                       "LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN CCAuth A ON A.CCAuthID = S.CurrentCCAuthID WHERE " & sWhere &
                                       " ORDER BY R.ArrivalDate DESC", "Search", P("@P", sParam & ""), P("@S", dStart), P("@E", dEnd))
@@ -429,11 +429,11 @@ Public Class Cashiering
         Dim sWhere As String
         Select Case iType
             Case 0 : sWhere = "CAST(A.GroupAllocationID AS TEXT) = @P"
-            Case 1 : sWhere = "A.GroupName LIKE @P || '%'"
-            Case Else : sWhere = "S.Description LIKE @P || '%'"
+            Case 1 : sWhere = "A.GroupName LIKE @P + '%'"
+            Case Else : sWhere = "S.Description LIKE @P + '%'"
         End Select
-        If dStart <> Nothing Then sWhere &= " AND date(A.ArrivalDate) BETWEEN date(@S) AND date(@E)"
-        Return QueryDT("SELECT S.GroupSubFolioID, A.ArrivalDate, A.DepartureDate, S.GroupID, S.FolioNumber, IFNULL(S.Description, '') AS FolioName, A.GroupName, S.PaymentMethodID " &
+        If dStart <> Nothing Then sWhere &= " AND CONVERT(date, A.ArrivalDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E)"
+        Return QueryDT("SELECT S.GroupSubFolioID, A.ArrivalDate, A.DepartureDate, S.GroupID, S.FolioNumber, ISNULL(S.Description, '') AS FolioName, A.GroupName, S.PaymentMethodID " &
                        "FROM GroupSubFolio S JOIN GroupAllocation A ON A.GroupAllocationID = S.GroupID WHERE " & sWhere & " ORDER BY A.ArrivalDate DESC", "Search",
                        P("@P", sParam & ""), P("@S", dStart), P("@E", dEnd))
     End Function
@@ -500,12 +500,12 @@ Public Class Cashiering
     ''' of that charge too, when its code has any).
     ''' </summary>
     Public Shared Function RoomAndTaxPosted(ByVal iResID As Integer, ByVal dDate As Date, Optional ByVal bWithTax As Boolean = False) As Boolean
-        Dim iTrans As Integer = ScalarInt("SELECT T.CashTransLogID FROM CashieringTransLog T JOIN ReservationSubFolio S ON S.ResSubFolioID = T.ResSubFolioID " &
-                                          "WHERE S.ResID = @R AND T.Void = 0 AND T.AcctCodeID = (SELECT RoomAcctCodeID FROM PostFlags LIMIT 1) AND date(T.PostedDate) = date(@D) LIMIT 1",
+        Dim iTrans As Integer = ScalarInt("SELECT TOP 1 T.CashTransLogID FROM CashieringTransLog T JOIN ReservationSubFolio S ON S.ResSubFolioID = T.ResSubFolioID " &
+                                          "WHERE S.ResID = @R AND T.Void = 0 AND T.AcctCodeID = (SELECT TOP 1 RoomAcctCodeID FROM PostFlags) AND CONVERT(date, T.PostedDate) = CONVERT(date, @D)",
                                           P("@R", iResID), P("@D", dDate))
         If iTrans = 0 Then Return False
         If Not bWithTax OrElse IsRevTaxInclusive() Then Return True
-        Dim iRoomCode As Integer = ScalarInt("SELECT IFNULL(RoomAcctCodeID, 0) FROM PostFlags LIMIT 1")
+        Dim iRoomCode As Integer = ScalarInt("SELECT TOP 1 ISNULL(RoomAcctCodeID, 0) FROM PostFlags")
         Return GetRevTaxCode(iRoomCode).Rows.Count = 0 OrElse GetChildTaxes(iTrans).Rows.Count > 0
     End Function
 
@@ -531,16 +531,16 @@ Public Class Cashiering
                                           Optional ByVal bPostTaxes As Boolean = True, Optional ByVal oTouristTax As Object = Nothing) As Long
         Try
             Dim dDate As Date = Utility.GetAuditDate().Date
-            Dim iRoomCode As Integer = ScalarInt("SELECT IFNULL(RoomAcctCodeID, 0) FROM PostFlags LIMIT 1")
+            Dim iRoomCode As Integer = ScalarInt("SELECT TOP 1 ISNULL(RoomAcctCodeID, 0) FROM PostFlags")
             If iRoomCode = 0 Then Return POST_NO_FLAGS
             If RoomAndTaxPosted(iResID, dDate) Then Return POST_ALREADY
-            Dim oRate As Object = Scalar("SELECT COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @R AND date(TierDate) = date(@D)", P("@R", iResID), P("@D", dDate))
+            Dim oRate As Object = Scalar("SELECT COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @R AND CONVERT(date, TierDate) = CONVERT(date, @D)", P("@R", iResID), P("@D", dDate))
             If oRate Is Nothing Then Return POST_NO_RATE
             Dim iFolio As Integer = GetSubFolioID(iResID, "A", 1)
             Dim iTrans As Integer = InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID) " &
                                               "SELECT AcctCodeID, Description, @Amt, @D, @E, @F FROM AccountingCode WHERE AcctCodeID = @C",
                                               P("@Amt", CDec(oRate)), P("@D", dDate), P("@E", iEmployeeID), P("@F", iFolio), P("@C", iRoomCode))
-            If bPostTaxes AndAlso ScalarInt("SELECT IFNULL(TaxStatus, 0) FROM Reservation WHERE ResID = @R", P("@R", iResID)) = 0 Then
+            If bPostTaxes AndAlso ScalarInt("SELECT ISNULL(TaxStatus, 0) FROM Reservation WHERE ResID = @R", P("@R", iResID)) = 0 Then
                 For Each drTax As DataRow In GetRevTaxCode(iRoomCode).Rows
                     Dim decTax As Decimal = VM_Round(CDec(oRate) * Dec(drTax("TaxPercent")) / 100D, 2)
                     If IsRevTaxInclusive() Then
@@ -571,7 +571,7 @@ Public Class Cashiering
     ''' folio, with their taxes from dtTax unless iTaxStatus exempts them.
     ''' </summary>
     Public Shared Sub PostResActivities(ByVal iResID As Integer, ByVal iEmployeeID As Integer, ByVal iTaxStatus As Integer, ByVal dDate As Date, ByVal iGroupID As Integer, ByVal dtTax As DataTable)
-        Dim dt As DataTable = QueryDT("SELECT * FROM ResActivity WHERE " & If(iResID <> 0, "ResID = @ID", "GroupID = @ID") & " AND date(ActivityDate) = date(@D) AND IFNULL(Posted, 0) = 0",
+        Dim dt As DataTable = QueryDT("SELECT * FROM ResActivity WHERE " & If(iResID <> 0, "ResID = @ID", "GroupID = @ID") & " AND CONVERT(date, ActivityDate) = CONVERT(date, @D) AND ISNULL(Posted, 0) = 0",
                                       "ResActivity", P("@ID", If(iResID <> 0, iResID, iGroupID)), P("@D", dDate))
         Dim iFolio As Integer = If(iResID <> 0, GetSubFolioID(iResID, "A", 1), GetSubFolioID(iGroupID, "A", 2))
         Dim sCol As String = If(iResID <> 0, "ResSubFolioID", "GroupSubFolioID")
@@ -601,8 +601,8 @@ Public Class Cashiering
 
     ''' <summary>The credit still available on a city ledger account: its limit less its open balance.</summary>
     Public Shared Function GetCLBalance(ByVal iCLID As Integer) As Decimal
-        Dim decLimit As Decimal = ScalarDec("SELECT IFNULL(CreditLimit, 0) FROM CityLedger WHERE CLID = @ID", P("@ID", iCLID))
-        Dim decOpen As Decimal = ScalarDec("SELECT IFNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE CLID = @ID AND Void = 0", P("@ID", iCLID))
+        Dim decLimit As Decimal = ScalarDec("SELECT ISNULL(CreditLimit, 0) FROM CityLedger WHERE CLID = @ID", P("@ID", iCLID))
+        Dim decOpen As Decimal = ScalarDec("SELECT ISNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE CLID = @ID AND Void = 0", P("@ID", iCLID))
         Return decLimit - decOpen
     End Function
 
@@ -671,7 +671,7 @@ Public Class Cashiering
 
     ''' <summary>The number of copies a folio prints (FormText of the form "Cashiering Folio"; 1 when not set).</summary>
     Public Shared Function FolioNumCopies() As Integer
-        Dim i As Integer = ScalarInt("SELECT IFNULL(DefNumCopies, 1) FROM FormText WHERE Form = 'Cashiering Folio' ORDER BY FormTextID LIMIT 1")
+        Dim i As Integer = ScalarInt("SELECT TOP 1 ISNULL(DefNumCopies, 1) FROM FormText WHERE Form = 'Cashiering Folio' ORDER BY FormTextID")
         Return If(i <= 0, 1, i)
     End Function
 
@@ -683,7 +683,7 @@ Public Class Cashiering
         SyncLock BelroVan.Data.DataGlobals.SQLServer
             Dim s As String = ScalarStr("SELECT SerialNumber FROM FolioSerialNumber WHERE SubFolioID = @ID AND FolioType = @T", P("@ID", iFolioID), P("@T", CInt(eType)))
             If s <> "" Then Return s
-            Dim iNext As Integer = ScalarInt("SELECT IFNULL(MAX(CAST(SerialNumber AS INTEGER)), 0) + 1 FROM FolioSerialNumber")
+            Dim iNext As Integer = ScalarInt("SELECT ISNULL(MAX(CAST(SerialNumber AS int)), 0) + 1 FROM FolioSerialNumber")
             FrontOfficeDb.Exec("INSERT INTO FolioSerialNumber (SubFolioID, FolioType, SerialNumber, IssueDate) VALUES (@ID, @T, @N, @D)",
                  P("@ID", iFolioID), P("@T", CInt(eType)), P("@N", CStr(iNext)), P("@D", Utility.ServerTimeStamp()))
             Return CStr(iNext)
@@ -692,7 +692,7 @@ Public Class Cashiering
 
     ''' <summary>The total of the charges of a folio (postings above 0 that are not void).</summary>
     Public Shared Function GetFolioChargeTotal(ByVal iFolioID As Integer, ByVal eType As Object) As Decimal
-        Return ScalarDec("SELECT IFNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE " & FolioColumnOfPreference(CInt(eType)) & " = @ID AND Void = 0 AND PostingAmount > 0", P("@ID", iFolioID))
+        Return ScalarDec("SELECT ISNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE " & FolioColumnOfPreference(CInt(eType)) & " = @ID AND Void = 0 AND PostingAmount > 0", P("@ID", iFolioID))
     End Function
 
     ''' <summary>
@@ -702,14 +702,14 @@ Public Class Cashiering
     Public Shared Function GetLastPaymentMadeDescription(ByVal iFolioID As Integer, ByVal eType As Object, ByVal bCardNumber As Boolean) As String
         Dim sCol As String = FolioColumnOfPreference(CInt(eType))
         If bCardNumber Then
-            Dim sEnc As String = ScalarStr("SELECT CCNum FROM CCAuth WHERE " & sCol & " = @ID ORDER BY CCAuthID DESC LIMIT 1", P("@ID", iFolioID))
+            Dim sEnc As String = ScalarStr("SELECT TOP 1 CCNum FROM CCAuth WHERE " & sCol & " = @ID ORDER BY CCAuthID DESC", P("@ID", iFolioID))
             If sEnc = "" Then Return ""
             Dim sNum As String = Crypto2011.DecryptData(sEnc)
             If sNum.Length <= 4 Then Return sNum
             Return New String("X"c, sNum.Length - 4) & Right(sNum, 4)
         End If
-        Return ScalarStr("SELECT IFNULL(T.Description, '') FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE T." & sCol &
-                         " = @ID AND T.Void = 0 AND C.AcctTypeID = 2 ORDER BY T.PostedDate DESC, T.CashTransLogID DESC LIMIT 1", P("@ID", iFolioID))
+        Return ScalarStr("SELECT TOP 1 ISNULL(T.Description, '') FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE T." & sCol &
+                         " = @ID AND T.Void = 0 AND C.AcctTypeID = 2 ORDER BY T.PostedDate DESC, T.CashTransLogID DESC", P("@ID", iFolioID))
     End Function
 
     ''' <summary>The signature captured for an authorization (CCSigCapture row, SignatureImage); no row when none.</summary>
@@ -720,7 +720,7 @@ Public Class Cashiering
     ''' <summary>True when a guest folio's stay is on a private rate (its plan code, or its city ledger account's).</summary>
     Public Shared Function IsRatePrivate(ByVal iResSubFolioID As Integer) As Boolean
         Return ScalarInt("SELECT COUNT(*) FROM ReservationSubFolio S LEFT JOIN ResRateTier T ON T.ResID = S.ResID LEFT JOIN DiscountCode D ON D.DiscountCodeID = T.DiscountCodeID " &
-                         "LEFT JOIN CityLedger L ON L.CLID = S.CLID WHERE S.ResSubFolioID = @ID AND (IFNULL(D.Private, 0) = 1 OR IFNULL(L.RatePrivate, 0) = 1)", P("@ID", iResSubFolioID)) > 0
+                         "LEFT JOIN CityLedger L ON L.CLID = S.CLID WHERE S.ResSubFolioID = @ID AND (ISNULL(D.Private, 0) = 1 OR ISNULL(L.RatePrivate, 0) = 1)", P("@ID", iResSubFolioID)) > 0
     End Function
 
 #End Region
@@ -739,13 +739,13 @@ Public Class Cashiering
 
     ''' <summary>True when the guest has incentive points left to redeem.</summary>
     Public Shared Function AllowRedeemIncentive(ByVal iGuestHistoryID As Integer) As Boolean
-        Return ScalarDec("SELECT IFNULL(SUM(Points), 0) FROM GuestIncentive WHERE GuestHistoryID = @G AND IFNULL(Redeemed, 0) = 0", P("@G", iGuestHistoryID)) > 0
+        Return ScalarDec("SELECT ISNULL(SUM(Points), 0) FROM GuestIncentive WHERE GuestHistoryID = @G AND ISNULL(Redeemed, 0) = 0", P("@G", iGuestHistoryID)) > 0
     End Function
 
     ''' <summary>Posts the reversal of a posting paid with incentive points (a credit of the same amount).</summary>
     Public Shared Sub RedeemTransLog(ByVal iTransLogID As Integer, ByVal dDate As Date, ByVal iEmployeeID As Integer)
         FrontOfficeDb.Exec("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID, GroupSubFolioID, HouseAcctID, OriginalTransLogID) " &
-             "SELECT AcctCodeID, 'Redeemed: ' || IFNULL(Description, ''), -PostingAmount, @D, @E, ResSubFolioID, GroupSubFolioID, HouseAcctID, CashTransLogID FROM CashieringTransLog WHERE CashTransLogID = @ID",
+             "SELECT AcctCodeID, 'Redeemed: ' + ISNULL(Description, ''), -PostingAmount, @D, @E, ResSubFolioID, GroupSubFolioID, HouseAcctID, CashTransLogID FROM CashieringTransLog WHERE CashTransLogID = @ID",
              P("@D", dDate), P("@E", iEmployeeID), P("@ID", iTransLogID))
     End Sub
 

@@ -29,7 +29,7 @@ Public Class CityLedger
     End Function
 
     ''' <summary>The open balance of the accounts (postings not void), as a sub-query per CLID.</summary>
-    Private Const BALANCE_SQL As String = "(SELECT IFNULL(SUM(T.PostingAmount), 0) FROM CashieringTransLog T WHERE T.CLID = CityLedger.CLID AND T.Void = 0)"
+    Private Const BALANCE_SQL As String = "(SELECT ISNULL(SUM(T.PostingAmount), 0) FROM CashieringTransLog T WHERE T.CLID = CityLedger.CLID AND T.Void = 0)"
 
 #Region "Accounts"
 
@@ -48,7 +48,7 @@ Public Class CityLedger
 
     ''' <summary>The account with its country (CityLedger) and the tax exemptions of its country (RevTaxValue).</summary>
     Public Shared Function dsCLHomeCountry(ByVal iCLID As Integer) As DataSet
-        Dim dtCL As DataTable = QueryDT("SELECT L.*, IFNULL(C.CountryName, '') AS Country FROM CityLedger L LEFT JOIN Country C ON C.CountryID = L.CountryID WHERE L.CLID = @ID", "CityLedger", P("@ID", iCLID))
+        Dim dtCL As DataTable = QueryDT("SELECT L.*, ISNULL(C.CountryName, '') AS Country FROM CityLedger L LEFT JOIN Country C ON C.CountryID = L.CountryID WHERE L.CLID = @ID", "CityLedger", P("@ID", iCLID))
         Dim dtTax As DataTable = QueryDT("SELECT * FROM RevTaxValue WHERE CLID = @ID", "RevTaxValue", P("@ID", iCLID))
         Return DS(dtCL, dtTax)
     End Function
@@ -74,16 +74,16 @@ Public Class CityLedger
     ''' screen's clause (" WHERE ..." and/or " ORDER BY ..." on these names).
     ''' </summary>
     Public Shared Function dtAccLis(ByVal sFilter As String) As DataTable
-        Return QueryDT("SELECT * FROM (SELECT CityLedger.CLAcct, IFNULL(M.MemberCode, '') AS MemberCode, CityLedger.Company, " &
-                       "TRIM(IFNULL(CityLedger.ContactFName, '') || ' ' || IFNULL(CityLedger.ContactLName, '')) AS ContactName, CityLedger.City, " &
-                       "TRIM(IFNULL(CityLedger.AreaCode, '') || ' ' || IFNULL(CityLedger.Telephone, '')) AS Telephone, CityLedger.Email, CityLedger.CLID, " & BALANCE_SQL & " AS Balance " &
+        Return QueryDT("SELECT * FROM (SELECT CityLedger.CLAcct, ISNULL(M.MemberCode, '') AS MemberCode, CityLedger.Company, " &
+                       "LTRIM(RTRIM(ISNULL(CityLedger.ContactFName, '') + ' ' + ISNULL(CityLedger.ContactLName, ''))) AS ContactName, CityLedger.City, " &
+                       "LTRIM(RTRIM(ISNULL(CityLedger.AreaCode, '') + ' ' + ISNULL(CityLedger.Telephone, ''))) AS Telephone, CityLedger.Email, CityLedger.CLID, " & BALANCE_SQL & " AS Balance " &
                        "FROM CityLedger LEFT JOIN CLMemberCode M ON M.MemberCodeID = CityLedger.MemberCodeID) CityLedger" & AsWhere(sFilter), "CityLedger")
     End Function
 
     ''' <summary>The accounts whose open balance is above their credit limit.</summary>
     Public Shared Function dtOveCre() As DataTable
-        Return QueryDT("SELECT * FROM (SELECT CityLedger.CLID, CLAcct, Company, CreditLimit, IFNULL(M.MemberCode, '') AS MemberCode, " & BALANCE_SQL & " AS Balance " &
-                       "FROM CityLedger LEFT JOIN CLMemberCode M ON M.MemberCodeID = CityLedger.MemberCodeID) X WHERE Balance > IFNULL(CreditLimit, 0) AND IFNULL(CreditLimit, 0) > 0 ORDER BY CLAcct", "OverCredit")
+        Return QueryDT("SELECT * FROM (SELECT CityLedger.CLID, CLAcct, Company, CreditLimit, ISNULL(M.MemberCode, '') AS MemberCode, " & BALANCE_SQL & " AS Balance " &
+                       "FROM CityLedger LEFT JOIN CLMemberCode M ON M.MemberCodeID = CityLedger.MemberCodeID) X WHERE Balance > ISNULL(CreditLimit, 0) AND ISNULL(CreditLimit, 0) > 0 ORDER BY CLAcct", "OverCredit")
     End Function
 
     ''' <summary>True when postings were ever moved to the account (it cannot be deleted then).</summary>
@@ -115,11 +115,11 @@ Public Class CityLedger
 
     ''' <summary>The house account the city ledger postings are made on (HouseAccount, the city ledger one first).</summary>
     Public Shared Function GetCLED() As DataSet
-        Return DS(QueryDT("SELECT * FROM HouseAccount ORDER BY CASE WHEN Description LIKE '%CITY LEDGER%' THEN 0 ELSE 1 END, HouseAcctID LIMIT 1", "HouseAccount"))
+        Return DS(QueryDT("SELECT TOP 1 * FROM HouseAccount ORDER BY CASE WHEN Description LIKE '%CITY LEDGER%' THEN 0 ELSE 1 END, HouseAcctID", "HouseAccount"))
     End Function
 
     Public Shared Function GetCLPay_HouAcctID() As DataSet
-        Return DS(QueryDT("SELECT HouseAcctID FROM HouseAccount ORDER BY CASE WHEN Description LIKE '%CITY LEDGER%' THEN 0 ELSE 1 END, HouseAcctID LIMIT 1", "Pay_HouAcctID"))
+        Return DS(QueryDT("SELECT TOP 1 HouseAcctID FROM HouseAccount ORDER BY CASE WHEN Description LIKE '%CITY LEDGER%' THEN 0 ELSE 1 END, HouseAcctID", "Pay_HouAcctID"))
     End Function
 
 #End Region
@@ -139,7 +139,7 @@ Public Class CityLedger
 
     ''' <summary>The change log of an account, newest first (ModDetail).</summary>
     Public Shared Function GetCLModDetail(ByVal iCLID As Integer) As DataSet
-        Return DS(QueryDT("SELECT M.ModifiedDate, M.FieldName, M.OldValue, M.NewValue, IFNULL(E.EmpLogIn, '') AS EmpLogIn FROM CLModDetail M " &
+        Return DS(QueryDT("SELECT M.ModifiedDate, M.FieldName, M.OldValue, M.NewValue, ISNULL(E.EmpLogIn, '') AS EmpLogIn FROM CLModDetail M " &
                           "LEFT JOIN SecEmployee E ON E.EmployeeID = M.ModifiedByID WHERE M.CLID = @ID ORDER BY M.ModifiedDate DESC", "ModDetail", P("@ID", iCLID)))
     End Function
 
@@ -155,7 +155,7 @@ Public Class CityLedger
     ''' <summary>The postings of an account between two dates, with whether each can still be voided or adjusted (CityLedger).</summary>
     Public Shared Function GetVoidAjustTransLog(ByVal iCLID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return (QueryDT("SELECT T.*, C.AcctCode, C.AllowVoid FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
-                          "WHERE T.CLID = @ID AND date(T.PostedDate) BETWEEN date(@S) AND date(@E) ORDER BY T.PostedDate", "CityLedger",
+                          "WHERE T.CLID = @ID AND CONVERT(date, T.PostedDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY T.PostedDate", "CityLedger",
                           P("@ID", iCLID), P("@S", dStart), P("@E", dEnd)))
     End Function
 
@@ -201,8 +201,8 @@ Public Class CityLedger
 #Region "Invoices"
 
     Private Const INVOICE_SQL As String = "SELECT I.CLInvoiceID, I.CLID, I.InvoiceNumber, I.InvoiceDate, " &
-        "(SELECT IFNULL(SUM(D.InvoiceAmt), 0) FROM CLInvoiceDetail D WHERE D.CLInvoiceID = I.CLInvoiceID) AS InvoiceAmt, " &
-        "(SELECT IFNULL(SUM(P.Amount), 0) FROM CLPayDis P WHERE P.CLInvoiceID = I.CLInvoiceID) AS PaidAmt FROM CLInvoice I"
+        "(SELECT ISNULL(SUM(D.InvoiceAmt), 0) FROM CLInvoiceDetail D WHERE D.CLInvoiceID = I.CLInvoiceID) AS InvoiceAmt, " &
+        "(SELECT ISNULL(SUM(P.Amount), 0) FROM CLPayDis P WHERE P.CLInvoiceID = I.CLInvoiceID) AS PaidAmt FROM CLInvoice I"
 
     ''' <summary>The invoices of an account with their amount, paid amount and balance (CLInvoice), newest first.</summary>
     Public Shared Function GetCLAccDetInvoice_sp(ByVal iCLID As Integer) As DataSet
@@ -211,7 +211,7 @@ Public Class CityLedger
 
     ''' <summary>The first (oldest) invoice of an account (1stCLInvoice).</summary>
     Public Shared Function GetCLAccDetInvoice_sp_first(ByVal iCLID As Integer) As DataSet
-        Return DS(QueryDT(INVOICE_SQL & " WHERE I.CLID = @ID ORDER BY I.InvoiceDate, I.CLInvoiceID LIMIT 1", "1stCLInvoice", P("@ID", iCLID)))
+        Return DS(QueryDT("SELECT TOP 1 * FROM (" & INVOICE_SQL & ") X WHERE X.CLID = @ID ORDER BY X.InvoiceDate, X.CLInvoiceID", "1stCLInvoice", P("@ID", iCLID)))
     End Function
 
     ''' <summary>The lines of an invoice of an account (InvDet).</summary>
@@ -261,7 +261,7 @@ Public Class CityLedger
     ''' <summary>Puts an invoice line on an invoice (the invoice takes the line's account).</summary>
     Public Shared Sub UpdateDetailWithInvoiceID(ByVal iInvoiceDetailID As Integer, ByVal iInvoiceID As Integer)
         FrontOfficeDb.Exec("UPDATE CLInvoiceDetail SET CLInvoiceID = @I WHERE CLInvoiceDetailID = @D", P("@I", iInvoiceID), P("@D", iInvoiceDetailID))
-        FrontOfficeDb.Exec("UPDATE CLInvoice SET CLID = IFNULL((SELECT CLID FROM CLInvoiceDetail WHERE CLInvoiceDetailID = @D), 0) WHERE CLInvoiceID = @I AND CLID = 0", P("@I", iInvoiceID), P("@D", iInvoiceDetailID))
+        FrontOfficeDb.Exec("UPDATE CLInvoice SET CLID = ISNULL((SELECT CLID FROM CLInvoiceDetail WHERE CLInvoiceDetailID = @D), 0) WHERE CLInvoiceID = @I AND CLID = 0", P("@I", iInvoiceID), P("@D", iInvoiceDetailID))
     End Sub
 
     ''' <summary>Records the printing of the invoices iStartID to iEndID in the account log (CLTransactionLog, event 4).</summary>
@@ -291,8 +291,8 @@ Public Class CityLedger
 
     ''' <summary>The payments of an account with their unapplied amount (CLPayment) and its open invoices (CLInvoices_summary).</summary>
     Public Shared Function GetCLPayments(ByVal iCLID As Integer) As DataSet
-        Dim dtPay As DataTable = QueryDT("SELECT P.*, P.Amount - (SELECT IFNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLPaymentID = P.CLPaymentID) AS Unapplied " &
-                                         "FROM CLPayment P WHERE P.CLID = @ID AND IFNULL(P.Void, 0) = 0 ORDER BY P.PaymentDate", "CLPayment", P("@ID", iCLID))
+        Dim dtPay As DataTable = QueryDT("SELECT P.*, P.Amount - (SELECT ISNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLPaymentID = P.CLPaymentID) AS Unapplied " &
+                                         "FROM CLPayment P WHERE P.CLID = @ID AND ISNULL(P.Void, 0) = 0 ORDER BY P.PaymentDate", "CLPayment", P("@ID", iCLID))
         Dim dtInv As DataTable = QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X WHERE X.InvoiceAmt - X.PaidAmt <> 0 ORDER BY X.InvoiceDate",
                                          "CLInvoices_summary", P("@ID", iCLID))
         Return DS(dtPay, dtInv, GetCityledgerByCLID(iCLID))
@@ -300,7 +300,7 @@ Public Class CityLedger
 
     ''' <summary>The invoices of an account with what the payment applied to each (CLInvoiceDetail).</summary>
     Public Shared Function GetCLPaymentsDetail_forPayGrd(ByVal iCLID As Integer, ByVal iPaymentID As Integer) As DataSet
-        Return DS(QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance, (SELECT IFNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLInvoiceID = X.CLInvoiceID AND D.CLPaymentID = @P) AS Applied " &
+        Return DS(QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance, (SELECT ISNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLInvoiceID = X.CLInvoiceID AND D.CLPaymentID = @P) AS Applied " &
                           "FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate", "CLInvoiceDetail", P("@ID", iCLID), P("@P", iPaymentID)))
     End Function
 
@@ -331,7 +331,7 @@ Public Class CityLedger
 
     ''' <summary>What the aging counts from: 0 the invoice date, 1 the posting date (CLSettings).</summary>
     Public Shared Function GetAgingBase() As Integer
-        Return ScalarInt("SELECT IFNULL(AgingBase, 0) FROM CLSettings LIMIT 1")
+        Return ScalarInt("SELECT TOP 1 ISNULL(AgingBase, 0) FROM CLSettings")
     End Function
 
     Public Shared Sub SetAgingBase(ByVal iAgingBase As Integer)
@@ -340,9 +340,9 @@ Public Class CityLedger
 
     ''' <summary>The aging text of one open amount's date against dEnd, as the columns of the aging tables.</summary>
     Private Const AGE_SQL As String = "SELECT L.CLID, L.CLAcct, L.Company, L.CreditLimit, T.PostingAmount AS Amt, " &
-        "julianday(date(@End)) - julianday(date(CASE WHEN @Base = 0 THEN IFNULL(I.InvoiceDate, T.PostedDate) ELSE T.PostedDate END)) AS Age " &
+        "DATEDIFF(day, CASE WHEN @Base = 0 THEN ISNULL(I.InvoiceDate, T.PostedDate) ELSE T.PostedDate END, @End) AS Age " &
         "FROM CashieringTransLog T JOIN CityLedger L ON L.CLID = T.CLID LEFT JOIN CLInvoiceDetail D ON D.CashTransLogID = T.CashTransLogID " &
-        "LEFT JOIN CLInvoice I ON I.CLInvoiceID = D.CLInvoiceID WHERE T.Void = 0 AND date(T.PostedDate) <= date(@End)"
+        "LEFT JOIN CLInvoice I ON I.CLInvoiceID = D.CLInvoiceID WHERE T.Void = 0 AND CONVERT(date, T.PostedDate) <= CONVERT(date, @End)"
 
     Private Const AGE_COLUMNS As String = "SUM(Amt) AS BALANCE, SUM(CASE WHEN Age <= 0 THEN Amt ELSE 0 END) AS [CURRENT], " &
         "SUM(CASE WHEN Age <= 30 THEN Amt ELSE 0 END) AS CurrentTo30, SUM(CASE WHEN Age > 30 AND Age <= 60 THEN Amt ELSE 0 END) AS ThirtyToSixty, " &
@@ -367,12 +367,12 @@ Public Class CityLedger
     ''' the postings between two dates), with their address, balance and aging.
     ''' </summary>
     Public Shared Function GetCLPriSta_AccList(ByVal iMemberCodeID As Integer, ByVal sStartAcct As String, ByVal sEndAcct As String, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return QueryDT("SELECT L.*, IFNULL(C.CountryName, '') AS Country, IFNULL(A.BALANCE, 0) AS Balance, IFNULL(A.CurrentTo30, 0) AS CurrentTo30, IFNULL(A.ThirtyToSixty, 0) AS ThirtyToSixty, " &
-                       "IFNULL(A.SixtyToNinety, 0) AS SixtyToNinety, IFNULL(A.NinetyPlus, 0) AS NinetyPlus, " &
-                       "(SELECT IFNULL(SUM(P.Amount), 0) - IFNULL((SELECT SUM(D.Amount) FROM CLPayDis D JOIN CLPayment Q ON Q.CLPaymentID = D.CLPaymentID WHERE Q.CLID = L.CLID), 0) FROM CLPayment P WHERE P.CLID = L.CLID AND IFNULL(P.Void, 0) = 0) AS UnappliedCredits " &
+        Return QueryDT("SELECT L.*, ISNULL(C.CountryName, '') AS Country, ISNULL(A.BALANCE, 0) AS Balance, ISNULL(A.CurrentTo30, 0) AS CurrentTo30, ISNULL(A.ThirtyToSixty, 0) AS ThirtyToSixty, " &
+                       "ISNULL(A.SixtyToNinety, 0) AS SixtyToNinety, ISNULL(A.NinetyPlus, 0) AS NinetyPlus, " &
+                       "(SELECT ISNULL(SUM(P.Amount), 0) - ISNULL((SELECT SUM(D.Amount) FROM CLPayDis D JOIN CLPayment Q ON Q.CLPaymentID = D.CLPaymentID WHERE Q.CLID = L.CLID), 0) FROM CLPayment P WHERE P.CLID = L.CLID AND ISNULL(P.Void, 0) = 0) AS UnappliedCredits " &
                        "FROM CityLedger L LEFT JOIN Country C ON C.CountryID = L.CountryID LEFT JOIN (SELECT CLID, " & AGE_COLUMNS & " FROM (" & AGE_SQL & ") X GROUP BY CLID) A ON A.CLID = L.CLID " &
                        "WHERE (@M = 0 OR L.MemberCodeID = @M) AND (@SA = '' OR L.CLAcct >= @SA) AND (@EA = '' OR L.CLAcct <= @EA) " &
-                       "AND EXISTS (SELECT 1 FROM CashieringTransLog T WHERE T.CLID = L.CLID AND date(T.PostedDate) BETWEEN date(@S) AND date(@End)) ORDER BY L.CLAcct",
+                       "AND EXISTS (SELECT 1 FROM CashieringTransLog T WHERE T.CLID = L.CLID AND CONVERT(date, T.PostedDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @End)) ORDER BY L.CLAcct",
                        "CLPriSta_AccList", P("@M", iMemberCodeID), P("@SA", sStartAcct & ""), P("@EA", sEndAcct & ""), P("@S", dStart), P("@End", dEnd), P("@Base", GetAgingBase()))
     End Function
 

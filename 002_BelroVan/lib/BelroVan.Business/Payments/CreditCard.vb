@@ -30,7 +30,7 @@ Partial Public Module CreditCard
 
     ''' <summary>The processor in use; 0 when none is set up.</summary>
     Public Function CCProcessorType() As CCProcessor
-        Return CType(ScalarInt("SELECT INTID FROM DeviceInterface_CC WHERE is_used = 1 ORDER BY INTID LIMIT 1"), CCProcessor)
+        Return CType(ScalarInt("SELECT TOP 1 INTID FROM DeviceInterface_CC WHERE is_used = 1 ORDER BY INTID"), CCProcessor)
     End Function
 
     ''' <summary>True when the card interface is licensed and a processor is set up to be used.</summary>
@@ -40,13 +40,13 @@ Partial Public Module CreditCard
 
     ''' <summary>True when the processor in use runs in hybrid mode (pin pad lanes for every kind of card).</summary>
     Public Function IsHybrid() As Boolean
-        Dim o As Object = Scalar("SELECT IsHybrid FROM DeviceInterface_CC WHERE is_used = 1 ORDER BY INTID LIMIT 1")
+        Dim o As Object = Scalar("SELECT TOP 1 IsHybrid FROM DeviceInterface_CC WHERE is_used = 1 ORDER BY INTID")
         Return o IsNot Nothing AndAlso CBool(o)
     End Function
 
     ''' <summary>True while the stored card numbers are still being changed into tokens.</summary>
     Public Function GetTokenFlag() As Boolean
-        Dim o As Object = Scalar("SELECT TokenFlag FROM DeviceInterface_CC WHERE is_used = 1 ORDER BY INTID LIMIT 1")
+        Dim o As Object = Scalar("SELECT TOP 1 TokenFlag FROM DeviceInterface_CC WHERE is_used = 1 ORDER BY INTID")
         Return o IsNot Nothing AndAlso CBool(o)
     End Function
 
@@ -80,7 +80,7 @@ Partial Public Module CreditCard
 
     ''' <summary>The name of the processor in use (its acnt_type), which the card interface is told; "" when none.</summary>
     Public Function GetCCType() As String
-        Return ScalarStr("SELECT IFNULL(acnt_type, '') FROM DeviceInterface_CC WHERE is_used = 1 ORDER BY INTID LIMIT 1")
+        Return ScalarStr("SELECT TOP 1 ISNULL(acnt_type, '') FROM DeviceInterface_CC WHERE is_used = 1 ORDER BY INTID")
     End Function
 
 #End Region
@@ -100,7 +100,7 @@ Partial Public Module CreditCard
 
     ''' <summary>The lane of a workstation; 0 when it has none.</summary>
     Public Function GetCCLaneIDByWorkStation(ByVal sWorkStation As String) As Integer
-        Return ScalarInt("SELECT CCLaneID FROM CCLane WHERE WorkStation = @WS ORDER BY CCLaneID LIMIT 1", P("@WS", sWorkStation))
+        Return ScalarInt("SELECT TOP 1 CCLaneID FROM CCLane WHERE WorkStation = @WS ORDER BY CCLaneID", P("@WS", sWorkStation))
     End Function
 
     ''' <summary>
@@ -110,14 +110,14 @@ Partial Public Module CreditCard
     ''' </summary>
     Public Function GetCCLaneByWorkStation(ByVal sWorkStation As String, Optional ByVal bUseDefault As Boolean = True, Optional ByVal bTL As Boolean = True) As String
         Dim sCol As String = If(bTL, "TL_Lane", "ML_Lane")
-        Dim s As String = ScalarStr("SELECT " & sCol & " FROM CCLane WHERE WorkStation = @WS ORDER BY CCLaneID LIMIT 1", P("@WS", sWorkStation))
-        If s = "" AndAlso bUseDefault Then s = ScalarStr("SELECT " & sCol & " FROM CCLane WHERE IsDefault = 1 ORDER BY CCLaneID LIMIT 1")
+        Dim s As String = ScalarStr("SELECT TOP 1 " & sCol & " FROM CCLane WHERE WorkStation = @WS ORDER BY CCLaneID", P("@WS", sWorkStation))
+        If s = "" AndAlso bUseDefault Then s = ScalarStr("SELECT TOP 1 " & sCol & " FROM CCLane WHERE IsDefault = 1 ORDER BY CCLaneID")
         Return s
     End Function
 
     ''' <summary>The MAC address of the client that serves a TransactionLink lane.</summary>
     Public Function GetCLientMACByLane(ByVal sLane As String) As String
-        Return ScalarStr("SELECT ClientMAC FROM CCLane WHERE TL_Lane = @Lane ORDER BY CCLaneID LIMIT 1", P("@Lane", sLane))
+        Return ScalarStr("SELECT TOP 1 ClientMAC FROM CCLane WHERE TL_Lane = @Lane ORDER BY CCLaneID", P("@Lane", sLane))
     End Function
 
     ''' <summary>Gives a workstation the lane iCCLaneID (a workstation has one lane at most).</summary>
@@ -180,7 +180,7 @@ Partial Public Module CreditCard
     Public Function IsPreviousCharge(ByVal sEncryptedCCNum As String) As Boolean
         Dim sNum As String = Digits(Crypto2011.DecryptData(sEncryptedCCNum & ""))
         If sNum = "" Then Return False
-        Dim dt As DataTable = QueryDT("SELECT DISTINCT A.CCNum FROM CCAuthDtl D JOIN CCAuth A ON A.CCAuthID = D.CCAuthID WHERE D.CCTransReqID = @Charge AND IFNULL(A.CCNum, '') <> ''",
+        Dim dt As DataTable = QueryDT("SELECT DISTINCT A.CCNum FROM CCAuthDtl D JOIN CCAuth A ON A.CCAuthID = D.CCAuthID WHERE D.CCTransReqID = @Charge AND ISNULL(A.CCNum, '') <> ''",
                                       "CCAuth", P("@Charge", CInt(CCTransReq.Charge)))
         For Each dr As DataRow In dt.Rows
             If Digits(Crypto2011.DecryptData(CStr(dr("CCNum")))) = sNum Then Return True
@@ -351,7 +351,7 @@ Partial Public Module CreditCard
 
     ''' <summary>True when the card of an authorization was swiped (its first track was read).</summary>
     Public Function WasSwiped(ByVal iCCAuthID As Integer) As Boolean
-        Return ScalarStr("SELECT IFNULL(TrackOne, '') FROM CCAuth WHERE CCAuthID = @ID", P("@ID", iCCAuthID)) <> ""
+        Return ScalarStr("SELECT ISNULL(TrackOne, '') FROM CCAuth WHERE CCAuthID = @ID", P("@ID", iCCAuthID)) <> ""
     End Function
 
     ''' <summary>
@@ -381,22 +381,22 @@ Partial Public Module CreditCard
 
     ''' <summary>The guest's name ("First Last") of an authorization's folio; the name on the card when there is no guest.</summary>
     Public Function GetGuestNameByCCAuthID(ByVal iCCAuthID As Integer) As String
-        Dim s As String = ScalarStr("SELECT TRIM(IFNULL(G.FirstName, '') || ' ' || IFNULL(G.LastName, '')) FROM CCAuth A " &
+        Dim s As String = ScalarStr("SELECT LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) FROM CCAuth A " &
                                     "JOIN ReservationSubFolio S ON S.ResSubFolioID = A.ResSubFolioID JOIN Reservation R ON R.ResID = S.ResID " &
                                     "JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID WHERE A.CCAuthID = @ID", P("@ID", iCCAuthID))
-        If s = "" Then s = ScalarStr("SELECT IFNULL(NameOnCard, '') FROM CCAuth WHERE CCAuthID = @ID", P("@ID", iCCAuthID))
+        If s = "" Then s = ScalarStr("SELECT ISNULL(NameOnCard, '') FROM CCAuth WHERE CCAuthID = @ID", P("@ID", iCCAuthID))
         Return s
     End Function
 
     ''' <summary>The room rate of a reservation's first night (its ResRateTier); 0 when none.</summary>
     Public Function GetRoomRate(ByVal iResID As Integer) As Decimal
-        Return ScalarDec("SELECT COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @ID ORDER BY TierDate LIMIT 1", P("@ID", iResID))
+        Return ScalarDec("SELECT TOP 1 COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @ID ORDER BY TierDate", P("@ID", iResID))
     End Function
 
     ''' <summary>The room number of a guest folio, a group folio's first room, or a cash posting's folio.</summary>
     Public Function GetRoomNumByIDs(ByVal iResSubFolioID As Integer, ByVal iGroupSubFolioID As Integer, ByVal iCashTransLogID As Integer) As String
         If iResSubFolioID = 0 AndAlso iCashTransLogID <> 0 Then
-            iResSubFolioID = ScalarInt("SELECT IFNULL(ResSubFolioID, 0) FROM CashieringTransLog WHERE CashTransLogID = @ID", P("@ID", iCashTransLogID))
+            iResSubFolioID = ScalarInt("SELECT ISNULL(ResSubFolioID, 0) FROM CashieringTransLog WHERE CashTransLogID = @ID", P("@ID", iCashTransLogID))
         End If
         If iResSubFolioID <> 0 Then
             Return ScalarStr("SELECT M.RoomNumber FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID JOIN Room M ON M.RoomID = R.RoomID WHERE S.ResSubFolioID = @ID",
@@ -411,7 +411,7 @@ Partial Public Module CreditCard
     ''' </summary>
     Public Function GetInvoiceNumByIDs(ByVal iResSubFolioID As Integer, ByVal iGroupSubFolioID As Integer, ByVal iCashTransLogID As Integer) As String
         If iResSubFolioID <> 0 Then
-            Return ScalarStr("SELECT CAST(ResID AS TEXT) || FolioNumber FROM ReservationSubFolio WHERE ResSubFolioID = @ID", P("@ID", iResSubFolioID))
+            Return ScalarStr("SELECT CAST(ResID AS nvarchar(50)) + FolioNumber FROM ReservationSubFolio WHERE ResSubFolioID = @ID", P("@ID", iResSubFolioID))
         ElseIf iGroupSubFolioID <> 0 Then
             Return "G" & iGroupSubFolioID.ToString()
         ElseIf iCashTransLogID <> 0 Then
@@ -449,7 +449,7 @@ Partial Public Module CreditCard
 
     ''' <summary>The card-on-file indicator the processor returned with the authorization ("" when none).</summary>
     Public Function GetElavonCOFByCCAuthID(ByVal iCCAuthID As Integer) As String
-        Return ScalarStr("SELECT IFNULL(Elavon_COF, '') FROM CCAuth WHERE CCAuthID = @ID", P("@ID", iCCAuthID))
+        Return ScalarStr("SELECT ISNULL(Elavon_COF, '') FROM CCAuth WHERE CCAuthID = @ID", P("@ID", iCCAuthID))
     End Function
 
     ''' <summary>
@@ -475,7 +475,7 @@ Partial Public Module CreditCard
 
     ''' <summary>The balance of a folio (1 guest, 2 group, else house account): the total of its postings that are not void.</summary>
     Public Function GetFolioBalance(ByVal iFolioID As Integer, ByVal iFolioType As Integer, ByVal bCreditsOnly As Boolean) As Decimal
-        Dim sSQL As String = "SELECT IFNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE " & FolioColumn(iFolioType) & " = @ID AND Void = 0"
+        Dim sSQL As String = "SELECT ISNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE " & FolioColumn(iFolioType) & " = @ID AND Void = 0"
         If bCreditsOnly Then sSQL &= " AND PostingAmount < 0"
         Return ScalarDec(sSQL, P("@ID", iFolioID))
     End Function
@@ -487,13 +487,13 @@ Partial Public Module CreditCard
     ''' </summary>
     Public Function GetFolioCharge(ByVal iFolioID As Integer, ByVal iFolioType As Integer, ByVal bPreAuth As Boolean, ByVal bVoidRefund As Boolean, ByVal iPaymentMethodID As Integer) As Decimal
         Dim sCol As String = FolioColumn(iFolioType)
-        Dim decCharges As Decimal = ScalarDec("SELECT IFNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE " & sCol & " = @ID AND Void = 0 AND PostingAmount > 0", P("@ID", iFolioID))
-        Dim sPay As String = "SELECT IFNULL(SUM(T.PostingAmount), 0) FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE T." & sCol & " = @ID AND T.Void = 0 AND T.PostingAmount < 0"
+        Dim decCharges As Decimal = ScalarDec("SELECT ISNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE " & sCol & " = @ID AND Void = 0 AND PostingAmount > 0", P("@ID", iFolioID))
+        Dim sPay As String = "SELECT ISNULL(SUM(T.PostingAmount), 0) FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE T." & sCol & " = @ID AND T.Void = 0 AND T.PostingAmount < 0"
         If bVoidRefund AndAlso iPaymentMethodID <> 0 Then sPay &= " AND C.CreditCardTypeID IS NOT NULL"
         Dim decPaid As Decimal = -ScalarDec(sPay, P("@ID", iFolioID))
         If bPreAuth Then
-            decPaid += ScalarDec("SELECT IFNULL(SUM(D.AuthAmount), 0) FROM CCAuthDtl D JOIN CCAuth A ON A.CCAuthID = D.CCAuthID WHERE A." & sCol & " = @ID " &
-                                 "AND A.CCAuthStatusID IN (@A, @Z) AND IFNULL(D.ResponseCode, '') = 'AA'", P("@ID", iFolioID),
+            decPaid += ScalarDec("SELECT ISNULL(SUM(D.AuthAmount), 0) FROM CCAuthDtl D JOIN CCAuth A ON A.CCAuthID = D.CCAuthID WHERE A." & sCol & " = @ID " &
+                                 "AND A.CCAuthStatusID IN (@A, @Z) AND ISNULL(D.ResponseCode, '') = 'AA'", P("@ID", iFolioID),
                                  P("@A", CInt(CCAuthStatus.Approved)), P("@Z", CInt(CCAuthStatus.Authorized)))
         End If
         Return Math.Max(0D, decCharges - decPaid)
@@ -504,7 +504,7 @@ Partial Public Module CreditCard
         If iType = 2 Then
             Return QueryDT("SELECT S.GroupSubFolioID, S.FolioNumber, T.CashTransLogID AS ParentTranslogID, -T.PostingAmount AS RefundAmount FROM GroupSubFolio S " &
                            "JOIN CashieringTransLog T ON T.GroupSubFolioID = S.GroupSubFolioID " &
-                           "JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE S.GroupID = @ID AND IFNULL(S.FolioNumber, '') <> @Ex " &
+                           "JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE S.GroupID = @ID AND ISNULL(S.FolioNumber, '') <> @Ex " &
                            "AND T.Void = 0 AND T.PostingAmount < 0 AND C.AcctTypeID = 2", "Folios", P("@ID", iID), P("@Ex", sExceptFolio))
         End If
         Return QueryDT("SELECT S.ResSubFolioID, S.FolioNumber, T.CashTransLogID AS ParentTranslogID, -T.PostingAmount AS RefundAmount FROM ReservationSubFolio S " &
@@ -561,7 +561,7 @@ Partial Public Module CreditCard
 
     ''' <summary>True when charges of a business day (or before) are not settled yet.</summary>
     Public Function AreUnSettledInBatch(ByVal dDate As Date) As Boolean
-        Return ScalarInt("SELECT COUNT(*) FROM CCAuthDtl WHERE CCBatchID IS NULL AND IFNULL(Offline, 0) = 0 AND ResponseCode = 'AA' AND CCTransReqID IN (@Chg, @Cred, @Ref) AND DatePosted < @Next",
+        Return ScalarInt("SELECT COUNT(*) FROM CCAuthDtl WHERE CCBatchID IS NULL AND ISNULL(Offline, 0) = 0 AND ResponseCode = 'AA' AND CCTransReqID IN (@Chg, @Cred, @Ref) AND DatePosted < @Next",
                          P("@Chg", CInt(CCTransReq.Charge)), P("@Cred", CInt(CCTransReq.CREDIT)), P("@Ref", CInt(CCTransReq.Refund)), P("@Next", dDate.Date.AddDays(1))) > 0
     End Function
 
@@ -572,7 +572,7 @@ Partial Public Module CreditCard
     ''' processor does not approve.
     ''' </summary>
     Public Sub SettleCreditCards(ByVal dDate As Date, ByVal oProgress As IProgressBar)
-        Dim dt As DataTable = QueryDT("SELECT CCAuthDtlID, ChargeAmount, AuthAmount, CCTransReqID FROM CCAuthDtl WHERE CCBatchID IS NULL AND IFNULL(Offline, 0) = 0 " &
+        Dim dt As DataTable = QueryDT("SELECT CCAuthDtlID, ChargeAmount, AuthAmount, CCTransReqID FROM CCAuthDtl WHERE CCBatchID IS NULL AND ISNULL(Offline, 0) = 0 " &
                                       "AND ResponseCode = 'AA' AND CCTransReqID IN (@Chg, @Cred, @Ref) AND DatePosted < @Next ORDER BY CCAuthDtlID", "CCAuthDtl",
                                       P("@Chg", CInt(CCTransReq.Charge)), P("@Cred", CInt(CCTransReq.CREDIT)), P("@Ref", CInt(CCTransReq.Refund)), P("@Next", dDate.Date.AddDays(1)))
         If oProgress IsNot Nothing Then
@@ -641,7 +641,7 @@ Partial Public Module CreditCard
     ''' </summary>
     Public Sub GetInitialCharges(ByVal bFirstNightOnly As Boolean, ByVal oProgress As IProgressBar)
         Dim dt As DataTable = QueryDT("SELECT A.*, R.ResID FROM CCAuth A JOIN ReservationSubFolio S ON S.ResSubFolioID = A.ResSubFolioID JOIN Reservation R ON R.ResID = S.ResID " &
-                                      "WHERE A.CCAuthStatusID = @P AND date(R.ArrivalDate) = date(@D)", "CCAuth", P("@P", CInt(CCAuthStatus.Pending)), P("@D", Utility.AccountingTimeStamp().Date))
+                                      "WHERE A.CCAuthStatusID = @P AND CONVERT(date, R.ArrivalDate) = CONVERT(date, @D)", "CCAuth", P("@P", CInt(CCAuthStatus.Pending)), P("@D", Utility.AccountingTimeStamp().Date))
         RunAuths(dt, oProgress, Function(dr As DataRow) As Decimal
                                     Dim decRate As Decimal = GetRoomRate(CInt(dr("ResID")))
                                     Return If(bFirstNightOnly, decRate, decRate * Duration(CInt(dr("CCAuthID"))))

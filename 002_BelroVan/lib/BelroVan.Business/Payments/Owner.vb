@@ -33,7 +33,7 @@ Public Class Owner
 
     ''' <summary>The owner of a room (one row, OwnerID NULL when it has none).</summary>
     Public Shared Function GetOwnerID(ByVal iRoomID As Integer) As DataTable
-        Return QueryDT("SELECT (SELECT OwnerID FROM Owner WHERE RoomID = @R ORDER BY OwnerID LIMIT 1) AS OwnerID", "Owner", P("@R", iRoomID))
+        Return QueryDT("SELECT (SELECT TOP 1 OwnerID FROM Owner WHERE RoomID = @R ORDER BY OwnerID) AS OwnerID", "Owner", P("@R", iRoomID))
     End Function
 
     ''' <summary>The owners with the first and last name.</summary>
@@ -66,11 +66,11 @@ Public Class Owner
     Public Shared Function GetRevenueDetails(ByVal iOwnerID As Integer, ByVal iAcctPeriodID As Integer) As DataTable
         Dim sSum As String = ""
         For Each sYear As String In {"Cur", "Last"}
-            Dim sShift As String = If(sYear = "Cur", "", ", '-1 year'")
-            Dim sMonth As String = "date(H.DetailDate) BETWEEN date(C.StartDate" & sShift & ") AND date(C.EndDate" & sShift & ")"
-            Dim sYTD As String = "date(H.DetailDate) BETWEEN date(C.StartDate" & sShift & ", 'start of year') AND date(C.EndDate" & sShift & ")"
-            sSum &= ", IFNULL(SUM(CASE WHEN " & sMonth & " THEN H.Nights ELSE 0 END), 0) AS " & sYear & "MTDNights, IFNULL(SUM(CASE WHEN " & sMonth & " THEN H.RoomRevenue ELSE 0 END), 0) AS " & sYear & "MTDRev" &
-                    ", IFNULL(SUM(CASE WHEN " & sYTD & " THEN H.Nights ELSE 0 END), 0) AS " & sYear & "YTDNights, IFNULL(SUM(CASE WHEN " & sYTD & " THEN H.RoomRevenue ELSE 0 END), 0) AS " & sYear & "YTDRev"
+            Dim sShift As String = If(sYear = "Cur", "0", "-1")
+            Dim sMonth As String = "CONVERT(date, H.DetailDate) BETWEEN DATEADD(year, " & sShift & ", CONVERT(date, C.StartDate)) AND DATEADD(year, " & sShift & ", CONVERT(date, C.EndDate))"
+            Dim sYTD As String = "CONVERT(date, H.DetailDate) BETWEEN DATEFROMPARTS(YEAR(C.StartDate) + " & sShift & ", 1, 1) AND DATEADD(year, " & sShift & ", CONVERT(date, C.EndDate))"
+            sSum &= ", ISNULL(SUM(CASE WHEN " & sMonth & " THEN H.Nights ELSE 0 END), 0) AS " & sYear & "MTDNights, ISNULL(SUM(CASE WHEN " & sMonth & " THEN H.RoomRevenue ELSE 0 END), 0) AS " & sYear & "MTDRev" &
+                    ", ISNULL(SUM(CASE WHEN " & sYTD & " THEN H.Nights ELSE 0 END), 0) AS " & sYear & "YTDNights, ISNULL(SUM(CASE WHEN " & sYTD & " THEN H.RoomRevenue ELSE 0 END), 0) AS " & sYear & "YTDRev"
         Next
         Dim dt As DataTable = QueryDT("SELECT " & sSum.Substring(2) & " FROM AccountingPeriod C LEFT JOIN OwnerHistoryDetail H ON H.OwnerID = @O WHERE C.AcctPeriodID = @P", "Revenue",
                                       P("@O", iOwnerID), P("@P", iAcctPeriodID))
@@ -86,14 +86,14 @@ Public Class Owner
 
     ''' <summary>The rooms with their owners: room, owner ID, name, category, address, city, state, zip, phone, fax, e-mail, country.</summary>
     Public Shared Function GetOwnerListing(Optional ByVal sFilter As String = "") As DataTable
-        Return QueryDT("SELECT * FROM (SELECT R.RoomNumber, O.OwnerID, TRIM(IFNULL(O.OwnerFName, '') || ' ' || IFNULL(O.OwnerLName, '')) AS OwnerName, IFNULL(O.OwnerCatCodeID, 0) AS Category, " &
-                       "O.Addr1, O.City, O.State, O.Zip, O.Telephone, O.Fax, O.Email, IFNULL(C.CountryName, '') AS Country FROM Owner O JOIN Room R ON R.RoomID = O.RoomID " &
+        Return QueryDT("SELECT * FROM (SELECT R.RoomNumber, O.OwnerID, LTRIM(RTRIM(ISNULL(O.OwnerFName, '') + ' ' + ISNULL(O.OwnerLName, ''))) AS OwnerName, ISNULL(O.OwnerCatCodeID, 0) AS Category, " &
+                       "O.Addr1, O.City, O.State, O.Zip, O.Telephone, O.Fax, O.Email, ISNULL(C.CountryName, '') AS Country FROM Owner O JOIN Room R ON R.RoomID = O.RoomID " &
                        "LEFT JOIN Country C ON C.CountryID = O.CountryID) OwnerListing" & AsWhere(sFilter), "OwnerListing")
     End Function
 
     ''' <summary>The owner's contact (address) for checks and statements.</summary>
     Public Shared Function GetOwnerContactInfo(ByVal iOwnerID As Integer) As DataTable
-        Return QueryDT("SELECT O.*, IFNULL(C.CountryName, '') AS Country FROM Owner O LEFT JOIN Country C ON C.CountryID = O.CountryID WHERE O.OwnerID = @O", "Owner", P("@O", iOwnerID))
+        Return QueryDT("SELECT O.*, ISNULL(C.CountryName, '') AS Country FROM Owner O LEFT JOIN Country C ON C.CountryID = O.CountryID WHERE O.OwnerID = @O", "Owner", P("@O", iOwnerID))
     End Function
 
     ''' <summary>
@@ -101,24 +101,24 @@ Public Class Owner
     ''' confirmation, room, arrival, departure, owner, category, room revenue, amount, work order, pay.
     ''' </summary>
     Public Shared Function GetOwnersPayable(ByVal iRoomID As Integer, ByVal iCatCodeID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return QueryDT("SELECT H.ConfNumber, R.RoomNumber, H.ArrivalDate, H.DepartureDate, TRIM(IFNULL(O.OwnerFName, '') || ' ' || IFNULL(O.OwnerLName, '')) AS OwnerName, H.DetailCatID AS Category, " &
+        Return QueryDT("SELECT H.ConfNumber, R.RoomNumber, H.ArrivalDate, H.DepartureDate, LTRIM(RTRIM(ISNULL(O.OwnerFName, '') + ' ' + ISNULL(O.OwnerLName, ''))) AS OwnerName, H.DetailCatID AS Category, " &
                        "H.RoomRevenue, H.Amount AS PostingAmount, CASE WHEN H.MaintWorkOrderID <> 0 THEN H.MaintWorkOrderID ELSE H.PWorkOrderID END AS WorkOrderID, 0 AS Pay, H.OwnerHistoryDetailID, H.OwnerID, R.RoomID " &
                        "FROM OwnerHistoryDetail H LEFT JOIN Room R ON R.RoomNumber = H.RoomNumber LEFT JOIN Owner O ON O.OwnerID = H.OwnerID WHERE H.CheckNumber IS NULL AND (@R = 0 OR R.RoomID = @R) " &
-                       "AND (@C = 0 OR H.DetailCatID = @C) AND date(H.DetailDate) BETWEEN date(@S) AND date(@E) ORDER BY R.RoomNumber, H.DetailDate", "Payable",
+                       "AND (@C = 0 OR H.DetailCatID = @C) AND CONVERT(date, H.DetailDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY R.RoomNumber, H.DetailDate", "Payable",
                        P("@R", iRoomID), P("@C", iCatCodeID), P("@S", dStart), P("@E", dEnd))
     End Function
 
     ''' <summary>The statement lines of a room: confirmation, arrival, departure, room, guest, revenue, fee, nights, posted by and when, the posting.</summary>
     Public Shared Function GetRoomAcctDetail(ByVal iRoomID As Integer) As DataTable
-        Return QueryDT("SELECT H.ConfNumber, H.ArrivalDate, H.DepartureDate, H.RoomNumber, H.GuestName, H.RoomRevenue, H.FeeAmount, H.Amount AS PostingAmount, H.Nights, IFNULL(E.EmpLogIn, '') AS PostBy, " &
-                       "H.DetailDate AS PostingDate, IFNULL(H.CashTransLogID, 0) AS FolioID FROM OwnerHistoryDetail H LEFT JOIN SecEmployee E ON E.EmployeeID = H.PostedByID " &
+        Return QueryDT("SELECT H.ConfNumber, H.ArrivalDate, H.DepartureDate, H.RoomNumber, H.GuestName, H.RoomRevenue, H.FeeAmount, H.Amount AS PostingAmount, H.Nights, ISNULL(E.EmpLogIn, '') AS PostBy, " &
+                       "H.DetailDate AS PostingDate, ISNULL(H.CashTransLogID, 0) AS FolioID FROM OwnerHistoryDetail H LEFT JOIN SecEmployee E ON E.EmployeeID = H.PostedByID " &
                        "WHERE H.RoomNumber = (SELECT RoomNumber FROM Room WHERE RoomID = @R) ORDER BY H.DetailDate DESC", "RoomAcctDetail", P("@R", iRoomID))
     End Function
 
     ''' <summary>The statement lines paid with a check.</summary>
     Public Shared Function GetAccOwnerHistoryCheckDetail(ByVal iCheckNumber As Integer) As DataTable
         Return QueryDT("SELECT H.OwnerHistoryDetailID, H.ConfNumber, H.ArrivalDate, H.DepartureDate, H.Amount AS CheckAmount, H.GuestName, H.Nights, H.RoomRevenue, H.FeeAmount, " &
-                       "H.DetailDate AS PostingDate, H.CheckDate FROM OwnerHistoryDetail H WHERE CAST(H.CheckNumber AS INTEGER) = @C ORDER BY H.DetailDate", "CheckDetail", P("@C", iCheckNumber))
+                       "H.DetailDate AS PostingDate, H.CheckDate FROM OwnerHistoryDetail H WHERE CAST(H.CheckNumber AS int) = @C ORDER BY H.DetailDate", "CheckDetail", P("@C", iCheckNumber))
     End Function
 
     ''' <summary>The fees of a statement line: code, description, percentage, flat amount.</summary>
@@ -129,7 +129,7 @@ Public Class Owner
 
     ''' <summary>The accounting codes that are management fees charged to owners.</summary>
     Public Shared Function GetAcctMgtmFeeCodes() As DataTable
-        Return QueryDT("SELECT AcctCodeID, AcctCode, Description FROM AccountingCode WHERE Active = 1 AND IFNULL(IsMgmtFee, 0) = 1 ORDER BY AcctCode", "AccountingCode")
+        Return QueryDT("SELECT AcctCodeID, AcctCode, Description FROM AccountingCode WHERE Active = 1 AND ISNULL(IsMgmtFee, 0) = 1 ORDER BY AcctCode", "AccountingCode")
     End Function
 
     ''' <summary>
@@ -147,7 +147,7 @@ Public Class Owner
 
     ''' <summary>Voids the checks iStart to iEnd: their statement lines are open to pay again.</summary>
     Public Shared Sub OwnerVoidChecks(ByVal iStartCheck As Integer, ByVal iEndCheck As Integer)
-        FrontOfficeDb.Exec("UPDATE OwnerHistoryDetail SET CheckNumber = NULL, CheckDate = NULL WHERE CAST(CheckNumber AS INTEGER) BETWEEN @S AND @E", P("@S", iStartCheck), P("@E", iEndCheck))
+        FrontOfficeDb.Exec("UPDATE OwnerHistoryDetail SET CheckNumber = NULL, CheckDate = NULL WHERE CAST(CheckNumber AS int) BETWEEN @S AND @E", P("@S", iStartCheck), P("@E", iEndCheck))
     End Sub
 
     ''' <summary>Records a check run (eAction; the first check and the number of checks) in the log.</summary>
@@ -158,7 +158,7 @@ Public Class Owner
 
     ''' <summary>The log of check runs (sOrder, e.g. " ORDER BY PostingDate DESC").</summary>
     Public Shared Function OwnerTransLogDisplay(ByVal sOrder As String) As DataTable
-        Return QueryDT("SELECT * FROM (SELECT L.PostingDate, L.ActionID, L.StartCheck, L.CheckCount, IFNULL(E.EmpLogIn, '') AS EmpLogIn FROM OwnerLog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) OwnerLog " & sOrder, "OwnerLog")
+        Return QueryDT("SELECT * FROM (SELECT L.PostingDate, L.ActionID, L.StartCheck, L.CheckCount, ISNULL(E.EmpLogIn, '') AS EmpLogIn FROM OwnerLog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) OwnerLog " & sOrder, "OwnerLog")
     End Function
 
 End Class

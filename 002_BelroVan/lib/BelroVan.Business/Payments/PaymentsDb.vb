@@ -11,7 +11,7 @@ Friend Module PaymentsDb
     Friend Function InsertRow(ByVal sSQL As String, ParamArray oParams() As SqlParameter) As Integer
         SyncLock DataGlobals.SQLServer
             FrontOfficeDb.Exec(sSQL, oParams)
-            Return CInt(Scalar("SELECT last_insert_rowid()"))
+            Return CInt(Scalar("SELECT @@IDENTITY"))
         End SyncLock
     End Function
 

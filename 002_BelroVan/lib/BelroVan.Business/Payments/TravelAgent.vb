@@ -16,7 +16,7 @@ Public Class TravelAgent
     End Function
 
     ''' <summary>The commission lines with their agent: ID, detail ID, IATA, confirmation or group, arrival, departure, agency, city, revenue, %, commission, pay flag.</summary>
-    Private Const COMMISSION_SQL As String = "SELECT * FROM (SELECT D.TACurrentDetailID, D.TravelAgentID, T.IATA, IFNULL(D.ConfNumber, '') AS ConfNumber, D.ArrivalDate, D.DepartureDate, " &
+    Private Const COMMISSION_SQL As String = "SELECT * FROM (SELECT D.TACurrentDetailID, D.TravelAgentID, T.IATA, ISNULL(D.ConfNumber, '') AS ConfNumber, D.ArrivalDate, D.DepartureDate, " &
         "T.AgencyName, T.City, D.RoomRevenue, D.CommPercent, D.Commission, 0 AS Pay, D.CheckNumber, D.CheckDate, D.ModifiedByID, D.Void FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID) TACommission"
 
     ''' <summary>
@@ -26,9 +26,9 @@ Public Class TravelAgent
     ''' and/or ORDER BY).
     ''' </summary>
     Public Shared Function GetTAListing(Optional ByVal sFilter As String = "") As DataTable
-        Dim sSQL As String = "SELECT * FROM (SELECT TravelAgentID, TravelAgentTypeID, IATA AS [IATA #], AgencyName AS [Agency Name], IFNULL(TASourceCodeID, '') AS Source, " &
-                             "IFNULL(TravelAgentTypeID, '') AS Type, TRIM(IFNULL(ContactFName, '') || ' ' || IFNULL(ContactLName, '')) AS Contact, Addr1 AS Address, City, State, Zip, " &
-                             "TRIM(IFNULL(AreaCode, '') || ' ' || IFNULL(Telephone, '')) AS Telephone, Email, Company, ContactLName, ContactFName, TASourceCodeID FROM TravelAgent) TravelAgent" & AsWhere(sFilter)
+        Dim sSQL As String = "SELECT * FROM (SELECT TravelAgentID, TravelAgentTypeID, IATA AS [IATA #], AgencyName AS [Agency Name], ISNULL(TASourceCodeID, '') AS Source, " &
+                             "ISNULL(TravelAgentTypeID, '') AS Type, LTRIM(RTRIM(ISNULL(ContactFName, '') + ' ' + ISNULL(ContactLName, ''))) AS Contact, Addr1 AS Address, City, State, Zip, " &
+                             "LTRIM(RTRIM(ISNULL(AreaCode, '') + ' ' + ISNULL(Telephone, ''))) AS Telephone, Email, Company, ContactLName, ContactFName, TASourceCodeID FROM TravelAgent) TravelAgent" & AsWhere(sFilter)
         If Not (sFilter & "").ToUpper().Contains("ORDER BY") Then sSQL &= " ORDER BY [Agency Name]"
         Return QueryDT(sSQL, "TravelAgent")
     End Function
@@ -40,13 +40,13 @@ Public Class TravelAgent
 
     ''' <summary>Removes the commission lines of no commission among those of the filter.</summary>
     Public Shared Sub RemoveZeroCommDetail(ByVal sFilter As String)
-        FrontOfficeDb.Exec("DELETE FROM TACurrentDetail WHERE IFNULL(Commission, 0) = 0 AND TACurrentDetailID IN (SELECT TACurrentDetailID FROM (" & COMMISSION_SQL & AsWhere(sFilter) & "))")
+        FrontOfficeDb.Exec("DELETE FROM TACurrentDetail WHERE ISNULL(Commission, 0) = 0 AND TACurrentDetailID IN (SELECT TACurrentDetailID FROM (" & COMMISSION_SQL & AsWhere(sFilter) & "))")
     End Sub
 
     ''' <summary>The agents' commissions to pay: IATA, federal ID, agency, contact, phone, fax, commission.</summary>
     Public Shared Function GetTAWorksheet(ByVal sFilter As String) As DataTable
-        Return QueryDT("SELECT * FROM (SELECT T.TravelAgentID, T.IATA, IFNULL(T.FedID, '') AS FedID, T.AgencyName, TRIM(IFNULL(T.ContactFName, '') || ' ' || IFNULL(T.ContactLName, '')) AS ContactName, " &
-                       "T.Telephone, T.Fax, SUM(D.Commission) AS CommAmt FROM TravelAgent T JOIN TACurrentDetail D ON D.TravelAgentID = T.TravelAgentID WHERE D.CheckNumber IS NULL AND IFNULL(D.Void, 0) = 0 " &
+        Return QueryDT("SELECT * FROM (SELECT T.TravelAgentID, T.IATA, ISNULL(T.FedID, '') AS FedID, T.AgencyName, LTRIM(RTRIM(ISNULL(T.ContactFName, '') + ' ' + ISNULL(T.ContactLName, ''))) AS ContactName, " &
+                       "T.Telephone, T.Fax, SUM(D.Commission) AS CommAmt FROM TravelAgent T JOIN TACurrentDetail D ON D.TravelAgentID = T.TravelAgentID WHERE D.CheckNumber IS NULL AND ISNULL(D.Void, 0) = 0 " &
                        "GROUP BY T.TravelAgentID, T.IATA, T.FedID, T.AgencyName, T.ContactFName, T.ContactLName, T.Telephone, T.Fax) Worksheet" & AsWhere(sFilter), "Worksheet")
     End Function
 
@@ -56,9 +56,9 @@ Public Class TravelAgent
     ''' </summary>
     Public Shared Function GetTAReconcileChecks(ByVal dStart As Date, ByVal dEnd As Date, ByVal iTAID As Integer, ByVal iReconciled As Integer, ByVal sSort As String) As DataTable
         Dim sOrder As String = If(Trim(sSort & "") = "", "CheckDate", sSort)
-        Return QueryDT("SELECT * FROM (SELECT MIN(D.TACurrentDetailID) AS TACurrentDetailID, IFNULL(MAX(D.Reconciled), 0) AS Reconcile, D.CheckDate, D.CheckNumber, T.IATA, T.AgencyName, T.City, " &
-                       "MAX(D.ModifiedDate) AS PostedDate, D.TravelAgentID, IFNULL(E.EmpLogIn, '') AS PostedBy, SUM(D.Commission) AS Amount FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID " &
-                       "LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID WHERE D.CheckNumber IS NOT NULL AND date(D.CheckDate) BETWEEN date(@S) AND date(@E) AND (@TA = 0 OR D.TravelAgentID = @TA) " &
+        Return QueryDT("SELECT * FROM (SELECT MIN(D.TACurrentDetailID) AS TACurrentDetailID, ISNULL(MAX(D.Reconciled), 0) AS Reconcile, D.CheckDate, D.CheckNumber, T.IATA, T.AgencyName, T.City, " &
+                       "MAX(D.ModifiedDate) AS PostedDate, D.TravelAgentID, ISNULL(E.EmpLogIn, '') AS PostedBy, SUM(D.Commission) AS Amount FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID " &
+                       "LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID WHERE D.CheckNumber IS NOT NULL AND CONVERT(date, D.CheckDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) AND (@TA = 0 OR D.TravelAgentID = @TA) " &
                        "GROUP BY D.CheckNumber, D.CheckDate, D.TravelAgentID, T.IATA, T.AgencyName, T.City, E.EmpLogIn) X WHERE Reconcile = @R ORDER BY " & sOrder,
                        "Checks", P("@S", dStart), P("@E", dEnd), P("@TA", iTAID), P("@R", iReconciled))
     End Function
@@ -66,24 +66,24 @@ Public Class TravelAgent
     ''' <summary>The commissions not paid at dEnd by agent, aged from the departure (30/60/90 days).</summary>
     Public Shared Function GetTAAgiRep(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return QueryDT("SELECT T.IATA, T.AgencyName, SUM(D.Commission) AS Balance, " &
-                       "SUM(CASE WHEN julianday(date(@E)) - julianday(date(D.DepartureDate)) <= 30 THEN D.Commission ELSE 0 END) AS CurrentTo30, " &
-                       "SUM(CASE WHEN julianday(date(@E)) - julianday(date(D.DepartureDate)) > 30 AND julianday(date(@E)) - julianday(date(D.DepartureDate)) <= 60 THEN D.Commission ELSE 0 END) AS ThirtyToSixty, " &
-                       "SUM(CASE WHEN julianday(date(@E)) - julianday(date(D.DepartureDate)) > 60 AND julianday(date(@E)) - julianday(date(D.DepartureDate)) <= 90 THEN D.Commission ELSE 0 END) AS SixtyToNinety, " &
-                       "SUM(CASE WHEN julianday(date(@E)) - julianday(date(D.DepartureDate)) > 90 THEN D.Commission ELSE 0 END) AS NinetyPlus " &
-                       "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID WHERE D.CheckNumber IS NULL AND IFNULL(D.Void, 0) = 0 AND date(D.DepartureDate) BETWEEN date(@S) AND date(@E) " &
+                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) <= 30 THEN D.Commission ELSE 0 END) AS CurrentTo30, " &
+                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 30 AND DATEDIFF(day, D.DepartureDate, @E) <= 60 THEN D.Commission ELSE 0 END) AS ThirtyToSixty, " &
+                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 60 AND DATEDIFF(day, D.DepartureDate, @E) <= 90 THEN D.Commission ELSE 0 END) AS SixtyToNinety, " &
+                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 90 THEN D.Commission ELSE 0 END) AS NinetyPlus " &
+                       "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID WHERE D.CheckNumber IS NULL AND ISNULL(D.Void, 0) = 0 AND CONVERT(date, D.DepartureDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) " &
                        "GROUP BY T.IATA, T.AgencyName ORDER BY T.AgencyName", "Aging", P("@S", dStart), P("@E", dEnd))
     End Function
 
     ''' <summary>The stays of an agent: confirmation, arrival, departure, room, guest, revenue, commission, modified by and when, the folio.</summary>
     Public Shared Function GetTAAccountDetail(ByVal iTAID As Integer) As DataTable
-        Return QueryDT("SELECT D.ConfNumber, D.ArrivalDate, D.DepartureDate, D.RoomNumber, D.GuestName, D.RoomRevenue, D.Commission, IFNULL(E.EmpLogIn, '') AS ModBy, D.ModifiedDate, " &
-                       "IFNULL(D.CashTransLogID, 0) AS FolioID FROM TACurrentDetail D LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID WHERE D.TravelAgentID = @TA ORDER BY D.ArrivalDate DESC",
+        Return QueryDT("SELECT D.ConfNumber, D.ArrivalDate, D.DepartureDate, D.RoomNumber, D.GuestName, D.RoomRevenue, D.Commission, ISNULL(E.EmpLogIn, '') AS ModBy, D.ModifiedDate, " &
+                       "ISNULL(D.CashTransLogID, 0) AS FolioID FROM TACurrentDetail D LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID WHERE D.TravelAgentID = @TA ORDER BY D.ArrivalDate DESC",
                        "TAAccountDetail", P("@TA", iTAID))
     End Function
 
     ''' <summary>The agent's commission percentage (0 when none).</summary>
     Public Shared Function GetTACommissionPercent(ByVal iTAID As Integer) As Decimal
-        Return ScalarDec("SELECT IFNULL(CommissionPercent, 0) FROM TravelAgent WHERE TravelAgentID = @ID", P("@ID", iTAID))
+        Return ScalarDec("SELECT ISNULL(CommissionPercent, 0) FROM TravelAgent WHERE TravelAgentID = @ID", P("@ID", iTAID))
     End Function
 
     Public Shared Function GetTAIDFromIATA(ByVal sIATA As String) As Integer
@@ -111,7 +111,7 @@ Public Class TravelAgent
 
     ''' <summary>The number of commission lines of the agent still to pay (an agent with some cannot be deleted).</summary>
     Public Shared Function VerifyAllowDelete(ByVal iTAID As Integer) As Integer
-        Return ScalarInt("SELECT COUNT(*) FROM TACurrentDetail WHERE TravelAgentID = @ID AND CheckNumber IS NULL AND IFNULL(Void, 0) = 0", P("@ID", iTAID))
+        Return ScalarInt("SELECT COUNT(*) FROM TACurrentDetail WHERE TravelAgentID = @ID AND CheckNumber IS NULL AND ISNULL(Void, 0) = 0", P("@ID", iTAID))
     End Function
 
     ''' <summary>
@@ -119,16 +119,16 @@ Public Class TravelAgent
     ''' year to date, this year (Cur) and the year before (Last), from the stays it booked.
     ''' </summary>
     Public Shared Function GetRevenueDetails(ByVal iTAID As Integer, ByVal iAcctPeriodID As Integer) As DataTable
-        Dim sNights As String = "MAX(0, julianday(date(D.DepartureDate)) - julianday(date(D.ArrivalDate)))"
+        Dim sNights As String = "CASE WHEN DATEDIFF(day, D.ArrivalDate, D.DepartureDate) > 0 THEN DATEDIFF(day, D.ArrivalDate, D.DepartureDate) ELSE 0 END"
         Dim sSum As String = ""
         For Each sYear As String In {"Cur", "Last"}
-            Dim sShift As String = If(sYear = "Cur", "", ", '-1 year'")
-            Dim sMonth As String = "date(D.ArrivalDate) BETWEEN date(C.StartDate" & sShift & ") AND date(C.EndDate" & sShift & ")"
-            Dim sYTD As String = "date(D.ArrivalDate) BETWEEN date(C.StartDate" & sShift & ", 'start of year') AND date(C.EndDate" & sShift & ")"
-            sSum &= ", IFNULL(SUM(CASE WHEN " & sMonth & " THEN " & sNights & " ELSE 0 END), 0) AS " & sYear & "MTDNights, IFNULL(SUM(CASE WHEN " & sMonth & " THEN D.RoomRevenue ELSE 0 END), 0) AS " & sYear & "MTDRev" &
-                    ", IFNULL(SUM(CASE WHEN " & sYTD & " THEN " & sNights & " ELSE 0 END), 0) AS " & sYear & "YTDNights, IFNULL(SUM(CASE WHEN " & sYTD & " THEN D.RoomRevenue ELSE 0 END), 0) AS " & sYear & "YTDRev"
+            Dim sShift As String = If(sYear = "Cur", "0", "-1")
+            Dim sMonth As String = "CONVERT(date, D.ArrivalDate) BETWEEN DATEADD(year, " & sShift & ", CONVERT(date, C.StartDate)) AND DATEADD(year, " & sShift & ", CONVERT(date, C.EndDate))"
+            Dim sYTD As String = "CONVERT(date, D.ArrivalDate) BETWEEN DATEFROMPARTS(YEAR(C.StartDate) + " & sShift & ", 1, 1) AND DATEADD(year, " & sShift & ", CONVERT(date, C.EndDate))"
+            sSum &= ", ISNULL(SUM(CASE WHEN " & sMonth & " THEN " & sNights & " ELSE 0 END), 0) AS " & sYear & "MTDNights, ISNULL(SUM(CASE WHEN " & sMonth & " THEN D.RoomRevenue ELSE 0 END), 0) AS " & sYear & "MTDRev" &
+                    ", ISNULL(SUM(CASE WHEN " & sYTD & " THEN " & sNights & " ELSE 0 END), 0) AS " & sYear & "YTDNights, ISNULL(SUM(CASE WHEN " & sYTD & " THEN D.RoomRevenue ELSE 0 END), 0) AS " & sYear & "YTDRev"
         Next
-        Dim dt As DataTable = QueryDT("SELECT " & sSum.Substring(2) & " FROM AccountingPeriod C LEFT JOIN TACurrentDetail D ON D.TravelAgentID = @TA AND IFNULL(D.Void, 0) = 0 WHERE C.AcctPeriodID = @P",
+        Dim dt As DataTable = QueryDT("SELECT " & sSum.Substring(2) & " FROM AccountingPeriod C LEFT JOIN TACurrentDetail D ON D.TravelAgentID = @TA AND ISNULL(D.Void, 0) = 0 WHERE C.AcctPeriodID = @P",
                                       "Revenue", P("@TA", iTAID), P("@P", iAcctPeriodID))
         For Each sCol As String In {"CurMTD", "CurYTD", "LastMTD", "LastYTD"}
             dt.Columns.Add(sCol & "_ADR", GetType(Decimal))
@@ -157,12 +157,12 @@ Public Class TravelAgent
 
     ''' <summary>The agent's address and contact for its check and statement.</summary>
     Public Shared Function GetTravelAgentContactInfo(ByVal iTAID As Integer) As DataTable
-        Return QueryDT("SELECT T.*, IFNULL(C.CountryName, '') AS Country FROM TravelAgent T LEFT JOIN Country C ON C.CountryID = T.CountryID WHERE T.TravelAgentID = @ID", "TravelAgent", P("@ID", iTAID))
+        Return QueryDT("SELECT T.*, ISNULL(C.CountryName, '') AS Country FROM TravelAgent T LEFT JOIN Country C ON C.CountryID = T.CountryID WHERE T.TravelAgentID = @ID", "TravelAgent", P("@ID", iTAID))
     End Function
 
     ''' <summary>Voids the checks iStart to iEnd: their commission lines are open to pay again.</summary>
     Public Shared Sub TAVoidChecks(ByVal iStartCheck As Integer, ByVal iEndCheck As Integer)
-        FrontOfficeDb.Exec("UPDATE TACurrentDetail SET CheckNumber = NULL, CheckDate = NULL WHERE CAST(CheckNumber AS INTEGER) BETWEEN @S AND @E", P("@S", iStartCheck), P("@E", iEndCheck))
+        FrontOfficeDb.Exec("UPDATE TACurrentDetail SET CheckNumber = NULL, CheckDate = NULL WHERE CAST(CheckNumber AS int) BETWEEN @S AND @E", P("@S", iStartCheck), P("@E", iEndCheck))
     End Sub
 
     ''' <summary>Records a check run or void (eAction, the checks iStart to iEnd) in the log.</summary>
@@ -173,12 +173,12 @@ Public Class TravelAgent
 
     ''' <summary>The log of check runs (sOrder, e.g. " ORDER BY TransDate DESC").</summary>
     Public Shared Function TravelAgentTransLogDisplay(ByVal sOrder As String) As DataTable
-        Return QueryDT("SELECT * FROM (SELECT L.TransDate, L.ActionID, L.StartCheck, L.EndCheck, IFNULL(E.EmpLogIn, '') AS EmpLogIn FROM TALog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) TALog " & sOrder, "TALog")
+        Return QueryDT("SELECT * FROM (SELECT L.TransDate, L.ActionID, L.StartCheck, L.EndCheck, ISNULL(E.EmpLogIn, '') AS EmpLogIn FROM TALog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) TALog " & sOrder, "TALog")
     End Function
 
     ''' <summary>The current accounting period (AccountingPeriod row holding the business date).</summary>
     Public Shared Function GetCurrentAcctPD() As DataTable
-        Return QueryDT("SELECT * FROM AccountingPeriod WHERE date(@D) BETWEEN date(StartDate) AND date(EndDate)", "AccountingPeriod", P("@D", Utility.AccountingTimeStamp().Date))
+        Return QueryDT("SELECT * FROM AccountingPeriod WHERE CONVERT(date, @D) BETWEEN CONVERT(date, StartDate) AND CONVERT(date, EndDate)", "AccountingPeriod", P("@D", Utility.AccountingTimeStamp().Date))
     End Function
 
 End Class

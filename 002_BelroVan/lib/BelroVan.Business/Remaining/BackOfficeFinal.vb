@@ -21,7 +21,7 @@ Partial Public Module Utility
 
     ''' <summary>The number of accounting periods a year set in the system parameters.</summary>
     Public Function SysParamPeriodCount() As Integer
-        Return ScalarInt("SELECT NumberAcctPeriods FROM SystemParam LIMIT 1")
+        Return ScalarInt("SELECT TOP 1 NumberAcctPeriods FROM SystemParam")
     End Function
 
 End Module
@@ -62,7 +62,7 @@ Partial Public NotInheritable Class Catering
     End Function
 
     Private Shared Function CateringServerMessage() As String
-        Dim sUrl As String = Convert.ToString(Scalar("SELECT url FROM DeviceInterface_BC WHERE is_used = 1 LIMIT 1"))
+        Dim sUrl As String = Convert.ToString(Scalar("SELECT TOP 1 url FROM DeviceInterface_BC WHERE is_used = 1"))
         Return "The catering server " & sUrl & " is not connected."
     End Function
 

@@ -165,7 +165,7 @@ Namespace Front_Office.Cashiering.Reports
             rpt.SetParameterValue("FolioFiscal", cfdi.Uuid)
             rpt.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
             rpt.SetParameterValue("RegimenFiscal", pa.RegimenFiscal)
-            rpt.SetParameterValue("CadenaOriginal", "||1.0|" & cfdi.Uuid & "|" & cfdi.Created.ToString("yyyy-MM-ddThh:mm:ss") & "|" & cfdi.CfdiSeal & "|" & cfdi.CertificateNumber & "||")
+            rpt.SetParameterValue("CadenaOriginal", " + 1.0|" & cfdi.Uuid & "|" & cfdi.Created.ToString("yyyy-MM-ddThh:mm:ss") & "|" & cfdi.CfdiSeal & "|" & cfdi.CertificateNumber & " + ")
             rpt.SetParameterValue("TipoComprobante", "I - Ingreso")
             rpt.SetParameterValue("FolioHeading", "")
             Select Case cfdi.CfdiUse

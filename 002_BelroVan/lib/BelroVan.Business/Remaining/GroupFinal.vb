@@ -102,7 +102,7 @@ Partial Public NotInheritable Class Reservation
     ''' on the night dDate, or on every night when dDate has no date part (#12:00:00 PM#).
     ''' </summary>
     Public Shared Function GetAllocationRoomRsvd(ByVal iGroupID As Integer, ByVal iRoomTypeID As Integer, ByVal dDate As Date) As Integer
-        Return ScalarInt("SELECT IFNULL(SUM(NumberRoomsReserved), 0) FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND (@All = 1 OR date(DateReserved) = date(@D))",
+        Return ScalarInt("SELECT ISNULL(SUM(NumberRoomsReserved), 0) FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND (@All = 1 OR CONVERT(date, DateReserved) = CONVERT(date, @D))",
                          P("@G", iGroupID), P("@RT", iRoomTypeID), P("@All", If(dDate.Date = Date.MinValue, 1, 0)), P("@D", SqlDate(dDate)))
     End Function
 
@@ -122,10 +122,10 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Sub OffSetGroupDates(ByVal iGroupID As Integer, ByVal iOffset As Integer, ByVal dNewDeparture As Date)
         Dim sDays As String = CStr(iOffset) & " days"
-        Exec("UPDATE GroupAllocation SET ArrivalDate = datetime(ArrivalDate, @Days), DepartureDate = @Dep WHERE GroupAllocationID = @G", P("@Days", sDays), P("@Dep", dNewDeparture.Date), P("@G", iGroupID))
-        Exec("UPDATE GroupAllocationDetail SET DateReserved = datetime(DateReserved, @Days) WHERE GroupID = @G", P("@Days", sDays), P("@G", iGroupID))
-        Exec("UPDATE TW_GroupRestriction SET RestrictionDate = datetime(RestrictionDate, @Days) WHERE PMSGroupID = @G", P("@Days", sDays), P("@G", iGroupID))
-        Exec("UPDATE Reservation SET ArrivalDate = datetime(ArrivalDate, @Days), DepartureDate = datetime(DepartureDate, @Days) WHERE GroupID = @G AND ResStatusID IN (3, 4)",
+        Exec("UPDATE GroupAllocation SET ArrivalDate = DATEADD(day, CONVERT(int, REPLACE(@Days, ' days', '')), ArrivalDate), DepartureDate = @Dep WHERE GroupAllocationID = @G", P("@Days", sDays), P("@Dep", dNewDeparture.Date), P("@G", iGroupID))
+        Exec("UPDATE GroupAllocationDetail SET DateReserved = DATEADD(day, CONVERT(int, REPLACE(@Days, ' days', '')), DateReserved) WHERE GroupID = @G", P("@Days", sDays), P("@G", iGroupID))
+        Exec("UPDATE TW_GroupRestriction SET RestrictionDate = DATEADD(day, CONVERT(int, REPLACE(@Days, ' days', '')), RestrictionDate) WHERE PMSGroupID = @G", P("@Days", sDays), P("@G", iGroupID))
+        Exec("UPDATE Reservation SET ArrivalDate = DATEADD(day, CONVERT(int, REPLACE(@Days, ' days', '')), ArrivalDate), DepartureDate = DATEADD(day, CONVERT(int, REPLACE(@Days, ' days', '')), DepartureDate) WHERE GroupID = @G AND ResStatusID IN (3, 4)",
              P("@Days", sDays), P("@G", iGroupID))
     End Sub
 

@@ -11,7 +11,7 @@ Partial Public NotInheritable Class HSKP
 
     ''' <summary>The day's assignments (HSKPMaidAssignmentPrimary), to add to and write back with UpdateDT.</summary>
     Public Shared Function HSKPMaidAssignmentPrimary() As DataTable
-        Return QueryDT("SELECT * FROM HSKPMaidAssignmentPrimary WHERE date(AssignmentDate) = date(@D)", "HSKPMaidAssignmentPrimary",
+        Return QueryDT("SELECT * FROM HSKPMaidAssignmentPrimary WHERE CONVERT(date, AssignmentDate) = CONVERT(date, @D)", "HSKPMaidAssignmentPrimary",
                        P("@D", SqlDate(Utility.AccountingTimeStamp())))
     End Function
 
@@ -22,9 +22,9 @@ Partial Public NotInheritable Class HSKP
     ''' </summary>
     Public Shared Function HSKPRooAss_maid(ByVal iMaidID As Integer) As DataTable
         Return QueryDT("SELECT M.EmployeeID AS AssignedToID, M.Name AS Maid, D.NumRooms, D.SectionID, D.RoomTypeID, D.RmFrom, D.RmThru, D.Seq, " &
-                       "(SELECT COUNT(*) FROM HSKPMaidAssignment A WHERE A.MaidID = M.EmployeeID AND date(A.AssignDate) = date(@D) AND A.ServiceTypeID = 1) AS Change, " &
-                       "(SELECT COUNT(*) FROM HSKPMaidAssignment A WHERE A.MaidID = M.EmployeeID AND date(A.AssignDate) = date(@D) AND A.ServiceTypeID = 2) AS Make, " &
-                       "(SELECT COUNT(*) FROM HSKPMaidAssignment A WHERE A.MaidID = M.EmployeeID AND date(A.AssignDate) = date(@D) AND A.ServiceTypeID = 3) AS NoService " &
+                       "(SELECT COUNT(*) FROM HSKPMaidAssignment A WHERE A.MaidID = M.EmployeeID AND CONVERT(date, A.AssignDate) = CONVERT(date, @D) AND A.ServiceTypeID = 1) AS Change, " &
+                       "(SELECT COUNT(*) FROM HSKPMaidAssignment A WHERE A.MaidID = M.EmployeeID AND CONVERT(date, A.AssignDate) = CONVERT(date, @D) AND A.ServiceTypeID = 2) AS Make, " &
+                       "(SELECT COUNT(*) FROM HSKPMaidAssignment A WHERE A.MaidID = M.EmployeeID AND CONVERT(date, A.AssignDate) = CONVERT(date, @D) AND A.ServiceTypeID = 3) AS NoService " &
                        "FROM vw_VM_HSKPMaid M LEFT JOIN HSKPMaidDefault D ON D.EmployeeID = M.EmployeeID " &
                        "WHERE M.StatusActive = 1 AND (@Maid = 0 OR M.EmployeeID = @Maid) ORDER BY M.Name", "HSKPRooAss_maid",
                        P("@D", SqlDate(Utility.AccountingTimeStamp())), P("@Maid", iMaidID))
@@ -33,7 +33,7 @@ Partial Public NotInheritable Class HSKP
     ''' <summary>Keeps a housekeeper's pick criteria as the defaults shown next time.</summary>
     Public Shared Sub HSKPStoreMaidDefaults(ByVal iMaidID As Integer, ByVal iNumRooms As Integer, ByVal iSectionID As Integer, ByVal iRoomTypeID As Integer,
                                             ByVal sRmFrom As String, ByVal sRmThru As String, ByVal sSeq As String)
-        Exec("INSERT OR REPLACE INTO HSKPMaidDefault (EmployeeID, NumRooms, SectionID, RoomTypeID, RmFrom, RmThru, Seq) VALUES (@Maid, @Num, @Sec, @RT, @From, @Thru, @Seq)",
+        Exec("DELETE FROM HSKPMaidDefault WHERE EmployeeID = @Maid INSERT INTO HSKPMaidDefault (EmployeeID, NumRooms, SectionID, RoomTypeID, RmFrom, RmThru, Seq) VALUES (@Maid, @Num, @Sec, @RT, @From, @Thru, @Seq)",
              P("@Maid", iMaidID), P("@Num", iNumRooms), P("@Sec", iSectionID), P("@RT", iRoomTypeID), P("@From", sRmFrom), P("@Thru", sRmThru), P("@Seq", sSeq))
     End Sub
 
@@ -43,11 +43,11 @@ Partial Public NotInheritable Class HSKP
     ''' and DueOutFlag.
     ''' </summary>
     Public Shared Function HSKPRoomAss() As DataTable
-        Return QueryDT("SELECT Room.RoomID, Room.RoomNumber AS Room, IFNULL(A.MaidID, 0) AS MaidID, Room.SectionID, Room.RoomTypeID, " &
+        Return QueryDT("SELECT Room.RoomID, Room.RoomNumber AS Room, ISNULL(A.MaidID, 0) AS MaidID, Room.SectionID, Room.RoomTypeID, " &
                        "CASE A.ServiceTypeID WHEN 1 THEN 'C' WHEN 2 THEN 'M' WHEN 3 THEN 'N' END AS ServiceType, " &
                        "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1) THEN 1 ELSE 0 END AS StayOverFlag, " &
-                       "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND date(R.DepartureDate) <= date(@D)) THEN 1 ELSE 0 END AS DueOutFlag " &
-                       "FROM Room LEFT JOIN HSKPMaidAssignment A ON A.MaidAssignmentID = (SELECT MIN(X.MaidAssignmentID) FROM HSKPMaidAssignment X WHERE X.RoomID = Room.RoomID AND date(X.AssignDate) = date(@D)) " &
+                       "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND CONVERT(date, R.DepartureDate) <= CONVERT(date, @D)) THEN 1 ELSE 0 END AS DueOutFlag " &
+                       "FROM Room LEFT JOIN HSKPMaidAssignment A ON A.MaidAssignmentID = (SELECT MIN(X.MaidAssignmentID) FROM HSKPMaidAssignment X WHERE X.RoomID = Room.RoomID AND CONVERT(date, X.AssignDate) = CONVERT(date, @D)) " &
                        "ORDER BY Room.RoomNumber", "HSKPRoomAss", P("@D", SqlDate(Utility.AccountingTimeStamp())))
     End Function
 
@@ -56,7 +56,7 @@ Partial Public NotInheritable Class HSKP
     ''' bHasOtherServices when this maid already has it (the screen then releases it).
     ''' </summary>
     Public Shared Sub HSKPRoomAssignment(ByVal iRoomID As Integer, ByVal iMaidID As Integer, ByRef bAssignedToOthers As Boolean, ByRef bHasOtherServices As Boolean)
-        Dim dt As DataTable = QueryDT("SELECT MaidID FROM HSKPMaidAssignment WHERE RoomID = @Room AND date(AssignDate) = date(@D)", "HSKPMaidAssignment",
+        Dim dt As DataTable = QueryDT("SELECT MaidID FROM HSKPMaidAssignment WHERE RoomID = @Room AND CONVERT(date, AssignDate) = CONVERT(date, @D)", "HSKPMaidAssignment",
                                       P("@Room", iRoomID), P("@D", SqlDate(Utility.AccountingTimeStamp())))
         bAssignedToOthers = False
         bHasOtherServices = False
@@ -77,7 +77,7 @@ Partial Public NotInheritable Class HSKP
         Dim dtRes As DataTable = QueryDT("SELECT ArrivalDate, DepartureDate FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
         If dtRes.Rows.Count = 0 Then Return 1
         If CDate(dtRes.Rows(0)("DepartureDate")).Date <= dDate.Date Then Return 1
-        Dim dtSched As DataTable = QueryDT("SELECT * FROM HSKPServiceSchedule WHERE RoomTypeID = @RT LIMIT 1", "HSKPServiceSchedule", P("@RT", iRoomTypeID))
+        Dim dtSched As DataTable = QueryDT("SELECT TOP 1 * FROM HSKPServiceSchedule WHERE RoomTypeID = @RT", "HSKPServiceSchedule", P("@RT", iRoomTypeID))
         If dtSched.Rows.Count = 0 Then Return 0
         Dim r As DataRow = dtSched.Rows(0)
         Dim iNights As Integer = CInt((dDate.Date - CDate(dtRes.Rows(0)("ArrivalDate")).Date).TotalDays)

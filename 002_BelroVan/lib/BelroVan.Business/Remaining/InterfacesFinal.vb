@@ -169,7 +169,7 @@ Public NotInheritable Class DigitalAlchemy
     ''' </summary>
     Public Shared Sub SyncReservations(ByVal dStart As Date, ByVal dEnd As Date, ByVal oProgBar As BelroVan.Shared.Contracts.IProgressBar)
         If Not LicenseKey.DigitalAlchemy Then Throw New InvalidOperationException("The Digital Alchemy interface is not licensed.")
-        Dim dt As DataTable = QueryDT("SELECT ResID FROM Reservation WHERE date(ArrivalDate) >= date(@Start) AND date(ArrivalDate) <= date(@End) ORDER BY ArrivalDate, ResID", "Reservation",
+        Dim dt As DataTable = QueryDT("SELECT ResID FROM Reservation WHERE CONVERT(date, ArrivalDate) >= CONVERT(date, @Start) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @End) ORDER BY ArrivalDate, ResID", "Reservation",
                                       P("@Start", dStart.Date), P("@End", dEnd.Date))
         If oProgBar IsNot Nothing Then
             oProgBar.Value = 0
@@ -187,7 +187,7 @@ End Class
 Partial Public Module Utility
     ''' <summary>The hotel's own country (PropertyInfo.Country holds its CountryID); 0 when none is set.</summary>
     Public Function GetHomeCountryID() As Integer
-        Dim o As Object = Scalar("SELECT Country FROM PropertyInfo ORDER BY PropertyInfoID LIMIT 1")
+        Dim o As Object = Scalar("SELECT TOP 1 Country FROM PropertyInfo ORDER BY PropertyInfoID")
         If o Is Nothing OrElse Not IsNumeric(o) Then Return 0
         Return CInt(o)
     End Function
@@ -202,7 +202,7 @@ Partial Public NotInheritable Class WebLinkRes
     ''' </summary>
     Public Shared Function GetRoomTypesWithAmenities(ByVal cSeparator As Char) As DataTable
         Return QueryDT("SELECT W.RoomTypeID, W.CutOff, W.Adults, W.Children, W.Description, " &
-                       "IFNULL((SELECT group_concat(D.Description, @Sep) FROM (SELECT T.Description FROM WebRoomTypeQualifiers Q JOIN RoomQualifierType T ON T.QualifierTypeID = Q.QualifierTypeID " &
+                       "ISNULL((SELECT STRING_AGG(D.Description, @Sep) FROM (SELECT TOP 100 PERCENT T.Description FROM WebRoomTypeQualifiers Q JOIN RoomQualifierType T ON T.QualifierTypeID = Q.QualifierTypeID " &
                        "WHERE Q.RoomTypeID = W.RoomTypeID ORDER BY T.Description) D), '') AS AmenitiesFromMaster, " &
                        "W.Images, W.MaxAdults, W.Amenities, W.RoomTypeDesc FROM WebRoomType W ORDER BY W.RoomTypeID", "WebRoomType", P("@Sep", CStr(cSeparator)))
     End Function
@@ -214,7 +214,7 @@ Partial Public NotInheritable Class WebLinkRes
 
     ''' <summary>Whether sCode is already a web promo code (WebPromoCode.PromoCode, case ignored).</summary>
     Public Shared Function IsWebPromoCode(ByVal sCode As String) As Boolean
-        Return ScalarInt("SELECT COUNT(*) FROM WebPromoCode WHERE UPPER(TRIM(PromoCode)) = UPPER(TRIM(@C))", P("@C", sCode & "")) > 0
+        Return ScalarInt("SELECT COUNT(*) FROM WebPromoCode WHERE UPPER(LTRIM(RTRIM(PromoCode))) = UPPER(LTRIM(RTRIM(@C)))", P("@C", sCode & "")) > 0
     End Function
 
     ''' <summary>The packages offered on the web pages (WebPackageID, WebPackageCode, WebPackageTitle, WebPackageDesc), by code.</summary>

@@ -10,13 +10,13 @@ Imports BelroVan.Business.Globals
 Public Class ItalyIStatReportExporter
 
     Private Function GetMovement(ByVal dReportDate As Date) As DataTable
-        Return QueryDT("SELECT IFNULL(C.CountryName, '') AS Country, " &
-                       "SUM(CASE WHEN date(R.ArrivalDate) = date(@D) THEN 1 ELSE 0 END) AS Arrivals, " &
-                       "SUM(CASE WHEN date(R.DepartureDate) = date(@D) THEN 1 ELSE 0 END) AS Departures, " &
-                       "SUM(CASE WHEN date(R.ArrivalDate) <= date(@D) AND date(R.DepartureDate) > date(@D) THEN 1 ELSE 0 END) AS Present " &
+        Return QueryDT("SELECT ISNULL(C.CountryName, '') AS Country, " &
+                       "SUM(CASE WHEN CONVERT(date, R.ArrivalDate) = CONVERT(date, @D) THEN 1 ELSE 0 END) AS Arrivals, " &
+                       "SUM(CASE WHEN CONVERT(date, R.DepartureDate) = CONVERT(date, @D) THEN 1 ELSE 0 END) AS Departures, " &
+                       "SUM(CASE WHEN CONVERT(date, R.ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, R.DepartureDate) > CONVERT(date, @D) THEN 1 ELSE 0 END) AS Present " &
                        "FROM ResRoomMember RM JOIN RoomMember M ON M.RoomMemberID = RM.RoomMemberID JOIN Reservation R ON R.ResID = RM.ResID LEFT JOIN Country C ON C.CountryID = M.Country " &
-                       "WHERE R.ResStatusID IN (1, 2) AND date(R.ArrivalDate) <= date(@D) AND date(R.DepartureDate) >= date(@D) " &
-                       "GROUP BY IFNULL(C.CountryName, '') ORDER BY 1", "IStat", P("@D", SqlDate(dReportDate)))
+                       "WHERE R.ResStatusID IN (1, 2) AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, R.DepartureDate) >= CONVERT(date, @D) " &
+                       "GROUP BY ISNULL(C.CountryName, '') ORDER BY 1", "IStat", P("@D", SqlDate(dReportDate)))
     End Function
 
     Public Sub Export(ByVal dReportDate As Date, ByVal bIsSpreadSheet As Boolean)

@@ -17,7 +17,7 @@ Public NotInheritable Class OnCall
         dt.Columns.Add("Name", GetType(String))
         dt.Columns.Add("OnCall", GetType(Boolean))
         dt.Columns.Add("IsDirty", GetType(Boolean))
-        For Each r As DataRow In QueryDT("SELECT EmployeeID, TRIM(IFNULL(FirstName, '') || ' ' || IFNULL(LastName, '')) AS Name, IFNULL([ONCALL_" & sCategory & "], 0) AS OnCall " &
+        For Each r As DataRow In QueryDT("SELECT EmployeeID, LTRIM(RTRIM(ISNULL(FirstName, '') + ' ' + ISNULL(LastName, ''))) AS Name, ISNULL([ONCALL_" & sCategory & "], 0) AS OnCall " &
                                          "FROM SecEmployee WHERE StatusActive = 1 ORDER BY LastName, FirstName", "SecEmployee").Rows
             dt.Rows.Add(CInt(r("EmployeeID")), CStr(r("Name")), CBool(r("OnCall")), False)
         Next

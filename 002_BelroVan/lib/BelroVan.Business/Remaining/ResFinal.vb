@@ -11,7 +11,7 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>The central confirmation number of a reservation that came from TwoWay (CentralResTypeID BestWestern); "" for any other.</summary>
     Public Shared Function CentralResConfNumberFromResTW(ByVal iResID As Integer) As String
-        Return Trim(ScalarStr("SELECT IFNULL(CentralConfNumber, '') FROM Reservation WHERE ResID = @ResID AND CentralResTypeID = @Type",
+        Return Trim(ScalarStr("SELECT ISNULL(CentralConfNumber, '') FROM Reservation WHERE ResID = @ResID AND CentralResTypeID = @Type",
                               P("@ResID", iResID), P("@Type", CInt(CentralResType.BestWestern))))
     End Function
 
@@ -127,7 +127,7 @@ Partial Public NotInheritable Class Reservation
         Dim lstRack As New List(Of Decimal)
         Dim lstClosed As New List(Of Boolean)
         For i As Integer = 0 To lstDays.Count - 1
-            Dim dt As DataTable = QueryDT("SELECT TierLevel, Closed FROM RoomRate WHERE RoomTypeID = @RT AND date(RateDate) = date(@D) ORDER BY TierLevel LIMIT 1",
+            Dim dt As DataTable = QueryDT("SELECT TOP 1 TierLevel, Closed FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D) ORDER BY TierLevel",
                                           "RoomRate", P("@RT", iRoomTypeID), P("@D", SqlDate(lstDays(i))))
             Dim decRack As Decimal = CRSSetup.RackRate(lstDays(i), iRoomTypeID, iPersons)
             lstRack.Add(decRack)
@@ -173,8 +173,8 @@ Partial Public NotInheritable Class Reservation
         Dim dtEvents As DataTable = DayTable("CountEventsPerDay", {}, lstDays, GetType(Integer))
         Dim rPeak As DataRow = dtPeaks.NewRow, rEvents As DataRow = dtEvents.NewRow
         For i As Integer = 0 To lstDays.Count - 1
-            rPeak(i) = ScalarInt("SELECT COUNT(*) FROM TWRateChange WHERE date(AvailDate) = date(@D)", P("@D", SqlDate(lstDays(i)))) > 0
-            rEvents(i) = ScalarInt("SELECT COUNT(*) FROM EventCalendarInf WHERE date(EventDate) = date(@D)", P("@D", SqlDate(lstDays(i))))
+            rPeak(i) = ScalarInt("SELECT COUNT(*) FROM TWRateChange WHERE CONVERT(date, AvailDate) = CONVERT(date, @D)", P("@D", SqlDate(lstDays(i)))) > 0
+            rEvents(i) = ScalarInt("SELECT COUNT(*) FROM EventCalendarInf WHERE CONVERT(date, EventDate) = CONVERT(date, @D)", P("@D", SqlDate(lstDays(i))))
         Next
         dtPeaks.Rows.Add(rPeak)
         dtEvents.Rows.Add(rEvents)
@@ -197,8 +197,8 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>The events of the day sDate (EventCalendarInf) by time: EHour (HH:mm), GroupName ("" without a group), Event.</summary>
     Public Shared Function GetEventsByDate(ByVal sDate As String) As DataTable
-        Return QueryDT("SELECT IFNULL(strftime('%H:%M', E.EventTime), '') AS EHour, IFNULL(G.GroupName, '') AS GroupName, IFNULL(E.EventName, '') AS Event " &
-                       "FROM EventCalendarInf E LEFT JOIN GroupAllocation G ON G.GroupAllocationID = E.GroupID WHERE date(E.EventDate) = date(@D) ORDER BY E.EventTime",
+        Return QueryDT("SELECT ISNULL(CONVERT(varchar(5), E.EventTime, 108), '') AS EHour, ISNULL(G.GroupName, '') AS GroupName, ISNULL(E.EventName, '') AS Event " &
+                       "FROM EventCalendarInf E LEFT JOIN GroupAllocation G ON G.GroupAllocationID = E.GroupID WHERE CONVERT(date, E.EventDate) = CONVERT(date, @D) ORDER BY E.EventTime",
                        "Events", P("@D", SqlDate(CDate(sDate))))
     End Function
 

@@ -10,10 +10,10 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function ValidateExtras(ByVal iExtraID As Integer, ByVal iResID As Integer, ByVal dArrival As Date, ByVal dDeparture As Date, ByVal iCurrentExtra As Integer) As Boolean
         If iExtraID <= 0 Then Return True
-        Dim iQty As Integer = ScalarInt("SELECT IFNULL(ExtraQty, 0) FROM AccountingCode WHERE AcctCodeID = @ID", P("@ID", iExtraID))
+        Dim iQty As Integer = ScalarInt("SELECT ISNULL(ExtraQty, 0) FROM AccountingCode WHERE AcctCodeID = @ID", P("@ID", iExtraID))
         For Each d As Date In StayNights(dArrival, dDeparture)
-            Dim iUsed As Integer = ScalarInt("SELECT IFNULL(SUM(CASE WHEN ExtraOneID = @X THEN 1 ELSE 0 END + CASE WHEN ExtraTwoID = @X THEN 1 ELSE 0 END), 0) FROM Reservation " &
-                                             "WHERE ResID <> @ResID AND ResStatusID IN (1, 3, 4) AND date(ArrivalDate) <= date(@D) AND date(DepartureDate) > date(@D)",
+            Dim iUsed As Integer = ScalarInt("SELECT ISNULL(SUM(CASE WHEN ExtraOneID = @X THEN 1 ELSE 0 END + CASE WHEN ExtraTwoID = @X THEN 1 ELSE 0 END), 0) FROM Reservation " &
+                                             "WHERE ResID <> @ResID AND ResStatusID IN (1, 3, 4) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, DepartureDate) > CONVERT(date, @D)",
                                              P("@X", iExtraID), P("@ResID", iResID), P("@D", SqlDate(d)))
             If iQty - iUsed - iCurrentExtra < 1 Then Return False
         Next
@@ -22,7 +22,7 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>The rate changes of the day (TWRateChange): AvailDate, Description, RoomTypeID, those with a description first.</summary>
     Public Shared Function GetPeakDate(ByVal sDate As String) As DataTable
-        Return QueryDT("SELECT AvailDate, Description, RoomTypeID FROM TWRateChange WHERE date(AvailDate) = date(@D) ORDER BY CASE WHEN IFNULL(Description, '') = '' THEN 1 ELSE 0 END, RoomTypeID",
+        Return QueryDT("SELECT AvailDate, Description, RoomTypeID FROM TWRateChange WHERE CONVERT(date, AvailDate) = CONVERT(date, @D) ORDER BY CASE WHEN ISNULL(Description, '') = '' THEN 1 ELSE 0 END, RoomTypeID",
                        "TWRateChange", P("@D", SqlDate(CDate(sDate))))
     End Function
 
@@ -37,9 +37,9 @@ Partial Public NotInheritable Class Reservation
     ''' house or coming. The rows corrected are written to RebuildResMatrix.log in sLogFolder.
     ''' </summary>
     Public Shared Sub RebuildResMatrix(ByVal sLogFolder As String)
-        Dim dt As DataTable = QueryDT("SELECT D.GroupDetailID, D.GroupID, D.RoomTypeID, date(D.DateReserved) AS Night, D.NumberRoomsReserved, " &
-                                      "(SELECT IFNULL(SUM(IFNULL(R.NoRoomResvd, 1)), 0) FROM Reservation R WHERE R.GroupID = D.GroupID AND R.RoomTypeID = D.RoomTypeID AND R.ResStatusID IN (1, 3, 4) " &
-                                      "AND date(R.ArrivalDate) <= date(D.DateReserved) AND date(R.DepartureDate) > date(D.DateReserved)) AS Counted FROM GroupAllocationDetail D", "GroupAllocationDetail")
+        Dim dt As DataTable = QueryDT("SELECT D.GroupDetailID, D.GroupID, D.RoomTypeID, CONVERT(date, D.DateReserved) AS Night, D.NumberRoomsReserved, " &
+                                      "(SELECT ISNULL(SUM(ISNULL(R.NoRoomResvd, 1)), 0) FROM Reservation R WHERE R.GroupID = D.GroupID AND R.RoomTypeID = D.RoomTypeID AND R.ResStatusID IN (1, 3, 4) " &
+                                      "AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, D.DateReserved) AND CONVERT(date, R.DepartureDate) > CONVERT(date, D.DateReserved)) AS Counted FROM GroupAllocationDetail D", "GroupAllocationDetail")
         Dim lstLog As New List(Of String)
         For Each r As DataRow In dt.Rows
             If CInt(r("NumberRoomsReserved")) <> CInt(r("Counted")) Then
@@ -66,9 +66,9 @@ Partial Public NotInheritable Class Reservation
         Dim ds As New DataSet
         ds.Tables.Add(QueryDT(
             "SELECT R.RoomID, R.RoomNumber, CASE R.HskpStatus WHEN 1 THEN 'C' WHEN 2 THEN 'D' WHEN 3 THEN 'I' WHEN 4 THEN 'OOO' ELSE '' END AS RoomStatus, " &
-            "(SELECT IFNULL(SUM(julianday(date(U.DepartureDate)) - julianday(date(U.ArrivalDate))), 0) FROM Reservation U WHERE U.RoomID = R.RoomID AND U.ResStatusID IN (1, 2)) AS NightCount " &
+            "(SELECT ISNULL(SUM(DATEDIFF(day, U.ArrivalDate, U.DepartureDate)), 0) FROM Reservation U WHERE U.RoomID = R.RoomID AND U.ResStatusID IN (1, 2)) AS NightCount " &
             "FROM Room R WHERE R.RoomTypeID = @RT AND R.OutOfService = 0 AND NOT EXISTS (SELECT 1 FROM Reservation X WHERE X.RoomID = R.RoomID AND X.ResID <> @ResID " &
-            "AND X.ResStatusID IN (1, 3, 4) AND date(X.ArrivalDate) < date(@To) AND date(X.DepartureDate) > date(@From)) ORDER BY NightCount, R.RoomNumber",
+            "AND X.ResStatusID IN (1, 3, 4) AND CONVERT(date, X.ArrivalDate) < CONVERT(date, @To) AND CONVERT(date, X.DepartureDate) > CONVERT(date, @From)) ORDER BY NightCount, R.RoomNumber",
             "Rooms", P("@RT", iRoomTypeID), P("@ResID", iResID), P("@From", SqlDate(dArrival)),
             P("@To", SqlDate(If(dDeparture.Date > dArrival.Date, dDeparture, dArrival.AddDays(1))))))
         Return ds

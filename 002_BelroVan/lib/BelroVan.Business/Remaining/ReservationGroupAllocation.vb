@@ -24,10 +24,10 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>The group's rooms of the type on a night that are not taken by its reservations (in the house or coming).</summary>
     Private Shared Function GroupRoomsLeft(ByVal iGroupID As Integer, ByVal iRoomTypeID As Integer, ByVal d As Date) As Integer
-        Dim iAllocated As Integer = ScalarInt("SELECT IFNULL(SUM(NumberRoomsAllocated), 0) FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND date(DateReserved) = date(@D)",
+        Dim iAllocated As Integer = ScalarInt("SELECT ISNULL(SUM(NumberRoomsAllocated), 0) FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND CONVERT(date, DateReserved) = CONVERT(date, @D)",
                                               P("@G", iGroupID), P("@RT", iRoomTypeID), P("@D", SqlDate(d)))
-        Dim iPickedUp As Integer = ScalarInt("SELECT IFNULL(SUM(IFNULL(NoRoomResvd, 1)), 0) FROM Reservation WHERE GroupID = @G AND RoomTypeID = @RT AND ResStatusID IN (1, 3, 4) " &
-                                             "AND date(ArrivalDate) <= date(@D) AND date(DepartureDate) > date(@D)", P("@G", iGroupID), P("@RT", iRoomTypeID), P("@D", SqlDate(d)))
+        Dim iPickedUp As Integer = ScalarInt("SELECT ISNULL(SUM(ISNULL(NoRoomResvd, 1)), 0) FROM Reservation WHERE GroupID = @G AND RoomTypeID = @RT AND ResStatusID IN (1, 3, 4) " &
+                                             "AND CONVERT(date, ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, DepartureDate) > CONVERT(date, @D)", P("@G", iGroupID), P("@RT", iRoomTypeID), P("@D", SqlDate(d)))
         Return iAllocated - iPickedUp
     End Function
 
@@ -59,7 +59,7 @@ Partial Public NotInheritable Class Reservation
     Public Shared Sub AddGroupAllocation(ByVal iGroupID As Integer, ByVal iRoomTypeID As Integer, ByVal dFrom As Date, ByVal dTo As Date, ByVal dRoomRate As Decimal, ByVal iOldRoomTypeID As Integer)
         Dim d As Date = dFrom.Date
         Do While d <= dTo.Date
-            Dim dtOld As DataTable = QueryDT("SELECT RateNumberAdults, ExtraPerAdult FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND date(DateReserved) = date(@D) LIMIT 1",
+            Dim dtOld As DataTable = QueryDT("SELECT TOP 1 RateNumberAdults, ExtraPerAdult FROM GroupAllocationDetail WHERE GroupID = @G AND RoomTypeID = @RT AND CONVERT(date, DateReserved) = CONVERT(date, @D)",
                                              "GroupAllocationDetail", P("@G", iGroupID), P("@RT", iOldRoomTypeID), P("@D", SqlDate(d)))
             Exec("INSERT INTO GroupAllocationDetail (GroupID, RoomTypeID, DateReserved, RoomRate, RateNumberAdults, ExtraPerAdult, NumberRoomsAllocated, NumberRoomsReserved) " &
                  "VALUES (@G, @RT, @D, @Rate, @Adults, @Extra, 1, 0)", P("@G", iGroupID), P("@RT", iRoomTypeID), P("@D", SqlDate(d)), P("@Rate", dRoomRate),
@@ -96,12 +96,12 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function GetRoomPickUp(ByVal iGroupID As Integer) As DataSet
         Dim ds As New DataSet
-        ds.Tables.Add(QueryDT("SELECT A.GroupName, IFNULL(A.EventName, '') AS EventName, A.ArrivalDate, A.DepartureDate, D.RoomTypeID, C.RoomType, date(D.DateReserved) AS DateReserved, " &
+        ds.Tables.Add(QueryDT("SELECT A.GroupName, ISNULL(A.EventName, '') AS EventName, A.ArrivalDate, A.DepartureDate, D.RoomTypeID, C.RoomType, CONVERT(date, D.DateReserved) AS DateReserved, " &
                               "SUM(D.NumberRoomsAllocated) AS Allocation, " &
-                              "(SELECT IFNULL(SUM(IFNULL(R.NoRoomResvd, 1)), 0) FROM Reservation R WHERE R.GroupID = D.GroupID AND R.RoomTypeID = D.RoomTypeID AND R.ResStatusID IN (1, 2, 3, 4) " &
-                              "AND date(R.ArrivalDate) <= date(D.DateReserved) AND date(R.DepartureDate) > date(D.DateReserved)) AS Pickup, 0 AS Remaining " &
+                              "(SELECT ISNULL(SUM(ISNULL(R.NoRoomResvd, 1)), 0) FROM Reservation R WHERE R.GroupID = D.GroupID AND R.RoomTypeID = D.RoomTypeID AND R.ResStatusID IN (1, 2, 3, 4) " &
+                              "AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, D.DateReserved) AND CONVERT(date, R.DepartureDate) > CONVERT(date, D.DateReserved)) AS Pickup, 0 AS Remaining " &
                               "FROM GroupAllocationDetail D JOIN GroupAllocation A ON A.GroupAllocationID = D.GroupID JOIN RoomTypeConfig C ON C.RoomTypeID = D.RoomTypeID " &
-                              "WHERE D.GroupID = @G GROUP BY D.RoomTypeID, date(D.DateReserved) ORDER BY C.RoomType, date(D.DateReserved)", "RoomPickup", P("@G", iGroupID)))
+                              "WHERE D.GroupID = @G GROUP BY D.RoomTypeID, CONVERT(date, D.DateReserved) ORDER BY C.RoomType, CONVERT(date, D.DateReserved)", "RoomPickup", P("@G", iGroupID)))
         Dim dt As DataTable = ds.Tables("RoomPickup")
         ' The night is a date (the screens filter on it as one), Remaining the rooms not picked up.
         dt.Columns("DateReserved").ColumnName = "Night"
@@ -143,7 +143,7 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>The group's packages ("GroupPackage": GroupPackageID, GroupID, PackageID, PackageDate the first night, Duration the last), by date.</summary>
     Public Shared Function GetGroupPackages(ByVal iGroupID As Integer) As DataSet
         Dim ds As New DataSet
-        ds.Tables.Add(QueryDT("SELECT GroupPackageID, GroupID, PackageID, PackageDate, IFNULL(Duration, PackageDate) AS Duration FROM GroupPackage WHERE GroupID = @G ORDER BY PackageDate, GroupPackageID",
+        ds.Tables.Add(QueryDT("SELECT GroupPackageID, GroupID, PackageID, PackageDate, ISNULL(Duration, PackageDate) AS Duration FROM GroupPackage WHERE GroupID = @G ORDER BY PackageDate, GroupPackageID",
                               "GroupPackage", P("@G", iGroupID)))
         Return ds
     End Function
@@ -156,7 +156,7 @@ Partial Public NotInheritable Class Reservation
     Public Shared Function GetGroupHistoryByGroupName(ByVal sGroupName As String) As DataSet
         Dim ds As New DataSet
         ds.Tables.Add(QueryDT("SELECT G.GuestHistoryID, MAX(A.GroupName) AS GroupName, G.LastName, G.FirstName, G.Company, G.Addr1, G.City, G.State, G.Zip " &
-                              "FROM GroupAllocation A JOIN GuestHistory G ON G.GuestHistoryID = A.GuestHistoryID WHERE UPPER(A.GroupName) LIKE UPPER(@Name) || '%' " &
+                              "FROM GroupAllocation A JOIN GuestHistory G ON G.GuestHistoryID = A.GuestHistoryID WHERE UPPER(A.GroupName) LIKE UPPER(@Name) + '%' " &
                               "GROUP BY G.GuestHistoryID ORDER BY MAX(A.ArrivalDate) DESC", "GuestHistory", P("@Name", Trim(sGroupName & ""))))
         Return ds
     End Function

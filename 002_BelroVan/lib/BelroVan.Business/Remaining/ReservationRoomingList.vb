@@ -26,11 +26,11 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function GetGroupRoomingList(ByVal iGroupID As Integer) As DataSet
         Dim ds As New DataSet
-        Dim dt As DataTable = QueryDT("SELECT R.GroupID, A.GroupName, R.ArrivalDate, R.RoomTypeID, IFNULL(S.RoomID, R.RoomID) AS RoomID, R.ResID, S.FolioNumber, S.SubFolioTypeID, " &
-                                      "G.LastName, G.FirstName, T.ResStatus, R.ExtraOneID, R.ExtraTwoID, R.Comments, IFNULL(S.ResStatusID, R.ResStatusID) AS FolioStatusID, R.DepartureDate, " &
-                                      "R.GuaranteeType, S.ResSubFolioID, IFNULL(S.GuestHistoryID, R.GuestHistoryID) AS GuestHistoryID, R.DoNotMove " &
+        Dim dt As DataTable = QueryDT("SELECT R.GroupID, A.GroupName, R.ArrivalDate, R.RoomTypeID, ISNULL(S.RoomID, R.RoomID) AS RoomID, R.ResID, S.FolioNumber, S.SubFolioTypeID, " &
+                                      "G.LastName, G.FirstName, T.ResStatus, R.ExtraOneID, R.ExtraTwoID, R.Comments, ISNULL(S.ResStatusID, R.ResStatusID) AS FolioStatusID, R.DepartureDate, " &
+                                      "R.GuaranteeType, S.ResSubFolioID, ISNULL(S.GuestHistoryID, R.GuestHistoryID) AS GuestHistoryID, R.DoNotMove " &
                                       "FROM Reservation R JOIN ReservationSubFolio S ON S.ResID = R.ResID LEFT JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID " &
-                                      "LEFT JOIN GuestHistory G ON G.GuestHistoryID = IFNULL(S.GuestHistoryID, R.GuestHistoryID) LEFT JOIN ResStatus T ON T.ResStatusID = R.ResStatusID " &
+                                      "LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(S.GuestHistoryID, R.GuestHistoryID) LEFT JOIN ResStatus T ON T.ResStatusID = R.ResStatusID " &
                                       "WHERE R.GroupID = @G AND R.ResStatusID <> 5 ORDER BY R.ResID, S.FolioNumber", "Reservation", P("@G", iGroupID))
         dt.Columns.Add("Modified", GetType(Boolean)).DefaultValue = False
         For Each r As DataRow In dt.Rows
@@ -51,7 +51,7 @@ Partial Public NotInheritable Class Reservation
     Private Shared Function GetGroupRoomingListFor(ByVal iGroupID As Integer, ByVal sMark As String, ByVal sAllowed As String) As DataSet
         Dim ds As New DataSet
         Dim dt As DataTable = QueryDT("SELECT R.GroupID, A.GroupName, R.ResStatusID, R.ArrivalDate, R.RoomTypeID, R.RoomID, R.ResID, " &
-                                      "TRIM(IFNULL(G.LastName, '') || ', ' || IFNULL(G.FirstName, '')) AS GuestName, R.Comments, R.ExtraOneID, R.ExtraTwoID, R.DepartureDate, " &
+                                      "LTRIM(RTRIM(ISNULL(G.LastName, '') + ', ' + ISNULL(G.FirstName, ''))) AS GuestName, R.Comments, R.ExtraOneID, R.ExtraTwoID, R.DepartureDate, " &
                                       "CASE WHEN " & sAllowed & " THEN 1 ELSE 0 END AS Allowed, R.GuestHistoryID, R.DoNotMove " &
                                       "FROM Reservation R LEFT JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
                                       "WHERE R.GroupID = @G AND R.ResStatusID IN (1, 3, 4) ORDER BY R.ArrivalDate, R.ResID", "Reservation",
@@ -71,7 +71,7 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>The group's reservations to check in: those arriving today (or before), not yet in the house and with a room.</summary>
     Public Shared Function GetGroupRoomingListForCheckIn(ByVal iGroupID As Integer) As DataSet
-        Return GetGroupRoomingListFor(iGroupID, "CheckIn", "R.ResStatusID IN (3, 4) AND R.RoomID IS NOT NULL AND date(R.ArrivalDate) <= date(@Today)")
+        Return GetGroupRoomingListFor(iGroupID, "CheckIn", "R.ResStatusID IN (3, 4) AND R.RoomID IS NOT NULL AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, @Today)")
     End Function
 
     ''' <summary>The group's reservations to cancel: those not yet in the house.</summary>
@@ -81,10 +81,10 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>The rooming list to export: a row a folio with its guest, room, dates and status.</summary>
     Public Shared Function GetGroupRoomingListForExport(ByVal iGroupID As Integer) As DataTable
-        Return QueryDT("SELECT A.GroupName, R.ResID, S.FolioNumber, G.LastName, G.FirstName, C.RoomType, Room.RoomNumber, date(R.ArrivalDate) AS ArrivalDate, " &
-                       "date(R.DepartureDate) AS DepartureDate, T.ResStatus, R.Comments FROM Reservation R JOIN ReservationSubFolio S ON S.ResID = R.ResID " &
-                       "LEFT JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID LEFT JOIN GuestHistory G ON G.GuestHistoryID = IFNULL(S.GuestHistoryID, R.GuestHistoryID) " &
-                       "LEFT JOIN RoomTypeConfig C ON C.RoomTypeID = R.RoomTypeID LEFT JOIN Room ON Room.RoomID = IFNULL(S.RoomID, R.RoomID) LEFT JOIN ResStatus T ON T.ResStatusID = R.ResStatusID " &
+        Return QueryDT("SELECT A.GroupName, R.ResID, S.FolioNumber, G.LastName, G.FirstName, C.RoomType, Room.RoomNumber, CONVERT(date, R.ArrivalDate) AS ArrivalDate, " &
+                       "CONVERT(date, R.DepartureDate) AS DepartureDate, T.ResStatus, R.Comments FROM Reservation R JOIN ReservationSubFolio S ON S.ResID = R.ResID " &
+                       "LEFT JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(S.GuestHistoryID, R.GuestHistoryID) " &
+                       "LEFT JOIN RoomTypeConfig C ON C.RoomTypeID = R.RoomTypeID LEFT JOIN Room ON Room.RoomID = ISNULL(S.RoomID, R.RoomID) LEFT JOIN ResStatus T ON T.ResStatusID = R.ResStatusID " &
                        "WHERE R.GroupID = @G AND R.ResStatusID <> 5 ORDER BY G.LastName, G.FirstName, R.ResID, S.FolioNumber", "RoomList", P("@G", iGroupID))
     End Function
 

@@ -16,9 +16,9 @@ Partial Public NotInheritable Class Reservation
     ''' </summary>
     Public Shared Function IsRoomBlocked(ByVal iRoomID As Integer, ByVal dFrom As Date, ByVal dTo As Date, ByVal iExcludeResID As Integer) As Boolean
         If ScalarInt("SELECT COUNT(*) FROM Reservation WHERE RoomID = @Room AND ResID <> @ResID AND ResStatusID IN (1, 3, 4)" &
-                     " AND date(ArrivalDate) <= date(@To) AND date(DepartureDate) > date(@From)",
+                     " AND CONVERT(date, ArrivalDate) <= CONVERT(date, @To) AND CONVERT(date, DepartureDate) > CONVERT(date, @From)",
                      P("@Room", iRoomID), P("@ResID", iExcludeResID), P("@From", SqlDate(dFrom)), P("@To", SqlDate(dTo))) > 0 Then Return True
-        Return ScalarInt("SELECT COUNT(*) FROM MaintRoomBlock WHERE RoomID = @Room AND date(BlockDate) BETWEEN date(@From) AND date(@To)",
+        Return ScalarInt("SELECT COUNT(*) FROM MaintRoomBlock WHERE RoomID = @Room AND CONVERT(date, BlockDate) BETWEEN CONVERT(date, @From) AND CONVERT(date, @To)",
                          P("@Room", iRoomID), P("@From", SqlDate(dFrom)), P("@To", SqlDate(dTo))) > 0
     End Function
 

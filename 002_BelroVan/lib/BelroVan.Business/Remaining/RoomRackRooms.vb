@@ -14,10 +14,10 @@ Partial Public NotInheritable Class RoomRack
     ''' </summary>
     Public Shared Function GetRoomGuestInfo(ByVal dDate As Date) As DataTable
         Return QueryDT("SELECT Room.RoomNumber, R.RoomID, R.ResID, (SELECT S.ResSubFolioID FROM ReservationSubFolio S WHERE S.ResID = R.ResID AND S.FolioNumber = 'A') AS ResSubFolioID, " &
-                       "R.ArrivalDate, R.DepartureDate, R.ResStatusID, TRIM(IFNULL(G.LastName, '') || ', ' || IFNULL(G.FirstName, '')) AS GuestName, " &
-                       "TRIM(IFNULL(G.LastName, '') || ', ' || IFNULL(G.FirstName, '')) || ' - ' || date(R.ArrivalDate) AS RoomBlock " &
+                       "R.ArrivalDate, R.DepartureDate, R.ResStatusID, LTRIM(RTRIM(ISNULL(G.LastName, '') + ', ' + ISNULL(G.FirstName, ''))) AS GuestName, " &
+                       "LTRIM(RTRIM(ISNULL(G.LastName, '') + ', ' + ISNULL(G.FirstName, ''))) + ' - ' + CONVERT(date, R.ArrivalDate) AS RoomBlock " &
                        "FROM Reservation R JOIN Room ON Room.RoomID = R.RoomID LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
-                       "WHERE R.ResStatusID = 1 OR (R.ResStatusID IN (3, 4) AND date(R.ArrivalDate) = date(@D)) ORDER BY Room.RoomNumber, R.ResStatusID, R.ArrivalDate",
+                       "WHERE R.ResStatusID = 1 OR (R.ResStatusID IN (3, 4) AND CONVERT(date, R.ArrivalDate) = CONVERT(date, @D)) ORDER BY Room.RoomNumber, R.ResStatusID, R.ArrivalDate",
                        "RoomGuestInfo", P("@D", SqlDate(dDate)))
     End Function
 

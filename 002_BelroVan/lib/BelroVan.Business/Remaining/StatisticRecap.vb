@@ -4,9 +4,9 @@ Partial Public Module Utility
 
     ''' <summary>The night's rate of a ResRateTier row T: its override, else the tier's rate less the plan-code discount.</summary>
     Private Const NIGHT_RATE As String =
-        "CASE WHEN IFNULL(T.OverrideRate, 0) <> 0 THEN T.OverrideRate " &
-        "WHEN IFNULL(T.DiscountPercentage, 0) <> 0 THEN ROUND(IFNULL(T.RoomRate, 0) - IFNULL(T.RoomRate, 0) * T.DiscountPercentage / 100.0, 2) " &
-        "WHEN IFNULL(T.DiscountAmount, 0) <> 0 THEN IFNULL(T.RoomRate, 0) - T.DiscountAmount ELSE IFNULL(T.RoomRate, 0) END"
+        "CASE WHEN ISNULL(T.OverrideRate, 0) <> 0 THEN T.OverrideRate " &
+        "WHEN ISNULL(T.DiscountPercentage, 0) <> 0 THEN ROUND(ISNULL(T.RoomRate, 0) - ISNULL(T.RoomRate, 0) * T.DiscountPercentage / 100.0, 2) " &
+        "WHEN ISNULL(T.DiscountAmount, 0) <> 0 THEN ISNULL(T.RoomRate, 0) - T.DiscountAmount ELSE ISNULL(T.RoomRate, 0) END"
 
     ''' <summary>
     ''' The statistics of the nights from dStart to dEnd whose weekday (1 Sunday … 7 Saturday) is
@@ -19,11 +19,11 @@ Partial Public Module Utility
     ''' (PostFlags.RevTaxInclusive), the room revenue taxes are taken out of the amounts.
     ''' </summary>
     Public Function GetStatisticRecapC(ByVal dStart As Date, ByVal dEnd As Date, ByVal iDayFrom As Integer, ByVal iDayTo As Integer, ByVal iExcludeTax As Integer) As DataTable
-        Dim dtNights As DataTable = QueryDT("SELECT T.TierDate, R.Adults, R.Kids, " & NIGHT_RATE & " AS Rate, IFNULL(T.RoomRate, 0) AS TierRate, " &
-            "IFNULL((SELECT RR.Rate FROM RoomRate RR WHERE RR.RoomTypeID = R.RoomTypeID AND date(RR.RateDate) = date(T.TierDate) AND RR.TierLevel = 1 LIMIT 1), 0) AS BaseRate " &
+        Dim dtNights As DataTable = QueryDT("SELECT T.TierDate, R.Adults, R.Kids, " & NIGHT_RATE & " AS Rate, ISNULL(T.RoomRate, 0) AS TierRate, " &
+            "ISNULL((SELECT TOP 1 RR.Rate FROM RoomRate RR WHERE RR.RoomTypeID = R.RoomTypeID AND CONVERT(date, RR.RateDate) = CONVERT(date, T.TierDate) AND RR.TierLevel = 1), 0) AS BaseRate " &
             "FROM ResRateTier T JOIN Reservation R ON R.ResID = T.ResID WHERE R.ResStatusID <> 5 " &
-            "AND date(T.TierDate) BETWEEN date(@S) AND date(@E) AND date(T.TierDate) >= date(R.ArrivalDate) AND date(T.TierDate) < date(R.DepartureDate) " &
-            "AND CAST(strftime('%w', T.TierDate) AS INTEGER) + 1 BETWEEN @F AND @T", "Nights",
+            "AND CONVERT(date, T.TierDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) AND CONVERT(date, T.TierDate) >= CONVERT(date, R.ArrivalDate) AND CONVERT(date, T.TierDate) < CONVERT(date, R.DepartureDate) " &
+            "AND DATEPART(weekday, T.TierDate) BETWEEN @F AND @T", "Nights",
             P("@S", dStart.Date), P("@E", dEnd.Date), P("@F", iDayFrom), P("@T", iDayTo))
 
         Dim iNights As Integer = 0
@@ -47,7 +47,7 @@ Partial Public Module Utility
         Dim nPercentOfBase As Decimal = If(nBase = 0, 0D, Math.Round(nRevenue / nBase * 100D, 2))
         Dim nPercentOfTier As Decimal = If(nTier = 0, 0D, Math.Round(nRevenue / nTier * 100D, 2))
         If iExcludeTax = 1 AndAlso Cashiering.IsRevTaxInclusive() Then
-            Dim oPercent As Object = Scalar("SELECT SUM(TaxPercent) FROM RevTax WHERE RevAcctCodeID = (SELECT RoomAcctCodeID FROM PostFlags LIMIT 1)")
+            Dim oPercent As Object = Scalar("SELECT SUM(TaxPercent) FROM RevTax WHERE RevAcctCodeID = (SELECT TOP 1 RoomAcctCodeID FROM PostFlags)")
             If oPercent IsNot Nothing Then nRevenue = nRevenue / (1D + CDec(oPercent) / 100D)
         End If
 

@@ -13,7 +13,7 @@ Public Class HotelSalesPro
 
     ''' <summary>The service address of the interface set-up.</summary>
     Private Shared Function ServiceUrl() As String
-        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT url FROM DeviceInterface_BC WHERE url IS NOT NULL AND url <> '' LIMIT 1", "DeviceInterface_BC")
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT TOP 1 url FROM DeviceInterface_BC WHERE url IS NOT NULL AND url <> ''", "DeviceInterface_BC")
         If dt.Rows.Count = 0 Then Throw New InvalidOperationException("HotelSalesPro: the interface has no service address (DeviceInterface_BC.url).")
         Return CStr(dt.Rows(0)(0))
     End Function

@@ -85,7 +85,7 @@ Public Class InvoiceReceiptReport
     Public Function GenerateInvoiceOrReceipt(ByVal iSubFolioID As Integer, ByVal bGroup As Boolean, ByVal bCheckOut As Boolean) As ReportDocument
         Dim sColumn As String = If(bGroup, "GroupSubFolioID", "ResSubFolioID")
         Dim dtLines As DataTable = Db.ExecSQLReturnDT("SELECT t.PostedDate, a.AcctCode, t.Description, t.Reference, t.PostingAmount FROM CashieringTransLog t " &
-                                                      "LEFT JOIN AccountingCode a ON a.AcctCodeID = t.AcctCodeID WHERE t." & sColumn & " = @ID AND IFNULL(t.Void, 0) = 0 ORDER BY t.PostedDate, t.CashTransLogID",
+                                                      "LEFT JOIN AccountingCode a ON a.AcctCodeID = t.AcctCodeID WHERE t." & sColumn & " = @ID AND ISNULL(t.Void, 0) = 0 ORDER BY t.PostedDate, t.CashTransLogID",
                                                       {New SqlParameter("@ID", iSubFolioID)}, "InvoiceReceipt")
         Dim dtDoc As DataTable = Document(iSubFolioID, FolioType(bGroup))
         Return FiscalReport(dtLines, dtDoc, bCheckOut)

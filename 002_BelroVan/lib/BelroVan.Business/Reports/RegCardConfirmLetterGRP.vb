@@ -48,7 +48,7 @@ Public Class RegCardConfirmLetterGRP
         ' The hotel's address prints when the header format asks for it (3); a pre-printed paper
         ' (1) shows no logo.
         Dim iHeaderFormat As Integer = Reports.ReportHeaderFormat()
-        Dim dtInfo As DataTable = SQLServer.ExecSQLReturnDT("SELECT * FROM PropertyInfo ORDER BY PropertyInfoID LIMIT 1", "PropertyInfo")
+        Dim dtInfo As DataTable = SQLServer.ExecSQLReturnDT("SELECT TOP 1 * FROM PropertyInfo ORDER BY PropertyInfoID", "PropertyInfo")
         For Each sParam As String In New String() {"HotelName", "Address", "CityStateZip", "Email", "Phone", "WebAddr", "TaxID"}
             Dim sValue As String = ""
             If iHeaderFormat = 3 AndAlso dtInfo.Rows.Count > 0 Then

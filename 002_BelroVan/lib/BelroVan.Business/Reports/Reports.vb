@@ -100,7 +100,7 @@ Partial Public Module Reports
 
     ''' <summary>The footer text sForm (REGCARDFOOTER, FOLIOFOOTER, OTHERFOOTER) in the language; empty when none is set.</summary>
     Public Function GetFooter(ByVal sForm As String, ByVal iLanguageID As Integer) As String
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT Text FROM FormText WHERE Form = @Form AND LanguageID = @Lang ORDER BY FormTextID LIMIT 1",
+        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT TOP 1 Text FROM FormText WHERE Form = @Form AND LanguageID = @Lang ORDER BY FormTextID",
                                                  {Param("@Form", sForm), Param("@Lang", iLanguageID)}, "FormText")
         If dt.Rows.Count = 0 Then Return ""
         Return Convert.ToString(dt.Rows(0)(0))
@@ -160,14 +160,14 @@ Partial Public Module Reports
 
     ''' <summary>The header format of the printed forms (FormText.ReportFormatID, the same on every row): 0 when not set.</summary>
     Public Function ReportHeaderFormat() As Integer
-        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT ReportFormatID FROM FormText WHERE ReportFormatID IS NOT NULL ORDER BY FormTextID LIMIT 1", "FormText")
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT TOP 1 ReportFormatID FROM FormText WHERE ReportFormatID IS NOT NULL ORDER BY FormTextID", "FormText")
         If dt.Rows.Count = 0 Then Return 0
         Return CInt(dt.Rows(0)(0))
     End Function
 
     ''' <summary>The number of registration cards printed for each reservation (FormText "Registration Card"); 1 when not set.</summary>
     Public Function RegCardNumCopies() As Integer
-        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT DefNumCopies FROM FormText WHERE Form = 'Registration Card' AND DefNumCopies IS NOT NULL ORDER BY FormTextID LIMIT 1", "FormText")
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT TOP 1 DefNumCopies FROM FormText WHERE Form = 'Registration Card' AND DefNumCopies IS NOT NULL ORDER BY FormTextID", "FormText")
         If dt.Rows.Count = 0 OrElse CInt(dt.Rows(0)(0)) < 1 Then Return 1
         Return CInt(dt.Rows(0)(0))
     End Function
@@ -211,7 +211,7 @@ Partial Public Module Reports
 
     ''' <summary>The guest's signature captured for a reservation sub-folio (FolioSignature; no row when none was captured).</summary>
     Public Function GetFolioSignature(ByVal iResSubFolioID As Integer) As DataTable
-        Return Db.ExecSQLReturnDT("SELECT * FROM FolioSignature WHERE ResSubFolioID = @ID ORDER BY FolioSignatureID DESC LIMIT 1",
+        Return Db.ExecSQLReturnDT("SELECT TOP 1 * FROM FolioSignature WHERE ResSubFolioID = @ID ORDER BY FolioSignatureID DESC",
                                   {Param("@ID", iResSubFolioID)}, "FolioSignature")
     End Function
 

@@ -11,7 +11,7 @@ Partial Public NotInheritable Class Reservation
         Dim dt As DataTable = DataAccess.Current.Query(
             "SELECT s.Request, s.RequestedByDate, rm.RoomNumber FROM SpecialRequest s LEFT JOIN Reservation r ON r.ResID = s.ResID " &
             "LEFT JOIN Room rm ON rm.RoomID = r.RoomID WHERE s.RequestStatus = 1 AND s.ResID IS NOT NULL AND " &
-            "((@p0 > 0 AND s.ResID = @p0) OR (@p0 = 0 AND date(IFNULL(s.RequestedByDate, s.RequestDate)) <= date(@p1))) ORDER BY s.RequestedByDate, s.SpRequestID",
+            "((@p0 > 0 AND s.ResID = @p0) OR (@p0 = 0 AND CONVERT(date, ISNULL(s.RequestedByDate, s.RequestDate)) <= CONVERT(date, @p1))) ORDER BY s.RequestedByDate, s.SpRequestID",
             iResID, Utility.GetAuditDate().Date)
         If dt.Rows.Count = 0 Then Return True
         Dim sMessage As New Text.StringBuilder

@@ -58,7 +58,7 @@ Namespace Managements.SmsInterface
                 DataAccess.Current.Execute("INSERT INTO SmsConfiguration (Format, Active, Sid, AuthToken, PhoneNumber) VALUES (@p0, @p1, @p2, @p3, @p4)", a)
             End If
             Dim t As SmsTemplateSettingsModel = oSettings.SmsTemplateSettings
-            DataAccess.Current.Execute("INSERT OR REPLACE INTO SmsTemplateSettings (SmsTemplateSettingsID, AllowGuestTextRequests, IsSendWelcomeTextEnabled, WelcomeTextTemplate, " &
+            DataAccess.Current.Execute("DELETE FROM SmsTemplateSettings WHERE SmsTemplateSettingsID = 1 INSERT INTO SmsTemplateSettings (SmsTemplateSettingsID, AllowGuestTextRequests, IsSendWelcomeTextEnabled, WelcomeTextTemplate, " &
                                        "UnSubscribeTextTemplate, ReSubscribeTextTemplate, GuestTextRequestTemplate, GuestTextRequestFilledTextTemplate, IsSendRoomReadyTextEnabled, " &
                                        "RoomReadyTextTemplate, IsSendRoomCheckOutTextEnabled, RoomCheckOutTextTemplate, DefaultReplayTextTemplate) " &
                                        "VALUES (1, @p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)",
@@ -86,7 +86,7 @@ Namespace Managements.SmsInterface
         End Function
 
         Public Sub UpdateSmsAlsoNotifyNumber(ByVal oNumber As SmsAlsoNotifyNumber)
-            DataAccess.Current.Execute("INSERT OR REPLACE INTO SmsAlsoNotifyNumber (SmsAlsoNotifyNumberID, IsAlsoNotifyEnabled, AlsoNotifyNumber) VALUES (1, @p0, @p1)",
+            DataAccess.Current.Execute("DELETE FROM SmsAlsoNotifyNumber WHERE SmsAlsoNotifyNumberID = 1 INSERT INTO SmsAlsoNotifyNumber (SmsAlsoNotifyNumberID, IsAlsoNotifyEnabled, AlsoNotifyNumber) VALUES (1, @p0, @p1)",
                                        If(oNumber.IsAlsoNotifyEnabled, 1, 0), oNumber.AlsoNotifyNumber)
         End Sub
     End Class
@@ -104,13 +104,13 @@ Namespace Managements.SmsInterface
         End Function
 
         Public Function GetConfiguration(ByVal sFormat As String) As SmsConfigurationModel
-            Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM SmsConfiguration WHERE Format = @p0 COLLATE NOCASE", sFormat)
+            Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM SmsConfiguration WHERE Format = @p0", sFormat)
             Return If(dt.Rows.Count = 0, Nothing, ToConfiguration(dt.Rows(0)))
         End Function
 
         ''' <summary>The provider switched on, or Nothing.</summary>
         Public Function GetActiveConfiguration() As SmsConfigurationModel
-            Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM SmsConfiguration WHERE Active = 1 LIMIT 1")
+            Dim dt As DataTable = DataAccess.Current.Query("SELECT TOP 1 * FROM SmsConfiguration WHERE Active = 1")
             Return If(dt.Rows.Count = 0, Nothing, ToConfiguration(dt.Rows(0)))
         End Function
 

@@ -8,7 +8,7 @@ Public Class SpesometroService
 
     ''' <summary>The stored settings; empty settings when none are stored.</summary>
     Public Function GetSpesometro() As Spesometro
-        Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM Spesometro LIMIT 1")
+        Dim dt As DataTable = DataAccess.Current.Query("SELECT TOP 1 * FROM Spesometro")
         If dt.Rows.Count = 0 Then Return New Spesometro()
         Dim dr As DataRow = dt.Rows(0)
         Return New Spesometro With {
@@ -103,10 +103,10 @@ Public Class SpesoBlackListExporter
     Public Function Export(ByVal oRange As DateRange, ByVal bSpesometro As Boolean) As String
         Dim oSettings As Spesometro = New SpesometroService().GetSpesometro()
         Dim dt As DataTable = DataAccess.Current.Query(
-            "SELECT d.DocumentType, d.DocumentNumber, d.DocumentDate, d.Amount, g.LastName, g.FirstName, c.ISOCode, IFNULL(c.IsBlackListed, 0) AS IsBlackListed " &
+            "SELECT d.DocumentType, d.DocumentNumber, d.DocumentDate, d.Amount, g.LastName, g.FirstName, c.ISOCode, ISNULL(c.IsBlackListed, 0) AS IsBlackListed " &
             "FROM ItalyFiscalDocument d LEFT JOIN ReservationSubFolio s ON d.FolioType = 1 AND s.ResSubFolioID = d.SubFolioID " &
             "LEFT JOIN GuestHistory g ON g.GuestHistoryID = s.GuestHistoryID LEFT JOIN Country c ON c.CountryID = g.CountryID " &
-            "WHERE d.DocumentType IN ('EI', 'ER') AND date(d.DocumentDate) BETWEEN date(@p0) AND date(@p1) ORDER BY d.DocumentDate, d.DocumentNumber",
+            "WHERE d.DocumentType IN ('EI', 'ER') AND CONVERT(date, d.DocumentDate) BETWEEN CONVERT(date, @p0) AND CONVERT(date, @p1) ORDER BY d.DocumentDate, d.DocumentNumber",
             oRange.StartDate, oRange.EndDate)
 
         Dim sb As New StringBuilder
@@ -147,7 +147,7 @@ Public Class InvoiceCommExporter
         If bSendInvoice Then
             For Each dr As DataRow In DataAccess.Current.Query(
                     "SELECT i.InvoiceNumber, i.InvoiceDate, i.InvoiceCharges, g.LastName, g.FirstName, c.ISOCode FROM ItalyInvoice i LEFT JOIN GuestHistory g ON g.GuestHistoryID = i.GuestHistoryID " &
-                    "LEFT JOIN Country c ON c.CountryID = g.CountryID WHERE date(i.InvoiceDate) BETWEEN date(@p0) AND date(@p1) AND i.InvoiceCharges >= @p2 ORDER BY i.InvoiceDate, i.InvoiceNumber",
+                    "LEFT JOIN Country c ON c.CountryID = g.CountryID WHERE CONVERT(date, i.InvoiceDate) BETWEEN CONVERT(date, @p0) AND CONVERT(date, @p1) AND i.InvoiceCharges >= @p2 ORDER BY i.InvoiceDate, i.InvoiceNumber",
                     oRange.StartDate, oRange.EndDate, dMin).Rows
                 AppendLine(sb, "FA", dr("InvoiceNumber"), CDate(dr("InvoiceDate")), DataAccess.Field(Of Decimal)(dr, "InvoiceCharges"), dr)
             Next
@@ -156,7 +156,7 @@ Public Class InvoiceCommExporter
             For Each dr As DataRow In DataAccess.Current.Query(
                     "SELECT d.DocumentNumber, d.DocumentDate, d.Amount, g.LastName, g.FirstName, c.ISOCode FROM ItalyFiscalDocument d LEFT JOIN ReservationSubFolio s ON d.FolioType = 1 AND s.ResSubFolioID = d.SubFolioID " &
                     "LEFT JOIN GuestHistory g ON g.GuestHistoryID = s.GuestHistoryID LEFT JOIN Country c ON c.CountryID = g.CountryID " &
-                    "WHERE d.DocumentType = 'EI' AND date(d.DocumentDate) BETWEEN date(@p0) AND date(@p1) AND IFNULL(d.Amount, 0) >= @p2 ORDER BY d.DocumentDate, d.DocumentNumber",
+                    "WHERE d.DocumentType = 'EI' AND CONVERT(date, d.DocumentDate) BETWEEN CONVERT(date, @p0) AND CONVERT(date, @p1) AND ISNULL(d.Amount, 0) >= @p2 ORDER BY d.DocumentDate, d.DocumentNumber",
                     oRange.StartDate, oRange.EndDate, dMin).Rows
                 AppendLine(sb, "EI", dr("DocumentNumber"), CDate(dr("DocumentDate")), DataAccess.Field(Of Decimal)(dr, "Amount"), dr)
             Next

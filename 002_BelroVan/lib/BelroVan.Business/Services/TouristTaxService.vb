@@ -95,7 +95,7 @@ Public Class TouristTaxService
     Public Sub ManualPostTouristTax(ByVal oMember As FolioMember, ByVal oBasis As TouristTaxChargeBasis, ByVal dAmount As Decimal)
         Dim oInfo As TouristTaxGeneralInfo = New TouristTaxGeneralInfoService().GetTouristTaxGeneralInfo()
         If Not oInfo.AcctCodeID.HasValue Then Throw New InvalidOperationException("No accounting code is set up for the tourist tax.")
-        Dim oFolio As Object = DataAccess.Current.Scalar("SELECT ResSubFolioID FROM ReservationSubFolio WHERE ResID = @p0 ORDER BY FolioNumber LIMIT 1", ResIDOf(oMember.ResRoomMemberID))
+        Dim oFolio As Object = DataAccess.Current.Scalar("SELECT TOP 1 ResSubFolioID FROM ReservationSubFolio WHERE ResID = @p0 ORDER BY FolioNumber", ResIDOf(oMember.ResRoomMemberID))
         If oFolio Is Nothing Then Throw New InvalidOperationException("The guest's reservation has no folio.")
         Dim iTrans As Integer = DataAccess.Current.Insert(
             "INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID) SELECT AcctCodeID, Description, @p0, @p1, @p2, @p3 FROM AccountingCode WHERE AcctCodeID = @p4",
@@ -118,7 +118,7 @@ Public Class TouristTaxService
     End Function
 
     Private Sub StoreBasis(ByVal b As TouristTaxChargeBasis)
-        DataAccess.Current.Execute("INSERT OR REPLACE INTO TouristTaxChargeBasis (CashTransLogID, ResRoomMemberID, TT_RR_ID, TT_SR_ID, TT_AR_ID, TT_LR_ID, TT_EP_ID, TT_EA_ID, TT_EM_ID, RefuseToPay) " &
+        DataAccess.Current.Execute("DELETE FROM TouristTaxChargeBasis WHERE CashTransLogID = @p0 INSERT INTO TouristTaxChargeBasis (CashTransLogID, ResRoomMemberID, TT_RR_ID, TT_SR_ID, TT_AR_ID, TT_LR_ID, TT_EP_ID, TT_EA_ID, TT_EM_ID, RefuseToPay) " &
                                    "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9)",
                                    b.CashTransLogID, b.ResRoomMemberID, b.TT_RR_ID, b.TT_SR_ID, b.TT_AR_ID, b.TT_LR_ID, b.TT_EP_ID, b.TT_EA_ID, b.TT_EM_ID, If(b.RefuseToPay.GetValueOrDefault(), 1, 0))
     End Sub
@@ -153,7 +153,7 @@ Public Class TouristTaxService
 
     ''' <summary>The room charge of the reservation's night (its rate tier), 0 without one.</summary>
     Private Function RoomCharge(ByVal iResID As Integer, ByVal dNight As Date) As Decimal
-        Return CDec(If(DataAccess.Current.Scalar("SELECT COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @p0 AND date(TierDate) = date(@p1)", iResID, dNight.Date), 0D))
+        Return CDec(If(DataAccess.Current.Scalar("SELECT COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @p0 AND CONVERT(date, TierDate) = CONVERT(date, @p1)", iResID, dNight.Date), 0D))
     End Function
 
     Private Function ResIDOf(ByVal iResRoomMemberID As Integer) As Integer
@@ -179,11 +179,11 @@ Public Class TouristTaxExport
     Friend Shared Function WriteFile(ByVal dFrom As Date, ByVal dTo As Date) As String
         Dim oInfo As TouristTaxGeneralInfo = New TouristTaxGeneralInfoService().GetTouristTaxGeneralInfo()
         Dim dt As DataTable = DataAccess.Current.Query(
-            "SELECT t.PostedDate, rmn.RoomNumber, m.LastName, m.FirstName, t.PostingAmount, IFNULL(b.RefuseToPay, 0) AS RefuseToPay FROM CashieringTransLog t " &
+            "SELECT t.PostedDate, rmn.RoomNumber, m.LastName, m.FirstName, t.PostingAmount, ISNULL(b.RefuseToPay, 0) AS RefuseToPay FROM CashieringTransLog t " &
             "LEFT JOIN TouristTaxChargeBasis b ON b.CashTransLogID = t.CashTransLogID LEFT JOIN ResRoomMember rm ON rm.ResRoomMemberID = b.ResRoomMemberID " &
             "LEFT JOIN RoomMember m ON m.RoomMemberID = rm.RoomMemberID LEFT JOIN ReservationSubFolio s ON s.ResSubFolioID = t.ResSubFolioID " &
             "LEFT JOIN Reservation r ON r.ResID = s.ResID LEFT JOIN Room rmn ON rmn.RoomID = r.RoomID " &
-            "WHERE t.AcctCodeID = @p0 AND t.Void = 0 AND date(t.PostedDate) BETWEEN date(@p1) AND date(@p2) ORDER BY t.PostedDate, t.CashTransLogID",
+            "WHERE t.AcctCodeID = @p0 AND t.Void = 0 AND CONVERT(date, t.PostedDate) BETWEEN CONVERT(date, @p1) AND CONVERT(date, @p2) ORDER BY t.PostedDate, t.CashTransLogID",
             oInfo.AcctCodeID.GetValueOrDefault(-1), dFrom, dTo)
         Dim sb As New StringBuilder
         For Each dr As DataRow In dt.Rows

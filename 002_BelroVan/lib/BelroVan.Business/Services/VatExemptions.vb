@@ -57,6 +57,6 @@ Friend Module VatExemption
             "SELECT v.TaxAcctCodeID, v.DeductionAcctCodeID, SUM(t.PostingAmount) AS Outstanding FROM CashieringTransLog t " &
             "INNER JOIN VatDeductionCode v ON t.AcctCodeID IN (v.TaxAcctCodeID, v.DeductionAcctCodeID) " &
             "WHERE t.ResSubFolioID = @p0 AND t.Void = 0 AND EXISTS (SELECT 1 FROM ReservationSubFolio s INNER JOIN Reservation r ON r.ResID = s.ResID " &
-            "WHERE s.ResSubFolioID = @p0 AND IFNULL(r.TaxStatus, 0) <> 0) GROUP BY v.TaxAcctCodeID, v.DeductionAcctCodeID HAVING SUM(t.PostingAmount) > 0", iResSubFolioID)
+            "WHERE s.ResSubFolioID = @p0 AND ISNULL(r.TaxStatus, 0) <> 0) GROUP BY v.TaxAcctCodeID, v.DeductionAcctCodeID HAVING SUM(t.PostingAmount) > 0", iResSubFolioID)
     End Function
 End Module

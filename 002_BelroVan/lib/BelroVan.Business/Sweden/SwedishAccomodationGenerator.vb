@@ -16,7 +16,7 @@ Namespace Sweden.Export
         Public Function Generate(startDate As Date, endDate As Date) As String Implements ISwedishAccomodationGenerator.Generate
             Dim sSQL As String = "SELECT r.ArrivalDate, r.DepartureDate, r.NumAdults, r.NumKids, g.CountryCode FROM Reservation r " &
                                  "LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
-                                 "WHERE r.ResStatusID IN (1, 2) AND date(r.ArrivalDate) <= date(@EndDate) AND date(r.DepartureDate) > date(@StartDate)"
+                                 "WHERE r.ResStatusID IN (1, 2) AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @EndDate) AND CONVERT(date, r.DepartureDate) > CONVERT(date, @StartDate)"
             Dim p() As SqlParameter = {New SqlParameter("@StartDate", startDate.Date), New SqlParameter("@EndDate", endDate.Date)}
             Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(sSQL, p, "Reservation")
 

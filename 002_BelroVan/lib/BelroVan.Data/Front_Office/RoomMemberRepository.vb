@@ -41,7 +41,8 @@ Namespace Front_Office.RoomMember
         ''' guest (the ResID and ResRoomMemberID of that link).
         ''' </summary>
         Public Function GetRoomMemberByID(roomMemberId As Integer, Optional resId As Integer? = Nothing, Optional resRoomMemberId As Integer? = Nothing) As Contracts.RoomMember
-            Dim dt As DataTable = DataAccess.Current.Query(MemberSelect & "WHERE m.RoomMemberID = @p0 ORDER BY rm.ResRoomMemberID DESC LIMIT 1", roomMemberId)
+            Dim dt As DataTable = DataAccess.Current.Query(MemberSelect & "WHERE m.RoomMemberID = @p0 AND (rm.ResRoomMemberID IS NULL OR rm.ResRoomMemberID = " &
+                                                           "(SELECT MAX(x.ResRoomMemberID) FROM ResRoomMember x WHERE x.RoomMemberID = m.RoomMemberID))", roomMemberId)
             If dt.Rows.Count = 0 Then Return Nothing
             Dim member As Contracts.RoomMember = ToMember(dt.Rows(0))
             If resRoomMemberId.HasValue Then
@@ -79,9 +80,9 @@ Namespace Front_Office.RoomMember
             Dim first As String = If(firstName, "").Trim() & "%"
             Dim dt As DataTable = DataAccess.Current.Query(
                 "SELECT RoomMemberID, GuestHistoryID, LastName, FirstName, DateOfBirth, Address1, City, Gender, ZipCode, (SELECT CountryName FROM Country c WHERE c.CountryID = RoomMember.Country) AS Country FROM RoomMember " &
-                "WHERE IFNULL(LastName, '') LIKE @p0 AND IFNULL(FirstName, '') LIKE @p1 " &
+                "WHERE ISNULL(LastName, '') LIKE @p0 AND ISNULL(FirstName, '') LIKE @p1 " &
                 "UNION ALL SELECT NULL, GuestHistoryID, LastName, FirstName, BirthDate, Address1, City, NULL, Zip, Country FROM GuestHistory g " &
-                "WHERE IFNULL(LastName, '') LIKE @p0 AND IFNULL(FirstName, '') LIKE @p1 " &
+                "WHERE ISNULL(LastName, '') LIKE @p0 AND ISNULL(FirstName, '') LIKE @p1 " &
                 "AND NOT EXISTS (SELECT 1 FROM RoomMember m WHERE m.GuestHistoryID = g.GuestHistoryID) " &
                 "ORDER BY 3, 4", last, first)
             Return dt.Rows.Cast(Of DataRow)().Select(Function(dr) New Contracts.RoomMemberHistory With {
@@ -103,8 +104,8 @@ Namespace Front_Office.RoomMember
         ''' </summary>
         Public Function AreAllRoomMembersRegistered(auditDate As Date) As Boolean
             Return CInt(DataAccess.Current.Scalar(
-                "SELECT COUNT(*) FROM Reservation r WHERE r.ResStatusID = 1 AND date(r.ArrivalDate) <= date(@p0) AND date(r.DepartureDate) > date(@p0) " &
-                "AND (SELECT COUNT(*) FROM ResRoomMember rm WHERE rm.ResID = r.ResID) < IFNULL(r.NumAdults, 0) + IFNULL(r.NumKids, 0)", auditDate)) = 0
+                "SELECT COUNT(*) FROM Reservation r WHERE r.ResStatusID = 1 AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @p0) AND CONVERT(date, r.DepartureDate) > CONVERT(date, @p0) " &
+                "AND (SELECT COUNT(*) FROM ResRoomMember rm WHERE rm.ResID = r.ResID) < ISNULL(r.NumAdults, 0) + ISNULL(r.NumKids, 0)", auditDate)) = 0
         End Function
 
         ''' <summary>Stores a room member and links it to its reservation; returns it with its IDs.</summary>

@@ -8,7 +8,7 @@ Namespace Management.Spesometro
         Implements ISpesometroRepository
 
         Public Function GetSplitPaymentAcctCodeID() As Integer Implements ISpesometroRepository.GetSplitPaymentAcctCodeID
-            Return CInt(If(DataAccess.Current.Scalar("SELECT SP_AcctCodeID FROM Spesometro LIMIT 1"), 0))
+            Return CInt(If(DataAccess.Current.Scalar("SELECT TOP 1 SP_AcctCodeID FROM Spesometro"), 0))
         End Function
     End Class
 

@@ -13,7 +13,7 @@ Namespace Mexico
 
         Public Function Retrieve() As MexTaxConfig Implements IMexTaxConfigRepository.Retrieve
             Dim config As New MexTaxConfig()
-            Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM MexTaxConfig ORDER BY MexTaxConfigID LIMIT 1")
+            Dim dt As DataTable = DataAccess.Current.Query("SELECT TOP 1 * FROM MexTaxConfig ORDER BY MexTaxConfigID")
             If dt.Rows.Count > 0 Then
                 Dim dr As DataRow = dt.Rows(0)
                 config.ProviderID = DataAccess.Field(Of Integer)(dr, "ProviderID")
@@ -24,7 +24,7 @@ Namespace Mexico
                 config.GeneralRfc = If(DataAccess.Field(Of String)(dr, "GeneralRfc"), "")
                 config.LogDebugFiles = DataAccess.Field(Of Boolean)(dr, "LogDebugFiles")
             End If
-            config.PrintInvoiceDetail = Convert.ToBoolean(If(DataAccess.Current.Scalar("SELECT IsMexicoPrintInvoiceDetail FROM SystemParam LIMIT 1"), False))
+            config.PrintInvoiceDetail = Convert.ToBoolean(If(DataAccess.Current.Scalar("SELECT TOP 1 IsMexicoPrintInvoiceDetail FROM SystemParam"), False))
             Return config
         End Function
 

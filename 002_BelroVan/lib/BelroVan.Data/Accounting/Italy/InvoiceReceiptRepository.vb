@@ -21,7 +21,8 @@ Namespace Accounting.Italy
 
         Private Shared Sub SetNumber(documentType As String, number As Integer)
             If number < 0 Then Throw New ArgumentOutOfRangeException(NameOf(number), "A document number cannot be negative.")
-            DataAccess.Current.Execute("INSERT OR REPLACE INTO ItalyDocumentNumber (DocumentType, CurrentNumber) VALUES (@p0, @p1)", documentType, number)
+            DataAccess.Current.Execute("IF EXISTS (SELECT 1 FROM ItalyDocumentNumber WHERE DocumentType = @p0) UPDATE ItalyDocumentNumber SET CurrentNumber = @p1 WHERE DocumentType = @p0 " &
+                                       "ELSE INSERT INTO ItalyDocumentNumber (DocumentType, CurrentNumber) VALUES (@p0, @p1)", documentType, number)
         End Sub
 
         Public Function GetCurrentInvoiceNumber() As Integer Implements IInvoiceReceiptRepository.GetCurrentInvoiceNumber
@@ -57,8 +58,8 @@ Namespace Accounting.Italy
         Private Shared Function FolioTotal(folioColumn As String, subFolioId As Integer, payments As Boolean, throughDate As Date?, excludeCashTransLogId As Integer, acctCodeId As Integer) As Decimal
             Return Convert.ToDecimal(If(DataAccess.Current.Scalar(
                 "SELECT SUM(t.PostingAmount) FROM CashieringTransLog t INNER JOIN AccountingCode a ON a.AcctCodeID = t.AcctCodeID " &
-                "WHERE t." & folioColumn & " = @p0 AND IFNULL(t.Void, 0) = 0 AND (a.AcctTypeID = 2) = @p1 " &
-                "AND (@p2 IS NULL OR date(t.PostedDate) <= date(@p2)) AND t.CashTransLogID <> @p3 AND (@p4 = 0 OR t.AcctCodeID = @p4)",
+                "WHERE t." & folioColumn & " = @p0 AND ISNULL(t.Void, 0) = 0 AND (a.AcctTypeID = 2) = @p1 " &
+                "AND (@p2 IS NULL OR CONVERT(date, t.PostedDate) <= CONVERT(date, @p2)) AND t.CashTransLogID <> @p3 AND (@p4 = 0 OR t.AcctCodeID = @p4)",
                 subFolioId, payments, throughDate, excludeCashTransLogId, acctCodeId), 0D))
         End Function
 
@@ -104,12 +105,14 @@ Namespace Accounting.Italy
 
         ''' <summary>Records the earlier invoice (its sub-folio) that a reservation folio's credit refers to.</summary>
         Public Sub UpdateRefSubFolioIDByResSubFolioID(resSubFolioId As Integer, refSubFolioId As Integer)
-            DataAccess.Current.Execute("INSERT OR REPLACE INTO ItalyInvoiceReference (SubFolioID, FolioType, RefSubFolioID) VALUES (@p0, 1, @p1)", resSubFolioId, refSubFolioId)
+            DataAccess.Current.Execute("IF EXISTS (SELECT 1 FROM ItalyInvoiceReference WHERE SubFolioID = @p0 AND FolioType = 1) UPDATE ItalyInvoiceReference SET RefSubFolioID = @p1 WHERE SubFolioID = @p0 AND FolioType = 1 " &
+                                       "ELSE INSERT INTO ItalyInvoiceReference (SubFolioID, FolioType, RefSubFolioID) VALUES (@p0, 1, @p1)", resSubFolioId, refSubFolioId)
         End Sub
 
         ''' <summary>Records the earlier invoice (its sub-folio) that a group folio's credit refers to.</summary>
         Public Sub UpdateRefSubFolioIDByGroupSubFolioID(groupSubFolioId As Integer, refSubFolioId As Integer)
-            DataAccess.Current.Execute("INSERT OR REPLACE INTO ItalyInvoiceReference (SubFolioID, FolioType, RefSubFolioID) VALUES (@p0, 2, @p1)", groupSubFolioId, refSubFolioId)
+            DataAccess.Current.Execute("IF EXISTS (SELECT 1 FROM ItalyInvoiceReference WHERE SubFolioID = @p0 AND FolioType = 2) UPDATE ItalyInvoiceReference SET RefSubFolioID = @p1 WHERE SubFolioID = @p0 AND FolioType = 2 " &
+                                       "ELSE INSERT INTO ItalyInvoiceReference (SubFolioID, FolioType, RefSubFolioID) VALUES (@p0, 2, @p1)", groupSubFolioId, refSubFolioId)
         End Sub
     End Class
 

@@ -28,7 +28,8 @@ Namespace Accounting.Italy
 
         Public Sub Save(config As ElectronicInvoiceConfig) Implements IItalyElectronicInvoiceConfigService.Save
             For Each pair In _mapper.ToRows(config)
-                DataAccess.Current.Execute("INSERT OR REPLACE INTO ItalyEI_Config (Name, Value) VALUES (@p0, @p1)", pair.Key, pair.Value)
+                DataAccess.Current.Execute("IF EXISTS (SELECT 1 FROM ItalyEI_Config WHERE Name = @p0) UPDATE ItalyEI_Config SET Value = @p1 WHERE Name = @p0 " &
+                                           "ELSE INSERT INTO ItalyEI_Config (Name, Value) VALUES (@p0, @p1)", pair.Key, pair.Value)
             Next
         End Sub
     End Class
@@ -52,7 +53,8 @@ Namespace Accounting.Italy
         Public Sub Save(config As CityLedgerConfig) Implements IItalyElectronicInvoiceCLConfigService.Save
             For Each pair In _mapper.ToRows(config)
                 If pair.Key = NameOf(CityLedgerConfig.CityLedgerId) Then Continue For
-                DataAccess.Current.Execute("INSERT OR REPLACE INTO ItalyEI_CLConfig (CLID, Name, Value) VALUES (@p0, @p1, @p2)", config.CityLedgerId, pair.Key, pair.Value)
+                DataAccess.Current.Execute("IF EXISTS (SELECT 1 FROM ItalyEI_CLConfig WHERE CLID = @p0 AND Name = @p1) UPDATE ItalyEI_CLConfig SET Value = @p2 WHERE CLID = @p0 AND Name = @p1 " &
+                                           "ELSE INSERT INTO ItalyEI_CLConfig (CLID, Name, Value) VALUES (@p0, @p1, @p2)", config.CityLedgerId, pair.Key, pair.Value)
             Next
         End Sub
     End Class

@@ -31,7 +31,7 @@ Namespace Services.Italy
                 "SELECT r.ResID, r.ArrivalDate, r.DepartureDate, m.FirstName, m.LastName, m.Gender, m.DateOfBirth, c.CountryName AS Country, i.Description AS Issuer, " &
                 "(SELECT COUNT(*) FROM ResRoomMember x WHERE x.ResID = r.ResID) AS Members " &
                 "FROM Reservation r INNER JOIN ResRoomMember rm ON rm.ResID = r.ResID INNER JOIN RoomMember m ON m.RoomMemberID = rm.RoomMemberID " &
-                "LEFT JOIN Issuer i ON i.IssuerID = m.IssuerID LEFT JOIN Country c ON c.CountryID = m.Country WHERE date(r.ArrivalDate) = date(@p0) ORDER BY r.ResID, rm.ResRoomMemberID", reportDate.Date)
+                "LEFT JOIN Issuer i ON i.IssuerID = m.IssuerID LEFT JOIN Country c ON c.CountryID = m.Country WHERE CONVERT(date, r.ArrivalDate) = CONVERT(date, @p0) ORDER BY r.ResID, rm.ResRoomMemberID", reportDate.Date)
             Dim result As New List(Of PoliceRecord)
             Dim lastResId As Integer = -1
             For Each dr As DataRow In dt.Rows
@@ -89,7 +89,7 @@ Namespace Services.Italy
         Implements IItalyPoliceReportService
 
         Public Function GetPoliceTaxationRegistrationId() As Integer Implements IItalyPoliceReportService.GetPoliceTaxationRegistrationId
-            Return CInt(If(DataAccess.Current.Scalar("SELECT RegistrationID FROM ItalyPoliceReportConfig LIMIT 1"), 0))
+            Return CInt(If(DataAccess.Current.Scalar("SELECT TOP 1 RegistrationID FROM ItalyPoliceReportConfig"), 0))
         End Function
     End Class
 

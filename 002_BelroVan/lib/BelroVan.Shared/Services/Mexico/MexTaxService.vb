@@ -40,7 +40,7 @@ Namespace Services.Mexico
         End Function
 
         Public Function GetCfdiFromSubFolio(subFolioId As Integer, folioType As Integer) As MexTaxCfdi Implements IMexTaxService.GetCfdiFromSubFolio
-            Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM MexTaxCfdi WHERE SubFolioID = @p0 AND FolioType = @p1 ORDER BY Created DESC LIMIT 1", subFolioId, folioType)
+            Dim dt As DataTable = DataAccess.Current.Query("SELECT TOP 1 * FROM MexTaxCfdi WHERE SubFolioID = @p0 AND FolioType = @p1 ORDER BY Created DESC", subFolioId, folioType)
             If dt.Rows.Count = 0 Then Return Nothing
             Dim dr As DataRow = dt.Rows(0)
             Return New MexTaxCfdi With {
@@ -77,11 +77,11 @@ Namespace Services.Mexico
         End Function
 
         Public Function RetrieveCertificateInfo() As MexCertInfo Implements IMexTaxService.RetrieveCertificateInfo
-            Return New MexCertInfo With {.CertificateNumber = CStr(If(DataAccess.Current.Scalar("SELECT CertificateNumber FROM MexTaxConfig LIMIT 1"), ""))}
+            Return New MexCertInfo With {.CertificateNumber = CStr(If(DataAccess.Current.Scalar("SELECT TOP 1 CertificateNumber FROM MexTaxConfig"), ""))}
         End Function
 
         Public Function PropertyInformation() As MexPropertyInformation Implements IMexTaxService.PropertyInformation
-            Dim dt As DataTable = DataAccess.Current.Query("SELECT TaxID, City, State FROM PropertyInfo LIMIT 1")
+            Dim dt As DataTable = DataAccess.Current.Query("SELECT TOP 1 TaxID, City, State FROM PropertyInfo")
             Dim info As New MexPropertyInformation With {.RegimenFiscal = _configRepository.Retrieve().RegimenFiscal}
             If dt.Rows.Count > 0 Then
                 info.Rfc = DataAccess.Field(Of String)(dt.Rows(0), "TaxID")
@@ -133,7 +133,7 @@ Namespace Services.Mexico
 
         ''' <summary>Builds the receipt of a sub-folio from its postings that are not voided.</summary>
         Public Function BuildComprobante(subFolioId As Integer, folioType As Integer, useOfCfdi As String, receptorRfc As String, serie As String, folio As String) As XElement
-            Dim total As Decimal = Convert.ToDecimal(If(DataAccess.Current.Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE " & FolioColumn(folioType) & " = @p0 AND IFNULL(Void, 0) = 0", subFolioId), 0D), CultureInfo.InvariantCulture)
+            Dim total As Decimal = Convert.ToDecimal(If(DataAccess.Current.Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE " & FolioColumn(folioType) & " = @p0 AND ISNULL(Void, 0) = 0", subFolioId), 0D), CultureInfo.InvariantCulture)
             Return Comprobante(total, useOfCfdi, receptorRfc, serie, folio, Date.Now)
         End Function
 
@@ -195,7 +195,7 @@ Namespace Services.Mexico
         Public Sub StampGenInfo(auditDate As Date) Implements IMexTaxService.StampGenInfo
             If IsGenInfoStamped(auditDate) Then Throw New InvalidOperationException("The general information of the day is already stamped.")
             Dim total As Decimal = Convert.ToDecimal(If(DataAccess.Current.Scalar(
-                "SELECT SUM(t.PostingAmount) FROM CashieringTransLog t WHERE date(t.PostedDate) = date(@p0) AND IFNULL(t.Void, 0) = 0 " &
+                "SELECT SUM(t.PostingAmount) FROM CashieringTransLog t WHERE CONVERT(date, t.PostedDate) = CONVERT(date, @p0) AND ISNULL(t.Void, 0) = 0 " &
                 "AND NOT EXISTS (SELECT 1 FROM MexTaxCfdi c WHERE (c.FolioType = 1 AND c.SubFolioID = t.ResSubFolioID) OR (c.FolioType = 2 AND c.SubFolioID = t.GroupSubFolioID))",
                 auditDate.Date), 0D), CultureInfo.InvariantCulture)
             Dim cfdi As MexTaxCfdi = StampDocument(Comprobante(total, "P01", _configRepository.Retrieve().GeneralRfc, "GI", auditDate.ToString("yyyyMMdd"), auditDate.Date))

@@ -37,7 +37,7 @@ Namespace Services.POS
 
 #Region "Config"
         Public Sub LoadConfig() Implements IPOSService.LoadConfig
-            _config = RowMapper.Map(Of POS_Config)(Db.Query("SELECT AllowCash, NumColumns, Refresh, WarnAfterMins FROM POS_Config LIMIT 1")).FirstOrDefault()
+            _config = RowMapper.Map(Of POS_Config)(Db.Query("SELECT TOP 1 AllowCash, NumColumns, Refresh, WarnAfterMins FROM POS_Config")).FirstOrDefault()
             If _config Is Nothing Then _config = New POS_Config With {.NumColumns = 4, .Refresh = 30, .WarnAfterMins = 15}
         End Sub
 
@@ -126,7 +126,7 @@ Namespace Services.POS
 
         Public Function GetPayCodes(revenueCenterID As Integer) As List(Of POS_PayCode) Implements IPOSService.GetPayCodes
             Return RowMapper.Map(Of POS_PayCode)(Db.Query(
-                "SELECT p.POS_PayCodeID, p.RevenueCenterID, p.AcctCodeID, a.AcctPostingTypeID, a.Description AS AcctPostingType, IFNULL(a.IsDebit, 0) AS IsDebit, 1 AS Selected " &
+                "SELECT p.POS_PayCodeID, p.RevenueCenterID, p.AcctCodeID, a.AcctPostingTypeID, a.Description AS AcctPostingType, ISNULL(a.IsDebit, 0) AS IsDebit, 1 AS Selected " &
                 "FROM POS_PayCode p LEFT JOIN AccountingCode a ON a.AcctCodeID = p.AcctCodeID WHERE p.RevenueCenterID = @p0 ORDER BY a.Description", revenueCenterID))
         End Function
 
@@ -147,7 +147,7 @@ Namespace Services.POS
 
         Public Function GetPaymentMethods(revenueCenterID As Integer) As List(Of POS_PaymentMethod) Implements IPOSService.GetPaymentMethods
             Return RowMapper.Map(Of POS_PaymentMethod)(Db.Query(
-                "SELECT a.AcctCodeID AS PaymentMethodID, a.AcctCode || '-' || a.Description AS PaymentMethodDescription FROM POS_PayCode p INNER JOIN AccountingCode a ON a.AcctCodeID = p.AcctCodeID " &
+                "SELECT a.AcctCodeID AS PaymentMethodID, a.AcctCode + '-' + a.Description AS PaymentMethodDescription FROM POS_PayCode p INNER JOIN AccountingCode a ON a.AcctCodeID = p.AcctCodeID " &
                 "WHERE p.RevenueCenterID = @p0 ORDER BY a.AcctCode", revenueCenterID))
         End Function
 
@@ -166,7 +166,7 @@ Namespace Services.POS
 #Region "Tickets"
         Private Const TicketSelect As String =
             "SELECT t.TicketID, t.RevenueCenterID, t.LocationID, l.LocationDescription AS LocationDesc, t.TicketBy, " &
-            "TRIM(IFNULL(e.FirstName, '') || ' ' || IFNULL(e.LastName, '')) AS TicketByDesc, t.TicketOpened, t.TicketStatus " &
+            "LTRIM(RTRIM(ISNULL(e.FirstName, '') + ' ' + ISNULL(e.LastName, ''))) AS TicketByDesc, t.TicketOpened, t.TicketStatus " &
             "FROM POS_Ticket t LEFT JOIN POS_Location l ON l.LocationID = t.LocationID LEFT JOIN SecEmployee e ON e.EmployeeID = t.TicketBy "
 
         ''' <summary>
@@ -175,9 +175,9 @@ Namespace Services.POS
         ''' </summary>
         Public Function GetTickets(revenueCenterID As Integer, monitorOnly As Boolean, ticketStatus As Integer, operatorID As Integer, ticketID As Integer, fromDate As Date?, toDate As Date?) As List(Of POS_Ticket) Implements IPOSService.GetTickets
             Return RowMapper.Map(Of POS_Ticket)(Db.Query(TicketSelect &
-                "WHERE t.RevenueCenterID = @p0 AND (@p1 = 0 OR EXISTS (SELECT 1 FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID WHERE i.TicketID = t.TicketID AND i.MonitorStatus = " & MonitorPending & " AND IFNULL(c.Void, 0) = 0)) " &
+                "WHERE t.RevenueCenterID = @p0 AND (@p1 = 0 OR EXISTS (SELECT 1 FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID WHERE i.TicketID = t.TicketID AND i.MonitorStatus = " & MonitorPending & " AND ISNULL(c.Void, 0) = 0)) " &
                 "AND (@p2 = -1 OR t.TicketStatus = @p2) AND (@p3 = 0 OR t.TicketBy = @p3) AND (@p4 = 0 OR t.TicketID = @p4) " &
-                "AND (@p5 IS NULL OR date(t.TicketOpened) >= date(@p5)) AND (@p6 IS NULL OR date(t.TicketOpened) <= date(@p6)) ORDER BY t.TicketID",
+                "AND (@p5 IS NULL OR CONVERT(date, t.TicketOpened) >= CONVERT(date, @p5)) AND (@p6 IS NULL OR CONVERT(date, t.TicketOpened) <= CONVERT(date, @p6)) ORDER BY t.TicketID",
                 revenueCenterID, monitorOnly, ticketStatus, operatorID, ticketID, fromDate, toDate))
         End Function
 
@@ -208,16 +208,16 @@ Namespace Services.POS
 
         ''' <summary>The sum of the ticket's postings that are not voided (charges less payments).</summary>
         Public Function GetTicketBalance(ticketID As Integer) As Decimal Implements IPOSService.GetTicketBalance
-            Return Convert.ToDecimal(If(Db.Scalar("SELECT SUM(IFNULL(c.OverrideAmt, c.PostingAmount)) FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID WHERE i.TicketID = @p0 AND IFNULL(c.Void, 0) = 0", ticketID), 0D), CultureInfo.InvariantCulture)
+            Return Convert.ToDecimal(If(Db.Scalar("SELECT SUM(ISNULL(c.OverrideAmt, c.PostingAmount)) FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID WHERE i.TicketID = @p0 AND ISNULL(c.Void, 0) = 0", ticketID), 0D), CultureInfo.InvariantCulture)
         End Function
 
         Public Function HasPendingItems(ticketID As Integer) As Boolean Implements IPOSService.HasPendingItems
-            Return CInt(Db.Scalar("SELECT COUNT(*) FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID WHERE i.TicketID = @p0 AND i.MonitorStatus = @p1 AND IFNULL(c.Void, 0) = 0", ticketID, MonitorPending)) > 0
+            Return CInt(Db.Scalar("SELECT COUNT(*) FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID WHERE i.TicketID = @p0 AND i.MonitorStatus = @p1 AND ISNULL(c.Void, 0) = 0", ticketID, MonitorPending)) > 0
         End Function
 
         ''' <summary>The other open tickets of the revenue center an item can be moved to.</summary>
         Public Function GetTransferToTickets(ticketID As Integer, revenueCenterID As Integer) As DataTable Implements IPOSService.GetTransferToTickets
-            Return Db.Query("SELECT t.TicketID, '#' || t.TicketID || IFNULL(' - ' || l.LocationDescription, '') AS TransferToDescription FROM POS_Ticket t LEFT JOIN POS_Location l ON l.LocationID = t.LocationID " &
+            Return Db.Query("SELECT t.TicketID, '#' + t.TicketID + ISNULL(' - ' + l.LocationDescription, '') AS TransferToDescription FROM POS_Ticket t LEFT JOIN POS_Location l ON l.LocationID = t.LocationID " &
                             "WHERE t.RevenueCenterID = @p0 AND t.TicketStatus = 0 AND t.TicketID <> @p1 ORDER BY t.TicketID", revenueCenterID, ticketID)
         End Function
 
@@ -230,7 +230,7 @@ Namespace Services.POS
         Private Const ItemSelect As String =
             "SELECT c.CashTransLogID, i.TicketID, i.POS_AcctCodeID, c.AcctCodeID, c.Description, c.Reference, c.PostingAmount, c.PostedDate, c.PostedByID, c.ParentTransLogID, " &
             "c.OriginalTransLogID, c.BillFromTransLogID, c.ResSubFolioID, c.GroupSubFolioID, c.HouseAcctID, c.CityLedgerID, c.TransferSubFolioID, c.OverrideAmt, c.OverrideBy, " &
-            "c.OverrideDate, IFNULL(c.Void, 0) AS Void, i.Instructions, i.MonitorStatus, i.ItemSent, i.ItemComplete " &
+            "c.OverrideDate, ISNULL(c.Void, 0) AS Void, i.Instructions, i.MonitorStatus, i.ItemSent, i.ItemComplete " &
             "FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID "
 
         ''' <summary>The items of a ticket, or the one posting cashTransLogID of it (0 = all).</summary>
@@ -275,7 +275,7 @@ Namespace Services.POS
 
         ''' <summary>The posting on the folio that an item was billed to (0 when it was not billed).</summary>
         Public Function GetBillToFolioTransLogID(cashTransLogID As Integer) As Integer Implements IPOSService.GetBillToFolioTransLogID
-            Return CInt(If(Db.Scalar("SELECT CashTransLogID FROM CashieringTransLog WHERE BillFromTransLogID = @p0 AND IFNULL(Void, 0) = 0 ORDER BY CashTransLogID DESC LIMIT 1", cashTransLogID), 0))
+            Return CInt(If(Db.Scalar("SELECT TOP 1 CashTransLogID FROM CashieringTransLog WHERE BillFromTransLogID = @p0 AND ISNULL(Void, 0) = 0 ORDER BY CashTransLogID DESC", cashTransLogID), 0))
         End Function
 
         ''' <summary>
@@ -286,7 +286,7 @@ Namespace Services.POS
             Select Case kind
                 Case 1
                     Return RowMapper.Map(Of POS_BillToFolio)(Db.Query(
-                        "SELECT f.ResSubFolioID AS FolioID, rm.RoomNumber || ' - ' || IFNULL(g.LastName, '') || ' (' || f.ResSubFolioID || ')' AS FolioDescription " &
+                        "SELECT f.ResSubFolioID AS FolioID, rm.RoomNumber + ' - ' + ISNULL(g.LastName, '') + ' (' + f.ResSubFolioID + ')' AS FolioDescription " &
                         "FROM ReservationSubFolio f INNER JOIN Reservation r ON r.ResID = f.ResID INNER JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
                         "WHERE rm.RoomNumber = @p0 AND r.ResStatusID = 1 ORDER BY f.ResSubFolioID", If(account, "").Trim()))
                 Case 2
@@ -294,7 +294,7 @@ Namespace Services.POS
                         "SELECT HouseAcctID AS FolioID, Description AS FolioDescription FROM HouseAccount WHERE HouseAcctID = @p0", Val(account)))
                 Case 3
                     Return RowMapper.Map(Of POS_BillToFolio)(Db.Query(
-                        "SELECT GroupSubFolioID AS FolioID, IFNULL(Description, '') || ' (' || GroupSubFolioID || ')' AS FolioDescription FROM GroupSubFolio WHERE GroupID = @p0 ORDER BY GroupSubFolioID", Val(account)))
+                        "SELECT GroupSubFolioID AS FolioID, ISNULL(Description, '') + ' (' + GroupSubFolioID + ')' AS FolioDescription FROM GroupSubFolio WHERE GroupID = @p0 ORDER BY GroupSubFolioID", Val(account)))
                 Case Else
                     Return New List(Of POS_BillToFolio)
             End Select
@@ -305,7 +305,7 @@ Namespace Services.POS
             Return RowMapper.Map(Of POS_Payment)(Db.Query(
                 "SELECT c.CashTransLogID, a.AcctPostingTypeID, -c.PostingAmount AS PaymentAmount, 1 AS IsPayment, au.CCAuthID, au.AccountNumber, au.AuthCode, au.CreditCardTypeID, au.CardHolderName " &
                 "FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID INNER JOIN AccountingCode a ON a.AcctCodeID = c.AcctCodeID " &
-                "LEFT JOIN CCAuth au ON au.CashTransLogID = c.CashTransLogID WHERE i.TicketID = @p0 AND c.PostingAmount < 0 AND IFNULL(c.Void, 0) = 0 ORDER BY c.CashTransLogID", ticketID))
+                "LEFT JOIN CCAuth au ON au.CashTransLogID = c.CashTransLogID WHERE i.TicketID = @p0 AND c.PostingAmount < 0 AND ISNULL(c.Void, 0) = 0 ORDER BY c.CashTransLogID", ticketID))
         End Function
 
         Public Sub UpdateCCAuthStatus(ccAuthID As Integer, status As Integer, cashTransLogID As Integer) Implements IPOSService.UpdateCCAuthStatus
