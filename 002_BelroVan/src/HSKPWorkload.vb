@@ -10,7 +10,7 @@ Module HSKPWorkload
 
     Private Const STAYS_SQL As String =
         "SELECT RoomTypeID, ArrivalDate, DepartureDate FROM Reservation " &
-        "WHERE ResStatusID <> @Canceled AND RoomTypeID IS NOT NULL AND date(ArrivalDate) <= date(@E) AND date(DepartureDate) >= date(@S)"
+        "WHERE ResStatusID <> @Canceled AND RoomTypeID IS NOT NULL AND CONVERT(date, ArrivalDate) <= CONVERT(date, @E) AND CONVERT(date, DepartureDate) >= CONVERT(date, @S)"
 
     ''' <summary>A table RoomTypeID, StayOvers, CheckOuts for the days dStart to dEnd.</summary>
     Friend Function ServicesByRoomType(ByVal dStart As Date, ByVal dEnd As Date) As DataTable

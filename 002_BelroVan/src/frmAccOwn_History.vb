@@ -29,8 +29,8 @@ Public Class frmAccOwn_History
     ' The folio ID is the last column (10), hidden; the double-click reads it.
     Private Const HISTORY_SQL As String =
         "SELECT H.CheckNumber, H.CheckDate, H.ConfNumber, H.ArrivalDate, H.DepartureDate, H.GuestName, H.Nights, H.RoomRevenue, H.FeeAmount, H.Amount, " &
-        "IFNULL(H.CashTransLogID, 0) AS FolioID FROM OwnerHistoryDetail H " &
-        "WHERE H.RoomNumber = (SELECT RoomNumber FROM Room WHERE RoomID = @R) AND IFNULL(H.CheckNumber, '') <> '' ORDER BY H.CheckDate DESC, H.DetailDate DESC"
+        "ISNULL(H.CashTransLogID, 0) AS FolioID FROM OwnerHistoryDetail H " &
+        "WHERE H.RoomNumber = (SELECT RoomNumber FROM Room WHERE RoomID = @R) AND ISNULL(H.CheckNumber, '') <> '' ORDER BY H.CheckDate DESC, H.DetailDate DESC"
 
     Private Sub frmAccOwn_History_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Globals.Translate.TranslateForm(Me)

@@ -31,9 +31,9 @@ Public Class frmAccOwn_OwnRev
     ' The folio ID is the last column (9), hidden; the double-click reads it.
     Private Const REVENUE_SQL As String =
         "SELECT H.DetailDate, H.ConfNumber, H.ArrivalDate, H.DepartureDate, H.GuestName, H.Nights, H.RoomRevenue, H.FeeAmount, H.Amount, " &
-        "IFNULL(H.CashTransLogID, 0) AS FolioID FROM OwnerHistoryDetail H " &
+        "ISNULL(H.CashTransLogID, 0) AS FolioID FROM OwnerHistoryDetail H " &
         "WHERE H.RoomNumber = (SELECT RoomNumber FROM Room WHERE RoomID = @R) AND H.RoomRevenue <> 0 " &
-        "AND date(H.DetailDate) BETWEEN date(@S) AND date(@E) ORDER BY H.DetailDate"
+        "AND CONVERT(date, H.DetailDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY H.DetailDate"
 
     Private Sub frmAccOwn_OwnRev_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Globals.Translate.TranslateForm(Me)

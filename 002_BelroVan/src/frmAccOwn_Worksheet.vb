@@ -15,9 +15,9 @@ Public Class frmAccOwn_Worksheet
 
     ' Column 0 (OwnerID) stays hidden.
     Private Const WORKSHEET_SQL As String =
-        "SELECT O.OwnerID, R.RoomNumber, TRIM(IFNULL(O.OwnerFName, '') || ' ' || IFNULL(O.OwnerLName, '')) AS OwnerName, IFNULL(O.FedID, '') AS FedID, " &
-        "TRIM(IFNULL(O.AreaCode, '') || ' ' || IFNULL(O.Telephone, '')) AS Telephone, " &
-        "(SELECT IFNULL(SUM(H.Amount), 0) FROM OwnerHistoryDetail H WHERE H.OwnerID = O.OwnerID AND IFNULL(H.CheckNumber, '') = '') AS AmountDue " &
+        "SELECT O.OwnerID, R.RoomNumber, LTRIM(RTRIM(ISNULL(O.OwnerFName, '') + ' ' + ISNULL(O.OwnerLName, ''))) AS OwnerName, ISNULL(O.FedID, '') AS FedID, " &
+        "LTRIM(RTRIM(ISNULL(O.AreaCode, '') + ' ' + ISNULL(O.Telephone, ''))) AS Telephone, " &
+        "(SELECT ISNULL(SUM(H.Amount), 0) FROM OwnerHistoryDetail H WHERE H.OwnerID = O.OwnerID AND ISNULL(H.CheckNumber, '') = '') AS AmountDue " &
         "FROM Owner O JOIN Room R ON R.RoomID = O.RoomID ORDER BY R.RoomNumber"
 
     Private Sub frmAccOwn_Worksheet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

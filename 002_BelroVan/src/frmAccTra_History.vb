@@ -28,8 +28,8 @@ Public Class frmAccTra_History
     ' The folio ID is the last column (9), hidden; the double-click reads it.
     Private Const HISTORY_SQL As String =
         "SELECT D.CheckNumber, D.CheckDate, D.ConfNumber, D.ArrivalDate, D.DepartureDate, D.RoomNumber, D.GuestName, D.RoomRevenue, D.Commission, " &
-        "IFNULL(D.CashTransLogID, 0) AS FolioID FROM TACurrentDetail D " &
-        "WHERE D.TravelAgentID = @TA AND IFNULL(D.CheckNumber, '') <> '' AND IFNULL(D.Void, 0) = 0 ORDER BY D.CheckDate DESC, D.ArrivalDate DESC"
+        "ISNULL(D.CashTransLogID, 0) AS FolioID FROM TACurrentDetail D " &
+        "WHERE D.TravelAgentID = @TA AND ISNULL(D.CheckNumber, '') <> '' AND ISNULL(D.Void, 0) = 0 ORDER BY D.CheckDate DESC, D.ArrivalDate DESC"
 
     Private Sub frmAccTra_History_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Globals.Translate.TranslateForm(Me)

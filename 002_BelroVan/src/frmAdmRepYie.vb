@@ -14,8 +14,8 @@ Public Class frmAdmRepYie
 
     Private Const YIELD_SQL As String =
         "SELECT h.ProjectedDate, h.RateTieringHistoryDateTime, h.TierLevelRecommendation, h.NewTier, h.NewTierRate, h.AppliedType, h.AppliedStatus, " &
-        "IFNULL(e.EmpLogIn, '') AS EmpLogIn FROM RevMgmtRateTierHistory h LEFT JOIN SecEmployee e ON e.EmployeeID = h.EmployeeID " &
-        "WHERE date(h.ProjectedDate) BETWEEN date(@S) AND date(@E) ORDER BY h.ProjectedDate, h.RateTieringHistoryDateTime"
+        "ISNULL(e.EmpLogIn, '') AS EmpLogIn FROM RevMgmtRateTierHistory h LEFT JOIN SecEmployee e ON e.EmployeeID = h.EmployeeID " &
+        "WHERE CONVERT(date, h.ProjectedDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY h.ProjectedDate, h.RateTieringHistoryDateTime"
 
     Private m_rpt As ReportDocument
     Private m_iCalledFromSAM As Boolean

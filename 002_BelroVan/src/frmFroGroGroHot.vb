@@ -35,11 +35,11 @@ Public Class frmFroGroGroHot
         Try
             If Not IsDate(txtFrom.Text) OrElse Not IsDate(txtTo.Text) OrElse CDate(txtTo.Text) < CDate(txtFrom.Text) Then Throw New Exception(m_sMsg_Invalid_Dates)
             grdMain.DataSource = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-                "SELECT A.GroupAllocationID AS [GROUP ID], A.GroupName AS [GROUP NAME], date(A.ArrivalDate) AS ARRIVAL, date(A.DepartureDate) AS DEPARTURE, " &
-                "S.ResStatus AS STATUS, date(A.AllocationDropDate) AS [DROP DATE], " &
+                "SELECT A.GroupAllocationID AS [GROUP ID], A.GroupName AS [GROUP NAME], CONVERT(date, A.ArrivalDate) AS ARRIVAL, CONVERT(date, A.DepartureDate) AS DEPARTURE, " &
+                "S.ResStatus AS STATUS, CONVERT(date, A.AllocationDropDate) AS [DROP DATE], " &
                 "(SELECT COUNT(*) FROM Reservation R WHERE R.GroupID = A.GroupAllocationID AND R.ResStatusID <> @Cxl) AS [PICKED UP] " &
                 "FROM GroupAllocation A LEFT JOIN ResStatus S ON S.ResStatusID = A.ResStatusID " &
-                "WHERE date(A.ArrivalDate) >= date(@From) AND date(A.ArrivalDate) <= date(@To) ORDER BY A.ArrivalDate, A.GroupName",
+                "WHERE CONVERT(date, A.ArrivalDate) >= CONVERT(date, @From) AND CONVERT(date, A.ArrivalDate) <= CONVERT(date, @To) ORDER BY A.ArrivalDate, A.GroupName",
                 New SqlParameter() {New SqlParameter("@Cxl", CInt(ReservationStatus.Canceled)), New SqlParameter("@From", CDate(txtFrom.Text)),
                                     New SqlParameter("@To", CDate(txtTo.Text))}, "GroupAllocation")
         Catch ex As Exception

@@ -31,9 +31,9 @@ Public Class frmFroGroSea
         Try
             Cursor.Current = Cursors.WaitCursor
             If cboSearch.SelectedIndex = 1 Then
-                sWhere = "CAST(A.GroupAllocationID AS TEXT) = @P"
+                sWhere = "CAST(A.GroupAllocationID AS nvarchar(50)) = @P"
             Else
-                sWhere = "A.GroupName LIKE @P || '%'"
+                sWhere = "A.GroupName LIKE @P + '%'"
             End If
             Dim oParams() As SqlParameter = {New SqlParameter("@P", Trim(txtSearch.Text))}
             grdSearch.DataSource = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(

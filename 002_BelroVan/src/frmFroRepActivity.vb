@@ -25,13 +25,13 @@ Public Class frmFroRepActivity
         Try
             If Not IsDate(txtFrom.Text) OrElse Not IsDate(txtTo.Text) OrElse CDate(txtTo.Text) < CDate(txtFrom.Text) Then Throw New Exception(m_sMsg_Invalid_Dates)
             grdMain.DataSource = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-                "SELECT date(D.StartDate) AS [DATE], D.StartTime AS [START], D.EndTime AS [END], A.Description AS ACTIVITY, " &
-                "CASE WHEN D.ResID > 0 THEN TRIM(IFNULL(G.LastName, '') || ', ' || IFNULL(G.FirstName, '')) ELSE GA.GroupName END AS [GUEST / GROUP], " &
+                "SELECT CONVERT(date, D.StartDate) AS [DATE], D.StartTime AS [START], D.EndTime AS [END], A.Description AS ACTIVITY, " &
+                "CASE WHEN D.ResID > 0 THEN LTRIM(RTRIM(ISNULL(G.LastName, '') + ', ' + ISNULL(G.FirstName, ''))) ELSE GA.GroupName END AS [GUEST / GROUP], " &
                 "M.RoomNumber AS ROOM, D.Items AS ITEMS, D.Adults AS ADULTS, D.Children AS CHILDREN, D.TotalAmount AS TOTAL, D.Comments AS COMMENTS " &
                 "FROM ResActivityDetail D LEFT JOIN Activity A ON A.ActivityID = D.ActivityID LEFT JOIN Reservation R ON R.ResID = D.ResID " &
                 "LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room M ON M.RoomID = R.RoomID " &
                 "LEFT JOIN GroupAllocation GA ON GA.GroupAllocationID = D.GroupID " &
-                "WHERE date(D.StartDate) >= date(@From) AND date(D.StartDate) <= date(@To) ORDER BY D.StartDate, D.StartTime",
+                "WHERE CONVERT(date, D.StartDate) >= CONVERT(date, @From) AND CONVERT(date, D.StartDate) <= CONVERT(date, @To) ORDER BY D.StartDate, D.StartTime",
                 New SqlParameter() {New SqlParameter("@From", CDate(txtFrom.Text)), New SqlParameter("@To", CDate(txtTo.Text))}, "ResActivityDetail")
         Catch ex As Exception
             MsgBox(ex.Message)

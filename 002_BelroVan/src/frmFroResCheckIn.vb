@@ -168,7 +168,7 @@ Public Class frmFroResCheckIn
     Private Sub LoadGroupCheckIn()
         LoadGroupInfo()
         mdtGroupRooms = Query("SELECT R.ResID, M.RoomNumber FROM Reservation R JOIN Room M ON M.RoomID = R.RoomID " &
-                              "WHERE R.GroupID = @G AND R.ResStatusID IN (@Hold, @Gtd) AND date(R.ArrivalDate) <= date(@D) ORDER BY M.RoomNumber",
+                              "WHERE R.GroupID = @G AND R.ResStatusID IN (@Hold, @Gtd) AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, @D) ORDER BY M.RoomNumber",
                               Par("@G", GroupAllocationID), Par("@Hold", CInt(ReservationStatus.Hold)), Par("@Gtd", CInt(ReservationStatus.Guaranteed)),
                               Par("@D", Utility.AccountingTimeStamp.Date))
         Dim sRooms As String = ""
@@ -320,7 +320,7 @@ Public Class frmFroResCheckIn
             dt = Query("SELECT X.ReservationPackageID AS ID, P.Description FROM ReservationPackage X JOIN Package P ON P.PackageID = X.PackageID WHERE X.ResID = @ID ORDER BY P.Description",
                        Par("@ID", gResID))
         Else
-            dt = Query("SELECT X.GroupPackageID AS ID, P.Description || '  ' || date(X.PackageDate) AS Description FROM GroupPackage X JOIN Package P ON P.PackageID = X.PackageID " &
+            dt = Query("SELECT X.GroupPackageID AS ID, P.Description + '  ' + CONVERT(date, X.PackageDate) AS Description FROM GroupPackage X JOIN Package P ON P.PackageID = X.PackageID " &
                        "WHERE X.GroupID = @ID ORDER BY X.PackageDate, P.Description", Par("@ID", GroupAllocationID))
         End If
         lstPkgs.DataSource = Utility.BuildComboArray_FromDT(dt, "Description", "ID")

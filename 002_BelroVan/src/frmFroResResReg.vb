@@ -52,9 +52,9 @@ Public Class frmFroResResReg
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         Try
             If Not IsDate(txtFrom.Text) OrElse Not IsDate(txtTo.Text) Then Throw New Exception(m_sMsg_Invalid_Dates)
-            grdMain.DataSource = Query("SELECT date(X.EnteredDate) AS [DATE], X.EnteredTime AS [TIME], R.RegretReason AS REASON, E.EmpLogIn AS CLERK " &
+            grdMain.DataSource = Query("SELECT CONVERT(date, X.EnteredDate) AS [DATE], X.EnteredTime AS [TIME], R.RegretReason AS REASON, E.EmpLogIn AS CLERK " &
                                        "FROM ResRegret X LEFT JOIN RegretReason R ON R.RegretReasonID = X.RegretReasonID LEFT JOIN SecEmployee E ON E.EmployeeID = X.EnteredByID " &
-                                       "WHERE date(X.EnteredDate) >= date(@From) AND date(X.EnteredDate) <= date(@To) ORDER BY X.EnteredDate, X.EnteredTime",
+                                       "WHERE CONVERT(date, X.EnteredDate) >= CONVERT(date, @From) AND CONVERT(date, X.EnteredDate) <= CONVERT(date, @To) ORDER BY X.EnteredDate, X.EnteredTime",
                                        New SqlParameter("@From", CDate(txtFrom.Text)), New SqlParameter("@To", CDate(txtTo.Text)))
         Catch ex As Exception
             MsgBox(ex.Message)

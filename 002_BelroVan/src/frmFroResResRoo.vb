@@ -83,7 +83,7 @@ Public Class frmFroResResRoo
             Dim dtRes As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
                 "SELECT R.ResID, R.RoomID, R.ArrivalDate, R.DepartureDate, R.ResStatusID, G.LastName FROM Reservation R " &
                 "LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID WHERE R.RoomID IS NOT NULL AND R.ResStatusID IN (@In, @Gtd, @Hold) " &
-                "AND date(R.ArrivalDate) < date(@End) AND date(R.DepartureDate) > date(@Begin)",
+                "AND CONVERT(date, R.ArrivalDate) < CONVERT(date, @End) AND CONVERT(date, R.DepartureDate) > CONVERT(date, @Begin)",
                 New SqlParameter() {New SqlParameter("@In", CInt(ReservationStatus.CheckedIn)), New SqlParameter("@Gtd", CInt(ReservationStatus.Guaranteed)),
                                     New SqlParameter("@Hold", CInt(ReservationStatus.Hold)), New SqlParameter("@Begin", mdBegin),
                                     New SqlParameter("@End", mdBegin.AddDays(Nights))}, "Reservation")

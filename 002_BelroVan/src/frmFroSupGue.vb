@@ -20,8 +20,8 @@ Public Class frmFroSupGue
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         Try
             grdMain.DataSource = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-                "SELECT M.RoomNumber AS ROOM, TRIM(IFNULL(G.LastName, '') || ', ' || IFNULL(G.FirstName, '')) AS GUEST, date(R.ArrivalDate) AS ARRIVAL, " &
-                "date(R.DepartureDate) AS DEPARTURE, R.ResID AS [CONF #], R.HSKPInstructions AS [REQUESTS], " &
+                "SELECT M.RoomNumber AS ROOM, LTRIM(RTRIM(ISNULL(G.LastName, '') + ', ' + ISNULL(G.FirstName, ''))) AS GUEST, CONVERT(date, R.ArrivalDate) AS ARRIVAL, " &
+                "CONVERT(date, R.DepartureDate) AS DEPARTURE, R.ResID AS [CONF #], R.HSKPInstructions AS [REQUESTS], " &
                 "(SELECT COUNT(*) FROM ResMessages X WHERE X.ResID = R.ResID AND X.ReadDate IS NULL) AS MESSAGES " &
                 "FROM Reservation R JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room M ON M.RoomID = R.RoomID " &
                 "WHERE R.ResStatusID = @In ORDER BY M.RoomNumber",

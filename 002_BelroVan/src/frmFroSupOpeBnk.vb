@@ -25,9 +25,9 @@ Public Class frmFroSupOpeBnk
             If Not IsDate(txtFrom.Text) Then Throw New Exception(m_sMsg_Invalid_Date)
             ' Payments are posted as credits, so the amount taken in is the negated sum.
             grdMain.DataSource = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-                "SELECT IFNULL(E.EmpLogIn, T.PostedByID) AS CLERK, C.AcctCode AS CODE, C.Description AS PAYMENT, COUNT(*) AS [COUNT], -SUM(T.PostingAmount) AS AMOUNT " &
+                "SELECT ISNULL(E.EmpLogIn, T.PostedByID) AS CLERK, C.AcctCode AS CODE, C.Description AS PAYMENT, COUNT(*) AS [COUNT], -SUM(T.PostingAmount) AS AMOUNT " &
                 "FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID LEFT JOIN SecEmployee E ON E.EmployeeID = T.PostedByID " &
-                "WHERE C.AcctTypeID = 2 AND T.Void = 0 AND date(T.PostedDate) = date(@D) GROUP BY T.PostedByID, C.AcctCodeID ORDER BY 1, 2",
+                "WHERE C.AcctTypeID = 2 AND T.Void = 0 AND CONVERT(date, T.PostedDate) = CONVERT(date, @D) GROUP BY T.PostedByID, C.AcctCodeID ORDER BY 1, 2",
                 New SqlParameter() {New SqlParameter("@D", CDate(txtFrom.Text))}, "Bank")
         Catch ex As Exception
             MsgBox(ex.Message)

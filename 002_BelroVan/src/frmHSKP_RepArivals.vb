@@ -11,13 +11,13 @@ Public Class frmHSKP_RepArivals
     Public m_sMsg_Invalid_Date_Range As String = "Invalid Date Range"
 
     Private Const ARRIVALS_SQL As String =
-        "SELECT r.ResID, r.ArrivalDate, r.DepartureDate, IFNULL(rm.RoomNumber, '') AS Room, " &
+        "SELECT r.ResID, r.ArrivalDate, r.DepartureDate, ISNULL(rm.RoomNumber, '') AS Room, " &
         "CASE rm.HskpStatus WHEN 1 THEN 'C' WHEN 2 THEN 'D' WHEN 3 THEN 'I' WHEN 4 THEN 'O' ELSE '' END AS CleanStatus, " &
-        "IFNULL(t.RoomType, '') AS RoomType, TRIM(IFNULL(g.LastName, '') || ', ' || IFNULL(g.FirstName, ''), ', ') AS GuestName, " &
-        "r.Adults, r.Kids, IFNULL(r.HSKPInstructions, '') AS HSKPInstructions, IFNULL(s.Description, '') AS Status " &
+        "ISNULL(t.RoomType, '') AS RoomType, CASE WHEN ISNULL(g.FirstName, '') = '' THEN ISNULL(g.LastName, '') ELSE ISNULL(g.LastName, '') + ', ' + g.FirstName END AS GuestName, " &
+        "r.Adults, r.Kids, ISNULL(r.HSKPInstructions, '') AS HSKPInstructions, ISNULL(s.Description, '') AS Status " &
         "FROM Reservation r LEFT JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN RoomTypeConfig t ON t.RoomTypeID = r.RoomTypeID " &
         "LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID LEFT JOIN ResStatus s ON s.ResStatusID = r.ResStatusID " &
-        "WHERE r.ResStatusID IN (@In, @Gtd, @Hold) AND date(r.ArrivalDate) BETWEEN date(@S) AND date(@E) ORDER BY r.ArrivalDate, rm.RoomNumber"
+        "WHERE r.ResStatusID IN (@In, @Gtd, @Hold) AND CONVERT(date, r.ArrivalDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY r.ArrivalDate, rm.RoomNumber"
 
     Private m_rpt As ReportDocument
 

@@ -79,8 +79,8 @@ Public Class frmMain
     ''' that module.
     ''' </summary>
     Private Sub SignIn(ByVal iEmployeeID As Integer)
-        Dim dtEmp As DataTable = Globals.Tables.SecEmployee("EmployeeID = " & iEmployeeID)
-        Dim dtRights As DataTable = Globals.Tables.SecEmployeePermission("EmployeeID = " & iEmployeeID)
+        Dim dtEmp As DataTable = Globals.Tables.SecEmployee("WHERE EmployeeID = " & iEmployeeID)
+        Dim dtRights As DataTable = Globals.Tables.SecEmployeePermission("WHERE EmployeeID = " & iEmployeeID)
         Dim Has = Function(iArea As Integer, iFunction As Integer) dtRights.Select("SystemAreaID = " & iArea & IIf(iFunction > 0, " AND FunctionID = " & iFunction, "")).Length > 0
 
         VM_EmpLogIn.EmployeeID = iEmployeeID

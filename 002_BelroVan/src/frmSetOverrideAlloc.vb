@@ -57,7 +57,7 @@ Public Class frmSetOverrideAlloc
         ' Table and column names are the screen's constants; the date is a parameter.
         Dim sSQL As String = "SELECT o.[" & OverrideTable & "ID] AS ID, c.[" & CodeColumn & "] AS Code, rt.RoomType, o.AllocDate, o.Allocation " &
                              "FROM [" & OverrideTable & "] o LEFT JOIN [" & CodeTable & "] c ON c.[" & CodeIDColumn & "] = o.[" & CodeIDColumn & "] " &
-                             "LEFT JOIN RoomTypeConfig rt ON rt.RoomTypeID = o.VM_RoomTypeID WHERE date(o.AllocDate) >= date(@From) ORDER BY o.AllocDate, c.[" & CodeColumn & "], rt.RoomType"
+                             "LEFT JOIN RoomTypeConfig rt ON rt.RoomTypeID = o.VM_RoomTypeID WHERE CONVERT(date, o.AllocDate) >= CONVERT(date, @From) ORDER BY o.AllocDate, c.[" & CodeColumn & "], rt.RoomType"
         grdOverride.DataSource = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(sSQL, {New SqlParameter("@From", dtpFrom.Value.Date)}, OverrideTable)
         With grdOverride
             .Styles.Fixed.BackColor = Utility.GridHeaderBkgrColor
@@ -92,7 +92,7 @@ Public Class frmSetOverrideAlloc
             For Each drvRT As DataRowView In dvRoomTypes
                 For iDay As Integer = 0 To iDays
                     Dim dNight As Date = dStart.Date.AddDays(iDay)
-                    db.ExecSQL("DELETE FROM [" & OverrideTable & "] WHERE [" & CodeIDColumn & "] = @C AND VM_RoomTypeID = @RT AND date(AllocDate) = date(@D)",
+                    db.ExecSQL("DELETE FROM [" & OverrideTable & "] WHERE [" & CodeIDColumn & "] = @C AND VM_RoomTypeID = @RT AND CONVERT(date, AllocDate) = CONVERT(date, @D)",
                                {New SqlParameter("@C", CInt(drvCode(CodeIDColumn))), New SqlParameter("@RT", CInt(drvRT("VM_RoomTypeID"))), New SqlParameter("@D", dNight)})
                     If iAlloc >= 0 Then
                         db.ExecSQL("INSERT INTO [" & OverrideTable & "] ([" & CodeIDColumn & "], VM_RoomTypeID, AllocDate, Allocation) VALUES (@C, @RT, @D, @A)",

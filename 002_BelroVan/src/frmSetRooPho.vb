@@ -13,7 +13,7 @@ Public Class frmSetRooPho
 
     ' Every room gets a line, with its extension when it has one.
     Private Const ROOM_PHONE_SQL As String =
-        "SELECT r.RoomID, r.RoomNumber, IFNULL(p.PhoneExt, '') AS PhoneExt FROM Room r LEFT JOIN RoomPhone p ON p.RoomID = r.RoomID ORDER BY r.SortOrder, r.RoomNumber"
+        "SELECT r.RoomID, r.RoomNumber, ISNULL(p.PhoneExt, '') AS PhoneExt FROM Room r LEFT JOIN RoomPhone p ON p.RoomID = r.RoomID ORDER BY r.SortOrder, r.RoomNumber"
 
     Private mdtPhones As DataTable
 
