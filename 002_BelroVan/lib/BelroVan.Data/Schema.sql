@@ -3936,6 +3936,11 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     GroupID int NULL
 );
 
+-- The TwoWay set-up comparison with the CRS (TwoWay.GetTWRateHeaderData): a rate level's code in the program (LVL and
+-- the level) and the rate level of a discount code.
+ALTER TABLE RateLevel ADD COLUMN CodeVM nvarchar(10) NULL;
+ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
+
 -- What the database's procedures and functions (DatabaseObjects) read that no table above holds: source code categories, market segments, travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
 CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (
     ID INTEGER PRIMARY KEY,
