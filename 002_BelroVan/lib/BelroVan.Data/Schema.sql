@@ -48,7 +48,8 @@ VALUES (1, '$', NULL, NULL, 'MM/DD/YY', 1, 1, 1, date('now', 'localtime', '-1 da
 CREATE TABLE PropertyInfo (
     PropertyInfoID INTEGER PRIMARY KEY,
     PropertyName nvarchar(100) NOT NULL DEFAULT '',
-    Address1 nvarchar(100) NULL,
+    Addr1 nvarchar(100) NULL,
+    Addr2 nvarchar(100) NULL,
     City nvarchar(50) NULL,
     State nvarchar(50) NULL,
     Zip nvarchar(20) NULL,

@@ -55,7 +55,7 @@ Public Class RegCardConfirmLetterGRP
                 Dim ri As DataRow = dtInfo.Rows(0)
                 Select Case sParam
                     Case "HotelName" : sValue = Convert.ToString(ri("PropertyName"))
-                    Case "Address" : sValue = Convert.ToString(ri("Address1"))
+                    Case "Address" : sValue = Convert.ToString(ri("Addr1"))
                     Case "CityStateZip" : sValue = Trim(Convert.ToString(ri("City")) & ", " & Convert.ToString(ri("State")) & "  " & Convert.ToString(ri("Zip")))
                     Case "Email" : sValue = Convert.ToString(ri("Email"))
                     Case "Phone" : sValue = Utility.FormattedPhoneWithAreaCode(Convert.ToString(ri("AreaCode")), Convert.ToString(ri("Telephone")))
