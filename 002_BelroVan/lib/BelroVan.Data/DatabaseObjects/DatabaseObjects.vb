@@ -199,17 +199,15 @@ Partial Public Class SQLServerDatabase
         For i As Integer = 0 To dt.Columns.Count - 1
             names.Add("@p" & i.ToString(CultureInfo.InvariantCulture))
         Next
-        Using oTrans As SqliteTransaction = Connection().BeginTransaction()
-            Using oCmd As New SqliteCommand("INSERT INTO temp.[" & sTemp & "] VALUES (" & String.Join(", ", names) & ")", Connection(), oTrans)
-                For Each dr As DataRow In dt.Rows
-                    oCmd.Parameters.Clear()
-                    For i As Integer = 0 To dt.Columns.Count - 1
-                        oCmd.Parameters.Add(New SqliteParameter(names(i), StoredValue(dr(i))))
-                    Next
-                    oCmd.ExecuteNonQuery()
+        ' No transaction of its own: the statement may run inside the caller's.
+        Using oCmd As New SqliteCommand("INSERT INTO temp.[" & sTemp & "] VALUES (" & String.Join(", ", names) & ")", Connection())
+            For Each dr As DataRow In dt.Rows
+                oCmd.Parameters.Clear()
+                For i As Integer = 0 To dt.Columns.Count - 1
+                    oCmd.Parameters.Add(New SqliteParameter(names(i), StoredValue(dr(i))))
                 Next
-            End Using
-            oTrans.Commit()
+                oCmd.ExecuteNonQuery()
+            Next
         End Using
     End Sub
 
