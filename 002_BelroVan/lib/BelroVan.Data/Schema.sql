@@ -3942,6 +3942,9 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
 ALTER TABLE RateLevel ADD COLUMN CodeVM nvarchar(10) NULL;
 ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
 
+-- The internet charges provider the setup screen lists (device 7, Internet Access/Charges): the HTNG 2008A interface of 005.
+INSERT INTO DeviceInterface_IC (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 7, 'HTNG 2008A', 0);
+
 -- What the database's procedures and functions (DatabaseObjects) read that no table above holds: source code categories, market segments, travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
 CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (
     ID INTEGER PRIMARY KEY,
