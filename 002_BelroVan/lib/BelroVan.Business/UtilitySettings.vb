@@ -218,12 +218,12 @@ Partial Public Module Utility
         Return arr
     End Function
 
-    ''' <summary>The settings of the letters e-mailed to guests automatically (one row, or none).</summary>
+    ''' <summary>The settings of the letters e-mailed to guests automatically (SystemParam, where the night audit reads them).</summary>
     Public Function GetAutGuestCorrespInfo() As DataTable
-        Return SQLServer.ExecSQLReturnDT("SELECT * FROM AutoSendGuestLetterInfo", "AutoSendGuestLetterInfo")
+        Return SQLServer.ExecSQLReturnDT("SELECT * FROM SystemParam WHERE SystemParamID = 1", "AutoSendGuestLetterInfo")
     End Function
 
-    ''' <summary>Replaces those settings with the first row of dt (its columns are the table's).</summary>
+    ''' <summary>Replaces those settings with the first row of dt (its columns are SystemParam's).</summary>
     Public Sub SetAutGuestCustLettersInfo(ByVal dt As DataTable)
         Dim dr As DataRow = dt.Rows(0)
         Dim sNames As New List(Of String)
@@ -233,8 +233,7 @@ Partial Public Module Utility
             p.Add(New SqlClient.SqlParameter("@" & dc.ColumnName, dr(dc)))
         Next
         Dim db As BelroVan.Data.SQLServerDatabase = BelroVan.Data.DataGlobals.SQLServer
-        db.ExecSQL("DELETE FROM AutoSendGuestLetterInfo")
-        db.ExecSQL("INSERT INTO AutoSendGuestLetterInfo ([" & String.Join("], [", sNames) & "]) VALUES (@" & String.Join(", @", sNames) & ")", p)
+        db.ExecSQL("UPDATE SystemParam SET " & String.Join(", ", sNames.ConvertAll(Function(sName) "[" & sName & "] = @" & sName)) & " WHERE SystemParamID = 1", p)
     End Sub
 #End Region
 End Module

@@ -149,25 +149,23 @@ INSERT INTO MailText (LangID, MailType, Subject, Body) VALUES
     (1, 'MailConfirm', 'Confirmation', 'Please find your confirmation attached.'),
     (1, 'MailCancel', 'Cancellation', 'Please find your cancellation attached.');
 
--- The one row of settings for letters e-mailed to guests automatically.
-CREATE TABLE AutoSendGuestLetterInfo (
-    ASend_GuestArrRem bit NOT NULL DEFAULT 0,
-    EmailSub_GuestArrRem nvarchar(200) NULL,
-    Days_GuestArrRem int NULL,
-    CusLetterId_GuestArrRem int NULL,
-    ASend_CancelRegrLet bit NOT NULL DEFAULT 0,
-    EmailSub_CancelRegrLet nvarchar(200) NULL,
-    Days_CancelRegrLet int NULL,
-    CusLetterId_CancelRegrLet int NULL,
-    ASend_ThanksLetter bit NOT NULL DEFAULT 0,
-    EmailSub_ThanksLetter nvarchar(200) NULL,
-    Days_ThanksLetter int NULL,
-    CusLetterId_ThanksLetter int NULL,
-    ASend_BirthDayLetter bit NOT NULL DEFAULT 0,
-    EmailSub_BirthDayLetter nvarchar(200) NULL,
-    Days_BirthDayLetter int NULL,
-    CusLetterId_BirthDayLetter int NULL
-);
+-- The settings for letters e-mailed to guests automatically (the night audit sends them).
+ALTER TABLE SystemParam ADD COLUMN ASend_GuestArrRem bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailSub_GuestArrRem nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN Days_GuestArrRem int NULL;
+ALTER TABLE SystemParam ADD COLUMN CusLetterId_GuestArrRem int NULL;
+ALTER TABLE SystemParam ADD COLUMN ASend_CancelRegrLet bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailSub_CancelRegrLet nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN Days_CancelRegrLet int NULL;
+ALTER TABLE SystemParam ADD COLUMN CusLetterId_CancelRegrLet int NULL;
+ALTER TABLE SystemParam ADD COLUMN ASend_ThanksLetter bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailSub_ThanksLetter nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN Days_ThanksLetter int NULL;
+ALTER TABLE SystemParam ADD COLUMN CusLetterId_ThanksLetter int NULL;
+ALTER TABLE SystemParam ADD COLUMN ASend_BirthDayLetter bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailSub_BirthDayLetter nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN Days_BirthDayLetter int NULL;
+ALTER TABLE SystemParam ADD COLUMN CusLetterId_BirthDayLetter int NULL;
 
 -- Texts of the screens by language (read by TranslationModel); a phrase with no row stays as written.
 CREATE TABLE Translation (
@@ -1671,7 +1669,7 @@ CREATE TABLE IF NOT EXISTS SalesSourceCode (
     ContactLName nvarchar(50) NULL
 );
 CREATE TABLE IF NOT EXISTS SalesSourceTotal (
-    SalesSourceTotalID INTEGER PRIMARY KEY,
+    SourceTotalID INTEGER PRIMARY KEY,
     SourceCodeID int NOT NULL,
     AcctPeriodID int NOT NULL,
     CurrentYearNights int NOT NULL DEFAULT 0,
@@ -3935,3 +3933,110 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     EventName nvarchar(100) NULL,
     GroupID int NULL
 );
+
+-- Night audit steps (NightAudit): the room charges of each night, the day's statistics, snapshot and ledger balances, and the figures and settings the steps read and add to.
+CREATE TABLE IF NOT EXISTS NightAuditRoomTax (
+    NightAuditRoomTaxID INTEGER PRIMARY KEY,
+    AuditDate datetime NOT NULL,
+    ResID int NOT NULL,
+    ResSubFolioID int NULL,
+    CashTransLogID int NULL,
+    RoomID int NULL,
+    RoomTypeID int NULL,
+    GroupID int NULL,
+    GuestHistoryID int NULL,
+    Adults int NULL,
+    Kids int NULL,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    RackRate decimal(19,4) NOT NULL DEFAULT 0,
+    TaxAmount decimal(19,4) NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    SourceCodeID int NULL,
+    ReasonForStayID int NULL,
+    ReferralMethodID int NULL,
+    TravelAgentID int NULL,
+    CLID int NULL,
+    DiscountCodeID int NULL
+);
+CREATE TABLE IF NOT EXISTS NightAuditStepDone (
+    AuditDate datetime NOT NULL,
+    Step nvarchar(50) NOT NULL
+);
+CREATE TABLE IF NOT EXISTS NightAuditStatistics (
+    NightAuditStatisticsID INTEGER PRIMARY KEY,
+    AuditDate datetime NOT NULL,
+    TotalRooms int NOT NULL DEFAULT 0,
+    OutOfOrderRooms int NOT NULL DEFAULT 0,
+    OccupiedRooms int NOT NULL DEFAULT 0,
+    CompRooms int NOT NULL DEFAULT 0,
+    Adults int NOT NULL DEFAULT 0,
+    Kids int NOT NULL DEFAULT 0,
+    Arrivals int NOT NULL DEFAULT 0,
+    Departures int NOT NULL DEFAULT 0,
+    NoShows int NOT NULL DEFAULT 0,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    RoomTax decimal(19,4) NOT NULL DEFAULT 0,
+    OtherRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    TotalTax decimal(19,4) NOT NULL DEFAULT 0,
+    Payments decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS OccupancySnapshot (
+    OccupancySnapshotID INTEGER PRIMARY KEY,
+    SnapshotDate datetime NOT NULL,
+    StayDate datetime NOT NULL,
+    RoomsSold int NOT NULL DEFAULT 0,
+    GroupRoomsSold int NOT NULL DEFAULT 0,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS NightAuditLedgerBalance (
+    NightAuditLedgerBalanceID INTEGER PRIMARY KEY,
+    AuditDate datetime NOT NULL,
+    Ledger nvarchar(10) NOT NULL,
+    CLID int NULL,
+    OpeningBalance decimal(19,4) NOT NULL DEFAULT 0,
+    Debits decimal(19,4) NOT NULL DEFAULT 0,
+    Credits decimal(19,4) NOT NULL DEFAULT 0,
+    ClosingBalance decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TravelAgentStatistic (
+    TravelAgentStatisticID INTEGER PRIMARY KEY,
+    TravelAgentID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    CurrentYearNights int NOT NULL DEFAULT 0,
+    CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearNights int NOT NULL DEFAULT 0,
+    LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DiscountCodeTotal (
+    DiscountCodeTotalID INTEGER PRIMARY KEY,
+    DiscountCodeID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    CurrentYearNights int NOT NULL DEFAULT 0,
+    CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearNights int NOT NULL DEFAULT 0,
+    LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
+);
+ALTER TABLE CLStatistic ADD COLUMN AcctPeriodID int NULL;
+ALTER TABLE CLStatistic ADD COLUMN CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLStatistic ADD COLUMN CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLStatistic ADD COLUMN LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLStatistic ADD COLUMN LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0;
+CREATE TABLE IF NOT EXISTS ManFee (
+    MgmtFeeID INTEGER PRIMARY KEY,
+    OwnerCatCodeID int NULL,
+    AcctCodeID int NULL,
+    AcctCode nvarchar(20) NULL,
+    Description nvarchar(50) NULL,
+    FeePercent decimal(19,4) NULL,
+    FlatAmount decimal(19,4) NULL,
+    OneTimeCharge bit NOT NULL DEFAULT 0
+);
+ALTER TABLE AccountingCode ADD COLUMN OperatorRepCategory int NULL;
+ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
+ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
+ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
+ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;

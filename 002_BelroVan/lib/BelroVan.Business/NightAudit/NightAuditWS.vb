@@ -36,9 +36,9 @@ Partial Public Class NightAudit
         If iDays = 0 Then
             Db.ExecSQL("UPDATE SystemParam SET DaysWOConn = 0 WHERE SystemParamID = 1", Nothing)
         Else
-            Db.ExecSQL("UPDATE SystemParam SET DaysWOConn = IFNULL(DaysWOConn, 0) + @Days WHERE SystemParamID = 1", {Param("@Days", iDays)})
+            Db.ExecSQL("UPDATE SystemParam SET DaysWOConn = ISNULL(DaysWOConn, 0) + @Days WHERE SystemParamID = 1", {Param("@Days", iDays)})
         End If
-        Return CInt(Scalar("SELECT IFNULL(DaysWOConn, 0) FROM SystemParam WHERE SystemParamID = 1"))
+        Return CInt(Scalar("SELECT ISNULL(DaysWOConn, 0) FROM SystemParam WHERE SystemParamID = 1"))
     End Function
 
     ''' <summary>Tells the web service the version of the program on this machine.</summary>
