@@ -32,7 +32,9 @@ Public Class PaymentsTests
         SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description) VALUES (1, 'RM', 'Room'), (2, 'TX', 'Tax')")
         SQLServer.ExecSQL("INSERT INTO PostFlags (RoomAcctCodeID) VALUES (1)")
         SQLServer.ExecSQL("INSERT INTO RevTax (RevAcctCodeID, AcctCodeID, TaxPercent) VALUES (1, 2, 10)")
-        SQLServer.ExecSQL("INSERT INTO ResRateTier (ResID, TierDate, RoomRate) SELECT 3, AuditDate, 120 FROM SystemParam")
+        ' The night posted is the accounting date's (the day after the last audit).
+        BelroVan.Data.DataGlobals.SQLServer.ExecSQL("INSERT INTO ResRateTier (ResID, TierDate, RoomRate) VALUES (3, @Night, 120)",
+                                                    {New SqlClient.SqlParameter("@Night", Utility.AccountingTimeStamp().Date)})
 
         Assert.Equal(0L, Cashiering.PostRoomAndTax(3, 1))
         ' The night is on the folio with its 10% tax; a second run finds it posted (flag 8).

@@ -523,7 +523,7 @@ Public Class Cashiering
     End Function
 
     ''' <summary>
-    ''' Posts the room charge of the reservation's night (the audit date) and its taxes to its
+    ''' Posts the room charge of the reservation's night (the accounting date) and its taxes to its
     ''' folio A. Returns bit flags: 1 no posting settings, 2 no rate for the night, 8 already
     ''' posted, 16 an error. oTouristTax (the night audit's tourist tax calculator) is not used
     ''' by the room charge itself.
@@ -531,7 +531,7 @@ Public Class Cashiering
     Public Shared Function PostRoomAndTax(ByVal iResID As Integer, ByVal iEmployeeID As Integer, Optional ByVal bNightAudit As Boolean = False,
                                           Optional ByVal bPostTaxes As Boolean = True, Optional ByVal oTouristTax As Object = Nothing) As Long
         Try
-            Dim dDate As Date = Utility.GetAuditDate().Date
+            Dim dDate As Date = Utility.AccountingTimeStamp().Date
             Dim iRoomCode As Integer = ScalarInt("SELECT IFNULL(RoomAcctCodeID, 0) FROM PostFlags LIMIT 1")
             If iRoomCode = 0 Then Return POST_NO_FLAGS
             If RoomAndTaxPosted(iResID, dDate) Then Return POST_ALREADY
