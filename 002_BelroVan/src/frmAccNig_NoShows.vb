@@ -25,12 +25,12 @@ Public Class frmAccNig_NoShows
     ' Columns 0 and 1 (reservation and guest history IDs) stay hidden; the double-click reads them.
     Private Const NO_SHOW_SQL As String =
         "SELECT r.ResID, r.GuestHistoryID, rm.RoomNumber AS Room, sf.FolioNumber AS Folio, " &
-        "TRIM(IFNULL(g.LastName, '') || ', ' || IFNULL(g.FirstName, ''), ', ') AS GuestName, r.ArrivalDate, r.DepartureDate, " &
-        "IFNULL(s.Description, '') AS Status " &
+        "ISNULL(g.LastName, '') + CASE WHEN ISNULL(g.FirstName, '') = '' THEN '' ELSE ', ' + g.FirstName END AS GuestName, r.ArrivalDate, r.DepartureDate, " &
+        "ISNULL(s.Description, '') AS Status " &
         "FROM Reservation r LEFT JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
         "LEFT JOIN ReservationSubFolio sf ON sf.ResID = r.ResID AND sf.FolioNumber = 'A' " &
         "LEFT JOIN ResStatus s ON s.ResStatusID = r.ResStatusID " &
-        "WHERE r.ResStatusID IN (@Gtd, @Hold) AND date(r.ArrivalDate) <= date(@Date) ORDER BY r.ArrivalDate, rm.RoomNumber"
+        "WHERE r.ResStatusID IN (@Gtd, @Hold) AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @Date) ORDER BY r.ArrivalDate, rm.RoomNumber"
 
     Private mdtNoShows As DataTable
 
