@@ -108,7 +108,8 @@ Public Class NightAuditStepsTests
     ''' The one-button audit of the day: each in-house room is charged its night's rate once (the
     ''' taxed one with its 10% tax, the exempt one without), the day's statistics count the two
     ''' rooms, the arrival and the guaranteed arrival that did not come, the guest ledger closes
-    ''' with the charges less the payment, and the accounting date is the next day.
+    ''' with the charges less the payment, the operator's cash-out holds the payment, and the
+    ''' accounting date is the next day.
     ''' </summary>
     <Fact>
     Public Sub OneButtonAuditClosesTheDay()
@@ -138,6 +139,9 @@ Public Class NightAuditStepsTests
         Assert.Equal(-50D + 190D, Ledger("GUEST", Day1, "ClosingBalance"))
         Dim dtCash As DataTable = NightAudit.GetOTCashOutTotal(Day1, 0)
         Assert.Equal(50D, CDec(dtCash.Select("Type = 'SYSTEM'")(0)("Cash")))
+        Dim dtTrans As DataTable = NightAudit.GetOTTransLog(Day1, True)
+        Assert.Equal(1, dtTrans.Rows.Count)
+        Assert.Equal("101", dtTrans.Rows(0)("Room"))
         Assert.Equal(Day1.AddDays(1), NightAudit.GetAuditDate())
         Dim dAudit, dLast As Date
         Dim eStatus As NightAudit.AuditStatus
