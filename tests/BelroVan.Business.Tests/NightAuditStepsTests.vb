@@ -177,12 +177,14 @@ Public Class NightAuditStepsTests
     ''' <summary>
     ''' Two audited days across a month's end: a code's total of the day, of the month (begun
     ''' again in April) and of the year; a source's period figures, whose new period starts from
-    ''' last year's figures of the same period; and the stay history added night by night.
+    ''' last year's figures of the same period (a period's row kept from last year moves them to
+    ''' last year's on its first day); and the stay history added night by night.
     ''' </summary>
     <Fact>
     Public Sub TotalsOfTheDayMonthAndYear()
         Run("UPDATE SystemParam SET AuditDate = '2026-03-30'",
-            "INSERT INTO SalesSourceTotal (SourceCodeID, AcctPeriodID, CurrentYearNights, CurrentYearRoomRev, CurrentYearRackRev) VALUES (6, 16, 40, 4000, 4800)")
+            "INSERT INTO SalesSourceTotal (SourceCodeID, AcctPeriodID, CurrentYearNights, CurrentYearRoomRev, CurrentYearRackRev) VALUES (6, 16, 40, 4000, 4800), (7, 4, 30, 2500, 2700)",
+            "UPDATE Reservation SET SourceCodeID = 7 WHERE ResID = 2")
         RunStepsToRollover()
         RunStepsFromRollover()
         RunStepsToRollover()
@@ -197,6 +199,8 @@ Public Class NightAuditStepsTests
         Dim drApril As DataRow = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT * FROM SalesSourceTotal WHERE SourceCodeID = 6 AND AcctPeriodID = 4", Nothing, "T").Rows(0)
         Assert.Equal({1D, 100D, 120D, 40D, 4000D}, {CDec(drApril("CurrentYearNights")), CDec(drApril("CurrentYearRoomRev")), CDec(drApril("CurrentYearRackRev")),
                                                     CDec(drApril("LastYearNights")), CDec(drApril("LastYearRoomRev"))})
+        Dim drKept As DataRow = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT * FROM SalesSourceTotal WHERE SourceCodeID = 7 AND AcctPeriodID = 4", Nothing, "T").Rows(0)
+        Assert.Equal({1D, 80D, 30D, 2500D}, {CDec(drKept("CurrentYearNights")), CDec(drKept("CurrentYearRoomRev")), CDec(drKept("LastYearNights")), CDec(drKept("LastYearRoomRev"))})
         Assert.Equal(2D, Value("SELECT NumberOfNights FROM GuestHistory WHERE GuestHistoryID = 1"))
         Assert.Equal(200D, Value("SELECT TotalRoomRevenue FROM GuestHistory WHERE GuestHistoryID = 1"))
     End Sub

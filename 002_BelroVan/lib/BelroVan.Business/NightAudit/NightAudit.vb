@@ -362,15 +362,25 @@ Partial Public Class NightAudit
                      "WHERE " & OnDay("AuditDate") & " AND " & sColumn & " IS NOT NULL GROUP BY " & sColumn, "DayByCode", Param("@Day", dDay))
     End Function
 
+    ''' <summary>The start of an accounting period (Nothing when there is no such period).</summary>
+    Private Shared Function PeriodStart(ByVal iPeriod As Integer) As Date?
+        Dim o As Object = Scalar("SELECT StartDate FROM AccountingPeriod WHERE AcctPeriodID = @Period", Param("@Period", iPeriod))
+        If o Is Nothing OrElse IsDBNull(o) Then Return Nothing
+        Return CDate(o).Date
+    End Function
+
     ''' <summary>
     ''' Adds the accounting date's nights and room revenue by code (sColumn of NightAuditRoomTax)
     ''' to the current accounting period's row of a sales statistics table (RoomNights,
-    ''' RoomRevenue), once a day.
+    ''' RoomRevenue), once a day. On the period's first day its rows start again from 0 (they
+    ''' still hold the period's figures of a year before when the period's rows are kept from year
+    ''' to year).
     ''' </summary>
     Private Shared Sub AddToSalesStats(ByVal sTable As String, ByVal sCodeColumn As String, ByVal sColumn As String)
         Dim dDay As Date = GetAuditDate()
         If StepDone(sTable, dDay) Then Return
         Dim iPeriod As Integer = Utility.GetSysCurrentPeriod()
+        If PeriodStart(iPeriod) = dDay Then Exec("UPDATE " & sTable & " SET RoomNights = 0, RoomRevenue = 0 WHERE AcctPeriodID = @Period", Param("@Period", iPeriod))
         For Each dr As DataRow In DayByCode(sColumn, dDay).Rows
             Dim oParams() As SqlParameter = {Param("@Code", dr("CodeID")), Param("@Period", iPeriod), Param("@Nights", dr("Nights")), Param("@Rev", dr("Revenue"))}
             If Exec("UPDATE " & sTable & " SET RoomNights = RoomNights + @Nights, RoomRevenue = RoomRevenue + @Rev WHERE " & sCodeColumn & " = @Code AND AcctPeriodID = @Period", oParams) = 0 Then
@@ -385,16 +395,23 @@ Partial Public Class NightAudit
     ''' Adds the accounting date's nights, room revenue and rack revenue by code to the current
     ''' accounting period's row of a history table (CurrentYearNights, CurrentYearRoomRev,
     ''' CurrentYearRackRev), once a day. A period's new row takes as last year's figures those of
-    ''' the period that started a year before it.
+    ''' the period that started a year before it; on the period's first day, rows that still hold
+    ''' this year's figures of a year before (the period's rows kept from year to year) move them to
+    ''' last year's and start again from 0.
     ''' </summary>
     Private Shared Sub AddToPeriodHistory(ByVal sTable As String, ByVal sCodeColumn As String, ByVal sColumn As String)
         Dim dDay As Date = GetAuditDate()
         If StepDone(sTable, dDay) Then Return
         Dim iPeriod As Integer = Utility.GetSysCurrentPeriod()
         Dim iLastYear As Integer = 0
-        Dim oStart As Object = Scalar("SELECT StartDate FROM AccountingPeriod WHERE AcctPeriodID = @Period", Param("@Period", iPeriod))
-        If oStart IsNot Nothing AndAlso Not IsDBNull(oStart) Then
-            iLastYear = CInt(ScalarDec("SELECT MAX(AcctPeriodID) FROM AccountingPeriod WHERE " & OnDay("StartDate"), Param("@Day", CDate(oStart).Date.AddYears(-1))))
+        Dim dStart As Date? = PeriodStart(iPeriod)
+        If dStart.HasValue Then
+            iLastYear = CInt(ScalarDec("SELECT MAX(AcctPeriodID) FROM AccountingPeriod WHERE " & OnDay("StartDate"), Param("@Day", dStart.Value.AddYears(-1))))
+            If dStart.Value = dDay Then
+                Exec("UPDATE " & sTable & " SET LastYearNights = CurrentYearNights, LastYearRoomRev = CurrentYearRoomRev, LastYearRackRev = CurrentYearRackRev, " &
+                     "CurrentYearNights = 0, CurrentYearRoomRev = 0, CurrentYearRackRev = 0 WHERE AcctPeriodID = @Period AND " &
+                     "(CurrentYearNights <> 0 OR CurrentYearRoomRev <> 0 OR CurrentYearRackRev <> 0)", Param("@Period", iPeriod))
+            End If
         End If
         For Each dr As DataRow In DayByCode(sColumn, dDay).Rows
             If Exec("UPDATE " & sTable & " SET CurrentYearNights = CurrentYearNights + @Nights, CurrentYearRoomRev = CurrentYearRoomRev + @Rev, CurrentYearRackRev = CurrentYearRackRev + @Rack " &
