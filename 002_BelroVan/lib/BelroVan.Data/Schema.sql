@@ -3935,3 +3935,45 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     EventName nvarchar(100) NULL,
     GroupID int NULL
 );
+
+-- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
+-- drop-offs of a folio, the market segments and referral codes of the sales statistics, the
+-- central reservation interfaces a reservation came through, how a posting was made
+-- (AutoPostType: 0 by hand, 1 by the program) and the general ledger accounts of an accounting
+-- code (GL1 debited and GL2 credited by a charge).
+CREATE TABLE IF NOT EXISTS AirportSchedule (
+    AirportScheduleID INTEGER PRIMARY KEY,
+    ResSubFolioID int NOT NULL,
+    IsPickUp bit NOT NULL DEFAULT 0,
+    FlightDate datetime NULL,
+    FlightTime nvarchar(10) NULL,
+    Airline nvarchar(50) NULL,
+    FlightNo nvarchar(20) NULL,
+    Airport nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS SalesMarketSegment (
+    MarketSegID INTEGER PRIMARY KEY,
+    MarketSegment nvarchar(20) NOT NULL,
+    Description nvarchar(50) NULL,
+    SegmentActive bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS SalesReferralCode (
+    ReferralCodeID INTEGER PRIMARY KEY,
+    ReferralCode nvarchar(20) NOT NULL,
+    Description nvarchar(50) NULL,
+    ReferralActive bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS CentralResType (
+    CentralResTypeID INTEGER PRIMARY KEY,
+    CentralResType nvarchar(10) NOT NULL,
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS AutoPostType (
+    AutoPostTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL
+);
+INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
+ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
+ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
+ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;

@@ -128,39 +128,67 @@ Public Module Maintenance
     End Sub
 #End Region
 
-#Region "Searches and reports (views of the SQL Server database)"
-    Private Function FromView(ByVal sView As String, Optional ByVal sWhere As String = "") As DataTable
-        Dim sSQL As String = "SELECT * FROM [" & sView & "]"
-        If Trim(sWhere) <> "" Then sSQL &= " WHERE " & sWhere
-        Return SQLServer.ExecSQLReturnDT(sSQL, sView)
+#Region "Searches and reports"
+    ''' <summary>The rows of sSelect that the screen's condition sWhere keeps, in the order sOrderBy, in a table named sName.</summary>
+    Private Function Search(ByVal sName As String, ByVal sSelect As String, ByVal sWhere As String, ByVal sOrderBy As String) As DataTable
+        Return Management.ReadDT("SELECT * FROM (" & sSelect & ") AS X" & If(Trim(sWhere & "") = "", "", " WHERE (" & sWhere & ")") & " ORDER BY " & sOrderBy, sName)
     End Function
 
+    ''' <summary>The work orders: the room (RoomNumber) or common area (Area), the item (Description), who it is assigned to, the dates and costs.</summary>
+    Private Const WORK_ORDERS As String =
+        "SELECT wo.MaintWorkOrderID, wo.RoomID, rm.RoomNumber, wo.CommonAreaCodeID, ca.Description AS Area, wo.MaintItemID, mi.Description, wo.WorkOrderDetail, wo.ReportedDate, " &
+        "wo.AssignedToID, RTRIM(ISNULL(se.FirstName, '') + ' ' + ISNULL(se.LastName, '')) AS AssignedTo, wo.OutOfServiceDate, wo.BackInServiceDate, wo.ReferredTo, " &
+        "wo.MaterialCost, wo.LaborCost, wo.MiscCost, ISNULL(wo.MaterialCost, 0) + ISNULL(wo.LaborCost, 0) + ISNULL(wo.MiscCost, 0) AS TotalCost, wo.CompletedDate, wo.CompletedByID " &
+        "FROM [MaintWorkOrder] wo LEFT JOIN [Room] rm ON rm.RoomID = wo.RoomID LEFT JOIN [MaintCommonArea] ca ON ca.CommonAreaCodeID = wo.CommonAreaCodeID " &
+        "LEFT JOIN [MaintItem] mi ON mi.MaintItemID = wo.MaintItemID LEFT JOIN [SecEmployee] se ON se.EmployeeID = wo.AssignedToID"
+
+    ''' <summary>The work orders of rooms.</summary>
     Public Function Getvw_VM_ManWorkOrderRoom() As DataTable
-        Return FromView("vw_VM_ManWorkOrderRoom")
+        Return Search("vw_VM_ManWorkOrderRoom", WORK_ORDERS, "RoomID IS NOT NULL", "OutOfServiceDate DESC, RoomNumber")
     End Function
 
+    ''' <summary>The work orders of common areas.</summary>
     Public Function Getvw_VM_ManWorkOrderArea() As DataTable
-        Return FromView("vw_VM_ManWorkOrderArea")
+        Return Search("vw_VM_ManWorkOrderArea", WORK_ORDERS, "CommonAreaCodeID IS NOT NULL", "OutOfServiceDate DESC, Area")
     End Function
 
+    ''' <summary>The work orders that the analysis screen's condition keeps (on RoomNumber, Area, Description, AssignedTo, OutOfServiceDate, CompletedDate).</summary>
     Public Function Getvw_VM_ManWorkOrderAnalysis(ByVal sWhere As String) As DataTable
-        Return FromView("vw_VM_ManWorkOrderAnalysis", sWhere)
+        Return Search("vw_VM_ManWorkOrderAnalysis", WORK_ORDERS, sWhere, "OutOfServiceDate, RoomNumber, Area")
+    End Function
+
+    ''' <summary>The warranty records: each item's serial number in a room (RoomNumber) and in a common area (Area), with the item's company, invoice and dates.</summary>
+    Friend Function WarrantyRecords() As String
+        Const sItem As String = "wl.MaintWarrantyListID, wi.WarrantyItemID, wi.Description, wi.CompanyName, wi.Contact, wi.AreaCode, wi.Telephone, wi.CustomerNumber, wi.InvoiceNumber, " &
+                                "wi.PurchaseDate, wi.WarrantyExpires, wl.SerialNumber FROM [MaintWarrantyList] wl JOIN [MaintWarrantyItem] wi ON wi.WarrantyItemID = wl.WarrantyItemID "
+        Return "SELECT rm.RoomNumber, NULL AS Area, " & sItem & "JOIN [Room] rm ON rm.RoomID = wl.RoomID UNION ALL " &
+               "SELECT NULL, ca.Description, " & sItem & "JOIN [MaintCommonArea] ca ON ca.CommonAreaCodeID = wl.CommonAreaCodeID"
     End Function
 
     Public Function Getvw_VM_ManWarRoomSearch() As DataTable
-        Return FromView("vw_VM_ManWarRoomSearch")
+        Return Search("vw_VM_ManWarRoomSearch", WarrantyRecords(), "RoomNumber IS NOT NULL", "RoomNumber, Description")
     End Function
 
     Public Function Getvw_VM_ManWarAreaSearch() As DataTable
-        Return FromView("vw_VM_ManWarAreaSearch")
+        Return Search("vw_VM_ManWarAreaSearch", WarrantyRecords(), "Area IS NOT NULL", "Area, Description")
     End Function
+
+    ''' <summary>The preventative jobs: the room or common area, the item (MaintenanceItem), who it is assigned to, the dates and costs.</summary>
+    Private Const PREVENTATIVE_JOBS As String =
+        "SELECT pw.PWorkOrderID, pw.PAssignmentID, pw.RoomID, rm.RoomNumber, pw.CommonAreaCodeID, ca.Description AS CommonArea, pi.Description AS MaintenanceItem, pa.Quantity, " &
+        "pw.DateAssigned, pw.AssignedToID, RTRIM(ISNULL(se.FirstName, '') + ' ' + ISNULL(se.LastName, '')) AS AssignedTo, pw.MaterialCost, pw.LaborCost, pw.MiscCost, " &
+        "ISNULL(pw.MaterialCost, 0) + ISNULL(pw.LaborCost, 0) + ISNULL(pw.MiscCost, 0) AS TotalCost, pw.CompletedDate, pw.CompletedByID " &
+        "FROM [MaintPreventativeWorkOrder] pw LEFT JOIN [MaintPreventativeAssignment] pa ON pa.PAssignmentID = pw.PAssignmentID " &
+        "LEFT JOIN [MaintPreventativeItem] pi ON pi.PreventativeItemID = pa.PreventativeItemID LEFT JOIN [Room] rm ON rm.RoomID = pw.RoomID " &
+        "LEFT JOIN [MaintCommonArea] ca ON ca.CommonAreaCodeID = pw.CommonAreaCodeID LEFT JOIN [SecEmployee] se ON se.EmployeeID = pw.AssignedToID"
 
     Public Function Getvw_VM_ManPreMaintSearch() As DataTable
-        Return FromView("vw_VM_ManPreMaintSearch")
+        Return Search("vw_VM_ManPreMaintSearch", PREVENTATIVE_JOBS, "", "DateAssigned DESC, PWorkOrderID")
     End Function
 
+    ''' <summary>The preventative jobs that the analysis screen's condition keeps (on RoomNumber, CommonArea, MaintenanceItem, AssignedTo, DateAssigned, CompletedDate).</summary>
     Public Function Getvw_VM_ManPreMaintAnalysis(ByVal sWhere As String) As DataTable
-        Return FromView("vw_VM_ManPreMaintAnalysis", sWhere)
+        Return Search("vw_VM_ManPreMaintAnalysis", PREVENTATIVE_JOBS, sWhere, "DateAssigned, RoomNumber, CommonArea")
     End Function
 #End Region
 
@@ -181,7 +209,7 @@ Public Module Maintenance
     ''' <summary>Whether another open work order of the room (not iMaintWorkOrderID) overlaps the range.</summary>
     Public Function IsDupWorkOrder(ByVal iRoomID As Integer, ByVal dOutOfService As Date, ByVal dBackInService As Date, ByVal iMaintWorkOrderID As Integer) As Boolean
         Return Management.Count("SELECT COUNT(*) FROM [MaintWorkOrder] WHERE RoomID = @Room AND MaintWorkOrderID <> @WO AND CompletedDate IS NULL " &
-                                "AND date(OutOfServiceDate) < @To AND date(BackInServiceDate) > @From",
+                                "AND CAST(OutOfServiceDate AS date) < CAST(@To AS date) AND CAST(BackInServiceDate AS date) > CAST(@From AS date)",
                                 P("@Room", iRoomID), P("@WO", iMaintWorkOrderID), P("@From", Day(dOutOfService)), P("@To", Day(dBackInService))) > 0
     End Function
 
@@ -216,7 +244,7 @@ Public Module Maintenance
 
     ''' <summary>Whether a reservation (not cancelled or checked out) holds the room on a night of the range.</summary>
     Private Function IsRoomReserved(ByVal iRoomID As Integer, ByVal dFrom As Date, ByVal dTo As Date) As Boolean
-        Return Management.Count("SELECT COUNT(*) FROM [Reservation] WHERE RoomID = @Room AND ResStatusID NOT IN (2, 5) AND date(ArrivalDate) < @To AND date(DepartureDate) > @From",
+        Return Management.Count("SELECT COUNT(*) FROM [Reservation] WHERE RoomID = @Room AND ResStatusID NOT IN (2, 5) AND CAST(ArrivalDate AS date) < CAST(@To AS date) AND CAST(DepartureDate AS date) > CAST(@From AS date)",
                                 P("@Room", iRoomID), P("@From", Day(dFrom)), P("@To", Day(dTo))) > 0
     End Function
 
@@ -229,8 +257,8 @@ Public Module Maintenance
         Dim d As Date = dFrom.Date
         While d < dTo.Date
             Dim iUsed As Integer = Management.Count("SELECT COUNT(*) FROM [Reservation] r WHERE r.RoomTypeID = @RT AND r.ResStatusID NOT IN (2, 5) " &
-                                                    "AND date(r.ArrivalDate) <= @Day AND date(r.DepartureDate) > @Day", P("@RT", iRoomTypeID), P("@Day", Day(d)))
-            Dim iAdjust As Integer = Management.Count("SELECT IFNULL(SUM(AvailAdjust), 0) FROM [RoomTypeAvailUsage] WHERE RoomTypeID = @RT AND AvailDate = @Day", P("@RT", iRoomTypeID), P("@Day", Day(d)))
+                                                    "AND CAST(r.ArrivalDate AS date) <= CAST(@Day AS date) AND CAST(r.DepartureDate AS date) > CAST(@Day AS date)", P("@RT", iRoomTypeID), P("@Day", Day(d)))
+            Dim iAdjust As Integer = Management.Count("SELECT ISNULL(SUM(AvailAdjust), 0) FROM [RoomTypeAvailUsage] WHERE RoomTypeID = @RT AND AvailDate = @Day", P("@RT", iRoomTypeID), P("@Day", Day(d)))
             If iTotal - iUsed + iAdjust < iRooms Then Return True
             d = d.AddDays(1)
         End While
@@ -274,10 +302,10 @@ Public Module Maintenance
         If dtOwner.Rows.Count = 0 Then Exit Sub
         Dim dtCost As DataTable
         If iMaintWorkOrderID > 0 Then
-            dtCost = Management.ReadDT("SELECT wo.MaintWorkOrderID AS ID, IFNULL(mi.Description, wo.WorkOrderDetail) AS Description, IFNULL(wo.MaterialCost, 0) + IFNULL(wo.LaborCost, 0) + IFNULL(wo.MiscCost, 0) AS Amount " &
+            dtCost = Management.ReadDT("SELECT wo.MaintWorkOrderID AS ID, ISNULL(mi.Description, wo.WorkOrderDetail) AS Description, ISNULL(wo.MaterialCost, 0) + ISNULL(wo.LaborCost, 0) + ISNULL(wo.MiscCost, 0) AS Amount " &
                                        "FROM [MaintWorkOrder] wo LEFT JOIN [MaintItem] mi ON mi.MaintItemID = wo.MaintItemID WHERE wo.MaintWorkOrderID = @ID", "Cost", P("@ID", iMaintWorkOrderID))
         Else
-            dtCost = Management.ReadDT("SELECT pw.PWorkOrderID AS ID, pi.Description AS Description, IFNULL(pw.MaterialCost, 0) + IFNULL(pw.LaborCost, 0) + IFNULL(pw.MiscCost, 0) AS Amount " &
+            dtCost = Management.ReadDT("SELECT pw.PWorkOrderID AS ID, pi.Description AS Description, ISNULL(pw.MaterialCost, 0) + ISNULL(pw.LaborCost, 0) + ISNULL(pw.MiscCost, 0) AS Amount " &
                                        "FROM [MaintPreventativeWorkOrder] pw LEFT JOIN [MaintPreventativeAssignment] pa ON pa.PAssignmentID = pw.PAssignmentID " &
                                        "LEFT JOIN [MaintPreventativeItem] pi ON pi.PreventativeItemID = pa.PreventativeItemID WHERE pw.PWorkOrderID = @ID", "Cost", P("@ID", iPWorkOrderID))
         End If
@@ -299,35 +327,35 @@ Public Module Maintenance
     ''' </summary>
     Public Function GetPreventativeMaintenance(ByVal dDate As Date) As DataTable
         Return Management.ReadDT(PreventativeDueSQL() & " WHERE NOT EXISTS (SELECT 1 FROM [MaintPreventativeWorkOrder] pw WHERE pw.PAssignmentID = d.pAssignmentID " &
-                                 "AND IFNULL(pw.RoomID, -1) = IFNULL(d.RoomID, -1) AND IFNULL(pw.CommonAreaCodeID, -1) = IFNULL(d.CommonAreaCodeID, -1) AND pw.CompletedDate IS NULL) " &
-                                 "AND d.DueDate <= @Date ORDER BY d.RoomTypeDescription, d.RoomNumber, d.CommonArea", "PreventativeMaintenance", P("@Date", Day(dDate)))
+                                 "AND ISNULL(pw.RoomID, -1) = ISNULL(d.RoomID, -1) AND ISNULL(pw.CommonAreaCodeID, -1) = ISNULL(d.CommonAreaCodeID, -1) AND pw.CompletedDate IS NULL) " &
+                                 "AND d.DueDate <= CAST(@Date AS date) ORDER BY d.RoomTypeDescription, d.RoomNumber, d.CommonArea", "PreventativeMaintenance", P("@Date", Day(dDate)))
     End Function
 
     ''' <summary>The rooms and areas, with their due date, for every assignment (DueDate from the last completed job).</summary>
     Private Function PreventativeDueSQL() As String
-        Const sLast As String = "(SELECT MAX(date(pw.CompletedDate)) FROM [MaintPreventativeWorkOrder] pw WHERE pw.PAssignmentID = pa.PAssignmentID AND {0})"
+        Const sLast As String = "(SELECT MAX(CAST(pw.CompletedDate AS date)) FROM [MaintPreventativeWorkOrder] pw WHERE pw.PAssignmentID = pa.PAssignmentID AND {0})"
         Return "SELECT * FROM (" &
                "SELECT pa.PAssignmentID AS pAssignmentID, pa.PreventativeItemID, pi.Description AS MaintenanceItem, rm.RoomID, rm.RoomNumber, rt.RoomType, rt.Description AS RoomTypeDescription, " &
                "NULL AS CommonAreaCodeID, NULL AS CommonArea, NULL AS AreaDescription, pa.FrequencyToChange, " &
-               "date(IFNULL(" & String.Format(sLast, "pw.RoomID = rm.RoomID") & ", pa.RefStartDate), '+' || IFNULL(pa.FrequencyToChange, 0) || ' days') AS DueDate, pa.Quantity, NULL AS DateAssigned " &
+               "CAST(DATEADD(day, ISNULL(pa.FrequencyToChange, 0), ISNULL(" & String.Format(sLast, "pw.RoomID = rm.RoomID") & ", pa.RefStartDate)) AS date) AS DueDate, pa.Quantity, NULL AS DateAssigned " &
                "FROM [MaintPreventativeAssignment] pa JOIN [MaintPreventativeItem] pi ON pi.PreventativeItemID = pa.PreventativeItemID " &
                "JOIN [Room] rm ON rm.RoomTypeID = pa.RoomTypeID JOIN [RoomTypeConfig] rt ON rt.RoomTypeID = pa.RoomTypeID " &
                "UNION ALL " &
                "SELECT pa.PAssignmentID, pa.PreventativeItemID, pi.Description, NULL, NULL, NULL, NULL, ca.CommonAreaCodeID, ca.CommonAreaCode, ca.Description, pa.FrequencyToChange, " &
-               "date(IFNULL(" & String.Format(sLast, "pw.CommonAreaCodeID = ca.CommonAreaCodeID") & ", pa.RefStartDate), '+' || IFNULL(pa.FrequencyToChange, 0) || ' days'), pa.Quantity, NULL " &
+               "CAST(DATEADD(day, ISNULL(pa.FrequencyToChange, 0), ISNULL(" & String.Format(sLast, "pw.CommonAreaCodeID = ca.CommonAreaCodeID") & ", pa.RefStartDate)) AS date), pa.Quantity, NULL " &
                "FROM [MaintPreventativeAssignment] pa JOIN [MaintPreventativeItem] pi ON pi.PreventativeItemID = pa.PreventativeItemID " &
                "JOIN [MaintCommonArea] ca ON ca.CommonAreaCodeID = pa.CommonAreaCodeID) d"
     End Function
 
     ''' <summary>The preventative jobs of rooms that fall due in the sixty days from dStart.</summary>
     Public Function MaintSixtyDayFC_Rooms(ByVal dStart As Date) As DataTable
-        Return Management.ReadDT(PreventativeDueSQL() & " WHERE d.RoomID IS NOT NULL AND d.DueDate >= @From AND d.DueDate < @To ORDER BY d.DueDate, d.RoomNumber",
+        Return Management.ReadDT(PreventativeDueSQL() & " WHERE d.RoomID IS NOT NULL AND d.DueDate >= CAST(@From AS date) AND d.DueDate < CAST(@To AS date) ORDER BY d.DueDate, d.RoomNumber",
                                  "MaintSixtyDayFC_Rooms", P("@From", Day(dStart)), P("@To", Day(dStart.AddDays(60))))
     End Function
 
     ''' <summary>The preventative jobs of common areas that fall due in the sixty days from dStart.</summary>
     Public Function MaintSixtyDayFC_CommonArea(ByVal dStart As Date) As DataTable
-        Return Management.ReadDT(PreventativeDueSQL() & " WHERE d.CommonAreaCodeID IS NOT NULL AND d.DueDate >= @From AND d.DueDate < @To ORDER BY d.DueDate, d.CommonArea",
+        Return Management.ReadDT(PreventativeDueSQL() & " WHERE d.CommonAreaCodeID IS NOT NULL AND d.DueDate >= CAST(@From AS date) AND d.DueDate < CAST(@To AS date) ORDER BY d.DueDate, d.CommonArea",
                                  "MaintSixtyDayFC_CommonArea", P("@From", Day(dStart)), P("@To", Day(dStart.AddDays(60))))
     End Function
 #End Region

@@ -43,7 +43,7 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>Whether the reservation of the sub-folio was prepaid through the central reservation system.</summary>
     Public Shared Function IsCRSPrePaid(ByVal iResSubFolioID As Integer) As Boolean
-        Return ScalarInt("SELECT IFNULL(R.CRS_PREPAID, 0) FROM Reservation R JOIN ReservationSubFolio S ON S.ResID = R.ResID WHERE S.ResSubFolioID = @ID", P("@ID", iResSubFolioID)) <> 0
+        Return ScalarInt("SELECT ISNULL(R.CRS_PREPAID, 0) FROM Reservation R JOIN ReservationSubFolio S ON S.ResID = R.ResID WHERE S.ResSubFolioID = @ID", P("@ID", iResSubFolioID)) <> 0
     End Function
 
     ''' <summary>How the reservation's confirmation is sent (ConPrefID: 1 print, 2 e-mail; 0 when none is set).</summary>
@@ -107,14 +107,20 @@ End Namespace
 
 Partial Public Module Reports
 
-    ''' <summary>The confirmation letter's header of a reservation booked through the central reservation system.</summary>
+    ''' <summary>The confirmation letter's header of a reservation booked through the central reservation system (one with a central confirmation number).</summary>
     Public Function RegConfirmHeaderCentralResOnly(ByVal iResSubFolioID As Integer) As DataTable
-        Return Proc("usp_VM_RegConfirmHeaderCentralResOnly", "@ResSubFolioID", iResSubFolioID)
+        Dim dt As DataTable = RegConfirmHeader(iResSubFolioID, 1)
+        dt.TableName = "usp_VM_RegConfirmHeaderCentralResOnly"
+        For Each r As DataRow In dt.Select("ISNULL(CentralConfNumber, '') = ''")
+            r.Delete()
+        Next
+        dt.AcceptChanges()
+        Return dt
     End Function
 
-    ''' <summary>The sub-folios of the central reservation system's bookings whose confirmation letters print on the run date.</summary>
+    ''' <summary>The main folios of the central reservation system's guaranteed and held bookings made on the run date, whose confirmation letters print.</summary>
     Public Function BatchConfListCentralResOnly(ByVal dRunDate As Date) As DataTable
-        Return Proc("usp_VM_BatchConfListCentralResOnly", "@RunDate", dRunDate)
+        Return ConfirmationFolios("usp_VM_BatchConfListCentralResOnly", "ISNULL(R.CentralConfNumber, '') <> '' AND CAST(R.DateMade AS date) = CAST(@RunDate AS date)", Param("@RunDate", dRunDate.Date))
     End Function
 
 End Module
@@ -140,53 +146,58 @@ End Class
 
 Partial Public NotInheritable Class RoomRack
 
-    ''' <summary>
-    ''' The rows of the printed room rack (FroRoomRackReport) from the database's procedure: the
-    ''' rooms of the room type (0 all) carrying iFilterCount qualifiers of sFilter, joined by
-    ''' sOperator (AND every one, OR any), in the order sOrderBy.
-    ''' </summary>
-    Public Shared Function GetRoomRackReport(ByVal iRoomTypeID As Integer, ByVal iFilterCount As Integer, ByVal sFilter As String, ByVal sOperator As String, ByVal sOrderBy As String) As DataTable
-        Return SQLServer.ExecSPReturnDT("usp_VM_GetRoomRackReport", {New SqlParameter("@RoomTypeID", iRoomTypeID), New SqlParameter("@FilterCount", iFilterCount),
-                                                                    New SqlParameter("@Filter", sFilter), New SqlParameter("@Operator", sOperator), New SqlParameter("@OrderBy", sOrderBy)}, "RoomRack")
-    End Function
-
-End Class
-
-Partial Public NotInheritable Class Reservation
-
-    ''' <summary>
-    ''' The availability report's rows (FroResRmAvail, "RoomAva") from the database's procedure:
-    ''' the fourteen nights from dStart by room type, with the totals rows (IncludeInOcc TOTAL
-    ''' AVAIL, TOTAL OOO, TOTAL AUX).
-    ''' </summary>
-    Public Shared Function GetRoomAvailability(ByVal dStart As Date) As DataSet
-        Return SQLServer.ExecSPReturnDS("usp_VM_GetRoomAvailability", {New SqlParameter("@StartDate", dStart)}, "RoomAva")
-    End Function
-
-End Class
-
-Partial Public NotInheritable Class RoomRack
-
     ' The state of each room on the accounting date: OOS out of service (or out of order), DUE a
     ' checked-in guest leaving that day (or late), IN a checked-in guest, OUT vacant; RoomBlock 3
     ' when no reservation arriving that day is blocked to the room, else 1; the day's maid
     ' assignment (MaidAssigned the maid's name, MaidTimeIn, MaidInRoom while timed in and not out).
     Private Const RACK_STATUS As String =
-        "CASE WHEN IFNULL(Room.OutOfService, 0) <> 0 OR Room.HskpStatus = 4 THEN 'OOS' " &
-        "WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND date(R.DepartureDate) <= date(@D)) THEN 'DUE' " &
-        "WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1) THEN 'IN' ELSE 'OUT' END AS RoomStatus"
+        "CASE WHEN ISNULL(Room.OutOfService, 0) <> 0 OR Room.HskpStatus = 4 THEN 'OOS' " &
+        "WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND CAST(R.DepartureDate AS date) <= CAST(@D AS date)) THEN 'DUE' " &
+        "WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1) THEN 'IN' ELSE 'OUT' END"
     Private Const RACK_BLOCK As String =
-        "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID IN (3, 4) AND date(R.ArrivalDate) = date(@D)) THEN 1 ELSE 3 END AS RoomBlock"
+        "CASE WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID IN (3, 4) AND CAST(R.ArrivalDate AS date) = CAST(@D AS date)) THEN 1 ELSE 3 END AS RoomBlock"
     Private Const RACK_MAID As String =
         "CASE WHEN MA.MaidTimeIn IS NOT NULL AND MA.MaidTimeOut IS NULL THEN 1 ELSE 0 END AS MaidInRoom, M.Name AS MaidAssigned, MA.MaidTimeIn"
     Private Const RACK_FROM As String =
         " FROM Room LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = Room.RoomTypeID " &
-        "LEFT JOIN HSKPMaidAssignment MA ON MA.MaidAssignmentID = (SELECT A.MaidAssignmentID FROM HSKPMaidAssignment A WHERE A.RoomID = Room.RoomID AND date(A.AssignDate) = date(@D) ORDER BY A.MaidAssignmentID DESC LIMIT 1) " &
+        "LEFT JOIN HSKPMaidAssignment MA ON MA.MaidAssignmentID = (SELECT MAX(A.MaidAssignmentID) FROM HSKPMaidAssignment A WHERE A.RoomID = Room.RoomID AND CAST(A.AssignDate AS date) = CAST(@D AS date)) " &
         "LEFT JOIN vw_VM_HSKPMaid M ON M.EmployeeID = MA.MaidID WHERE (@RT = 0 OR Room.RoomTypeID = @RT)"
 
+    ''' <summary>The room's qualifier of rank iIndex (0 the first), its qualifiers in the order of their descriptions; "" when it has fewer.</summary>
     Private Shared Function RackQualifier(ByVal iIndex As Integer) As String
-        Return "IFNULL((SELECT QT.Description FROM RoomQualifier RQ JOIN RoomQualifierType QT ON QT.QualifierTypeID = RQ.QualifierTypeID WHERE RQ.RoomID = Room.RoomID " &
-               "ORDER BY QT.Description LIMIT 1 OFFSET " & iIndex.ToString & "), '') AS Qualifier" & (iIndex + 1).ToString
+        Return "ISNULL((SELECT MIN(QT.Description) FROM RoomQualifier RQ JOIN RoomQualifierType QT ON QT.QualifierTypeID = RQ.QualifierTypeID WHERE RQ.RoomID = Room.RoomID " &
+               "AND (SELECT COUNT(*) FROM RoomQualifier RQ2 JOIN RoomQualifierType QT2 ON QT2.QualifierTypeID = RQ2.QualifierTypeID WHERE RQ2.RoomID = Room.RoomID AND QT2.Description < QT.Description) = " &
+               iIndex.ToString & "), '') AS Qualifier" & (iIndex + 1).ToString
+    End Function
+
+    ''' <summary>
+    ''' The rows of the printed room rack (FroRoomRackReport) on the accounting date: each room of
+    ''' the room type (0 all) with its type, RoomStatus (Out vacant, In occupied, Due leaving, Oos
+    ''' out of service), Condition (Clean, Dirty, C &amp; Inspd, OOO), RoomBlock (1 blocked to a
+    ''' reservation arriving that day, else 3), its guest and stay, its qualifiers and maid. sFilter
+    ''' is the screen's: the qualifiers chosen ("QualifierTypeID In (…)": sOperator AND keeps the
+    ''' rooms having every one, OR those having any) and/or a condition on RoomStatus, Condition
+    ''' and RoomBlock; sOrderBy the screen's order.
+    ''' </summary>
+    Public Shared Function GetRoomRackReport(ByVal iRoomTypeID As Integer, ByVal iFilterCount As Integer, ByVal sFilter As String, ByVal sOperator As String, ByVal sOrderBy As String) As DataTable
+        Dim sGuest As String = " FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 ORDER BY R.ArrivalDate DESC)"
+        Dim sSQL As String = "SELECT Room.RoomID, Room.RoomNumber, T.RoomType, Room.RoomTypeID, T.Description AS RoomTypeDescription, " &
+            "CASE " & RACK_STATUS & " WHEN 'OOS' THEN 'Oos' WHEN 'DUE' THEN 'Due' WHEN 'IN' THEN 'In' ELSE 'Out' END AS RoomStatus, Room.HskpStatus, " &
+            "CASE Room.HskpStatus WHEN 1 THEN 'Clean' WHEN 2 THEN 'Dirty' WHEN 3 THEN 'C & Inspd' WHEN 4 THEN 'OOO' ELSE '' END AS Condition, " & RACK_BLOCK & ", " &
+            "(SELECT TOP 1 R.ResID" & sGuest & " AS ResID, (SELECT TOP 1 (SELECT RTRIM(ISNULL(G.LastName, '')) + ', ' + RTRIM(ISNULL(G.FirstName, '')) FROM GuestHistory G WHERE G.GuestHistoryID = R.GuestHistoryID)" &
+            sGuest & " AS GuestName, (SELECT TOP 1 R.ArrivalDate" & sGuest & " AS ArrivalDate, (SELECT TOP 1 R.DepartureDate" & sGuest & " AS DepartureDate, " &
+            RackQualifier(0) & ", " & RackQualifier(1) & ", " & RackQualifier(2) & ", " & RACK_MAID & RACK_FROM
+        Dim sCondition As String = Trim(sFilter & "")
+        Dim mQual As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(sCondition, "QualifierTypeID\s+In\s*\(([^)]*)\)", Text.RegularExpressions.RegexOptions.IgnoreCase)
+        If mQual.Success Then
+            Dim iChosen As Integer = mQual.Groups(1).Value.Split(","c).Count(Function(s) Trim(s) <> "")
+            sSQL &= " AND (SELECT COUNT(DISTINCT RQ.QualifierTypeID) FROM RoomQualifier RQ WHERE RQ.RoomID = Room.RoomID AND RQ." & mQual.Value & ") " &
+                    If(Trim(sOperator & "").ToUpper = "OR", ">= 1", "= " & iChosen.ToString)
+            sCondition = sCondition.Remove(mQual.Index, mQual.Length)
+        End If
+        sCondition = Text.RegularExpressions.Regex.Replace(Trim(sCondition), "^(WHERE|AND)\s+", "", Text.RegularExpressions.RegexOptions.IgnoreCase)
+        sSQL = "SELECT * FROM (" & sSQL & ") AS X" & If(Trim(sCondition) = "", "", " WHERE (" & sCondition & ")") & " ORDER BY " & If(Trim(sOrderBy & "") = "", "RoomNumber", sOrderBy)
+        Return QueryDT(sSQL, "RoomRack", P("@D", Utility.AccountingTimeStamp().Date), P("@RT", iRoomTypeID))
     End Function
 
     ''' <summary>
@@ -199,14 +210,14 @@ Partial Public NotInheritable Class RoomRack
     ''' one, OR those having any; sOrderBy is the caller's order.
     ''' </summary>
     Public Shared Function GetRoomRackExpanded(ByVal iRoomTypeID As Integer, ByVal iFilterCount As Integer, ByVal sFilter As String, ByVal sOperator As String, ByVal sOrderBy As String) As DataTable
-        Dim sSQL As String = "SELECT Room.RoomID, Room.RoomNumber, '' AS Cond, Room.HskpStatus, " & RACK_STATUS & ", T.RoomType, Room.RoomTypeID, " & RACK_BLOCK &
+        Dim sSQL As String = "SELECT Room.RoomID, Room.RoomNumber, '' AS Cond, Room.HskpStatus, " & RACK_STATUS & " AS RoomStatus, T.RoomType, Room.RoomTypeID, " & RACK_BLOCK &
                              ", NULL AS Conn1, NULL AS Conn2, " & RackQualifier(0) & ", " & RackQualifier(1) & ", " & RackQualifier(2) & ", '' AS Details, '' AS Pic, " & RACK_MAID & RACK_FROM
         If iFilterCount > 0 AndAlso Trim(sFilter & "") <> "" Then
             sSQL &= " AND (SELECT COUNT(*) FROM RoomQualifier WHERE RoomQualifier.RoomID = Room.RoomID AND " & sFilter & ") " &
                     If(Trim(sOperator).ToUpper = "AND", "= " & iFilterCount.ToString, ">= 1")
         End If
         sSQL &= " ORDER BY " & If(Trim(sOrderBy & "") = "", "RoomNumber", sOrderBy)
-        Return QueryDT(sSQL, "RoomRackExpanded", P("@D", SqlDate(Utility.AccountingTimeStamp().Date)), P("@RT", iRoomTypeID))
+        Return QueryDT(sSQL, "RoomRackExpanded", P("@D", Utility.AccountingTimeStamp().Date), P("@RT", iRoomTypeID))
     End Function
 
     ''' <summary>
@@ -222,14 +233,107 @@ Partial Public NotInheritable Class RoomRack
         For Each i As Integer In {iQual1ID, iQual2ID, iQual3ID, iQual4ID}
             If i > 0 AndAlso Not lstQual.Contains(i) Then lstQual.Add(i)
         Next
-        Dim sSQL As String = "SELECT Room.RoomID, Room.RoomNumber, T.RoomType, " & RACK_STATUS & ", Room.HskpStatus, " & RACK_BLOCK & ", " & RACK_MAID & RACK_FROM
+        Dim sSQL As String = "SELECT Room.RoomID, Room.RoomNumber, T.RoomType, " & RACK_STATUS & " AS RoomStatus, Room.HskpStatus, " & RACK_BLOCK & ", " & RACK_MAID & RACK_FROM
         If lstQual.Count > 0 Then
             sSQL &= " AND (SELECT COUNT(*) FROM RoomQualifier WHERE RoomQualifier.RoomID = Room.RoomID AND QualifierTypeID IN (@Q1, @Q2, @Q3, @Q4)) " &
                     If(iFilterExclusive = 1, "= " & lstQual.Count.ToString, ">= 1")
         End If
         sSQL &= If(iSortBy = 4, " ORDER BY T.RoomType, Room.RoomNumber", " ORDER BY Room.RoomNumber")
-        Return QueryDT(sSQL, "RoomRackSummary", P("@D", SqlDate(Utility.AccountingTimeStamp().Date)), P("@RT", iRoomTypeID),
+        Return QueryDT(sSQL, "RoomRackSummary", P("@D", Utility.AccountingTimeStamp().Date), P("@RT", iRoomTypeID),
                        P("@Q1", iQual1ID), P("@Q2", iQual2ID), P("@Q3", iQual3ID), P("@Q4", iQual4ID))
+    End Function
+
+End Class
+
+Partial Public NotInheritable Class Reservation
+
+    ''' <summary>
+    ''' The availability report's rows (FroResRmAvail, "RoomAva") for the fourteen nights from
+    ''' dStart, Day1 to Day14 (Date1 to Date14 the nights): for each room type its rooms free
+    ''' (IncludeInOcc "TOTAL AVAIL"; "TOTAL AUX" for a type not counted in the occupancy), each
+    ''' night its rooms not out of service or blocked less those sold (checked in, guaranteed, on
+    ''' hold); under it a row a group with rooms of the type still allocated and not picked up
+    ''' ("GROUP", GroupName); then the rooms out of order ("TOTAL OOO") and the free rooms of the
+    ''' counted types together ("TOTAL AVAIL", RoomTypeID 0).
+    ''' </summary>
+    Public Shared Function GetRoomAvailability(ByVal dStart As Date) As DataSet
+        Const Nights As Integer = 14
+        Dim dt As New DataTable("RoomAva")
+        dt.Columns.Add("RoomTypeID", GetType(Integer))
+        dt.Columns.Add("RoomType", GetType(String))
+        dt.Columns.Add("Description", GetType(String))
+        dt.Columns.Add("IncludeInOcc", GetType(String))
+        dt.Columns.Add("GroupName", GetType(String))
+        For i As Integer = 1 To Nights
+            dt.Columns.Add("Day" & i, GetType(Integer))
+        Next
+        For i As Integer = 1 To Nights
+            dt.Columns.Add("Date" & i, GetType(Date))
+        Next
+        Dim aTotal(Nights - 1) As Integer
+        Dim aOOO(Nights - 1) As Integer
+        Dim lstAux As New List(Of DataRow)
+        For Each rType As DataRow In QueryDT("SELECT RoomTypeID, RoomType, Description, IncludeInOcc FROM RoomTypeConfig ORDER BY RoomType", "RoomTypeConfig").Rows
+            Dim iType As Integer = CInt(rType("RoomTypeID"))
+            Dim bCounted As Boolean = CBool(rType("IncludeInOcc"))
+            Dim r As DataRow = AvailRow(dt, iType, rType("RoomType"), rType("Description"), If(bCounted, "TOTAL AVAIL", "TOTAL AUX"), "", dStart)
+            For i As Integer = 0 To Nights - 1
+                Dim d As Date = dStart.Date.AddDays(i)
+                Dim iOut As Integer = ScalarInt("SELECT COUNT(*) FROM Room Rm WHERE Rm.RoomTypeID = @RT AND (Rm.OutOfService = 1 OR EXISTS (SELECT 1 FROM MaintRoomBlock B " &
+                                                "WHERE B.RoomID = Rm.RoomID AND CAST(B.BlockDate AS date) = CAST(@D AS date)))", P("@RT", iType), P("@D", d))
+                Dim iFree As Integer = ScalarInt("SELECT COUNT(*) FROM Room WHERE RoomTypeID = @RT", P("@RT", iType)) - iOut - RoomsSold(iType, d)
+                r("Day" & (i + 1)) = iFree
+                If bCounted Then aTotal(i) += iFree
+                aOOO(i) += iOut
+            Next
+            If Not bCounted Then
+                lstAux.Add(r)
+                Continue For
+            End If
+            dt.Rows.Add(r)
+            For Each rGroup As DataRow In QueryDT("SELECT DISTINCT GA.GroupAllocationID, GA.GroupName FROM GroupAllocationDetail D JOIN GroupAllocation GA ON GA.GroupAllocationID = D.GroupID " &
+                                                  "WHERE D.RoomTypeID = @RT AND ISNULL(GA.ResStatusID, 0) <> 5 AND D.NumberRoomsAllocated > 0 AND CAST(D.DateReserved AS date) >= CAST(@From AS date) " &
+                                                  "AND CAST(D.DateReserved AS date) < CAST(@To AS date) ORDER BY GA.GroupName", "Groups",
+                                                  P("@RT", iType), P("@From", dStart.Date), P("@To", dStart.Date.AddDays(Nights))).Rows
+                Dim rG As DataRow = AvailRow(dt, iType, rType("RoomType"), rType("Description"), "GROUP", rGroup("GroupName"), dStart)
+                For i As Integer = 0 To Nights - 1
+                    rG("Day" & (i + 1)) = ScalarInt("SELECT CASE WHEN A.Allocated > A.PickedUp THEN A.Allocated - A.PickedUp ELSE 0 END FROM (SELECT " &
+                        "(SELECT ISNULL(SUM(D.NumberRoomsAllocated), 0) FROM GroupAllocationDetail D WHERE D.GroupID = @G AND D.RoomTypeID = @RT AND CAST(D.DateReserved AS date) = CAST(@D AS date)) AS Allocated, " &
+                        "(SELECT COUNT(*) FROM Reservation R WHERE R.GroupID = @G AND R.RoomTypeID = @RT AND R.ResStatusID IN " & ACTIVE_STATUS &
+                        " AND CAST(R.ArrivalDate AS date) <= CAST(@D AS date) AND CAST(R.DepartureDate AS date) > CAST(@D AS date)) AS PickedUp) AS A",
+                        P("@G", rGroup("GroupAllocationID")), P("@RT", iType), P("@D", dStart.Date.AddDays(i)))
+                Next
+                dt.Rows.Add(rG)
+            Next
+        Next
+        Dim rOOO As DataRow = AvailRow(dt, 0, "OOO", "Out of order", "TOTAL OOO", "", dStart)
+        Dim rTotal As DataRow = AvailRow(dt, 0, "TOTAL", "Total available", "TOTAL AVAIL", "", dStart)
+        For i As Integer = 0 To Nights - 1
+            rOOO("Day" & (i + 1)) = aOOO(i)
+            rTotal("Day" & (i + 1)) = aTotal(i)
+        Next
+        dt.Rows.Add(rOOO)
+        dt.Rows.Add(rTotal)
+        For Each r As DataRow In lstAux
+            dt.Rows.Add(r)
+        Next
+        Dim ds As New DataSet
+        ds.Tables.Add(dt)
+        Return ds
+    End Function
+
+    Private Shared Function AvailRow(ByVal dt As DataTable, ByVal iRoomTypeID As Integer, ByVal oRoomType As Object, ByVal oDescription As Object, ByVal sIncludeInOcc As String,
+                                     ByVal oGroupName As Object, ByVal dStart As Date) As DataRow
+        Dim r As DataRow = dt.NewRow
+        r("RoomTypeID") = iRoomTypeID
+        r("RoomType") = oRoomType
+        r("Description") = oDescription
+        r("IncludeInOcc") = sIncludeInOcc
+        r("GroupName") = oGroupName
+        For i As Integer = 1 To 14
+            r("Date" & i) = dStart.Date.AddDays(i - 1)
+        Next
+        Return r
     End Function
 
 End Class
