@@ -3936,8 +3936,48 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     GroupID int NULL
 );
 
+-- The TwoWay set-up comparison with the CRS (TwoWay.GetTWRateHeaderData): a rate level's code in the program (LVL and
+-- the level) and the rate level of a discount code.
+ALTER TABLE RateLevel ADD COLUMN CodeVM nvarchar(10) NULL;
+ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
+
+-- The internet charges provider the setup screen lists (device 7, Internet Access/Charges): the HTNG 2008A interface of 005.
+INSERT INTO DeviceInterface_IC (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 7, 'HTNG 2008A', 0);
+
+-- What the database's procedures and functions (DatabaseObjects) read that no table above holds: source code categories, market segments, travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
+CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (
+    ID INTEGER PRIMARY KEY,
+    Code nvarchar(10) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS SalesMarketSegment (
+    MarketSegID INTEGER PRIMARY KEY,
+    MarketSegment nvarchar(10) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL,
+    SegmentActive bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS TravelAgentStatistic (
+    TravelAgentStatisticID INTEGER PRIMARY KEY,
+    TravelAgentID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    CurrentYearNights int NOT NULL DEFAULT 0,
+    CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearNights int NOT NULL DEFAULT 0,
+    LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TW_GNRSync (
+    TW_GNRSyncID INTEGER PRIMARY KEY,
+    CentralConfNumber nvarchar(50) NOT NULL DEFAULT '',
+    LocalConf int NULL,
+    LocalLeg nvarchar(10) NULL
+);
+ALTER TABLE SystemParam ADD COLUMN merch_id nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
+
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
--- drop-offs of a folio, the market segments and referral codes of the sales statistics, the
+-- drop-offs of a folio, the referral codes of the sales statistics, the
 -- central reservation interfaces a reservation came through, how a posting was made
 -- (AutoPostType: 0 by hand, 1 by the program) and the general ledger accounts of an accounting
 -- code (GL1 debited and GL2 credited by a charge).
@@ -3950,12 +3990,6 @@ CREATE TABLE IF NOT EXISTS AirportSchedule (
     Airline nvarchar(50) NULL,
     FlightNo nvarchar(20) NULL,
     Airport nvarchar(50) NULL
-);
-CREATE TABLE IF NOT EXISTS SalesMarketSegment (
-    MarketSegID INTEGER PRIMARY KEY,
-    MarketSegment nvarchar(20) NOT NULL,
-    Description nvarchar(50) NULL,
-    SegmentActive bit NOT NULL DEFAULT 1
 );
 CREATE TABLE IF NOT EXISTS SalesReferralCode (
     ReferralCodeID INTEGER PRIMARY KEY,
