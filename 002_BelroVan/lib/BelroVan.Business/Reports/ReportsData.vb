@@ -1299,14 +1299,12 @@ Partial Public Module Reports
 
     ''' <summary>The Italian statistics of dDate by the guests' country: the guests who arrived, left and stayed (Presences) that night.</summary>
     Public Function ItalyStatReport(ByVal dDate As Date) As DataTable
-        Dim sCountry As String = "ISNULL(" & CountryName("G.CountryID", "G.Country") & ", '')"
-        Const sGuests As String = "R.NumAdults + ISNULL(R.NumKids, 0)"
-        Return Query("usp_VM_ItalyStatReport", "SELECT " & sCountry & " AS Country, " &
-            "SUM(CASE WHEN CAST(R.ArrivalDate AS date) = CAST(@A AS date) THEN " & sGuests & " ELSE 0 END) AS Arrivals, " &
-            "SUM(CASE WHEN CAST(R.DepartureDate AS date) = CAST(@A AS date) THEN " & sGuests & " ELSE 0 END) AS Departures, " &
-            "SUM(CASE WHEN CAST(R.ArrivalDate AS date) <= CAST(@A AS date) AND CAST(R.DepartureDate AS date) > CAST(@A AS date) THEN " & sGuests & " ELSE 0 END) AS Presences " &
+        Return Query("usp_VM_ItalyStatReport", "SELECT X.Country, SUM(CASE WHEN CAST(X.ArrivalDate AS date) = CAST(@A AS date) THEN X.Guests ELSE 0 END) AS Arrivals, " &
+            "SUM(CASE WHEN CAST(X.DepartureDate AS date) = CAST(@A AS date) THEN X.Guests ELSE 0 END) AS Departures, " &
+            "SUM(CASE WHEN CAST(X.ArrivalDate AS date) <= CAST(@A AS date) AND CAST(X.DepartureDate AS date) > CAST(@A AS date) THEN X.Guests ELSE 0 END) AS Presences " &
+            "FROM (SELECT ISNULL(" & CountryName("G.CountryID", "G.Country") & ", '') AS Country, R.ArrivalDate, R.DepartureDate, R.NumAdults + ISNULL(R.NumKids, 0) AS Guests " &
             "FROM Reservation R LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID WHERE R.ResStatusID IN (1, 2) AND R.NoShow = 0 " &
-            "AND CAST(R.ArrivalDate AS date) <= CAST(@A AS date) AND CAST(R.DepartureDate AS date) >= CAST(@A AS date) GROUP BY " & sCountry & " ORDER BY Country", Param("@A", dDate.Date))
+            "AND CAST(R.ArrivalDate AS date) <= CAST(@A AS date) AND CAST(R.DepartureDate AS date) >= CAST(@A AS date)) AS X GROUP BY X.Country ORDER BY X.Country", Param("@A", dDate.Date))
     End Function
 
     ''' <summary>The guests in the house or arriving on dDate who chose their elite recognition (LORDATIXEliteRecognition: Choice Snacks or Points), with their tier.</summary>
@@ -1494,10 +1492,10 @@ Partial Public Module Reports
 
     ''' <summary>The rooms of groups allocated on the night @D and not yet picked up by their reservations (of the room type @RT; 0 all).</summary>
     Private Const GROUP_NOT_PICKED_UP As String =
-        "SELECT ISNULL(SUM(CASE WHEN D.NumberRoomsAllocated > (SELECT COUNT(*) FROM Reservation R WHERE R.GroupID = D.GroupID AND R.RoomTypeID = D.RoomTypeID AND R.ResStatusID IN (1, 3, 4) " &
-        "AND CAST(R.ArrivalDate AS date) <= CAST(@D AS date) AND CAST(R.DepartureDate AS date) > CAST(@D AS date)) THEN D.NumberRoomsAllocated - (SELECT COUNT(*) FROM Reservation R WHERE R.GroupID = D.GroupID " &
-        "AND R.RoomTypeID = D.RoomTypeID AND R.ResStatusID IN (1, 3, 4) AND CAST(R.ArrivalDate AS date) <= CAST(@D AS date) AND CAST(R.DepartureDate AS date) > CAST(@D AS date)) ELSE 0 END), 0) " &
-        "FROM GroupAllocationDetail D JOIN GroupAllocation GA ON GA.GroupAllocationID = D.GroupID WHERE ISNULL(GA.ResStatusID, 0) <> 5 AND CAST(D.DateReserved AS date) = CAST(@D AS date) AND (@RT = 0 OR D.RoomTypeID = @RT)"
+        "SELECT ISNULL(SUM(CASE WHEN X.Allocated > X.PickedUp THEN X.Allocated - X.PickedUp ELSE 0 END), 0) FROM (SELECT D.NumberRoomsAllocated AS Allocated, " &
+        "(SELECT COUNT(*) FROM Reservation R WHERE R.GroupID = D.GroupID AND R.RoomTypeID = D.RoomTypeID AND R.ResStatusID IN (1, 3, 4) " &
+        "AND CAST(R.ArrivalDate AS date) <= CAST(@D AS date) AND CAST(R.DepartureDate AS date) > CAST(@D AS date)) AS PickedUp " &
+        "FROM GroupAllocationDetail D JOIN GroupAllocation GA ON GA.GroupAllocationID = D.GroupID WHERE ISNULL(GA.ResStatusID, 0) <> 5 AND CAST(D.DateReserved AS date) = CAST(@D AS date) AND (@RT = 0 OR D.RoomTypeID = @RT)) AS X"
 
     ''' <summary>
     ''' The occupancy forecast of each night from dFrom to dTo (the day sDayOfWeek, 'Sun' …, or
