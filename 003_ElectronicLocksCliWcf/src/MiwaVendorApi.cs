@@ -81,7 +81,12 @@ namespace ElectronicLocks.Cli.Wcf
             writer.Flush();
 
             var bytes = new byte[512];
-            reader.BeginRead(bytes, 0, bytes.Length, null, null).AsyncWaitHandle.WaitOne(TimeSpan.FromMilliseconds(500));
+            // Only data that has come within the wait is read, so that no read is left pending to take the reply
+            // to the next command.
+            if (client.Client.Poll(Convert.ToInt32(TimeSpan.FromMilliseconds(500).TotalMilliseconds) * 1000, SelectMode.SelectRead) && client.Available > 0)
+            {
+                reader.Read(bytes, 0, Math.Min(client.Available, bytes.Length));
+            }
         }
 
         private TcpClient GetTcpClient(TimeSpan? connectionTimeout = null)
