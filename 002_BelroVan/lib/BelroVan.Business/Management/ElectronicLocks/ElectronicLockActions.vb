@@ -1,10 +1,16 @@
 Imports System.Data.SqlClient
 Imports System.IO
+Imports System.Threading.Tasks
 Imports System.Windows.Forms
 Imports System.Xml.Serialization
 Imports BelroVan.Business.Globals
 Imports BelroVan.Shared.Contracts.Forms
 Imports BelroVan.Shared.Services.Common.GeneralStorage.Contracts.ElectronicLocks
+Imports ElectronicLocks.Cli.Wcf
+Imports ElectronicLocks.Cli.Wcf.AssaAbloy
+Imports ElectronicLocks.Common.Cli
+Imports ElectronicLocks.Common.Cli.AssaAbloy
+Imports ElectronicLocks.Common.Cli.MIWA
 Imports ElectronicLocks.Common.Srv
 
 Namespace Front_Office.ElectronicLocks
@@ -59,9 +65,8 @@ Namespace Front_Office.ElectronicLocks
 
     ''' <summary>
     ''' Electronic lock keys: the lock configuration (kept in the database), the checks before a key
-    ''' is made, and the key card calls, which go to the workstation's lock encoder service
-    ''' (IElectronicLockCli). That service's host is not part of this installation, so every call that
-    ''' needs it fails with a notification, and IsPinging reports it as not running. Licensed (LicenseKey.ElectricLocks).
+    ''' is made, and the key card calls, made in this process through the lock encoder client
+    ''' (ElectronicLockCli) on the vendor in use, one session for each key-creation screen.
     ''' </summary>
     Public Class ElectronicLockActions
         Private Const ConfigurationKey As String = "ElectronicLocksConfiguration"
@@ -102,10 +107,11 @@ Namespace Front_Office.ElectronicLocks
             Return ""
         End Function
 
-        ''' <summary>Fails (with the reason) unless electronic locks are licensed and a vendor is set up.</summary>
+        Private Const NoVendor As String = "No electronic lock vendor is set up (Management, Interfaces, Electronic Locks)."
+
+        ''' <summary>Fails (with the reason) unless a vendor is set up.</summary>
         Public Sub AssertIsConfigured()
-            If Not LicenseKey.ElectricLocks Then Throw New CommonValidationException("Electronic locks are not licensed.")
-            If GetVendor() = "" Then Throw New CommonValidationException("No electronic lock vendor is set up (Management, Interfaces, Electronic Locks).")
+            If GetVendor() = "" Then Throw New CommonValidationException(NoVendor)
         End Sub
 #End Region
 
@@ -119,7 +125,7 @@ Namespace Front_Office.ElectronicLocks
 
         ''' <summary>
         ''' Fails (with the reason) unless a key can be made for the reservation: locks set up, the
-        ''' reservation not cancelled or checked out and with a room, and the lock service running.
+        ''' reservation not cancelled or checked out and with a room, and the lock system answering.
         ''' </summary>
         Public Sub AssertCanCreateKey(ByVal iResId As Integer)
             AssertIsConfigured()
@@ -127,7 +133,7 @@ Namespace Front_Office.ElectronicLocks
             Dim iStatus As Integer = CInt(dr("ResStatusID"))
             If iStatus = 2 OrElse iStatus = 5 Then Throw New CommonValidationException("Keys cannot be made for a reservation that is checked out or cancelled.")
             If IsDBNull(dr("RoomNumber")) OrElse CStr(dr("RoomNumber")) = "" Then Throw New CommonValidationException("The reservation has no room assigned.")
-            If Not IsPinging() Then Throw LockServiceNotRunning()
+            If Not IsPinging() Then Throw New CommonNotificationException("The electronic lock system does not answer.")
         End Sub
 
         ''' <summary>Whether keys were already made for the reservation.</summary>
@@ -151,7 +157,7 @@ Namespace Front_Office.ElectronicLocks
         Public Function GetGroupRoomingListKeyItems(ByVal iGroupId As Integer) As List(Of GroupRoomingListKeyItem)
             Dim lst As New List(Of GroupRoomingListKeyItem)
             For Each dr As DataRow In Management.ReadDT("SELECT r.ResID, rm.RoomNumber, g.LastName, g.FirstName, r.ArrivalDate, r.DepartureDate, " &
-                                                        "EXISTS (SELECT 1 FROM [ElectronicLockKey] k WHERE k.ResID = r.ResID) AS IsPreKeyed " &
+                                                        "CASE WHEN EXISTS (SELECT 1 FROM [ElectronicLockKey] k WHERE k.ResID = r.ResID) THEN 1 ELSE 0 END AS IsPreKeyed " &
                                                         "FROM [Reservation] r JOIN [Room] rm ON rm.RoomID = r.RoomID LEFT JOIN [GuestHistory] g ON g.GuestHistoryID = r.GuestHistoryID " &
                                                         "WHERE r.GroupID = @Group AND r.ResStatusID NOT IN (2, 5) ORDER BY rm.RoomNumber", "Reservation", P("@Group", iGroupId)).Rows
                 lst.Add(New GroupRoomingListKeyItem With {.ResId = CInt(dr("ResID")), .RoomNumber = Convert.ToString(dr("RoomNumber")), .LastName = Convert.ToString(dr("LastName")),
@@ -161,57 +167,206 @@ Namespace Front_Office.ElectronicLocks
             Return lst
         End Function
 
-        ''' <summary>The encoders: MIWA's mapped encoders; Assa Abloy's terminals are listed by the lock service.</summary>
+        ''' <summary>
+        ''' The encoders of a key-creation screen, whose lock session starts here, as the lock system
+        ''' lists them; for MIWA, only its mapped encoders where any are mapped.
+        ''' </summary>
         Private Function GetEncoders(ByVal oConfig As ElectronicLocksConfiguration) As List(Of String)
-            If oConfig.MIWA.IsUsed Then Return oConfig.MIWA.EncoderMapping.Select(Function(x) x.EncoderName).ToList()
-            Throw LockServiceNotRunning()
+            Dim oClient As ElectronicLockCli = StartSession(oConfig)
+            Dim oListing As TerminalListingResponseMessage = RunCall(Function() oClient.GetTerminalListing())
+            If Not oListing.Success Then Throw New CommonNotificationException(oListing.ErrorMessage)
+            Dim lstMapped As List(Of String) = oConfig.MIWA.EncoderMapping.Select(Function(x) x.EncoderName.Trim).ToList()
+            If oConfig.MIWA.IsUsed AndAlso lstMapped.Any() Then Return oListing.Termainls.Where(Function(x) lstMapped.Contains(x)).ToList()
+            Return oListing.Termainls
         End Function
 #End Region
 
-#Region "Lock encoder service"
-        Private Const ServiceNotRunning As String = "The electronic lock encoder service is not running on this workstation."
+#Region "Lock encoder client"
+        ''' <summary>The session of the key-creation screen open now (Nothing before the first one).</summary>
+        Private Shared mSession As ElectronicLockCli
+        Private Shared ReadOnly mSessionLock As New Object
 
-        ''' <summary>The failure of a call to the lock encoder service, whose host program is not installed here.</summary>
-        Private Shared Function LockServiceNotRunning() As CommonNotificationException
-            Return New CommonNotificationException(ServiceNotRunning)
+        ''' <summary>Writes the lock client's entries to Logs\ElectronicLocks.log beside the program.</summary>
+        Private Class LockClientLogger
+            Implements ICliLogger
+            Private Shared ReadOnly mFileLock As New Object
+
+            Public Sub Log(ByVal action As String, ByVal message As String, Optional ByVal before As Integer = 0, Optional ByVal after As Integer = 0) Implements ICliLogger.Log
+                SyncLock mFileLock
+                    UtilityLogger.TextLog(action & " " & message, "ElectronicLocks.log")
+                End SyncLock
+            End Sub
+        End Class
+
+        ''' <summary>Runs a call of the lock client on a pool thread and waits for its result, so that its awaits never wait for the screen's thread.</summary>
+        Private Shared Function RunCall(Of T)(ByVal fCall As Func(Of Task(Of T))) As T
+            Return Task.Run(fCall).GetAwaiter().GetResult()
         End Function
 
-        ''' <summary>Whether the lock encoder service answers (the status light of the interface screen): its host is not installed here.</summary>
-        Public Function IsPinging() As Boolean
-            Return False
-        End Function
-
-        ''' <summary>Encodes one key card (through the lock encoder service).</summary>
-        Public Function CreateKey(ByVal oRequest As CreateKeyRequest) As ResponseMessage
-            AssertIsConfigured()
-            Throw LockServiceNotRunning()
-        End Function
-
-        ''' <summary>Waits until the encoder is ready for the next card (through the lock encoder service).</summary>
-        Public Function BlockUntilTerminalReady(ByVal sEncoder As String) As ResponseMessage
-            Throw LockServiceNotRunning()
-        End Function
-
-        ''' <summary>Stops the encoding on the encoder; with no lock service running no encoding runs, so there is none to stop.</summary>
-        Public Sub CancelCreateKeys(ByVal sEncoder As String)
+        Private Shared Sub RunCall(ByVal fCall As Func(Of Task))
+            Task.Run(fCall).GetAwaiter().GetResult()
         End Sub
 
-        ''' <summary>The MIWA terminals that answer at the configured address, listed by the lock service.</summary>
+        ''' <summary>The MIWA terminal's address as the settings screen stores it, "address:port".</summary>
+        Private Shared Function ToMiwaConfig(ByVal oModel As MIWAModel) As MiwaConfig
+            Dim sAddress As String = If(oModel.SocketAddress, "").Trim
+            Dim i As Integer = sAddress.LastIndexOf(":"c)
+            Dim iPort As Integer
+            If i <= 0 OrElse Not Integer.TryParse(sAddress.Substring(i + 1), iPort) Then Throw New CommonValidationException("The MIWA socket address must be written as address:port.")
+            Return New MiwaConfig With {.TcpAddress = sAddress.Substring(0, i), .TcpPort = iPort}
+        End Function
+
+        Private Shared Function ToAssaAbloyConfig(ByVal oModel As AssaAbloyModel) As AssaAbloyConfig
+            Return New AssaAbloyConfig With {.HttpBaseAddress = oModel.HttpAddress, .Username = oModel.Username, .Password = oModel.Password, .EncodingFormat = oModel.EncodingFormat}
+        End Function
+
+        Private Shared Function NewClient() As ElectronicLockCli
+            Dim oLogger As New LockClientLogger
+            Return New ElectronicLockCli(oLogger, New HttpInvoker(oLogger))
+        End Function
+
+        ''' <summary>A lock client with a session opened on the vendor in use.</summary>
+        Private Shared Function StartClient(ByVal oConfig As ElectronicLocksConfiguration) As ElectronicLockCli
+            Dim oClient As ElectronicLockCli = NewClient()
+            If oConfig.MIWA.IsUsed Then
+                Dim oMiwa As MiwaConfig = ToMiwaConfig(oConfig.MIWA)
+                RunCall(Function() oClient.StartMiwaSession(oMiwa))
+            ElseIf oConfig.AssaAbloy.IsUsed Then
+                Dim oAssaAbloy As AssaAbloyConfig = ToAssaAbloyConfig(oConfig.AssaAbloy)
+                RunCall(Function() oClient.StartAssaAbloySession(oAssaAbloy))
+            Else
+                Throw New CommonValidationException(NoVendor)
+            End If
+            Return oClient
+        End Function
+
+        ''' <summary>Starts the session of a key-creation screen; the previous screen's session ends.</summary>
+        Private Shared Function StartSession(ByVal oConfig As ElectronicLocksConfiguration) As ElectronicLockCli
+            SyncLock mSessionLock
+                EndSession()
+                Try
+                    mSession = StartClient(oConfig)
+                Catch ex As Exception When Not TypeOf ex Is CommonValidationException
+                    Throw LockSystemNotReached(ex)
+                End Try
+                Return mSession
+            End SyncLock
+        End Function
+
+        ''' <summary>The open session, or one started from the stored configuration.</summary>
+        Private Function CurrentSession() As ElectronicLockCli
+            SyncLock mSessionLock
+                If mSession IsNot Nothing Then Return mSession
+                Return StartSession(GetElectronicLocksConfiguration())
+            End SyncLock
+        End Function
+
+        Private Shared Sub EndSession()
+            If mSession Is Nothing Then Return
+            Dim oClient As ElectronicLockCli = mSession
+            mSession = Nothing
+            Try
+                RunCall(Function() oClient.EndSession())
+            Catch ex As Exception
+                ' The lock system may have ended it already; the next session does not need it.
+                Call New LockClientLogger().Log("EndSession", ex.Message)
+            End Try
+        End Sub
+
+        Private Shared Function LockSystemNotReached(ByVal ex As Exception) As CommonNotificationException
+            Return New CommonNotificationException("The electronic lock system did not answer: " & ex.Message)
+        End Function
+
+        ''' <summary>Whether the configured vendor's lock system answers (the status light of the interface screen).</summary>
+        Public Function IsPinging() As Boolean
+            Dim oConfig As ElectronicLocksConfiguration = GetElectronicLocksConfiguration()
+            If Not oConfig.MIWA.IsUsed AndAlso Not oConfig.AssaAbloy.IsUsed Then Return False
+            Try
+                Dim oClient As ElectronicLockCli = StartClient(oConfig)
+                RunCall(Function() oClient.EndSession())
+                Return True
+            Catch ex As Exception
+                Return False
+            End Try
+        End Function
+
+        ''' <summary>The lock's own number of a hotel room: MIWA's room mapping where one is set, else the room number.</summary>
+        Private Shared Function LockRoomNumber(ByVal oConfig As ElectronicLocksConfiguration, ByVal sRoomNumber As String) As String
+            If Not oConfig.MIWA.IsUsed Then Return sRoomNumber
+            Dim dt As DataTable = Management.ReadDT("SELECT RoomID FROM [Room] WHERE RoomNumber = @Room", "Room", P("@Room", sRoomNumber))
+            If dt.Rows.Count = 0 Then Return sRoomNumber
+            Dim iRoomId As Integer = CInt(dt.Rows(0)(0))
+            Dim oMapping As MiwaRoomMapping = oConfig.MIWA.RoomMappings.FirstOrDefault(Function(x) x.RoomId = iRoomId AndAlso Not String.IsNullOrWhiteSpace(x.RoomNumber))
+            Return If(oMapping Is Nothing, sRoomNumber, oMapping.RoomNumber.Trim)
+        End Function
+
+        ''' <summary>Encodes one key card for the room, valid until the departure, and records it for the reservation.</summary>
+        Public Function CreateKey(ByVal oRequest As CreateKeyRequest) As ResponseMessage
+            AssertIsConfigured()
+            Dim oCard As New IssueCardRequest With {.Encoder = oRequest.SelectedEncoder, .RoomNumber = LockRoomNumber(GetElectronicLocksConfiguration(), oRequest.RoomNumber),
+                                                    .Expires = oRequest.DepartureDate, .IsDuplicateCard = oRequest.IsDuplicate}
+            Dim oClient As ElectronicLockCli = CurrentSession()
+            Dim oResponse As ResponseMessage = RunCall(Function() oClient.IssueCard(oCard))
+            If oResponse.Success Then
+                Management.Exec("INSERT INTO [ElectronicLockKey] (ResID, RoomNumber, Encoder, IsDuplicate, CreatedDate, EmployeeID) VALUES (@ResID, @Room, @Encoder, @IsDuplicate, @Created, @Employee)",
+                                P("@ResID", oRequest.ResId), P("@Room", oRequest.RoomNumber), P("@Encoder", oRequest.SelectedEncoder), P("@IsDuplicate", oRequest.IsDuplicate),
+                                P("@Created", Date.Now), P("@Employee", VM_EmpLogIn.EmployeeID))
+            End If
+            Return oResponse
+        End Function
+
+        ''' <summary>Waits until the MIWA terminal (its number) is ready for the next card.</summary>
+        Public Function BlockUntilTerminalReady(ByVal sEncoder As String) As ResponseMessage
+            Dim oClient As ElectronicLockCli = CurrentSession()
+            Return RunCall(Function() oClient.BlockUntilTerminalReady(Integer.Parse(sEncoder)))
+        End Function
+
+        ''' <summary>Stops the encoding on the encoder of the open session.</summary>
+        Public Sub CancelCreateKeys(ByVal sEncoder As String)
+            Dim oClient As ElectronicLockCli = mSession
+            If oClient Is Nothing Then Return
+            RunCall(Function() oClient.CancelEncoding(sEncoder))
+        End Sub
+
+        ''' <summary>The MIWA terminals that answer at the socket address as entered.</summary>
         Public Function GetMiwaEncoders(ByVal oConfig As ElectronicLocksConfiguration) As List(Of String)
             If String.IsNullOrEmpty(oConfig.MIWA.SocketAddress) Then Throw New CommonValidationException("Enter the MIWA socket address first.")
-            Throw LockServiceNotRunning()
+            Dim oMiwa As MiwaConfig = ToMiwaConfig(oConfig.MIWA)
+            Dim oClient As ElectronicLockCli = NewClient()
+            Try
+                RunCall(Function() oClient.StartMiwaSession(oMiwa))
+            Catch ex As Exception
+                Throw LockSystemNotReached(ex)
+            End Try
+            Dim oListing As TerminalListingResponseMessage = RunCall(Function() oClient.GetTerminalListing())
+            RunCall(Function() oClient.EndSession())
+            If Not oListing.Success Then Throw New CommonNotificationException(oListing.ErrorMessage)
+            Return oListing.Termainls
         End Function
 
-        ''' <summary>The result of a communication test with the MIWA terminal (through the lock service), as a message.</summary>
+        ''' <summary>The result of a communication test with the MIWA terminal at the socket address as entered, as a message.</summary>
         Public Function TestMiwaCommunication(ByVal oModel As MIWAModel) As String
             If String.IsNullOrEmpty(oModel.SocketAddress) Then Return "Communication failed: no socket address is set."
-            Return "Communication failed: " & ServiceNotRunning
+            Return TestCommunication(New ElectronicLocksConfiguration With {.MIWA = New MIWAModel With {.IsUsed = True, .SocketAddress = oModel.SocketAddress}})
         End Function
 
-        ''' <summary>The result of a communication test with the Assa Abloy server (through the lock service), as a message.</summary>
+        ''' <summary>The result of a communication test with the Assa Abloy server as entered, as a message.</summary>
         Public Function TestAssaAbloyCommunication(ByVal oModel As AssaAbloyModel) As String
             If String.IsNullOrEmpty(oModel.HttpAddress) Then Return "Communication failed: no HTTP address is set."
-            Return "Communication failed: " & ServiceNotRunning
+            Dim oTest As New AssaAbloyModel With {.IsUsed = True, .HttpAddress = oModel.HttpAddress, .Username = oModel.Username, .Password = oModel.Password,
+                                                  .EncodingFormat = oModel.EncodingFormat}
+            Return TestCommunication(New ElectronicLocksConfiguration With {.AssaAbloy = oTest})
+        End Function
+
+        ''' <summary>Opens and ends a session on the vendor of the configuration, as a message.</summary>
+        Private Shared Function TestCommunication(ByVal oConfig As ElectronicLocksConfiguration) As String
+            Try
+                Dim oClient As ElectronicLockCli = StartClient(oConfig)
+                RunCall(Function() oClient.EndSession())
+                Return "Communication succeeded."
+            Catch ex As Exception
+                Return "Communication failed: " & ex.Message
+            End Try
         End Function
 #End Region
 

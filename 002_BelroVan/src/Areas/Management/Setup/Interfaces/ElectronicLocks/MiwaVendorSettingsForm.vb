@@ -120,7 +120,8 @@ Public Class MiwaVendorSettingsForm
                 infrasctructure.Execute(Sub()
                                             Dim listOfEncoders As List(Of String) = actions.GetMiwaEncoders(_config)
 
-                                            availableEncodersGridView.DataSource = New SortableBindingList(Of String)(listOfEncoders)
+                                            ' Bound as strings, the grid would show each one's Length.
+                                            availableEncodersGridView.DataSource = New SortableBindingList(Of MiwaEncoderMapping)(listOfEncoders.Select(Function(x) New MiwaEncoderMapping With {.EncoderName = x}).ToList())
 
                                             availableEncodersGridView.Columns(0).HeaderText = "TerminalId"
                                         End Sub)
