@@ -3935,3 +3935,11 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     EventName nvarchar(100) NULL,
     GroupID int NULL
 );
+
+-- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
+-- catering server's charge recorded as a group activity (so it is recorded once).
+CREATE TABLE IF NOT EXISTS RevMgmtWeather (
+    WeatherDate nvarchar(10) NOT NULL PRIMARY KEY,
+    Forecast nvarchar(100) NULL
+);
+ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;

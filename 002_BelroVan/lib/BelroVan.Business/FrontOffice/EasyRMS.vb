@@ -15,14 +15,38 @@ Public NotInheritable Class EasyRMS
     End Function
 
     ''' <summary>
-    ''' Asks the revenue-management service for the recommendations waiting at its address.
-    ''' Nothing to do when the service is not in use; the service itself is not reachable from
-    ''' this program, so an account in use fails with that message.
+    ''' Asks the revenue-management service (DeviceInterface_RM: its url, signed in with UserID
+    ''' and Password) for the recommendations it has posted and keeps the new ones
+    ''' (RMSRecommendation, by the service's id), not applied yet. The answer is
+    ''' &lt;Recommendations&gt;&lt;Recommendation id type posted from thru discount roomtype tier
+    ''' status nights/&gt;...&lt;/Recommendations&gt; (type 1 BAR, 2 STAY; discount -1 the rack
+    ''' rate; dates yyyy-MM-dd). Nothing to do when the service is not in use.
     ''' </summary>
     Public Shared Sub CheckForUpload()
-        If Not IsRMSActive() Then Exit Sub
-        Dim sUrl As String = ScalarStr("SELECT url FROM DeviceInterface_RM WHERE is_used = 1 ORDER BY INTID")
-        Throw New InvalidOperationException("The revenue management service (" & sUrl & ") is not connected.")
+        Dim dt As DataTable = QueryDT("SELECT url, UserID, Password FROM DeviceInterface_RM WHERE is_used = 1 ORDER BY INTID", "DeviceInterface_RM")
+        If dt.Rows.Count = 0 Then Exit Sub
+        Dim sUrl As String = Trim(dt.Rows(0)("url") & "")
+        If sUrl = "" Then Throw New InvalidOperationException("The revenue management service has no address (DeviceInterface_RM.url).")
+        Dim oRequest As Net.WebRequest = Net.WebRequest.Create(sUrl)
+        oRequest.Timeout = 30000
+        oRequest.Headers(Net.HttpRequestHeader.Authorization) = "Basic " & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(dt.Rows(0)("UserID") & ":" & dt.Rows(0)("Password")))
+        Dim oAnswer As XElement
+        Using oResponse As Net.WebResponse = oRequest.GetResponse()
+            oAnswer = XElement.Load(oResponse.GetResponseStream())
+        End Using
+        For Each x As XElement In oAnswer.Elements("Recommendation")
+            Dim iID As Integer = CInt(x.Attribute("id"))
+            If ScalarInt("SELECT COUNT(*) FROM RMSRecommendation WHERE RecommendationID = @ID", P("@ID", iID)) > 0 Then Continue For
+            FrontOfficeDb.Exec("INSERT INTO RMSRecommendation (RecommendationID, RecommendationTypeID, PostedDate, EffectiveFrom, EffectiveThru, DiscountCodeID, RoomTypeID, TierLevel, StatusID, Nights, Applied) " &
+                               "VALUES (@ID, @Type, @Posted, @From, @Thru, @Disc, @RT, @Tier, @Status, @Nights, 0)",
+                               P("@ID", iID), P("@Type", CInt(x.Attribute("type"))), P("@Posted", Day(x, "posted")), P("@From", Day(x, "from")), P("@Thru", Day(x, "thru")),
+                               P("@Disc", CInt(x.Attribute("discount"))), P("@RT", CInt(x.Attribute("roomtype"))), P("@Tier", CInt(x.Attribute("tier"))),
+                               P("@Status", CInt(x.Attribute("status"))), P("@Nights", CInt(x.Attribute("nights"))))
+        Next
     End Sub
+
+    Private Shared Function Day(ByVal x As XElement, ByVal sName As String) As Date
+        Return Date.ParseExact(CStr(x.Attribute(sName)), "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)
+    End Function
 
 End Class

@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Text
 
 Partial Public Module Globals
 
@@ -113,23 +112,64 @@ Partial Public Module Globals
             Return iSum Mod 10 = 0
         End Function
 
+        ''' <summary>The voice-authorization flag of the request being processed; its answer is raised with it.</summary>
+        Friend Shared VoiceAuth As Boolean
+
         ''' <summary>
         ''' Sends the prepared transaction (function iFunction) to the card interface of the device
-        ''' server and waits up to iWaitMs for the processor's answer, which lands in CC_RawData
-        ''' and is raised through DeviceServer.ShowData. False when no answer came.
+        ''' server and waits up to iWaitMs for the processor's answer: its result line ("AA:123456",
+        ''' "ND:...", ...) lands in CC_RawData, the values it returns in the Ret_ fields, and the
+        ''' line is raised through DeviceServer.ShowData. False when no answer came.
         ''' </summary>
         Public Shared Function ProcessCC(ByVal iFunction As Integer, ByVal bVoiceAuth As Boolean, ByVal iPriority As Integer, ByVal iWaitMs As Integer) As Boolean
-            Dim sb As New StringBuilder
+            VoiceAuth = bVoiceAuth
+            Dim sRequest As String = RequestText()
+            CC_RawData = ""
+            Return DeviceServer.Exchange(iFunction, "CC", sRequest, iWaitMs) IsNot Nothing
+        End Function
+
+        ''' <summary>
+        ''' The request: "Name=value" for each field and property the screens fill (the CC_, CCD_
+        ''' and Ret_ values, the last ones for a reversal or release of an earlier answer) and the
+        ''' card number, joined by "`".
+        ''' </summary>
+        Friend Shared Function RequestText() As String
+            Dim lst As New List(Of String)
             For Each fi As FieldInfo In GetType(CC_Interface).GetFields(BindingFlags.Public Or BindingFlags.Static)
-                If fi.Name.StartsWith("CC") Then sb.Append(fi.Name).Append("=").Append(CStr(fi.GetValue(Nothing))).Append("`")
+                If fi.Name <> "CC_RawData" Then lst.Add(fi.Name & "=" & Text(fi.GetValue(Nothing)))
             Next
             For Each pi As PropertyInfo In GetType(CC_Interface).GetProperties(BindingFlags.Public Or BindingFlags.Static)
-                If pi.Name.StartsWith("CC") AndAlso pi.GetIndexParameters().Length = 0 Then sb.Append(pi.Name).Append("=").Append(CStr(pi.GetValue(Nothing))).Append("`")
+                If pi.GetIndexParameters().Length = 0 Then lst.Add(pi.Name & "=" & Text(pi.GetValue(Nothing)))
             Next
-            sb.Append("CC_CardNum=").Append(mCardNum)
-            Dim sAnswer As String = DeviceServer.Exchange(iFunction, "CC", sb.ToString(), iWaitMs)
-            CC_RawData = If(sAnswer, "")
-            Return sAnswer IsNot Nothing
+            lst.Add("CC_CardNum=" & mCardNum)
+            Return String.Join("`", lst)
+        End Function
+
+        Private Shared Function Text(ByVal o As Object) As String
+            Return Convert.ToString(o, Globalization.CultureInfo.InvariantCulture)
+        End Function
+
+        ''' <summary>
+        ''' Reads a processor's answer: its first line is the result ("XX:" and the code, then any
+        ''' further data), each other line a "Ret_Name=value" the processor returns. The result
+        ''' line is kept in CC_RawData and returned.
+        ''' </summary>
+        Friend Shared Function ReadAnswer(ByVal sAnswer As String) As String
+            Dim aLines() As String = sAnswer.Split(ChrW(10))
+            For i As Integer = 1 To aLines.Length - 1
+                Dim iEq As Integer = aLines(i).IndexOf("="c)
+                If iEq <= 0 OrElse Not aLines(i).StartsWith("Ret_") Then Continue For
+                Dim sName As String = aLines(i).Substring(0, iEq)
+                Dim sValue As String = aLines(i).Substring(iEq + 1).TrimEnd(ChrW(13))
+                Dim fi As FieldInfo = GetType(CC_Interface).GetField(sName, BindingFlags.Public Or BindingFlags.Static)
+                Dim pi As PropertyInfo = GetType(CC_Interface).GetProperty(sName, BindingFlags.Public Or BindingFlags.Static)
+                Dim t As Type = If(fi IsNot Nothing, fi.FieldType, If(pi IsNot Nothing, pi.PropertyType, Nothing))
+                If t Is Nothing OrElse (sValue = "" AndAlso t IsNot GetType(String)) Then Continue For
+                Dim o As Object = Convert.ChangeType(sValue, t, Globalization.CultureInfo.InvariantCulture)
+                If fi IsNot Nothing Then fi.SetValue(Nothing, o) Else pi.SetValue(Nothing, o)
+            Next
+            CC_RawData = aLines(0).TrimEnd(ChrW(13))
+            Return CC_RawData
         End Function
     End Class
 

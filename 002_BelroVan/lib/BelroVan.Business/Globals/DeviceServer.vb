@@ -9,16 +9,19 @@ Partial Public Module Globals
 
     ''' <summary>
     ''' The program's link to the device server, the host program that drives the interfaces
-    ''' (PBX, locks, card processors, central reservation adapters). The server runs on the
-    ''' machine named in DeviceSRV.ServerIP and listens on the port of the setting
-    ''' "BelroVan.DeviceServerPort". A message is "function|adapter|data" followed by Chr(1), in
-    ''' UTF-8; each answer ends the same way and is passed on through ShowData. With no server
-    ''' (or no port set) nothing is sent: isDevActive answers False and the sends return False.
+    ''' (PBX, locks, card processors and the lanes' pin pads, central reservation adapters). The
+    ''' server runs on the machine named in DeviceSRV.ServerIP and listens on the port of the
+    ''' setting "BelroVan.DeviceServerPort". Every message, both ways, is "function|adapter|data"
+    ''' followed by Chr(1), in UTF-8. The server's messages are read as they arrive: an answer that
+    ''' a send waits for (a status, the users) goes back to that send; the messages of the card
+    ''' processor and the pin pads (adapters CC and PAD), and those nothing waits for, are raised
+    ''' as ShowData, on the screens' thread when the link was used from it. With no server (or no
+    ''' port set) nothing is sent: isDevActive answers False and the sends return False.
     ''' </summary>
     Public Class DeviceServer
         Public Const PortSetting As String = "BelroVan.DeviceServerPort"
 
-        ''' <summary>Raised with each answer of the device server.</summary>
+        ''' <summary>Raised with each message of the card processor, the pin pads and the interfaces.</summary>
         Public Shared Event ShowData(ByVal sData As String, ByVal blnVoiceAuth As Boolean)
 
         ''' <summary>True once the link was stopped; probes and sends stop early.</summary>
@@ -26,6 +29,15 @@ Partial Public Module Globals
 
         Private Shared ReadOnly mLock As New Object
         Private Shared mClient As TcpClient
+        Private Shared mContext As SynchronizationContext
+        Private Shared ReadOnly mWaiting As New List(Of Waiter)
+
+        ''' <summary>A send that waits for the next message of its adapter.</summary>
+        Private Class Waiter
+            Public Adapter As String
+            Public Answer As String
+            Public ReadOnly Done As New ManualResetEvent(False)
+        End Class
 
         Private Shared Function ServerRow() As DataRow
             Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT * FROM DeviceSRV", "DeviceSRV")
@@ -55,6 +67,8 @@ Partial Public Module Globals
                 End Try
                 mClient = oClient
                 ShutdownSocket = False
+                Dim oReader As New Thread(AddressOf ReadMessages) With {.IsBackground = True, .Name = "DeviceServer"}
+                oReader.Start(oClient)
                 Return True
             End SyncLock
         End Function
@@ -68,38 +82,114 @@ Partial Public Module Globals
             End SyncLock
         End Sub
 
+        ''' <summary>Reads the server's messages until the link closes; the sends still waiting then get no answer.</summary>
+        Private Shared Sub ReadMessages(ByVal oState As Object)
+            Dim oClient As TcpClient = CType(oState, TcpClient)
+            Dim ms As New MemoryStream
+            Dim buf(4095) As Byte
+            Try
+                Dim oStream As NetworkStream = oClient.GetStream()
+                Dim n As Integer = oStream.Read(buf, 0, buf.Length)
+                While n > 0
+                    For i As Integer = 0 To n - 1
+                        If buf(i) = 1 Then
+                            Dispatch(Encoding.UTF8.GetString(ms.ToArray()))
+                            ms.SetLength(0)
+                        Else
+                            ms.WriteByte(buf(i))
+                        End If
+                    Next
+                    n = oStream.Read(buf, 0, buf.Length)
+                End While
+            Catch
+            End Try
+            SyncLock mLock
+                If mClient Is oClient Then mClient = Nothing
+                For Each w As Waiter In mWaiting
+                    w.Done.Set()
+                Next
+                mWaiting.Clear()
+            End SyncLock
+            oClient.Close()
+        End Sub
+
         ''' <summary>
-        ''' Sends one message and, when iWaitMs &gt; 0, waits that long for the answer, which is
-        ''' also raised as ShowData. Nothing (no answer) when the server cannot be reached.
+        ''' Hands one message of the server on: a card processor's answer is read into CC_Interface
+        ''' first; the send waiting for its adapter gets it; card, pin pad and unasked messages are
+        ''' raised as ShowData.
+        ''' </summary>
+        Private Shared Sub Dispatch(ByVal sMessage As String)
+            Dim a() As String = sMessage.Split(New Char() {"|"c}, 3)
+            Dim sAdapter As String = If(a.Length > 1, a(1), "")
+            Dim sShow As String = If(a.Length > 2, a(2), "")
+            Dim bCard As Boolean = sAdapter = "CC"
+            If bCard Then sShow = CC_Interface.ReadAnswer(sShow)
+            Dim oWaiter As Waiter
+            SyncLock mLock
+                oWaiter = mWaiting.Find(Function(w) w.Adapter = sAdapter)
+                If oWaiter IsNot Nothing Then mWaiting.Remove(oWaiter)
+            End SyncLock
+            If oWaiter Is Nothing OrElse bCard OrElse sAdapter = "PAD" Then
+                Dim bVoice As Boolean = bCard AndAlso CC_Interface.VoiceAuth
+                Dim oContext As SynchronizationContext = mContext
+                If oContext Is Nothing Then
+                    OnShowData(sShow, bVoice)
+                Else
+                    oContext.Post(Sub(o) OnShowData(sShow, bVoice), Nothing)
+                End If
+            End If
+            If oWaiter IsNot Nothing Then
+                oWaiter.Answer = sShow
+                oWaiter.Done.Set()
+            End If
+        End Sub
+
+        Private Shared Sub OnShowData(ByVal sData As String, ByVal bVoice As Boolean)
+            Try
+                RaiseEvent ShowData(sData, bVoice)
+            Catch ex As Exception
+                UtilityLogger.TextLog("Device server message " & sData & ": " & ex.Message, "BelroVan.log")
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Sends one message and, when iWaitMs &gt; 0, waits that long for the next message of the
+        ''' same adapter and returns it (a card processor's answer as its result line). The screens
+        ''' keep answering while a send from their thread waits. Nothing when the server cannot be
+        ''' reached or did not answer in time; "" for a send that does not wait.
         ''' </summary>
         Friend Shared Function Exchange(ByVal iFunction As Integer, ByVal sAdapter As String, ByVal sData As String, ByVal iWaitMs As Integer) As String
             If Not isConnected() Then Return Nothing
-            Dim sAnswer As String = Nothing
+            If TypeOf SynchronizationContext.Current Is WindowsFormsSynchronizationContext Then mContext = SynchronizationContext.Current
+            Dim oWaiter As Waiter = Nothing
             SyncLock mLock
+                If mClient Is Nothing Then Return Nothing
+                If iWaitMs > 0 Then
+                    oWaiter = New Waiter With {.Adapter = sAdapter}
+                    mWaiting.Add(oWaiter)
+                End If
                 Try
-                    Dim oStream As NetworkStream = mClient.GetStream()
                     Dim buf() As Byte = Encoding.UTF8.GetBytes(CStr(iFunction) & "|" & sAdapter & "|" & sData & ChrW(1))
-                    oStream.Write(buf, 0, buf.Length)
-                    If iWaitMs > 0 Then
-                        oStream.ReadTimeout = iWaitMs
-                        Dim ms As New MemoryStream
-                        Dim b As Integer = oStream.ReadByte()
-                        While b >= 0 AndAlso b <> 1
-                            ms.WriteByte(CByte(b))
-                            b = oStream.ReadByte()
-                        End While
-                        sAnswer = Encoding.UTF8.GetString(ms.ToArray())
-                    Else
-                        sAnswer = ""
-                    End If
+                    mClient.GetStream().Write(buf, 0, buf.Length)
                 Catch
                     mClient.Close()
                     mClient = Nothing
+                    If oWaiter IsNot Nothing Then mWaiting.Remove(oWaiter)
                     Return Nothing
                 End Try
             End SyncLock
-            If iWaitMs > 0 Then RaiseEvent ShowData(sAnswer, False)
-            Return sAnswer
+            If oWaiter Is Nothing Then Return ""
+            Dim dEnd As Date = Date.Now.AddMilliseconds(iWaitMs)
+            Do Until oWaiter.Done.WaitOne(If(Application.MessageLoop, 10, iWaitMs))
+                If Date.Now >= dEnd Then
+                    SyncLock mLock
+                        mWaiting.Remove(oWaiter)
+                    End SyncLock
+                    Return Nothing
+                End If
+                If Application.MessageLoop Then Application.DoEvents()
+            Loop
+            Return oWaiter.Answer
         End Function
 
         ''' <summary>Sends a message to the device server itself; False when it cannot be reached.</summary>

@@ -291,7 +291,7 @@ Public NotInheritable Class RevMan
     ''' The revenue data of each day from dStart to dEnd on the days of sDays, from the latest
     ''' report (or every report with bAllReports), with the day's budget occupancy (iBudget 1) or the revenue
     ''' of the same day a year before as CompareValue. Only the system user sees days before the
-    ''' accounting date.
+    ''' accounting date. The Weather column holds the day's forecast (ProcessWeatherDetails).
     ''' </summary>
     Public Shared Function GetRevDetails(ByVal dStart As Date, ByVal dEnd As Date, ByVal sDays As String, ByVal iBudget As Integer, ByVal bAllReports As Boolean, ByVal bSystemUser As Boolean) As DataTable
         If Not bSystemUser Then
@@ -305,7 +305,7 @@ Public NotInheritable Class RevMan
                              "LEFT JOIN [RateTierByDate] t ON date(t.TierDate) = date(d.ProjectedDate) AND t.RoomTypeID = 0 " &
                              "WHERE date(d.ProjectedDate) >= @From AND date(d.ProjectedDate) <= @To AND " & DaysOfWeek("d.ProjectedDate", sDays)
         If Not bAllReports Then sSQL &= " AND d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data])"
-        Return Management.ReadDT(sSQL & " ORDER BY d.ProjectedDate, d.ReportDate", "RevMng_Data", P("@From", Day(dStart)), P("@To", Day(dEnd)))
+        Return WithWeather(Management.ReadDT(sSQL & " ORDER BY d.ProjectedDate, d.ReportDate", "RevMng_Data", P("@From", Day(dStart)), P("@To", Day(dEnd))))
     End Function
 
     ''' <summary>
@@ -362,26 +362,109 @@ Public NotInheritable Class RevMan
 #End Region
 
 #Region "Outside services"
+    ''' <summary>The appSettings keys of the rate shopping and weather services' addresses.</summary>
+    Public Const OTAInsightUrlSetting As String = "OTAInsight.ServiceUrl"
+    Public Const WeatherUrlSetting As String = "RevMan.WeatherServiceUrl"
+
+    ''' <summary>The days ahead that revenue management looks at (general setting Forecastdays, else 14).</summary>
+    Private Shared Function ForecastDays() As Integer
+        Dim iDays As Integer
+        If Not Integer.TryParse(GetRevMgmtParam("Forecastdays"), iDays) OrElse iDays <= 0 Then iDays = 14
+        Return iDays
+    End Function
+
+    ''' <summary>The XML a service answers to a GET of sUrl with the query's name/value pairs.</summary>
+    Private Shared Function GetXml(ByVal sUrl As String, ByVal ParamArray aPairs() As String) As XElement
+        Dim sb As New Text.StringBuilder(sUrl)
+        For i As Integer = 0 To aPairs.Length - 2 Step 2
+            sb.Append(If(i = 0 AndAlso Not sUrl.Contains("?"), "?", "&")).Append(aPairs(i)).Append("=").Append(Uri.EscapeDataString(aPairs(i + 1)))
+        Next
+        Dim oRequest As Net.WebRequest = Net.WebRequest.Create(sb.ToString())
+        oRequest.Timeout = 30000
+        Using oResponse As Net.WebResponse = oRequest.GetResponse()
+            Return XElement.Load(oResponse.GetResponseStream())
+        End Using
+    End Function
+
+    Private Shared Function Setting(ByVal sKey As String) As String
+        Return If(Configuration.ConfigurationManager.AppSettings(sKey), "").Trim()
+    End Function
+
     ''' <summary>
-    ''' Fetches the competitors' rates from the OTA Insight service. With no competitor monitored
-    ''' there is nothing to fetch; otherwise the service, which cannot be reached from here, fails.
+    ''' Fetches the competitors' rates from the OTA Insight rate shopping service (its address
+    ''' the appSettings key OTAInsight.ServiceUrl): the rates of the competitive set (general
+    ''' setting "Comp Set ID") on the channel ("Channel") and of the rate type ("Rate Type") for
+    ''' each day from the accounting date over the forecast days. The answer,
+    ''' &lt;rates&gt;&lt;hotel id name&gt;&lt;rate date value/&gt;...&lt;/hotel&gt;...&lt;/rates&gt;,
+    ''' becomes the hotels (RevMgmtHotels) and the rates of today's report
+    ''' (RevMgmtCompetitorRates, taken again when fetched again). Nothing is fetched while no
+    ''' competitive set is set up.
     ''' </summary>
     Public Shared Sub OTAInsight()
-        If Management.Count("SELECT COUNT(*) FROM [RevMgmtSetupCompetitors] WHERE Monitor = 1") = 0 Then Exit Sub
-        Throw New InvalidOperationException("OTA Insight: the rate shopping service is not connected.")
+        Dim sCompSet As String = GetRevMgmtParam("Comp Set ID")
+        If sCompSet = "" Then Exit Sub
+        Dim sUrl As String = Setting(OTAInsightUrlSetting)
+        If sUrl = "" Then Throw New InvalidOperationException("OTA Insight: the service's address is not set (appSettings " & OTAInsightUrlSetting & ").")
+        Dim dFrom As Date = Utility.AccountingTimeStamp().Date
+        Dim oRates As XElement = GetXml(sUrl, "compsetId", sCompSet, "ota", GetRevMgmtParam("Channel"), "rateType", GetRevMgmtParam("Rate Type"),
+                                        "from", Day(dFrom), "to", Day(dFrom.AddDays(ForecastDays() - 1)))
+        Management.Exec("DELETE FROM [RevMgmtCompetitorRates] WHERE ReportDate = @Report", P("@Report", Day(dFrom)))
+        For Each oHotel As XElement In oRates.Elements("hotel")
+            Dim iHotelID As Integer = CInt(oHotel.Attribute("id"))
+            If Management.Exec("UPDATE [RevMgmtHotels] SET HotelName = @Name WHERE HotelID = @ID", P("@Name", CStr(oHotel.Attribute("name"))), P("@ID", iHotelID)) = 0 Then
+                Management.Exec("INSERT INTO [RevMgmtHotels] (HotelID, HotelName) VALUES (@ID, @Name)", P("@ID", iHotelID), P("@Name", CStr(oHotel.Attribute("name"))))
+            End If
+            For Each oRate As XElement In oHotel.Elements("rate")
+                Management.Exec("INSERT INTO [RevMgmtCompetitorRates] (ReportDate, RateDate, HotelID, RateIndex, Rate) VALUES (@Report, @Date, @Hotel, 0, @Rate)",
+                                P("@Report", Day(dFrom)), P("@Date", CStr(oRate.Attribute("date"))), P("@Hotel", iHotelID),
+                                P("@Rate", Decimal.Parse(CStr(oRate.Attribute("value")), Globalization.CultureInfo.InvariantCulture)))
+            Next
+        Next
     End Sub
 
     ''' <summary>
-    ''' Fetches the weather of the property's area for the revenue details. Fails with
-    ''' RevManWeatherSettingException: without the weather settings, or because the weather service
-    ''' cannot be reached from here.
+    ''' Fetches the weather forecast of the property's area (its ZIP code, PropertyInfo.Zip) for
+    ''' the revenue details from the weather service (the appSettings key
+    ''' RevMan.WeatherServiceUrl), for the forecast days from today. The answer,
+    ''' &lt;weather&gt;&lt;forecast date low high condition/&gt;...&lt;/weather&gt;, is kept by day
+    ''' (RevMgmtWeather) for GetRevDetails. Fails with RevManWeatherSettingException without the
+    ''' ZIP code or the address, or when the service does not answer.
     ''' </summary>
     Public Shared Sub ProcessWeatherDetails(ByVal oAppStarting As Action, ByVal oWait As Action)
         If oWait IsNot Nothing Then oWait()
-        If GetRevMgmtParam("WeatherLocation") = "" Then Throw New RevManWeatherSettingException("The weather location is not set.")
+        Dim dt As DataTable = Management.ReadDT("SELECT Zip FROM [PropertyInfo]", "PropertyInfo")
+        Dim sZip As String = If(dt.Rows.Count = 0, "", Trim(dt.Rows(0)("Zip") & ""))
+        If sZip = "" Then Throw New RevManWeatherSettingException("The property's ZIP code is not set.")
+        Dim sUrl As String = Setting(WeatherUrlSetting)
+        If sUrl = "" Then Throw New RevManWeatherSettingException("The weather service's address is not set (appSettings " & WeatherUrlSetting & ").")
         If oAppStarting IsNot Nothing Then oAppStarting()
-        Throw New RevManWeatherSettingException("The weather service is not connected.")
+        Dim oWeather As XElement
+        Try
+            oWeather = GetXml(sUrl, "location", sZip, "days", CStr(ForecastDays()))
+        Catch ex As Exception When TypeOf ex Is Net.WebException OrElse TypeOf ex Is Xml.XmlException
+            Throw New RevManWeatherSettingException("The weather service did not answer: " & ex.Message)
+        End Try
+        For Each oDay As XElement In oWeather.Elements("forecast")
+            Dim sDay As String = CStr(oDay.Attribute("date"))
+            Management.Exec("DELETE FROM [RevMgmtWeather] WHERE WeatherDate = @Date", P("@Date", sDay))
+            Management.Exec("INSERT INTO [RevMgmtWeather] (WeatherDate, Forecast) VALUES (@Date, @Text)", P("@Date", sDay),
+                            P("@Text", CStr(oDay.Attribute("condition")) & vbLf & CStr(oDay.Attribute("low")) & " / " & CStr(oDay.Attribute("high"))))
+        Next
     End Sub
+
+    ''' <summary>Adds the Weather column to the revenue data: each projected day's forecast (RevMgmtWeather), empty when none is kept.</summary>
+    Private Shared Function WithWeather(ByVal dt As DataTable) As DataTable
+        Dim dWeather As New Dictionary(Of String, String)
+        For Each dr As DataRow In Management.ReadDT("SELECT WeatherDate, Forecast FROM [RevMgmtWeather]", "RevMgmtWeather").Rows
+            dWeather(Left(CStr(dr("WeatherDate")), 10)) = dr("Forecast") & ""
+        Next
+        dt.Columns.Add("Weather", GetType(String))
+        For Each dr As DataRow In dt.Rows
+            Dim sForecast As String = ""
+            If Not IsDBNull(dr("ProjectedDate")) AndAlso dWeather.TryGetValue(Day(CDate(dr("ProjectedDate"))), sForecast) Then dr("Weather") = sForecast
+        Next
+        Return dt
+    End Function
 #End Region
 
 End Class

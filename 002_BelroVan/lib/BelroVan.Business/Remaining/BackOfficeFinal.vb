@@ -48,22 +48,68 @@ End Module
 Partial Public NotInheritable Class Catering
 
     ''' <summary>
-    ''' Posts the banquet charges of the catering system's events for the audit date. The charges
-    ''' live on the catering server (DeviceInterface_BC.url), which this installation cannot reach:
-    ''' the call fails with that reason, which the night audit reports as a warning.
+    ''' Night audit: the banquet charges of the catering events of the audit date, fetched from the
+    ''' catering server (HotelSalesPro.Charges), are recorded as the groups' activities and posted
+    ''' to the groups' folios with their taxes. Returns the warnings (charges of an event tied to
+    ''' no group, or of a banquet code mapped to no account code), empty when there is none.
     ''' </summary>
     Public Shared Function PostBanquetCharges(ByVal dAuditDate As Date) As String
-        Throw New InvalidOperationException(CateringServerMessage())
+        Dim lstGroups As New List(Of Integer)
+        Dim sWarnings As String = RecordBanquetCharges("", dAuditDate.Date, dAuditDate.Date, lstGroups)
+        For Each iGroupID As Integer In lstGroups
+            Dim iTaxStatus As Integer = ScalarInt("SELECT TaxStatus FROM GroupAllocation WHERE GroupAllocationID = @ID", P("@ID", iGroupID))
+            Cashiering.PostResActivities(0, VM_EmpLogIn.EmployeeID, iTaxStatus, dAuditDate.Date, iGroupID, Cashiering.GetRevenueTaxes())
+        Next
+        Return sWarnings
     End Function
 
-    ''' <summary>Posts the banquet charges of one group's catering events between its arrival and departure (see above).</summary>
+    ''' <summary>
+    ''' Records the banquet charges of one group's catering event (GroupAllocation.HSP_GroupID)
+    ''' between its arrival and departure as the group's activities, for its folio to post.
+    ''' Returns the warnings as above; nothing is fetched for a group tied to no event.
+    ''' </summary>
     Public Shared Function PostBanquetCharges(ByVal iGroupID As Integer, ByVal dArrival As Date, ByVal dDeparture As Date) As String
-        Throw New InvalidOperationException(CateringServerMessage())
+        Dim iHSPGroupID As Integer = ScalarInt("SELECT HSP_GroupID FROM GroupAllocation WHERE GroupAllocationID = @ID", P("@ID", iGroupID))
+        If iHSPGroupID = 0 Then Return ""
+        Return RecordBanquetCharges(CStr(iHSPGroupID), dArrival.Date, dDeparture.Date, New List(Of Integer))
     End Function
 
-    Private Shared Function CateringServerMessage() As String
-        Dim sUrl As String = Convert.ToString(Scalar("SELECT url FROM DeviceInterface_BC WHERE is_used = 1 LIMIT 1"))
-        Return "The catering server " & sUrl & " is not connected."
+    ''' <summary>
+    ''' Fetches the charges (of the event sHSPGroupID, or of all with "") from dFrom to dTo and adds
+    ''' each one not recorded yet (ResActivity.HSPChargeID) to its group's activities, under the
+    ''' account code its banquet code maps to (DeviceInterface_BC_AcctCode). lstGroups gets the
+    ''' groups charged.
+    ''' </summary>
+    Private Shared Function RecordBanquetCharges(ByVal sHSPGroupID As String, ByVal dFrom As Date, ByVal dTo As Date, ByVal lstGroups As List(Of Integer)) As String
+        Dim dtBC As DataTable = DeviceInterface_BC("WHERE is_used = 1")
+        If dtBC.Rows.Count = 0 Then Throw New InvalidOperationException("The banquet and catering interface is not set up.")
+        Dim drBC As DataRow = dtBC.Rows(0)
+        Dim lstWarnings As New List(Of String)
+        For Each oCharge As Xml.XmlNode In New HotelSalesPro().Charges(drBC("Keycode") & "", drBC("PC") & "", drBC("Opt") & "", sHSPGroupID, dFrom, dTo)
+            Dim sID As String = ChargeValue(oCharge, "id")
+            Dim sEvent As String = ChargeValue(oCharge, "group_id")
+            Dim sCode As String = ChargeValue(oCharge, "code")
+            Dim decAmount As Decimal = Decimal.Parse(ChargeValue(oCharge, "amount"), Globalization.CultureInfo.InvariantCulture)
+            If ScalarInt("SELECT COUNT(*) FROM ResActivity WHERE HSPChargeID = @ID", P("@ID", sID)) > 0 Then Continue For
+            Dim iGroupID As Integer = ScalarInt("SELECT GroupAllocationID FROM GroupAllocation WHERE HSP_GroupID = @Event", P("@Event", CInt(sEvent)))
+            Dim iAcctCodeID As Integer = ScalarInt("SELECT AcctCodeID FROM DeviceInterface_BC_AcctCode WHERE INTID = @Int AND AcctCodeBC = @Code", P("@Int", drBC("INTID")), P("@Code", sCode))
+            If iGroupID = 0 Then
+                lstWarnings.Add("Charge " & sID & " (" & Format(decAmount, "0.00") & "): catering event " & sEvent & " is tied to no group.")
+            ElseIf iAcctCodeID = 0 Then
+                lstWarnings.Add("Charge " & sID & " (" & Format(decAmount, "0.00") & "): banquet code " & sCode & " is mapped to no account code.")
+            Else
+                FrontOfficeDb.Exec("INSERT INTO ResActivity (GroupID, ActivityDate, AcctCodeID, Description, Amount, Posted, HSPChargeID) VALUES (@G, @D, @C, @Desc, @Amt, 0, @ID)",
+                                   P("@G", iGroupID), P("@D", Date.ParseExact(ChargeValue(oCharge, "date"), "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)),
+                                   P("@C", iAcctCodeID), P("@Desc", ChargeValue(oCharge, "description")), P("@Amt", decAmount), P("@ID", sID))
+                If Not lstGroups.Contains(iGroupID) Then lstGroups.Add(iGroupID)
+            End If
+        Next
+        Return String.Join(vbCrLf, lstWarnings)
+    End Function
+
+    Private Shared Function ChargeValue(ByVal oCharge As Xml.XmlNode, ByVal sName As String) As String
+        Dim o As Xml.XmlNode = oCharge.SelectSingleNode(sName)
+        Return If(o Is Nothing, "", o.InnerText.Trim())
     End Function
 
 End Class

@@ -139,16 +139,30 @@ Public Class CorpReporting
         End Using
 
         Dim oDoc As New XmlDocument
-        Using oResponse As WebResponse = oRequest.GetResponse()
-            Using s As Stream = oResponse.GetResponseStream()
-                oDoc.Load(s)
+        Dim oError As WebException = Nothing
+        Try
+            Using oResponse As WebResponse = oRequest.GetResponse()
+                Using s As Stream = oResponse.GetResponseStream()
+                    oDoc.Load(s)
+                End Using
             End Using
-        End Using
+        Catch ex As WebException When ex.Response IsNot Nothing
+            ' A SOAP fault comes with an error status; its text is read below.
+            oError = ex
+            Try
+                Using s As Stream = ex.Response.GetResponseStream()
+                    oDoc.Load(s)
+                End Using
+            Catch
+                Throw ex
+            End Try
+        End Try
         Dim ns As New XmlNamespaceManager(oDoc.NameTable)
         ns.AddNamespace("soap", SOAP_NAMESPACE)
         ns.AddNamespace("m", SERVICE_NAMESPACE)
         Dim oFault As XmlNode = oDoc.SelectSingleNode("/soap:Envelope/soap:Body/soap:Fault", ns)
         If oFault IsNot Nothing Then Throw New WebException(sMethod & ": " & oFault.InnerText)
+        If oError IsNot Nothing Then Throw oError
         Dim oResult As XmlNode = oDoc.SelectSingleNode("/soap:Envelope/soap:Body/m:" & sMethod & "Response/m:" & sMethod & "Result", ns)
         If oResult Is Nothing Then oResult = oDoc.CreateElement(sMethod & "Result", SERVICE_NAMESPACE)
         Return oResult

@@ -38,4 +38,24 @@ Public Class HotelSalesPro
         Return oDoc.SelectSingleNode("//Group")
     End Function
 
+    ''' <summary>
+    ''' The banquet charges of the catering events (of the event sGroupID, or of all with "")
+    ''' dated dFrom to dTo: the &lt;Charge&gt; elements (id, group_id, date yyyy-MM-dd, code,
+    ''' description, amount) of the service's &lt;Charges&gt; answer.
+    ''' </summary>
+    Public Function Charges(ByVal sKeycode As String, ByVal sPC As String, ByVal sOpt As String, ByVal sGroupID As String, ByVal dFrom As Date, ByVal dTo As Date) As XmlNodeList
+        Dim sUrl As String = ServiceUrl()
+        Dim sQuery As String = "keycode=" & Uri.EscapeDataString(sKeycode) & "&pc=" & Uri.EscapeDataString(sPC) & "&opt=" & Uri.EscapeDataString(sOpt) &
+                               "&charges=" & Uri.EscapeDataString(sGroupID) & "&from=" & dFrom.ToString("yyyy-MM-dd") & "&to=" & dTo.ToString("yyyy-MM-dd")
+        Dim oRequest As HttpWebRequest = CType(WebRequest.Create(sUrl & If(sUrl.Contains("?"), "&", "?") & sQuery), HttpWebRequest)
+        oRequest.Timeout = Timeout
+        Dim oDoc As New XmlDocument
+        Using oResponse As WebResponse = oRequest.GetResponse()
+            Using s As IO.Stream = oResponse.GetResponseStream()
+                oDoc.Load(s)
+            End Using
+        End Using
+        Return oDoc.SelectNodes("//Charges/Charge")
+    End Function
+
 End Class

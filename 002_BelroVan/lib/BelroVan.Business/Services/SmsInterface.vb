@@ -142,7 +142,7 @@ Namespace GuestText
     ''' Sends the guest texts of a reservation (welcome, room ready, check-out, request filled)
     ''' through the active text message provider, with the template's fields filled in. A text is
     ''' sent only when a provider is active, its kind is switched on and the guest has a number.
-    ''' No provider can be reached from here: sending fails with an exception.
+    ''' A text the provider refuses fails with its reason.
     ''' </summary>
     Public Class GuestTextMessagingManager
 
@@ -182,9 +182,50 @@ Namespace GuestText
                                                 .Replace("@@ConfNum@@", lResID.ToString()) _
                                                 .Replace("@@RoomNum@@", If(DataAccess.Field(Of String)(dr, "RoomNumber"), "")) _
                                                 .Replace("@@HotelName@@", Utility.GetHotelName())
-            Throw New InvalidOperationException("The text message (type " & lTextTypeID & ") to " & sNumber & " was not sent: the text message provider " &
-                                                oProvider.Format & " cannot be reached from this computer." & vbCrLf & sText)
+            Dim sSid As String = SmsProvider.Send(oProvider, sNumber, sText)
+            UtilityLogger.TextLog("Text message " & sSid & " (type " & lTextTypeID & ") sent to " & sNumber & " through " & oProvider.Format & ".", "BelroVan.log")
         End Sub
+    End Class
+
+    ''' <summary>
+    ''' The text message provider's messages resource: a text is a POST of To, From and Body to
+    ''' "Accounts/{Sid}/Messages" of the provider's API (version 2010-04-01), signed in with the
+    ''' account Sid and its auth token; the provider answers with the message (its Sid and status)
+    ''' or with a RestException that says why it refused. The API's address is the appSettings key
+    ''' "&lt;provider&gt;.ServiceUrl" (e.g. Twilio.ServiceUrl).
+    ''' </summary>
+    Friend NotInheritable Class SmsProvider
+
+        Private Sub New()
+        End Sub
+
+        ''' <summary>Sends sBody to sTo from the provider's number; the message's Sid.</summary>
+        Public Shared Function Send(ByVal oProvider As Managements.SmsInterface.SmsConfigurationModel, ByVal sTo As String, ByVal sBody As String) As String
+            Dim sBase As String = If(Configuration.ConfigurationManager.AppSettings(oProvider.Format & ".ServiceUrl"), "").Trim().TrimEnd("/"c)
+            If sBase = "" Then Throw New InvalidOperationException("The address of the text message provider " & oProvider.Format & " is not set (appSettings " & oProvider.Format & ".ServiceUrl).")
+            Dim oRequest As Net.HttpWebRequest = CType(Net.WebRequest.Create(sBase & "/2010-04-01/Accounts/" & Uri.EscapeDataString(oProvider.Sid & "") & "/Messages"), Net.HttpWebRequest)
+            oRequest.Method = "POST"
+            oRequest.ContentType = "application/x-www-form-urlencoded"
+            oRequest.Headers(Net.HttpRequestHeader.Authorization) = "Basic " & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(oProvider.Sid & ":" & oProvider.AuthToken))
+            Dim aBody() As Byte = Text.Encoding.UTF8.GetBytes("To=" & Uri.EscapeDataString(sTo) & "&From=" & Uri.EscapeDataString(oProvider.PhoneNumber & "") & "&Body=" & Uri.EscapeDataString(sBody))
+            Using s As IO.Stream = oRequest.GetRequestStream()
+                s.Write(aBody, 0, aBody.Length)
+            End Using
+            Dim oAnswer As XElement
+            Try
+                Using oResponse As Net.WebResponse = oRequest.GetResponse()
+                    oAnswer = XElement.Load(oResponse.GetResponseStream())
+                End Using
+            Catch ex As Net.WebException When ex.Response IsNot Nothing
+                Dim sReason As String = ex.Message
+                Try
+                    sReason = XElement.Load(ex.Response.GetResponseStream()).Descendants("RestException").Elements("Message").First().Value
+                Catch
+                End Try
+                Throw New InvalidOperationException("The text message to " & sTo & " was refused by " & oProvider.Format & ": " & sReason, ex)
+            End Try
+            Return oAnswer.Descendants("Message").Elements("Sid").Select(Function(x) x.Value).FirstOrDefault()
+        End Function
     End Class
 
 End Namespace

@@ -35,7 +35,8 @@ Namespace Services.Mexico.InvoiceOne
 
     ''' <summary>
     ''' Sends a CFDI to the InvoiceOne stamping service over HTTP (POST of the XML, basic
-    ''' authentication) and returns the stamped XML it answers with.
+    ''' authentication) and returns the stamped XML it answers with; a refusal fails with the
+    ''' reason the service gives.
     ''' </summary>
     Public Class InvoiceOneWebservices
         Implements IMexTaxWebService
@@ -55,7 +56,15 @@ Namespace Services.Mexico.InvoiceOne
                 client.Encoding = Encoding.UTF8
                 client.Headers(HttpRequestHeader.ContentType) = "text/xml; charset=utf-8"
                 client.Headers(HttpRequestHeader.Authorization) = "Basic " & Convert.ToBase64String(Encoding.UTF8.GetBytes(_settings.Username() & ":" & _settings.Password()))
-                Return client.UploadString(url, "POST", cfdiXml)
+                Try
+                    Return client.UploadString(url, "POST", cfdiXml)
+                Catch ex As WebException When ex.Response IsNot Nothing
+                    Dim reason As String
+                    Using reader As New IO.StreamReader(ex.Response.GetResponseStream(), Encoding.UTF8)
+                        reason = reader.ReadToEnd().Trim()
+                    End Using
+                    Throw New InvalidOperationException("The stamping service refused the invoice: " & If(reason = "", ex.Message, reason), ex)
+                End Try
             End Using
         End Function
     End Class
