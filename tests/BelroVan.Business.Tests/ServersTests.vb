@@ -80,6 +80,36 @@ Public Class ServersTests
     End Sub
 
     <Fact>
+    Public Sub CardAnswerReachesTheScreenOnItsThreadBeforeTheRequestReturns()
+        Using oServer As New FakeDeviceServer(Function(m) "1|CC|AA:111111" & vbLf & "Ret_AuthCode=111111")
+            Dim frm As New Windows.Forms.Form With {.ShowInTaskbar = False}
+            Dim lblStatus As New Windows.Forms.Label
+            frm.Controls.Add(lblStatus)
+            Dim iScreenThread, iRaisedOn As Integer
+            Dim sStatusAfter As String = Nothing
+            ' As the card screen does: its handler sets the status through Invoke.
+            Dim oShow As New DeviceServer.ShowDataEventHandler(Sub(s, v)
+                                                                   iRaisedOn = Thread.CurrentThread.ManagedThreadId
+                                                                   lblStatus.Invoke(Sub() lblStatus.Text = s)
+                                                               End Sub)
+            AddHandler frm.Shown, Sub()
+                                      iScreenThread = Thread.CurrentThread.ManagedThreadId
+                                      CC_Interface.CC_Clear()
+                                      If CC_Interface.ProcessCC(enFNCodesToCLI.CLI_Auth, False, enQuePrio.Normal, 5000) Then sStatusAfter = lblStatus.Text
+                                      frm.Close()
+                                  End Sub
+            AddHandler DeviceServer.ShowData, oShow
+            Try
+                Windows.Forms.Application.Run(frm)
+            Finally
+                RemoveHandler DeviceServer.ShowData, oShow
+            End Try
+            Assert.Equal("AA:111111", sStatusAfter)
+            Assert.Equal(iScreenThread, iRaisedOn)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CardRequestWithoutAnAnswerIsNotApproved()
         ' No device server: nothing is sent.
         Assert.False(CC_Interface.ProcessCC(enFNCodesToCLI.CLI_Auth, False, enQuePrio.Normal, 500))

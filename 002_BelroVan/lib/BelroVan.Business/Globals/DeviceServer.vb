@@ -15,7 +15,7 @@ Partial Public Module Globals
     ''' followed by Chr(1), in UTF-8. The server's messages are read as they arrive: an answer that
     ''' a send waits for (a status, the users) goes back to that send; the messages of the card
     ''' processor and the pin pads (adapters CC and PAD), and those nothing waits for, are raised
-    ''' as ShowData, on the screens' thread when the link was used from it. With no server (or no
+    ''' as ShowData, on the screens' thread when the link was last used from it. With no server (or no
     ''' port set) nothing is sent: isDevActive answers False and the sends return False.
     ''' </summary>
     Public Class DeviceServer
@@ -129,27 +129,28 @@ Partial Public Module Globals
                 oWaiter = mWaiting.Find(Function(w) w.Adapter = sAdapter)
                 If oWaiter IsNot Nothing Then mWaiting.Remove(oWaiter)
             End SyncLock
-            If oWaiter Is Nothing OrElse bCard OrElse sAdapter = "PAD" Then
-                Dim bVoice As Boolean = bCard AndAlso CC_Interface.VoiceAuth
-                Dim oContext As SynchronizationContext = mContext
-                If oContext Is Nothing Then
-                    OnShowData(sShow, bVoice)
-                Else
-                    oContext.Post(Sub(o) OnShowData(sShow, bVoice), Nothing)
-                End If
-            End If
-            If oWaiter IsNot Nothing Then
-                oWaiter.Answer = sShow
+            If oWaiter IsNot Nothing Then oWaiter.Answer = sShow
+            If oWaiter IsNot Nothing AndAlso Not bCard AndAlso sAdapter <> "PAD" Then
                 oWaiter.Done.Set()
+                Exit Sub
+            End If
+            ' The send that waits goes on once the screens have taken the message.
+            Dim bVoice As Boolean = bCard AndAlso CC_Interface.VoiceAuth
+            Dim oContext As SynchronizationContext = mContext
+            If oContext Is Nothing Then
+                OnShowData(sShow, bVoice, oWaiter)
+            Else
+                oContext.Post(Sub(o) OnShowData(sShow, bVoice, oWaiter), Nothing)
             End If
         End Sub
 
-        Private Shared Sub OnShowData(ByVal sData As String, ByVal bVoice As Boolean)
+        Private Shared Sub OnShowData(ByVal sData As String, ByVal bVoice As Boolean, ByVal oWaiter As Waiter)
             Try
                 RaiseEvent ShowData(sData, bVoice)
             Catch ex As Exception
                 UtilityLogger.TextLog("Device server message " & sData & ": " & ex.Message, "BelroVan.log")
             End Try
+            If oWaiter IsNot Nothing Then oWaiter.Done.Set()
         End Sub
 
         ''' <summary>
@@ -160,7 +161,8 @@ Partial Public Module Globals
         ''' </summary>
         Friend Shared Function Exchange(ByVal iFunction As Integer, ByVal sAdapter As String, ByVal sData As String, ByVal iWaitMs As Integer) As String
             If Not isConnected() Then Return Nothing
-            If TypeOf SynchronizationContext.Current Is WindowsFormsSynchronizationContext Then mContext = SynchronizationContext.Current
+            Dim bScreens As Boolean = TypeOf SynchronizationContext.Current Is WindowsFormsSynchronizationContext
+            mContext = If(bScreens, SynchronizationContext.Current, Nothing)
             Dim oWaiter As Waiter = Nothing
             SyncLock mLock
                 If mClient Is Nothing Then Return Nothing
@@ -180,14 +182,14 @@ Partial Public Module Globals
             End SyncLock
             If oWaiter Is Nothing Then Return ""
             Dim dEnd As Date = Date.Now.AddMilliseconds(iWaitMs)
-            Do Until oWaiter.Done.WaitOne(If(Application.MessageLoop, 10, iWaitMs))
+            Do Until oWaiter.Done.WaitOne(If(bScreens, 10, iWaitMs))
                 If Date.Now >= dEnd Then
                     SyncLock mLock
                         mWaiting.Remove(oWaiter)
                     End SyncLock
                     Return Nothing
                 End If
-                If Application.MessageLoop Then Application.DoEvents()
+                If bScreens Then Application.DoEvents()
             Loop
             Return oWaiter.Answer
         End Function
