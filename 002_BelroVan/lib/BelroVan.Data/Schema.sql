@@ -4427,3 +4427,11 @@ ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
 ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
 ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;
+
+-- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
+-- catering server's charge recorded as a group activity (so it is recorded once).
+CREATE TABLE IF NOT EXISTS RevMgmtWeather (
+    WeatherDate nvarchar(10) NOT NULL PRIMARY KEY,
+    Forecast nvarchar(100) NULL
+);
+ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
