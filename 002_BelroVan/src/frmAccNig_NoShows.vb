@@ -25,7 +25,7 @@ Public Class frmAccNig_NoShows
     ' Columns 0 and 1 (reservation and guest history IDs) stay hidden; the double-click reads them.
     Private Const NO_SHOW_SQL As String =
         "SELECT r.ResID, r.GuestHistoryID, rm.RoomNumber AS Room, sf.FolioNumber AS Folio, " &
-        "CASE WHEN ISNULL(g.FirstName, '') = '' THEN ISNULL(g.LastName, '') ELSE ISNULL(g.LastName, '') + ', ' + g.FirstName END AS GuestName, r.ArrivalDate, r.DepartureDate, " &
+        "ISNULL(g.LastName, '') + CASE WHEN ISNULL(g.FirstName, '') = '' THEN '' ELSE ', ' + g.FirstName END AS GuestName, r.ArrivalDate, r.DepartureDate, " &
         "ISNULL(s.Description, '') AS Status " &
         "FROM Reservation r LEFT JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
         "LEFT JOIN ReservationSubFolio sf ON sf.ResID = r.ResID AND sf.FolioNumber = 'A' " &

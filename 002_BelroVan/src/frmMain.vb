@@ -145,13 +145,12 @@ Public Class frmMain
             MsgBox(m_sMsg_Please_Log_In)
             Exit Sub
         End If
-        With CObj(frmModule)
-            If eModule <> eMode.RevManagement AndAlso eModule <> eMode.POS Then
-                .lblUser.Text = Globals.VM_EmpLogIn.EmpLogIn
-                .lblCS.Text = lblCLISRV.Text
-            End If
-            If eModule <> eMode.FrontOffice AndAlso eModule < eMode.RevManagement Then .LastOption = -1
-        End With
+        If eModule <> eMode.RevManagement AndAlso eModule <> eMode.POS Then
+            ' The labels are Friend fields, which late binding does not reach.
+            frmModule.Controls.Find("lblUser", True)(0).Text = Globals.VM_EmpLogIn.EmpLogIn
+            frmModule.Controls.Find("lblCS", True)(0).Text = lblCLISRV.Text
+        End If
+        If eModule <> eMode.FrontOffice AndAlso eModule < eMode.RevManagement Then CObj(frmModule).LastOption = -1
         NewParent = frmModule
         LastParent = eModule
         Try

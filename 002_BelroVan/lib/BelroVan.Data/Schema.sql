@@ -48,7 +48,8 @@ VALUES (1, '$', NULL, NULL, 'MM/DD/YY', 1, 1, 1, date('now', 'localtime', '-1 da
 CREATE TABLE PropertyInfo (
     PropertyInfoID INTEGER PRIMARY KEY,
     PropertyName nvarchar(100) NOT NULL DEFAULT '',
-    Address1 nvarchar(100) NULL,
+    Addr1 nvarchar(100) NULL,
+    Addr2 nvarchar(100) NULL,
     City nvarchar(50) NULL,
     State nvarchar(50) NULL,
     Zip nvarchar(20) NULL,
@@ -149,25 +150,23 @@ INSERT INTO MailText (LangID, MailType, Subject, Body) VALUES
     (1, 'MailConfirm', 'Confirmation', 'Please find your confirmation attached.'),
     (1, 'MailCancel', 'Cancellation', 'Please find your cancellation attached.');
 
--- The one row of settings for letters e-mailed to guests automatically.
-CREATE TABLE AutoSendGuestLetterInfo (
-    ASend_GuestArrRem bit NOT NULL DEFAULT 0,
-    EmailSub_GuestArrRem nvarchar(200) NULL,
-    Days_GuestArrRem int NULL,
-    CusLetterId_GuestArrRem int NULL,
-    ASend_CancelRegrLet bit NOT NULL DEFAULT 0,
-    EmailSub_CancelRegrLet nvarchar(200) NULL,
-    Days_CancelRegrLet int NULL,
-    CusLetterId_CancelRegrLet int NULL,
-    ASend_ThanksLetter bit NOT NULL DEFAULT 0,
-    EmailSub_ThanksLetter nvarchar(200) NULL,
-    Days_ThanksLetter int NULL,
-    CusLetterId_ThanksLetter int NULL,
-    ASend_BirthDayLetter bit NOT NULL DEFAULT 0,
-    EmailSub_BirthDayLetter nvarchar(200) NULL,
-    Days_BirthDayLetter int NULL,
-    CusLetterId_BirthDayLetter int NULL
-);
+-- The settings for letters e-mailed to guests automatically (the night audit sends them).
+ALTER TABLE SystemParam ADD COLUMN ASend_GuestArrRem bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailSub_GuestArrRem nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN Days_GuestArrRem int NULL;
+ALTER TABLE SystemParam ADD COLUMN CusLetterId_GuestArrRem int NULL;
+ALTER TABLE SystemParam ADD COLUMN ASend_CancelRegrLet bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailSub_CancelRegrLet nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN Days_CancelRegrLet int NULL;
+ALTER TABLE SystemParam ADD COLUMN CusLetterId_CancelRegrLet int NULL;
+ALTER TABLE SystemParam ADD COLUMN ASend_ThanksLetter bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailSub_ThanksLetter nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN Days_ThanksLetter int NULL;
+ALTER TABLE SystemParam ADD COLUMN CusLetterId_ThanksLetter int NULL;
+ALTER TABLE SystemParam ADD COLUMN ASend_BirthDayLetter bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailSub_BirthDayLetter nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN Days_BirthDayLetter int NULL;
+ALTER TABLE SystemParam ADD COLUMN CusLetterId_BirthDayLetter int NULL;
 
 -- Texts of the screens by language (read by TranslationModel); a phrase with no row stays as written.
 CREATE TABLE Translation (
@@ -1671,7 +1670,7 @@ CREATE TABLE IF NOT EXISTS SalesSourceCode (
     ContactLName nvarchar(50) NULL
 );
 CREATE TABLE IF NOT EXISTS SalesSourceTotal (
-    SalesSourceTotalID INTEGER PRIMARY KEY,
+    SourceTotalID INTEGER PRIMARY KEY,
     SourceCodeID int NOT NULL,
     AcctPeriodID int NOT NULL,
     CurrentYearNights int NOT NULL DEFAULT 0,
@@ -3976,6 +3975,46 @@ CREATE TABLE IF NOT EXISTS TW_GNRSync (
 ALTER TABLE SystemParam ADD COLUMN merch_id nvarchar(50) NULL;
 ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
 
+-- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the first commit names
+-- only there, each with the key and text columns they read; languages 1 to 3 are the three of 001_Lang1.
+CREATE TABLE IF NOT EXISTS SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
+CREATE TABLE IF NOT EXISTS SalesReferralCode (ReferralCodeID INTEGER PRIMARY KEY, ReferralCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, ReferralActive bit NOT NULL DEFAULT 1);
+CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE IF NOT EXISTS ConfirmationPref (ConPrefID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS RateType (RateTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS LanguagePreference (LanguagePrefID INTEGER PRIMARY KEY, LanguageDescription nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS PhoneType (PhoneTypeID INTEGER PRIMARY KEY, PhoneTypeDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TermType (TermTypeID INTEGER PRIMARY KEY, TermType nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE IF NOT EXISTS MailingList (MailingListID INTEGER PRIMARY KEY, MailingList nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS OwnerCategoryCode (OwnerCatCodeID INTEGER PRIMARY KEY, CategoryCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE IF NOT EXISTS AcctCreditCardType (CreditCardTypeID INTEGER PRIMARY KEY, Description nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS AutoPostType (AutoPostTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS CrystalFormat (FormatID INTEGER PRIMARY KEY, FormatDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS PaperSize (PaperSizeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS SMSDomains (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS LORDATIX_Partners (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS Italy_Province (ProvinceCode nvarchar(2) PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS DeviceInterface_R_RevCenter (IntID INTEGER PRIMARY KEY, RevCenterDesc nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS EY_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS IL_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS IP_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
+INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
+-- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
+INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT OR IGNORE INTO EY_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT OR IGNORE INTO IL_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT OR IGNORE INTO IP_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT OR IGNORE INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+-- The posting types the code names (AccountingCode.AcctPostingTypeID), charges (AcctTypeID 1) and payments (2): 1 room,
+-- 2 tax, 5 movies and 8 mini bar (the interfaces' revenue codes), and the payment methods of Business.PaymentMethod.
+ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NOT NULL DEFAULT 1;
+INSERT OR IGNORE INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
+    (12, 'Cash', 2), (16, 'Credit Card', 2), (17, 'City Ledger', 2), (18, 'EMV', 2), (19, 'Credit Card Fax', 2);
+
 -- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
 -- the database), with the tables and columns they need that the schema above lacks.
 CREATE TABLE IF NOT EXISTS SalesReferralCode (
@@ -4256,3 +4295,143 @@ LEFT JOIN DiscountCode DC ON DC.DiscountCodeID = SC.DiscountCodeWkDayID LEFT JOI
 LEFT JOIN Reservation L ON L.ResID = (SELECT MAX(X.ResID) FROM Reservation X WHERE X.SourceCodeID = SC.SourceCodeID);
 CREATE VIEW vw_VM_SAMSourceExport AS
 SELECT * FROM vw_VM_SAMSource;
+
+-- Night audit steps (NightAudit): the room charges of each night, the day's statistics, snapshot and ledger balances, and the figures and settings the steps read and add to.
+CREATE TABLE IF NOT EXISTS NightAuditRoomTax (
+    NightAuditRoomTaxID INTEGER PRIMARY KEY,
+    AuditDate datetime NOT NULL,
+    ResID int NOT NULL,
+    ResSubFolioID int NULL,
+    CashTransLogID int NULL,
+    RoomID int NULL,
+    RoomTypeID int NULL,
+    GroupID int NULL,
+    GuestHistoryID int NULL,
+    Adults int NULL,
+    Kids int NULL,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    RackRate decimal(19,4) NOT NULL DEFAULT 0,
+    TaxAmount decimal(19,4) NOT NULL DEFAULT 0,
+    MarketSegmentID int NULL,
+    SourceCodeID int NULL,
+    ReasonForStayID int NULL,
+    ReferralMethodID int NULL,
+    TravelAgentID int NULL,
+    CLID int NULL,
+    DiscountCodeID int NULL
+);
+CREATE TABLE IF NOT EXISTS NightAuditStepDone (
+    AuditDate datetime NOT NULL,
+    Step nvarchar(50) NOT NULL
+);
+CREATE TABLE IF NOT EXISTS NightAuditStatistics (
+    NightAuditStatisticsID INTEGER PRIMARY KEY,
+    AuditDate datetime NOT NULL,
+    TotalRooms int NOT NULL DEFAULT 0,
+    OutOfOrderRooms int NOT NULL DEFAULT 0,
+    OccupiedRooms int NOT NULL DEFAULT 0,
+    CompRooms int NOT NULL DEFAULT 0,
+    Adults int NOT NULL DEFAULT 0,
+    Kids int NOT NULL DEFAULT 0,
+    Arrivals int NOT NULL DEFAULT 0,
+    Departures int NOT NULL DEFAULT 0,
+    NoShows int NOT NULL DEFAULT 0,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    RoomTax decimal(19,4) NOT NULL DEFAULT 0,
+    OtherRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    TotalTax decimal(19,4) NOT NULL DEFAULT 0,
+    Payments decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS OccupancySnapshot (
+    OccupancySnapshotID INTEGER PRIMARY KEY,
+    SnapshotDate datetime NOT NULL,
+    StayDate datetime NOT NULL,
+    RoomsSold int NOT NULL DEFAULT 0,
+    GroupRoomsSold int NOT NULL DEFAULT 0,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS NightAuditLedgerBalance (
+    NightAuditLedgerBalanceID INTEGER PRIMARY KEY,
+    AuditDate datetime NOT NULL,
+    Ledger nvarchar(10) NOT NULL,
+    CLID int NULL,
+    OpeningBalance decimal(19,4) NOT NULL DEFAULT 0,
+    Debits decimal(19,4) NOT NULL DEFAULT 0,
+    Credits decimal(19,4) NOT NULL DEFAULT 0,
+    ClosingBalance decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS DiscountCodeTotal (
+    DiscountCodeTotalID INTEGER PRIMARY KEY,
+    DiscountCodeID int NOT NULL,
+    AcctPeriodID int NOT NULL,
+    CurrentYearNights int NOT NULL DEFAULT 0,
+    CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearNights int NOT NULL DEFAULT 0,
+    LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
+);
+ALTER TABLE CLStatistic ADD COLUMN AcctPeriodID int NULL;
+ALTER TABLE CLStatistic ADD COLUMN CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLStatistic ADD COLUMN CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLStatistic ADD COLUMN LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLStatistic ADD COLUMN LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0;
+CREATE TABLE IF NOT EXISTS ManFee (
+    MgmtFeeID INTEGER PRIMARY KEY,
+    OwnerCatCodeID int NULL,
+    AcctCodeID int NULL,
+    AcctCode nvarchar(20) NULL,
+    Description nvarchar(50) NULL,
+    FeePercent decimal(19,4) NULL,
+    FlatAmount decimal(19,4) NULL,
+    OneTimeCharge bit NOT NULL DEFAULT 0
+);
+ALTER TABLE AccountingCode ADD COLUMN OperatorRepCategory int NULL;
+ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
+ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
+ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
+ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
+
+-- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
+-- drop-offs of a folio, the referral codes of the sales statistics, the
+-- central reservation interfaces a reservation came through, how a posting was made
+-- (AutoPostType: 0 by hand, 1 by the program) and the general ledger accounts of an accounting
+-- code (GL1 debited and GL2 credited by a charge).
+CREATE TABLE IF NOT EXISTS AirportSchedule (
+    AirportScheduleID INTEGER PRIMARY KEY,
+    ResSubFolioID int NOT NULL,
+    IsPickUp bit NOT NULL DEFAULT 0,
+    FlightDate datetime NULL,
+    FlightTime nvarchar(10) NULL,
+    Airline nvarchar(50) NULL,
+    FlightNo nvarchar(20) NULL,
+    Airport nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS SalesReferralCode (
+    ReferralCodeID INTEGER PRIMARY KEY,
+    ReferralCode nvarchar(20) NOT NULL,
+    Description nvarchar(50) NULL,
+    ReferralActive bit NOT NULL DEFAULT 1
+);
+CREATE TABLE IF NOT EXISTS CentralResType (
+    CentralResTypeID INTEGER PRIMARY KEY,
+    CentralResType nvarchar(10) NOT NULL,
+    Description nvarchar(50) NULL
+);
+CREATE TABLE IF NOT EXISTS AutoPostType (
+    AutoPostTypeID INTEGER PRIMARY KEY,
+    Description nvarchar(30) NOT NULL
+);
+INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
+ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
+ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
+ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;
+
+-- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
+-- catering server's charge recorded as a group activity (so it is recorded once).
+CREATE TABLE IF NOT EXISTS RevMgmtWeather (
+    WeatherDate nvarchar(10) NOT NULL PRIMARY KEY,
+    Forecast nvarchar(100) NULL
+);
+ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
