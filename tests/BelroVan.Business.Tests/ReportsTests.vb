@@ -37,9 +37,8 @@ Public Class ReportsTests
             "INSERT INTO ResRateTier (ResID, TierDate, RoomRate, DiscountPercentage) VALUES (1, '2026-03-10', 100, NULL), (1, '2026-03-11', 100, 10), (2, '2026-03-08', 100, NULL), " &
                 "(2, '2026-03-09', 100, NULL), (4, '2026-03-10', 80, NULL), (4, '2026-03-11', 80, NULL), (5, '2026-03-10', 80, NULL), (5, '2026-03-11', 80, NULL)",
             "INSERT INTO CityLedger (CLID, CLAcct, Company, Addr1, City) VALUES (5, 'ACME', 'Acme Corp', '1 Main St', 'Springfield')",
-            "INSERT INTO AcctPostingType (AcctPostingTypeID, Description) VALUES (1, 'ROOM'), (2, 'CASH & CHECKS')",
             "INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID) VALUES " &
-                "(1, 'RM', 'Room', 1, NULL, 1), (2, 'TX', 'Room tax', 1, 1, 1), (3, 'CA', 'Cash', 2, NULL, 2)",
+                "(1, 'RM', 'Room', 1, NULL, 1), (2, 'TX', 'Room tax', 1, 1, 1), (3, 'CA', 'Cash', 2, NULL, 12)",
             "INSERT INTO PostFlags (RoomAcctCodeID) VALUES (1)",
             "INSERT INTO CashieringTransLog (CashTransLogID, AcctCodeID, PostingAmount, PostedDate, ResSubFolioID, ParentTransLogID, Void) VALUES " &
                 "(21, 1, 100, '2026-03-08', 12, NULL, 0), (22, 2, 10, '2026-03-08', 12, 21, 0), (23, 1, 100, '2026-03-09', 12, NULL, 0), (24, 2, 10, '2026-03-09', 12, 23, 0), " &
@@ -200,8 +199,8 @@ Public Class ReportsTests
         Assert.Equal(2D, CDec(r("MTDRoomsOcc")))
 
         Dim dtDep As DataTable = Reports.DailyReportDepositTotals(Mar9)
-        Assert.Equal(60D, CDec(dtDep.Select("AcctPostingType = 'CASH & CHECKS'")(0)("AmtToday")))
-        Assert.Equal(110D, CDec(dtDep.Select("AcctPostingType = 'CASH & CHECKS'")(0)("AmtMTD")))
+        Assert.Equal(60D, CDec(dtDep.Select("AcctPostingType = 'Cash'")(0)("AmtToday")))
+        Assert.Equal(110D, CDec(dtDep.Select("AcctPostingType = 'Cash'")(0)("AmtMTD")))
 
         ' The taxes' columns: the list gets the tax codes, the lines their taxes.
         Dim aTaxList As New ArrayList(5)

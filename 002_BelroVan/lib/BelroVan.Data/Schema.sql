@@ -3977,9 +3977,8 @@ ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
 
 -- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the first commit names
 -- only there, each with the key and text columns they read; languages 1 to 3 are the three of 001_Lang1.
-CREATE TABLE IF NOT EXISTS SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
+ALTER TABLE SalesMarketSegment ADD COLUMN Budget decimal(19,4) NULL;
 CREATE TABLE IF NOT EXISTS SalesReferralCode (ReferralCodeID INTEGER PRIMARY KEY, ReferralCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, ReferralActive bit NOT NULL DEFAULT 1);
-CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
 CREATE TABLE IF NOT EXISTS ConfirmationPref (ConPrefID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS RateType (RateTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS LanguagePreference (LanguagePrefID INTEGER PRIMARY KEY, LanguageDescription nvarchar(30) NOT NULL DEFAULT '');
@@ -4017,16 +4016,6 @@ INSERT OR IGNORE INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeI
 
 -- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
 -- the database), with the tables and columns they need that the schema above lacks.
-CREATE TABLE IF NOT EXISTS SalesReferralCode (
-    ReferralCodeID INTEGER PRIMARY KEY,
-    ReferralCode nvarchar(20) NOT NULL DEFAULT '',
-    Description nvarchar(100) NULL,
-    ReferralActive bit NOT NULL DEFAULT 1
-);
-CREATE TABLE IF NOT EXISTS MailingList (
-    MailingListID INTEGER PRIMARY KEY,
-    MailingList nvarchar(50) NOT NULL DEFAULT ''
-);
 ALTER TABLE GuestHistory ADD COLUMN MailingListID1 int NULL;
 ALTER TABLE GuestHistory ADD COLUMN MailingListID2 int NULL;
 ALTER TABLE GuestHistory ADD COLUMN MailingListID3 int NULL;
@@ -4042,7 +4031,6 @@ INSERT INTO CentralResType (CentralResTypeID, CentralResType, Description) VALUE
     (9, 'CRF', 'WindSurfer'), (10, 'CRS', 'SiteMinder'), (11, 'CRZ', 'EZ Yield'), (12, 'CRP', 'Pegasus'), (13, 'CRM', 'MakeRes'),
     (14, 'CRN', 'ReservIT'), (15, 'CRV', 'RateTiger');
 -- A posting type's category (AcctType: 1 revenue, 2 payment), and the settings of an accounting code that its set-up lists.
-ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NULL;
 ALTER TABLE AccountingCode ADD COLUMN AllowDesc bit NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN TaxableTypeID int NULL;
@@ -4386,10 +4374,6 @@ CREATE TABLE IF NOT EXISTS ManFee (
     FlatAmount decimal(19,4) NULL,
     OneTimeCharge bit NOT NULL DEFAULT 0
 );
-ALTER TABLE AccountingCode ADD COLUMN OperatorRepCategory int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
@@ -4407,25 +4391,8 @@ CREATE TABLE IF NOT EXISTS AirportSchedule (
     FlightNo nvarchar(20) NULL,
     Airport nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS SalesReferralCode (
-    ReferralCodeID INTEGER PRIMARY KEY,
-    ReferralCode nvarchar(20) NOT NULL,
-    Description nvarchar(50) NULL,
-    ReferralActive bit NOT NULL DEFAULT 1
-);
-CREATE TABLE IF NOT EXISTS CentralResType (
-    CentralResTypeID INTEGER PRIMARY KEY,
-    CentralResType nvarchar(10) NOT NULL,
-    Description nvarchar(50) NULL
-);
-CREATE TABLE IF NOT EXISTS AutoPostType (
-    AutoPostTypeID INTEGER PRIMARY KEY,
-    Description nvarchar(30) NOT NULL
-);
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
 ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
-ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
 ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;
 
 -- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
