@@ -402,7 +402,7 @@ Public Class Cashiering
         Dim sWhere As String
         Select Case iType
             Case 0 : sWhere = "S.CLID IN (SELECT CLID FROM CityLedger WHERE CLAcct LIKE @P + '%')"
-            Case 1 : sWhere = "CAST(R.ResID AS TEXT) = @P"
+            Case 1 : sWhere = "CAST(R.ResID AS nvarchar(50)) = @P"
             Case 2 : sWhere = "A.CCNum IS NOT NULL"
             Case 3 : sWhere = "G.LastName LIKE @P + '%'"
             Case 4 : sWhere = "M.RoomNumber = @P"
@@ -428,7 +428,7 @@ Public Class Cashiering
     Public Shared Function GetGroupSearchResults(ByVal iType As Integer, ByVal sParam As String, Optional ByVal dStart As Date = Nothing, Optional ByVal dEnd As Date = Nothing) As DataTable
         Dim sWhere As String
         Select Case iType
-            Case 0 : sWhere = "CAST(A.GroupAllocationID AS TEXT) = @P"
+            Case 0 : sWhere = "CAST(A.GroupAllocationID AS nvarchar(50)) = @P"
             Case 1 : sWhere = "A.GroupName LIKE @P + '%'"
             Case Else : sWhere = "S.Description LIKE @P + '%'"
         End Select
