@@ -4042,7 +4042,6 @@ INSERT INTO CentralResType (CentralResTypeID, CentralResType, Description) VALUE
     (9, 'CRF', 'WindSurfer'), (10, 'CRS', 'SiteMinder'), (11, 'CRZ', 'EZ Yield'), (12, 'CRP', 'Pegasus'), (13, 'CRM', 'MakeRes'),
     (14, 'CRN', 'ReservIT'), (15, 'CRV', 'RateTiger');
 -- A posting type's category (AcctType: 1 revenue, 2 payment), and the settings of an accounting code that its set-up lists.
-ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NULL;
 ALTER TABLE AccountingCode ADD COLUMN AllowDesc bit NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN TaxableTypeID int NULL;
@@ -4386,10 +4385,6 @@ CREATE TABLE IF NOT EXISTS ManFee (
     FlatAmount decimal(19,4) NULL,
     OneTimeCharge bit NOT NULL DEFAULT 0
 );
-ALTER TABLE AccountingCode ADD COLUMN OperatorRepCategory int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
@@ -4424,8 +4419,6 @@ CREATE TABLE IF NOT EXISTS AutoPostType (
 );
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
 ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
-ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
 ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;
 
 -- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
