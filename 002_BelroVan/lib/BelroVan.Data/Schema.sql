@@ -3943,18 +3943,7 @@ ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
 -- The internet charges provider the setup screen lists (device 7, Internet Access/Charges): the HTNG 2008A interface of 005.
 INSERT INTO DeviceInterface_IC (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 7, 'HTNG 2008A', 0);
 
--- What the database's procedures and functions (DatabaseObjects) read that no table above holds: source code categories, market segments, travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
-CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (
-    ID INTEGER PRIMARY KEY,
-    Code nvarchar(10) NOT NULL DEFAULT '',
-    Description nvarchar(50) NULL
-);
-CREATE TABLE IF NOT EXISTS SalesMarketSegment (
-    MarketSegID INTEGER PRIMARY KEY,
-    MarketSegment nvarchar(10) NOT NULL DEFAULT '',
-    Description nvarchar(50) NULL,
-    SegmentActive bit NOT NULL DEFAULT 1
-);
+-- What the database's procedures and functions (DatabaseObjects) read that no other table holds: travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
 CREATE TABLE IF NOT EXISTS TravelAgentStatistic (
     TravelAgentStatisticID INTEGER PRIMARY KEY,
     TravelAgentID int NOT NULL,
