@@ -4393,10 +4393,8 @@ ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
--- drop-offs of a folio, the referral codes of the sales statistics, the
--- central reservation interfaces a reservation came through, how a posting was made
--- (AutoPostType: 0 by hand, 1 by the program) and the general ledger accounts of an accounting
--- code (GL1 debited and GL2 credited by a charge).
+-- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program) and the
+-- number of a general ledger account.
 CREATE TABLE IF NOT EXISTS AirportSchedule (
     AirportScheduleID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
@@ -4407,25 +4405,8 @@ CREATE TABLE IF NOT EXISTS AirportSchedule (
     FlightNo nvarchar(20) NULL,
     Airport nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS SalesReferralCode (
-    ReferralCodeID INTEGER PRIMARY KEY,
-    ReferralCode nvarchar(20) NOT NULL,
-    Description nvarchar(50) NULL,
-    ReferralActive bit NOT NULL DEFAULT 1
-);
-CREATE TABLE IF NOT EXISTS CentralResType (
-    CentralResTypeID INTEGER PRIMARY KEY,
-    CentralResType nvarchar(10) NOT NULL,
-    Description nvarchar(50) NULL
-);
-CREATE TABLE IF NOT EXISTS AutoPostType (
-    AutoPostTypeID INTEGER PRIMARY KEY,
-    Description nvarchar(30) NOT NULL
-);
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
 ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
-ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
 ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;
 
 -- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
