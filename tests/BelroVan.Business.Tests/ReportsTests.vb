@@ -212,6 +212,12 @@ Public Class ReportsTests
         Assert.Equal(60D, Reports.DailyReportDetailGuestLedOpeningBalance(Mar9))
         Assert.Equal(110D, Reports.DailyReportDetailGuestLedClosingBalance(Mar9))
         Assert.Equal(1, Reports.DailyReportOperatorTrans(Mar9, " WHERE (AcctTypeID = 2 ) ").Rows.Count)
+
+        ' A day the night audit closed counts as it recorded it.
+        SQLServer.ExecSQL("INSERT INTO NightAuditStatistics (AuditDate, TotalRooms, OccupiedRooms, RoomRevenue) VALUES ('2026-03-08', 4, 3, 300)")
+        SQLServer.ExecSQL("INSERT INTO NightAuditLedgerBalance (AuditDate, Ledger, OpeningBalance, ClosingBalance) VALUES ('2026-03-09', 'GUEST', 55, 105)")
+        Assert.Equal(4D, CDec(Reports.DailyReportStatRecap(Mar9, 0).Rows(0)("MTDRoomsOcc")))
+        Assert.Equal(105D, Reports.DailyReportDetailGuestLedClosingBalance(Mar9))
     End Sub
 
     <Fact>

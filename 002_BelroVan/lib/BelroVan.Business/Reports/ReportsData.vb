@@ -903,19 +903,18 @@ Partial Public Module Reports
     Private Const ROOM_CHARGE As String = "C.Void = 0 AND C.AcctCodeID = (SELECT TOP 1 PF.RoomAcctCodeID FROM PostFlags PF)"
 
     ''' <summary>
-    ''' The statistics of the nights from dFrom to dTo: TotalRooms (room nights), OOORooms (out of
-    ''' service or blocked), RoomsAvail, RoomsOcc (nights stayed), CompRooms (nights at rate 0),
-    ''' OccPercent, RoomRevenue (the room charges posted), ADR, RevPar, Adults, Kids, Arrivals,
-    ''' Departures, NoShows, Cancels (logged cancellations), WalkIns.
+    ''' The figures of the nights from dFrom to dTo as the reservations and postings give them:
+    ''' TotalRooms (room nights), OOORooms (out of service or blocked), RoomsOcc (nights stayed),
+    ''' CompRooms (nights at rate 0), Adults, Kids, RoomRevenue (the room charges posted),
+    ''' Arrivals, Departures, NoShows.
     ''' </summary>
-    Private Function RangeStats(ByVal dFrom As Date, ByVal dTo As Date) As Dictionary(Of String, Decimal)
+    Private Function BookedStats(ByVal dFrom As Date, ByVal dTo As Date) As Dictionary(Of String, Decimal)
         Dim p() As SqlParameter = {Param("@A", dFrom.Date), Param("@B", dTo.Date), Param("@B1", dTo.Date.AddDays(1))}
         Dim s As New Dictionary(Of String, Decimal)
         Dim iDays As Integer = CInt((dTo.Date - dFrom.Date).TotalDays) + 1
         s("TotalRooms") = QueryDecimal("SELECT COUNT(*) FROM Room") * iDays
         s("OOORooms") = QueryDecimal("SELECT (SELECT COUNT(*) FROM Room WHERE OutOfService = 1) * @Days + (SELECT COUNT(*) FROM MaintRoomBlock B JOIN Room Rm ON Rm.RoomID = B.RoomID " &
                                      "WHERE Rm.OutOfService = 0 AND CAST(B.BlockDate AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date))", p.Concat({Param("@Days", iDays)}).ToArray())
-        s("RoomsAvail") = s("TotalRooms") - s("OOORooms")
         Dim r As DataRow = Query("Stats", "SELECT ISNULL(SUM(" & STAY_OVERLAP & "), 0) AS RoomsOcc, ISNULL(SUM(" & STAY_OVERLAP & " * R.NumAdults), 0) AS Adults, " &
                                  "ISNULL(SUM(" & STAY_OVERLAP & " * ISNULL(R.NumKids, 0)), 0) AS Kids FROM Reservation R WHERE " & STAYED, p).Rows(0)
         s("RoomsOcc") = CDec(r("RoomsOcc"))
@@ -924,15 +923,60 @@ Partial Public Module Reports
         s("CompRooms") = QueryDecimal("SELECT COUNT(*) FROM ResRateTier T JOIN Reservation R ON R.ResID = T.ResID WHERE " & STAYED & " AND CAST(T.TierDate AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date) " &
                                       "AND CAST(T.TierDate AS date) >= CAST(R.ArrivalDate AS date) AND CAST(T.TierDate AS date) < CAST(R.DepartureDate AS date) AND " & NightRate("T") & " = 0", p)
         s("RoomRevenue") = QueryDecimal("SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE " & ROOM_CHARGE & " AND CAST(C.PostedDate AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date)", p)
-        s("OccPercent") = If(s("RoomsAvail") <= 0, 0D, Math.Round(100D * s("RoomsOcc") / s("RoomsAvail"), 2))
-        s("ADR") = If(s("RoomsOcc") - s("CompRooms") <= 0, 0D, Math.Round(s("RoomRevenue") / (s("RoomsOcc") - s("CompRooms")), 2))
-        s("RevPar") = If(s("RoomsAvail") <= 0, 0D, Math.Round(s("RoomRevenue") / s("RoomsAvail"), 2))
         Const sIn As String = " AND CAST(R.{0} AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date)"
         s("Arrivals") = QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE R.ResStatusID IN (1, 2) AND R.NoShow = 0" & String.Format(sIn, "ArrivalDate"), p)
         s("Departures") = QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE R.ResStatusID = 2" & String.Format(sIn, "DepartureDate"), p)
         s("NoShows") = QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE R.NoShow = 1" & String.Format(sIn, "ArrivalDate"), p)
+        Return s
+    End Function
+
+    ''' <summary>The columns of NightAuditStatistics (the night audit's figures of a closed day) of the figures of BookedStats.</summary>
+    Private ReadOnly AUDIT_STATISTICS As New Dictionary(Of String, String) From {{"TotalRooms", "TotalRooms"}, {"OOORooms", "OutOfOrderRooms"}, {"RoomsOcc", "OccupiedRooms"},
+        {"CompRooms", "CompRooms"}, {"Adults", "Adults"}, {"Kids", "Kids"}, {"RoomRevenue", "RoomRevenue"}, {"Arrivals", "Arrivals"}, {"Departures", "Departures"}, {"NoShows", "NoShows"}}
+
+    ''' <summary>
+    ''' The statistics of the nights from dFrom to dTo: of each day the night audit closed, its
+    ''' figures (NightAuditStatistics), of the others what the reservations and postings give
+    ''' (BookedStats); RoomsAvail, OccPercent, ADR, RevPar from them, and the Cancels (logged
+    ''' cancellations) and WalkIns of the dates.
+    ''' </summary>
+    Private Function RangeStats(ByVal dFrom As Date, ByVal dTo As Date) As Dictionary(Of String, Decimal)
+        Dim p() As SqlParameter = {Param("@A", dFrom.Date), Param("@B", dTo.Date)}
+        Dim s As New Dictionary(Of String, Decimal)
+        For Each k As String In AUDIT_STATISTICS.Keys
+            s(k) = 0D
+        Next
+        Dim lstClosed As New List(Of Date)
+        For Each r As DataRow In Query("NightAuditStatistics", "SELECT * FROM NightAuditStatistics WHERE CAST(AuditDate AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date)", p).Rows
+            If lstClosed.Contains(CDate(r("AuditDate")).Date) Then Continue For
+            lstClosed.Add(CDate(r("AuditDate")).Date)
+            For Each kv As KeyValuePair(Of String, String) In AUDIT_STATISTICS
+                s(kv.Key) += CDec(r(kv.Value))
+            Next
+        Next
+        ' The days the audit has not closed, a run of them at a time.
+        Dim d As Date = dFrom.Date
+        While d <= dTo.Date
+            If lstClosed.Contains(d) Then
+                d = d.AddDays(1)
+                Continue While
+            End If
+            Dim dEnd As Date = d
+            While dEnd < dTo.Date AndAlso Not lstClosed.Contains(dEnd.AddDays(1))
+                dEnd = dEnd.AddDays(1)
+            End While
+            For Each kv As KeyValuePair(Of String, Decimal) In BookedStats(d, dEnd)
+                s(kv.Key) += kv.Value
+            Next
+            d = dEnd.AddDays(1)
+        End While
+        s("RoomsAvail") = s("TotalRooms") - s("OOORooms")
+        s("OccPercent") = If(s("RoomsAvail") <= 0, 0D, Math.Round(100D * s("RoomsOcc") / s("RoomsAvail"), 2))
+        s("ADR") = If(s("RoomsOcc") - s("CompRooms") <= 0, 0D, Math.Round(s("RoomRevenue") / (s("RoomsOcc") - s("CompRooms")), 2))
+        s("RevPar") = If(s("RoomsAvail") <= 0, 0D, Math.Round(s("RoomRevenue") / s("RoomsAvail"), 2))
         s("Cancels") = QueryDecimal("SELECT COUNT(DISTINCT L.ResID) FROM ResModLog L WHERE (L.NewValue = 'CXL' OR UPPER(L.FieldName) LIKE 'CANCEL%') AND CAST(L.ModDate AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date)", p)
-        s("WalkIns") = QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE R.ResStatusID IN (1, 2) AND CAST(R.DateMade AS date) = CAST(R.ArrivalDate AS date)" & String.Format(sIn, "ArrivalDate"), p)
+        s("WalkIns") = QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE R.ResStatusID IN (1, 2) AND CAST(R.DateMade AS date) = CAST(R.ArrivalDate AS date) AND " &
+                                    "CAST(R.ArrivalDate AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date)", p)
         Return s
     End Function
 
@@ -1019,9 +1063,27 @@ Partial Public Module Reports
             "WHERE AC.AcctTypeID = 2 AND" & YEAR_POSTINGS & " GROUP BY AC.AcctPostingTypeID, PT.Description ORDER BY AC.AcctPostingTypeID", PeriodParams(dDate))
     End Function
 
-    ''' <summary>The ledgers' postings C: the guests' (guest and group folios), the city ledger's and the house accounts'.</summary>
-    Private ReadOnly LEDGERS()() As String = {New String() {"GUEST LEDGER", "(C.ResSubFolioID IS NOT NULL OR C.GroupSubFolioID IS NOT NULL)"},
-                                               New String() {"CITY LEDGER", "C.CLID IS NOT NULL"}, New String() {"HOUSE ACCOUNTS", "C.HouseAcctID IS NOT NULL"}}
+    ''' <summary>
+    ''' The ledgers' postings C, as the night audit keeps their balances: the guests' (guest and
+    ''' group folios, and the house accounts kept on it, not moved to the city ledger), the city
+    ''' ledger's and the other house accounts'.
+    ''' </summary>
+    Private ReadOnly LEDGERS()() As String = {New String() {"GUEST LEDGER", "C.CLID IS NULL AND (C.ResSubFolioID IS NOT NULL OR C.GroupSubFolioID IS NOT NULL OR C.HouseAcctID IN (SELECT H.HouseAcctID FROM HouseAccount H WHERE H.GuestLedger = 1))"},
+                                               New String() {"CITY LEDGER", "C.CLID IS NOT NULL"},
+                                               New String() {"HOUSE ACCOUNTS", "C.CLID IS NULL AND C.HouseAcctID IN (SELECT H.HouseAcctID FROM HouseAccount H WHERE H.GuestLedger = 0)"}}
+
+    ''' <summary>
+    ''' A ledger's balance (sColumn OpeningBalance or ClosingBalance) of dDate: what the night
+    ''' audit recorded when it closed the day (NightAuditLedgerBalance, Ledger sAuditLedger), else
+    ''' the postings of sFilter before the day (or to its end).
+    ''' </summary>
+    Private Function LedgerBalance(ByVal sAuditLedger As String, ByVal sFilter As String, ByVal dDate As Date, ByVal sColumn As String) As Decimal
+        Dim dt As DataTable = Query("NightAuditLedgerBalance", "SELECT TOP 1 " & sColumn & " FROM NightAuditLedgerBalance WHERE Ledger = @Ledger AND CLID IS NULL AND " &
+                                    "CAST(AuditDate AS date) = CAST(@D AS date) ORDER BY NightAuditLedgerBalanceID DESC", Param("@Ledger", sAuditLedger), Param("@D", dDate.Date))
+        If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)(0)) Then Return CDec(dt.Rows(0)(0))
+        Return QueryDecimal("SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE C.Void = 0 AND CAST(C.PostedDate AS date) " &
+                            If(sColumn = "OpeningBalance", "<", "<=") & " CAST(@D AS date) AND " & sFilter, Param("@D", dDate.Date))
+    End Function
 
     ''' <summary>Each ledger's OpeningBalance (postings before the day), the day's Charges and Payments, and its ClosingBalance.</summary>
     Public Function DailyReportLedgerSummary(ByVal dDate As Date) As DataTable
@@ -1038,24 +1100,26 @@ Partial Public Module Reports
         Return dt
     End Function
 
-    ''' <summary>The guest ledger (guest and group folios) before dDate.</summary>
+    ''' <summary>The guest ledger's balance at the start of dDate.</summary>
     Public Function DailyReportDetailGuestLedOpeningBalance(ByVal dDate As Date) As Decimal
-        Return QueryDecimal("SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE C.Void = 0 AND CAST(C.PostedDate AS date) < CAST(@D AS date) AND " & LEDGERS(0)(1), Param("@D", dDate.Date))
+        Return LedgerBalance("GUEST", LEDGERS(0)(1), dDate, "OpeningBalance")
     End Function
 
-    ''' <summary>The guest ledger at the end of dDate.</summary>
+    ''' <summary>The guest ledger's balance at the end of dDate.</summary>
     Public Function DailyReportDetailGuestLedClosingBalance(ByVal dDate As Date) As Decimal
-        Return QueryDecimal("SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE C.Void = 0 AND CAST(C.PostedDate AS date) <= CAST(@D AS date) AND " & LEDGERS(0)(1), Param("@D", dDate.Date))
+        Return LedgerBalance("GUEST", LEDGERS(0)(1), dDate, "ClosingBalance")
     End Function
 
     ''' <summary>
-    ''' The city ledger before dDate: of the accounts of the member code sLedger (CLMemberCode),
-    ''' all accounts when no member code is so named.
+    ''' The city ledger's balance at the start of dDate: of the accounts of the member code sLedger
+    ''' (CLMemberCode), of all accounts (as the night audit recorded it) when no member code is so named.
     ''' </summary>
     Public Function DailyReportCityLedOpenBal(ByVal dDate As Date, ByVal sLedger As String) As Decimal
-        Return QueryDecimal("SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE C.Void = 0 AND C.CLID IS NOT NULL AND CAST(C.PostedDate AS date) < CAST(@D AS date) " &
-                            "AND (NOT EXISTS (SELECT 1 FROM CLMemberCode M WHERE M.MemberCode = @Ledger) OR C.CLID IN (SELECT CL.CLID FROM CityLedger CL JOIN CLMemberCode M " &
-                            "ON M.MemberCodeID = CL.MemberCodeID WHERE M.MemberCode = @Ledger))", Param("@D", dDate.Date), Param("@Ledger", Trim(sLedger & "")))
+        If CInt(QueryDecimal("SELECT COUNT(*) FROM CLMemberCode WHERE MemberCode = @Ledger", Param("@Ledger", Trim(sLedger & "")))) = 0 Then
+            Return LedgerBalance("CITY", LEDGERS(1)(1), dDate, "OpeningBalance")
+        End If
+        Return QueryDecimal("SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE C.Void = 0 AND CAST(C.PostedDate AS date) < CAST(@D AS date) AND C.CLID IN " &
+                            "(SELECT CL.CLID FROM CityLedger CL JOIN CLMemberCode M ON M.MemberCodeID = CL.MemberCodeID WHERE M.MemberCode = @Ledger)", Param("@D", dDate.Date), Param("@Ledger", Trim(sLedger & "")))
     End Function
 
     ''' <summary>The card payments C (codes with a card type) that are not void, with their authorisation, operator and folio.</summary>
