@@ -4366,10 +4366,8 @@ CREATE TABLE IF NOT EXISTS ManFee (
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
--- drop-offs of a folio, the referral codes of the sales statistics, the
--- central reservation interfaces a reservation came through, how a posting was made
--- (AutoPostType: 0 by hand, 1 by the program) and the general ledger accounts of an accounting
--- code (GL1 debited and GL2 credited by a charge).
+-- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program) and the
+-- number of a general ledger account.
 CREATE TABLE IF NOT EXISTS AirportSchedule (
     AirportScheduleID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
