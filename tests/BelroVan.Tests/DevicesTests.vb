@@ -1,0 +1,86 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' The interface set-up and device screens, opened on a new database after the program's own
+''' start-up steps (its container and database), behind the licence check that hides them.
+''' </summary>
+<Collection("Database")>
+Public Class DevicesTests
+    Implements IDisposable
+
+    Private ReadOnly mFolder As String
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvdev" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmSetIntAccIC).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Form, ByVal sName As String) As T
+        Return CType(frm.Controls.Find(sName, True).Single(), T)
+    End Function
+
+    Private Shared Sub Click(ByVal frm As Form, ByVal sHandler As String)
+        frm.GetType().GetMethod(sHandler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub InternetChargesSetupSavesTheProviderAndItsPostingCodeAndShowsThemWhenReopened()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, GuestLedger, AcctTypeID, Active) VALUES (41, 'WIFI', 'Internet', 1, 1, 1)")
+
+        Using frm As New frmSetIntAccIC
+            frm.Show()
+            Assert.Equal("HTNG 2008A", Find(Of CheckedListBox)(frm, "providerCheckedListBox").Items(0))
+            Find(Of ComboBox)(frm, "cboGstChrgs").SelectedValue = 41
+            Find(Of TextBox)(frm, "txtUsername").Text = "hotspot"
+            Find(Of TextBox)(frm, "txtPassword").Text = "s3cret"
+            Find(Of CheckBox)(frm, "chkAllowCash").Checked = True
+            Click(frm, "pbSave_Click")
+        End Using
+
+        Using frm As New frmSetIntAccIC
+            frm.Show()
+            Assert.Equal(41, Find(Of ComboBox)(frm, "cboGstChrgs").SelectedValue)
+            Assert.Equal("hotspot", Find(Of TextBox)(frm, "txtUsername").Text)
+            Assert.Equal("s3cret", Find(Of TextBox)(frm, "txtPassword").Text)
+            Assert.True(Find(Of CheckBox)(frm, "chkAllowCash").Checked)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASignatureSignedOnThePadIsKept()
+        Dim sStrokes As String = Path.Combine(mFolder, "signature.txt")
+        File.Copy(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "Topaz.SigPlusNET", "sample-signature.txt"), sStrokes)
+        Environment.SetEnvironmentVariable("SIGPLUS_SIGNATURE_FILE", sStrokes)
+        Try
+            Using frm As New frmSigCapture("")
+                frm.ChargeAmount = 25
+                Assert.Equal(DialogResult.OK, frm.ShowDialog())
+                Dim bmp As Bitmap = CType(frm.SigImage, Bitmap)
+                Assert.Equal(New Size(240, 128), bmp.Size)
+                Dim iInk As Integer = 0
+                For x As Integer = 0 To bmp.Width - 1
+                    For y As Integer = 0 To bmp.Height - 1
+                        If bmp.GetPixel(x, y).R < 128 Then iInk += 1
+                    Next
+                Next
+                Assert.True(iInk > 100)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("SIGPLUS_SIGNATURE_FILE", Nothing)
+        End Try
+    End Sub
+End Class
