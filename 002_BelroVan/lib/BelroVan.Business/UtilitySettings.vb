@@ -205,7 +205,7 @@ Partial Public Module Utility
 
     ''' <summary>The subject (item 0) and body (item 1) of an e-mail in a language.</summary>
     Public Function GetSubjectEndBody(ByVal iLangID As Integer, ByVal sMailType As String) As ArrayList
-        Dim dt As DataTable = Lookup("SELECT Subject, Body FROM MailText WHERE MailType = @MailType ORDER BY (LangID <> @LangID), LangID LIMIT 1", "MailText",
+        Dim dt As DataTable = Lookup("SELECT TOP 1 Subject, Body FROM MailText WHERE MailType = @MailType ORDER BY (LangID <> @LangID), LangID", "MailText",
                                      New SqlClient.SqlParameter("@MailType", sMailType), New SqlClient.SqlParameter("@LangID", iLangID))
         Dim arr As New ArrayList
         If dt.Rows.Count = 0 Then
@@ -218,12 +218,12 @@ Partial Public Module Utility
         Return arr
     End Function
 
-    ''' <summary>The settings of the letters e-mailed to guests automatically (one row, or none).</summary>
+    ''' <summary>The settings of the letters e-mailed to guests automatically (SystemParam, where the night audit reads them).</summary>
     Public Function GetAutGuestCorrespInfo() As DataTable
-        Return SQLServer.ExecSQLReturnDT("SELECT * FROM AutoSendGuestLetterInfo", "AutoSendGuestLetterInfo")
+        Return SQLServer.ExecSQLReturnDT("SELECT * FROM SystemParam WHERE SystemParamID = 1", "AutoSendGuestLetterInfo")
     End Function
 
-    ''' <summary>Replaces those settings with the first row of dt (its columns are the table's).</summary>
+    ''' <summary>Replaces those settings with the first row of dt (its columns are SystemParam's).</summary>
     Public Sub SetAutGuestCustLettersInfo(ByVal dt As DataTable)
         Dim dr As DataRow = dt.Rows(0)
         Dim sNames As New List(Of String)
@@ -233,8 +233,7 @@ Partial Public Module Utility
             p.Add(New SqlClient.SqlParameter("@" & dc.ColumnName, dr(dc)))
         Next
         Dim db As BelroVan.Data.SQLServerDatabase = BelroVan.Data.DataGlobals.SQLServer
-        db.ExecSQL("DELETE FROM AutoSendGuestLetterInfo")
-        db.ExecSQL("INSERT INTO AutoSendGuestLetterInfo ([" & String.Join("], [", sNames) & "]) VALUES (@" & String.Join(", @", sNames) & ")", p)
+        db.ExecSQL("UPDATE SystemParam SET " & String.Join(", ", sNames.ConvertAll(Function(sName) "[" & sName & "] = @" & sName)) & " WHERE SystemParamID = 1", p)
     End Sub
 #End Region
 End Module

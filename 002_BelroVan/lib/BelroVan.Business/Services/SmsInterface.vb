@@ -58,7 +58,7 @@ Namespace Managements.SmsInterface
                 DataAccess.Current.Execute("INSERT INTO SmsConfiguration (Format, Active, Sid, AuthToken, PhoneNumber) VALUES (@p0, @p1, @p2, @p3, @p4)", a)
             End If
             Dim t As SmsTemplateSettingsModel = oSettings.SmsTemplateSettings
-            DataAccess.Current.Execute("INSERT OR REPLACE INTO SmsTemplateSettings (SmsTemplateSettingsID, AllowGuestTextRequests, IsSendWelcomeTextEnabled, WelcomeTextTemplate, " &
+            DataAccess.Current.Execute("DELETE FROM SmsTemplateSettings WHERE SmsTemplateSettingsID = 1 INSERT INTO SmsTemplateSettings (SmsTemplateSettingsID, AllowGuestTextRequests, IsSendWelcomeTextEnabled, WelcomeTextTemplate, " &
                                        "UnSubscribeTextTemplate, ReSubscribeTextTemplate, GuestTextRequestTemplate, GuestTextRequestFilledTextTemplate, IsSendRoomReadyTextEnabled, " &
                                        "RoomReadyTextTemplate, IsSendRoomCheckOutTextEnabled, RoomCheckOutTextTemplate, DefaultReplayTextTemplate) " &
                                        "VALUES (1, @p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)",
@@ -86,7 +86,7 @@ Namespace Managements.SmsInterface
         End Function
 
         Public Sub UpdateSmsAlsoNotifyNumber(ByVal oNumber As SmsAlsoNotifyNumber)
-            DataAccess.Current.Execute("INSERT OR REPLACE INTO SmsAlsoNotifyNumber (SmsAlsoNotifyNumberID, IsAlsoNotifyEnabled, AlsoNotifyNumber) VALUES (1, @p0, @p1)",
+            DataAccess.Current.Execute("DELETE FROM SmsAlsoNotifyNumber WHERE SmsAlsoNotifyNumberID = 1 INSERT INTO SmsAlsoNotifyNumber (SmsAlsoNotifyNumberID, IsAlsoNotifyEnabled, AlsoNotifyNumber) VALUES (1, @p0, @p1)",
                                        If(oNumber.IsAlsoNotifyEnabled, 1, 0), oNumber.AlsoNotifyNumber)
         End Sub
     End Class
@@ -104,13 +104,13 @@ Namespace Managements.SmsInterface
         End Function
 
         Public Function GetConfiguration(ByVal sFormat As String) As SmsConfigurationModel
-            Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM SmsConfiguration WHERE Format = @p0 COLLATE NOCASE", sFormat)
+            Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM SmsConfiguration WHERE Format = @p0", sFormat)
             Return If(dt.Rows.Count = 0, Nothing, ToConfiguration(dt.Rows(0)))
         End Function
 
         ''' <summary>The provider switched on, or Nothing.</summary>
         Public Function GetActiveConfiguration() As SmsConfigurationModel
-            Dim dt As DataTable = DataAccess.Current.Query("SELECT * FROM SmsConfiguration WHERE Active = 1 LIMIT 1")
+            Dim dt As DataTable = DataAccess.Current.Query("SELECT TOP 1 * FROM SmsConfiguration WHERE Active = 1")
             Return If(dt.Rows.Count = 0, Nothing, ToConfiguration(dt.Rows(0)))
         End Function
 
@@ -142,7 +142,7 @@ Namespace GuestText
     ''' Sends the guest texts of a reservation (welcome, room ready, check-out, request filled)
     ''' through the active text message provider, with the template's fields filled in. A text is
     ''' sent only when a provider is active, its kind is switched on and the guest has a number.
-    ''' No provider can be reached from here: sending fails with an exception.
+    ''' A text the provider refuses fails with its reason.
     ''' </summary>
     Public Class GuestTextMessagingManager
 
@@ -182,9 +182,50 @@ Namespace GuestText
                                                 .Replace("@@ConfNum@@", lResID.ToString()) _
                                                 .Replace("@@RoomNum@@", If(DataAccess.Field(Of String)(dr, "RoomNumber"), "")) _
                                                 .Replace("@@HotelName@@", Utility.GetHotelName())
-            Throw New InvalidOperationException("The text message (type " & lTextTypeID & ") to " & sNumber & " was not sent: the text message provider " &
-                                                oProvider.Format & " cannot be reached from this computer." & vbCrLf & sText)
+            Dim sSid As String = SmsProvider.Send(oProvider, sNumber, sText)
+            UtilityLogger.TextLog("Text message " & sSid & " (type " & lTextTypeID & ") sent to " & sNumber & " through " & oProvider.Format & ".", "BelroVan.log")
         End Sub
+    End Class
+
+    ''' <summary>
+    ''' The text message provider's messages resource: a text is a POST of To, From and Body to
+    ''' "Accounts/{Sid}/Messages" of the provider's API (version 2010-04-01), signed in with the
+    ''' account Sid and its auth token; the provider answers with the message (its Sid and status)
+    ''' or with a RestException that says why it refused. The API's address is the appSettings key
+    ''' "&lt;provider&gt;.ServiceUrl" (e.g. Twilio.ServiceUrl).
+    ''' </summary>
+    Friend NotInheritable Class SmsProvider
+
+        Private Sub New()
+        End Sub
+
+        ''' <summary>Sends sBody to sTo from the provider's number; the message's Sid.</summary>
+        Public Shared Function Send(ByVal oProvider As Managements.SmsInterface.SmsConfigurationModel, ByVal sTo As String, ByVal sBody As String) As String
+            Dim sBase As String = If(Configuration.ConfigurationManager.AppSettings(oProvider.Format & ".ServiceUrl"), "").Trim().TrimEnd("/"c)
+            If sBase = "" Then Throw New InvalidOperationException("The address of the text message provider " & oProvider.Format & " is not set (appSettings " & oProvider.Format & ".ServiceUrl).")
+            Dim oRequest As Net.HttpWebRequest = CType(Net.WebRequest.Create(sBase & "/2010-04-01/Accounts/" & Uri.EscapeDataString(oProvider.Sid & "") & "/Messages"), Net.HttpWebRequest)
+            oRequest.Method = "POST"
+            oRequest.ContentType = "application/x-www-form-urlencoded"
+            oRequest.Headers(Net.HttpRequestHeader.Authorization) = "Basic " & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(oProvider.Sid & ":" & oProvider.AuthToken))
+            Dim aBody() As Byte = Text.Encoding.UTF8.GetBytes("To=" & Uri.EscapeDataString(sTo) & "&From=" & Uri.EscapeDataString(oProvider.PhoneNumber & "") & "&Body=" & Uri.EscapeDataString(sBody))
+            Using s As IO.Stream = oRequest.GetRequestStream()
+                s.Write(aBody, 0, aBody.Length)
+            End Using
+            Dim oAnswer As XElement
+            Try
+                Using oResponse As Net.WebResponse = oRequest.GetResponse()
+                    oAnswer = XElement.Load(oResponse.GetResponseStream())
+                End Using
+            Catch ex As Net.WebException When ex.Response IsNot Nothing
+                Dim sReason As String = ex.Message
+                Try
+                    sReason = XElement.Load(ex.Response.GetResponseStream()).Descendants("RestException").Elements("Message").First().Value
+                Catch
+                End Try
+                Throw New InvalidOperationException("The text message to " & sTo & " was refused by " & oProvider.Format & ": " & sReason, ex)
+            End Try
+            Return oAnswer.Descendants("Message").Elements("Sid").Select(Function(x) x.Value).FirstOrDefault()
+        End Function
     End Class
 
 End Namespace
