@@ -78,6 +78,15 @@ Public Class DevicesTests
                     Next
                 Next
                 Assert.True(iInk > 100)
+                ' The card screen stores it; the capture screen shows the stored one again.
+                Using cc As New frmFroCC
+                    Dim iID As Integer = cc.GetType().GetMethod("SaveSignature", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cc, New Object() {bmp, 0})
+                    Assert.True(iID > 0)
+                    Using again As New frmSigCapture("")
+                        again.CCSigCaptureID = iID
+                        Assert.Equal(New Size(240, 128), Find(Of PictureBox)(again, "pbSigDisplay").Image.Size)
+                    End Using
+                End Using
             End Using
         Finally
             Environment.SetEnvironmentVariable("SIGPLUS_SIGNATURE_FILE", Nothing)

@@ -178,6 +178,29 @@ Partial Public Class SQLServerDatabase
                                    End Sub
     End Sub
 
+    ''' <summary>
+    ''' An added row gets the key the database gave it (its INTEGER PRIMARY KEY, SQL Server's IDENTITY), as
+    ''' the callers read the new row's ID after the update.
+    ''' </summary>
+    Private Sub KeepNewKeys(ByVal da As SqliteDataAdapter, ByVal sTable As String)
+        Dim sKey As String = Nothing
+        Using cmd As New SqliteCommand("PRAGMA table_info(""" & sTable.Trim("["c, "]"c) & """)", Connection())
+            Using rd = cmd.ExecuteReader()
+                While rd.Read()
+                    If Convert.ToInt32(rd("pk")) = 1 AndAlso String.Equals(Convert.ToString(rd("type")), "INTEGER", StringComparison.OrdinalIgnoreCase) Then sKey = Convert.ToString(rd("name"))
+                End While
+            End Using
+        End Using
+        If sKey Is Nothing Then Return
+        AddHandler da.RowUpdated, Sub(sender As Object, e As RowUpdatedEventArgs)
+                                      If e.StatementType <> StatementType.Insert OrElse e.Errors IsNot Nothing OrElse Not e.Row.Table.Columns.Contains(sKey) Then Return
+                                      If Not IsDBNull(e.Row(sKey)) Then Return
+                                      Using cmd As New SqliteCommand("SELECT last_insert_rowid()", Connection())
+                                          e.Row(sKey) = Convert.ChangeType(cmd.ExecuteScalar(), e.Row.Table.Columns(sKey).DataType)
+                                      End Using
+                                  End Sub
+    End Sub
+
     ''' <summary>The text that calls a stored procedure with the given parameters.</summary>
     Private Shared Function ProcedureCall(ByVal sProcedure As String, ByVal oParams As IEnumerable) As String
         Dim sNames As New List(Of String)
@@ -282,6 +305,7 @@ Partial Public Class SQLServerDatabase
             Using da As SqliteDataAdapter = NewAdapter(sSelect)
                 Using cb As New SqliteCommandBuilder(da)
                     StoreDates(da)
+                    KeepNewKeys(da, dt.TableName)
                     Return da.Update(dt)
                 End Using
             End Using
@@ -294,6 +318,7 @@ Partial Public Class SQLServerDatabase
             Using da As SqliteDataAdapter = NewAdapter("SELECT * FROM [" & sTableName & "]")
                 Using cb As New SqliteCommandBuilder(da)
                     StoreDates(da)
+                    KeepNewKeys(da, sTableName)
                     Return da.Update(ds, sTableName)
                 End Using
             End Using
