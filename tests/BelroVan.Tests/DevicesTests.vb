@@ -60,6 +60,76 @@ Public Class DevicesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Opens a new reservation and clicks its Scan ID button with the scanner's card folder set, while a
+    ''' timer answers the dialogs: the nth region prompt with the nth of sRegionButtons, a message box with
+    ''' its button. Returns the reservation screen (still open) and the dialogs' names in order.
+    ''' </summary>
+    Private Function ScanOnNewReservation(ByVal sCards As String, ByVal seen As List(Of String), ByVal ParamArray sRegionButtons() As String) As frmFroRes
+        Environment.SetEnvironmentVariable("NETSCANW_CARD_FOLDER", sCards)
+        Dim frm As New frmFroRes
+        Dim iRegion As Integer = 0
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x IsNot frm AndAlso x.Visible).ToList()
+                                     seen.Add(f.GetType().Name)
+                                     If TypeOf f Is frmScanSelectRegion Then
+                                         Find(Of Button)(f, sRegionButtons(Math.Min(iRegion, sRegionButtons.Length - 1))).PerformClick()
+                                         iRegion += 1
+                                     Else
+                                         f.Controls.OfType(Of Button)().First().PerformClick()
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            frm.Show()
+            seen.Clear()
+            Find(Of Button)(frm, "btnScanID").PerformClick()
+        Finally
+            tmr.Stop()
+            Environment.SetEnvironmentVariable("NETSCANW_CARD_FOLDER", Nothing)
+        End Try
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub ScanningACardFillsTheNewGuestsNameAndAddressAndKeepsTheIDsImages()
+        Dim sCards As String = Path.Combine(mFolder, "scanner")
+        Directory.CreateDirectory(sCards)
+        File.WriteAllLines(Path.Combine(sCards, "card.txt"), {"NameFirst=Ann", "NameLast=Lee", "Address=12 Oak St", "City=Austin", "State=TX", "Zip=78701-1234", "Id=D1234567", "DateOfBirth=1980-04-12"})
+        Using bmp As New Bitmap(40, 50)
+            bmp.Save(Path.Combine(sCards, "face.jpg"), Imaging.ImageFormat.Jpeg)
+            bmp.Save(Path.Combine(sCards, "sign.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim seen As New List(Of String)
+
+        Using frm As frmFroRes = ScanOnNewReservation(sCards, seen, "cmdOK")
+            Assert.Equal({"frmScanSelectRegion"}, seen)
+            Assert.Equal("Ann", Find(Of TextBox)(frm, "txtFName").Text)
+            Assert.Equal("Lee", Find(Of TextBox)(frm, "txtLName").Text)
+            Assert.Equal("12 Oak St", Find(Of TextBox)(frm, "txtAddr1").Text)
+            Assert.Equal("Austin", Find(Of TextBox)(frm, "txtCity").Text)
+            Assert.Equal("787011234", Find(Of TextBox)(frm, "txtZip").Text)
+            ' A new guest's photo and signature wait in the working folder until the guest is saved.
+            Assert.Equal(New Size(40, 50), Image.FromStream(New MemoryStream(File.ReadAllBytes("ID_Pic.jpg"))).Size)
+            Assert.True(File.Exists("ID_Sig.jpg"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithNoCardTheScannerAsksForTheCardAgainAndFillsNothing()
+        Dim sCards As String = Path.Combine(mFolder, "scanner")
+        Directory.CreateDirectory(sCards)
+        Dim seen As New List(Of String)
+
+        Using frm As frmFroRes = ScanOnNewReservation(sCards, seen, "cmdOK", "cmdCancel")
+            Assert.Equal({"frmScanSelectRegion", "frmScanSelectRegion"}, seen)
+            Assert.Equal("", Find(Of TextBox)(frm, "txtFName").Text)
+            Assert.Equal("", Find(Of TextBox)(frm, "txtAddr1").Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ASignatureSignedOnThePadIsKept()
         Dim sStrokes As String = Path.Combine(mFolder, "signature.txt")
