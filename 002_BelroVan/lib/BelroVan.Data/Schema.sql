@@ -3966,7 +3966,8 @@ ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
 
 -- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the first commit names
 -- only there, each with the key and text columns they read; languages 1 to 3 are the three of 001_Lang1.
-ALTER TABLE SalesMarketSegment ADD COLUMN Budget decimal(19,4) NULL;
+CREATE TABLE IF NOT EXISTS SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
+CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
 CREATE TABLE IF NOT EXISTS SalesReferralCode (ReferralCodeID INTEGER PRIMARY KEY, ReferralCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, ReferralActive bit NOT NULL DEFAULT 1);
 CREATE TABLE IF NOT EXISTS ConfirmationPref (ConPrefID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS RateType (RateTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
