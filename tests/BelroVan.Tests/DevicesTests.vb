@@ -111,6 +111,7 @@ Public Class DevicesTests
             Assert.Equal("12 Oak St", Find(Of TextBox)(frm, "txtAddr1").Text)
             Assert.Equal("Austin", Find(Of TextBox)(frm, "txtCity").Text)
             Assert.Equal("787011234", Find(Of TextBox)(frm, "txtZip").Text)
+            Assert.Equal(New Date(1980, 4, 12).ToLongDateString(), Find(Of TextBox)(frm, "txtBirthDate").Text)
             ' A new guest's photo and signature wait in the working folder until the guest is saved.
             Assert.Equal(New Size(40, 50), Image.FromStream(New MemoryStream(File.ReadAllBytes("ID_Pic.jpg"))).Size)
             Assert.True(File.Exists("ID_Sig.jpg"))
