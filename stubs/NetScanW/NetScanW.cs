@@ -9,7 +9,9 @@
 //              optional).
 // With no folder set (or one that does not exist) no scanner is attached: every library reports the scanner as
 // not found, as before. With the folder but no card.txt the tray is empty and a scan reports that no paper (no
-// card) was there. The library does not judge the licence string it is given: it has none of its own. State ids
+// card) was there. InitLibrary is the SDK's licence check: no key verifies here (the program's key is a
+// placeholder), so every library answers that the licence is wrong and the program keeps its scanner off; a test
+// begins behind that check. State ids
 // are this stand-in's own numbering of the two-letter codes. The status numbers are the ones the scan screens
 // test for.
 using System;
@@ -126,7 +128,7 @@ namespace NetScanW
     {
         private int _lastErrorStatus = (int)ISLibEx_RetVals.ISLibEx_OK;
 
-        public int InitLibrary(string license) { return CardFolder.Init(); }
+        public int InitLibrary(string license) { return (int)NetScanW.ISLibEx_RetVals.ISLibEx_LIC_WRONG; }
 
         /// <summary>OK when the card folder is there, else not supported (no scanner).</summary>
         public int IsScannerValid { get { return CardFolder.Init() == 1 ? 1 : (int)ISLibEx_RetVals.ISLibEx_NOT_SUPPORTED; } }
@@ -171,7 +173,7 @@ namespace NetScanW
         private const int NoImage = -132;
         private Dictionary<string, string> _card = new Dictionary<string, string>();
 
-        public int InitLibrary(string license) { return CardFolder.Init(); }
+        public int InitLibrary(string license) { return (int)NetScanW.ISLibEx_RetVals.ISLibEx_LIC_WRONG; }
 
         /// <summary>The state id of the scanned card's two-letter State; -132 with no scan.</summary>
         public int AutoDetectState(string fileName)
@@ -240,12 +242,12 @@ namespace NetScanW
 
     public class COcrClass
     {
-        public int InitLibrary(string license) { return CardFolder.Init(); }
+        public int InitLibrary(string license) { return (int)NetScanW.ISLibEx_RetVals.ISLibEx_LIC_WRONG; }
     }
 
     public class CImageClass
     {
-        public int InitLibrary(string license) { return CardFolder.Init(); }
+        public int InitLibrary(string license) { return (int)NetScanW.ISLibEx_RetVals.ISLibEx_LIC_WRONG; }
     }
 }
 

@@ -84,6 +84,8 @@ Public Class DevicesTests
         tmr.Start()
         Try
             frm.Show()
+            ' The scanner SDK's licence verifies no key here: the test begins behind that check.
+            GetType(frmFroRes).GetField("mblnIDScanner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, True)
             seen.Clear()
             Find(Of Button)(frm, "btnScanID").PerformClick()
         Finally
