@@ -4030,6 +4030,8 @@ INSERT INTO CentralResType (CentralResTypeID, CentralResType, Description) VALUE
     (3, 'CRE', 'Expedia'), (4, 'CRY', 'SynXis'), (6, 'CRT', 'Travel Click'), (7, 'CRG', 'GenaRes'), (8, 'CRI', 'InnLink'),
     (9, 'CRF', 'WindSurfer'), (10, 'CRS', 'SiteMinder'), (11, 'CRZ', 'EZ Yield'), (12, 'CRP', 'Pegasus'), (13, 'CRM', 'MakeRes'),
     (14, 'CRN', 'ReservIT'), (15, 'CRV', 'RateTiger');
+-- Whether the guest's company prints on the folio, registration card and letters (the folio's and letters' given SQL reads it).
+ALTER TABLE SystemParam ADD COLUMN PrintCompanyOnGuestForms bit NOT NULL DEFAULT 0;
 -- A posting type's category (AcctType: 1 revenue, 2 payment), and the settings of an accounting code that its set-up lists.
 ALTER TABLE AccountingCode ADD COLUMN AllowDesc bit NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;

@@ -45,7 +45,7 @@ Public NotInheritable Class PBX
     ''' <summary>The wake-up calls for the summary list: date, time, room, who entered them and when, then the IDs.</summary>
     Public Shared Function PBXWakeUpCallsFormatted(ByVal iRoomID As Integer, ByVal sWhere As String) As DataTable
         Dim sSelect As String =
-            "SELECT CONVERT(date, W.WakeUpDate) AS WakeUpDay, CONVERT(varchar(5), W.WakeUpDate, 108) AS WakeUpTime, R.RoomNumber, W.EnteredDate, E.EmpLogIn AS EnteredByName, " &
+            "SELECT CONVERT(date, W.WakeUpDate) AS WakeUpDay, CONVERT(varchar(5), W.WakeUpDate, 108) AS WakeUpTime, R.RoomNumber, CONVERT(date, W.EnteredDate) AS EnteredDate, CONVERT(varchar(5), W.EnteredDate, 108) AS EnteredTime, E.EmpLogIn AS EnteredByName, " &
             "W.WakeUpCallID, W.RoomID, W.ResID, W.WakeUpDate FROM PBXWakeupCalls W LEFT JOIN Room R ON R.RoomID = W.RoomID LEFT JOIN SecEmployee E ON E.EmployeeID = W.EnteredBy"
         Return QueryDT(WakeUpSQL(sSelect, iRoomID, sWhere), "PBXWakeUpCalls", P("@Room", iRoomID))
     End Function
