@@ -3943,18 +3943,7 @@ ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
 -- The internet charges provider the setup screen lists (device 7, Internet Access/Charges): the HTNG 2008A interface of 005.
 INSERT INTO DeviceInterface_IC (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 7, 'HTNG 2008A', 0);
 
--- What the database's procedures and functions (DatabaseObjects) read that no table above holds: source code categories, market segments, travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
-CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (
-    ID INTEGER PRIMARY KEY,
-    Code nvarchar(10) NOT NULL DEFAULT '',
-    Description nvarchar(50) NULL
-);
-CREATE TABLE IF NOT EXISTS SalesMarketSegment (
-    MarketSegID INTEGER PRIMARY KEY,
-    MarketSegment nvarchar(10) NOT NULL DEFAULT '',
-    Description nvarchar(50) NULL,
-    SegmentActive bit NOT NULL DEFAULT 1
-);
+-- What the database's procedures and functions (DatabaseObjects) read that no other table holds: travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
 CREATE TABLE IF NOT EXISTS TravelAgentStatistic (
     TravelAgentStatisticID INTEGER PRIMARY KEY,
     TravelAgentID int NOT NULL,
@@ -3977,7 +3966,8 @@ ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
 
 -- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the first commit names
 -- only there, each with the key and text columns they read; languages 1 to 3 are the three of 001_Lang1.
-ALTER TABLE SalesMarketSegment ADD COLUMN Budget decimal(19,4) NULL;
+CREATE TABLE IF NOT EXISTS SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
+CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
 CREATE TABLE IF NOT EXISTS SalesReferralCode (ReferralCodeID INTEGER PRIMARY KEY, ReferralCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, ReferralActive bit NOT NULL DEFAULT 1);
 CREATE TABLE IF NOT EXISTS ConfirmationPref (ConPrefID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS RateType (RateTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
@@ -4379,10 +4369,8 @@ CREATE TABLE IF NOT EXISTS ManFee (
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
--- drop-offs of a folio, the referral codes of the sales statistics, the
--- central reservation interfaces a reservation came through, how a posting was made
--- (AutoPostType: 0 by hand, 1 by the program) and the general ledger accounts of an accounting
--- code (GL1 debited and GL2 credited by a charge).
+-- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program) and the
+-- number of a general ledger account.
 CREATE TABLE IF NOT EXISTS AirportSchedule (
     AirportScheduleID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
