@@ -32,7 +32,7 @@ Partial Public Module Utility
     End Function
 
     Public Function IsEmailReq4DirectCheckIn() As Boolean
-        Return SystemParamFlag("IsEmailReq4DirectCheckIn")
+        Return SystemParamFlag("EmailReq4DirectCheckIn")
     End Function
 
     ''' <summary>Reports print on pre-printed paper, which carries its own date.</summary>

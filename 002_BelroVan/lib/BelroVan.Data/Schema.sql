@@ -413,8 +413,8 @@ CREATE TABLE POS_Item (
 
 -- Front office: reservations (ResStatusID 1 checked in, 2 checked out, 3 guaranteed, 4 hold,
 -- 5 canceled), their guests and the rooms. The columns are those the reservation screens read and
--- write; NumAdults, NumKids, Address1, BirthDate and Country are the ones the room-member
--- repository reads.
+-- write (a stay's guests are Adults and Kids; NumAdults and NumKids, which the screens never write, some reports
+-- read); Address1, BirthDate and Country are the ones the room-member repository reads.
 CREATE TABLE Reservation (
     ResID INTEGER PRIMARY KEY,
     GuestHistoryID int NULL,
@@ -422,7 +422,7 @@ CREATE TABLE Reservation (
     DepartureDate datetime NOT NULL,
     Adults int NOT NULL DEFAULT 1,
     Kids int NOT NULL DEFAULT 0,
-    NumAdults int NOT NULL DEFAULT 1,
+    NumAdults int NULL,
     NumKids int NULL,
     RoomTypeID int NULL,
     RoomID int NULL,
@@ -4402,3 +4402,22 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
     Forecast nvarchar(100) NULL
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
+
+-- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
+-- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress1 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress2 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqCity bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
+INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
+INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');

@@ -81,10 +81,11 @@ Friend Module FrontOfficeDb
                 Case DataRowState.Added
                     Dim sNames As New List(Of String)
                     Dim oPars As New List(Of SqlParameter)
+                    Dim lstUnset As New List(Of String)
                     For Each sCol As String In lstWrite
                         If String.Equals(sCol, sKey, StringComparison.OrdinalIgnoreCase) AndAlso (IsDBNull(r(sCol)) OrElse CLng(r(sCol)) <= 0) Then Continue For
                         ' An unset column takes the table's default.
-                        If IsDBNull(r(sCol)) Then Continue For
+                        If IsDBNull(r(sCol)) Then lstUnset.Add(sCol) : Continue For
                         sNames.Add("[" & sCol & "]")
                         oPars.Add(P("@p" & oPars.Count, r(sCol)))
                     Next
@@ -103,6 +104,16 @@ Friend Module FrontOfficeDb
                             dt.Columns(sKey).ReadOnly = False
                             r(sKey) = lNew
                             dt.Columns(sKey).ReadOnly = bRO
+                        End If
+                        ' The row holds the defaults the table gave its unset columns, so that a later
+                        ' change of the row writes them back as they are.
+                        If lstUnset.Count > 0 AndAlso dt.Columns.Contains(sKey) Then
+                            Dim dtNew As DataTable = QueryDT("SELECT [" & String.Join("], [", lstUnset) & "] FROM [" & sTable & "] WHERE [" & sKey & "] = @key", sTable, P("@key", r(sKey)))
+                            If dtNew.Rows.Count > 0 Then
+                                For Each sCol As String In lstUnset
+                                    If Not dt.Columns(sCol).ReadOnly Then r(sCol) = dtNew.Rows(0)(sCol)
+                                Next
+                            End If
                         End If
                     End SyncLock
                     iCount += 1

@@ -105,7 +105,7 @@ Namespace Front_Office.RoomMember
         Public Function AreAllRoomMembersRegistered(auditDate As Date) As Boolean
             Return CInt(DataAccess.Current.Scalar(
                 "SELECT COUNT(*) FROM Reservation r WHERE r.ResStatusID = 1 AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @p0) AND CONVERT(date, r.DepartureDate) > CONVERT(date, @p0) " &
-                "AND (SELECT COUNT(*) FROM ResRoomMember rm WHERE rm.ResID = r.ResID) < ISNULL(r.NumAdults, 0) + ISNULL(r.NumKids, 0)", auditDate)) = 0
+                "AND (SELECT COUNT(*) FROM ResRoomMember rm WHERE rm.ResID = r.ResID) < ISNULL(r.Adults, 0) + ISNULL(r.Kids, 0)", auditDate)) = 0
         End Function
 
         ''' <summary>Stores a room member and links it to its reservation; returns it with its IDs.</summary>
@@ -166,7 +166,7 @@ Namespace Front_Office.RoomMember
 
         Public Function GetBasicReservationInformation(resId As Integer) As Contracts.ResRoomMemberInfo
             Dim dt As DataTable = DataAccess.Current.Query(
-                "SELECT r.ArrivalDate, r.DepartureDate, r.NumAdults, r.NumKids, r.ResStatusID, rm.RoomNumber, g.LastName " &
+                "SELECT r.ArrivalDate, r.DepartureDate, r.Adults AS NumAdults, r.Kids AS NumKids, r.ResStatusID, rm.RoomNumber, g.LastName " &
                 "FROM Reservation r LEFT JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID WHERE r.ResID = @p0", resId)
             If dt.Rows.Count = 0 Then Return Nothing
             Dim dr As DataRow = dt.Rows(0)
