@@ -541,8 +541,8 @@ CREATE TABLE GuestHistory (
     Comments nvarchar(255) NULL,
     FirstDate datetime NULL,
     LastDate datetime NULL,
-    NumberOfNights int NULL,
-    TotalRoomRevenue decimal(19,4) NULL
+    NumberOfNights int NOT NULL DEFAULT 0,
+    TotalRoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
 -- HskpStatus: HSKP.eCleanStatus (1 clean, 2 dirty, 3 clean and inspected, 4 out of order);
 -- OutOfService rooms are not sold.
@@ -4421,3 +4421,4 @@ ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
 ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
 INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
 INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
+ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
