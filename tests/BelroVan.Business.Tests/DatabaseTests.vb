@@ -83,7 +83,7 @@ Public Class DatabaseTests
         Dim arr As ArrayList = Utility.BuildComboArray("Country", "CountryName", "CountryID", "CountryCode3", "", "CountryID > 0", "CountryName", True)
         Assert.Equal(2, arr.Count)
         Assert.Equal("CAN - Canada", CType(arr(0), Utility.ComboArray).Description)
-        Assert.IsType(Of Long)(CType(arr(0), Utility.ComboArray).ID)
+        Assert.IsType(Of Integer)(CType(arr(0), Utility.ComboArray).ID)
         Assert.Equal("USA - United States", Utility.GetComboArrayDescByID(1, arr))
     End Sub
 

@@ -480,6 +480,29 @@ Friend NotInheritable Class SqlBatch
 
     Private Shared ReadOnly ChangingStatements As New HashSet(Of String) From {"INSERT", "UPDATE", "DELETE", "REPLACE", "MERGE"}
 
+    ''' <summary>
+    ''' SQL Server's whole numbers are int (an IDENTITY key, COUNT, SUM of int), where SQLite gives
+    ''' 64-bit numbers: the columns a fill of a new table added that hold 64-bit numbers become Integer columns
+    ''' when every value fits, so that a key compares equal to the same key read from an int column.
+    ''' </summary>
+    Private Shared Sub IntColumns(ByVal dt As DataTable, ByVal lstBefore As List(Of String))
+        For Each c As DataColumn In dt.Columns.Cast(Of DataColumn)().ToList()
+            If c.DataType IsNot GetType(Long) OrElse lstBefore.Contains(c.ColumnName) OrElse dt.PrimaryKey.Contains(c) OrElse
+               Not dt.Rows.Cast(Of DataRow)().All(Function(r) r.IsNull(c) OrElse (CLng(r(c)) >= Integer.MinValue AndAlso CLng(r(c)) <= Integer.MaxValue)) Then Continue For
+            Dim sName As String = c.ColumnName
+            Dim iOrdinal As Integer = c.Ordinal
+            Dim colInt As New DataColumn(sName & "~int", GetType(Integer))
+            dt.Columns.Add(colInt)
+            For Each r As DataRow In dt.Rows
+                r(colInt) = r(c)
+            Next
+            dt.Columns.Remove(c)
+            colInt.ColumnName = sName
+            colInt.SetOrdinal(iOrdinal)
+        Next
+        dt.AcceptChanges()
+    End Sub
+
     ''' <summary>Runs one statement; the first result of the batch is kept for the caller.</summary>
     Private Sub RunSql(ByVal s As List(Of SqlToken), ByVal g As List(Of SqlToken))
         Dim sText As String = SqlDialect.Rewrite(s, mCtx)
@@ -488,9 +511,12 @@ Friend NotInheritable Class SqlBatch
         Using oCmd As SqliteCommand = Command(sText)
             If bQuery AndAlso Not mHasResult AndAlso mMode <> RunMode.NonQuery Then
                 If mMode = RunMode.Table Then
+                    Dim lstBefore As New List(Of String)(mResult.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
+                    Dim iRowsBefore As Integer = mResult.Rows.Count
                     Using da As New SqliteDataAdapter(oCmd)
                         da.Fill(mResult)
                     End Using
+                    If iRowsBefore = 0 Then IntColumns(mResult, lstBefore)
                 Else
                     mScalar = oCmd.ExecuteScalar()
                 End If
