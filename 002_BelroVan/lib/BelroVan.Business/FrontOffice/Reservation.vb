@@ -207,9 +207,17 @@ Partial Public NotInheritable Class Reservation
         Return ScalarInt("SELECT ResStatusID FROM ReservationSubFolio WHERE ResSubFolioID = @ID", P("@ID", iResSubFolioID))
     End Function
 
+    ''' <summary>
+    ''' Sets a sub-folio's status. Cancelling the last folio that was not canceled cancels the
+    ''' reservation (the reservation screen then gives its cancel number and asks the reason).
+    ''' </summary>
     Public Shared Sub UpdateSubFolioResStatus(ByVal iResID As Integer, ByVal sFolioNumber As String, ByVal iStatus As Integer)
         Exec("UPDATE ReservationSubFolio SET ResStatusID = @Status WHERE ResID = @ResID AND FolioNumber = @Folio",
              P("@Status", iStatus), P("@ResID", iResID), P("@Folio", sFolioNumber))
+        If iStatus = enResStatus.Canceled AndAlso ScalarInt("SELECT COUNT(*) FROM ReservationSubFolio WHERE ResID = @ResID AND ResStatusID <> @Status",
+                                                           P("@ResID", iResID), P("@Status", iStatus)) = 0 Then
+            UpdateReservationResStatus(iResID, iStatus)
+        End If
     End Sub
 
     Public Shared Sub UpdateReservationResStatus(ByVal iResID As Integer, ByVal iStatus As Integer)
@@ -244,13 +252,12 @@ Partial Public NotInheritable Class Reservation
         Exec("UPDATE Reservation SET Reactivated = 1 WHERE ResID = @ResID", P("@ResID", iResID))
     End Sub
 
-    ''' <summary>" (by EmpLogIn on date)" of the log line that canceled the reservation; "" when none is logged.</summary>
+    ''' <summary>
+    ''' A canceled reservation's cancel confirmation number: its reservation number with the digits
+    ''' reversed (the screen shows it after "CXL" and in the cancel message).
+    ''' </summary>
     Public Shared Function ReverseRes(ByVal iResID As Integer) As String
-        Dim dt As DataTable = QueryDT("SELECT TOP 1 L.ModDate, E.EmpLogIn FROM ResModLog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.ModByID " &
-                                      "WHERE L.ResID = @ResID AND (L.FieldName LIKE 'Cancel%' OR L.NewValue LIKE 'CXL%' OR L.NewValue LIKE 'Cancel%') " &
-                                      "ORDER BY L.ModDate DESC", "ResModLog", P("@ResID", iResID))
-        If dt.Rows.Count = 0 Then Return ""
-        Return " (" & Trim(dt.Rows(0)("EmpLogIn") & "") & " " & Format(CDate(dt.Rows(0)("ModDate")), VM_Date.VM_DateInfo.dtShortFormat & " HH:mm") & ")"
+        Return StrReverse(CStr(iResID))
     End Function
 
     ''' <summary>
