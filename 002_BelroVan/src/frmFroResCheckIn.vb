@@ -76,16 +76,23 @@ Public Class frmFroResCheckIn
         End Get
         Set(ByVal value As FormMode)
             meMode = value
-            pnlPay.Visible = (value = FormMode.Cancel OrElse value = FormMode.Refund OrElse value = FormMode.AdvDeposit OrElse value = FormMode.AdvDepositGroup)
+            ' A control's Visible reads False until the form is shown, so the height is worked out
+            ' from what each mode shows.
+            Dim bPay As Boolean = (value = FormMode.Cancel OrElse value = FormMode.Refund OrElse value = FormMode.AdvDeposit OrElse value = FormMode.AdvDepositGroup)
+            Dim bReason As Boolean = (value = FormMode.Cancel)
+            Dim bCar As Boolean = (value = FormMode.CarLicense)
+            Dim bPkg As Boolean = (value = FormMode.MultiPkgRes OrElse value = FormMode.MultiPkgGroup)
+            Dim bInfo As Boolean = (value <> FormMode.CarLicense)
+            pnlPay.Visible = bPay
             cboPayType.Visible = (value = FormMode.AdvDeposit OrElse value = FormMode.AdvDepositGroup)
-            lblPayType.Visible = cboPayType.Visible
-            pnlReason.Visible = (value = FormMode.Cancel)
-            pnlCar.Visible = (value = FormMode.CarLicense)
-            pnlPkg.Visible = (value = FormMode.MultiPkgRes OrElse value = FormMode.MultiPkgGroup)
-            lblInfo.Visible = (value <> FormMode.CarLicense)
-            ClientSize = New Size(ClientSize.Width, If(lblInfo.Visible, lblInfo.Height, 0) + If(pnlPay.Visible, pnlPay.Height, 0) +
-                                  If(pnlReason.Visible, pnlReason.Height, 0) + If(pnlCar.Visible, pnlCar.Height, 0) +
-                                  If(pnlPkg.Visible, pnlPkg.Height, 0) + pnlButtons.Height)
+            lblPayType.Visible = (value = FormMode.AdvDeposit OrElse value = FormMode.AdvDepositGroup)
+            pnlReason.Visible = bReason
+            pnlCar.Visible = bCar
+            pnlPkg.Visible = bPkg
+            lblInfo.Visible = bInfo
+            ClientSize = New Size(ClientSize.Width, If(bInfo, lblInfo.Height, 0) + If(bPay, pnlPay.Height, 0) +
+                                  If(bReason, pnlReason.Height, 0) + If(bCar, pnlCar.Height, 0) +
+                                  If(bPkg, pnlPkg.Height, 0) + pnlButtons.Height)
         End Set
     End Property
 
@@ -121,8 +128,8 @@ Public Class frmFroResCheckIn
                     ' The reservation's packages are kept without dates; a group's by date, so
                     ' each room's stay takes the group packages of its nights.
                     lblPkgDates.Visible = (meMode = FormMode.MultiPkgGroup)
-                    txtPkgFrom.Visible = lblPkgDates.Visible
-                    txtPkgTo.Visible = lblPkgDates.Visible
+                    txtPkgFrom.Visible = (meMode = FormMode.MultiPkgGroup)
+                    txtPkgTo.Visible = (meMode = FormMode.MultiPkgGroup)
                     cboPackage.DataSource = Utility.BuildComboArray("Package", "Description", "PackageID", "", "", "Active = 1", "Description", True)
                     cboPackage.DisplayMember = "Description"
                     cboPackage.ValueMember = "ID"
