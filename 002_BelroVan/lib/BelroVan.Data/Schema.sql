@@ -4398,3 +4398,5 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
     Forecast nvarchar(100) NULL
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
+-- A new group's allocation drop (the group screen selects the list entry AllocDropCode): days before arrival, 0 days.
+UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE SystemParamID = 1 AND AllocDropCode IS NULL;
