@@ -411,8 +411,27 @@ namespace C1.Win.C1TrueDBGrid
         public Util.GridLines RowDivider { get; set; } = new Util.GridLines();
         public Color RowSubDividerColor { get; set; } = Color.DarkGray;
         public GridImages Images { get; } = new GridImages();
-        /// <summary>The layout string the designer kept; any string (also "") is accepted and kept; columns come from the data source.</summary>
-        public string PropBag { get; set; } = "";
+        /// <summary>
+        /// The layout string the designer kept; any string (also "") is accepted and kept. Its column definitions
+        /// (&lt;C1DataColumn Caption="..." DataField="..."&gt;) become the grid's columns, which is all an unbound grid has;
+        /// a data source's columns replace them. The rest of the layout is not applied.
+        /// </summary>
+        public string PropBag
+        {
+            get { return _propBag; }
+            set
+            {
+                _propBag = value ?? "";
+                foreach (System.Text.RegularExpressions.Match m in System.Text.RegularExpressions.Regex.Matches(_propBag, "<C1DataColumn\\b([^>]*)>"))
+                    Columns.Add(new C1DataColumn { Caption = PropBagAttr(m.Groups[1].Value, "Caption"), DataField = PropBagAttr(m.Groups[1].Value, "DataField") });
+            }
+        }
+        string _propBag = "";
+        static string PropBagAttr(string attrs, string name)
+        {
+            var m = System.Text.RegularExpressions.Regex.Match(attrs, "\\b" + name + "=\"([^\"]*)\"");
+            return m.Success ? m.Groups[1].Value : "";
+        }
         public bool AlternatingRows { get { return _alt; } set { _alt = value; ApplyLook(); } }
         bool _alt;
         public int CaptionHeight { get; set; } = 17;

@@ -4400,3 +4400,12 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 -- A new group's allocation drop (the group screen selects the list entry AllocDropCode): days before arrival, 0 days.
 UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE SystemParamID = 1 AND AllocDropCode IS NULL;
+-- Whether a reservation needs a market segment, referral and reason for stay, and the one it gets when none is given
+-- (the sales and marketing set-up).
+ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
+ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
