@@ -4408,6 +4408,11 @@ ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+
+-- A new group's allocation drop (the group screen selects the list entry AllocDropCode): days before arrival, 0 days.
+UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE SystemParamID = 1 AND AllocDropCode IS NULL;
+-- Whether a reservation needs a market segment, referral and reason for stay, and the one it gets when none is given
+-- (the sales and marketing set-up).
 ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
 ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
@@ -4418,3 +4423,5 @@ ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
 INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
 INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
 ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
+
+ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
