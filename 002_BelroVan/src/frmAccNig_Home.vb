@@ -336,7 +336,7 @@ Public Class frmAccNig_Home
         End Try
 
     End Function
-    Private Sub frmAccNig_Home_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Enter
+    Private Sub frmAccNig_Home_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Enter, MyBase.Load
 
         If Globals.LicenseKey.CRZalriTro2 Then
             lblCR2ErrorLog.Visible = True

@@ -712,7 +712,7 @@ Public Class frmAccNig_OpeTra
         RefreshForm()
     End Sub
 
-    Private Sub frmAccNig_OpeTra_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave
+    Private Sub frmAccNig_OpeTra_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave, MyBase.FormClosed
         Dim dtAudit As Date
         Dim intStatus As BelroVan.Business.NightAudit.AuditStatus
         Dim dtLast As Date

@@ -149,7 +149,7 @@ Public Class frmAccNig_PreAud
         End If
     End Sub
 
-    Private Sub frmAccNig_PreAud_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave
+    Private Sub frmAccNig_PreAud_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave, MyBase.FormClosed
         Dim dtuAuditDate As Date
         Dim AuditStatus As NightAudit.AuditStatus
         Dim dtuLastRunDate As Date
