@@ -235,13 +235,17 @@ Public Class NightAuditStepsTests
     ''' <summary>
     ''' No-shows: a guaranteed or held arrival due by the accounting date that has not checked in
     ''' is unresolved (the one-button audit waits for it); cancelled, it no longer is. The day's
-    ''' statistics count an arrival of the day that did not come, as marked or as still booked.
+    ''' statistics count an arrival of the day that did not come, cancelled on its day.
     ''' </summary>
     <Fact>
     Public Sub NoShowsAreTheArrivalsThatDidNotCome()
         Run("INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, ResStatusID) VALUES (4, 3, '2026-03-30', '2026-04-02', 4), (5, 3, '2026-04-02', '2026-04-03', 3)")
         Assert.Equal(2, NightAudit.GetNoShowCount())
-        Run("UPDATE Reservation SET ResStatusID = 5 WHERE ResID = 4", "UPDATE Reservation SET ResStatusID = 5, NoShow = 1 WHERE ResID = 3")
+        ' The no-show list cancels the guaranteed arrival's folio (and with its last folio the
+        ' reservation), logging the cancellation on the day it was due.
+        Reservation.UpdateSubFolioResStatus(3, "A", ReservationStatus.Canceled)
+        Run("INSERT INTO ResModLog (ResID, ModDate, FieldName, OldValue, NewValue, ModByID) VALUES (3, '2026-04-01 23:10:00', 'CXL', '', '3 (Main Reservation)', 1)",
+            "UPDATE Reservation SET ResStatusID = 5 WHERE ResID = 4")
         Assert.Equal(0, NightAudit.GetNoShowCount())
 
         RunStepsToRollover()

@@ -207,9 +207,14 @@ Partial Public NotInheritable Class Reservation
         Return ScalarInt("SELECT ResStatusID FROM ReservationSubFolio WHERE ResSubFolioID = @ID", P("@ID", iResSubFolioID))
     End Function
 
+    ''' <summary>Sets a folio's status; when the last folio still open is canceled, the reservation is canceled too (the cancel screen reads it back so).</summary>
     Public Shared Sub UpdateSubFolioResStatus(ByVal iResID As Integer, ByVal sFolioNumber As String, ByVal iStatus As Integer)
         Exec("UPDATE ReservationSubFolio SET ResStatusID = @Status WHERE ResID = @ResID AND FolioNumber = @Folio",
              P("@Status", iStatus), P("@ResID", iResID), P("@Folio", sFolioNumber))
+        If iStatus = ReservationStatus.Canceled AndAlso ScalarInt("SELECT COUNT(*) FROM ReservationSubFolio WHERE ResID = @ResID AND ISNULL(ResStatusID, 0) <> @Status",
+                                                                 P("@ResID", iResID), P("@Status", iStatus)) = 0 Then
+            UpdateReservationResStatus(iResID, iStatus)
+        End If
     End Sub
 
     Public Shared Sub UpdateReservationResStatus(ByVal iResID As Integer, ByVal iStatus As Integer)

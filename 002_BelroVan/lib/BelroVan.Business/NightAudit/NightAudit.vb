@@ -551,7 +551,8 @@ Partial Public Class NightAudit
     ''' The statistics of the accounting date (NightAuditStatistics, one row a day, replaced): the
     ''' rooms, those out of order, those occupied and those given free, the adults and children in
     ''' house, the arrivals, departures and no-shows of the day (an arrival of the day that did not
-    ''' come: still guaranteed or on hold, or marked a no-show), the room revenue and its tax, the
+    ''' come: still guaranteed or on hold, marked a no-show, or canceled on or after the day it was
+    ''' due, as from the no-show list), the room revenue and its tax, the
     ''' other revenue, all the tax and the payments of the day. The reports work out occupancy,
     ''' average rate and the month and year to date from these rows.
     ''' </summary>
@@ -566,14 +567,16 @@ Partial Public Class NightAudit
              "(SELECT ISNULL(SUM(Adults), 0) FROM NightAuditRoomTax WHERE " & OnDay("AuditDate") & "), (SELECT ISNULL(SUM(Kids), 0) FROM NightAuditRoomTax WHERE " & OnDay("AuditDate") & "), " &
              "(SELECT COUNT(*) FROM Reservation WHERE ResStatusID IN (@In, @Out) AND " & OnDay("ArrivalDate") & "), " &
              "(SELECT COUNT(*) FROM Reservation WHERE ResStatusID = @Out AND " & OnDay("ISNULL(EarlyCheckOutDate, DepartureDate)") & "), " &
-             "(SELECT COUNT(*) FROM Reservation WHERE " & OnDay("ArrivalDate") & " AND (ResStatusID IN (@Gtd, @Hold) OR NoShow = 1)), " &
+             "(SELECT COUNT(*) FROM Reservation WHERE " & OnDay("ArrivalDate") & " AND (ResStatusID IN (@Gtd, @Hold) OR NoShow = 1 OR (ResStatusID = @Cxl AND EXISTS " &
+             "(SELECT 1 FROM ResModLog m WHERE m.ResID = Reservation.ResID AND m.FieldName = 'CXL' AND CONVERT(date, m.ModDate) >= CONVERT(date, Reservation.ArrivalDate))))), " &
              "(SELECT ISNULL(SUM(RoomRevenue), 0) FROM NightAuditRoomTax WHERE " & OnDay("AuditDate") & "), (SELECT ISNULL(SUM(TaxAmount), 0) FROM NightAuditRoomTax WHERE " & OnDay("AuditDate") & "), " &
              "(SELECT ISNULL(SUM(t.PostingAmount), 0) FROM CashieringTransLog t JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID WHERE t.Void = 0 AND c.AcctTypeID = 1 " &
              "AND ISNULL(c.AcctRevTypeID, 0) <> 1 AND t.AcctCodeID <> @Room AND " & OnDay("t.PostedDate") & "), " &
              "(SELECT ISNULL(SUM(t.PostingAmount), 0) FROM CashieringTransLog t JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID WHERE t.Void = 0 AND c.AcctRevTypeID = 1 AND " & OnDay("t.PostedDate") & ") + " &
              "(SELECT ISNULL(SUM(d.Amount), 0) FROM CashTransLogDtl d JOIN CashieringTransLog t ON t.CashTransLogID = d.CashTransLogID WHERE t.Void = 0 AND " & OnDay("t.PostedDate") & "), " &
              "(SELECT -ISNULL(SUM(t.PostingAmount), 0) FROM CashieringTransLog t JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID WHERE t.Void = 0 AND c.AcctTypeID = 2 AND " & OnDay("t.PostedDate") & ")",
-             Param("@Day", dDay), Param("@In", RES_CHECKED_IN), Param("@Out", RES_CHECKED_OUT), Param("@Gtd", RES_GUARANTEED), Param("@Hold", RES_HOLD), Param("@Room", RoomAcctCode()))
+             Param("@Day", dDay), Param("@In", RES_CHECKED_IN), Param("@Out", RES_CHECKED_OUT), Param("@Gtd", RES_GUARANTEED), Param("@Hold", RES_HOLD),
+             Param("@Cxl", RES_CANCELED), Param("@Room", RoomAcctCode()))
     End Sub
 
     ''' <summary>
@@ -871,16 +874,16 @@ Partial Public Class NightAudit
 
     ''' <summary>
     ''' The day's transactions, posted or voided that day (all of them, or with bCashOnly only the
-    ''' payments an operator cashes out), in the columns of the transaction grid: the posting,
-    ''' operator and code IDs, code, room, folio, guest, amount, adjusted amount, void, the date of
-    ''' the original posting, the room it came from, description, account information (reference),
-    ''' clerk, time, then the code's type, the guest and group folio IDs and their statuses, the
-    ''' code's posting type and whether the folio's tax receipt was stamped (SAT).
+    ''' payments an operator cashes out), in the columns of the transaction grid after its fixed
+    ''' column: the operator and code IDs, code, room, folio, guest, amount, adjusted amount, void,
+    ''' the date of the posting it adjusts or moves, the room it came from, description, account information
+    ''' (reference), clerk, time, then the code's type, the guest and group folio IDs and their
+    ''' statuses, the code's posting type and whether the folio's tax receipt was stamped (SAT).
     ''' </summary>
     Public Shared Function GetOTTransLog(ByVal dAuditDate As Date, ByVal bCashOnly As Boolean) As DataTable
-        Return Query("SELECT t.CashTransLogID, t.PostedByID, t.AcctCodeID, ISNULL(c.AcctCode, '') AS Code, ISNULL(ISNULL(rm.RoomNumber, gs.Description), '') AS Room, " &
+        Return Query("SELECT t.PostedByID, t.AcctCodeID, ISNULL(c.AcctCode, '') AS Code, ISNULL(ISNULL(rm.RoomNumber, gs.Description), '') AS Room, " &
                      "ISNULL(ISNULL(f.FolioNumber, gs.FolioNumber), '') AS Folio, " & GUEST_NAME_SQL & " AS GuestName, t.PostingAmount AS Amount, t.OverrideAmt AS Adjusted, t.Void AS VD, " &
-                     "ISNULL(o.PostedDate, t.PostedDate) AS OrigDate, ISNULL(xm.RoomNumber, '') AS FromRoom, t.Description, ISNULL(t.Reference, '') AS AccountInfo, ISNULL(e.EmpLogIn, '') AS Clerk, " &
+                     "o.PostedDate AS OrigDate, ISNULL(xm.RoomNumber, '') AS FromRoom, t.Description, ISNULL(t.Reference, '') AS AccountInfo, ISNULL(e.EmpLogIn, '') AS Clerk, " &
                      "t.PostedDate AS PostedTime, c.AcctTypeID, ISNULL(t.ResSubFolioID, 0) AS ResSubFolioID, ISNULL(t.GroupSubFolioID, 0) AS GroupSubFolioID, " &
                      "ISNULL(f.ResStatusID, 0) AS ResFolioStatus, ISNULL(gs.ResStatusID, 0) AS GroupFolioStatus, c.AcctPostingTypeID AS PostingTypeID, " &
                      "CASE WHEN EXISTS (SELECT 1 FROM MexTaxCfdi m WHERE (m.SubFolioID = t.ResSubFolioID AND m.FolioType = 1) OR (m.SubFolioID = t.GroupSubFolioID AND m.FolioType = 2)) THEN 'Y' ELSE '' END AS SAT " &
