@@ -541,8 +541,8 @@ CREATE TABLE GuestHistory (
     Comments nvarchar(255) NULL,
     FirstDate datetime NULL,
     LastDate datetime NULL,
-    NumberOfNights int NULL,
-    TotalRoomRevenue decimal(19,4) NULL
+    NumberOfNights int NULL DEFAULT 0,
+    TotalRoomRevenue decimal(19,4) NULL DEFAULT 0
 );
 -- HskpStatus: HSKP.eCleanStatus (1 clean, 2 dirty, 3 clean and inspected, 4 out of order);
 -- OutOfService rooms are not sold.
@@ -4375,6 +4375,21 @@ CREATE TABLE IF NOT EXISTS ManFee (
     OneTimeCharge bit NOT NULL DEFAULT 0
 );
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
+CREATE TABLE IF NOT EXISTS EmailDirectory (
+    EmailID INTEGER PRIMARY KEY,
+    EmailName nvarchar(40) NULL,
+    EmailAdd nvarchar(50) NULL,
+    OpTran bit NOT NULL DEFAULT 0,
+    TransLog bit NOT NULL DEFAULT 0,
+    RmTax bit NOT NULL DEFAULT 0,
+    CC bit NOT NULL DEFAULT 0,
+    DailyRep bit NOT NULL DEFAULT 0,
+    GL bit NOT NULL DEFAULT 0,
+    MktSeg bit NOT NULL DEFAULT 0,
+    RFS bit NOT NULL DEFAULT 0,
+    RefCode bit NOT NULL DEFAULT 0,
+    RepFormatID int NOT NULL DEFAULT 1
+);
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
 -- drop-offs of a folio, the referral codes of the sales statistics, the

@@ -1251,6 +1251,7 @@ Partial Public Module Reports
     Private Function TaxedRevenue(ByVal dFrom As Date, ByVal dTo As Date, ByVal aTaxList As ArrayList) As String
         Dim dtTaxes As DataTable = Query("Taxes", "SELECT TOP 5 AC.AcctCodeID, AC.AcctCode FROM AccountingCode AC LEFT JOIN RevTaxReportOrder O ON O.AcctCodeID = AC.AcctCodeID " &
                                          "WHERE AC.AcctRevTypeID = 1 ORDER BY CASE WHEN O.RTOrderID IS NULL THEN 1 ELSE 0 END, O.RTOrderID, AC.AcctCode")
+        If aTaxList Is Nothing Then aTaxList = New ArrayList(5)
         aTaxList.Clear()
         Dim sTaxes As String = ""
         For i As Integer = 0 To 4
