@@ -1786,7 +1786,9 @@ Public Class frmAccNARep
         txtGLTo.Text = txtTo.Text
         isItalyLocal = Country.IsItalyLocal()
         m_bSetup = False
-
+        ' The report is built when the form is first shown too (Mono raises no Enter for a
+        ' screen opened inside the accounting window); Enter then finds it built.
+        RefreshReports()
 
     End Sub
 
