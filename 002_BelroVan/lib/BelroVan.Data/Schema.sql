@@ -413,8 +413,8 @@ CREATE TABLE POS_Item (
 
 -- Front office: reservations (ResStatusID 1 checked in, 2 checked out, 3 guaranteed, 4 hold,
 -- 5 canceled), their guests and the rooms. The columns are those the reservation screens read and
--- write; NumAdults, NumKids, Address1, BirthDate and Country are the ones the room-member
--- repository reads.
+-- write (a stay's guests are Adults and Kids; NumAdults and NumKids, which the screens never write, some reports
+-- read); Address1, BirthDate and Country are the ones the room-member repository reads.
 CREATE TABLE Reservation (
     ResID INTEGER PRIMARY KEY,
     GuestHistoryID int NULL,
@@ -422,7 +422,7 @@ CREATE TABLE Reservation (
     DepartureDate datetime NOT NULL,
     Adults int NOT NULL DEFAULT 1,
     Kids int NOT NULL DEFAULT 0,
-    NumAdults int NOT NULL DEFAULT 1,
+    NumAdults int NULL,
     NumKids int NULL,
     RoomTypeID int NULL,
     RoomID int NULL,
@@ -541,8 +541,8 @@ CREATE TABLE GuestHistory (
     Comments nvarchar(255) NULL,
     FirstDate datetime NULL,
     LastDate datetime NULL,
-    NumberOfNights int NULL DEFAULT 0,
-    TotalRoomRevenue decimal(19,4) NULL DEFAULT 0
+    NumberOfNights int NOT NULL DEFAULT 0,
+    TotalRoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
 -- HskpStatus: HSKP.eCleanStatus (1 clean, 2 dirty, 3 clean and inspected, 4 out of order);
 -- OutOfService rooms are not sold.
@@ -3943,18 +3943,7 @@ ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
 -- The internet charges provider the setup screen lists (device 7, Internet Access/Charges): the HTNG 2008A interface of 005.
 INSERT INTO DeviceInterface_IC (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 7, 'HTNG 2008A', 0);
 
--- What the database's procedures and functions (DatabaseObjects) read that no table above holds: source code categories, market segments, travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
-CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (
-    ID INTEGER PRIMARY KEY,
-    Code nvarchar(10) NOT NULL DEFAULT '',
-    Description nvarchar(50) NULL
-);
-CREATE TABLE IF NOT EXISTS SalesMarketSegment (
-    MarketSegID INTEGER PRIMARY KEY,
-    MarketSegment nvarchar(10) NOT NULL DEFAULT '',
-    Description nvarchar(50) NULL,
-    SegmentActive bit NOT NULL DEFAULT 1
-);
+-- What the database's procedures and functions (DatabaseObjects) read that no other table holds: travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
 CREATE TABLE IF NOT EXISTS TravelAgentStatistic (
     TravelAgentStatisticID INTEGER PRIMARY KEY,
     TravelAgentID int NOT NULL,
@@ -3977,7 +3966,8 @@ ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
 
 -- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the first commit names
 -- only there, each with the key and text columns they read; languages 1 to 3 are the three of 001_Lang1.
-ALTER TABLE SalesMarketSegment ADD COLUMN Budget decimal(19,4) NULL;
+CREATE TABLE IF NOT EXISTS SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
+CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
 CREATE TABLE IF NOT EXISTS SalesReferralCode (ReferralCodeID INTEGER PRIMARY KEY, ReferralCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, ReferralActive bit NOT NULL DEFAULT 1);
 CREATE TABLE IF NOT EXISTS ConfirmationPref (ConPrefID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS RateType (RateTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
@@ -4001,6 +3991,10 @@ CREATE TABLE IF NOT EXISTS IP_Status (StatusID INTEGER PRIMARY KEY, StatusDesc n
 CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
+-- A group's guarantee at the CRS (the group screen selects the first when it opens).
+INSERT OR IGNORE INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Group Master'), (2, 'Individual');
+INSERT OR IGNORE INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, 'Group Master'), (2, 'Individual');
 INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
 -- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
 INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
@@ -4013,6 +4007,8 @@ INSERT OR IGNORE INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, '
 ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NOT NULL DEFAULT 1;
 INSERT OR IGNORE INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
     (12, 'Cash', 2), (16, 'Credit Card', 2), (17, 'City Ledger', 2), (18, 'EMV', 2), (19, 'Credit Card Fax', 2);
+-- The code of a travel agent's source, which the travel agent screens list (Description stays its text).
+ALTER TABLE TravelAgentSourceCode ADD COLUMN SourceCode nvarchar(10) NULL;
 
 -- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
 -- the database), with the tables and columns they need that the schema above lacks.
@@ -4030,6 +4026,8 @@ INSERT INTO CentralResType (CentralResTypeID, CentralResType, Description) VALUE
     (3, 'CRE', 'Expedia'), (4, 'CRY', 'SynXis'), (6, 'CRT', 'Travel Click'), (7, 'CRG', 'GenaRes'), (8, 'CRI', 'InnLink'),
     (9, 'CRF', 'WindSurfer'), (10, 'CRS', 'SiteMinder'), (11, 'CRZ', 'EZ Yield'), (12, 'CRP', 'Pegasus'), (13, 'CRM', 'MakeRes'),
     (14, 'CRN', 'ReservIT'), (15, 'CRV', 'RateTiger');
+-- Whether the guest's company prints on the folio, registration card and letters (the folio's and letters' given SQL reads it).
+ALTER TABLE SystemParam ADD COLUMN PrintCompanyOnGuestForms bit NOT NULL DEFAULT 0;
 -- A posting type's category (AcctType: 1 revenue, 2 payment), and the settings of an accounting code that its set-up lists.
 ALTER TABLE AccountingCode ADD COLUMN AllowDesc bit NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
@@ -4392,10 +4390,8 @@ CREATE TABLE IF NOT EXISTS EmailDirectory (
 );
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
--- drop-offs of a folio, the referral codes of the sales statistics, the
--- central reservation interfaces a reservation came through, how a posting was made
--- (AutoPostType: 0 by hand, 1 by the program) and the general ledger accounts of an accounting
--- code (GL1 debited and GL2 credited by a charge).
+-- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program) and the
+-- number of a general ledger account.
 CREATE TABLE IF NOT EXISTS AirportSchedule (
     AirportScheduleID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
@@ -4417,3 +4413,23 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
     Forecast nvarchar(100) NULL
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
+
+-- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
+-- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress1 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress2 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqCity bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
+INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
+INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
+ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
