@@ -4369,8 +4369,9 @@ CREATE TABLE IF NOT EXISTS ManFee (
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
--- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program) and the
--- number of a general ledger account.
+-- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program), the
+-- number of a general ledger account, and the letterhead of the printed forms (PropertyLogo HEADER,
+-- which the folio, registration card, letters and invoices read: no logo image, address and phone shown).
 CREATE TABLE IF NOT EXISTS AirportSchedule (
     AirportScheduleID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
@@ -4382,6 +4383,7 @@ CREATE TABLE IF NOT EXISTS AirportSchedule (
     Airport nvarchar(50) NULL
 );
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
+INSERT INTO PropertyLogo (LogoID, Logo, LogoHeight, LogoWidth, DisplayLogo, DisplayAddress, DisplayPhone) VALUES (1, 'HEADER', 0, 0, 0, 1, 1);
 ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
 ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;
 
