@@ -413,8 +413,8 @@ CREATE TABLE POS_Item (
 
 -- Front office: reservations (ResStatusID 1 checked in, 2 checked out, 3 guaranteed, 4 hold,
 -- 5 canceled), their guests and the rooms. The columns are those the reservation screens read and
--- write; NumAdults, NumKids, Address1, BirthDate and Country are the ones the room-member
--- repository reads.
+-- write (a stay's guests are Adults and Kids; NumAdults and NumKids, which the screens never write, some reports
+-- read); Address1, BirthDate and Country are the ones the room-member repository reads.
 CREATE TABLE Reservation (
     ResID INTEGER PRIMARY KEY,
     GuestHistoryID int NULL,
@@ -422,7 +422,7 @@ CREATE TABLE Reservation (
     DepartureDate datetime NOT NULL,
     Adults int NOT NULL DEFAULT 1,
     Kids int NOT NULL DEFAULT 0,
-    NumAdults int NOT NULL DEFAULT 1,
+    NumAdults int NULL,
     NumKids int NULL,
     RoomTypeID int NULL,
     RoomID int NULL,
@@ -541,8 +541,8 @@ CREATE TABLE GuestHistory (
     Comments nvarchar(255) NULL,
     FirstDate datetime NULL,
     LastDate datetime NULL,
-    NumberOfNights int NULL,
-    TotalRoomRevenue decimal(19,4) NULL
+    NumberOfNights int NOT NULL DEFAULT 0,
+    TotalRoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
 -- HskpStatus: HSKP.eCleanStatus (1 clean, 2 dirty, 3 clean and inspected, 4 out of order);
 -- OutOfService rooms are not sold.
@@ -3991,6 +3991,10 @@ CREATE TABLE IF NOT EXISTS IP_Status (StatusID INTEGER PRIMARY KEY, StatusDesc n
 CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
+-- A group's guarantee at the CRS (the group screen selects the first when it opens).
+INSERT OR IGNORE INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Group Master'), (2, 'Individual');
+INSERT OR IGNORE INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, 'Group Master'), (2, 'Individual');
 INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
 -- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
 INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
@@ -4003,6 +4007,8 @@ INSERT OR IGNORE INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, '
 ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NOT NULL DEFAULT 1;
 INSERT OR IGNORE INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
     (12, 'Cash', 2), (16, 'Credit Card', 2), (17, 'City Ledger', 2), (18, 'EMV', 2), (19, 'Credit Card Fax', 2);
+-- The code of a travel agent's source, which the travel agent screens list (Description stays its text).
+ALTER TABLE TravelAgentSourceCode ADD COLUMN SourceCode nvarchar(10) NULL;
 
 -- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
 -- the database), with the tables and columns they need that the schema above lacks.
@@ -4394,3 +4400,23 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
     Forecast nvarchar(100) NULL
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
+
+-- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
+-- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress1 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress2 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqCity bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
+INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
+INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
+ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
