@@ -51,7 +51,7 @@ Public Class DatabaseObjectsTests
         Exec("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType) VALUES (1, 'KING')",
              "INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)",
              "INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, City, CountryID) VALUES (5, 'Rossi', 'Anna', 'Roma', 31)",
-             "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, RoomTypeID, RoomID, ResStatusID, NumAdults) VALUES (10, 5, '2026-12-14', '2026-12-16', 1, 1, 1, 2)",
+             "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, RoomTypeID, RoomID, ResStatusID, Adults) VALUES (10, 5, '2026-12-14', '2026-12-16', 1, 1, 1, 2)",
              "INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber, GuestHistoryID, RoomID) VALUES (100, 10, 'A', 5, 1)")
     End Sub
 

@@ -29,7 +29,7 @@ Public Class ReportsTests
             "INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'Ann'), (2, 'Jones', 'Bob'), (3, 'Brown', 'Cy'), (4, 'Green', 'Di'), (5, 'White', 'Ed'), (6, 'Acme', 'Tour')",
             "INSERT INTO GroupAllocation (GroupAllocationID, GroupName, GuestHistoryID, ArrivalDate, DepartureDate, ResStatusID) VALUES (7, 'Acme Tour', 6, '2026-03-10', '2026-03-12', 4)",
             "INSERT INTO GroupAllocationDetail (GroupID, RoomTypeID, DateReserved, RoomRate, NumberRoomsAllocated) VALUES (7, 1, '2026-03-10', 80, 4), (7, 1, '2026-03-11', 80, 4)",
-            "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, NumAdults, RoomTypeID, RoomID, ResStatusID, GroupID, DateMade) VALUES " &
+            "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, Adults, RoomTypeID, RoomID, ResStatusID, GroupID, DateMade) VALUES " &
                 "(1, 1, '2026-03-10', '2026-03-12', 2, 1, 1, 3, NULL, '2026-02-01'), (2, 2, '2026-03-08', '2026-03-10', 1, 1, 2, 1, NULL, '2026-03-08'), " &
                 "(3, 3, '2026-03-10', '2026-03-11', 1, 2, 4, 5, NULL, '2026-02-02'), (4, 4, '2026-03-10', '2026-03-12', 2, 1, NULL, 4, 7, '2026-02-03'), " &
                 "(5, 5, '2026-03-10', '2026-03-12', 1, 1, NULL, 4, 7, '2026-02-03')",
@@ -85,7 +85,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub GuestsAreInTheHouseFromArrivalToTheirCheckOut()
-        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, NumAdults, RoomTypeID, RoomID, ResStatusID) VALUES (6, 3, '2026-03-05', '2026-03-09', 1, 1, 3, 2)")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, Adults, RoomTypeID, RoomID, ResStatusID) VALUES (6, 3, '2026-03-05', '2026-03-09', 1, 1, 3, 2)")
         Assert.Equal("Brown,Jones", Names(Reports.InHouseList(Mar8, "", "Name")))
         ' Checked out on the 9th: in the house that day only with the day's check-outs.
         Assert.Equal("Jones", Names(Reports.InHouseList(Mar9, "", "ROOM")))

@@ -13,7 +13,7 @@ Public Class FrontOfficeTests
     End Sub
 
     Private Shared Sub AddReservation(resId As Integer, adults As Integer, kids As Integer, members As Integer)
-        DataAccess.Current.Execute("INSERT INTO Reservation (ResID, ArrivalDate, DepartureDate, NumAdults, NumKids, ResStatusID) VALUES (@p0, '2026-03-01', '2026-03-04', @p1, @p2, 1)", resId, adults, kids)
+        DataAccess.Current.Execute("INSERT INTO Reservation (ResID, ArrivalDate, DepartureDate, Adults, Kids, ResStatusID) VALUES (@p0, '2026-03-01', '2026-03-04', @p1, @p2, 1)", resId, adults, kids)
         For i As Integer = 1 To members
             Dim memberId As Integer = DataAccess.Current.Insert("INSERT INTO RoomMember (FirstName, LastName) VALUES (@p0, 'Bianchi')", "Guest" & i)
             DataAccess.Current.Execute("INSERT INTO ResRoomMember (ResID, RoomMemberID) VALUES (@p0, @p1)", resId, memberId)

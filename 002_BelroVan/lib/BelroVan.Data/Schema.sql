@@ -4410,3 +4410,11 @@ ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
 INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
 INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
 ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN RmTaxPstOnChkIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SupressFolioCodeCLerk bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN PrintCompanyOnGuestForms bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
+-- The letterhead's header and footer (Management's forms screen edits them; the registration card and letters read the header).
+ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
+ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
+INSERT INTO PropertyLogo (Logo) VALUES ('HEADER'), ('FOOTER');

@@ -24,7 +24,7 @@ Partial Public NotInheritable Class HSKP
     ''' the day, else No Room Charge), and the guest's LastName and FirstName.
     ''' </summary>
     Public Shared Function HSKP_Maid_NARTList(ByVal dBegin As Date, ByVal dEnd As Date) As DataTable
-        Return QueryDT("SELECT M.AssignDate AS rmTaxDate, M.RoomID, R.ResID, COALESCE(R.NumAdults, 0) AS Adults, COALESCE(R.NumKids, 0) AS Kids, COALESCE(F.FolioNumber, 'A') AS FolioNumber, " &
+        Return QueryDT("SELECT M.AssignDate AS rmTaxDate, M.RoomID, R.ResID, COALESCE(R.Adults, 0) AS Adults, COALESCE(R.Kids, 0) AS Kids, COALESCE(F.FolioNumber, 'A') AS FolioNumber, " &
                        "CASE WHEN EXISTS (SELECT 1 FROM CashieringTransLog T WHERE T.ResSubFolioID = F.ResSubFolioID AND T.Void = 0 AND T.AcctCodeID = (SELECT MAX(RoomAcctCodeID) FROM PostFlags) " &
                        "AND T.PostedDate >= M.AssignDate AND T.PostedDate < DATEADD(day, 1, M.AssignDate)) THEN 'Room and Tax' ELSE 'No Room Charge' END AS AutoPostType, " &
                        "COALESCE(GH.LastName, '') AS LastName, COALESCE(GH.FirstName, '') AS FirstName FROM HSKPMaidAssignment M " &

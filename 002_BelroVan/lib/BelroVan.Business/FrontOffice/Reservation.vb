@@ -600,9 +600,9 @@ Partial Public NotInheritable Class Reservation
         Return CInt(dt.Rows(0)("RevTaxExemptValue"))
     End Function
 
-    ''' <summary>Whether the first night's room and tax are posted at check-in (SystemParam.PostRoomTaxOnCheckIn).</summary>
+    ''' <summary>Whether the first night's room and tax are posted at check-in (SystemParam.RmTaxPstOnChkIn, as the parameters screen keeps it).</summary>
     Public Shared Function PostRoomTaxOnCheckIn() As Boolean
-        Return CBool(SystemParamValue("PostRoomTaxOnCheckIn", False))
+        Return CBool(SystemParamValue("RmTaxPstOnChkIn", False))
     End Function
 
 #End Region

@@ -664,9 +664,9 @@ Public Class Cashiering
         Return CBool(SystemParamValue("AppendFolioToSerialNumber", False))
     End Function
 
-    ''' <summary>True when the clerk's code is left off the printed folio (SystemParam.SupressCodeClerk).</summary>
+    ''' <summary>True when the clerk's code is left off the printed folio (SystemParam.SupressFolioCodeCLerk, as the parameters screen keeps it).</summary>
     Public Shared Function GetSupressCodeClerk() As Boolean
-        Return CBool(SystemParamValue("SupressCodeClerk", False))
+        Return CBool(SystemParamValue("SupressFolioCodeCLerk", False))
     End Function
 
     ''' <summary>The number of copies a folio prints (FormText of the form "Cashiering Folio"; 1 when not set).</summary>

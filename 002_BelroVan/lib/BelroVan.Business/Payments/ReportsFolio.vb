@@ -44,7 +44,7 @@ Partial Public Module Reports
     ''' </summary>
     Private Function ReservationHeader(ByVal sName As String, ByVal iResSubFolioID As Integer, ByVal sExtra As String, ByVal sJoins As String, ByVal ParamArray oParams() As SqlParameter) As DataTable
         Dim sSQL As String = "SELECT F.ResSubFolioID, F.FolioNumber, F.FolioName, R.ResID, R.GroupID, GA.GroupName, GA.EventName, Rm.RoomNumber, RT.RoomType, RT.Description AS RoomTypeDescription, " &
-            "R.ArrivalDate, R.DepartureDate, DATEDIFF(day, R.ArrivalDate, R.DepartureDate) AS Nights, R.NumAdults AS Adults, ISNULL(R.NumKids, 0) AS Kids, R.ResStatusID, S.ResStatus AS Status, " &
+            "R.ArrivalDate, R.DepartureDate, DATEDIFF(day, R.ArrivalDate, R.DepartureDate) AS Nights, R.Adults AS Adults, ISNULL(R.Kids, 0) AS Kids, R.ResStatusID, S.ResStatus AS Status, " &
             "R.CentralConfNumber, R.DateMade, R.Comments, R.SourceCodeID, R.TravelAgentID, R.MultiRoomResID, ISNULL(R.ResLanguage, 1) AS ResLanguage, ISNULL(R.ConPrefID, G.ConPrefID) AS ConPrefID, " &
             "R.GuaranteeType, R.CarMake, R.CarLicense, R.CarState, " & FirstNightRate() & " AS Rate, (SELECT ISNULL(-SUM(C.PostingAmount), 0)" & RES_DEPOSITS & ") AS AdvDeposit, " &
             "(SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE C.ResSubFolioID = F.ResSubFolioID AND C.Void = 0) AS Balance, " & HeaderColumns(GUEST_NAME) & sExtra &

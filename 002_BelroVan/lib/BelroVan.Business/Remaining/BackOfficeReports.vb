@@ -2,14 +2,14 @@ Imports BelroVan.Business.Globals
 
 ''' <summary>
 ''' Italy: whether the guests of a reservation have been entered as room members (ResRoomMember),
-''' one for each adult and child (NumAdults + NumKids), as the audit's registration check counts them.
+''' one for each adult and child (Adults + Kids), as the audit's registration check counts them.
 ''' </summary>
 Public Class RoomMemberValidation
 
     ''' <summary>One message for each guest of the reservation that has no room member yet; empty when all are set up.</summary>
     Public Function HaveRoomMembersBeenSetupForThisReservation(ByVal iResID As Integer) As List(Of String)
         Dim lstMessages As New List(Of String)
-        Dim dt As DataTable = QueryDT("SELECT ISNULL(R.NumAdults, 0) + ISNULL(R.NumKids, 0) AS Guests, " &
+        Dim dt As DataTable = QueryDT("SELECT ISNULL(R.Adults, 0) + ISNULL(R.Kids, 0) AS Guests, " &
                                       "(SELECT COUNT(*) FROM ResRoomMember M WHERE M.ResID = R.ResID) AS Members FROM Reservation R WHERE R.ResID = @ResID",
                                       "Reservation", P("@ResID", iResID))
         If dt.Rows.Count = 0 Then Return lstMessages

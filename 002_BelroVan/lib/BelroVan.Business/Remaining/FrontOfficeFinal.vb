@@ -36,9 +36,12 @@ Partial Public NotInheritable Class Reservation
         Return ScalarInt("SELECT GuestHistoryID FROM Reservation WHERE ResID = @ResID", P("@ResID", iResID))
     End Function
 
-    ''' <summary>Whether the arrival date is already past, that is before the accounting date.</summary>
+    ''' <summary>
+    ''' Whether a cancellation is outside the allowed period: fewer days are left before the arrival
+    ''' than SystemParam.CancelDays (Management's parameters), so with 0 days once the arrival date has passed.
+    ''' </summary>
     Public Shared Function IsPastCancelDate(ByVal dArrival As Date) As Boolean
-        Return dArrival.Date < Utility.AccountingTimeStamp().Date
+        Return dArrival.Date.AddDays(-CInt(SystemParamValue("CancelDays", 0))) < Utility.AccountingTimeStamp().Date
     End Function
 
     ''' <summary>Whether the reservation of the sub-folio was prepaid through the central reservation system.</summary>

@@ -83,7 +83,7 @@ Partial Public Module Reports
     Private Const RES_COLUMNS As String =
         "R.ResID, R.GuestHistoryID, RTRIM(ISNULL(G.LastName, '')) AS LastName, RTRIM(ISNULL(G.FirstName, '')) AS FirstName, " & GUEST_NAME & " AS GuestName, " &
         "G.Company, Rm.RoomNumber, RT.RoomType, R.RoomTypeID, R.ArrivalDate, R.DepartureDate, DATEDIFF(day, R.ArrivalDate, R.DepartureDate) AS Nights, " &
-        "R.NumAdults AS Adults, ISNULL(R.NumKids, 0) AS Kids, S.ResStatus AS Status, R.ResStatusID, R.GroupID, GA.GroupName, R.CentralConfNumber, R.Comments"
+        "R.Adults AS Adults, ISNULL(R.Kids, 0) AS Kids, S.ResStatus AS Status, R.ResStatusID, R.GroupID, GA.GroupName, R.CentralConfNumber, R.Comments"
 
     Private Const RES_FROM As String =
         " FROM Reservation R LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room Rm ON Rm.RoomID = R.RoomID " &
@@ -149,8 +149,8 @@ Partial Public Module Reports
         Dim sSQL As String = "SELECT GA.GroupAllocationID AS GroupID, GA.GroupName, GA.ArrivalDate, GA.DepartureDate, DATEDIFF(day, GA.ArrivalDate, GA.DepartureDate) AS Nights, " &
             "S.ResStatus AS Status, " & GUEST_NAME & " AS Contact, G.Company, " &
             "(SELECT ISNULL(SUM(D.NumberRoomsAllocated), 0) FROM GroupAllocationDetail D WHERE D.GroupID = GA.GroupAllocationID AND CAST(D.DateReserved AS date) = CAST(GA.ArrivalDate AS date)) AS RoomsAllocated, " &
-            "(SELECT COUNT(*)" & sMembers & " AS RoomsReserved, (SELECT ISNULL(SUM(R.NumAdults), 0)" & sMembers & " AS Adults, " &
-            "(SELECT ISNULL(SUM(ISNULL(R.NumKids, 0)), 0)" & sMembers & " AS Kids, GA.InternalComment AS Comments " &
+            "(SELECT COUNT(*)" & sMembers & " AS RoomsReserved, (SELECT ISNULL(SUM(R.Adults), 0)" & sMembers & " AS Adults, " &
+            "(SELECT ISNULL(SUM(ISNULL(R.Kids, 0)), 0)" & sMembers & " AS Kids, GA.InternalComment AS Comments " &
             "FROM GroupAllocation GA LEFT JOIN GuestHistory G ON G.GuestHistoryID = GA.GuestHistoryID LEFT JOIN ResStatus S ON S.ResStatusID = GA.ResStatusID " &
             "WHERE ISNULL(GA.ResStatusID, 0) <> 5 AND CAST(GA." & If(bArrivals, "ArrivalDate", "DepartureDate") & " AS date) BETWEEN CAST(@StartDate AS date) AND CAST(@EndDate AS date)"
         Return Query(sName, Filtered(sSQL, sCriteria, "GroupName"), Param("@StartDate", dFrom.Date), Param("@EndDate", dTo.Date))
@@ -205,7 +205,7 @@ Partial Public Module Reports
         Dim d As Date = dFrom.Date
         While d <= dTo.Date
             Dim r As DataRow = Query("Night",
-                "SELECT COUNT(*) AS Rooms, ISNULL(SUM(R.NumAdults), 0) AS Adults, ISNULL(SUM(ISNULL(R.NumKids, 0)), 0) AS Kids, " &
+                "SELECT COUNT(*) AS Rooms, ISNULL(SUM(R.Adults), 0) AS Adults, ISNULL(SUM(ISNULL(R.Kids, 0)), 0) AS Kids, " &
                 "ISNULL(SUM(CASE WHEN ISNULL(R.GroupID, 0) = 0 THEN 0 ELSE 1 END), 0) AS GroupRooms, ISNULL(SUM(CASE WHEN R.ResStatusID = 4 THEN 1 ELSE 0 END), 0) AS HoldRooms, " &
                 "ISNULL(SUM(" & NightRate("T") & "), 0) AS Revenue FROM Reservation R LEFT JOIN ResRateTier T ON T.ResID = R.ResID AND CAST(T.TierDate AS date) = CAST(@D AS date) " &
                 "WHERE " & sStatus & " AND " & STAYS_NIGHT, Param("@D", d)).Rows(0)
@@ -321,8 +321,8 @@ Partial Public Module Reports
     ''' folios. sOption "1" leaves out checked-out guests, "0" includes those who checked out that day.
     ''' </summary>
     Public Function InHouseListGrps(ByVal dAsOf As Date, Optional ByVal sOption As String = "1") As DataTable
-        Dim sSQL As String = "SELECT GA.GroupAllocationID AS GroupID, GA.GroupName, GA.ArrivalDate, GA.DepartureDate, COUNT(*) AS Rooms, SUM(R.NumAdults) AS Adults, " &
-            "SUM(ISNULL(R.NumKids, 0)) AS Kids, (SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C JOIN ReservationSubFolio F ON F.ResSubFolioID = C.ResSubFolioID " &
+        Dim sSQL As String = "SELECT GA.GroupAllocationID AS GroupID, GA.GroupName, GA.ArrivalDate, GA.DepartureDate, COUNT(*) AS Rooms, SUM(R.Adults) AS Adults, " &
+            "SUM(ISNULL(R.Kids, 0)) AS Kids, (SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C JOIN ReservationSubFolio F ON F.ResSubFolioID = C.ResSubFolioID " &
             "JOIN Reservation M ON M.ResID = F.ResID WHERE M.GroupID = GA.GroupAllocationID AND M.ResStatusID = 1 AND C.Void = 0) AS Balance " &
             "FROM Reservation R JOIN GroupAllocation GA ON GA.GroupAllocationID = R.GroupID WHERE " & InHouse(Trim(sOption & "") = "0") &
             " GROUP BY GA.GroupAllocationID, GA.GroupName, GA.ArrivalDate, GA.DepartureDate"
@@ -349,13 +349,13 @@ Partial Public Module Reports
     ''' <summary>The rooms in the house on dAsOf with their guests (Adults, Kids) and the room members entered (Members, Missing), in the order sSortBy.</summary>
     Public Function InHouseListRoomMemberCount(ByVal dAsOf As Date, ByVal sSortBy As String) As DataTable
         Dim sSQL As String = "SELECT " & RES_COLUMNS & ", (SELECT COUNT(*) FROM ResRoomMember RM WHERE RM.ResID = R.ResID) AS Members, " &
-            "R.NumAdults + ISNULL(R.NumKids, 0) - (SELECT COUNT(*) FROM ResRoomMember RM WHERE RM.ResID = R.ResID) AS Missing" & RES_FROM & " WHERE " & InHouse(False)
+            "R.Adults + ISNULL(R.Kids, 0) - (SELECT COUNT(*) FROM ResRoomMember RM WHERE RM.ResID = R.ResID) AS Missing" & RES_FROM & " WHERE " & InHouse(False)
         Return Query("usp_VM_InHouseListRoomMemberCount", Filtered(sSQL, "", SortOrder(sSortBy)), Param("@AsOf", dAsOf.Date))
     End Function
 
     ''' <summary>One row: TotalRooms, TotalAdults and TotalKids of the room members' listing (the same rooms as InHouseListRoomMembers).</summary>
     Public Function InHouseListRoomMemberTotals(ByVal dAsOf As Date, ByVal bOnlyCheckedIn As Boolean) As DataTable
-        Return Query("usp_VM_InHouseListRoomMemberTotals", "SELECT COUNT(*) AS TotalRooms, ISNULL(SUM(R.NumAdults), 0) AS TotalAdults, ISNULL(SUM(ISNULL(R.NumKids, 0)), 0) AS TotalKids " &
+        Return Query("usp_VM_InHouseListRoomMemberTotals", "SELECT COUNT(*) AS TotalRooms, ISNULL(SUM(R.Adults), 0) AS TotalAdults, ISNULL(SUM(ISNULL(R.Kids, 0)), 0) AS TotalKids " &
                      "FROM Reservation R WHERE " & MemberRooms(bOnlyCheckedIn), Param("@AsOf", dAsOf.Date))
     End Function
 
@@ -633,7 +633,7 @@ Partial Public Module Reports
     ''' </summary>
     Public Function RegCardRates(ByVal iResSubFolioID As Integer, ByVal iLanguageID As Integer) As DataTable
         Dim dt As DataTable = Query("usp_VM_RegCardRates", "SELECT T.TierDate AS RateDate, RT.RoomType, T.TierLevel, T.RoomRate, D.DiscountCode, " & NightRate("T") & " AS Rate, " &
-            "R.NumAdults AS Adults, ISNULL(R.NumKids, 0) AS Kids FROM ReservationSubFolio F JOIN Reservation R ON R.ResID = F.ResID JOIN ResRateTier T ON T.ResID = R.ResID " &
+            "R.Adults AS Adults, ISNULL(R.Kids, 0) AS Kids FROM ReservationSubFolio F JOIN Reservation R ON R.ResID = F.ResID JOIN ResRateTier T ON T.ResID = R.ResID " &
             "LEFT JOIN RoomTypeConfig RT ON RT.RoomTypeID = R.RoomTypeID LEFT JOIN DiscountCode D ON D.DiscountCodeID = T.DiscountCodeID WHERE F.ResSubFolioID = @ResSubFolioID " &
             "AND CAST(T.TierDate AS date) >= CAST(R.ArrivalDate AS date) AND CAST(T.TierDate AS date) < CAST(R.DepartureDate AS date) ORDER BY T.TierDate", Param("@ResSubFolioID", iResSubFolioID))
         dt.Columns.Add("DayOfWeek", GetType(String))
@@ -915,8 +915,8 @@ Partial Public Module Reports
         s("TotalRooms") = QueryDecimal("SELECT COUNT(*) FROM Room") * iDays
         s("OOORooms") = QueryDecimal("SELECT (SELECT COUNT(*) FROM Room WHERE OutOfService = 1) * @Days + (SELECT COUNT(*) FROM MaintRoomBlock B JOIN Room Rm ON Rm.RoomID = B.RoomID " &
                                      "WHERE Rm.OutOfService = 0 AND CAST(B.BlockDate AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date))", p.Concat({Param("@Days", iDays)}).ToArray())
-        Dim r As DataRow = Query("Stats", "SELECT ISNULL(SUM(" & STAY_OVERLAP & "), 0) AS RoomsOcc, ISNULL(SUM(" & STAY_OVERLAP & " * R.NumAdults), 0) AS Adults, " &
-                                 "ISNULL(SUM(" & STAY_OVERLAP & " * ISNULL(R.NumKids, 0)), 0) AS Kids FROM Reservation R WHERE " & STAYED, p).Rows(0)
+        Dim r As DataRow = Query("Stats", "SELECT ISNULL(SUM(" & STAY_OVERLAP & "), 0) AS RoomsOcc, ISNULL(SUM(" & STAY_OVERLAP & " * R.Adults), 0) AS Adults, " &
+                                 "ISNULL(SUM(" & STAY_OVERLAP & " * ISNULL(R.Kids, 0)), 0) AS Kids FROM Reservation R WHERE " & STAYED, p).Rows(0)
         s("RoomsOcc") = CDec(r("RoomsOcc"))
         s("Adults") = CDec(r("Adults"))
         s("Kids") = CDec(r("Kids"))
@@ -1166,12 +1166,12 @@ Partial Public Module Reports
 
     ''' <summary>The rooms occupied on the night dDate by one guest.</summary>
     Public Function DailyReportRTSingleOcc(ByVal dDate As Date) As Decimal
-        Return QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE " & STAYED & " AND R.NumAdults + ISNULL(R.NumKids, 0) <= 1", Param("@A", dDate.Date), Param("@B1", dDate.Date.AddDays(1)))
+        Return QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE " & STAYED & " AND R.Adults + ISNULL(R.Kids, 0) <= 1", Param("@A", dDate.Date), Param("@B1", dDate.Date.AddDays(1)))
     End Function
 
     ''' <summary>The rooms occupied on the night dDate by two guests or more.</summary>
     Public Function DailyReportRTDoubleOcc(ByVal dDate As Date) As Decimal
-        Return QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE " & STAYED & " AND R.NumAdults + ISNULL(R.NumKids, 0) >= 2", Param("@A", dDate.Date), Param("@B1", dDate.Date.AddDays(1)))
+        Return QueryDecimal("SELECT COUNT(*) FROM Reservation R WHERE " & STAYED & " AND R.Adults + ISNULL(R.Kids, 0) >= 2", Param("@A", dDate.Date), Param("@B1", dDate.Date.AddDays(1)))
     End Function
 
     ''' <summary>
@@ -1366,7 +1366,7 @@ Partial Public Module Reports
         Return Query("usp_VM_ItalyStatReport", "SELECT X.Country, SUM(CASE WHEN CAST(X.ArrivalDate AS date) = CAST(@A AS date) THEN X.Guests ELSE 0 END) AS Arrivals, " &
             "SUM(CASE WHEN CAST(X.DepartureDate AS date) = CAST(@A AS date) THEN X.Guests ELSE 0 END) AS Departures, " &
             "SUM(CASE WHEN CAST(X.ArrivalDate AS date) <= CAST(@A AS date) AND CAST(X.DepartureDate AS date) > CAST(@A AS date) THEN X.Guests ELSE 0 END) AS Presences " &
-            "FROM (SELECT ISNULL(" & CountryName("G.CountryID", "G.Country") & ", '') AS Country, R.ArrivalDate, R.DepartureDate, R.NumAdults + ISNULL(R.NumKids, 0) AS Guests " &
+            "FROM (SELECT ISNULL(" & CountryName("G.CountryID", "G.Country") & ", '') AS Country, R.ArrivalDate, R.DepartureDate, R.Adults + ISNULL(R.Kids, 0) AS Guests " &
             "FROM Reservation R LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID WHERE R.ResStatusID IN (1, 2) AND R.NoShow = 0 " &
             "AND CAST(R.ArrivalDate AS date) <= CAST(@A AS date) AND CAST(R.DepartureDate AS date) >= CAST(@A AS date)) AS X GROUP BY X.Country ORDER BY X.Country", Param("@A", dDate.Date))
     End Function

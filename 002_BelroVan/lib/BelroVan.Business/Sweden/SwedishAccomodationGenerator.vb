@@ -14,7 +14,7 @@ Namespace Sweden.Export
         Implements ISwedishAccomodationGenerator
 
         Public Function Generate(startDate As Date, endDate As Date) As String Implements ISwedishAccomodationGenerator.Generate
-            Dim sSQL As String = "SELECT r.ArrivalDate, r.DepartureDate, r.NumAdults, r.NumKids, g.CountryCode FROM Reservation r " &
+            Dim sSQL As String = "SELECT r.ArrivalDate, r.DepartureDate, r.Adults AS NumAdults, r.Kids AS NumKids, g.CountryCode FROM Reservation r " &
                                  "LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
                                  "WHERE r.ResStatusID IN (1, 2) AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @EndDate) AND CONVERT(date, r.DepartureDate) > CONVERT(date, @StartDate)"
             Dim p() As SqlParameter = {New SqlParameter("@StartDate", startDate.Date), New SqlParameter("@EndDate", endDate.Date)}

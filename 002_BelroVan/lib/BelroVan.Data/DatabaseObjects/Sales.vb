@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class DatabaseObjects
     ''' </summary>
     Private Shared Function StaysInRange(ByVal db As SQLServerDatabase, ByVal a As DbObjectArgs, ByVal bTax As Boolean) As DataTable
         Dim dFrom As Date = a.Day("@StartDate").Date, dTo As Date = a.Day("@EndDate").Date.AddDays(1)
-        Dim dt As DataTable = Query(db, "SELECT R.ResID, R.ArrivalDate, R.DepartureDate, R.NumAdults, R.NumKids, R.MarketSegmentID, R.ReasonForStayID, R.SourceCodeID, " &
+        Dim dt As DataTable = Query(db, "SELECT R.ResID, R.ArrivalDate, R.DepartureDate, R.Adults AS NumAdults, R.Kids AS NumKids, R.MarketSegmentID, R.ReasonForStayID, R.SourceCodeID, " &
                                     "RS.ResStatus, H.LastName, H.FirstName, H.Company, H.City, H.State, CN.CountryName, S.CompanyName AS SourceCompany, L.Company AS CLCompany, " &
                                     "(SELECT SUM(COALESCE(T.OverrideRate, T.RoomRate)) FROM ResRateTier T WHERE T.ResID = R.ResID AND T.TierDate >= @From AND T.TierDate < @To) AS Revenue " &
                                     "FROM Reservation R LEFT JOIN ResStatus RS ON RS.ResStatusID = R.ResStatusID LEFT JOIN GuestHistory H ON H.GuestHistoryID = R.GuestHistoryID " &

@@ -19,7 +19,7 @@ Namespace Services.Italy.BusinessIntelligence
                 "SELECT SUM(CASE WHEN CONVERT(date, ArrivalDate) <= CONVERT(date, @p0) AND CONVERT(date, DepartureDate) > CONVERT(date, @p0) THEN 1 ELSE 0 END) AS RoomsOccupied, " &
                 "SUM(CASE WHEN CONVERT(date, ArrivalDate) = CONVERT(date, @p0) THEN 1 ELSE 0 END) AS Arrivals, " &
                 "SUM(CASE WHEN CONVERT(date, DepartureDate) = CONVERT(date, @p0) THEN 1 ELSE 0 END) AS Departures, " &
-                "SUM(CASE WHEN CONVERT(date, ArrivalDate) <= CONVERT(date, @p0) AND CONVERT(date, DepartureDate) > CONVERT(date, @p0) THEN ISNULL(NumAdults, 0) + ISNULL(NumKids, 0) ELSE 0 END) AS Guests " &
+                "SUM(CASE WHEN CONVERT(date, ArrivalDate) <= CONVERT(date, @p0) AND CONVERT(date, DepartureDate) > CONVERT(date, @p0) THEN ISNULL(Adults, 0) + ISNULL(Kids, 0) ELSE 0 END) AS Guests " &
                 "FROM Reservation WHERE ResStatusID IN (2, 3)", day)
             Dim dr As DataRow = stays.Rows(0)
             sb.AppendLine("Date,RoomsOccupied,Arrivals,Departures,Guests")
