@@ -4417,4 +4417,4 @@ ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
 -- The letterhead's header and footer (Management's forms screen edits them; the registration card and letters read the header).
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
-INSERT INTO PropertyLogo (Logo) VALUES ('HEADER'), ('FOOTER');
+INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1), ('FOOTER', 0, 1, 1);
