@@ -4161,11 +4161,16 @@ LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room M
 LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = R.RoomTypeID
 WHERE R.ResStatusID <> 5;
 
--- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog), a posting's
--- taxes, and the advance deposits of a reservation and of a group (payments made on it before the arrival; a deposit is a
--- payment, a refund gives it back), by position: date, time, status, folio, code, amount, account, description.
+-- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog; its grid
+-- reads them by position: the keys, date, clerk, code, description, reference, amount, original amount, two hidden links,
+-- modified, by, from and void), a posting's taxes, and the advance deposits of a reservation and of a group (payments made
+-- on it before the arrival; a deposit is a payment, a refund gives it back), by position: date, time, status, folio, code,
+-- amount, account, description.
 CREATE VIEW vw_VM_UpdCashTransLog AS
-SELECT T.*, C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
+SELECT T.CashTransLogID, T.ResSubFolioID, T.PostedDate, T.PostedByID, T.AcctCodeID, T.Description, T.Reference, T.PostingAmount,
+T.OverrideAmt, T.ParentTransLogID, T.OriginalTransLogID, T.OverrideDate, T.OverrideBy, T.TransferSubFolioID, T.Void,
+T.BillFromTransLogID, T.GroupSubFolioID, T.HouseAcctID, T.CityLedgerID, T.VoidDate, T.VoidByID, T.VoidReason, T.CLID, T.CheckNumber,
+T.CLInvoiceID, T.AutoPostType, C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
 FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID;
 CREATE VIEW vw_VM_UpdChildTaxes AS
 SELECT T.* FROM CashieringTransLog T WHERE T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RevTax);
@@ -4418,3 +4423,4 @@ ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
 INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1), ('FOOTER', 0, 1, 1);
+ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;

@@ -312,12 +312,13 @@ Public Class Cashiering
         Select Case iFolioType
             Case 1
                 Return QueryDT("SELECT S.*, R.ArrivalDate, R.DepartureDate, ISNULL(S.ResStatusID, R.ResStatusID) AS SubFolioStatusID, ISNULL(ST.ResStatus, '') AS SubFolioStatus, " &
-                               "LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, ISNULL(R.TaxStatus, 0) AS TaxStatus, ISNULL(R.GroupID, 0) AS GroupID, 1 AS GuestLedger " &
+                               "LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, ISNULL(R.TaxStatus, 0) AS TaxStatus, ISNULL(R.GroupID, 0) AS GroupID, 1 AS GuestLedger, M.RoomNumber " &
                                "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(S.GuestHistoryID, R.GuestHistoryID) " &
+                               "LEFT JOIN Room M ON M.RoomID = ISNULL(S.RoomID, R.RoomID) " &
                                "LEFT JOIN ResStatus ST ON ST.ResStatusID = ISNULL(S.ResStatusID, R.ResStatusID) WHERE S.ResSubFolioID = @ID", "Folio", P("@ID", iFolioID))
             Case 2
                 Return QueryDT("SELECT S.*, A.ArrivalDate, A.DepartureDate, 0 AS ResID, ISNULL(S.ResStatusID, A.ResStatusID) AS SubFolioStatusID, ISNULL(ST.ResStatus, '') AS SubFolioStatus, " &
-                               "ISNULL(A.GroupName, '') AS GuestName, A.GuestHistoryID, 0 AS TaxStatus, 1 AS GuestLedger FROM GroupSubFolio S LEFT JOIN GroupAllocation A ON A.GroupAllocationID = S.GroupID " &
+                               "ISNULL(A.GroupName, '') AS GuestName, A.GroupName, A.GuestHistoryID, 0 AS TaxStatus, 1 AS GuestLedger FROM GroupSubFolio S LEFT JOIN GroupAllocation A ON A.GroupAllocationID = S.GroupID " &
                                "LEFT JOIN ResStatus ST ON ST.ResStatusID = ISNULL(S.ResStatusID, A.ResStatusID) WHERE S.GroupSubFolioID = @ID", "Folio", P("@ID", iFolioID))
             Case Else
                 Return QueryDT("SELECT H.*, 0 AS ResID, 0 AS GroupID, H.Description AS GuestName, 0 AS TaxStatus, 0 AS SubFolioStatusID, '' AS SubFolioStatus FROM HouseAccount H WHERE H.HouseAcctID = @ID",

@@ -30,7 +30,7 @@ Partial Public Module Reports
         Next
         Return "G.GuestHistoryID, RTRIM(ISNULL(G.LastName, '')) AS LastName, RTRIM(ISNULL(G.FirstName, '')) AS FirstName, " & sName & " AS GuestName, " &
                "ISNULL(CL.Company, G.Company) AS Company, ISNULL(G.Addr1, G.Address1) AS COAddr1, G.Addr2 AS COAddr2, G.City AS COCity, G.State AS COState, G.Zip AS COZip, " &
-               CountryName("G.CountryID", "G.Country") & " AS COCountry, " & CountryName("G.CountryID", "G.Country") & " AS GuestCountry, " & sBill &
+               CountryName("G.CountryID", "ISNULL(G.Country, '')") & " AS COCountry, " & CountryName("G.CountryID", "ISNULL(G.Country, '')") & " AS GuestCountry, " & sBill &
                CountryName("ISNULL(CL.BillCountryID, CL.CountryID)", "''") & " AS BillCountry, G.Email AS GuestEmail, ISNULL(G.AreaCode, '') + ISNULL(G.Telephone, '') AS GuestPhone, " &
                "CASE WHEN CL.CLID IS NULL THEN NULL ELSE ISNULL(CL.AreaCode, '') + ISNULL(CL.Telephone, '') END AS BusinessPhone, ISNULL(CL.CLID, 0) AS CityLegerAcct, CL.CLAcct, " &
                "ISNULL(A.CCNum, G.AccountNumber) AS CreditCardNum, A.CCAuthID, ISNULL(A.ExpDate, G.ExpirationDate) AS ExpirationDate, A.NameOnCard, PM.PaymentMethod AS PaymentType, " &
