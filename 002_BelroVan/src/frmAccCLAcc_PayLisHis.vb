@@ -39,9 +39,9 @@ Public Class frmAccCLAcc_PayLisHis
             col.Visible = False
         Next
         ShowCol("PaymentDate", m_sMsg_DATE, 110, Globals.VM_Date.VM_DateInfo.dtShortFormat)
-        ShowCol("Reference", m_sMsg_REFERENCE, 260, "")
-        ShowCol("Amount", m_sMsg_AMOUNT, 110, "C")
-        ShowCol("Unapplied", m_sMsg_UNAPPLIED, 110, "C")
+        ShowCol("AccountInfo", m_sMsg_REFERENCE, 260, "")
+        ShowCol("PaymentAmount", m_sMsg_AMOUNT, 110, "C")
+        ShowCol("Remaining", m_sMsg_UNAPPLIED, 110, "C")
     End Sub
 
     Private Sub ShowCol(ByVal sName As String, ByVal sCaption As String, ByVal iWidth As Integer, ByVal sFormat As String)
@@ -63,8 +63,8 @@ Public Class frmAccCLAcc_PayLisHis
     End Sub
 
     Private Sub VoidPayment(ByVal iRow As Integer)
-        Dim decAmount As Decimal = CDec(grdPay.Item(iRow, "Amount"))
-        Dim decUnapplied As Decimal = CDec(grdPay.Item(iRow, "Unapplied"))
+        Dim decAmount As Decimal = CDec(grdPay.Item(iRow, "PaymentAmount"))
+        Dim decUnapplied As Decimal = CDec(grdPay.Item(iRow, "Remaining"))
         Dim iPaymentID As Integer = CInt(grdPay.Item(iRow, "CLPaymentID"))
         Dim iTransLogID As Integer = CInt(If(IsDBNull(grdPay.Item(iRow, "CashTransLogID")), 0, grdPay.Item(iRow, "CashTransLogID")))
         Dim iCCAuthID As Integer = 0
@@ -90,7 +90,7 @@ Public Class frmAccCLAcc_PayLisHis
         CityLedger.DelPayment(iPaymentID)
         If iTransLogID <> 0 Then Cashiering.VoidTransLog(iTransLogID, Utility.AccountingTimeStamp, Globals.VM_EmpLogIn.EmployeeID, "")
         If iCCAuthID <> 0 Then CreditCard.UpdateCCAuthStatus(iCCAuthID, CreditCard.CCAuthStatus.Reversed, iTransLogID, False)
-        CityLedger.AddModDetail(gCLID, m_sMsg_Void_Payment, CStr(grdPay.Item(iRow, "Reference") & ""), Format(decAmount, "C"), Utility.ServerTimeStamp, Globals.VM_EmpLogIn.EmployeeID)
+        CityLedger.AddModDetail(gCLID, m_sMsg_Void_Payment, CStr(grdPay.Item(iRow, "AccountInfo") & ""), Format(decAmount, "C"), Utility.ServerTimeStamp, Globals.VM_EmpLogIn.EmployeeID)
     End Sub
 
 End Class

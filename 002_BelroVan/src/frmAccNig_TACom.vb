@@ -19,7 +19,7 @@ Public Class frmAccNig_TACom
     Public m_sMsg_TOTAL As String = "TOTAL"
 
     Private Const TACOM_SQL As String =
-        "SELECT T.IATA, T.AgencyName, ISNULL(D.ConfNumber, '') AS ConfNumber, D.GuestName, D.ArrivalDate, D.DepartureDate, D.RoomRevenue, D.CommPercent, D.Commission " &
+        "SELECT T.IATA, T.AgencyName, ISNULL(D.ConfNumber, '') AS ConfNumber, D.GuestName, D.ArrivalDate, D.DepartureDate, D.RoomRevenue, D.CommPercentage, D.Commission " &
         "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID " &
         "WHERE CONVERT(date, D.DepartureDate) = CONVERT(date, @Date) AND ISNULL(D.Void, 0) = 0 ORDER BY T.AgencyName, D.ArrivalDate"
 

@@ -614,6 +614,7 @@ Partial Public Class frmAccounting
                 End With
             End If
         End Try
+        ResumeLayout()
     End Sub
     ''' <summary>Help</summary>
     Private Sub btnHelp_B_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp_B.Click

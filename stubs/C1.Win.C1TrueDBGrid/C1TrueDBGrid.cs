@@ -345,7 +345,7 @@ namespace C1.Win.C1TrueDBGrid
             var d = Display(c);
             var dc = new DataGridViewTextBoxColumn
             {
-                HeaderText = c.Caption, Name = c.DataField ?? c.Caption, DataPropertyName = c._pd?.Name ?? "",
+                HeaderText = c.Caption, Name = c.DataField ?? c.Caption, DataPropertyName = c._pd?.Name ?? "", MinimumWidth = 2,
                 Width = Math.Max(2, d.Width), Visible = d.Visible, ReadOnly = d.Locked || (c._pd != null && c._pd.IsReadOnly),
                 SortMode = AllowSort ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.NotSortable,
             };

@@ -300,8 +300,8 @@ Partial Public Class SQLServerDatabase
     ''' (or to the table of sSelect, when given). The table needs a primary key.
     ''' </summary>
     Public Function UpdateByDataTable(ByVal dt As DataTable, Optional ByVal sSelect As String = "") As Integer
-        If String.IsNullOrEmpty(sSelect) Then sSelect = "SELECT * FROM [" & dt.TableName & "]"
         SyncLock mLock
+            If String.IsNullOrEmpty(sSelect) Then sSelect = SelectOfColumns(dt)
             Using da As SqliteDataAdapter = NewAdapter(sSelect)
                 Using cb As New SqliteCommandBuilder(da)
                     StoreDates(da)
@@ -315,7 +315,7 @@ Partial Public Class SQLServerDatabase
     ''' <summary>Writes the changes of the data set's table sTableName back to that table.</summary>
     Public Function UpdateDataset(ByVal ds As DataSet, ByVal sTableName As String) As Integer
         SyncLock mLock
-            Using da As SqliteDataAdapter = NewAdapter("SELECT * FROM [" & sTableName & "]")
+            Using da As SqliteDataAdapter = NewAdapter(SelectOfColumns(ds.Tables(sTableName)))
                 Using cb As New SqliteCommandBuilder(da)
                     StoreDates(da)
                     KeepNewKeys(da, sTableName)
@@ -323,6 +323,25 @@ Partial Public Class SQLServerDatabase
                 End Using
             End Using
         End SyncLock
+    End Function
+
+    ''' <summary>
+    ''' The select the update commands are made from: the columns of the table named dt.TableName
+    ''' that dt holds (a procedure's result written back holds its own columns besides some of the
+    ''' table's; the table's other columns keep their values, or their defaults in an added row).
+    ''' </summary>
+    Private Function SelectOfColumns(ByVal dt As DataTable) As String
+        Dim sTable As String = dt.TableName.Trim("["c, "]"c)
+        Dim sColumns As New List(Of String)
+        Using cmd As New SqliteCommand("PRAGMA table_info(""" & sTable & """)", Connection())
+            Using rd = cmd.ExecuteReader()
+                While rd.Read()
+                    Dim sName As String = Convert.ToString(rd("name"))
+                    If dt.Columns.Contains(sName) Then sColumns.Add("[" & sName & "]")
+                End While
+            End Using
+        End Using
+        Return "SELECT " & If(sColumns.Count = 0, "*", String.Join(", ", sColumns)) & " FROM [" & sTable & "]"
     End Function
 
     Private Sub CloseConnection()

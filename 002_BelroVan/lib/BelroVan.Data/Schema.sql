@@ -4390,3 +4390,55 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
     Forecast nvarchar(100) NULL
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
+
+-- Back office (issue 24): a city ledger payment as the payment screen writes it (PaymentAmount is negative for a payment
+-- received), the check posting type of the payment codes, the payment terms an account is given; the travel agents'
+-- source codes, commission defaults (regular and in-house agents) and incentive periods of their set-up screen; the
+-- e-mail addresses the night audit's reports go to (a flag for each report); a room's owner (Room.OwnerID), with the
+-- owners and the rooms (an owner's name as the owner screen writes it) the owner screens pick from; an agent's
+-- commission line under the name the commission screen writes (CommPercentage), its commission kept as the room revenue
+-- times the percentage when either changes.
+ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
+ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
+INSERT INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (13, 'Check', 2);
+INSERT INTO TermType (TermTypeID, TermType, Description) VALUES (1, 'DUE', 'Due on receipt'), (2, 'NET 30', 'Net 30 days'), (3, 'NET 60', 'Net 60 days');
+ALTER TABLE TravelAgentSourceCode ADD COLUMN SourceCode nvarchar(10) NOT NULL DEFAULT '';
+CREATE TABLE IF NOT EXISTS TravelAgentCommTable (
+    TACommTableID INTEGER PRIMARY KEY,
+    RegTAComm decimal(19,4) NOT NULL DEFAULT 0,
+    InHouseComm decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TravelAgentIncentive (
+    TAIncentiveID INTEGER PRIMARY KEY,
+    StartDate datetime NULL,
+    EndDate datetime NULL,
+    RegTAComm decimal(19,4) NULL,
+    InHouseComm decimal(19,4) NULL
+);
+CREATE TABLE IF NOT EXISTS EmailDirectory (
+    EmailID INTEGER PRIMARY KEY,
+    EmailName nvarchar(40) NULL,
+    EmailAdd nvarchar(50) NULL,
+    OpTran bit NOT NULL DEFAULT 0,
+    TransLog bit NOT NULL DEFAULT 0,
+    RmTax bit NOT NULL DEFAULT 0,
+    CC bit NOT NULL DEFAULT 0,
+    DailyRep bit NOT NULL DEFAULT 0,
+    GL bit NOT NULL DEFAULT 0,
+    MktSeg bit NOT NULL DEFAULT 0,
+    RFS bit NOT NULL DEFAULT 0,
+    RefCode bit NOT NULL DEFAULT 0,
+    RepFormatID int NULL
+);
+ALTER TABLE Room ADD COLUMN OwnerID int NULL;
+DROP VIEW vw_VM_GenOwners;
+CREATE VIEW vw_VM_GenOwners AS
+SELECT OwnerID, ISNULL(OwnerLName, ISNULL(LastName, '')) + ', ' + ISNULL(OwnerFName, ISNULL(FirstName, '')) AS Owners, RoomID FROM Owner;
+DROP VIEW vw_VM_GenRoomsOwners;
+CREATE VIEW vw_VM_GenRoomsOwners AS
+SELECT R.RoomID, R.RoomNumber + ISNULL(' - ' + ISNULL(O.OwnerLName, O.LastName) + ', ' + ISNULL(O.OwnerFName, ISNULL(O.FirstName, '')), '') AS Owners, O.OwnerID, R.RoomNumber
+FROM Room R LEFT JOIN Owner O ON O.OwnerID = R.OwnerID;
+ALTER TABLE TACurrentDetail RENAME COLUMN CommPercent TO CommPercentage;
+CREATE TRIGGER IF NOT EXISTS trTACurrentDetail_Commission AFTER UPDATE OF RoomRevenue, CommPercentage ON TACurrentDetail
+BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPercentage / 100, 2) WHERE TACurrentDetailID = NEW.TACurrentDetailID; END;

@@ -159,8 +159,9 @@ Partial Public Module Globals
             Return SelectFrom("vw_VM_Verify_CR_Lookup", sWhere)
         End Function
 
+        ''' <summary>The travel agents' commission lines (TACurrentDetail).</summary>
         Public Shared Function TravelAgentCurrentDetail(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("TravelAgentCurrentDetail", sWhere)
+            Return SelectFrom("TACurrentDetail", sWhere)
         End Function
 
         Public Shared Function TravelAgentCommTable(Optional ByVal sWhere As String = "") As DataTable
@@ -199,8 +200,9 @@ Partial Public Module Globals
             Return SelectFrom("CityLedger", sWhere)
         End Function
 
+        ''' <summary>The agent source codes in the set-up grid's column order: ID, code, description.</summary>
         Public Shared Function TravelAgentSourceCode(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("TravelAgentSourceCode", sWhere)
+            Return SQLServer.ExecSQLReturnDT("SELECT TASourceCodeID, SourceCode, Description FROM TravelAgentSourceCode " & sWhere, "TravelAgentSourceCode")
         End Function
 
         Public Shared Function TravelAgentIncentive(Optional ByVal sWhere As String = "") As DataTable
@@ -251,8 +253,9 @@ Partial Public Module Globals
             Return SelectFrom("Country", sWhere)
         End Function
 
+        ''' <summary>The owners' category codes (OwnerCategoryCode).</summary>
         Public Shared Function CategoryCode(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("CategoryCode", sWhere)
+            Return SelectFrom("OwnerCategoryCode", sWhere)
         End Function
 
         Public Shared Function CLMemberCode(Optional ByVal sWhere As String = "") As DataTable

@@ -488,14 +488,14 @@ Partial Public Class NightAudit
             Dim oKey() As SqlParameter = {Param("@TA", dr("TravelAgentID")), Param("@Res", dr("ResID"))}
             Dim oLine As Object = Scalar("SELECT MAX(TACurrentDetailID) FROM TACurrentDetail WHERE TravelAgentID = @TA AND ResID = @Res AND CheckNumber IS NULL AND Void = 0", oKey)
             If oLine Is Nothing OrElse IsDBNull(oLine) Then
-                Exec("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, RoomRevenue, CommPercent, Commission, CashTransLogID) VALUES (@TA, @Res, @Conf, 0, 0, 0, @Trans)",
+                Exec("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, RoomRevenue, CommPercentage, Commission, CashTransLogID) VALUES (@TA, @Res, @Conf, 0, 0, 0, @Trans)",
                      Param("@TA", dr("TravelAgentID")), Param("@Res", dr("ResID")), Param("@Conf", dr("ConfNumber")), Param("@Trans", dr("CashTransLogID")))
                 oLine = Scalar("SELECT MAX(TACurrentDetailID) FROM TACurrentDetail WHERE TravelAgentID = @TA AND ResID = @Res AND CheckNumber IS NULL",
                                Param("@TA", dr("TravelAgentID")), Param("@Res", dr("ResID")))
             End If
             Dim decPercent As Decimal = If(IsDBNull(dr("CommPercent")), 0D, CDec(dr("CommPercent")))
             Dim decRevenue As Decimal = ScalarDec("SELECT RoomRevenue FROM TACurrentDetail WHERE TACurrentDetailID = @ID", Param("@ID", oLine)) + CDec(dr("RoomRevenue"))
-            Exec("UPDATE TACurrentDetail SET RoomRevenue = @Rev, CommPercent = @Pct, Commission = @Comm, ArrivalDate = @Arr, DepartureDate = @Dep, RoomNumber = @Room, GuestName = @Guest, ModifiedDate = @Now " &
+            Exec("UPDATE TACurrentDetail SET RoomRevenue = @Rev, CommPercentage = @Pct, Commission = @Comm, ArrivalDate = @Arr, DepartureDate = @Dep, RoomNumber = @Room, GuestName = @Guest, ModifiedDate = @Now " &
                  "WHERE TACurrentDetailID = @ID",
                  Param("@Rev", decRevenue), Param("@Pct", decPercent), Param("@Comm", Cashiering.VM_Round(decRevenue * decPercent / 100D, 2)), Param("@Arr", dr("ArrivalDate")),
                  Param("@Dep", dr("DepartureDate")), Param("@Room", dr("RoomNumber")), Param("@Guest", dr("GuestName")), Param("@Now", dNow), Param("@ID", oLine))

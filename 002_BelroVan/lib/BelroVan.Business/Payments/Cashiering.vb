@@ -617,7 +617,7 @@ Public Class Cashiering
 
     ''' <summary>
     ''' Transfers an amount (posted with code iAcctCodeID) from a folio to a city ledger account:
-    ''' a credit on the folio and a charge on the account, both referring to posting iTransLogID.
+    ''' a credit on the folio and a charge on the account (with its invoice line), both referring to posting iTransLogID.
     ''' bReverse moves it back (the folio is charged and the account credited). Returns the
     ''' account's posting.
     ''' </summary>
@@ -632,6 +632,9 @@ Public Class Cashiering
              "VALUES (@C, @Desc, @Amt, @D, @E, @R, @G, @H, @T, @CL)",
              P("@C", NullOrInt(iAcctCodeID)), P("@Desc", sDescription & ""), P("@Amt", -decCL), P("@D", dDate), P("@E", iEmployeeID),
              P("@R", NullOrInt(iResSubFolioID)), P("@G", NullOrInt(iGroupSubFolioID)), P("@H", NullOrInt(iHouseAcctID)), P("@T", NullOrInt(iTransLogID)), P("@CL", iCL))
+        ' The account's posting waits on an invoice line until Print Invoices puts it on an invoice.
+        FrontOfficeDb.Exec("INSERT INTO CLInvoiceDetail (CLID, CashTransLogID, AcctCodeID, PostingDate, InvoiceAmt, Description, PostedByID) VALUES (@CL, @T, @C, @D, @Amt, @Desc, @E)",
+             P("@CL", iCLID), P("@T", iCL), P("@C", NullOrInt(iAcctCodeID)), P("@D", dDate), P("@Amt", decCL), P("@Desc", sDescription & ""), P("@E", iEmployeeID))
         Return iCL
     End Function
 
@@ -641,7 +644,8 @@ Public Class Cashiering
         Dim decPost As Decimal = If(bReverse, Math.Abs(decAmount), -Math.Abs(decAmount))
         Dim iNew As Integer = InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, CLID, OriginalTransLogID) VALUES (@C, @Desc, @Amt, @D, @E, @CL, @T)",
                                         P("@C", iAcctCodeID), P("@Desc", sDescription & ""), P("@Amt", decPost), P("@D", dDate), P("@E", iEmployeeID), P("@CL", iCLID), P("@T", NullOrInt(iTransLogID)))
-        If Not bReverse Then FrontOfficeDb.Exec("INSERT INTO CLPayment (CLID, CashTransLogID, Amount, PaymentDate) VALUES (@CL, @T, @Amt, @D)", P("@CL", iCLID), P("@T", iNew), P("@Amt", Math.Abs(decAmount)), P("@D", dDate))
+        If Not bReverse Then FrontOfficeDb.Exec("INSERT INTO CLPayment (CLID, CashTransLogID, PaymentAmount, PaymentDate, PostedByID, AcctCodeID, AccountInfo) VALUES (@CL, @T, @Amt, @D, @E, @C, @Desc)",
+             P("@CL", iCLID), P("@T", iNew), P("@Amt", decPost), P("@D", dDate), P("@E", iEmployeeID), P("@C", iAcctCodeID), P("@Desc", Strings.Left(sDescription & "", 25)))
         Return iNew
     End Function
 

@@ -80,9 +80,14 @@ Public Class CityLedger
                        "FROM CityLedger LEFT JOIN CLMemberCode M ON M.MemberCodeID = CityLedger.MemberCodeID) CityLedger" & AsWhere(sFilter), "CityLedger")
     End Function
 
-    ''' <summary>The accounts whose open balance is above their credit limit.</summary>
+    ''' <summary>
+    ''' The accounts whose open balance is above their credit limit (0, no limit), in the report's
+    ''' column order: account, member code, company, contact, telephone, credit limit, balance, ID.
+    ''' </summary>
     Public Shared Function dtOveCre() As DataTable
-        Return QueryDT("SELECT * FROM (SELECT CityLedger.CLID, CLAcct, Company, CreditLimit, ISNULL(M.MemberCode, '') AS MemberCode, " & BALANCE_SQL & " AS Balance " &
+        Return QueryDT("SELECT * FROM (SELECT CLAcct, ISNULL(M.MemberCode, '') AS MemberCode, Company, " &
+                       "LTRIM(RTRIM(ISNULL(CityLedger.ContactFName, '') + ' ' + ISNULL(CityLedger.ContactLName, ''))) AS [Contact Name], " &
+                       "ISNULL(CityLedger.AreaCode, '') + ISNULL(CityLedger.Telephone, '') AS [Phone Number], CreditLimit, " & BALANCE_SQL & " AS Balance, CityLedger.CLID " &
                        "FROM CityLedger LEFT JOIN CLMemberCode M ON M.MemberCodeID = CityLedger.MemberCodeID) X WHERE Balance > ISNULL(CreditLimit, 0) AND ISNULL(CreditLimit, 0) > 0 ORDER BY CLAcct", "OverCredit")
     End Function
 
@@ -147,18 +152,32 @@ Public Class CityLedger
 
 #Region "Postings"
 
-    ''' <summary>The postings of all accounts (TransLog), newest first.</summary>
+    ''' <summary>
+    ''' The city ledger's log (TransLog), newest first, in the log screen's column order: date,
+    ''' time, event, first and last account, first and last invoice, cut-off date, code, amount,
+    ''' member code and clerk. Events: 4 invoices printed, 5 member billing.
+    ''' </summary>
     Public Shared Function dsTransLog() As DataSet
-        Return DS(QueryDT("SELECT T.*, L.CLAcct, L.Company FROM CashieringTransLog T JOIN CityLedger L ON L.CLID = T.CLID ORDER BY T.PostedDate DESC, T.CashTransLogID DESC", "TransLog"))
+        Return DS(QueryDT("SELECT L.PostingDate AS [Date], L.PostingDate AS [Time], CASE L.EventTypeID WHEN 4 THEN 'PRINT INVOICES' WHEN 5 THEN 'MEMBER BILLING' ELSE '' END AS Event, " &
+                          "CAST(NULL AS nvarchar(20)) AS StartCLAcct, CAST(NULL AS nvarchar(20)) AS EndCLAcct, L.StartInvoiceID, L.EndInvoiceID, CAST(NULL AS datetime) AS CutOffDate, " &
+                          "C.AcctCode, L.MemberAmount, M.MemberCode, E.EmpLogIn AS Clerk, L.CLTransactionLogID FROM CLTransactionLog L " &
+                          "LEFT JOIN AccountingCode C ON C.AcctCodeID = L.AcctCodeID LEFT JOIN CLMemberCode M ON M.MemberCodeID = L.MemberCodeID " &
+                          "LEFT JOIN SecEmployee E ON E.EmployeeID = L.PostedByID ORDER BY L.PostingDate DESC, L.CLTransactionLogID DESC", "TransLog"))
     End Function
 
-    ''' <summary>The postings of an account between two dates, with whether each can still be voided or adjusted (CityLedger).</summary>
+    ''' <summary>
+    ''' The postings of an account between two dates, newest first, in the adjust/void screen's
+    ''' column order: posting, account, confirmation number, code, description, date, amount, the
+    ''' adjusted amount (an override), void and clerk.
+    ''' </summary>
     Public Shared Function GetVoidAjustTransLog(ByVal iCLID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return (QueryDT("SELECT T.*, C.AcctCode, C.AllowVoid FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
-                          "WHERE T.CLID = @ID AND CONVERT(date, T.PostedDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY T.PostedDate", "CityLedger",
-                          P("@ID", iCLID), P("@S", dStart), P("@E", dEnd)))
+        Return QueryDT("SELECT T.CashTransLogID, T.CLID, S.ResID AS ConfNum, C.AcctCode, T.Description, T.PostedDate, T.PostingAmount AS Posted, T.OverrideAmt AS Adjusted, " &
+                       "T.Void, E.EmpLogIn AS Clerk FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
+                       "LEFT JOIN CashieringTransLog F ON F.TransferSubFolioID = T.CashTransLogID AND F.CLID IS NULL LEFT JOIN ReservationSubFolio S ON S.ResSubFolioID = F.ResSubFolioID " &
+                       "LEFT JOIN SecEmployee E ON E.EmployeeID = T.PostedByID " &
+                       "WHERE T.CLID = @ID AND CONVERT(date, T.PostedDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY T.PostedDate DESC, T.CashTransLogID DESC", "CityLedger",
+                       P("@ID", iCLID), P("@S", dStart), P("@E", dEnd))
     End Function
-
     ''' <summary>The account a folio posting was moved to: the posting (CashieringTransLog) and its invoice line (CLInvoiceDetail).</summary>
     Public Shared Function GetChangeCLIDByTrans(ByVal iTransLogID As Integer) As DataSet
         Return DS(QueryDT("SELECT * FROM CashieringTransLog WHERE CashTransLogID = @ID", "CashieringTransLog", P("@ID", iTransLogID)),
@@ -200,55 +219,110 @@ Public Class CityLedger
 
 #Region "Invoices"
 
+    ''' <summary>
+    ''' An invoice's amount (its lines), what payments applied to it (CLPayDis amounts carry the
+    ''' payment's sign, so a payment lowers the balance) and its balance, with the clerk of its
+    ''' first line.
+    ''' </summary>
     Private Const INVOICE_SQL As String = "SELECT I.CLInvoiceID, I.CLID, I.InvoiceNumber, I.InvoiceDate, " &
         "(SELECT ISNULL(SUM(D.InvoiceAmt), 0) FROM CLInvoiceDetail D WHERE D.CLInvoiceID = I.CLInvoiceID) AS InvoiceAmt, " &
-        "(SELECT ISNULL(SUM(P.Amount), 0) FROM CLPayDis P WHERE P.CLInvoiceID = I.CLInvoiceID) AS PaidAmt FROM CLInvoice I"
+        "(SELECT ISNULL(SUM(P.Amount), 0) FROM CLPayDis P WHERE P.CLInvoiceID = I.CLInvoiceID) AS Payments, " &
+        "(SELECT TOP 1 E.EmpLogIn FROM CLInvoiceDetail D JOIN SecEmployee E ON E.EmployeeID = D.PostedByID WHERE D.CLInvoiceID = I.CLInvoiceID ORDER BY D.CLInvoiceDetailID) AS Clerk FROM CLInvoice I"
 
-    ''' <summary>The invoices of an account with their amount, paid amount and balance (CLInvoice), newest first.</summary>
+    ''' <summary>
+    ''' The invoice lines (CLInvoiceDetail D) with the posting on the account (T), the folio posting
+    ''' that moved the amount off a folio (F), its reservation (R), guest (G), room (Rm), group
+    ''' (GA), house account (H) and the clerk (E).
+    ''' </summary>
+    Private Const LINE_FROM As String = " FROM CLInvoiceDetail D LEFT JOIN CashieringTransLog T ON T.CashTransLogID = D.CashTransLogID " &
+        "LEFT JOIN CashieringTransLog F ON F.TransferSubFolioID = D.CashTransLogID AND F.CLID IS NULL " &
+        "LEFT JOIN ReservationSubFolio S ON S.ResSubFolioID = F.ResSubFolioID LEFT JOIN Reservation R ON R.ResID = S.ResID " &
+        "LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room Rm ON Rm.RoomID = R.RoomID " &
+        "LEFT JOIN GroupSubFolio GS ON GS.GroupSubFolioID = F.GroupSubFolioID LEFT JOIN GroupAllocation GA ON GA.GroupAllocationID = GS.GroupID " &
+        "LEFT JOIN HouseAccount H ON H.HouseAcctID = ISNULL(F.HouseAcctID, T.HouseAcctID) LEFT JOIN SecEmployee E ON E.EmployeeID = D.PostedByID "
+
+    Private Const LINE_GUEST As String = "ISNULL(ISNULL(G.LastName + ', ' + G.FirstName, GA.GroupName), ISNULL(H.Description, D.Description)) AS GuestName"
+    Private Const LINE_FOLIO_STATUS As String = "ISNULL(ISNULL(S.ResStatusID, GS.ResStatusID), 1) AS FolioStatus"
+
+    ''' <summary>
+    ''' The invoices of an account, newest first, in the account detail grid's order: account,
+    ''' date, invoice, document number, amount, payments, balance, clerk (CLInvoice).
+    ''' </summary>
     Public Shared Function GetCLAccDetInvoice_sp(ByVal iCLID As Integer) As DataSet
-        Return DS(QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate DESC, X.CLInvoiceID DESC", "CLInvoice", P("@ID", iCLID)))
+        Return DS(QueryDT("SELECT X.CLID, X.InvoiceDate, X.CLInvoiceID, X.InvoiceNumber, X.InvoiceAmt, X.Payments, X.InvoiceAmt + X.Payments AS Balance, X.Clerk " &
+                          "FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate DESC, X.CLInvoiceID DESC", "CLInvoice", P("@ID", iCLID)))
     End Function
 
-    ''' <summary>The first (oldest) invoice of an account (1stCLInvoice).</summary>
+    ''' <summary>The first (oldest) invoice of an account with the account number (1stCLInvoice).</summary>
     Public Shared Function GetCLAccDetInvoice_sp_first(ByVal iCLID As Integer) As DataSet
-        Return DS(QueryDT("SELECT TOP 1 * FROM (" & INVOICE_SQL & ") X WHERE X.CLID = @ID ORDER BY X.InvoiceDate, X.CLInvoiceID", "1stCLInvoice", P("@ID", iCLID)))
+        Return DS(QueryDT("SELECT TOP 1 X.*, L.CLAcct FROM (" & INVOICE_SQL & ") X JOIN CityLedger L ON L.CLID = X.CLID WHERE X.CLID = @ID ORDER BY X.InvoiceDate, X.CLInvoiceID",
+                          "1stCLInvoice", P("@ID", iCLID)))
     End Function
 
-    ''' <summary>The lines of an invoice of an account (InvDet).</summary>
+    ''' <summary>
+    ''' The lines of an invoice of an account (InvDet) in the account detail grid's order: line,
+    ''' date, confirmation number, room, guest, amount, reservation folio, posting, folio status,
+    ''' group folio, house account.
+    ''' </summary>
     Public Shared Function GetCLAccDetInvDet(ByVal iCLID As Integer, ByVal iInvoiceID As Integer) As DataSet
-        Return DS(QueryDT("SELECT * FROM CLInvoiceDetail WHERE CLID = @CL AND CLInvoiceID = @I ORDER BY PostingDate", "InvDet", P("@CL", iCLID), P("@I", iInvoiceID)))
+        Return DS(QueryDT("SELECT D.CLInvoiceDetailID, D.PostingDate, R.ResID AS ConfNum, Rm.RoomNumber, " & LINE_GUEST & ", D.InvoiceAmt, F.ResSubFolioID, D.CashTransLogID, " &
+                          LINE_FOLIO_STATUS & ", F.GroupSubFolioID, ISNULL(F.HouseAcctID, T.HouseAcctID) AS HouseAcctID" & LINE_FROM &
+                          "WHERE D.CLID = @CL AND D.CLInvoiceID = @I ORDER BY D.PostingDate, D.CLInvoiceDetailID", "InvDet", P("@CL", iCLID), P("@I", iInvoiceID)))
     End Function
 
-    ''' <summary>The payments applied to an invoice of an account (InvPay).</summary>
+    ''' <summary>The payments applied to an invoice of an account (InvPay): the distribution, date, method, account info, amount.</summary>
     Public Shared Function GetCLAccDetInvPay(ByVal iCLID As Integer, ByVal iInvoiceID As Integer) As DataSet
-        Return DS(QueryDT("SELECT D.*, P.PaymentDate, P.Reference FROM CLPayDis D JOIN CLPayment P ON P.CLPaymentID = D.CLPaymentID WHERE P.CLID = @CL AND D.CLInvoiceID = @I",
-                          "InvPay", P("@CL", iCLID), P("@I", iInvoiceID)))
+        Return DS(QueryDT("SELECT D.CLPayDisID, P.PaymentDate, C.Description AS PayType, P.AccountInfo, D.Amount FROM CLPayDis D JOIN CLPayment P ON P.CLPaymentID = D.CLPaymentID " &
+                          "LEFT JOIN AccountingCode C ON C.AcctCodeID = P.AcctCodeID WHERE P.CLID = @CL AND D.CLInvoiceID = @I ORDER BY P.PaymentDate", "InvPay", P("@CL", iCLID), P("@I", iInvoiceID)))
     End Function
 
-    ''' <summary>The invoice history of an account (InvHis).</summary>
+    ''' <summary>The invoice history of an account (InvHis: date, invoice, amount, clerk, invoice ID, payments, balance) and the account (CityLedger).</summary>
     Public Shared Function GetCLInvLisHis_Acct(ByVal iCLID As Integer) As DataSet
-        Return DS(QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate DESC", "InvHis", P("@ID", iCLID)),
+        Return DS(QueryDT("SELECT X.InvoiceDate AS [Date], X.InvoiceNumber, X.InvoiceAmt, X.Clerk, X.CLInvoiceID, X.Payments, X.InvoiceAmt + X.Payments AS Balance " &
+                          "FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate DESC, X.CLInvoiceID DESC", "InvHis", P("@ID", iCLID)),
                   GetCityledgerByCLID(iCLID))
     End Function
 
+    ''' <summary>
+    ''' The lines of an invoice (InvLisHis_InvDet) in the history grid's order: date, confirmation
+    ''' number, room, guest, amount, line, reservation folio, posting, folio status, group folio,
+    ''' house account.
+    ''' </summary>
     Public Shared Function GetCLInvLisHis_InvDet(ByVal iInvoiceID As Integer) As DataSet
-        Return DS(QueryDT("SELECT * FROM CLInvoiceDetail WHERE CLInvoiceID = @I ORDER BY PostingDate", "InvLisHis_InvDet", P("@I", iInvoiceID)))
+        Return DS(QueryDT("SELECT D.PostingDate, R.ResID AS ConfNum, Rm.RoomNumber, " & LINE_GUEST & ", D.InvoiceAmt, D.CLInvoiceDetailID, F.ResSubFolioID, D.CashTransLogID, " &
+                          LINE_FOLIO_STATUS & ", F.GroupSubFolioID, ISNULL(F.HouseAcctID, T.HouseAcctID) AS HouseAcctID" & LINE_FROM &
+                          "WHERE D.CLInvoiceID = @I ORDER BY D.PostingDate, D.CLInvoiceDetailID", "InvLisHis_InvDet", P("@I", iInvoiceID)))
     End Function
 
+    ''' <summary>The payments applied to an invoice (InvLisHis_PayApp): date, method, account info, amount.</summary>
     Public Shared Function GetCLInvLisHis_PayApplied(ByVal iInvoiceID As Integer) As DataSet
-        Return DS(QueryDT("SELECT D.*, P.PaymentDate, P.Reference FROM CLPayDis D JOIN CLPayment P ON P.CLPaymentID = D.CLPaymentID WHERE D.CLInvoiceID = @I", "InvLisHis_PayApp", P("@I", iInvoiceID)))
+        Return DS(QueryDT("SELECT P.PaymentDate, C.Description AS PayType, P.AccountInfo, D.Amount, D.CLPayDisID FROM CLPayDis D JOIN CLPayment P ON P.CLPaymentID = D.CLPaymentID " &
+                          "LEFT JOIN AccountingCode C ON C.AcctCodeID = P.AcctCodeID WHERE D.CLInvoiceID = @I ORDER BY P.PaymentDate", "InvLisHis_PayApp", P("@I", iInvoiceID)))
     End Function
 
-    ''' <summary>The invoice lines not yet on an invoice, by account (CLInvoiceDetail), and the accounts (cityLedger), to print invoices.</summary>
+    ''' <summary>
+    ''' The invoice lines not yet on an invoice in the print-invoices grid's column order: account,
+    ''' date, confirmation number, arrival, departure (for Italy the account's document type),
+    ''' room, guest, amount, clerk, the Select tick, then the line, invoice, account, the folios the
+    ''' posting came from (reservation, group), the posting, code, description, company, the
+    ''' folio's status and the house account.
+    ''' </summary>
+    Private Shared Function PriInvDetail(ByVal sDeparture As String) As DataTable
+        Return QueryDT("SELECT L.CLAcct, D.PostingDate AS [Date], R.ResID AS ConfNum, ISNULL(R.ArrivalDate, GA.ArrivalDate) AS ArrivalDate, " & sDeparture & ", " &
+                       "Rm.RoomNumber, " & LINE_GUEST & ", D.InvoiceAmt AS Amount, E.EmpLogIn AS Clerk, CAST(0 AS bit) AS [Select], D.CLInvoiceDetailID, D.CLInvoiceID, D.CLID, " &
+                       "F.ResSubFolioID, F.GroupSubFolioID, D.CashTransLogID, D.AcctCodeID, D.Description, L.Company, " & LINE_FOLIO_STATUS & ", " &
+                       "ISNULL(F.HouseAcctID, T.HouseAcctID) AS HouseAcctID" & LINE_FROM & "JOIN CityLedger L ON L.CLID = D.CLID " &
+                       "WHERE D.CLInvoiceID IS NULL ORDER BY L.CLAcct, D.PostingDate, D.CLInvoiceDetailID", "CLInvoiceDetail")
+    End Function
+
+    ''' <summary>The invoice lines not yet on an invoice (CLInvoiceDetail, see PriInvDetail) and the accounts (cityLedger), to print invoices.</summary>
     Public Shared Function dsPriInv() As DataSet
-        Return DS(QueryDT("SELECT D.*, L.CLAcct, L.Company FROM CLInvoiceDetail D JOIN CityLedger L ON L.CLID = D.CLID WHERE D.CLInvoiceID IS NULL ORDER BY L.CLAcct, D.PostingDate", "CLInvoiceDetail"),
-                  QueryDT("SELECT * FROM CityLedger ORDER BY CLAcct", "cityLedger"))
+        Return DS(PriInvDetail("ISNULL(R.DepartureDate, GA.DepartureDate) AS DepartureDate"), QueryDT("SELECT * FROM CityLedger ORDER BY CLAcct", "cityLedger"))
     End Function
 
-    ''' <summary>As dsPriInv, for the Italian invoices (each line with its document type).</summary>
+    ''' <summary>As dsPriInv, for the Italian invoices (each line with its account's document type in place of the departure).</summary>
     Public Shared Function DsPriInvItaly() As DataSet
-        Return DS(QueryDT("SELECT D.*, L.CLAcct, L.Company, L.DocType FROM CLInvoiceDetail D JOIN CityLedger L ON L.CLID = D.CLID WHERE D.CLInvoiceID IS NULL ORDER BY L.CLAcct, D.PostingDate", "CLInvoiceDetail"),
-                  QueryDT("SELECT * FROM CityLedger ORDER BY CLAcct", "cityLedger"))
+        Return DS(PriInvDetail("L.DocType"), QueryDT("SELECT * FROM CityLedger ORDER BY CLAcct", "cityLedger"))
     End Function
 
     ''' <summary>Creates a new invoice (dated the business date, numbered by its ID) and returns its ID.</summary>
@@ -289,21 +363,38 @@ Public Class CityLedger
         Return QueryDT("SELECT AcctCodeID, AcctCode, Description, CreditCardTypeID, AcctPostingTypeID, IsDebit FROM AccountingCode WHERE AcctTypeID = 2 AND Active = 1 ORDER BY AcctCode", "AccountingCode")
     End Function
 
-    ''' <summary>The payments of an account with their unapplied amount (CLPayment) and its open invoices (CLInvoices_summary).</summary>
+    ''' <summary>
+    ''' A payment's amount carries its sign (a payment received is negative) and what it applied
+    ''' to invoices (CLPayDis, same sign); the rest is unapplied.
+    ''' </summary>
+    Private Const APPLIED_SQL As String = "(SELECT ISNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLPaymentID = P.CLPaymentID)"
+
+    ''' <summary>
+    ''' The payments of an account (CLPayment) in the payment grid's order: account, date, method,
+    ''' account info, amount, applied, remaining, clerk, payment, posted by, code, posting;
+    ''' its invoices with a balance (CLInvoices_summary) and the account (CityLedger).
+    ''' </summary>
     Public Shared Function GetCLPayments(ByVal iCLID As Integer) As DataSet
-        Dim dtPay As DataTable = QueryDT("SELECT P.*, P.Amount - (SELECT ISNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLPaymentID = P.CLPaymentID) AS Unapplied " &
-                                         "FROM CLPayment P WHERE P.CLID = @ID AND ISNULL(P.Void, 0) = 0 ORDER BY P.PaymentDate", "CLPayment", P("@ID", iCLID))
-        Dim dtInv As DataTable = QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X WHERE X.InvoiceAmt - X.PaidAmt <> 0 ORDER BY X.InvoiceDate",
+        Dim dtPay As DataTable = QueryDT("SELECT P.CLID, P.PaymentDate, C.Description AS PayType, P.AccountInfo, P.PaymentAmount, " & APPLIED_SQL & " AS Applied, " &
+                                         "P.PaymentAmount - " & APPLIED_SQL & " AS Remaining, E.EmpLogIn AS Clerk, P.CLPaymentID, P.PostedByID, P.AcctCodeID, P.CashTransLogID " &
+                                         "FROM CLPayment P LEFT JOIN AccountingCode C ON C.AcctCodeID = P.AcctCodeID LEFT JOIN SecEmployee E ON E.EmployeeID = P.PostedByID " &
+                                         "WHERE P.CLID = @ID AND ISNULL(P.Void, 0) = 0 ORDER BY P.PaymentDate, P.CLPaymentID", "CLPayment", P("@ID", iCLID))
+        Dim dtInv As DataTable = QueryDT("SELECT X.*, X.InvoiceAmt + X.Payments AS Balance FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X WHERE X.InvoiceAmt + X.Payments <> 0 ORDER BY X.InvoiceDate",
                                          "CLInvoices_summary", P("@ID", iCLID))
         Return DS(dtPay, dtInv, GetCityledgerByCLID(iCLID))
     End Function
 
-    ''' <summary>The invoices of an account with what the payment applied to each (CLInvoiceDetail).</summary>
+    ''' <summary>
+    ''' The invoices of an account and what one payment applied to each (CLInvoices_summary) in the
+    ''' payment screen's order: date, invoice, clerk, amount, payments, balance, the Apply tick,
+    ''' the amount applied, invoice. Invoices paid in full by other payments are left out.
+    ''' </summary>
     Public Shared Function GetCLPaymentsDetail_forPayGrd(ByVal iCLID As Integer, ByVal iPaymentID As Integer) As DataSet
-        Return DS(QueryDT("SELECT X.*, X.InvoiceAmt - X.PaidAmt AS Balance, (SELECT ISNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLInvoiceID = X.CLInvoiceID AND D.CLPaymentID = @P) AS Applied " &
-                          "FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X ORDER BY X.InvoiceDate", "CLInvoiceDetail", P("@ID", iCLID), P("@P", iPaymentID)))
+        Return DS(QueryDT("SELECT Y.InvoiceDate, Y.InvoiceNumber, Y.Clerk, Y.InvoiceAmt, Y.Payments, Y.InvoiceAmt + Y.Payments AS Balance, CAST(CASE WHEN Y.Applied <> 0 THEN 1 ELSE 0 END AS bit) AS Apply, " &
+                          "Y.Applied AS AmountApplied, Y.CLInvoiceID FROM (SELECT X.*, (SELECT ISNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLInvoiceID = X.CLInvoiceID AND D.CLPaymentID = @P) AS Applied " &
+                          "FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X) Y WHERE Y.InvoiceAmt + Y.Payments <> 0 OR Y.Applied <> 0 ORDER BY Y.InvoiceDate, Y.CLInvoiceID",
+                          "CLInvoices_summary", P("@ID", iCLID), P("@P", iPaymentID)))
     End Function
-
     ''' <summary>Applies decAmount of a payment to an invoice (added to what it already applied there).</summary>
     Public Shared Sub DistributePayment(ByVal iPaymentID As Integer, ByVal iInvoiceID As Integer, ByVal decAmount As Decimal)
         If FrontOfficeDb.Exec("UPDATE CLPayDis SET Amount = Amount + @A WHERE CLPaymentID = @P AND CLInvoiceID = @I", P("@A", decAmount), P("@P", iPaymentID), P("@I", iInvoiceID)) = 0 Then
@@ -344,14 +435,22 @@ Public Class CityLedger
         "FROM CashieringTransLog T JOIN CityLedger L ON L.CLID = T.CLID LEFT JOIN CLInvoiceDetail D ON D.CashTransLogID = T.CashTransLogID " &
         "LEFT JOIN CLInvoice I ON I.CLInvoiceID = D.CLInvoiceID WHERE T.Void = 0 AND CONVERT(date, T.PostedDate) <= CONVERT(date, @End)"
 
-    Private Const AGE_COLUMNS As String = "SUM(Amt) AS BALANCE, SUM(CASE WHEN Age <= 0 THEN Amt ELSE 0 END) AS [CURRENT], " &
-        "SUM(CASE WHEN Age <= 30 THEN Amt ELSE 0 END) AS CurrentTo30, SUM(CASE WHEN Age > 30 AND Age <= 60 THEN Amt ELSE 0 END) AS ThirtyToSixty, " &
+    ''' <summary>The open amounts by age: up to 30 days, 31 to 60, 61 to 90 and over 90.</summary>
+    Private Const AGE_COLUMNS As String = "SUM(Amt) AS BALANCE, SUM(CASE WHEN Age <= 30 THEN Amt ELSE 0 END) AS CurrentTo30, " &
+        "SUM(CASE WHEN Age > 30 AND Age <= 60 THEN Amt ELSE 0 END) AS ThirtyToSixty, " &
         "SUM(CASE WHEN Age > 60 AND Age <= 90 THEN Amt ELSE 0 END) AS SixtyToNinety, SUM(CASE WHEN Age > 90 THEN Amt ELSE 0 END) AS NinetyPlus"
 
-    ''' <summary>The aging of the accounts' open amounts at dEnd, one row per account (CLID, CLAcct, Company, BALANCE, CURRENT and the 30/60/90 columns).</summary>
+    ''' <summary>
+    ''' The aging of every account at dEnd, one row per account in the aging report's column order:
+    ''' account, member code, company, current (to 30 days), 30, 60 and 90+ days, balance, then the
+    ''' account's ID.
+    ''' </summary>
     Public Shared Function GetSpCLAgiRep(ByVal dEnd As Date, ByVal iAgingBase As Integer) As DataTable
         If dEnd = Date.MinValue OrElse dEnd = VM_Date.gdatDefaultDate Then dEnd = Utility.AccountingTimeStamp().Date
-        Return QueryDT("SELECT CLID, CLAcct, Company, " & AGE_COLUMNS & " FROM (" & AGE_SQL & ") A GROUP BY CLID, CLAcct, Company HAVING SUM(Amt) <> 0 ORDER BY CLAcct",
+        Return QueryDT("SELECT L.CLAcct, ISNULL(M.MemberCode, '') AS MemberCode, L.Company, ISNULL(A.CurrentTo30, 0) AS [CURRENT], ISNULL(A.ThirtyToSixty, 0) AS [30 DAYS], " &
+                       "ISNULL(A.SixtyToNinety, 0) AS [60 DAYS], ISNULL(A.NinetyPlus, 0) AS [90+ DAYS], ISNULL(A.BALANCE, 0) AS BALANCE, L.CLID " &
+                       "FROM CityLedger L LEFT JOIN CLMemberCode M ON M.MemberCodeID = L.MemberCodeID " &
+                       "LEFT JOIN (SELECT CLID, " & AGE_COLUMNS & " FROM (" & AGE_SQL & ") X GROUP BY CLID) A ON A.CLID = L.CLID ORDER BY L.CLAcct",
                        "AgingReport", P("@End", dEnd.Date), P("@Base", iAgingBase))
     End Function
 

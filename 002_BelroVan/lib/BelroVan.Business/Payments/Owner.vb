@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The owners of rooms (Owner rows; an owner's room is Owner.RoomID) and what they are paid:
+''' The owners of rooms (Owner rows; a room's owner is Room.OwnerID, and Owner.RoomID its room) and what they are paid:
 ''' the owner's share of the room revenue and the fees charged to them (OwnerHistoryDetail rows,
 ''' paid by check), with the log of check runs (OwnerLog).
 ''' </summary>
@@ -25,9 +25,10 @@ Public Class Owner
         UpdateRoomOwner(iRoomID, 0)
     End Sub
 
-    ''' <summary>Sets the owner of a room (0: none).</summary>
+    ''' <summary>Sets the owner of a room (0: none): the room's OwnerID, and the owner's RoomID.</summary>
     Public Shared Sub UpdateRoomOwner(ByVal iRoomID As Integer, ByVal iOwnerID As Integer)
         FrontOfficeDb.Exec("UPDATE Owner SET RoomID = NULL WHERE RoomID = @R", P("@R", iRoomID))
+        FrontOfficeDb.Exec("UPDATE Room SET OwnerID = @O WHERE RoomID = @R", P("@R", iRoomID), P("@O", If(iOwnerID = 0, DBNull.Value, CObj(iOwnerID))))
         If iOwnerID <> 0 Then FrontOfficeDb.Exec("UPDATE Owner SET RoomID = @R WHERE OwnerID = @O", P("@R", iRoomID), P("@O", iOwnerID))
     End Sub
 
@@ -97,21 +98,26 @@ Public Class Owner
     End Function
 
     ''' <summary>
-    ''' The statement lines not paid of a room (0 all) and category (0 all) between two dates:
-    ''' confirmation, room, arrival, departure, owner, category, room revenue, amount, work order, pay.
+    ''' The statement lines not paid of a room (0 all) and owner category (0 all) between two dates:
+    ''' confirmation, room, arrival, departure, owner, what the line is, room revenue, amount, work
+    ''' order amount, check amount (Total), the Pay tick, the stay's folio, the line's record (CatID:
+    ''' the work order, or the line), the line, owner and room.
     ''' </summary>
     Public Shared Function GetOwnersPayable(ByVal iRoomID As Integer, ByVal iCatCodeID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return QueryDT("SELECT H.ConfNumber, R.RoomNumber, H.ArrivalDate, H.DepartureDate, LTRIM(RTRIM(ISNULL(O.OwnerFName, '') + ' ' + ISNULL(O.OwnerLName, ''))) AS OwnerName, H.DetailCatID AS Category, " &
-                       "H.RoomRevenue, H.Amount AS PostingAmount, CASE WHEN H.MaintWorkOrderID <> 0 THEN H.MaintWorkOrderID ELSE H.PWorkOrderID END AS WorkOrderID, 0 AS Pay, H.OwnerHistoryDetailID, H.OwnerID, R.RoomID " &
-                       "FROM OwnerHistoryDetail H LEFT JOIN Room R ON R.RoomNumber = H.RoomNumber LEFT JOIN Owner O ON O.OwnerID = H.OwnerID WHERE H.CheckNumber IS NULL AND (@R = 0 OR R.RoomID = @R) " &
-                       "AND (@C = 0 OR H.DetailCatID = @C) AND CONVERT(date, H.DetailDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY R.RoomNumber, H.DetailDate", "Payable",
-                       P("@R", iRoomID), P("@C", iCatCodeID), P("@S", dStart), P("@E", dEnd))
+        Return QueryDT("SELECT H.ConfNumber, H.RoomNumber AS Room, H.ArrivalDate, H.DepartureDate, LTRIM(RTRIM(ISNULL(O.OwnerFName, '') + ' ' + ISNULL(O.OwnerLName, ''))) AS OwnerName, " &
+                       "CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 THEN 'Work Order' WHEN ISNULL(H.PWorkOrderID, 0) <> 0 THEN 'PM Work Order' ELSE ISNULL(H.Description, '') END AS Category, " &
+                       "H.RoomRevenue, H.Amount, CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 OR ISNULL(H.PWorkOrderID, 0) <> 0 THEN H.Amount ELSE 0 END AS WorkOrder, H.Amount AS Total, CAST(0 AS bit) AS Pay, " &
+                       "(SELECT MIN(S.ResSubFolioID) FROM ReservationSubFolio S WHERE CAST(S.ResID AS nvarchar(20)) = H.ConfNumber) AS FolioID, " &
+                       "CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 THEN H.MaintWorkOrderID WHEN ISNULL(H.PWorkOrderID, 0) <> 0 THEN H.PWorkOrderID ELSE H.OwnerHistoryDetailID END AS CatID, " &
+                       "H.OwnerHistoryDetailID, H.OwnerID, R.RoomID FROM OwnerHistoryDetail H LEFT JOIN Room R ON R.RoomNumber = H.RoomNumber LEFT JOIN Owner O ON O.OwnerID = H.OwnerID " &
+                       "WHERE H.CheckNumber IS NULL AND (@R = 0 OR R.RoomID = @R) AND (@C = 0 OR O.OwnerCatCodeID = @C) AND CONVERT(date, H.DetailDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) " &
+                       "ORDER BY H.RoomNumber, H.DetailDate", "Payable", P("@R", iRoomID), P("@C", iCatCodeID), P("@S", dStart), P("@E", dEnd))
     End Function
 
-    ''' <summary>The statement lines of a room: confirmation, arrival, departure, room, guest, revenue, fee, nights, posted by and when, the posting.</summary>
+    ''' <summary>The statement lines of a room: confirmation, arrival, departure, room, guest, revenue, fee, amount, nights, posted by and when, the posting, the line.</summary>
     Public Shared Function GetRoomAcctDetail(ByVal iRoomID As Integer) As DataTable
         Return QueryDT("SELECT H.ConfNumber, H.ArrivalDate, H.DepartureDate, H.RoomNumber, H.GuestName, H.RoomRevenue, H.FeeAmount, H.Amount AS PostingAmount, H.Nights, ISNULL(E.EmpLogIn, '') AS PostBy, " &
-                       "H.DetailDate AS PostingDate, ISNULL(H.CashTransLogID, 0) AS FolioID FROM OwnerHistoryDetail H LEFT JOIN SecEmployee E ON E.EmployeeID = H.PostedByID " &
+                       "H.DetailDate AS PostingDate, ISNULL(H.CashTransLogID, 0) AS FolioID, H.OwnerHistoryDetailID FROM OwnerHistoryDetail H LEFT JOIN SecEmployee E ON E.EmployeeID = H.PostedByID " &
                        "WHERE H.RoomNumber = (SELECT RoomNumber FROM Room WHERE RoomID = @R) ORDER BY H.DetailDate DESC", "RoomAcctDetail", P("@R", iRoomID))
     End Function
 
@@ -127,9 +133,14 @@ Public Class Owner
                        "WHERE F.OwnerHistoryDetailID = @ID", "FeeDetail", P("@ID", iOwnerHistoryDetailID))
     End Function
 
-    ''' <summary>The accounting codes that are management fees charged to owners.</summary>
+    ''' <summary>
+    ''' The accounting codes that are management fees charged to owners, in the fee set-up's
+    ''' drop-down order: ID, code and description (ComboDesc), description, then the link columns
+    ''' the drop-down hides (an accounting code, its ID, whether it adds up).
+    ''' </summary>
     Public Shared Function GetAcctMgtmFeeCodes() As DataTable
-        Return QueryDT("SELECT AcctCodeID, AcctCode, Description FROM AccountingCode WHERE Active = 1 AND ISNULL(IsMgmtFee, 0) = 1 ORDER BY AcctCode", "AccountingCode")
+        Return QueryDT("SELECT AcctCodeID AS AcctCodeId, AcctCode + ' - ' + ISNULL(Description, '') AS ComboDesc, Description AS [Desc], 'A' AS LinkerType, AcctCodeID AS LinkerID, 1 AS SummableCode " &
+                       "FROM AccountingCode WHERE Active = 1 AND ISNULL(IsMgmtFee, 0) = 1 ORDER BY AcctCode", "AccountingCode")
     End Function
 
     ''' <summary>
@@ -156,9 +167,15 @@ Public Class Owner
              P("@A", CInt(eAction)), P("@S", iStartCheck), P("@N", iCount), P("@E", iEmployeeID), P("@D", dDate))
     End Sub
 
-    ''' <summary>The log of check runs (sOrder, e.g. " ORDER BY PostingDate DESC").</summary>
+    ''' <summary>
+    ''' The log of check runs in the log screen's column order: log ID, date, clerk, action, first
+    ''' and last check (a print run records how many checks it printed, a void the last check);
+    ''' sOrder, e.g. " ORDER BY PostingDate DESC".
+    ''' </summary>
     Public Shared Function OwnerTransLogDisplay(ByVal sOrder As String) As DataTable
-        Return QueryDT("SELECT * FROM (SELECT L.PostingDate, L.ActionID, L.StartCheck, L.CheckCount, ISNULL(E.EmpLogIn, '') AS EmpLogIn FROM OwnerLog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) OwnerLog " & sOrder, "OwnerLog")
+        Return QueryDT("SELECT * FROM (SELECT L.OwnerLogID, L.PostingDate, ISNULL(E.EmpLogIn, '') AS EmpLogIn, " & TravelAgent.LOG_ACTION_SQL & " AS TransType, L.StartCheck, " &
+                       "CASE WHEN L.ActionID = 1 THEN L.StartCheck + L.CheckCount - 1 ELSE L.CheckCount END AS EndCheck, L.ActionID " &
+                       "FROM OwnerLog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) OwnerLog " & sOrder, "OwnerLog")
     End Function
 
 End Class

@@ -15,10 +15,17 @@ Public Class TravelAgent
         Return " WHERE " & s
     End Function
 
-    ''' <summary>The commission lines with their agent: ID, detail ID, IATA, confirmation or group, arrival, departure, agency, city, revenue, %, commission, pay flag.</summary>
-    Private Const COMMISSION_SQL As String = "SELECT * FROM (SELECT D.TACurrentDetailID, D.TravelAgentID, T.IATA, ISNULL(D.ConfNumber, '') AS ConfNumber, D.ArrivalDate, D.DepartureDate, " &
-        "T.AgencyName, T.City, D.RoomRevenue, D.CommPercent, D.Commission, 0 AS Pay, D.CheckNumber, D.CheckDate, D.ModifiedByID, D.Void FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID) TACommission"
-
+    ''' <summary>
+    ''' The commission lines not paid yet with their agent, in the commission screen's column order: line,
+    ''' agent, the stay's folio, IATA, confirmation, [Arrived On], [Departed On], room, guest, room
+    ''' revenue, percentage, [Comm Amount], the Pay tick; then the agent's type and source and the
+    ''' check.
+    ''' </summary>
+    Private Const COMMISSION_SQL As String = "SELECT * FROM (SELECT D.TACurrentDetailID, D.TravelAgentID, " &
+        "(SELECT MIN(S.ResSubFolioID) FROM ReservationSubFolio S WHERE S.ResID = D.ResID) AS FolioID, T.IATA, ISNULL(D.ConfNumber, '') AS ConfNumber, " &
+        "D.ArrivalDate AS [Arrived On], D.DepartureDate AS [Departed On], D.RoomNumber, D.GuestName, D.RoomRevenue, D.CommPercentage, D.Commission AS [Comm Amount], " &
+        "CAST(0 AS bit) AS Pay, T.TravelAgentTypeID, T.TASourceCodeID, T.AgencyName, D.CheckNumber, D.CheckDate, D.ModifiedByID, D.Void " &
+        "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID WHERE ISNULL(D.Void, 0) = 0 AND D.CheckNumber IS NULL) TACommission"
     ''' <summary>
     ''' The agents: ID, type, IATA number ([IATA #]), agency ([Agency Name]), source, type, contact,
     ''' address, city, state, zip, telephone, e-mail, company and the names of the contact;
@@ -40,44 +47,66 @@ Public Class TravelAgent
 
     ''' <summary>Removes the commission lines of no commission among those of the filter.</summary>
     Public Shared Sub RemoveZeroCommDetail(ByVal sFilter As String)
-        FrontOfficeDb.Exec("DELETE FROM TACurrentDetail WHERE ISNULL(Commission, 0) = 0 AND TACurrentDetailID IN (SELECT TACurrentDetailID FROM (" & COMMISSION_SQL & AsWhere(sFilter) & "))")
+        FrontOfficeDb.Exec("DELETE FROM TACurrentDetail WHERE ISNULL(Commission, 0) = 0 AND CheckNumber IS NULL AND TACurrentDetailID IN (SELECT TACurrentDetailID FROM (" & COMMISSION_SQL & AsWhere(sFilter) & ") X)")
     End Sub
 
-    ''' <summary>The agents' commissions to pay: IATA, federal ID, agency, contact, phone, fax, commission.</summary>
+    ''' <summary>
+    ''' The agents' commissions to pay: agent, IATA, federal ID, agency, contact, phone, fax,
+    ''' commission, type, source; a TravelAgent table, so that the federal ID typed in the
+    ''' worksheet is written back to the agent.
+    ''' </summary>
     Public Shared Function GetTAWorksheet(ByVal sFilter As String) As DataTable
-        Return QueryDT("SELECT * FROM (SELECT T.TravelAgentID, T.IATA, ISNULL(T.FedID, '') AS FedID, T.AgencyName, LTRIM(RTRIM(ISNULL(T.ContactFName, '') + ' ' + ISNULL(T.ContactLName, ''))) AS ContactName, " &
-                       "T.Telephone, T.Fax, SUM(D.Commission) AS CommAmt FROM TravelAgent T JOIN TACurrentDetail D ON D.TravelAgentID = T.TravelAgentID WHERE D.CheckNumber IS NULL AND ISNULL(D.Void, 0) = 0 " &
-                       "GROUP BY T.TravelAgentID, T.IATA, T.FedID, T.AgencyName, T.ContactFName, T.ContactLName, T.Telephone, T.Fax) Worksheet" & AsWhere(sFilter), "Worksheet")
+        Return QueryDT("SELECT * FROM (SELECT T.TravelAgentID, T.IATA, T.FedID, T.AgencyName, LTRIM(RTRIM(ISNULL(T.ContactFName, '') + ' ' + ISNULL(T.ContactLName, ''))) AS ContactName, " &
+                       "T.Telephone, T.Fax, SUM(D.Commission) AS CommAmt, T.TravelAgentTypeID, T.TASourceCodeID FROM TravelAgent T JOIN TACurrentDetail D ON D.TravelAgentID = T.TravelAgentID " &
+                       "WHERE D.CheckNumber IS NULL AND ISNULL(D.Void, 0) = 0 GROUP BY T.TravelAgentID, T.IATA, T.FedID, T.AgencyName, T.ContactFName, T.ContactLName, T.Telephone, T.Fax, " &
+                       "T.TravelAgentTypeID, T.TASourceCodeID) Worksheet" & AsWhere(sFilter), "TravelAgent")
     End Function
 
     ''' <summary>
     ''' The checks paid to agents between two dates (one agent, or 0 all), not yet reconciled
-    ''' (iReconciled 0) or reconciled (1), in the order sSort names.
+    ''' (iReconciled 0) or reconciled (1), in the reconcile grid's column order: the check's first
+    ''' commission line (TACurrentDetail, which carries the check's reconcile status, date and
+    ''' clerk, so that the grid writes them back to it), agent, reconciled, check date, check
+    ''' number, IATA, agency, city, reconcile date, clerk's ID and name, the check's amount (all its
+    ''' lines); sSort: "CHECK DATE", "CHECK#", "AGENCY NAME" or "POSTED DATE".
     ''' </summary>
     Public Shared Function GetTAReconcileChecks(ByVal dStart As Date, ByVal dEnd As Date, ByVal iTAID As Integer, ByVal iReconciled As Integer, ByVal sSort As String) As DataTable
-        Dim sOrder As String = If(Trim(sSort & "") = "", "CheckDate", sSort)
-        Return QueryDT("SELECT * FROM (SELECT MIN(D.TACurrentDetailID) AS TACurrentDetailID, ISNULL(MAX(D.Reconciled), 0) AS Reconcile, D.CheckDate, D.CheckNumber, T.IATA, T.AgencyName, T.City, " &
-                       "MAX(D.ModifiedDate) AS PostedDate, D.TravelAgentID, ISNULL(E.EmpLogIn, '') AS PostedBy, SUM(D.Commission) AS Amount FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID " &
-                       "LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID WHERE D.CheckNumber IS NOT NULL AND CONVERT(date, D.CheckDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) AND (@TA = 0 OR D.TravelAgentID = @TA) " &
-                       "GROUP BY D.CheckNumber, D.CheckDate, D.TravelAgentID, T.IATA, T.AgencyName, T.City, E.EmpLogIn) X WHERE Reconcile = @R ORDER BY " & sOrder,
-                       "Checks", P("@S", dStart), P("@E", dEnd), P("@TA", iTAID), P("@R", iReconciled))
+        Dim sOrder As String
+        Select Case Trim(sSort & "").ToUpper()
+            Case "CHECK#" : sOrder = "CheckNumber"
+            Case "AGENCY NAME" : sOrder = "AgencyName"
+            Case "POSTED DATE" : sOrder = "ModifiedDate"
+            Case Else : sOrder = "CheckDate"
+        End Select
+        Return QueryDT("SELECT * FROM (SELECT D.TACurrentDetailID, D.TravelAgentID, D.Reconciled, D.CheckDate, D.CheckNumber, T.IATA, T.AgencyName, T.City, D.ModifiedDate, D.ModifiedByID, " &
+                       "ISNULL(E.LastName + ', ' + E.FirstName, '') AS ModifiedBy, (SELECT SUM(X.Commission) FROM TACurrentDetail X WHERE X.TravelAgentID = D.TravelAgentID AND X.CheckNumber = D.CheckNumber AND ISNULL(X.Void, 0) = 0) AS Amount " &
+                       "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID " &
+                       "WHERE D.CheckNumber IS NOT NULL AND CONVERT(date, D.CheckDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) AND (@TA = 0 OR D.TravelAgentID = @TA) " &
+                       "AND D.TACurrentDetailID = (SELECT MIN(Y.TACurrentDetailID) FROM TACurrentDetail Y WHERE Y.TravelAgentID = D.TravelAgentID AND Y.CheckNumber = D.CheckNumber)) X " &
+                       "WHERE ISNULL(Reconciled, 0) = @R ORDER BY " & sOrder,
+                       "TACurrentDetail", P("@S", dStart), P("@E", dEnd), P("@TA", iTAID), P("@R", iReconciled))
     End Function
 
-    ''' <summary>The commissions not paid at dEnd by agent, aged from the departure (30/60/90 days).</summary>
+    ''' <summary>
+    ''' The commissions not paid at dEnd by agent, aged from the departure (up to 30 days, 31 to 60,
+    ''' 61 to 90, over 90), in the aging report's column order: agent, IATA, agency, CURRENT,
+    ''' [30 DAYS], [60 DAYS], [90+ DAYS], BALANCE.
+    ''' </summary>
     Public Shared Function GetTAAgiRep(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return QueryDT("SELECT T.IATA, T.AgencyName, SUM(D.Commission) AS Balance, " &
-                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) <= 30 THEN D.Commission ELSE 0 END) AS CurrentTo30, " &
-                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 30 AND DATEDIFF(day, D.DepartureDate, @E) <= 60 THEN D.Commission ELSE 0 END) AS ThirtyToSixty, " &
-                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 60 AND DATEDIFF(day, D.DepartureDate, @E) <= 90 THEN D.Commission ELSE 0 END) AS SixtyToNinety, " &
-                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 90 THEN D.Commission ELSE 0 END) AS NinetyPlus " &
+        Return QueryDT("SELECT T.TravelAgentID AS TAID, T.IATA, T.AgencyName AS AGENCYNAME, " &
+                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) <= 30 THEN D.Commission ELSE 0 END) AS [CURRENT], " &
+                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 30 AND DATEDIFF(day, D.DepartureDate, @E) <= 60 THEN D.Commission ELSE 0 END) AS [30 DAYS], " &
+                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 60 AND DATEDIFF(day, D.DepartureDate, @E) <= 90 THEN D.Commission ELSE 0 END) AS [60 DAYS], " &
+                       "SUM(CASE WHEN DATEDIFF(day, D.DepartureDate, @E) > 90 THEN D.Commission ELSE 0 END) AS [90+ DAYS], SUM(D.Commission) AS BALANCE " &
                        "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID WHERE D.CheckNumber IS NULL AND ISNULL(D.Void, 0) = 0 AND CONVERT(date, D.DepartureDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) " &
-                       "GROUP BY T.IATA, T.AgencyName ORDER BY T.AgencyName", "Aging", P("@S", dStart), P("@E", dEnd))
+                       "GROUP BY T.TravelAgentID, T.IATA, T.AgencyName ORDER BY T.IATA", "Aging", P("@S", dStart), P("@E", dEnd))
     End Function
 
     ''' <summary>The stays of an agent: confirmation, arrival, departure, room, guest, revenue, commission, modified by and when, the folio.</summary>
     Public Shared Function GetTAAccountDetail(ByVal iTAID As Integer) As DataTable
         Return QueryDT("SELECT D.ConfNumber, D.ArrivalDate, D.DepartureDate, D.RoomNumber, D.GuestName, D.RoomRevenue, D.Commission, ISNULL(E.EmpLogIn, '') AS ModBy, D.ModifiedDate, " &
-                       "ISNULL(D.CashTransLogID, 0) AS FolioID FROM TACurrentDetail D LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID WHERE D.TravelAgentID = @TA ORDER BY D.ArrivalDate DESC",
+                       "ISNULL((SELECT MIN(S.ResSubFolioID) FROM ReservationSubFolio S WHERE S.ResID = D.ResID), 0) AS FolioID FROM TACurrentDetail D LEFT JOIN SecEmployee E ON E.EmployeeID = D.ModifiedByID " &
+                       "WHERE D.TravelAgentID = @TA ORDER BY D.ArrivalDate DESC",
                        "TAAccountDetail", P("@TA", iTAID))
     End Function
 
@@ -140,14 +169,14 @@ Public Class TravelAgent
         Return dt
     End Function
 
-    ''' <summary>The commission percentage a new agent gets (SystemParam.TADefCommRegular).</summary>
+    ''' <summary>The commission percentage a new agent gets, as the set-up screen keeps it (TravelAgentCommTable).</summary>
     Public Shared Function GetDefaultCommissionRegular() As Decimal
-        Return Dec(SystemParamValue("TADefCommRegular", 0D))
+        Return Dec(Scalar("SELECT TOP 1 RegTAComm FROM TravelAgentCommTable"))
     End Function
 
-    ''' <summary>The commission percentage of an in-house agent (SystemParam.TADefCommInHouse).</summary>
+    ''' <summary>The commission percentage of an in-house agent, as the set-up screen keeps it (TravelAgentCommTable).</summary>
     Public Shared Function GetDefaultCommissionInHouse() As Decimal
-        Return Dec(SystemParamValue("TADefCommInHouse", 0D))
+        Return Dec(Scalar("SELECT TOP 1 InHouseComm FROM TravelAgentCommTable"))
     End Function
 
     ''' <summary>True when no agent uses the agent source code (it can be deleted).</summary>
@@ -171,9 +200,17 @@ Public Class TravelAgent
              P("@A", CInt(eAction)), P("@S", iStartCheck), P("@E", iEndCheck), P("@Emp", iEmployeeID), P("@D", dDate))
     End Sub
 
-    ''' <summary>The log of check runs (sOrder, e.g. " ORDER BY TransDate DESC").</summary>
+    ''' <summary>The name of a check run's action (eTAAction, eOwnAction) as the log screens show it.</summary>
+    Friend Const LOG_ACTION_SQL As String = "CASE L.ActionID WHEN 1 THEN 'PRINT CHECKS' WHEN 2 THEN 'POST CHARGES' WHEN 3 THEN 'PRINT STATEMENT' " &
+        "WHEN 4 THEN 'PRINT INVOICE' WHEN 5 THEN 'MEMBER BILLING' WHEN 6 THEN 'VOID CHECK' ELSE '' END"
+
+    ''' <summary>
+    ''' The log of check runs in the log screen's column order: log ID, date, clerk, action, first
+    ''' and last check (sOrder, e.g. " ORDER BY TransDate DESC").
+    ''' </summary>
     Public Shared Function TravelAgentTransLogDisplay(ByVal sOrder As String) As DataTable
-        Return QueryDT("SELECT * FROM (SELECT L.TransDate, L.ActionID, L.StartCheck, L.EndCheck, ISNULL(E.EmpLogIn, '') AS EmpLogIn FROM TALog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) TALog " & sOrder, "TALog")
+        Return QueryDT("SELECT * FROM (SELECT L.TALogID, L.TransDate, ISNULL(E.EmpLogIn, '') AS EmpLogIn, " & LOG_ACTION_SQL & " AS TransType, L.StartCheck, L.EndCheck, L.ActionID " &
+                       "FROM TALog L LEFT JOIN SecEmployee E ON E.EmployeeID = L.EmployeeID) TALog " & sOrder, "TALog")
     End Function
 
     ''' <summary>The current accounting period (AccountingPeriod row holding the business date).</summary>

@@ -206,7 +206,7 @@ End Namespace
 
 ''' <summary>
 ''' Italy: after checkout, the folio's transfers to the city ledger that are not on an invoice yet
-''' (CLInvoiceDetail rows of its CashieringTransLog postings) are put on a new invoice, one for each
+''' (CLInvoiceDetail rows of the account postings its transfers made) are put on a new invoice, one for each
 ''' city ledger account, through CityLedger's own invoice calls.
 ''' </summary>
 Public Class CityLedgerInvoiceGenerator
@@ -214,7 +214,7 @@ Public Class CityLedgerInvoiceGenerator
     Public Sub InvoiceFolioTransaction(ByVal iFolioID As Integer, ByVal iFolioType As Integer)
         Dim sFolioColumn As String = If(iFolioType = SubFolioTypePreference.GroupSubFolio, "GroupSubFolioID", "ResSubFolioID")
         Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-            "SELECT D.CLInvoiceDetailID, D.CLID FROM CLInvoiceDetail D JOIN CashieringTransLog T ON T.CashTransLogID = D.CashTransLogID " &
+            "SELECT D.CLInvoiceDetailID, D.CLID FROM CLInvoiceDetail D JOIN CashieringTransLog T ON T.TransferSubFolioID = D.CashTransLogID " &
             "WHERE D.CLInvoiceID IS NULL AND T.Void = 0 AND T." & sFolioColumn & " = @FolioID ORDER BY D.CLID, D.CLInvoiceDetailID",
             {New SqlClient.SqlParameter("@FolioID", iFolioID)}, "CLInvoiceDetail")
         Dim invoiceByCL As New Dictionary(Of Integer, Integer)

@@ -761,7 +761,7 @@ Partial Public Module Reports
     ''' <summary>
     ''' One row: the account's Balance at dTo (its postings up to then), aged against dTo by the
     ''' invoice date (iAgingBase 0) or the posting date: CurrentTo30, ThirtyToSixty, SixtyToNinety,
-    ''' NinetyPlus, and its UnappliedCredits (payments not distributed to invoices).
+    ''' NinetyPlus, and its UnappliedCredits (payments, negative, not distributed to invoices).
     ''' </summary>
     Public Function CityLedgerInvoiceSummary(ByVal iCLID As Integer, ByVal dFrom As Date, ByVal dTo As Date, ByVal iAgingBase As Integer) As DataTable
         Dim sAge As String = "SELECT T.PostingAmount AS Amt, DATEDIFF(day, CASE WHEN @Base = 0 THEN ISNULL(I.InvoiceDate, T.PostedDate) ELSE T.PostedDate END, @EndDate) AS Age " &
@@ -770,7 +770,7 @@ Partial Public Module Reports
         Return Query("usp_VM_CityLedgerInvoiceSummary", "SELECT @CLID AS CLID, ISNULL(SUM(A.Amt), 0) AS Balance, ISNULL(SUM(CASE WHEN A.Age <= 30 THEN A.Amt ELSE 0 END), 0) AS CurrentTo30, " &
             "ISNULL(SUM(CASE WHEN A.Age > 30 AND A.Age <= 60 THEN A.Amt ELSE 0 END), 0) AS ThirtyToSixty, ISNULL(SUM(CASE WHEN A.Age > 60 AND A.Age <= 90 THEN A.Amt ELSE 0 END), 0) AS SixtyToNinety, " &
             "ISNULL(SUM(CASE WHEN A.Age > 90 THEN A.Amt ELSE 0 END), 0) AS NinetyPlus, " &
-            "(SELECT ISNULL(SUM(P.Amount), 0) FROM CLPayment P WHERE P.CLID = @CLID AND P.Void = 0 AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) - " &
+            "(SELECT ISNULL(SUM(P.PaymentAmount), 0) FROM CLPayment P WHERE P.CLID = @CLID AND P.Void = 0 AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) - " &
             "(SELECT ISNULL(SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE P.CLID = @CLID AND P.Void = 0 " &
             "AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) AS UnappliedCredits FROM (" & sAge & ") AS A",
             Param("@CLID", iCLID), Param("@EndDate", dTo.Date), Param("@Base", iAgingBase))
@@ -785,7 +785,8 @@ Partial Public Module Reports
             "ISNULL(D.Description, AC.Description) AS Description, AC.AcctCode, D.InvoiceAmt, F.ResID, F.FolioNumber, Rm.RoomNumber, " & GUEST_NAME & " AS GuestName, " &
             "R.ArrivalDate, R.DepartureDate FROM CLInvoice I JOIN CLInvoiceDetail D ON D.CLInvoiceID = I.CLInvoiceID LEFT JOIN CityLedger CL ON CL.CLID = I.CLID " &
             "LEFT JOIN AccountingCode AC ON AC.AcctCodeID = D.AcctCodeID LEFT JOIN CashieringTransLog C ON C.CashTransLogID = D.CashTransLogID " &
-            "LEFT JOIN ReservationSubFolio F ON F.ResSubFolioID = ISNULL(C.ResSubFolioID, C.TransferSubFolioID) LEFT JOIN Reservation R ON R.ResID = F.ResID " &
+            "LEFT JOIN CashieringTransLog X ON X.TransferSubFolioID = D.CashTransLogID AND X.CLID IS NULL " &
+            "LEFT JOIN ReservationSubFolio F ON F.ResSubFolioID = ISNULL(C.ResSubFolioID, X.ResSubFolioID) LEFT JOIN Reservation R ON R.ResID = F.ResID " &
             "LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(F.GuestHistoryID, R.GuestHistoryID) LEFT JOIN Room Rm ON Rm.RoomID = ISNULL(F.RoomID, R.RoomID)"
         Return Query("vw_VM_CLInvoicePrint", Filtered(sSQL, sWhere, "PostingDate, CLInvoiceDetailID"))
     End Function
