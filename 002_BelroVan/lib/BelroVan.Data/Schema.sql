@@ -4397,7 +4397,7 @@ ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 -- e-mail addresses the night audit's reports go to (a flag for each report); a room's owner (Room.OwnerID), with the
 -- owners and the rooms (an owner's name as the owner screen writes it) the owner screens pick from; an agent's
 -- commission line under the name the commission screen writes (CommPercentage), its commission kept as the room revenue
--- times the percentage when either changes.
+-- times the percentage when either changes; a housekeeping supply item's description and cost.
 ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
 ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
 ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
@@ -4442,3 +4442,5 @@ FROM Room R LEFT JOIN Owner O ON O.OwnerID = R.OwnerID;
 ALTER TABLE TACurrentDetail RENAME COLUMN CommPercent TO CommPercentage;
 CREATE TRIGGER IF NOT EXISTS trTACurrentDetail_Commission AFTER UPDATE OF RoomRevenue, CommPercentage ON TACurrentDetail
 BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPercentage / 100, 2) WHERE TACurrentDetailID = NEW.TACurrentDetailID; END;
+ALTER TABLE HSKPItem ADD COLUMN Description nvarchar(50) NULL;
+ALTER TABLE HSKPItem ADD COLUMN Cost decimal(19,4) NULL;

@@ -8,9 +8,9 @@ Imports BelroVan.Business.Globals
 ''' </summary>
 Partial Public NotInheritable Class HSKP
 
-    ''' <summary>The supply items (HSKPItemID, HSKPItem), by name.</summary>
+    ''' <summary>The supply items in the set-up grid's order (HSKPItemID, HSKPItem, Description, Cost), by name.</summary>
     Public Shared Function HSKPSetup_ItemList() As DataTable
-        Return QueryDT("SELECT HSKPItemID, HSKPItem FROM HSKPItem ORDER BY HSKPItem", "HSKPItem")
+        Return QueryDT("SELECT HSKPItemID, HSKPItem, Description, Cost FROM HSKPItem ORDER BY HSKPItem", "HSKPItem")
     End Function
 
     ''' <summary>The room types (RoomTypeID, RoomType, Description), in their order.</summary>

@@ -57,9 +57,10 @@ Partial Public NotInheritable Class Supervisor
         Return QueryDT("SELECT * FROM SecEmployee WHERE EmployeeID = @ID", "SecEmployee", P("@ID", iEmployeeID))
     End Function
 
-    ''' <summary>The active employees by name.</summary>
+    ''' <summary>The active employees by name (Name, and Employee as the messages screen reads it).</summary>
     Public Shared Function GetSecEmployeeListDT() As DataTable
-        Return QueryDT("SELECT EmployeeID, ISNULL(LastName, '') + ', ' + ISNULL(FirstName, '') AS Name, EmpLogIn FROM SecEmployee WHERE StatusActive = 1 ORDER BY LastName, FirstName",
+        Return QueryDT("SELECT EmployeeID, ISNULL(LastName, '') + ', ' + ISNULL(FirstName, '') AS Name, EmpLogIn, ISNULL(LastName, '') + ', ' + ISNULL(FirstName, '') AS Employee " &
+                       "FROM SecEmployee WHERE StatusActive = 1 ORDER BY LastName, FirstName",
                        "SecEmployee")
     End Function
 
