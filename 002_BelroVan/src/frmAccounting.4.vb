@@ -616,7 +616,6 @@ Partial Public Class frmAccounting
             ' The layout suspended at the start resumes on every path, so the MDI area is laid out.
             ResumeLayout()
         End Try
-        ResumeLayout()
     End Sub
     ''' <summary>Help</summary>
     Private Sub btnHelp_B_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp_B.Click

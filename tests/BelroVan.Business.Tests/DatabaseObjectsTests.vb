@@ -300,8 +300,8 @@ Public Class DatabaseObjectsTests
         Exec("INSERT INTO CityLedger (CLID, Company) VALUES (1, 'ACME')",
              "INSERT INTO CLInvoice (CLInvoiceID, CLID, InvoiceNumber, InvoiceDate) VALUES (1, 1, 'INV1', '2026-12-02'), (2, 1, 'INV2', '2026-11-20')",
              "INSERT INTO CLInvoiceDetail (CLID, CLInvoiceID, InvoiceAmt, Description, PostingDate) VALUES (1, 1, 300, 'Room', '2026-12-01'), (1, 1, 45, 'Food', '2026-12-01'), (1, 2, 99, 'Room', '2026-11-19')",
-             "INSERT INTO CLPayment (CLPaymentID, CLID, Amount) VALUES (1, 1, 100)",
-             "INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (1, 1, 100)")
+             "INSERT INTO CLPayment (CLPaymentID, CLID, PaymentAmount) VALUES (1, 1, -100)",
+             "INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (1, 1, -100)")
         ' CLStatement: Reports.CityLedgerInvoiceListing (usp_VM_AcctListing).
         Dim dt As DataTable = Reports.CityLedgerInvoiceListing(1, #12/1/2026#, #12/31/2026#, False)
         Assert.Equal(1, dt.Rows.Count)

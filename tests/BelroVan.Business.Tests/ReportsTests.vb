@@ -176,8 +176,8 @@ Public Class ReportsTests
         SQLServer.ExecSQL("INSERT INTO CashieringTransLog (CashTransLogID, AcctCodeID, PostingAmount, PostedDate, CLID, Void) VALUES (31, 1, 200, '2026-01-15', 5, 0), (32, 1, 100, '2026-03-20', 5, 0)")
         SQLServer.ExecSQL("INSERT INTO CLInvoice (CLInvoiceID, CLID, InvoiceNumber) VALUES (41, 5, 'INV41')")
         SQLServer.ExecSQL("INSERT INTO CLInvoiceDetail (CLID, CLInvoiceID, CashTransLogID, AcctCodeID, PostingDate, InvoiceAmt) VALUES (5, 41, 31, 1, '2026-01-15', 200)")
-        SQLServer.ExecSQL("INSERT INTO CLPayment (CLPaymentID, CLID, Amount, PaymentDate, Void) VALUES (51, 5, 150, '2026-03-01', 0), (52, 5, 70, '2026-03-02', 1)")
-        SQLServer.ExecSQL("INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (51, 41, 100), (52, 41, 70)")
+        SQLServer.ExecSQL("INSERT INTO CLPayment (CLPaymentID, CLID, PaymentAmount, PaymentDate, Void) VALUES (51, 5, -150, '2026-03-01', 0), (52, 5, -70, '2026-03-02', 1)")
+        SQLServer.ExecSQL("INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (51, 41, -100), (52, 41, -70)")
 
         Dim r As DataRow = Reports.CityLedgerInvoiceSummary(5, VM_Date.gdatDefaultDate, #3/31/2026#, 1).Rows(0)
         Assert.Equal(300D, CDec(r("Balance")))

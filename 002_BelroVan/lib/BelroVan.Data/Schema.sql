@@ -4411,7 +4411,6 @@ ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
 ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
 INSERT INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (13, 'Check', 2);
 INSERT INTO TermType (TermTypeID, TermType, Description) VALUES (1, 'DUE', 'Due on receipt'), (2, 'NET 30', 'Net 30 days'), (3, 'NET 60', 'Net 60 days');
-ALTER TABLE TravelAgentSourceCode ADD COLUMN SourceCode nvarchar(10) NOT NULL DEFAULT '';
 CREATE TABLE IF NOT EXISTS TravelAgentCommTable (
     TACommTableID INTEGER PRIMARY KEY,
     RegTAComm decimal(19,4) NOT NULL DEFAULT 0,

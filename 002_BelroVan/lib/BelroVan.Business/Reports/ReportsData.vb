@@ -761,7 +761,8 @@ Partial Public Module Reports
     ''' <summary>
     ''' One row: the account's Balance at dTo (its postings up to then), aged against dTo by the
     ''' invoice date (iAgingBase 0) or the posting date: CurrentTo30, ThirtyToSixty, SixtyToNinety,
-    ''' NinetyPlus, and its UnappliedCredits (payments, negative, not distributed to invoices).
+    ''' NinetyPlus, and its UnappliedCredits (payments not distributed to invoices; a payment and its
+    ''' distributions are stored negative).
     ''' </summary>
     Public Function CityLedgerInvoiceSummary(ByVal iCLID As Integer, ByVal dFrom As Date, ByVal dTo As Date, ByVal iAgingBase As Integer) As DataTable
         Dim sAge As String = "SELECT T.PostingAmount AS Amt, DATEDIFF(day, CASE WHEN @Base = 0 THEN ISNULL(I.InvoiceDate, T.PostedDate) ELSE T.PostedDate END, @EndDate) AS Age " &
@@ -770,8 +771,8 @@ Partial Public Module Reports
         Return Query("usp_VM_CityLedgerInvoiceSummary", "SELECT @CLID AS CLID, ISNULL(SUM(A.Amt), 0) AS Balance, ISNULL(SUM(CASE WHEN A.Age <= 30 THEN A.Amt ELSE 0 END), 0) AS CurrentTo30, " &
             "ISNULL(SUM(CASE WHEN A.Age > 30 AND A.Age <= 60 THEN A.Amt ELSE 0 END), 0) AS ThirtyToSixty, ISNULL(SUM(CASE WHEN A.Age > 60 AND A.Age <= 90 THEN A.Amt ELSE 0 END), 0) AS SixtyToNinety, " &
             "ISNULL(SUM(CASE WHEN A.Age > 90 THEN A.Amt ELSE 0 END), 0) AS NinetyPlus, " &
-            "(SELECT ISNULL(SUM(P.PaymentAmount), 0) FROM CLPayment P WHERE P.CLID = @CLID AND P.Void = 0 AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) - " &
-            "(SELECT ISNULL(SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE P.CLID = @CLID AND P.Void = 0 " &
+            "(SELECT ISNULL(-SUM(P.PaymentAmount), 0) FROM CLPayment P WHERE P.CLID = @CLID AND P.Void = 0 AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) - " &
+            "(SELECT ISNULL(-SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE P.CLID = @CLID AND P.Void = 0 " &
             "AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) AS UnappliedCredits FROM (" & sAge & ") AS A",
             Param("@CLID", iCLID), Param("@EndDate", dTo.Date), Param("@Base", iAgingBase))
     End Function
@@ -791,9 +792,9 @@ Partial Public Module Reports
         Return Query("vw_VM_CLInvoicePrint", Filtered(sSQL, sWhere, "PostingDate, CLInvoiceDetailID"))
     End Function
 
-    ''' <summary>The payments distributed to the invoice (CLPayDis of payments that are not void).</summary>
+    ''' <summary>The payments distributed to the invoice (CLPayDis of payments that are not void, stored negative).</summary>
     Public Function CLTotalPaymentDist(ByVal iInvoiceID As Integer) As Decimal
-        Return QueryDecimal("SELECT ISNULL(SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE PD.CLInvoiceID = @CLInvoiceID AND P.Void = 0",
+        Return QueryDecimal("SELECT ISNULL(-SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE PD.CLInvoiceID = @CLInvoiceID AND P.Void = 0",
                             Param("@CLInvoiceID", iInvoiceID))
     End Function
     Private Function FormTextValue(ByVal sForm As String, ByVal iLanguageID As Integer) As String

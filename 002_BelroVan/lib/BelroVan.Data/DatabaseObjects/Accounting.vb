@@ -239,13 +239,14 @@ Partial Friend NotInheritable Class DatabaseObjects
 #End Region
 
     ''' <summary>
-    ''' A city ledger account's invoices dated in the range with their totals, payments applied
+    ''' A city ledger account's invoices dated in the range with their totals, payments applied (a
+    ''' payment's distribution carries the payment's sign, a payment is negative; Paid is positive)
     ''' and balances; with @Details, one row for each line of each invoice (Amount the line's).
     ''' </summary>
     Private Shared Function AcctListing(ByVal db As SQLServerDatabase, ByVal a As DbObjectArgs) As Object
         Dim dtInv As DataTable = Query(db, "SELECT I.CLID, I.CLInvoiceID, I.InvoiceNumber, I.InvoiceDate, " &
                                        "(SELECT SUM(D.InvoiceAmt) FROM CLInvoiceDetail D WHERE D.CLInvoiceID = I.CLInvoiceID) AS InvoiceTotal, " &
-                                       "(SELECT SUM(PD.Amount) FROM CLPayDis PD INNER JOIN CLPayment PY ON PY.CLPaymentID = PD.CLPaymentID " &
+                                       "(SELECT -SUM(PD.Amount) FROM CLPayDis PD INNER JOIN CLPayment PY ON PY.CLPaymentID = PD.CLPaymentID " &
                                        "WHERE PD.CLInvoiceID = I.CLInvoiceID AND PY.Void = 0) AS Paid " &
                                        "FROM CLInvoice I WHERE I.CLID = @CLID AND I.InvoiceDate >= @From AND I.InvoiceDate < @To ORDER BY I.InvoiceDate, I.CLInvoiceID",
                                        "CLInvoice", P("@CLID", a.Int("@CLID")), P("@From", DayKey(a.Day("@StartDate"))), P("@To", DayKey(a.Day("@EndDate").Date.AddDays(1))))
