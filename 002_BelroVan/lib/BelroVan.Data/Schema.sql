@@ -4405,7 +4405,8 @@ ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 -- e-mail addresses the night audit's reports go to (a flag for each report); a room's owner (Room.OwnerID), with the
 -- owners and the rooms (an owner's name as the owner screen writes it) the owner screens pick from; an agent's
 -- commission line under the name the commission screen writes (CommPercentage), its commission kept as the room revenue
--- times the percentage when either changes; a housekeeping supply item's description and cost.
+-- times the percentage when either changes; a housekeeping supply item's description and cost; the date an invoice
+-- was posted (printed).
 ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
 ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
 ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
@@ -4451,6 +4452,7 @@ CREATE TRIGGER IF NOT EXISTS trTACurrentDetail_Commission AFTER UPDATE OF RoomRe
 BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPercentage / 100, 2) WHERE TACurrentDetailID = NEW.TACurrentDetailID; END;
 ALTER TABLE HSKPItem ADD COLUMN Description nvarchar(50) NULL;
 ALTER TABLE HSKPItem ADD COLUMN Cost decimal(19,4) NULL;
+ALTER TABLE CLInvoice ADD COLUMN PostingDate datetime NULL;
 
 -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
 -- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).

@@ -309,7 +309,7 @@ Public Class CityLedger
     ''' </summary>
     Private Shared Function PriInvDetail(ByVal sDeparture As String) As DataTable
         Return QueryDT("SELECT L.CLAcct, D.PostingDate AS [Date], R.ResID AS ConfNum, ISNULL(R.ArrivalDate, GA.ArrivalDate) AS ArrivalDate, " & sDeparture & ", " &
-                       "Rm.RoomNumber, " & LINE_GUEST & ", D.InvoiceAmt AS Amount, E.EmpLogIn AS Clerk, CAST(0 AS bit) AS [Select], D.CLInvoiceDetailID, D.CLInvoiceID, D.CLID, " &
+                       "Rm.RoomNumber, " & LINE_GUEST & ", D.InvoiceAmt AS Amount, E.EmpLogIn AS Clerk, 0 AS [Select], D.CLInvoiceDetailID, D.CLInvoiceID, D.CLID, " &
                        "F.ResSubFolioID, F.GroupSubFolioID, D.CashTransLogID, D.AcctCodeID, D.Description, L.Company, " & LINE_FOLIO_STATUS & ", " &
                        "ISNULL(F.HouseAcctID, T.HouseAcctID) AS HouseAcctID" & LINE_FROM & "JOIN CityLedger L ON L.CLID = D.CLID " &
                        "WHERE D.CLInvoiceID IS NULL ORDER BY L.CLAcct, D.PostingDate, D.CLInvoiceDetailID", "CLInvoiceDetail")
@@ -325,9 +325,9 @@ Public Class CityLedger
         Return DS(PriInvDetail("L.DocType"), QueryDT("SELECT * FROM CityLedger ORDER BY CLAcct", "cityLedger"))
     End Function
 
-    ''' <summary>Creates a new invoice (dated the business date, numbered by its ID) and returns its ID.</summary>
+    ''' <summary>Creates a new invoice (dated and posted the business date, numbered by its ID) and returns its ID.</summary>
     Public Shared Function AddANewToCLInvoiceTbl() As Integer
-        Dim iID As Integer = InsertRow("INSERT INTO CLInvoice (CLID, InvoiceDate) VALUES (0, @D)", P("@D", Utility.AccountingTimeStamp().Date))
+        Dim iID As Integer = InsertRow("INSERT INTO CLInvoice (CLID, InvoiceDate, PostingDate) VALUES (0, @D, @D)", P("@D", Utility.AccountingTimeStamp().Date))
         FrontOfficeDb.Exec("UPDATE CLInvoice SET InvoiceNumber = @N WHERE CLInvoiceID = @ID", P("@N", CStr(iID)), P("@ID", iID))
         Return iID
     End Function
@@ -390,7 +390,7 @@ Public Class CityLedger
     ''' the amount applied, invoice. Invoices paid in full by other payments are left out.
     ''' </summary>
     Public Shared Function GetCLPaymentsDetail_forPayGrd(ByVal iCLID As Integer, ByVal iPaymentID As Integer) As DataSet
-        Return DS(QueryDT("SELECT Y.InvoiceDate, Y.InvoiceNumber, Y.Clerk, Y.InvoiceAmt, Y.Payments, Y.InvoiceAmt + Y.Payments AS Balance, CAST(CASE WHEN Y.Applied <> 0 THEN 1 ELSE 0 END AS bit) AS Apply, " &
+        Return DS(QueryDT("SELECT Y.InvoiceDate, Y.InvoiceNumber, Y.Clerk, Y.InvoiceAmt, Y.Payments, Y.InvoiceAmt + Y.Payments AS Balance, CASE WHEN Y.Applied <> 0 THEN 1 ELSE 0 END AS Apply, " &
                           "Y.Applied AS AmountApplied, Y.CLInvoiceID FROM (SELECT X.*, (SELECT ISNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLInvoiceID = X.CLInvoiceID AND D.CLPaymentID = @P) AS Applied " &
                           "FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X) Y WHERE Y.InvoiceAmt + Y.Payments <> 0 OR Y.Applied <> 0 ORDER BY Y.InvoiceDate, Y.CLInvoiceID",
                           "CLInvoices_summary", P("@ID", iCLID), P("@P", iPaymentID)))

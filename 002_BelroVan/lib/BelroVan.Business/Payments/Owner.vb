@@ -106,7 +106,7 @@ Public Class Owner
     Public Shared Function GetOwnersPayable(ByVal iRoomID As Integer, ByVal iCatCodeID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return QueryDT("SELECT H.ConfNumber, H.RoomNumber AS Room, H.ArrivalDate, H.DepartureDate, LTRIM(RTRIM(ISNULL(O.OwnerFName, '') + ' ' + ISNULL(O.OwnerLName, ''))) AS OwnerName, " &
                        "CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 THEN 'Work Order' WHEN ISNULL(H.PWorkOrderID, 0) <> 0 THEN 'PM Work Order' ELSE ISNULL(H.Description, '') END AS Category, " &
-                       "H.RoomRevenue, H.Amount, CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 OR ISNULL(H.PWorkOrderID, 0) <> 0 THEN H.Amount ELSE 0 END AS WorkOrder, H.Amount AS Total, CAST(0 AS bit) AS Pay, " &
+                       "H.RoomRevenue, H.Amount, CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 OR ISNULL(H.PWorkOrderID, 0) <> 0 THEN H.Amount ELSE 0 END AS WorkOrder, H.Amount AS Total, 0 AS Pay, " &
                        "(SELECT MIN(S.ResSubFolioID) FROM ReservationSubFolio S WHERE CAST(S.ResID AS nvarchar(20)) = H.ConfNumber) AS FolioID, " &
                        "CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 THEN H.MaintWorkOrderID WHEN ISNULL(H.PWorkOrderID, 0) <> 0 THEN H.PWorkOrderID ELSE H.OwnerHistoryDetailID END AS CatID, " &
                        "H.OwnerHistoryDetailID, H.OwnerID, R.RoomID FROM OwnerHistoryDetail H LEFT JOIN Room R ON R.RoomNumber = H.RoomNumber LEFT JOIN Owner O ON O.OwnerID = H.OwnerID " &

@@ -24,7 +24,7 @@ Public Class TravelAgent
     Private Const COMMISSION_SQL As String = "SELECT * FROM (SELECT D.TACurrentDetailID, D.TravelAgentID, " &
         "(SELECT MIN(S.ResSubFolioID) FROM ReservationSubFolio S WHERE S.ResID = D.ResID) AS FolioID, T.IATA, ISNULL(D.ConfNumber, '') AS ConfNumber, " &
         "D.ArrivalDate AS [Arrived On], D.DepartureDate AS [Departed On], D.RoomNumber, D.GuestName, D.RoomRevenue, D.CommPercentage, D.Commission AS [Comm Amount], " &
-        "CAST(0 AS bit) AS Pay, T.TravelAgentTypeID, T.TASourceCodeID, T.AgencyName, D.CheckNumber, D.CheckDate, D.ModifiedByID, D.Void " &
+        "0 AS Pay, T.TravelAgentTypeID, T.TASourceCodeID, T.AgencyName, D.CheckNumber, D.CheckDate, D.ModifiedByID, D.Void " &
         "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID WHERE ISNULL(D.Void, 0) = 0 AND D.CheckNumber IS NULL) TACommission"
     ''' <summary>
     ''' The agents: ID, type, IATA number ([IATA #]), agency ([Agency Name]), source, type, contact,

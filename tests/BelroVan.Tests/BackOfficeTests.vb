@@ -1,0 +1,213 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' The back office's jobs (accounting, housekeeping, maintenance) on a new database, after the
+''' program's own start-up steps (its container, its database and ADMIN's sign-in): each screen is
+''' opened from its home form as its menu opens it, filled in and saved through its own handlers,
+''' and the message boxes it shows are answered and recorded.
+''' </summary>
+<Collection("Database")>
+Public Class BackOfficeTests
+    Implements IDisposable
+
+    Private ReadOnly mFolder As String
+    Private ReadOnly mMessages As New List(Of String)
+    Private ReadOnly mAnswers As New Queue(Of String)
+    Private ReadOnly mTimer As New Timer With {.Interval = 100}
+    Private mHome As Form
+    Private Shared ReadOnly NewParent As FieldInfo = GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("NewParent", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvbo" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+        Using frm As New frmMain
+            GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
+        End Using
+        ' The letterhead the printed forms read (the property's set-up makes it).
+        SQLServer.ExecSQL("IF NOT EXISTS (SELECT 1 FROM PropertyLogo WHERE Logo = 'HEADER') INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1)")
+        AddHandler mTimer.Tick, AddressOf AnswerMessageBoxes
+        mTimer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mTimer.Stop()
+        If mHome IsNot Nothing Then mHome.Dispose()
+        NewParent.SetValue(Nothing, Nothing)
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+#Region "Driving the screens"
+
+    ''' <summary>Records each message box's text and presses the next queued answer (else its first button).</summary>
+    Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().FullName.Contains("DialogForm") AndAlso f.Visible Then
+                ' A print dialog: print on the printer it offers.
+                mMessages.Add(f.Text)
+                Dim btnPrint As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Print" OrElse b.Text.Replace("&", "") = "OK")
+                If btnPrint IsNot Nothing Then btnPrint.PerformClick()
+                Continue For
+            End If
+            If Not f.GetType().FullName.Contains("MessageBox") Then Continue For
+            Dim sText As String = f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).
+                Select(Function(x) CStr(x.GetValue(f))).FirstOrDefault(Function(s) Not String.IsNullOrEmpty(s))
+            mMessages.Add(sText)
+            Dim sAnswer As String = If(mAnswers.Count > 0, mAnswers.Dequeue(), Nothing)
+            Dim buttons = f.Controls.OfType(Of Button)().ToList()
+            If buttons.Count = 0 Then Continue For
+            Dim btn As Button = buttons.FirstOrDefault(Function(b) sAnswer IsNot Nothing AndAlso b.Text.Replace("&", "") = sAnswer)
+            If btn Is Nothing Then btn = buttons.First()
+            btn.PerformClick()
+        Next
+    End Sub
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    Private Shared Sub Pump()
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+        Next
+    End Sub
+
+    ''' <summary>Opens a module's home form as the main window does (LastOption -1: its default screen).</summary>
+    Private Function OpenHome(Of T As {Form, New})() As T
+        Dim home As New T
+        home.Controls.Find("lblUser", True)(0).Text = VM_EmpLogIn.EmpLogIn
+        home.Controls.Find("lblCS", True)(0).Text = "Client"
+        CObj(home).LastOption = -1
+        NewParent.SetValue(Nothing, home)
+        mHome = home
+        home.Show()
+        Pump()
+        Return home
+    End Function
+
+    ''' <summary>The open screen of the home form (its MDI child) of the type asked for.</summary>
+    Private Shared Function Screen(Of T As Form)(ByVal home As Form) As T
+        Return home.MdiChildren.OfType(Of T)().Single(Function(f) Not f.IsDisposed)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Control, ByVal sName As String) As T
+        Return CType(frm.Controls.Find(sName, True).Single(), T)
+    End Function
+
+    ''' <summary>Runs a control's event handler as a click on it does (sHandler names the method).</summary>
+    Private Shared Sub Click(ByVal frm As Object, ByVal sHandler As String)
+        frm.GetType().GetMethod(sHandler, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+        Pump()
+    End Sub
+
+    Private Shared Sub Type(ByVal frm As Control, ByVal sName As String, ByVal sText As String)
+        Find(Of Control)(frm, sName).Text = sText
+    End Sub
+
+    Private Shared Sub Pick(ByVal frm As Control, ByVal sName As String, ByVal sText As String)
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, sName)
+        ' A combo box keeps its text once it has its window, as one the user picks from has.
+        cbo.CreateControl()
+        Dim h As IntPtr = cbo.Handle
+        For i As Integer = 0 To cbo.Items.Count - 1
+            If cbo.GetItemText(cbo.Items(i)) = sText Then
+                cbo.SelectedIndex = -1
+                cbo.SelectedIndex = i
+                Return
+            End If
+        Next
+        Throw New ArgumentException(sName & " lists no " & sText)
+    End Sub
+
+    Private Shared Function Value(ByVal sSQL As String) As Object
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT(sSQL, "Value")
+        Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
+    End Function
+
+#End Region
+
+#Region "City ledger"
+
+    ''' <summary>Adds a city ledger account on the account screen, filling what it requires.</summary>
+    Private Sub AddAccount(ByVal home As Form, ByVal sAcct As String, ByVal sCompany As String, ByVal sAddress As String)
+        Dim frm As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Click(frm, "btnAddNew_Click")
+        Type(frm, "txtAccNum", sAcct)
+        Type(frm, "txtAcc_ComName", sCompany)
+        Type(frm, "txtAdd1_ComAdd", sAddress)
+        Type(frm, "txtCity_ComAdd", "Austin")
+        Pick(frm, "cboAcc_Terms", "NET 30")
+        Type(frm, "txtTel_ConInf", "5551234")
+        Type(frm, "txtCreLim_CreInf", "500")
+        Find(Of RadioButton)(frm, "RadioButton1").Checked = True
+        Pick(frm, "cboAcc_RatOve", "No")
+        Pick(frm, "cboAcc_RatPri", "No")
+        Pick(frm, "cboAcc_Status", "Active")
+        Click(frm, "btnSave_Click")
+    End Sub
+
+    <Fact>
+    Public Sub CityLedgerAccountsAreAddedOnTheAccountScreenAndADuplicateNumberIsRefused()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        AddAccount(home, "BETA", "Beta LLC", "2 Oak St")
+        AddAccount(home, "ACME", "Another Acme", "3 Elm St")
+
+        Assert.Equal({"Account Number is already used, Please try another!"}, mMessages)
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT CLAcct, Company, Addr1, TermTypeID, CreditLimit, StatusActive FROM CityLedger ORDER BY CLAcct", "CityLedger")
+        Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|2 Oak St|2|500|True"},
+                     dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o))))).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The postings of two stays moved to an account at check-out (as the folio screen moves them)
+    ''' and one billed to the members of a code on the member billing screen: the print invoices
+    ''' screen lists the three lines and puts each account's lines on one invoice.
+    ''' </summary>
+    <Fact>
+    Public Sub MemberBillingAndTransfersAreInvoicedOneInvoiceAnAccount()
+        SQLServer.ExecSQL("INSERT INTO CLMemberCode (MemberCodeID, MemberCode, Description) VALUES (1, 'GOLF', 'Golf club')")
+        SQLServer.ExecSQL("INSERT INTO CityLedger (CLID, CLAcct, Company, MemberCodeID, StatusActive) VALUES (1, 'ACME', 'Acme Corp', 0, 1), (2, 'BETA', 'Beta LLC', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, IsDebit, GuestLedger, Active) VALUES (3, '300', 'Restaurant', 1, 1, 1, 1), (13, '400', 'Membership', 1, 1, 0, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, Description) VALUES (1, 'CITY LEDGER')")
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        Cashiering.PostCLXfer(dDay, 1, 1, 7, 0, 0, 0, 3, "Dinner", 60D, False)
+        Cashiering.PostCLXfer(dDay, 1, 1, 8, 0, 0, 0, 3, "Lunch", 25D, False)
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+
+        Click(home, "mnuSubAcc_Membil_Click")
+        Dim bill As frmAccCLAcc_MemBil = Screen(Of frmAccCLAcc_MemBil)(home)
+        Pick(bill, "cboMember", "GOLF")
+        Pick(bill, "cboAccCode", "400")
+        Click(bill, "btnPost_Click")
+        Type(bill, "txtAmount", "150")
+        Click(bill, "btnPost_Click")
+
+        Click(home, "mnuSubAcc_PriInv_Click")
+        Dim inv As frmAccCLAcc_PriInv = Screen(Of frmAccCLAcc_PriInv)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(inv, "fgrdAcc_PriInv")
+        Assert.Equal({"ACME|60", "ACME|25", "BETA|150"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 1) & "|" & CDec(grd(r, 8)).ToString("0")).ToArray())
+        Click(inv, "btnSelAll_Click")
+
+        Click(inv, "btnPrint_Click")
+
+        Assert.Equal("Please select MemberCode, AccountingCode and Enter Valid Amount to Post!", mMessages.First())
+        Assert.Equal(1, grd.Rows.Count)
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT I.CLID, COUNT(*) AS Lines, SUM(D.InvoiceAmt) AS Amount FROM CLInvoice I JOIN CLInvoiceDetail D ON D.CLInvoiceID = I.CLInvoiceID GROUP BY I.CLInvoiceID, I.CLID ORDER BY I.CLID", "Invoices")
+        Assert.Equal({"1|2|85", "2|1|150"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0")).ToArray())
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM CLTransactionLog WHERE EventTypeID = 4")))
+    End Sub
+
+#End Region
+
+End Class
