@@ -557,6 +557,16 @@ CREATE TABLE Room (
     SortOrder int NULL
 );
 
+-- House accounts (issue 25), in the columns' order of the house account set-up grids: the code, the description,
+-- whether the account is on the guest ledger (else the city ledger) and whether it is in use.
+CREATE TABLE HouseAccount (
+    HouseAcctID INTEGER PRIMARY KEY,
+    HouseAcctCode nvarchar(10) NULL,
+    Description nvarchar(50) NOT NULL DEFAULT '',
+    GuestLedger bit NOT NULL DEFAULT 0,
+    Active bit NOT NULL DEFAULT 1
+);
+
 -- Tables of the program's core that the services above read and write, with the columns they
 -- use (made only when the core schema above has not made them: a fuller definition of one of
 -- them belongs above this block, not after it). Accounting codes: AcctTypeID 1
@@ -1414,20 +1424,22 @@ CREATE TABLE IF NOT EXISTS AcctType (
 INSERT OR IGNORE INTO AcctType (AcctTypeID, Description) VALUES (1, 'Revenue'), (2, 'Payment');
 CREATE TABLE IF NOT EXISTS GLAccount (
     GLAccountID INTEGER PRIMARY KEY,
-    GLAccount nvarchar(30) NOT NULL DEFAULT '',
+    GLAcctNumber nvarchar(20) NULL,
     Description nvarchar(50) NULL,
     ReportCategoryID int NULL,
     ReportSubCategoryID int NULL
 );
+-- The report categories (CategoryType: O operator cash-out, C city ledger and G guest ledger daily detail).
 CREATE TABLE IF NOT EXISTS ReportCategory (
-    ReportCategoryID INTEGER PRIMARY KEY,
-    ReportCategory nvarchar(50) NOT NULL DEFAULT '',
-    categoryType int NULL
+    ReportCatID INTEGER PRIMARY KEY,
+    CategoryCode nvarchar(10) NULL,
+    CategoryType nvarchar(1) NULL,
+    CategoryHeading nvarchar(50) NULL
 );
 CREATE TABLE IF NOT EXISTS ReportSubCategory (
-    ReportSubCategoryID INTEGER PRIMARY KEY,
-    ReportCategoryID int NULL,
-    ReportSubCategory nvarchar(50) NOT NULL DEFAULT ''
+    ReportSubCatID INTEGER PRIMARY KEY,
+    ReportCatID int NULL,
+    SubCatHeading nvarchar(50) NULL
 );
 CREATE TABLE IF NOT EXISTS RevTaxReportOrder (
     RTOrderID INTEGER PRIMARY KEY,
@@ -1456,12 +1468,19 @@ CREATE TABLE IF NOT EXISTS CLModDetail (
     ModifiedByID int NULL
 );
 -- How a room type's rate is split over accounting codes (revenue distribution).
+-- A room type's rate split over accounting codes, in the columns' order of its set-up grid (issue 25): a fixed amount
+-- or a percent, per room or per adult (children included or not), with the tax and service codes charged on it.
 CREATE TABLE IF NOT EXISTS RateDistribution (
-    RateDistributionID INTEGER PRIMARY KEY,
+    RateDistID INTEGER PRIMARY KEY,
     RoomTypeID int NOT NULL,
-    AcctCodeID int NOT NULL,
-    Amount decimal(19,4) NOT NULL DEFAULT 0,
-    IsPercent bit NOT NULL DEFAULT 0
+    AcctCodeID int NULL,
+    FixedAmount decimal(19,4) NULL,
+    [Percent] decimal(9,4) NULL,
+    ChargePerRoom bit NOT NULL DEFAULT 1,
+    ChargePerAdult bit NOT NULL DEFAULT 0,
+    IncludeKids bit NOT NULL DEFAULT 0,
+    TaxAcctCodeID int NULL,
+    ServAcctCodeID int NULL
 );
 CREATE TABLE IF NOT EXISTS DeviceInterfaces (
     DevID INTEGER PRIMARY KEY,
@@ -1492,12 +1511,13 @@ CREATE TABLE IF NOT EXISTS RoomQualifier (
     RoomID int NOT NULL,
     QualifierTypeID int NOT NULL
 );
+-- The seasons, in the columns' order of the season grids (issue 25): start, end, description.
 CREATE TABLE IF NOT EXISTS Season (
     SeasonID INTEGER PRIMARY KEY,
-    Season nvarchar(20) NULL,
-    Description nvarchar(50) NULL,
     StartDate datetime NOT NULL,
     EndDate datetime NOT NULL,
+    Description nvarchar(50) NULL,
+    Season nvarchar(20) NULL,
     WD_ConfirmCodeID int NULL,
     WE_ConfirmCodeID int NULL,
     WD_CXLCodeID int NULL,
@@ -1519,11 +1539,17 @@ CREATE TABLE IF NOT EXISTS SeasonDiscountRate (
     RatePerOne decimal(19,4) NULL, RatePerTwo decimal(19,4) NULL, RatePerThree decimal(19,4) NULL,
     RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL
 );
+-- A season's packages and their parts, in the columns' order of the package set-up grids (issue 25): the package's
+-- code, description, accounting code, nights and the discount code of its room revenue; a part's accounting code, its
+-- amount for 1 (Amount) to 6 persons, a child's and whether it posts separately.
 CREATE TABLE IF NOT EXISTS Package (
     PackageID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     PackageCode nvarchar(10) NOT NULL DEFAULT '',
     Description nvarchar(50) NULL,
+    AcctCodeID int NULL,
+    NumNights int NULL,
+    RevDiscountCodeID int NULL,
     Price decimal(19,4) NOT NULL DEFAULT 0,
     Active bit NOT NULL DEFAULT 1
 );
@@ -1531,8 +1557,15 @@ CREATE TABLE IF NOT EXISTS PackageDetail (
     PackageDetailID INTEGER PRIMARY KEY,
     PackageID int NOT NULL,
     AcctCodeID int NULL,
-    Description nvarchar(50) NULL,
-    Amount decimal(19,4) NOT NULL DEFAULT 0
+    Amount decimal(19,4) NOT NULL DEFAULT 0,
+    Amount2 decimal(19,4) NULL,
+    Amount3 decimal(19,4) NULL,
+    Amount4 decimal(19,4) NULL,
+    Amount5 decimal(19,4) NULL,
+    Amount6 decimal(19,4) NULL,
+    AmountChild decimal(19,4) NULL,
+    PostSeperately bit NOT NULL DEFAULT 0,
+    Description nvarchar(50) NULL
 );
 CREATE TABLE IF NOT EXISTS ReservationPackage (
     ReservationPackageID INTEGER PRIMARY KEY,
@@ -3099,7 +3132,6 @@ CREATE TABLE IF NOT EXISTS TW_RateLevel (
     Allocated int NOT NULL DEFAULT 0
 );
 -- A house account on the guest ledger (its folio shows as a guest's).
-ALTER TABLE HouseAccount ADD COLUMN GuestLedger bit NOT NULL DEFAULT 0;
 -- Folio printing (serial numbers, clerk code), the card resettle password and the default travel agent commissions.
 ALTER TABLE SystemParam ADD COLUMN UseSerialNumbers bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN AppendFolioToSerialNumber bit NOT NULL DEFAULT 0;
@@ -4118,7 +4150,7 @@ FROM Room R INNER JOIN Owner O ON O.RoomID = R.RoomID;
 -- Rates: seasons, the room types that have rates in a season (with the offsets a copy starts from), each channel's plan codes.
 CREATE VIEW vw_VM_Seasons AS
 SELECT SeasonID, Season, Description, StartDate, EndDate,
-       Season + ' - ' + ISNULL(Description, '') + ' (' + CONVERT(varchar(10), StartDate, 101) + ' - ' + CONVERT(varchar(10), EndDate, 101) + ')' AS ComboDesc
+       ISNULL(Season, '') + ' - ' + ISNULL(Description, '') + ' (' + CONVERT(varchar(10), StartDate, 101) + ' - ' + CONVERT(varchar(10), EndDate, 101) + ')' AS ComboDesc
 FROM Season;
 CREATE VIEW vw_VM_RoomTypeOfSeason AS
 SELECT DISTINCT S.SeasonID, T.RoomTypeID, T.RoomType, T.Description, 0 AS Weekday_OFFSET, 0 AS Weekend_OFFSET
@@ -4383,7 +4415,6 @@ CREATE TABLE IF NOT EXISTS AirportSchedule (
 );
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
 ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
-ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;
 
 -- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
 -- catering server's charge recorded as a group activity (so it is recorded once).
@@ -4392,3 +4423,215 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
     Forecast nvarchar(100) NULL
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
+
+-- Sales & marketing, management, revenue management and point of sale screens (issue 25): the property's mailing and
+-- dealer addresses, and the settings the set-up screens keep in SystemParam.
+ALTER TABLE PropertyInfo ADD COLUMN PropertyID nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailAddr1 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailAddr2 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailCity nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailState nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailZip nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailCountry int NULL;
+ALTER TABLE PropertyInfo ADD COLUMN CountryCode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN TelExt nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN TollFree nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN FaxCountryCode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN FaxAreaCode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN Fax nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN FaxExt nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerName nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerAddr1 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerAddr2 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerCity nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerState nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerZip nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerCountry int NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerContactName nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerCountryCode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerAreaCode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerTel nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerTelExt nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFaxCountry nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFaxAreaCode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFax nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFaxExt nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerEmail nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerWeb nvarchar(100) NULL;
+ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptComps bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptFreeNights bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptDays int NULL;
+ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveDate datetime NULL;
+ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveNewPercent decimal(9,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN MonthlyIsCal bit NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN MonthlyNumDays int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN YieldMgt bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TierByRT bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TierBySeason bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TotalOcc bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IgnoreOOO bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IncludeNotPickedUp bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IncludeRmTaxAll bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN GLControlAcctID int NULL;
+ALTER TABLE SystemParam ADD COLUMN LanguagePreference int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN ResOverridePassword nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN InterDialingDigits nvarchar(10) NULL;
+ALTER TABLE SystemParam ADD COLUMN LongDistanceDigits nvarchar(10) NULL;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitAmt money NULL;
+ALTER TABLE SystemParam ADD COLUMN RefundsOverAmt money NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightEquals int NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightExpires int NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
+ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime nvarchar(20) NULL;
+ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NOT NULL DEFAULT '10:00 am';
+ALTER TABLE SystemParam ADD COLUMN wsActive bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN wsAutoUpgradeURL nvarchar(200) NULL;
+ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SupressFolioCodeCLerk bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress1 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress2 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqCity bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN CELL_PHONE nvarchar(30) NULL;
+ALTER TABLE SecEmployee ADD COLUMN CELL_CARRIER_ID int NULL;
+-- The e-mail directory: who gets which audit report by e-mail (set up in Management, Property, Email).
+CREATE TABLE IF NOT EXISTS EmailDirectory (
+    EmailID INTEGER PRIMARY KEY,
+    EmailName nvarchar(50) NULL,
+    EmailAdd nvarchar(100) NULL,
+    OpTran bit NOT NULL DEFAULT 0,
+    TransLog bit NOT NULL DEFAULT 0,
+    RmTax bit NOT NULL DEFAULT 0,
+    CC bit NOT NULL DEFAULT 0,
+    DailyRep bit NOT NULL DEFAULT 0,
+    GL bit NOT NULL DEFAULT 0,
+    MktSeg bit NOT NULL DEFAULT 0,
+    RFS bit NOT NULL DEFAULT 0,
+    RefCode bit NOT NULL DEFAULT 0,
+    RepFormatID int NOT NULL DEFAULT 1
+);
+ALTER TABLE Currency ADD COLUMN CurrencyChar nvarchar(5) NULL;
+UPDATE Currency SET CurrencyChar = Symbol;
+ALTER TABLE AcctType ADD COLUMN ShowOnGuestLedger bit NOT NULL DEFAULT 1;
+ALTER TABLE AcctType ADD COLUMN ShowOnCityLedger bit NOT NULL DEFAULT 1;
+ALTER TABLE TravelAgentType ADD COLUMN TATypeCode nvarchar(10) NULL;
+ALTER TABLE AccountingCode ADD COLUMN PostSeparately bit NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN IsSystemCode bit NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN PlaceinHelp int NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN Quantity int NOT NULL DEFAULT 0;
+ALTER TABLE GuestHistory ADD COLUMN TelExt nvarchar(10) NULL;
+ALTER TABLE GuestHistory ADD COLUMN FaxExt nvarchar(10) NULL;
+ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL;
+ALTER TABLE GuestHistory ADD COLUMN DoNotMail bit NOT NULL DEFAULT 0;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
+INSERT INTO TouristTaxGeneralInfo (TouristTaxGeneralInfoID) VALUES (1);
+-- The security screen's columns of an employee (Tables.SecEmployee with option 1 gives their order): the password shown
+-- masked, the rights to exit and to override rates, the alerts and text messages the employee gets, the four earlier
+-- passwords and the date of the last change.
+ALTER TABLE SecEmployee ADD COLUMN PasswordMask nvarchar(12) NULL;
+ALTER TABLE SecEmployee ADD COLUMN CanExit bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN AllowRateOverRide bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN BackupFail bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN CCnotSettle bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN Password1 nvarchar(50) NULL;
+ALTER TABLE SecEmployee ADD COLUMN Password2 nvarchar(50) NULL;
+ALTER TABLE SecEmployee ADD COLUMN Password3 nvarchar(50) NULL;
+ALTER TABLE SecEmployee ADD COLUMN Password4 nvarchar(50) NULL;
+ALTER TABLE SecEmployee ADD COLUMN PasswordDate datetime NULL;
+ALTER TABLE SecEmployee ADD COLUMN SMS_TurnOn bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_HSKP bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_MAINT bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_MGMT bit NOT NULL DEFAULT 0;
+UPDATE SecEmployee SET CanExit = 1, AllowRateOverRide = 1 WHERE EmployeeID = 1;
+ALTER TABLE SystemParam ADD COLUMN BudgetComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN FinancialComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN ForecastComparisons int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeCC int NOT NULL DEFAULT 365;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeDL int NOT NULL DEFAULT 365;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitType int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN IsMexTax bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ItalyLocal bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN LocalConvertCode nvarchar(5) NULL;
+ALTER TABLE SystemParam ADD COLUMN LocalConvertFactor decimal(19,6) NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN OmitCityLookup bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OmitRoomType bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OwnerStatements bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN Purge_Financial_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN Purge_Reservation_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN RmTaxPstOnChkIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RoomRevDistrib bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SMTP_Port int NULL;
+ALTER TABLE SystemParam ADD COLUMN SMTP_Security int NULL;
+ALTER TABLE SystemParam ADD COLUMN SMTP_UserName nvarchar(100) NULL;
+ALTER TABLE SystemParam ADD COLUMN SMTP_UserPassword nvarchar(100) NULL;
+ALTER TABLE SystemParam ADD COLUMN VarFmt bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SerialNumber int NULL;
+ALTER TABLE SystemParam ADD COLUMN FoliosPerInvoice int NULL;
+ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter int NOT NULL DEFAULT 0;
+ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter int NOT NULL DEFAULT 0;
+-- SystemDate, which the rate and set-up screens read as the property's date, is the audit date (as the front
+-- office's GetSystemDate gives it), kept in step when the night audit moves it on.
+UPDATE SystemParam SET SystemDate = AuditDate;
+CREATE TRIGGER SystemParam_SystemDate AFTER UPDATE OF AuditDate ON SystemParam
+BEGIN
+    UPDATE SystemParam SET SystemDate = NEW.AuditDate WHERE SystemParamID = NEW.SystemParamID;
+END;
+ALTER TABLE RoomTypeConfig ADD COLUMN AcctCodeID int NULL;
+ALTER TABLE RoomTypeConfig ADD COLUMN SofaBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN SingleBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN DoubleBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN QueenBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN KingBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN DefaultGuests int NULL;
+-- A discount code as its set-up screen keeps it (Management.DiscountCodeSetup gives the grid's order).
+ALTER TABLE DiscountCode ADD COLUMN AllowWeekDay bit NOT NULL DEFAULT 1;
+ALTER TABLE DiscountCode ADD COLUMN AllowWeekEnd bit NOT NULL DEFAULT 1;
+ALTER TABLE DiscountCode ADD COLUMN RateTierID int NOT NULL DEFAULT 0;
+ALTER TABLE DiscountCode ADD COLUMN AcctCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN PostSeparately bit NOT NULL DEFAULT 0;
+ALTER TABLE DiscountCode ADD COLUMN ShowAvail bit NOT NULL DEFAULT 0;
+ALTER TABLE DiscountCode ADD COLUMN WD_ConfirmCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN WE_ConfirmCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN WD_CXLCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN WE_CXLCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
+ALTER TABLE DiscountCode ADD COLUMN Priority int NULL;
+ALTER TABLE DiscountCode ADD COLUMN BW bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN WD_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WD_CXLCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_CXLCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN [LeastUsedRoom#Days] bit NOT NULL DEFAULT 0;
+-- The printed forms' own rows, which the forms set-up reads first: the header format (1 pre-printed paper) and the
+-- copies of the registration card and the folio.
+INSERT INTO FormText (Form, Description, LanguageID, ReportFormatID, DefNumCopies) VALUES
+    ('Registration Card', 'Registration Card', 1, 1, 1), ('Cashiering Folio', 'Cashiering Folio', 1, 1, 1);
+-- The accounting periods: the set-up screen keeps thirteen (the month of the start and the twelve after it).
+INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
+    (2, date('now', 'localtime', 'start of month', '+1 month'), date('now', 'localtime', 'start of month', '+2 months', '-1 day')),
+    (3, date('now', 'localtime', 'start of month', '+2 months'), date('now', 'localtime', 'start of month', '+3 months', '-1 day')),
+    (4, date('now', 'localtime', 'start of month', '+3 months'), date('now', 'localtime', 'start of month', '+4 months', '-1 day')),
+    (5, date('now', 'localtime', 'start of month', '+4 months'), date('now', 'localtime', 'start of month', '+5 months', '-1 day')),
+    (6, date('now', 'localtime', 'start of month', '+5 months'), date('now', 'localtime', 'start of month', '+6 months', '-1 day')),
+    (7, date('now', 'localtime', 'start of month', '+6 months'), date('now', 'localtime', 'start of month', '+7 months', '-1 day')),
+    (8, date('now', 'localtime', 'start of month', '+7 months'), date('now', 'localtime', 'start of month', '+8 months', '-1 day')),
+    (9, date('now', 'localtime', 'start of month', '+8 months'), date('now', 'localtime', 'start of month', '+9 months', '-1 day')),
+    (10, date('now', 'localtime', 'start of month', '+9 months'), date('now', 'localtime', 'start of month', '+10 months', '-1 day')),
+    (11, date('now', 'localtime', 'start of month', '+10 months'), date('now', 'localtime', 'start of month', '+11 months', '-1 day')),
+    (12, date('now', 'localtime', 'start of month', '+11 months'), date('now', 'localtime', 'start of month', '+12 months', '-1 day')),
+    (13, date('now', 'localtime', 'start of month', '+12 months'), date('now', 'localtime', 'start of month', '+13 months', '-1 day'));
+UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
+ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
+ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;

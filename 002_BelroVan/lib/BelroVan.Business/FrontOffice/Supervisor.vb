@@ -59,7 +59,7 @@ Partial Public NotInheritable Class Supervisor
 
     ''' <summary>The active employees by name.</summary>
     Public Shared Function GetSecEmployeeListDT() As DataTable
-        Return QueryDT("SELECT EmployeeID, ISNULL(LastName, '') + ', ' + ISNULL(FirstName, '') AS Name, EmpLogIn FROM SecEmployee WHERE StatusActive = 1 ORDER BY LastName, FirstName",
+        Return QueryDT("SELECT EmployeeID, ISNULL(LastName, '') + ', ' + ISNULL(FirstName, '') AS Employee, EmpLogIn FROM SecEmployee WHERE StatusActive = 1 ORDER BY LastName, FirstName",
                        "SecEmployee")
     End Function
 

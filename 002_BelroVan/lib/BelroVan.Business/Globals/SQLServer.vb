@@ -72,7 +72,9 @@ Partial Public Module Globals
             Return Db.ExecSP(sProcedure, oParams)
         End Function
 
+        ''' <summary>Writes the table's changes; a table never loaded (Nothing) writes nothing, as Tables.Update.</summary>
         Public Shared Function UpdateByDataTable(ByVal dt As DataTable, Optional ByVal sSelect As String = "") As Integer
+            If dt Is Nothing Then Return 0
             Return Db.UpdateByDataTable(dt, sSelect)
         End Function
 

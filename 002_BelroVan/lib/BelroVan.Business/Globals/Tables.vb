@@ -44,10 +44,20 @@ Partial Public Module Globals
 
         ''' <summary>
         ''' The employees, as the security screen (iOption 1) and the interface logs (0) ask for
-        ''' them; both get every column of the rows of sWhere.
+        ''' them. The security screen's grid reads its first twenty columns by position: the ID, log-in,
+        ''' the password shown masked and the password itself, first and last name, department,
+        ''' language, active, may exit, supervisor, may override rates, the two alerts, the four
+        ''' earlier passwords, the date of the last change and the lock-out; the other columns follow.
         ''' </summary>
         Public Shared Function SecEmployee(ByVal sWhere As String, ByVal iOption As Integer) As DataTable
-            Return SelectFrom("SecEmployee", sWhere)
+            If iOption <> 1 Then Return SelectFrom("SecEmployee", sWhere)
+            Dim sColumns As New List(Of String)({"EmployeeID", "EmpLogIn", "PasswordMask", "Password", "FirstName", "LastName", "DeptID", "LanguagePrefID",
+                "StatusActive", "CanExit", "Supervisor", "AllowRateOverRide", "BackupFail", "CCnotSettle", "Password1", "Password2", "Password3",
+                "Password4", "PasswordDate", "LockedOutDate"})
+            For Each dc As DataColumn In SelectFrom("SecEmployee", "WHERE 1 = 0").Columns
+                If Not sColumns.Contains(dc.ColumnName) Then sColumns.Add(dc.ColumnName)
+            Next
+            Return SQLServer.ExecSQLReturnDT("SELECT [" & String.Join("], [", sColumns) & "] FROM [SecEmployee] " & sWhere, "SecEmployee")
         End Function
 
         Public Shared Function DeviceInterface_CR(Optional ByVal sWhere As String = "") As DataTable

@@ -456,6 +456,11 @@ Public NotInheritable Class TwoWay
         Return ActivePlanCodeByDCID("TW", iDCID, iVMSeasonID, iRoomTypeID) <> ""
     End Function
 
+    ''' <summary>The same for the night dDate, in its season (the peak dates screen's order: night, room type, discount code).</summary>
+    Public Shared Function IsRoomDiscountMapped(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDCID As Integer) As Boolean
+        Return IsRoomDiscountMapped(iDCID, CRSData.VMSeasonIDFromDate(dDate), iRoomTypeID)
+    End Function
+
     ''' <summary>Whether the discount code iDCID is offered for the room type in the season that holds the arrival.</summary>
     Public Shared Function IsValidDiscount(ByVal iDCID As Integer, ByVal iRoomTypeID As Integer, ByVal dArrival As Date) As Boolean
         Return ActivePlanCodeByDCID("TW", iDCID, CRSData.VMSeasonIDFromDate(dArrival), iRoomTypeID) <> ""
@@ -764,7 +769,8 @@ Public NotInheritable Class TwoWay
 
     ''' <summary>
     ''' Every active discount code with what the hotel's season iSeasonID offers it for the room type
-    ''' (VM_YieldSeasonDisc: discount, rates, minimum stay); YSDSeasonID is null where it is not offered.
+    ''' (VM_YieldSeasonDisc: discount, rates, minimum stay, 0 where none is kept); YSDSeasonID is null where it is not
+    ''' offered. Modified (0) is where the discounts screen marks the rows it changed.
     ''' </summary>
     Public Shared Function YieldSeasonalDiscountView(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer) As DataTable
         Dim sRates As String = ""
@@ -772,7 +778,7 @@ Public NotInheritable Class TwoWay
             sRates &= "y.RatePer" & sN & "_WD, y.RatePer" & sN & "_WE, "
         Next
         Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT @Season AS SeasonID, y.SeasonID AS YSDSeasonID, dc.DiscountCodeID, dc.DiscountCode, @RT AS RoomTypeID, " &
-                                                                   "y.DiscountPercentage, y.DiscountAmount, " & sRates & "y.MinNightStay FROM DiscountCode dc " &
+                                                                   "y.DiscountPercentage, y.DiscountAmount, " & sRates & "ISNULL(y.MinNightStay, 0) AS MinNightStay, 0 AS Modified FROM DiscountCode dc " &
                                                                    "LEFT JOIN VM_YieldSeasonDisc y ON y.DiscountCodeID = dc.DiscountCodeID AND y.SeasonID = @Season AND y.RoomTypeID = @RT " &
                                                                    "WHERE dc.Active = 1 ORDER BY dc.DiscountCode",
                                                                    {New SqlClient.SqlParameter("@Season", iSeasonID), New SqlClient.SqlParameter("@RT", iRoomTypeID)}, "VM_YieldSeasonDisc")

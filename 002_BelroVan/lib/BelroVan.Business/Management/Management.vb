@@ -44,6 +44,18 @@ Public NotInheritable Class Management
         Return DataGlobals.SQLServer.ExecSQLReturnDT(sSQL, oParams, sTableName)
     End Function
 
+    ''' <summary>
+    ''' The table's rows with the columns sFirst first, in that order, and its other columns after them:
+    ''' the set-up screens' grids read their columns by position. sRest is the WHERE and ORDER BY.
+    ''' </summary>
+    Friend Shared Function ReadInOrder(ByVal sTable As String, ByVal sFirst() As String, ByVal sRest As String) As DataTable
+        Dim sColumns As New List(Of String)(sFirst)
+        For Each dc As DataColumn In ReadDT("SELECT * FROM [" & sTable & "] WHERE 1 = 0", sTable).Columns
+            If Not sColumns.Contains(dc.ColumnName) Then sColumns.Add(dc.ColumnName)
+        Next
+        Return ReadDT("SELECT [" & String.Join("], [", sColumns) & "] FROM [" & sTable & "] " & sRest, sTable)
+    End Function
+
     Friend Shared Function ReadDS(ByVal sSQL As String, ByVal sTableName As String, ByVal ParamArray oParams() As SqlParameter) As DataSet
         Dim ds As New DataSet
         ds.Tables.Add(ReadDT(sSQL, sTableName, oParams))
@@ -203,11 +215,11 @@ Public NotInheritable Class Management
     End Function
 
     Public Shared Function GetReportCategory() As DataSet
-        Return ReadDS("SELECT * FROM [ReportCategory] ORDER BY ReportCategoryID", "ReportCategory")
+        Return ReadDS("SELECT * FROM [ReportCategory] ORDER BY ReportCatID", "ReportCategory")
     End Function
 
     Public Shared Function GetReportSubCategory() As DataSet
-        Return ReadDS("SELECT * FROM [ReportSubCategory] ORDER BY ReportSubCategoryID", "ReportSubCategory")
+        Return ReadDS("SELECT * FROM [ReportSubCategory] ORDER BY ReportSubCatID", "ReportSubCategory")
     End Function
 
     Public Shared Function GetRevTaxReportOrder() As DataSet
@@ -227,7 +239,7 @@ Public NotInheritable Class Management
     End Function
 
     Public Shared Function GetRateDistribution() As DataSet
-        Return ReadDS("SELECT * FROM [RateDistribution] ORDER BY RateDistributionID", "RateDistribution")
+        Return ReadDS("SELECT * FROM [RateDistribution] ORDER BY RateDistID", "RateDistribution")
     End Function
 #End Region
 
@@ -243,11 +255,19 @@ Public NotInheritable Class Management
 
 #Region "Room types and qualifiers"
     Public Shared Function GetRoomTypeConfig() As DataSet
-        Return ReadDS("SELECT * FROM [RoomTypeConfig] ORDER BY RoomType", "RoomTypeConfig")
+        Dim ds As New DataSet
+        ds.Tables.Add(GetRoomTypeConfigDT())
+        Return ds
     End Function
 
+    ''' <summary>
+    ''' The room types in the columns' order of the room type set-up grid: code, description, in the
+    ''' occupancy, overbooking, accounting code, the beds (sofa, single, double, queen, king), default
+    ''' guests, most guests, report order and active.
+    ''' </summary>
     Public Shared Function GetRoomTypeConfigDT() As DataTable
-        Return ReadDT("SELECT * FROM [RoomTypeConfig] ORDER BY RoomType", "RoomTypeConfig")
+        Return ReadInOrder("RoomTypeConfig", {"RoomTypeID", "RoomType", "Description", "IncludeInOcc", "OverbookCount", "AcctCodeID", "SofaBeds",
+                           "SingleBeds", "DoubleBeds", "QueenBeds", "KingBeds", "DefaultGuests", "MaxOccupancy", "SortOrder", "Active"}, "ORDER BY RoomType")
     End Function
 
     ''' <summary>The room type code of a room type ID ("" when there is none).</summary>
@@ -383,7 +403,9 @@ Public NotInheritable Class Management
 
     ''' <summary>The discount codes, with the caller's ORDER BY (or WHERE) text.</summary>
     Public Shared Function DiscountCodeSetup(ByVal sOrderBy As String) As DataTable
-        Return ReadDT("SELECT * FROM [DiscountCode] " & sOrderBy, "DiscountCode")
+        Return ReadInOrder("DiscountCode", {"DiscountCodeID", "DiscountCode", "Description", "DiscountType", "DiscountPercentage", "DiscountAmount",
+                           "AllowWeekDay", "AllowWeekEnd", "RateTierID", "AcctCodeID", "PostSeparately", "ShowAvail", "Active", "WD_ConfirmCodeID",
+                           "WE_ConfirmCodeID", "WD_CXLCodeID", "WE_CXLCodeID", "RatePrivate", "RateLevelID", "Priority", "BW"}, sOrderBy)
     End Function
 
     ''' <summary>Deletes a discount code with its blockout days; fails while a reservation uses it.</summary>
