@@ -4635,3 +4635,4 @@ INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
 UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
 ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;
+ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;

@@ -308,6 +308,15 @@ Friend NotInheritable Class SqlDialect
                 list.Add(New SqlToken(kind, s))
             Else
                 Dim two As String = If(i + 1 < n, sql.Substring(i, 2), "")
+                ' SQL Server also reads "> =", "< =" and "! =" with blanks between the two signs.
+                Dim j As Integer = i + 1
+                While (c = "<"c OrElse c = ">"c OrElse c = "!"c) AndAlso j < n AndAlso Char.IsWhiteSpace(sql(j))
+                    j += 1
+                End While
+                If j > i + 1 AndAlso j < n AndAlso sql(j) = "="c Then
+                    two = c & "="
+                    i = j - 1
+                End If
                 Select Case two
                     Case "<=", ">=", "<>", "!=", "!<", "!>", "||", "::", "+=", "-=", "*=", "/="
                         i += 2
