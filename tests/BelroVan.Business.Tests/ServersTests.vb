@@ -260,7 +260,9 @@ Public Class ServersTests
         End Using
         Dim dt As DataTable = RevMan.GetRevDetails(#12/15/2026#, #12/16/2026#, "1111111", 0, False, True)
         Assert.Equal("Rain" & vbLf & "3 / 11", dt.Rows(0)("Weather"))
-        Assert.True(IsDBNull(dt.Rows(1)("Weather")))
+        Assert.Equal("", dt.Rows(1)("Weather"))
+        ' The revenue details screen shows its column 11 under the weather caption.
+        Assert.Equal(11, dt.Columns("Weather").Ordinal)
     End Sub
 
     <Fact>

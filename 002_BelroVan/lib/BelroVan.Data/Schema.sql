@@ -1740,12 +1740,16 @@ CREATE TABLE IF NOT EXISTS tblRevMgmtSetupGeneralSettings (
     Description nvarchar(50) NOT NULL,
     ParamValue nvarchar(100) NULL
 );
+-- The high occupancy alerts, in the columns' order of their set-up grid (issue 25): the days (month and day) and the
+-- occupancy percent of week days and of weekends that raise the alert.
 CREATE TABLE IF NOT EXISTS RevMgmtHighOccAlerts (
     HighOccAlertID INTEGER PRIMARY KEY,
     Description nvarchar(50) NULL,
-    OccPercent decimal(9,2) NULL,
+    RoomTypeID int NULL,
     StartDate nvarchar(10) NULL,
-    EndDate nvarchar(10) NULL
+    EndDate nvarchar(10) NULL,
+    OccPercentWeekday decimal(9,2) NULL,
+    OccPercentWeekend decimal(9,2) NULL
 );
 CREATE TABLE IF NOT EXISTS RevMgmtPacingThresholdAlerts (
     PacingThresholdAlertID INTEGER PRIMARY KEY,
@@ -1757,9 +1761,16 @@ CREATE TABLE IF NOT EXISTS RevMgmtHotels (
     HotelID INTEGER PRIMARY KEY,
     HotelName nvarchar(100) NOT NULL DEFAULT ''
 );
+-- The competitors watched, in the columns' order of their set-up grid (issue 25): the hotel, whether a rate alerts,
+-- the rate offsets from and to, the comparative priority and whether a missing rate alerts.
 CREATE TABLE IF NOT EXISTS RevMgmtSetupCompetitors (
     CompetitorID INTEGER PRIMARY KEY,
     HotelID int NOT NULL,
+    RateAlert int NULL,
+    RateOffsetFrom decimal(19,4) NULL,
+    RateOffsetTo decimal(19,4) NULL,
+    Priority int NULL,
+    RateNAAlert int NULL,
     Monitor bit NOT NULL DEFAULT 1,
     RateLevelID int NULL,
     IncludeInAvg bit NOT NULL DEFAULT 1
@@ -1780,7 +1791,9 @@ CREATE TABLE IF NOT EXISTS RevMgmtRateLevelTiering (
     AllOrOne nvarchar(5) NULL,
     TierLevel int NULL,
     RateLevel1 int NULL, RateLevel2 int NULL, RateLevel3 int NULL, RateLevel4 int NULL, RateLevel5 int NULL,
-    Restriction nvarchar(20) NULL
+    Restriction nvarchar(20) NULL,
+    OOSFromDays int NULL,
+    OOSToDays int NULL
 );
 CREATE TABLE IF NOT EXISTS RateLevel (
     RateLevelID INTEGER PRIMARY KEY,
@@ -1830,21 +1843,50 @@ CREATE TABLE IF NOT EXISTS YieldRateLevelOpenClose (
     IsClose bit NOT NULL DEFAULT 0
 );
 -- The revenue data of each projected day as computed on each report date.
+-- The revenue data of a projected day as the revenue management service reports it on a report date (issue 25: in the
+-- columns' order the revenue details screen reads after its twelve own columns, ProjectedDate first and the alert
+-- messages from the 42nd column): occupancy projected, set by hand and on the books with its rooms, pick-up, revenue,
+-- ADR and RevPAR, last year's and the budget's figures, the competitors' rates, the recommended tier and its rate, how
+-- it was applied, closed to arrival and minimum stay, the rate levels to close and who applied it.
 CREATE TABLE IF NOT EXISTS RevMng_Data (
-    RevMngDataID INTEGER PRIMARY KEY,
-    ReportDate datetime NOT NULL,
     ProjectedDate datetime NOT NULL,
+    ReportDate datetime NOT NULL,
+    RevMngDataID INTEGER PRIMARY KEY,
     ProjectedOcc decimal(9,2) NULL,
     ManualProjectedOcc decimal(9,2) NULL,
+    OnTheBooksOcc decimal(9,2) NULL,
+    RoomsOnTheBooks int NULL,
+    RoomsAvailable int NULL,
+    RoomsOutOfOrder int NULL,
+    GroupRooms int NULL,
+    TransientRooms int NULL,
+    Arrivals int NULL,
+    Departures int NULL,
+    PickUp1Day int NULL,
+    PickUp7Days int NULL,
+    PickUp30Days int NULL,
     RoomRevenue decimal(19,4) NULL,
+    ADR decimal(19,4) NULL,
+    RevPAR decimal(19,4) NULL,
     RackRate decimal(19,4) NULL,
+    LastYearOcc decimal(9,2) NULL,
+    LastYearADR decimal(19,4) NULL,
+    LastYearRevenue decimal(19,4) NULL,
+    BudgetOcc decimal(9,2) NULL,
+    BudgetADR decimal(19,4) NULL,
+    CompetitorRateAvg decimal(19,4) NULL,
+    CompetitorRateMin decimal(19,4) NULL,
+    CompetitorRateMax decimal(19,4) NULL,
     TierLevelRecommendation int NULL,
     NewTier int NULL,
     NewTierRate decimal(19,4) NULL,
-    AppliedType nvarchar(1) NULL,
+    AppliedType nvarchar(1) NULL DEFAULT 'R',
     AppliedStatus int NULL,
+    CTA bit NOT NULL DEFAULT 0,
+    MinLOS int NULL,
     RateLevelsIDClosed1 int NULL, RateLevelsIDClosed2 int NULL, RateLevelsIDClosed3 int NULL,
     RateLevelsIDClosed4 int NULL, RateLevelsIDClosed5 int NULL,
+    EmployeeID int NULL,
     AlertMessage1 nvarchar(100) NULL, AlertMessage2 nvarchar(100) NULL, AlertMessage3 nvarchar(100) NULL,
     AlertMessage4 nvarchar(100) NULL, AlertMessage5 nvarchar(100) NULL
 );
@@ -1861,7 +1903,9 @@ CREATE TABLE IF NOT EXISTS RevMgmtRateTierHistory (
     RateLevelsIDClosed4 int NULL, RateLevelsIDClosed5 int NULL,
     AlertMessage1 nvarchar(100) NULL, AlertMessage2 nvarchar(100) NULL, AlertMessage3 nvarchar(100) NULL,
     AlertMessage4 nvarchar(100) NULL, AlertMessage5 nvarchar(100) NULL,
-    EmployeeID int NULL
+    EmployeeID int NULL,
+    RackRate decimal(19,4) NULL,
+    ManualProjectedOcc decimal(9,2) NULL
 );
 CREATE TABLE IF NOT EXISTS RateTierByDate (
     RateTierByDateID INTEGER PRIMARY KEY,

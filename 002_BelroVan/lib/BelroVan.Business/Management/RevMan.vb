@@ -98,9 +98,9 @@ Public NotInheritable Class RevMan
         Return SelectAll("RateLevel", "RateLevelID")
     End Function
 
-    ''' <summary>The high occupancy dates of the range.</summary>
+    ''' <summary>The high occupancy dates of the range, with the Modif flag (0) the screen sets on the rows it changes.</summary>
     Public Shared Function GetHighOcc(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return Management.ReadDT("SELECT HighOccID, HighOccDate, Reason, OneTime FROM [RevMgmtHighOcc] WHERE CONVERT(date, HighOccDate) >= @From AND CONVERT(date, HighOccDate) <= @To ORDER BY HighOccDate",
+        Return Management.ReadDT("SELECT HighOccID, HighOccDate, Reason, OneTime, 0 AS Modif FROM [RevMgmtHighOcc] WHERE CONVERT(date, HighOccDate) >= @From AND CONVERT(date, HighOccDate) <= @To ORDER BY HighOccDate",
                                  "RevMgmtHighOcc", P("@From", Day(dStart)), P("@To", Day(dEnd)))
     End Function
 
@@ -289,9 +289,14 @@ Public NotInheritable Class RevMan
 
     ''' <summary>
     ''' The revenue data of each day from dStart to dEnd on the days of sDays, from the latest
-    ''' report (or every report with bAllReports), with the day's budget occupancy (iBudget 1) or the revenue
-    ''' of the same day a year before as CompareValue. Only the system user sees days before the
-    ''' accounting date. The Weather column holds the day's forecast (ProcessWeatherDetails).
+    ''' report (or every report with bAllReports), in the columns' order the revenue details screen
+    ''' reads: its twelve own columns (the day, the tier to apply and whether to apply it, the
+    ''' occupancy to keep, the new tier's text, the tier in force, "*" for a day with alerts, the
+    ''' occupancy on the books, the day's budget occupancy (iBudget 1) or the revenue of the same day
+    ''' a year before, the competitors' rate, the estimated occupancy and the weather forecast
+    ''' (ProcessWeatherDetails)), then the day's RevMng_Data row from ProjectedDate on, then
+    ''' ApplyStatus: 1 when the tier in force is the one recommended. Only the system user sees days
+    ''' before the accounting date.
     ''' </summary>
     Public Shared Function GetRevDetails(ByVal dStart As Date, ByVal dEnd As Date, ByVal sDays As String, ByVal iBudget As Integer, ByVal bAllReports As Boolean, ByVal bSystemUser As Boolean) As DataTable
         If Not bSystemUser Then
@@ -301,11 +306,26 @@ Public NotInheritable Class RevMan
         Dim sCompare As String = If(iBudget = 1,
             BudgetOccSQL("d.ProjectedDate"),
             "(SELECT SUM(l.RoomRevenue) FROM [RevMng_Data] l WHERE CONVERT(date, l.ProjectedDate) = DATEADD(year, -1, CONVERT(date, d.ProjectedDate)) AND l.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data] WHERE CONVERT(date, ProjectedDate) = DATEADD(year, -1, CONVERT(date, d.ProjectedDate))))")
-        Dim sSQL As String = "SELECT d.*, " & sCompare & " AS CompareValue, t.TierLevel AS CurrentTier FROM [RevMng_Data] d " &
+        Dim sAlerts As String = "ISNULL(d.AlertMessage1, '') + ISNULL(d.AlertMessage2, '') + ISNULL(d.AlertMessage3, '') + ISNULL(d.AlertMessage4, '') + ISNULL(d.AlertMessage5, '')"
+        Dim sApplied As String = "CASE WHEN t.TierLevel IS NOT NULL AND t.TierLevel = d.NewTier THEN 1 ELSE 0 END"
+        Dim sSQL As String = "SELECT DATENAME(weekday, d.ProjectedDate) + ' ' + CONVERT(varchar(10), d.ProjectedDate, 101) AS DayDate, " &
+                             "ISNULL(CONVERT(varchar(2), d.NewTier), '') AS NewTierEdit, CONVERT(bit, " & sApplied & ") AS ApplyStatusEdit, " &
+                             "ISNULL(d.ManualProjectedOcc, d.ProjectedOcc) AS ProjectedOccEdit, " &
+                             "CASE WHEN d.NewTier IS NULL THEN '' ELSE 'Tier: ' + CONVERT(varchar(2), d.NewTier) + CHAR(10) + '$ ' + CONVERT(varchar(20), CONVERT(decimal(19,2), ISNULL(d.NewTierRate, 0))) + CHAR(10) END AS NewTierText, " &
+                             "t.TierLevel AS CurrentTier, CASE WHEN " & sAlerts & " <> '' THEN '*' ELSE '' END AS Alerts, d.OnTheBooksOcc AS OnTheBooks, " &
+                             sCompare & " AS CompareValue, d.CompetitorRateAvg AS Competitor, ISNULL(d.ManualProjectedOcc, d.ProjectedOcc) AS Estimated, '' AS Weather, " &
+                             "d.*, " & sApplied & " AS ApplyStatus FROM [RevMng_Data] d " &
                              "LEFT JOIN [RateTierByDate] t ON CONVERT(date, t.TierDate) = CONVERT(date, d.ProjectedDate) AND t.RoomTypeID = 0 " &
                              "WHERE CONVERT(date, d.ProjectedDate) >= @From AND CONVERT(date, d.ProjectedDate) <= @To AND " & DaysOfWeek("d.ProjectedDate", sDays)
         If Not bAllReports Then sSQL &= " AND d.ReportDate = (SELECT MAX(ReportDate) FROM [RevMng_Data])"
-        Return WithWeather(Management.ReadDT(sSQL & " ORDER BY d.ProjectedDate, d.ReportDate", "RevMng_Data", P("@From", Day(dStart)), P("@To", Day(dEnd))))
+        Dim dt As DataTable = WithWeather(Management.ReadDT(sSQL & " ORDER BY d.ProjectedDate, d.ReportDate", "RevMng_Data", P("@From", Day(dStart)), P("@To", Day(dEnd))))
+        For Each dr As DataRow In dt.Rows
+            For i As Integer = 1 To 5
+                If IsDBNull(dr("AlertMessage" & i)) Then dr("AlertMessage" & i) = ""
+            Next
+        Next
+        dt.AcceptChanges()
+        Return dt
     End Function
 
     ''' <summary>
@@ -452,13 +472,12 @@ Public NotInheritable Class RevMan
         Next
     End Sub
 
-    ''' <summary>Adds the Weather column to the revenue data: each projected day's forecast (RevMgmtWeather), empty when none is kept.</summary>
+    ''' <summary>Fills the Weather column of the revenue data: each projected day's forecast (RevMgmtWeather), empty when none is kept.</summary>
     Private Shared Function WithWeather(ByVal dt As DataTable) As DataTable
         Dim dWeather As New Dictionary(Of String, String)
         For Each dr As DataRow In Management.ReadDT("SELECT WeatherDate, Forecast FROM [RevMgmtWeather]", "RevMgmtWeather").Rows
             dWeather(Left(CStr(dr("WeatherDate")), 10)) = dr("Forecast") & ""
         Next
-        dt.Columns.Add("Weather", GetType(String))
         For Each dr As DataRow In dt.Rows
             Dim sForecast As String = ""
             If Not IsDBNull(dr("ProjectedDate")) AndAlso dWeather.TryGetValue(Day(CDate(dr("ProjectedDate"))), sForecast) Then dr("Weather") = sForecast
