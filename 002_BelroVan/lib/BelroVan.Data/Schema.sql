@@ -413,8 +413,8 @@ CREATE TABLE POS_Item (
 
 -- Front office: reservations (ResStatusID 1 checked in, 2 checked out, 3 guaranteed, 4 hold,
 -- 5 canceled), their guests and the rooms. The columns are those the reservation screens read and
--- write; NumAdults, NumKids, Address1, BirthDate and Country are the ones the room-member
--- repository reads.
+-- write (a stay's guests are Adults and Kids; NumAdults and NumKids, which the screens never write, some reports
+-- read); Address1, BirthDate and Country are the ones the room-member repository reads.
 CREATE TABLE Reservation (
     ResID INTEGER PRIMARY KEY,
     GuestHistoryID int NULL,
@@ -422,7 +422,7 @@ CREATE TABLE Reservation (
     DepartureDate datetime NOT NULL,
     Adults int NOT NULL DEFAULT 1,
     Kids int NOT NULL DEFAULT 0,
-    NumAdults int NOT NULL DEFAULT 1,
+    NumAdults int NULL,
     NumKids int NULL,
     RoomTypeID int NULL,
     RoomID int NULL,
@@ -541,8 +541,8 @@ CREATE TABLE GuestHistory (
     Comments nvarchar(255) NULL,
     FirstDate datetime NULL,
     LastDate datetime NULL,
-    NumberOfNights int NULL,
-    TotalRoomRevenue decimal(19,4) NULL
+    NumberOfNights int NOT NULL DEFAULT 0,
+    TotalRoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
 -- HskpStatus: HSKP.eCleanStatus (1 clean, 2 dirty, 3 clean and inspected, 4 out of order);
 -- OutOfService rooms are not sold.
@@ -4067,6 +4067,10 @@ CREATE TABLE IF NOT EXISTS IP_Status (StatusID INTEGER PRIMARY KEY, StatusDesc n
 CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE IF NOT EXISTS TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
+-- A group's guarantee at the CRS (the group screen selects the first when it opens).
+INSERT OR IGNORE INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Group Master'), (2, 'Individual');
+INSERT OR IGNORE INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, 'Group Master'), (2, 'Individual');
 INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
 -- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
 INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
@@ -4079,6 +4083,8 @@ INSERT OR IGNORE INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, '
 ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NOT NULL DEFAULT 1;
 INSERT OR IGNORE INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
     (12, 'Cash', 2), (16, 'Credit Card', 2), (17, 'City Ledger', 2), (18, 'EMV', 2), (19, 'Credit Card Fax', 2);
+-- The code of a travel agent's source, which the travel agent screens list (Description stays its text).
+ALTER TABLE TravelAgentSourceCode ADD COLUMN SourceCode nvarchar(10) NULL;
 
 -- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
 -- the database), with the tables and columns they need that the schema above lacks.
@@ -4468,6 +4474,28 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 
+
+-- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
+-- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress1 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress2 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqCity bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
+ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
+INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
+INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
+ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
+
+
 -- Sales & marketing, management, revenue management and point of sale screens (issue 25): the property's mailing and
 -- dealer addresses, and the settings the set-up screens keep in SystemParam.
 ALTER TABLE PropertyInfo ADD COLUMN PropertyID nvarchar(20) NULL;
@@ -4502,12 +4530,6 @@ ALTER TABLE PropertyInfo ADD COLUMN DealerFax nvarchar(30) NULL;
 ALTER TABLE PropertyInfo ADD COLUMN DealerFaxExt nvarchar(10) NULL;
 ALTER TABLE PropertyInfo ADD COLUMN DealerEmail nvarchar(100) NULL;
 ALTER TABLE PropertyInfo ADD COLUMN DealerWeb nvarchar(100) NULL;
-ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
-ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
-ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
 ALTER TABLE SystemParam ADD COLUMN TaxExemptComps bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN TaxExemptFreeNights bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN TaxExemptDays int NULL;
@@ -4534,18 +4556,11 @@ ALTER TABLE SystemParam ADD COLUMN FreeNightEquals int NULL;
 ALTER TABLE SystemParam ADD COLUMN FreeNightExpires int NULL;
 ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
 ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime nvarchar(20) NULL;
 ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NOT NULL DEFAULT '10:00 am';
 ALTER TABLE SystemParam ADD COLUMN wsActive bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN wsAutoUpgradeURL nvarchar(200) NULL;
-ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN SupressFolioCodeCLerk bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqAddress1 bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqAddress2 bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqCity bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
+
 ALTER TABLE SecEmployee ADD COLUMN CELL_PHONE nvarchar(30) NULL;
 ALTER TABLE SecEmployee ADD COLUMN CELL_CARRIER_ID int NULL;
 -- The e-mail directory: who gets which audit report by e-mail (set up in Management, Property, Email).
@@ -4680,3 +4695,4 @@ UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
 ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;
 ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
+
