@@ -61,7 +61,7 @@ namespace C1.Win.C1FlexGrid
             _rows = new RowCollection(this);
             _cols = new ColumnCollection(this);
             _updating++;
-            _rows.Count = 50; _cols.Count = 10;
+            _rows.SetCount(50); _cols.SetCount(10);
             _updating--;
             _vBar.Scroll += (s, e) => ScrollTo(_rows.Fixed + e.NewValue, _leftCol, e);
             _hBar.Scroll += (s, e) => ScrollTo(_topRow, _cols.Fixed + e.NewValue, e);
@@ -75,21 +75,32 @@ namespace C1.Win.C1FlexGrid
         public GridTree Tree { get; }
         /// <summary>Styles as the designer wrote them; any string is accepted and kept, the look is set in code.</summary>
         public string StyleInfo { get; set; } = "";
-        /// <summary>"count,fixed,...,Columns:i{Width:n;Caption:"x";Visible:False;Style:"DataType:T;TextAlign:A;"}..."; "" keeps the columns.</summary>
+        /// <summary>"count,fixed,...,Columns:i{Width:n;Caption:"x";Visible:False;Style:"DataType:T;TextAlign:A;"}...". "" is a missing
+        /// layout: no fixed column (as most of the program's layouts), and the columns the code indexes are made (see LayoutCols).</summary>
         public string ColumnInfo
         {
             get { return _columnInfo; }
             set { _columnInfo = value ?? ""; ApplyColumnInfo(_columnInfo); }
         }
         string _columnInfo = "";
+        bool _layoutMissing;
+
+        /// <summary>Where the layout is missing and the grid unbound, makes the columns up to count: the code indexes them, so the layout
+        /// held them. A column count the code set, or a data source's, is kept.</summary>
+        internal void LayoutCols(int count)
+        {
+            if (!_layoutMissing || _list != null || _cols._countSet || count <= _cols.Count) return;
+            _cols.SetCount(count);
+        }
 
         void ApplyColumnInfo(string info)
         {
-            if (info.Length == 0) return;
+            _layoutMissing = info.Length == 0;
+            if (_layoutMissing) { _cols.Fixed = 0; return; }
             int colon = info.IndexOf("Columns:", StringComparison.Ordinal);
             var head = (colon >= 0 ? info.Substring(0, colon) : info).Split(',');
             int n;
-            if (head.Length > 0 && int.TryParse(head[0], out n)) _cols.Count = n;
+            if (head.Length > 0 && int.TryParse(head[0], out n)) _cols.SetCount(n);
             if (head.Length > 1 && int.TryParse(head[1], out n)) _cols.Fixed = n;
             if (colon < 0) return;
             var body = info.Substring(colon + 8);
@@ -182,6 +193,7 @@ namespace C1.Win.C1FlexGrid
         // ---------- data ----------
         internal CellInfo Cell(int row, int col, bool create)
         {
+            if (create && col >= _cols.Count) LayoutCols(col + 1);
             if (row < 0 || col < 0 || row >= _rows.Count || col >= _cols.Count) { if (create) throw new IndexOutOfRangeException("Cell (" + row + ", " + col + ") is not in the grid."); return null; }
             var r = _rows[row]; var c = _cols[col]; CellInfo ci;
             if (!r.Cells.TryGetValue(c, out ci) && create) { ci = new CellInfo(); r.Cells[c] = ci; }
@@ -272,12 +284,12 @@ namespace C1.Win.C1FlexGrid
             if (_list == null)
             {
                 foreach (Column c in _cols) c._pd = null;
-                _rows.Count = _rows.Fixed;
+                _rows.SetCount(_rows.Fixed);
                 return;
             }
             var props = Binding.Properties(_list);
             _updating++;
-            _cols.Count = _cols.Fixed + props.Count;
+            _cols.SetCount(_cols.Fixed + props.Count);
             for (int i = 0; i < props.Count; i++)
             {
                 var c = _cols[_cols.Fixed + i];
@@ -333,7 +345,7 @@ namespace C1.Win.C1FlexGrid
         }
 
         public CellRange GetCellRange(int row, int col) { return new CellRange(this, row, col, row, col); }
-        public CellRange GetCellRange(int row1, int col1, int row2, int col2) { return new CellRange(this, row1, col1, row2, col2); }
+        public CellRange GetCellRange(int row1, int col1, int row2, int col2) { LayoutCols(Math.Max(col1, col2) + 1); return new CellRange(this, row1, col1, row2, col2); }
 
         public void Clear() { Clear(ClearFlags.Content); }
         public void Clear(ClearFlags flags) { Clear(flags, GetCellRange(0, 0, _rows.Count - 1, _cols.Count - 1)); }

@@ -154,10 +154,15 @@ namespace C1.Win.C1FlexGrid
         int _fixed = 1;
         internal RowColCollection(C1FlexGridBase grid) { _grid = grid; }
 
+        /// <summary>The number of rows or columns; a count the code sets is the layout's (a missing layout then grows no more).</summary>
         public int Count
         {
             get { return _items.Count; }
-            set
+            set { _countSet = true; SetCount(value); }
+        }
+        internal bool _countSet;
+        internal void SetCount(int value)
+        {
             {
                 if (value < 0) value = 0;
                 while (_items.Count > value) _items.RemoveAt(_items.Count - 1);
@@ -165,11 +170,12 @@ namespace C1.Win.C1FlexGrid
                 _grid.LayoutChanged();
             }
         }
-        public int Fixed { get { return _fixed; } set { _fixed = value; if (Count < value) Count = value; _grid.LayoutChanged(); } }
+        public int Fixed { get { return _fixed; } set { _fixed = value; if (Count < value) SetCount(value); _grid.LayoutChanged(); } }
         public int Frozen { get; set; }
         public int DefaultSize { get; set; }
         public int MinSize { get; set; }
-        public T this[int index] { get { return _items[index]; } }
+        public T this[int index] { get { Need(index); return _items[index]; } }
+        internal virtual void Need(int index) { }
         public int IndexOf(T item) { return _items.IndexOf(item); }
         T New() { var t = new T(); t._grid = _grid; return t; }
         public T Add() { var t = New(); _items.Add(t); _grid.LayoutChanged(); return t; }
@@ -192,6 +198,8 @@ namespace C1.Win.C1FlexGrid
     public class ColumnCollection : RowColCollection<Column>
     {
         internal ColumnCollection(C1FlexGridBase grid) : base(grid) { DefaultSize = 75; }
+        /// <summary>Where the layout is missing, the columns the code indexes are the layout's.</summary>
+        internal override void Need(int index) { _grid.LayoutCols(index + 1); }
         public Column this[string name] { get { return _items.Find(c => string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase)); } }
         public int IndexOf(string name) { var c = this[name]; return c == null ? -1 : c.Index; }
         public bool Contains(string name) { return this[name] != null; }

@@ -26,7 +26,17 @@ namespace C1.Win.C1TrueDBGrid
             get { return _caption ?? DataField ?? ""; }
             set { _caption = value; if (_dgvCol != null) _dgvCol.HeaderText = value; }
         }
-        public string DataField { get; set; }
+        /// <summary>The data source's field the column shows; set on a bound grid, the column shows that field from then on.</summary>
+        public string DataField
+        {
+            get { return _dataField; }
+            set { _dataField = value; _positional = false; _designed = true; _grid?.DataFieldChanged(this); }
+        }
+        internal string _dataField;
+        /// <summary>A column of the layout rather than one made from a data source's field: it stays when the grid is bound again.</summary>
+        internal bool _designed;
+        /// <summary>A column of a missing layout known only by its position: it shows the data source's field at that position.</summary>
+        internal bool _positional;
         public Type DataType { get; set; }
         public string NumberFormat { get { return _numberFormat; } set { _numberFormat = value; _grid?.Invalidate(true); } }
         string _numberFormat = "";
@@ -107,20 +117,26 @@ namespace C1.Win.C1TrueDBGrid
     {
         readonly BaseGrid _grid;
         internal C1DataColumnCollection(BaseGrid grid) { _grid = grid; }
-        public C1DataColumn this[int index] { get { return (C1DataColumn)List[index]; } }
+        /// <summary>The column at the index; where the layout is missing, the designed columns up to the index are made.</summary>
+        public C1DataColumn this[int index] { get { _grid.LayoutColumns(index + 1); return (C1DataColumn)List[index]; } }
+        /// <summary>The column of the field (else of the caption); where the layout is missing, a designed column of that field is made.</summary>
         public C1DataColumn this[string name]
         {
             get
             {
                 foreach (C1DataColumn c in List) if (string.Equals(c.DataField, name, StringComparison.OrdinalIgnoreCase)) return c;
                 foreach (C1DataColumn c in List) if (string.Equals(c.Caption, name, StringComparison.OrdinalIgnoreCase)) return c;
-                throw new ArgumentException("Column '" + name + "' is not in the grid.");
+                if (!_grid._layoutMissing) throw new ArgumentException("Column '" + name + "' is not in the grid.");
+                var made = new C1DataColumn { _dataField = name, _designed = true };
+                Add(made);
+                return made;
             }
         }
         public int Add(C1DataColumn column) { int i = List.Add(column); _grid.ColumnAdded(column, -1); return i; }
         public void Insert(int index, C1DataColumn column) { List.Insert(index, column); _grid.ColumnAdded(column, index); }
         public int IndexOf(C1DataColumn column) { return List.IndexOf(column); }
-        public int IndexOf(string name) { for (int i = 0; i < Count; i++) if (string.Equals(this[i].DataField, name, StringComparison.OrdinalIgnoreCase) || string.Equals(this[i].Caption, name, StringComparison.OrdinalIgnoreCase)) return i; return -1; }
+        internal bool Contains(C1DataColumn column) { return List.Contains(column); }
+        public int IndexOf(string name) { for (int i = 0; i < Count; i++) if (string.Equals(((C1DataColumn)List[i]).DataField, name, StringComparison.OrdinalIgnoreCase) || string.Equals(((C1DataColumn)List[i]).Caption, name, StringComparison.OrdinalIgnoreCase)) return i; return -1; }
         internal void AddQuiet(C1DataColumn column) { List.Add(column); }
     }
 
@@ -178,7 +194,7 @@ namespace C1.Win.C1TrueDBGrid
         internal C1DisplayColumnCollection(BaseGrid grid) { _grid = grid; }
         public int Count { get { return _grid._order.Count; } }
         /// <summary>Columns in the order they are shown.</summary>
-        public C1DisplayColumn this[int index] { get { return _grid.Display(_grid._order[index]); } }
+        public C1DisplayColumn this[int index] { get { _grid.LayoutColumns(index + 1); return _grid.Display(_grid._order[index]); } }
         public C1DisplayColumn this[string name] { get { return _grid.Display(_grid.Columns[name]); } }
         public C1DisplayColumn this[C1DataColumn column] { get { return _grid.Display(column); } }
         public int IndexOf(C1DisplayColumn column) { return _grid._order.IndexOf(column.DataColumn); }
@@ -277,12 +293,13 @@ namespace C1.Win.C1TrueDBGrid
         public string DataMember { get { return _dataMember; } set { _dataMember = value ?? ""; if (_dataSource != null) Bind(); } }
 
         void Bind() { Bind(false); }
+        /// <summary>Binds the columns to the data source's fields. Unless holdFields, the columns become the data source's fields in its
+        /// order: the field at position j is shown by the designed column at index j that stands for a missing layout's position, else
+        /// by a column of that DataField, else by a new column; designed columns left over follow, unbound.</summary>
         void Bind(bool holdFields)
         {
             _list = _dataSource == null ? null : Binding.List(_dataSource, _dataMember);
             var props = Binding.Properties(_list);
-            var keep = new Dictionary<string, C1DataColumn>(StringComparer.OrdinalIgnoreCase);
-            foreach (C1DataColumn c in Columns) if (!string.IsNullOrEmpty(c.DataField) && !keep.ContainsKey(c.DataField)) keep[c.DataField] = c;
             _dgv.DataSource = null;
             _dgv.Columns.Clear();
             var old = new List<C1DataColumn>(); foreach (C1DataColumn c in Columns) old.Add(c);
@@ -290,13 +307,28 @@ namespace C1.Win.C1TrueDBGrid
             if (holdFields && old.Count > 0)
                 foreach (var c in old) { c._pd = props.Find(c.DataField ?? "", true); Columns.AddQuiet(c); }
             else
-                foreach (PropertyDescriptor pd in props)
+            {
+                var used = new HashSet<C1DataColumn>();
+                for (int j = 0; j < props.Count; j++)
                 {
-                    C1DataColumn c;
-                    if (!keep.TryGetValue(pd.Name, out c)) c = new C1DataColumn { DataField = pd.Name, DataType = pd.PropertyType };
-                    c._pd = pd; c.DataType = c.DataType ?? pd.PropertyType;
+                    var pd = props[j];
+                    C1DataColumn c = j < old.Count && old[j]._positional ? old[j] : null;
+                    if (c == null) c = old.Find(x => !x._positional && !used.Contains(x) && string.Equals(x.DataField, pd.Name, StringComparison.OrdinalIgnoreCase));
+                    if (c == null) c = new C1DataColumn { _dataField = pd.Name };
+                    if (c._positional) c._dataField = pd.Name;
+                    if (c._positional || !c._designed || c.DataType == null) c.DataType = pd.PropertyType;
+                    c._pd = pd;
+                    used.Add(c);
                     Columns.AddQuiet(c);
                 }
+                foreach (var c in old)
+                    if (c._designed && !used.Contains(c))
+                    {
+                        var same = c._positional ? null : props.Find(c.DataField ?? "", true);
+                        c._pd = same; if (c._positional) c._dataField = null;
+                        Columns.AddQuiet(c);
+                    }
+            }
             _order.Clear();
             foreach (C1DataColumn c in Columns) { MakeDgvColumn(c); _order.Add(c); }
             if (_list != null) _dgv.DataSource = _list;
@@ -311,6 +343,26 @@ namespace C1.Win.C1TrueDBGrid
             MakeDgvColumn(c);
             if (index < 0 || index > _order.Count) _order.Add(c); else _order.Insert(index, c);
             ApplyOrder();
+        }
+
+        /// <summary>A bound column set to another DataField shows that field.</summary>
+        internal void DataFieldChanged(C1DataColumn c)
+        {
+            if (_list == null || !Columns.Contains(c)) return;
+            c._pd = Binding.Properties(_list).Find(c.DataField ?? "", true);
+            if (c._pd != null) c.DataType = c._pd.PropertyType;
+            var dc = c._dgvCol;
+            if (dc == null || dc.DataGridView == null) return;
+            dc.DataPropertyName = c._pd?.Name ?? "";
+            dc.Name = c.DataField ?? c.Caption;
+            dc.HeaderText = c.Caption;
+            // The DataGridView reads the fields when it is bound, so it is bound again (on the same row and cell).
+            var cell = _dgv.CurrentCell;
+            int row = cell?.RowIndex ?? -1, col = cell?.ColumnIndex ?? -1;
+            _dgv.DataSource = null;
+            _dgv.DataSource = _list;
+            if (row >= 0 && row < _dgv.Rows.Count && _dgv.Columns[col].Visible)
+                try { _dgv.CurrentCell = _dgv.Rows[row].Cells[col]; } catch (InvalidOperationException) { }
         }
 
         internal void ApplyOrder()
@@ -345,7 +397,7 @@ namespace C1.Win.C1TrueDBGrid
             var d = Display(c);
             var dc = new DataGridViewTextBoxColumn
             {
-                HeaderText = c.Caption, Name = c.DataField ?? c.Caption, DataPropertyName = c._pd?.Name ?? "",
+                MinimumWidth = 2, HeaderText = c.Caption, Name = c.DataField ?? c.Caption, DataPropertyName = c._pd?.Name ?? "",
                 Width = Math.Max(2, d.Width), Visible = d.Visible, ReadOnly = d.Locked || (c._pd != null && c._pd.IsReadOnly),
                 SortMode = AllowSort ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.NotSortable,
             };
@@ -411,8 +463,18 @@ namespace C1.Win.C1TrueDBGrid
         public Util.GridLines RowDivider { get; set; } = new Util.GridLines();
         public Color RowSubDividerColor { get; set; } = Color.DarkGray;
         public GridImages Images { get; } = new GridImages();
-        /// <summary>The layout string the designer kept; any string (also "") is accepted and kept; columns come from the data source.</summary>
-        public string PropBag { get; set; } = "";
+        /// <summary>The layout string the designer kept. An empty one is a missing layout: its designed columns are then made as the code
+        /// names them (see LayoutColumns and Bind).</summary>
+        public string PropBag { get { return _propBag; } set { _propBag = value ?? ""; _layoutMissing = _propBag.Length == 0; } }
+        string _propBag = "";
+        internal bool _layoutMissing;
+
+        /// <summary>Where the layout is missing, makes its designed columns up to count: the code indexes them, so the layout held them.</summary>
+        internal void LayoutColumns(int count)
+        {
+            if (!_layoutMissing) return;
+            while (Columns.Count < count) Columns.Add(new C1DataColumn { _designed = true, _positional = true });
+        }
         public bool AlternatingRows { get { return _alt; } set { _alt = value; ApplyLook(); } }
         bool _alt;
         public int CaptionHeight { get; set; } = 17;
