@@ -72,6 +72,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub AccountingDateIsTheDayAfterTheAudit()
         SQLServer.ExecSQL("UPDATE SystemParam SET AuditDate = '2026-03-31'")
+        SQLServer.ExecSQL("DELETE FROM AccountingPeriod")
         SQLServer.ExecSQL("INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES (7, '2026-04-01', '2026-04-30')")
         Assert.Equal(#4/1/2026#, Utility.AccountingTimeStamp().Date)
         Assert.Equal(7, Utility.GetSysCurrentPeriod())

@@ -22,6 +22,7 @@ Public Class NightAuditStepsTests
         Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
         SQLServer.Init(0, "")
         Run("UPDATE SystemParam SET AuditDate = '2026-03-31'",
+            "DELETE FROM AccountingPeriod",
             "INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES (3, '2026-03-01', '2026-03-31'), (4, '2026-04-01', '2026-04-30'), (16, '2025-04-01', '2025-04-30')",
             "INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, PaymentMethodID, CreditCardTypeID) VALUES " &
             "(1, 'RM', 'Room', 1, NULL, NULL, NULL), (2, 'TX', 'Room tax', 1, 1, NULL, NULL), (3, 'CA', 'Cash', 2, NULL, 12, NULL), (4, 'VI', 'Visa', 2, NULL, 16, 1), (5, 'CL', 'Direct bill', 2, NULL, 17, NULL)",

@@ -161,7 +161,7 @@ Public Class ReportsTests
         Assert.Equal(95D, Reports.RegCardAvgRate(11))
         Assert.Equal(50D, Reports.RegCard_AmtPaidOnCI(11))
         ' Guaranteed with a deposit: the advance deposit letter.
-        SQLServer.ExecSQL("INSERT INTO FormText (FormTextID, Form, LanguageID, Text) VALUES (1, 'GTD', 1, 'Guaranteed'), (2, 'ADVDEP', 1, 'Deposit received')")
+        SQLServer.ExecSQL("INSERT INTO FormText (FormTextID, Form, LanguageID, Text) VALUES (101, 'GTD', 1, 'Guaranteed'), (102, 'ADVDEP', 1, 'Deposit received')")
         Dim dtHdr As DataTable = Reports.RegConfirmHeader(11, 1)
         Assert.Equal(50D, CDec(dtHdr.Rows(0)("AdvDeposit")))
         Assert.Equal("Deposit received", CStr(dtHdr.Rows(0)("Text")))
@@ -238,6 +238,7 @@ Public Class ReportsTests
         ' Jones' two nights in March by his market segment, none a year before.
         SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment, Description) VALUES (1, 'CORP', 'Corporate'), (2, 'LEIS', 'Leisure')")
         SQLServer.ExecSQL("UPDATE Reservation SET MarketSegmentID = 1 WHERE ResID = 2")
+        SQLServer.ExecSQL("DELETE FROM AccountingPeriod")
         SQLServer.ExecSQL("INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES (3, '2026-03-01', '2026-03-31')")
         Dim dtHist As DataTable = Reports.GetHistoryReports(3, 3, False, "MTDCurrentRev <> 0", 0)
         Assert.Equal("CORP", Names(dtHist, "AcctID"))

@@ -27,7 +27,7 @@ Public Class SqlDialectTests
 
     <Fact>
     Public Sub SqlServerFunctionsRunUnderTheirNames()
-        Globals.SQLServer.ExecSQL("INSERT INTO FormText (Form, IncludeSummary) VALUES ('Cashiering Folio  ', 1)")
+        Globals.SQLServer.ExecSQL("UPDATE FormText SET Form = 'Cashiering Folio  ', IncludeSummary = 1 WHERE Form = 'Cashiering Folio'")
         ' CashieringFolio.IncludeFolioSummary
         Dim dt As DataTable = Rows("SELECT ISNULL(IncludeSummary,0) AS IncludeSummary FROM FormText WHERE RTRIM(Form) = 'Cashiering Folio' ")
         Assert.Equal(1L, Convert.ToInt64(dt.Rows(0)("IncludeSummary")))
