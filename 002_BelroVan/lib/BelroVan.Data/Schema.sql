@@ -1422,7 +1422,7 @@ CREATE TABLE IF NOT EXISTS GLAccount (
 CREATE TABLE IF NOT EXISTS ReportCategory (
     ReportCategoryID INTEGER PRIMARY KEY,
     ReportCategory nvarchar(50) NOT NULL DEFAULT '',
-    categoryType int NULL
+    categoryType nvarchar(1) NULL
 );
 CREATE TABLE IF NOT EXISTS ReportSubCategory (
     ReportSubCategoryID INTEGER PRIMARY KEY,
@@ -4409,3 +4409,119 @@ ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
 ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
 ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
+
+-- The management set-up screens' settings that the schema above lacks (the property's parameters, taxes, yield and
+-- rate settings; its mailing and dealer address), with the values a new database starts with.
+ALTER TABLE SystemParam ADD COLUMN BudgetComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN FinancialComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN ForecastComparisons int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitType int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN VarFmt int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OwnerStatements bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RmTaxPstOnChkIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RoomRevDistrib bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN Purge_Financial_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN Purge_Reservation_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeCC int NOT NULL DEFAULT 365;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeDL int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NULL;
+ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
+ALTER TABLE SystemParam ADD COLUMN GLControlAcctID int NULL;
+ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress1 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqAddress2 bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqCity bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IsMexTax bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ItalyLocal bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OmitCityLookup bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OmitRoomType bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SupressFolioCodeCLerk bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RMSOverride bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RefundsOverAmt decimal(19,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptComps bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptDays int NULL;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptFreeNights bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveDate datetime NULL;
+ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveNewPercent decimal(19,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN FoliosPerInvoice int NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontName nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontSize decimal(19,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontColor nvarchar(20) NULL;
+ALTER TABLE SystemParam ADD COLUMN WD_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WD_CXLCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_CXLCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN YieldMgt bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TierByRT bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TierBySeason bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TotalOcc bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IgnoreOOO bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IncludeNotPickedUp bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IncludeRmTaxAll bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN wsActive bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN wsAutoUpgradeURL nvarchar(255) NULL;
+UPDATE SystemParam SET MCI_Cutoff = '10:00 am' WHERE MCI_Cutoff IS NULL;
+ALTER TABLE PropertyInfo ADD COLUMN PropertyID nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN countrycode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN telext nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN tollfree nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN faxareacode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN fax nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN faxext nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN FaxCountryCode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN mailaddr1 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN mailaddr2 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN mailcity nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailState nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN mailzip nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailCountry int NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealername nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealercontactname nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealeraddr1 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealeraddr2 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealercity nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerState nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealerzip nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerCountry int NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerCountryCode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealerareacode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealertel nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealertelext nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealerfaxareacode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealerfax nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealerfaxext nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFaxCountry nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealeremail nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN dealerweb nvarchar(100) NULL;
+-- An employee's cell phone and its carrier's text-message domain (SMSDomains), and the alerts texted to it (the security screen).
+ALTER TABLE SecEmployee ADD COLUMN CELL_PHONE nvarchar(30) NULL;
+ALTER TABLE SecEmployee ADD COLUMN CELL_CARRIER_ID int NULL;
+ALTER TABLE SecEmployee ADD COLUMN SMS_HSKP bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_MAINT bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_MGMT bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_TurnOn bit NOT NULL DEFAULT 0;
+-- A report heading's code and text (the accounting set-up; categoryType is its letter: O operator cash drop, G guest
+-- ledger, C city ledger), and the rate seasons' monthly period (calendar months, or MonthlyNumDays days).
+ALTER TABLE ReportCategory ADD COLUMN CategoryCode nvarchar(10) NULL;
+ALTER TABLE ReportCategory ADD COLUMN CategoryHeading nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN MonthlyIsCal bit NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN MonthlyNumDays int NOT NULL DEFAULT 0;
+-- The accounting set-up keeps 13 accounting periods (its grid writes back 13 rows): after the first, the months that follow.
+INSERT OR IGNORE INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
+    (2, date('now', 'localtime', 'start of month', '+1 month'), date('now', 'localtime', 'start of month', '+2 month', '-1 day')),
+    (3, date('now', 'localtime', 'start of month', '+2 month'), date('now', 'localtime', 'start of month', '+3 month', '-1 day')),
+    (4, date('now', 'localtime', 'start of month', '+3 month'), date('now', 'localtime', 'start of month', '+4 month', '-1 day')),
+    (5, date('now', 'localtime', 'start of month', '+4 month'), date('now', 'localtime', 'start of month', '+5 month', '-1 day')),
+    (6, date('now', 'localtime', 'start of month', '+5 month'), date('now', 'localtime', 'start of month', '+6 month', '-1 day')),
+    (7, date('now', 'localtime', 'start of month', '+6 month'), date('now', 'localtime', 'start of month', '+7 month', '-1 day')),
+    (8, date('now', 'localtime', 'start of month', '+7 month'), date('now', 'localtime', 'start of month', '+8 month', '-1 day')),
+    (9, date('now', 'localtime', 'start of month', '+8 month'), date('now', 'localtime', 'start of month', '+9 month', '-1 day')),
+    (10, date('now', 'localtime', 'start of month', '+9 month'), date('now', 'localtime', 'start of month', '+10 month', '-1 day')),
+    (11, date('now', 'localtime', 'start of month', '+10 month'), date('now', 'localtime', 'start of month', '+11 month', '-1 day')),
+    (12, date('now', 'localtime', 'start of month', '+11 month'), date('now', 'localtime', 'start of month', '+12 month', '-1 day')),
+    (13, date('now', 'localtime', 'start of month', '+12 month'), date('now', 'localtime', 'start of month', '+13 month', '-1 day'));
