@@ -4525,3 +4525,5 @@ INSERT OR IGNORE INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
     (11, date('now', 'localtime', 'start of month', '+10 month'), date('now', 'localtime', 'start of month', '+11 month', '-1 day')),
     (12, date('now', 'localtime', 'start of month', '+11 month'), date('now', 'localtime', 'start of month', '+12 month', '-1 day')),
     (13, date('now', 'localtime', 'start of month', '+12 month'), date('now', 'localtime', 'start of month', '+13 month', '-1 day'));
+-- A house account's code, which its lists show before the description (the point of sale and room set-ups).
+ALTER TABLE HouseAccount ADD COLUMN HouseAcctCode nvarchar(10) NULL;

@@ -82,6 +82,8 @@ Namespace Services.POS
         End Function
 
         Public Sub SaveLocations(locations As List(Of POS_Location)) Implements IPOSService.SaveLocations
+            ' The set-up loads this list with a revenue center; before one is chosen there is none to save.
+            If locations Is Nothing Then Return
             For Each l As POS_Location In locations.Where(Function(x) x.IsDirty OrElse x.LocationID = 0)
                 If l.LocationID = 0 Then
                     l.LocationID = Db.Insert("INSERT INTO POS_Location (RevenueCenterID, LocationDescription, Active) VALUES (@p0, @p1, @p2)", l.RevenueCenterID, l.LocationDescription, l.Active)
@@ -99,6 +101,8 @@ Namespace Services.POS
         End Function
 
         Public Sub SaveAcctCodes(acctCodes As List(Of POS_AcctCode)) Implements IPOSService.SaveAcctCodes
+            ' The set-up loads this list with a revenue center; before one is chosen there is none to save.
+            If acctCodes Is Nothing Then Return
             For Each a As POS_AcctCode In acctCodes.Where(Function(x) x.IsDirty OrElse x.POS_AcctCodeID = 0)
                 Dim values As Object() = {a.RevenueCenterID, a.POS_AcctCode, a.POS_AcctCodeDescription, a.AcctCodeID, a.BarCode, a.Price, a.MonitorStatus, a.Active, a.POS_AcctCodeID}
                 If a.POS_AcctCodeID = 0 Then
@@ -132,6 +136,8 @@ Namespace Services.POS
 
         ''' <summary>Stores the selected pay codes of each revenue center; unselected ones are removed.</summary>
         Public Sub SavePayCodes(payCodes As List(Of POS_PayCode)) Implements IPOSService.SavePayCodes
+            ' The set-up loads this list with a revenue center; before one is chosen there is none to save.
+            If payCodes Is Nothing Then Return
             For Each p As POS_PayCode In payCodes.Where(Function(x) x.IsDirty OrElse x.POS_PayCodeID = 0)
                 If Not p.Selected Then
                     If p.POS_PayCodeID > 0 Then Db.Execute("DELETE FROM POS_PayCode WHERE POS_PayCodeID = @p0", p.POS_PayCodeID)
@@ -182,6 +188,8 @@ Namespace Services.POS
         End Function
 
         Public Sub SaveTickets(tickets As List(Of POS_Ticket)) Implements IPOSService.SaveTickets
+            ' The point of sale loads this list with a revenue center; before one is chosen there is none to save.
+            If tickets Is Nothing Then Return
             For Each t As POS_Ticket In tickets.Where(Function(x) x.IsDirty OrElse x.TicketID = 0)
                 If t.TicketID = 0 Then
                     If t.TicketOpened = Date.MinValue Then t.TicketOpened = Date.Now
@@ -240,6 +248,8 @@ Namespace Services.POS
 
         ''' <summary>Posts the new items and writes the changes of the changed ones; new items get their CashTransLogID.</summary>
         Public Sub SaveItems(items As List(Of POS_Item)) Implements IPOSService.SaveItems
+            ' The point of sale loads this list with a revenue center; before one is chosen there is none to save.
+            If items Is Nothing Then Return
             For Each item As POS_Item In items.Where(Function(x) x.IsDirty OrElse x.CashTransLogID = 0)
                 Dim values As Object() = {item.AcctCodeID, item.Description, item.Reference, item.PostingAmount, If(item.PostedDate, Date.Now), item.PostedByID, item.ParentTransLogID,
                                           item.OriginalTransLogID, item.BillFromTransLogID, item.ResSubFolioID, item.GroupSubFolioID, item.HouseAcctID, item.CityLedgerID,
