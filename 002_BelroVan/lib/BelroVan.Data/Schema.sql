@@ -1435,6 +1435,10 @@ CREATE TABLE IF NOT EXISTS ReportCategory (
     CategoryCode nvarchar(10) NULL,
     CategoryType nvarchar(1) NULL,
     CategoryHeading nvarchar(50) NULL
+
+    ReportCategoryID INTEGER PRIMARY KEY,
+    ReportCategory nvarchar(50) NOT NULL DEFAULT '',
+    categoryType nvarchar(1) NULL
 );
 CREATE TABLE IF NOT EXISTS ReportSubCategory (
     ReportSubCatID INTEGER PRIMARY KEY,
@@ -4615,6 +4619,38 @@ ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveDate datetime NULL;
 ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveNewPercent decimal(9,4) NULL;
 ALTER TABLE SystemParam ADD COLUMN MonthlyIsCal bit NOT NULL DEFAULT 1;
 ALTER TABLE SystemParam ADD COLUMN MonthlyNumDays int NOT NULL DEFAULT 0;
+
+-- The management set-up screens' settings that the schema above lacks (the property's parameters, taxes, yield and
+-- rate settings; its mailing and dealer address), with the values a new database starts with.
+ALTER TABLE SystemParam ADD COLUMN BudgetComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN FinancialComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN ForecastComparisons int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitType int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN VarFmt int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OwnerStatements bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RoomRevDistrib bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN Purge_Financial_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN Purge_Reservation_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeCC int NOT NULL DEFAULT 365;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeDL int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
+ALTER TABLE SystemParam ADD COLUMN GLControlAcctID int NULL;
+ALTER TABLE SystemParam ADD COLUMN IsMexTax bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ItalyLocal bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OmitCityLookup bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OmitRoomType bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RMSOverride bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RefundsOverAmt decimal(19,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN FoliosPerInvoice int NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontName nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontSize decimal(19,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontColor nvarchar(20) NULL;
+ALTER TABLE SystemParam ADD COLUMN WD_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WD_CXLCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_CXLCodeID int NULL;
 ALTER TABLE SystemParam ADD COLUMN YieldMgt bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN TierByRT bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN TierBySeason bit NOT NULL DEFAULT 0;
@@ -4622,18 +4658,13 @@ ALTER TABLE SystemParam ADD COLUMN TotalOcc bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IgnoreOOO bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IncludeNotPickedUp bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IncludeRmTaxAll bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN GLControlAcctID int NULL;
 ALTER TABLE SystemParam ADD COLUMN LanguagePreference int NOT NULL DEFAULT 1;
 ALTER TABLE SystemParam ADD COLUMN ResOverridePassword nvarchar(50) NULL;
 ALTER TABLE SystemParam ADD COLUMN InterDialingDigits nvarchar(10) NULL;
 ALTER TABLE SystemParam ADD COLUMN LongDistanceDigits nvarchar(10) NULL;
 ALTER TABLE SystemParam ADD COLUMN DepForfeitAmt money NULL;
-ALTER TABLE SystemParam ADD COLUMN RefundsOverAmt money NULL;
 ALTER TABLE SystemParam ADD COLUMN FreeNightEquals int NULL;
 ALTER TABLE SystemParam ADD COLUMN FreeNightExpires int NULL;
-ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
-ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NOT NULL DEFAULT '10:00 am';
 ALTER TABLE SystemParam ADD COLUMN wsActive bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN wsAutoUpgradeURL nvarchar(200) NULL;
 
@@ -4674,30 +4705,14 @@ ALTER TABLE SecEmployee ADD COLUMN SMS_HSKP bit NOT NULL DEFAULT 0;
 ALTER TABLE SecEmployee ADD COLUMN SMS_MAINT bit NOT NULL DEFAULT 0;
 ALTER TABLE SecEmployee ADD COLUMN SMS_MGMT bit NOT NULL DEFAULT 0;
 UPDATE SecEmployee SET CanExit = 1, AllowRateOverRide = 1 WHERE EmployeeID = 1;
-ALTER TABLE SystemParam ADD COLUMN BudgetComparison int NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN FinancialComparison int NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN ForecastComparisons int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN DaysToPurgeCC int NOT NULL DEFAULT 365;
-ALTER TABLE SystemParam ADD COLUMN DaysToPurgeDL int NOT NULL DEFAULT 365;
-ALTER TABLE SystemParam ADD COLUMN DepForfeitType int NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN DepForfeitCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN IsMexTax bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN ItalyLocal bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN LocalConvertCode nvarchar(5) NULL;
 ALTER TABLE SystemParam ADD COLUMN LocalConvertFactor decimal(19,6) NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN OmitCityLookup bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN OmitRoomType bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN OwnerStatements bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN Purge_Financial_Years int NULL;
-ALTER TABLE SystemParam ADD COLUMN Purge_Reservation_Years int NULL;
-ALTER TABLE SystemParam ADD COLUMN RoomRevDistrib bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN SMTP_Port int NULL;
 ALTER TABLE SystemParam ADD COLUMN SMTP_Security int NULL;
 ALTER TABLE SystemParam ADD COLUMN SMTP_UserName nvarchar(100) NULL;
 ALTER TABLE SystemParam ADD COLUMN SMTP_UserPassword nvarchar(100) NULL;
-ALTER TABLE SystemParam ADD COLUMN VarFmt bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN SerialNumber int NULL;
-ALTER TABLE SystemParam ADD COLUMN FoliosPerInvoice int NULL;
 -- SystemDate, which the rate and set-up screens read as the property's date, is the audit date (as the front
 -- office's GetSystemDate gives it), kept in step when the night audit moves it on.
 UPDATE SystemParam SET SystemDate = AuditDate;
@@ -4725,10 +4740,6 @@ ALTER TABLE DiscountCode ADD COLUMN WD_CXLCodeID int NULL;
 ALTER TABLE DiscountCode ADD COLUMN WE_CXLCodeID int NULL;
 ALTER TABLE DiscountCode ADD COLUMN Priority int NULL;
 ALTER TABLE DiscountCode ADD COLUMN BW bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN WD_ConfirmCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WE_ConfirmCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WD_CXLCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WE_CXLCodeID int NULL;
 ALTER TABLE SystemParam ADD COLUMN [LeastUsedRoom#Days] bit NOT NULL DEFAULT 0;
 -- The printed forms' own rows, which the forms set-up reads first: the header format (1 pre-printed paper) and the
 -- copies of the registration card and the folio.
@@ -4752,3 +4763,22 @@ UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
 ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;
 
+UPDATE SystemParam SET MCI_Cutoff = '10:00 am' WHERE MCI_Cutoff IS NULL;
+-- An employee's cell phone and its carrier's text-message domain (SMSDomains), and the alerts texted to it (the security screen).
+-- A report heading's code and text (the accounting set-up; categoryType is its letter: O operator cash drop, G guest
+-- ledger, C city ledger), and the rate seasons' monthly period (calendar months, or MonthlyNumDays days).
+-- The accounting set-up keeps 13 accounting periods (its grid writes back 13 rows): after the first, the months that follow.
+INSERT OR IGNORE INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
+    (2, date('now', 'localtime', 'start of month', '+1 month'), date('now', 'localtime', 'start of month', '+2 month', '-1 day')),
+    (3, date('now', 'localtime', 'start of month', '+2 month'), date('now', 'localtime', 'start of month', '+3 month', '-1 day')),
+    (4, date('now', 'localtime', 'start of month', '+3 month'), date('now', 'localtime', 'start of month', '+4 month', '-1 day')),
+    (5, date('now', 'localtime', 'start of month', '+4 month'), date('now', 'localtime', 'start of month', '+5 month', '-1 day')),
+    (6, date('now', 'localtime', 'start of month', '+5 month'), date('now', 'localtime', 'start of month', '+6 month', '-1 day')),
+    (7, date('now', 'localtime', 'start of month', '+6 month'), date('now', 'localtime', 'start of month', '+7 month', '-1 day')),
+    (8, date('now', 'localtime', 'start of month', '+7 month'), date('now', 'localtime', 'start of month', '+8 month', '-1 day')),
+    (9, date('now', 'localtime', 'start of month', '+8 month'), date('now', 'localtime', 'start of month', '+9 month', '-1 day')),
+    (10, date('now', 'localtime', 'start of month', '+9 month'), date('now', 'localtime', 'start of month', '+10 month', '-1 day')),
+    (11, date('now', 'localtime', 'start of month', '+10 month'), date('now', 'localtime', 'start of month', '+11 month', '-1 day')),
+    (12, date('now', 'localtime', 'start of month', '+11 month'), date('now', 'localtime', 'start of month', '+12 month', '-1 day')),
+    (13, date('now', 'localtime', 'start of month', '+12 month'), date('now', 'localtime', 'start of month', '+13 month', '-1 day'));
+-- A house account's code, which its lists show before the description (the point of sale and room set-ups).
