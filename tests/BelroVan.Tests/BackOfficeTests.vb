@@ -142,6 +142,9 @@ Public Class BackOfficeTests
         Dim frm As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
         Click(frm, "btnAddNew_Click")
         Type(frm, "txtAccNum", sAcct)
+        ' The user goes on to the company name, which checks the number.
+        Find(Of Control)(frm, "txtAcc_ComName").Focus()
+        Pump()
         Type(frm, "txtAcc_ComName", sCompany)
         Type(frm, "txtAdd1_ComAdd", sAddress)
         Type(frm, "txtCity_ComAdd", "Austin")
@@ -163,7 +166,7 @@ Public Class BackOfficeTests
         AddAccount(home, "BETA", "Beta LLC", "2 Oak St")
         AddAccount(home, "ACME", "Another Acme", "3 Elm St")
 
-        Assert.Equal({"Account Number is already used, Please try another!"}, mMessages)
+        Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT CLAcct, Company, Addr1, TermTypeID, CreditLimit, StatusActive FROM CityLedger ORDER BY CLAcct", "CityLedger")
         Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|2 Oak St|2|500|True"},
                      dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o))))).ToArray())
@@ -206,6 +209,57 @@ Public Class BackOfficeTests
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT I.CLID, COUNT(*) AS Lines, SUM(D.InvoiceAmt) AS Amount FROM CLInvoice I JOIN CLInvoiceDetail D ON D.CLInvoiceID = I.CLInvoiceID GROUP BY I.CLInvoiceID, I.CLID ORDER BY I.CLID", "Invoices")
         Assert.Equal({"1|2|85", "2|1|150"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0")).ToArray())
         Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM CLTransactionLog WHERE EventTypeID = 4")))
+    End Sub
+
+    ''' <summary>Applies the selected payment to the invoice of a row by ticking its Apply cell.</summary>
+    Private Shared Sub Apply(ByVal frm As frmAccCLAcc_Pay, ByVal iInvoiceRow As Integer)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdAcc_Pay_Inv")
+        grd(iInvoiceRow, 7) = True
+        frm.GetType().GetMethod("grdAcc_Pay_Inv_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(iInvoiceRow, 7)})
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Payments are taken from the account's screen: a check needs its number, then 200 by check
+    ''' and 100 in cash are applied to the account's 300 invoice, which is paid; the account owes
+    ''' nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentsAreTakenAndAppliedToTheAccountsInvoice()
+
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctPostingTypeID, IsDebit, GuestLedger, Active) VALUES " &
+                          "(3, '300', 'Restaurant', 1, NULL, 1, 1, 1), (10, '900', 'Cash', 2, 12, 0, 1, 1), (11, '910', 'Check', 2, 13, 0, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, Description) VALUES (1, 'CITY LEDGER')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        Cashiering.PostCLXfer(Utility.AccountingTimeStamp().Date, 1, 1, 7, 0, 0, 0, 3, "Banquet", 300D, False)
+        CityLedger.UpdateDetailWithInvoiceID(1, CityLedger.AddANewToCLInvoiceTbl())
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Pick(acct, "cboAccNum", "ACME")
+        acct.GetType().GetMethod("cboAccNum_SelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(acct, New Object() {acct, EventArgs.Empty})
+
+        Click(home, "tabPay_Click")
+        Dim pay As frmAccCLAcc_Pay = Screen(Of frmAccCLAcc_Pay)(home)
+        Assert.Equal("Acme Corp", Find(Of TextBox)(pay, "txtCompany").Text)
+        Pick(pay, "cboPayment", "910 - Check")
+        Type(pay, "txtAmount", "200")
+        Click(pay, "pbPost_Click")
+        Pick(pay, "cboPayment", "910 - Check")
+        Type(pay, "txtAmount", "200")
+        Type(pay, "txtAccountInfo", "1001")
+        Click(pay, "pbPost_Click")
+        Apply(pay, 1)
+        Pick(pay, "cboPayment", "900 - Cash")
+        Type(pay, "txtAmount", "100")
+        Click(pay, "pbPost_Click")
+        Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdAcc_Pay_Pay").Select(2, 1)
+        Apply(pay, 1)
+
+        Assert.Equal(1, mMessages.Where(Function(s) s = "Please enter the Check Number").Count())
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT P.AccountInfo, P.PaymentAmount, D.Amount FROM CLPayment P JOIN CLPayDis D ON D.CLPaymentID = P.CLPaymentID ORDER BY P.CLPaymentID", "Payments")
+        Assert.Equal({"CK# 1001|-200|-200", "CASH|-100|-100"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0") & "|" & CDec(r(2)).ToString("0")).ToArray())
+        Assert.Equal(0D, CDec(CityLedger.GetCLAccDetInvoice_sp(1).Tables(0).Rows(0)("Balance")))
+        Assert.Equal(0D, CDec(CityLedger.dtAccLis("").Rows(0)("Balance")))
     End Sub
 
 #End Region

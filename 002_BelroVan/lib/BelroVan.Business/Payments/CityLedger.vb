@@ -46,9 +46,23 @@ Public Class CityLedger
         Return DS(GetCityledgerByCLID(iCLID))
     End Function
 
-    ''' <summary>The account with its country (CityLedger) and the tax exemptions of its country (RevTaxValue).</summary>
+    ''' <summary>
+    ''' The account (CityLedger) in the column order the account screen reads it by position:
+    ''' the account, company and address, the billing address, contact, terms, discount, credit
+    ''' limit, member code, telephone and fax, e-mail, billing, rate override and private rates,
+    ''' tax status, status, who may book, remarks, e-mail invoices, language, the fixed fee
+    ''' exemption, the phone types, the flat tax exemption, tax and VAT numbers, the exemption
+    ''' codes, end of month, document type and split payment; then its country's name and the
+    ''' table's other columns. With the tax exemptions of the account (RevTaxValue).
+    ''' </summary>
     Public Shared Function dsCLHomeCountry(ByVal iCLID As Integer) As DataSet
-        Dim dtCL As DataTable = QueryDT("SELECT L.*, ISNULL(C.CountryName, '') AS Country FROM CityLedger L LEFT JOIN Country C ON C.CountryID = L.CountryID WHERE L.CLID = @ID", "CityLedger", P("@ID", iCLID))
+        Dim dtCL As DataTable = QueryDT("SELECT L.CLID, L.CLAcct, L.Company, L.Addr1, L.Addr2, L.City, L.State, L.CountryID, L.Zip, L.BillAddr1, L.BillAddr2, L.BillCity, L.BillState, " &
+                                        "L.BillCountryID, L.BillZip, L.ContactFName, L.ContactLName, L.TermTypeID, L.NetDiscount, L.DiscWithinDays, L.CreditLimit, L.MemberCodeID, L.CountryCode, " &
+                                        "L.AreaCode, L.Telephone, L.TelExt, L.FaxAreaCode, L.Fax, L.FaxExt, L.Email, L.BillAll, L.AllowOverRide, L.OverrideRateWkEnd, L.OverrideRateWkday, " &
+                                        "L.RatePrivate, L.TaxStatus, L.StatusActive, L.AllowedtoBook1, L.AllowedtoBook2, L.AllowedtoBook3, L.Remarks, L.EMailInvoices, L.CLLanguage, " &
+                                        "L.ExemptFixedFee, L.PhoneTypeID1, L.PhoneTypeID2, L.ExemptFlatTax, L.TaxNumber, L.VATNumber, L.RevTaxExemptCodeID, L.SalesTaxExemptCodeID, " &
+                                        "L.EndOfMonth, L.DocType, L.SplitPayment, ISNULL(C.CountryName, '') AS Country, L.PaymentTerms, L.IsEndOfMonth " &
+                                        "FROM CityLedger L LEFT JOIN Country C ON C.CountryID = L.CountryID WHERE L.CLID = @ID", "CityLedger", P("@ID", iCLID))
         Dim dtTax As DataTable = QueryDT("SELECT * FROM RevTaxValue WHERE CLID = @ID", "RevTaxValue", P("@ID", iCLID))
         Return DS(dtCL, dtTax)
     End Function
@@ -386,11 +400,11 @@ Public Class CityLedger
 
     ''' <summary>
     ''' The invoices of an account and what one payment applied to each (CLInvoices_summary) in the
-    ''' payment screen's order: date, invoice, clerk, amount, payments, balance, the Apply tick,
+    ''' payment screen's order: account, date, invoice, clerk, amount, payments, balance, the Apply tick,
     ''' the amount applied, invoice. Invoices paid in full by other payments are left out.
     ''' </summary>
     Public Shared Function GetCLPaymentsDetail_forPayGrd(ByVal iCLID As Integer, ByVal iPaymentID As Integer) As DataSet
-        Return DS(QueryDT("SELECT Y.InvoiceDate, Y.InvoiceNumber, Y.Clerk, Y.InvoiceAmt, Y.Payments, Y.InvoiceAmt + Y.Payments AS Balance, CASE WHEN Y.Applied <> 0 THEN 1 ELSE 0 END AS Apply, " &
+        Return DS(QueryDT("SELECT Y.CLID, Y.InvoiceDate, Y.InvoiceNumber, Y.Clerk, Y.InvoiceAmt, Y.Payments, Y.InvoiceAmt + Y.Payments AS Balance, CASE WHEN Y.Applied <> 0 THEN 1 ELSE 0 END AS Apply, " &
                           "Y.Applied AS AmountApplied, Y.CLInvoiceID FROM (SELECT X.*, (SELECT ISNULL(SUM(D.Amount), 0) FROM CLPayDis D WHERE D.CLInvoiceID = X.CLInvoiceID AND D.CLPaymentID = @P) AS Applied " &
                           "FROM (" & INVOICE_SQL & " WHERE I.CLID = @ID) X) Y WHERE Y.InvoiceAmt + Y.Payments <> 0 OR Y.Applied <> 0 ORDER BY Y.InvoiceDate, Y.CLInvoiceID",
                           "CLInvoices_summary", P("@ID", iCLID), P("@P", iPaymentID)))
