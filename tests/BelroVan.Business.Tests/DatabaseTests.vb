@@ -58,7 +58,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub SecurityLogAndLoginTakeValuesAsParameters()
-        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, StatusActive) VALUES (5, 'o''neil', 'pw', 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, StatusActive) VALUES (5, 'o''neil', '" & Crypto2011.EncryptPassword("pw") & "', 1)")
         Assert.Equal(1, Utility.GetEmpByLogin("o'neil", "pw").Rows.Count)
         Assert.Equal(0, Utility.GetEmpByLogin("o'neil", "' OR '1'='1").Rows.Count)
 

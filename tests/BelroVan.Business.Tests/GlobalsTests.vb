@@ -94,7 +94,8 @@ Public Class GlobalsTests
     ''' </summary>
     <Fact>
     Public Sub SignInSwitchesToTheEmployeesLanguage()
-        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, StatusActive, LanguagePrefID) VALUES (7, 'maria', 'pw', 1, 2), (8, 'old', 'pw', 0, 1)")
+        Dim sPw As String = Crypto2011.EncryptPassword("pw")
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, StatusActive, LanguagePrefID) VALUES (7, 'maria', '" & sPw & "', 1, 2), (8, 'old', '" & sPw & "', 0, 1)")
         SQLServer.ExecSQL("INSERT INTO Translation (LanguageID, Phrase, TranslatedText) VALUES (2, 'Cancel', 'Cancelar'), (2, 'Password invalid, Please Re-Enter!', 'Contraseña inválida'), (2, 'sRep_MANAGEMENT', 'GERENCIA')")
         Using frm As New SignInForm
             Translate.TranslateForm(frm)

@@ -133,10 +133,15 @@ Partial Public Module Utility
 #End Region
 
 #Region "Security"
-    ''' <summary>The employee whose login name and password match (no row when none does).</summary>
+    ''' <summary>
+    ''' The employee whose login name and password, as typed, match (no row when none does). The
+    ''' security screen stores a password as Crypto2011.EncryptPassword gives it; an employee
+    ''' without one keeps '' and signs in with an empty password.
+    ''' </summary>
     Public Function GetEmpByLogin(ByVal sLogin As String, ByVal sPassword As String) As DataTable
         Dim sSQL As String = "SELECT * FROM SecEmployee WHERE EmpLogIn = @EmpLogIn AND Password = @Password"
-        Dim p() As SqlClient.SqlParameter = {New SqlClient.SqlParameter("@EmpLogIn", sLogin), New SqlClient.SqlParameter("@Password", sPassword)}
+        Dim sStored As String = If(sPassword = "", "", Crypto2011.EncryptPassword(sPassword))
+        Dim p() As SqlClient.SqlParameter = {New SqlClient.SqlParameter("@EmpLogIn", sLogin), New SqlClient.SqlParameter("@Password", sStored)}
         Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(sSQL, p, "SecEmployee")
     End Function
 

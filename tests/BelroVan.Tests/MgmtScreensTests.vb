@@ -1,0 +1,193 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' The sales and marketing, management, revenue management and point of sale screens, opened from
+''' their module windows on a new database after the program's own start-up steps (its container,
+''' database and the sign-in of ADMIN), as a user works them: values typed into the screens'
+''' controls, their buttons and handlers run, and what they save read back.
+''' </summary>
+<Collection("Database")>
+Public Class MgmtScreensTests
+    Implements IDisposable
+
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+    Private ReadOnly mFolder As String
+    Private ReadOnly mMain As frmMain
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvmgmt" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", Flags).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+        VM_Date.VM_InitDates()
+        mMain = New frmMain
+        SignIn(1)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+#Region "Helpers"
+    ''' <summary>The main window's sign-in of an employee: VM_EmpLogIn from the record and the rights.</summary>
+    Private Sub SignIn(ByVal iEmployeeID As Integer)
+        Run(mMain, "SignIn", iEmployeeID)
+    End Sub
+
+    Private Shared Function Run(ByVal o As Object, ByVal sMethod As String, ByVal ParamArray args() As Object) As Object
+        Dim t As Type = If(TypeOf o Is Type, CType(o, Type), o.GetType())
+        Return t.GetMethods(Flags).First(Function(m) m.Name = sMethod AndAlso m.GetParameters().Length = args.Length).Invoke(If(TypeOf o Is Type, Nothing, o), args)
+    End Function
+
+    Private Shared Function Field(ByVal o As Object, ByVal sName As String) As Object
+        Dim t As Type = o.GetType()
+        While t.GetField(sName, Flags) Is Nothing
+            t = t.BaseType
+        End While
+        Return t.GetField(sName, Flags).GetValue(o)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal c As Control, ByVal sName As String) As T
+        Return CType(c.Controls.Find(sName, True).First(), T)
+    End Function
+
+    ''' <summary>A module window, opened as the main window opens it (LastOption -1: its first screen).</summary>
+    Private Function OpenModule(Of T As {Form, New})() As T
+        Dim frm As New T
+        Find(Of Label)(frm, "lblUser").Text = VM_EmpLogIn.EmpLogIn
+        Find(Of Label)(frm, "lblCS").Text = "Client"
+        CObj(frm).LastOption = -1
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>The screen of a menu value of a module window (its ScreenSettings), as its menu picture opens it.</summary>
+    Private Shared Function OpenScreen(Of T As Form)(ByVal frmModule As Form, ByVal sValue As String) As T
+        Dim sParts() As String = sValue.Split("."c)
+        Dim eValue As Object = [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+" & sParts(0)), sParts(1))
+        Run(frmModule, If(TypeOf frmModule Is frmAccounting, "ScrSettings", "ScreenSettings"), eValue)
+        Application.DoEvents()
+        Return frmModule.MdiChildren.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>
+    ''' Runs an action while a timer answers the dialogs it opens: a message box with the first of
+    ''' its buttons named in sButtons (else its first), another dialog with oOther. Returns the texts
+    ''' of the message boxes and the names of the other dialogs, in order.
+    ''' </summary>
+    Private Shared Function Answering(ByVal oAction As Action, Optional ByVal oOther As Action(Of Form) = Nothing, Optional ByVal sButtons As String = "OK") As List(Of String)
+        Dim seen As New List(Of String)
+        Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim busy As New HashSet(Of Form)
+        Dim tmr As New Timer With {.Interval = 150}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal AndAlso Not before.Contains(x) AndAlso Not busy.Contains(x)).ToList()
+                                     Dim oText As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
+                                     If oText IsNot Nothing Then
+                                         before.Add(f)
+                                         seen.Add(CStr(oText.GetValue(f)))
+                                         Dim buttons = AllButtons(f)
+                                         Dim b As Button = buttons.FirstOrDefault(Function(x) sButtons.Split(","c).Contains(x.Text.Replace("&", "")))
+                                         If b Is Nothing Then b = buttons.First()
+                                         b.PerformClick()
+                                     Else
+                                         seen.Add(f.GetType().Name)
+                                         busy.Add(f)
+                                         ' Answered after this tick, so that the message boxes the answer opens are answered too.
+                                         f.BeginInvoke(Sub()
+                                                           Try
+                                                               If oOther IsNot Nothing Then oOther(f) Else f.Close()
+                                                           Finally
+                                                               busy.Remove(f)
+                                                           End Try
+                                                       End Sub)
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            oAction()
+            Application.DoEvents()
+        Finally
+            tmr.Stop()
+        End Try
+        Return seen
+    End Function
+
+    Private Shared Function AllButtons(ByVal c As Control) As List(Of Button)
+        Dim l As New List(Of Button)
+        For Each x As Control In c.Controls
+            If TypeOf x Is Button Then l.Add(CType(x, Button))
+            l.AddRange(AllButtons(x))
+        Next
+        Return l
+    End Function
+
+    Private Shared Function Scalar(ByVal sSQL As String) As Object
+        Return SQLServer.ExecSQLReturnDT(sSQL).Rows(0)(0)
+    End Function
+#End Region
+
+#Region "Management"
+    ''' <summary>
+    ''' Security: a new employee is added, given the sales and marketing area and a password (the
+    ''' screen first refuses one without a digit), and signs in with it through the sign-in dialog,
+    ''' getting that area and not management.
+    ''' </summary>
+    <Fact>
+    Public Sub SecurityAddsAnEmployeeWithRightsAndAPasswordHeSignsInWith()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmAdmSec = OpenScreen(Of frmAdmSec)(frmModule, "Management.Security")
+        Dim dtEmployees As DataTable = Field(frm, "m_dtEmployees")
+        Dim dr As DataRow = dtEmployees.NewRow()
+        dr("EmpLogIn") = "JDOE" : dr("FirstName") = "Jane" : dr("LastName") = "Doe"
+        dtEmployees.Rows.Add(dr)
+        Run(frm, "grdEmployee_AfterInsert", frm, EventArgs.Empty)
+        Dim iEmployeeID As Integer = CInt(Scalar("SELECT EmployeeID FROM SecEmployee WHERE EmpLogIn = 'JDOE'"))
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdEmployee")
+        Assert.Equal(iEmployeeID, CInt(grd.Columns(0).Value))
+
+        Find(Of CheckBox)(frm, "cbSAM").Checked = True
+        Find(Of CheckBox)(frm, "cbSAM_GP").Checked = True
+        ' The password: double-click on its column opens the password dialog.
+        Dim sPasswords As New Queue(Of String)({"abcdefg", "abc1234"})
+        grd.Col = 2
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdEmployee_DoubleClick", grd, EventArgs.Empty),
+                                               Sub(f)
+                                                   Dim sPw As String = sPasswords.Dequeue()
+                                                   Find(Of TextBox)(f, "txtUsr").Text = sPw
+                                                   Find(Of TextBox)(f, "txtPwd").Text = sPw
+                                                   Run(f, "pbOK_Click", Nothing, Nothing)
+                                               End Sub)
+        Assert.Equal({"frmIsSupervisor", "Invalid password! Password must be at least 7 alphanumeric characters and can not be one of 4 passwords used in the past.", "frmIsSupervisor"}, seen)
+        frmModule.Close()
+        frmModule.Dispose()
+
+        Assert.Equal(Crypto2011.EncryptPassword("abc1234"), Scalar("SELECT Password FROM SecEmployee WHERE EmpLogIn = 'JDOE'"))
+        Using frmLogIn As New AutoLogOff
+            frmLogIn.Show()
+            Find(Of TextBox)(frmLogIn, "txtUserName").Text = "JDOE"
+            Find(Of TextBox)(frmLogIn, "txtPassword").Text = "abc1234"
+            Run(frmLogIn, "cmdOK_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(iEmployeeID, frmLogIn.EmpID)
+        End Using
+        SignIn(iEmployeeID)
+        Assert.True(VM_EmpLogIn.AccessSAM)
+        Assert.True(VM_EmpLogIn.AccessSAM_GUESTPROFILER)
+        Assert.False(VM_EmpLogIn.AccessMGT)
+    End Sub
+#End Region
+
+End Class
