@@ -140,6 +140,59 @@ Public Class MgmtScreensTests
     End Function
 #End Region
 
+#Region "Sales and marketing"
+    ''' <summary>A new source (company code): refused without the company's name, saved with it.</summary>
+    <Fact>
+    Public Sub SourceIsRefusedWithoutItsCompanyNameAndSavedWithIt()
+        Dim frm As frmSAMSource = OpenScreen(Of frmSAMSource)(OpenModule(Of frmSalesMarket)(), "SAM.Source")
+        frm.GetType().GetField("m_bFormHasFocus", Flags).SetValue(frm, True)
+        Run(frm, "pbNew_Delete_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtSource").Text = "ACME"
+        Find(Of RadioButton)(frm, "rdoOverrideNo").Checked = True
+        Find(Of ComboBox)(frm, "cboRatPrivate").Text = "No"
+        Find(Of ComboBox)(frm, "cboTax").SelectedValue = 0
+        Assert.Equal({"Company name must not be blank"}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtCompany").Text = "Acme Travel Corp"
+        Find(Of TextBox)(frm, "txtCity").Text = "Austin"
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Assert.Equal("Acme Travel Corp", Scalar("SELECT CompanyName FROM SalesSourceCode WHERE SourceCode = 'ACME'"))
+        Assert.Equal("Austin", Scalar("SELECT City FROM SalesSourceCode WHERE SourceCode = 'ACME'"))
+    End Sub
+
+    ''' <summary>A new travel agent: refused without the agency's name, saved with it and its commission.</summary>
+    <Fact>
+    Public Sub TravelAgentIsRefusedWithoutItsAgencyAndSavedWithIt()
+        Dim frm As frmSAMTraAgt = OpenScreen(Of frmSAMTraAgt)(OpenModule(Of frmSalesMarket)(), "SAM.TravelAgent")
+        Run(frm, "pbNew_Delete_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtIATA").Text = "12345678"
+        Find(Of TextBox)(frm, "txtAddr1").Text = "1 Main St"
+        Find(Of TextBox)(frm, "txtCommission").Text = "10"
+        Find(Of TextBox)(frm, "txtAreaCode").Text = "512"
+        Find(Of TextBox)(frm, "txtPhone").Text = "5550100"
+        Assert.Equal({"Agency name must not be blank"}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtAgency").Text = "Sunny Trips"
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT AgencyName, Commission FROM TravelAgent WHERE IATA = '12345678'")
+        Assert.Equal("Sunny Trips", dt.Rows(0)("AgencyName"))
+        Assert.Equal(10D, CDec(dt.Rows(0)("Commission")))
+    End Sub
+
+    ''' <summary>A company (city ledger account): its phone may not be cleared; its address is changed.</summary>
+    <Fact>
+    Public Sub CompanyKeepsItsPhoneAndTakesANewAddress()
+        SQLServer.ExecSQL("INSERT INTO CityLedger (CLID, CLAcct, Company, Addr1, AreaCode, Telephone, PaymentTerms, StatusActive) VALUES (7, 'C100', 'Globex', '5 Elm St', '512', '5550199', 1, 1)")
+        Dim frm As frmSAMCitLed = OpenScreen(Of frmSAMCitLed)(OpenModule(Of frmSalesMarket)(), "SAM.CityLedger")
+        Find(Of ComboBox)(frm, "cboAccount").SelectedValue = 7
+        Assert.Equal("Globex", Find(Of TextBox)(frm, "txtCompany").Text)
+        Find(Of TextBox)(frm, "txtPhone").Text = ""
+        Assert.Contains("Phone # must not be blank", Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtPhone").Text = "5550199"
+        Find(Of TextBox)(frm, "txtAddress1").Text = "9 Oak Ave"
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Assert.Equal("9 Oak Ave", Scalar("SELECT Addr1 FROM CityLedger WHERE CLID = 7"))
+    End Sub
+#End Region
+
 #Region "Management"
     ''' <summary>
     ''' Security: a new employee is added, given the sales and marketing area and a password (the

@@ -1697,7 +1697,7 @@ CREATE TABLE IF NOT EXISTS SalesSourceCode (
     SourceCodeID INTEGER PRIMARY KEY,
     SourceCode nvarchar(20) NOT NULL DEFAULT '',
     Description nvarchar(100) NULL,
-    SourceCategoryID int NULL,
+    CategoryCodeID int NULL,
     TaxStatus int NULL,
     ContactFName nvarchar(50) NULL,
     ContactLName nvarchar(50) NULL
@@ -4133,7 +4133,7 @@ SELECT GroupAllocationID AS GroupID, GroupName, ArrivalDate, DepartureDate, ResS
 
 -- Sales: sources, market segments, referrals, reasons for stay, discount codes.
 CREATE VIEW vw_VM_GenSalesSource AS
-SELECT SourceCodeID, SourceCode, CompanyName, Description, SourceActive, SourceCategoryID FROM SalesSourceCode;
+SELECT SourceCodeID, SourceCode, CompanyName, Description, SourceActive, CategoryCodeID FROM SalesSourceCode;
 CREATE VIEW vw_VM_GetSourceCode AS
 SELECT SourceCodeID, SourceCode, CompanyName FROM SalesSourceCode WHERE SourceActive = 1;
 CREATE VIEW vw_VM_GetSourceCompany AS
@@ -4351,7 +4351,7 @@ SELECT SC.SourceCode, SCC.Code, SC.CompanyName,
        (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID AND S.ThisYear = 1) AS Nights,
        (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID) AS TotalRev,
        (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID) AS TotalNights
-FROM SalesSourceCode SC LEFT JOIN SalesSourceCategoryCode SCC ON SCC.ID = SC.SourceCategoryID
+FROM SalesSourceCode SC LEFT JOIN SalesSourceCategoryCode SCC ON SCC.ID = SC.CategoryCodeID
 LEFT JOIN SalesMarketSegment MS ON MS.MarketSegID = SC.MarketSegmentID LEFT JOIN SalesReferralCode RF ON RF.ReferralCodeID = SC.ReferralCodeID
 LEFT JOIN DiscountCode DC ON DC.DiscountCodeID = SC.DiscountCodeWkDayID LEFT JOIN Country CN ON CN.CountryID = SC.CountryID
 LEFT JOIN Reservation L ON L.ResID = (SELECT MAX(X.ResID) FROM Reservation X WHERE X.SourceCodeID = SC.SourceCodeID);
@@ -4696,3 +4696,11 @@ ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;
 ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
 
+ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID2 int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN TaxNumber nvarchar(30) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN VATNumber nvarchar(30) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;

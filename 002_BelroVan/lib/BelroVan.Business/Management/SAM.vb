@@ -51,7 +51,7 @@ Public NotInheritable Class SAM
 
     ''' <summary>The number of source codes in a source category.</summary>
     Public Shared Function SalesSourceCategoryUsage(ByVal sSourceCategoryID As String) As Integer
-        Return Management.Count("SELECT COUNT(*) FROM [SalesSourceCode] WHERE SourceCategoryID = @ID", P("@ID", CInt(sSourceCategoryID)))
+        Return Management.Count("SELECT COUNT(*) FROM [SalesSourceCode] WHERE CategoryCodeID = @ID", P("@ID", CInt(sSourceCategoryID)))
     End Function
 
     ''' <summary>

@@ -168,8 +168,8 @@ Partial Friend NotInheritable Class DatabaseObjects
     ''' </summary>
     Private Shared Function GetSourceList(ByVal db As SQLServerDatabase, ByVal a As DbObjectArgs) As Object
         Dim dt As DataTable = WithPhone(Query(db, "SELECT S.SourceCodeID, S.SourceCode, K.Code AS Category, S.CompanyName, S.ContactFName, S.ContactLName, S.State, " &
-                                              "S.AreaCode, S.Telephone, S.Email FROM SalesSourceCode S LEFT JOIN SalesSourceCategoryCode K ON K.ID = S.SourceCategoryID " &
-                                              "WHERE (@Start = '' OR S.SourceCode >= @Start) AND (@End = '' OR S.SourceCode <= @End) AND (@Cat = 0 OR S.SourceCategoryID = @Cat) " &
+                                              "S.AreaCode, S.Telephone, S.Email FROM SalesSourceCode S LEFT JOIN SalesSourceCategoryCode K ON K.ID = S.CategoryCodeID " &
+                                              "WHERE (@Start = '' OR S.SourceCode >= @Start) AND (@End = '' OR S.SourceCode <= @End) AND (@Cat = 0 OR S.CategoryCodeID = @Cat) " &
                                               "ORDER BY S.SourceCode", "SalesSourceTotal",
                                               P("@Start", a.Text("@SourceCodeStart").Trim()), P("@End", a.Text("@SourceCodeEnd").Trim()), P("@Cat", a.Int("@CategoryID"))))
         Dim col As DataColumn = dt.Columns.Add("Contact", GetType(String))
