@@ -191,6 +191,31 @@ Public Class MgmtScreensTests
         Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
         Assert.Equal("9 Oak Ave", Scalar("SELECT Addr1 FROM CityLedger WHERE CLID = 7"))
     End Sub
+    ''' <summary>
+    ''' The history merge, opened from its picture of the sales and marketing window: it lists the
+    ''' guest entered twice with the same name and address, and merges the two into the first one,
+    ''' which then holds the second one's reservation.
+    ''' </summary>
+    <Fact>
+    Public Sub HistoryMergeJoinsAGuestEnteredTwice()
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, Addr1, City) VALUES (1, 'Smith', 'John', '1 Elm', 'Austin'), (2, 'Smith', 'John', '1 Elm', 'Austin'), (3, 'Smith', 'Anna', '1 Elm', 'Austin')")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, ResStatusID, ArrivalDate, DepartureDate) VALUES (10, 2, 3, '2026-12-20', '2026-12-22')")
+        Dim frmModule As frmSalesMarket = OpenModule(Of frmSalesMarket)()
+        Dim iListed As Integer
+        Dim seen As List(Of String) = Answering(Sub() Run(frmModule, "pbHistoryMerge_Click", frmModule, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtLastName").Text = "Smi"
+                                                   Run(f, "btnGueDue_Click", f, EventArgs.Empty)
+                                                   iListed = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdGuest").DataSource, DataTable).Rows.Count
+                                                   Run(f, "btnProcess_Click", f, EventArgs.Empty)
+                                                   f.Close()
+                                               End Sub)
+        Assert.Equal("frmLU_HistoryMerge", seen(0))
+        Assert.Equal(1, iListed)
+        Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM GuestHistory WHERE LastName = 'Smith'")))
+        Assert.Equal(1, CInt(Scalar("SELECT GuestHistoryID FROM Reservation WHERE ResID = 10")))
+    End Sub
+
 #End Region
 
 #Region "Management"

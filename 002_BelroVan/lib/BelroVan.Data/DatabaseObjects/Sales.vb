@@ -25,6 +25,7 @@ Partial Friend NotInheritable Class DatabaseObjects
         lst.Add(New DbObject("usp_VM_GetTravelAgentCount", {"@AgentID", "@Total"}, AddressOf GetTravelAgentCount))
         lst.Add(New DbObject("usp_VM_GetRoomTotalsYTD", {"@SourceCodeID", "@AcctPeriod"}, AddressOf GetRoomTotalsYTD))
         lst.Add(New DbObject("usp_VM_GetTravelAgentTotalsYTD", {"@AgentID", "@AcctPeriod"}, AddressOf GetTravelAgentTotalsYTD))
+        lst.Add(New DbObject("stp_MainDoubleEntry", {"@Param", "@LastNameLike"}, AddressOf MainDoubleEntry))
     End Sub
 
     ''' <summary>
