@@ -1701,7 +1701,7 @@ CREATE TABLE IF NOT EXISTS SalesSourceCode (
     SourceCodeID INTEGER PRIMARY KEY,
     SourceCode nvarchar(20) NOT NULL DEFAULT '',
     Description nvarchar(100) NULL,
-    SourceCategoryID int NULL,
+    CategoryCodeID int NULL,
     TaxStatus int NULL,
     ContactFName nvarchar(50) NULL,
     ContactLName nvarchar(50) NULL
@@ -4137,7 +4137,7 @@ SELECT GroupAllocationID AS GroupID, GroupName, ArrivalDate, DepartureDate, ResS
 
 -- Sales: sources, market segments, referrals, reasons for stay, discount codes.
 CREATE VIEW vw_VM_GenSalesSource AS
-SELECT SourceCodeID, SourceCode, CompanyName, Description, SourceActive, SourceCategoryID FROM SalesSourceCode;
+SELECT SourceCodeID, SourceCode, CompanyName, Description, SourceActive, CategoryCodeID FROM SalesSourceCode;
 CREATE VIEW vw_VM_GetSourceCode AS
 SELECT SourceCodeID, SourceCode, CompanyName FROM SalesSourceCode WHERE SourceActive = 1;
 CREATE VIEW vw_VM_GetSourceCompany AS
@@ -4360,7 +4360,7 @@ SELECT SC.SourceCode, SCC.Code, SC.CompanyName,
        (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID AND S.ThisYear = 1) AS Nights,
        (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID) AS TotalRev,
        (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.SourceCodeID = SC.SourceCodeID) AS TotalNights
-FROM SalesSourceCode SC LEFT JOIN SalesSourceCategoryCode SCC ON SCC.ID = SC.SourceCategoryID
+FROM SalesSourceCode SC LEFT JOIN SalesSourceCategoryCode SCC ON SCC.ID = SC.CategoryCodeID
 LEFT JOIN SalesMarketSegment MS ON MS.MarketSegID = SC.MarketSegmentID LEFT JOIN SalesReferralCode RF ON RF.ReferralCodeID = SC.ReferralCodeID
 LEFT JOIN DiscountCode DC ON DC.DiscountCodeID = SC.DiscountCodeWkDayID LEFT JOIN Country CN ON CN.CountryID = SC.CountryID
 LEFT JOIN Reservation L ON L.ResID = (SELECT MAX(X.ResID) FROM Reservation X WHERE X.SourceCodeID = SC.SourceCodeID);
@@ -4767,18 +4767,13 @@ UPDATE SystemParam SET MCI_Cutoff = '10:00 am' WHERE MCI_Cutoff IS NULL;
 -- An employee's cell phone and its carrier's text-message domain (SMSDomains), and the alerts texted to it (the security screen).
 -- A report heading's code and text (the accounting set-up; categoryType is its letter: O operator cash drop, G guest
 -- ledger, C city ledger), and the rate seasons' monthly period (calendar months, or MonthlyNumDays days).
--- The accounting set-up keeps 13 accounting periods (its grid writes back 13 rows): after the first, the months that follow.
-INSERT OR IGNORE INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
-    (2, date('now', 'localtime', 'start of month', '+1 month'), date('now', 'localtime', 'start of month', '+2 month', '-1 day')),
-    (3, date('now', 'localtime', 'start of month', '+2 month'), date('now', 'localtime', 'start of month', '+3 month', '-1 day')),
-    (4, date('now', 'localtime', 'start of month', '+3 month'), date('now', 'localtime', 'start of month', '+4 month', '-1 day')),
-    (5, date('now', 'localtime', 'start of month', '+4 month'), date('now', 'localtime', 'start of month', '+5 month', '-1 day')),
-    (6, date('now', 'localtime', 'start of month', '+5 month'), date('now', 'localtime', 'start of month', '+6 month', '-1 day')),
-    (7, date('now', 'localtime', 'start of month', '+6 month'), date('now', 'localtime', 'start of month', '+7 month', '-1 day')),
-    (8, date('now', 'localtime', 'start of month', '+7 month'), date('now', 'localtime', 'start of month', '+8 month', '-1 day')),
-    (9, date('now', 'localtime', 'start of month', '+8 month'), date('now', 'localtime', 'start of month', '+9 month', '-1 day')),
-    (10, date('now', 'localtime', 'start of month', '+9 month'), date('now', 'localtime', 'start of month', '+10 month', '-1 day')),
-    (11, date('now', 'localtime', 'start of month', '+10 month'), date('now', 'localtime', 'start of month', '+11 month', '-1 day')),
-    (12, date('now', 'localtime', 'start of month', '+11 month'), date('now', 'localtime', 'start of month', '+12 month', '-1 day')),
-    (13, date('now', 'localtime', 'start of month', '+12 month'), date('now', 'localtime', 'start of month', '+13 month', '-1 day'));
 -- A house account's code, which its lists show before the description (the point of sale and room set-ups).
+
+ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID2 int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN TaxNumber nvarchar(30) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN VATNumber nvarchar(30) NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
+ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
