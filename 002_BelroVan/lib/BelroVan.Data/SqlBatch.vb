@@ -480,28 +480,14 @@ Friend NotInheritable Class SqlBatch
 
     Private Shared ReadOnly ChangingStatements As New HashSet(Of String) From {"INSERT", "UPDATE", "DELETE", "REPLACE", "MERGE"}
 
-    ''' <summary>
-    ''' SQL Server's whole numbers are int (an IDENTITY key, COUNT, SUM of int), where SQLite gives
-    ''' 64-bit numbers: the columns a fill of a new table added that hold 64-bit numbers become Integer columns
-    ''' when every value fits, so that a key compares equal to the same key read from an int column.
-    ''' </summary>
-    Private Shared Sub IntColumns(ByVal dt As DataTable, ByVal lstBefore As List(Of String))
-        For Each c As DataColumn In dt.Columns.Cast(Of DataColumn)().ToList()
-            If c.DataType IsNot GetType(Long) OrElse lstBefore.Contains(c.ColumnName) OrElse dt.PrimaryKey.Contains(c) OrElse
-               Not dt.Rows.Cast(Of DataRow)().All(Function(r) r.IsNull(c) OrElse (CLng(r(c)) >= Integer.MinValue AndAlso CLng(r(c)) <= Integer.MaxValue)) Then Continue For
-            Dim sName As String = c.ColumnName
-            Dim iOrdinal As Integer = c.Ordinal
-            Dim colInt As New DataColumn(sName & "~int", GetType(Integer))
-            dt.Columns.Add(colInt)
-            For Each r As DataRow In dt.Rows
-                r(colInt) = r(c)
-            Next
-            dt.Columns.Remove(c)
-            colInt.ColumnName = sName
-            colInt.SetOrdinal(iOrdinal)
-        Next
-        dt.AcceptChanges()
-    End Sub
+    ''' <summary>The SQL Server type of a variable of the batch: its declared type, else its value's.</summary>
+    Private Function VariableType(ByVal sName As String) As String
+        Dim sType As String = Nothing
+        If mTypes.TryGetValue(sName, sType) Then Return SqlServerTypes.Normal(sType)
+        Dim v As Object = Nothing
+        If mVars.TryGetValue(sName, v) Then Return SqlServerTypes.TypeOfValue(v)
+        Return Nothing
+    End Function
 
     ''' <summary>Runs one statement; the first result of the batch is kept for the caller.</summary>
     Private Sub RunSql(ByVal s As List(Of SqlToken), ByVal g As List(Of SqlToken))
@@ -510,15 +496,13 @@ Friend NotInheritable Class SqlBatch
         Dim bQuery As Boolean = first = "SELECT" OrElse first = "VALUES" OrElse first = "PRAGMA" OrElse (first = "WITH" AndAlso WordOf(g, 0) = "WITH" AndAlso Not g.Exists(Function(t) ChangingStatements.Contains(t.Word)))
         Using oCmd As SqliteCommand = Command(sText)
             If bQuery AndAlso Not mHasResult AndAlso mMode <> RunMode.NonQuery Then
+                ' The columns in the types SQL Server's provider gives them (SqlServerTypes).
+                Dim r As SqlServerTypes.Result = SqlServerTypes.Read(oCmd, mMode = RunMode.Scalar)
+                Dim infer As Func(Of Integer, String()) = Function(n) SqlServerTypes.Infer(sText, n, mConn, mTrans, AddressOf VariableType)
                 If mMode = RunMode.Table Then
-                    Dim lstBefore As New List(Of String)(mResult.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
-                    Dim iRowsBefore As Integer = mResult.Rows.Count
-                    Using da As New SqliteDataAdapter(oCmd)
-                        da.Fill(mResult)
-                    End Using
-                    If iRowsBefore = 0 Then IntColumns(mResult, lstBefore)
+                    SqlServerTypes.Fill(r, mResult, infer)
                 Else
-                    mScalar = oCmd.ExecuteScalar()
+                    mScalar = SqlServerTypes.FirstValue(r, infer)
                 End If
                 mHasResult = True
             Else

@@ -716,7 +716,7 @@ Friend NotInheritable Class SqlDialect
 #End Region
 
 #Region "Expressions"
-    Private Shared ReadOnly Keywords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+    Friend Shared ReadOnly Keywords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
         "SELECT", "FROM", "WHERE", "AND", "OR", "NOT", "AS", "ON", "JOIN", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "FULL",
         "GROUP", "ORDER", "BY", "HAVING", "UNION", "ALL", "EXCEPT", "INTERSECT", "WHEN", "THEN", "ELSE", "END", "IS", "IN",
         "LIKE", "BETWEEN", "ESCAPE", "SET", "VALUES", "INTO", "TOP", "DISTINCT", "UPDATE", "DELETE", "INSERT", "ASC", "DESC",
