@@ -45,6 +45,11 @@ Public Class ResultTypesTests
             Assert.Equal(GetType(Decimal), dtTransLog.Columns("PostingAmount").DataType)
             Assert.Equal(GetType(Date), dtTransLog.Columns("PostedDate").DataType)
             Assert.Equal(GetType(Boolean), dtTransLog.Columns("IsDebit").DataType)
+            ' The folio's grid reads the postings by position (Setup_grdCharges, EditAccountCode).
+            Assert.Equal({"PostedDate", "PostedByID", "AcctCodeID", "Description", "Reference", "PostingAmount", "OverrideAmt"},
+                         Enumerable.Range(2, 7).Select(Function(i) dtTransLog.Columns(i).ColumnName).ToArray())
+            Assert.Equal({"OverrideDate", "OverrideBy", "TransferSubFolioID", "Void"}, Enumerable.Range(11, 4).Select(Function(i) dtTransLog.Columns(i).ColumnName).ToArray())
+            Assert.True(dtTransLog.Columns.Count > 30)
         Next
     End Sub
 

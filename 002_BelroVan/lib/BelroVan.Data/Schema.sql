@@ -4169,11 +4169,17 @@ LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room M
 LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = R.RoomTypeID
 WHERE R.ResStatusID <> 5;
 
--- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog), a posting's
+-- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog; its grid reads
+-- the columns by position: the keys, date, clerk, code, description, reference, amount, override amount, the parent and
+-- reversed postings, override date and clerk, the folio it came from, void, then the rest), a posting's
 -- taxes, and the advance deposits of a reservation and of a group (payments made on it before the arrival; a deposit is a
 -- payment, a refund gives it back), by position: date, time, status, folio, code, amount, account, description.
 CREATE VIEW vw_VM_UpdCashTransLog AS
-SELECT T.*, C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
+SELECT T.CashTransLogID, T.ResSubFolioID, T.PostedDate, T.PostedByID, T.AcctCodeID, T.Description, T.Reference, T.PostingAmount,
+       T.OverrideAmt, T.ParentTransLogID, T.OriginalTransLogID, T.OverrideDate, T.OverrideBy, T.TransferSubFolioID, T.Void,
+       T.VoidDate, T.VoidByID, T.VoidReason, T.BillFromTransLogID, T.GroupSubFolioID, T.HouseAcctID, T.CityLedgerID, T.CLID,
+       T.CheckNumber, T.CLInvoiceID, T.AutoPostType,
+       C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
 FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID;
 CREATE VIEW vw_VM_UpdChildTaxes AS
 SELECT T.* FROM CashieringTransLog T WHERE T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RevTax);
