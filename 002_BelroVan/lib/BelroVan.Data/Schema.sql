@@ -557,6 +557,16 @@ CREATE TABLE Room (
     SortOrder int NULL
 );
 
+-- House accounts (issue 25), in the columns' order of the house account set-up grids: the code, the description,
+-- whether the account is on the guest ledger (else the city ledger) and whether it is in use.
+CREATE TABLE HouseAccount (
+    HouseAcctID INTEGER PRIMARY KEY,
+    HouseAcctCode nvarchar(10) NULL,
+    Description nvarchar(50) NOT NULL DEFAULT '',
+    GuestLedger bit NOT NULL DEFAULT 0,
+    Active bit NOT NULL DEFAULT 1
+);
+
 -- Tables of the program's core that the services above read and write, with the columns they
 -- use (made only when the core schema above has not made them: a fuller definition of one of
 -- them belongs above this block, not after it). Accounting codes: AcctTypeID 1
@@ -1414,20 +1424,22 @@ CREATE TABLE IF NOT EXISTS AcctType (
 INSERT OR IGNORE INTO AcctType (AcctTypeID, Description) VALUES (1, 'Revenue'), (2, 'Payment');
 CREATE TABLE IF NOT EXISTS GLAccount (
     GLAccountID INTEGER PRIMARY KEY,
-    GLAccount nvarchar(30) NOT NULL DEFAULT '',
+    GLAcctNumber nvarchar(20) NULL,
     Description nvarchar(50) NULL,
     ReportCategoryID int NULL,
     ReportSubCategoryID int NULL
 );
+-- The report categories (CategoryType: O operator cash-out, C city ledger and G guest ledger daily detail).
 CREATE TABLE IF NOT EXISTS ReportCategory (
-    ReportCategoryID INTEGER PRIMARY KEY,
-    ReportCategory nvarchar(50) NOT NULL DEFAULT '',
-    categoryType int NULL
+    ReportCatID INTEGER PRIMARY KEY,
+    CategoryCode nvarchar(10) NULL,
+    CategoryType nvarchar(1) NULL,
+    CategoryHeading nvarchar(50) NULL
 );
 CREATE TABLE IF NOT EXISTS ReportSubCategory (
-    ReportSubCategoryID INTEGER PRIMARY KEY,
-    ReportCategoryID int NULL,
-    ReportSubCategory nvarchar(50) NOT NULL DEFAULT ''
+    ReportSubCatID INTEGER PRIMARY KEY,
+    ReportCatID int NULL,
+    SubCatHeading nvarchar(50) NULL
 );
 CREATE TABLE IF NOT EXISTS RevTaxReportOrder (
     RTOrderID INTEGER PRIMARY KEY,
@@ -1456,12 +1468,19 @@ CREATE TABLE IF NOT EXISTS CLModDetail (
     ModifiedByID int NULL
 );
 -- How a room type's rate is split over accounting codes (revenue distribution).
+-- A room type's rate split over accounting codes, in the columns' order of its set-up grid (issue 25): a fixed amount
+-- or a percent, per room or per adult (children included or not), with the tax and service codes charged on it.
 CREATE TABLE IF NOT EXISTS RateDistribution (
-    RateDistributionID INTEGER PRIMARY KEY,
+    RateDistID INTEGER PRIMARY KEY,
     RoomTypeID int NOT NULL,
-    AcctCodeID int NOT NULL,
-    Amount decimal(19,4) NOT NULL DEFAULT 0,
-    IsPercent bit NOT NULL DEFAULT 0
+    AcctCodeID int NULL,
+    FixedAmount decimal(19,4) NULL,
+    [Percent] decimal(9,4) NULL,
+    ChargePerRoom bit NOT NULL DEFAULT 1,
+    ChargePerAdult bit NOT NULL DEFAULT 0,
+    IncludeKids bit NOT NULL DEFAULT 0,
+    TaxAcctCodeID int NULL,
+    ServAcctCodeID int NULL
 );
 CREATE TABLE IF NOT EXISTS DeviceInterfaces (
     DevID INTEGER PRIMARY KEY,
@@ -1492,12 +1511,13 @@ CREATE TABLE IF NOT EXISTS RoomQualifier (
     RoomID int NOT NULL,
     QualifierTypeID int NOT NULL
 );
+-- The seasons, in the columns' order of the season grids (issue 25): start, end, description.
 CREATE TABLE IF NOT EXISTS Season (
     SeasonID INTEGER PRIMARY KEY,
-    Season nvarchar(20) NULL,
-    Description nvarchar(50) NULL,
     StartDate datetime NOT NULL,
     EndDate datetime NOT NULL,
+    Description nvarchar(50) NULL,
+    Season nvarchar(20) NULL,
     WD_ConfirmCodeID int NULL,
     WE_ConfirmCodeID int NULL,
     WD_CXLCodeID int NULL,
@@ -1519,11 +1539,17 @@ CREATE TABLE IF NOT EXISTS SeasonDiscountRate (
     RatePerOne decimal(19,4) NULL, RatePerTwo decimal(19,4) NULL, RatePerThree decimal(19,4) NULL,
     RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL
 );
+-- A season's packages and their parts, in the columns' order of the package set-up grids (issue 25): the package's
+-- code, description, accounting code, nights and the discount code of its room revenue; a part's accounting code, its
+-- amount for 1 (Amount) to 6 persons, a child's and whether it posts separately.
 CREATE TABLE IF NOT EXISTS Package (
     PackageID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     PackageCode nvarchar(10) NOT NULL DEFAULT '',
     Description nvarchar(50) NULL,
+    AcctCodeID int NULL,
+    NumNights int NULL,
+    RevDiscountCodeID int NULL,
     Price decimal(19,4) NOT NULL DEFAULT 0,
     Active bit NOT NULL DEFAULT 1
 );
@@ -1531,8 +1557,15 @@ CREATE TABLE IF NOT EXISTS PackageDetail (
     PackageDetailID INTEGER PRIMARY KEY,
     PackageID int NOT NULL,
     AcctCodeID int NULL,
-    Description nvarchar(50) NULL,
-    Amount decimal(19,4) NOT NULL DEFAULT 0
+    Amount decimal(19,4) NOT NULL DEFAULT 0,
+    Amount2 decimal(19,4) NULL,
+    Amount3 decimal(19,4) NULL,
+    Amount4 decimal(19,4) NULL,
+    Amount5 decimal(19,4) NULL,
+    Amount6 decimal(19,4) NULL,
+    AmountChild decimal(19,4) NULL,
+    PostSeperately bit NOT NULL DEFAULT 0,
+    Description nvarchar(50) NULL
 );
 CREATE TABLE IF NOT EXISTS ReservationPackage (
     ReservationPackageID INTEGER PRIMARY KEY,
@@ -1707,12 +1740,16 @@ CREATE TABLE IF NOT EXISTS tblRevMgmtSetupGeneralSettings (
     Description nvarchar(50) NOT NULL,
     ParamValue nvarchar(100) NULL
 );
+-- The high occupancy alerts, in the columns' order of their set-up grid (issue 25): the days (month and day) and the
+-- occupancy percent of week days and of weekends that raise the alert.
 CREATE TABLE IF NOT EXISTS RevMgmtHighOccAlerts (
     HighOccAlertID INTEGER PRIMARY KEY,
     Description nvarchar(50) NULL,
-    OccPercent decimal(9,2) NULL,
+    RoomTypeID int NULL,
     StartDate nvarchar(10) NULL,
-    EndDate nvarchar(10) NULL
+    EndDate nvarchar(10) NULL,
+    OccPercentWeekday decimal(9,2) NULL,
+    OccPercentWeekend decimal(9,2) NULL
 );
 CREATE TABLE IF NOT EXISTS RevMgmtPacingThresholdAlerts (
     PacingThresholdAlertID INTEGER PRIMARY KEY,
@@ -1724,9 +1761,16 @@ CREATE TABLE IF NOT EXISTS RevMgmtHotels (
     HotelID INTEGER PRIMARY KEY,
     HotelName nvarchar(100) NOT NULL DEFAULT ''
 );
+-- The competitors watched, in the columns' order of their set-up grid (issue 25): the hotel, whether a rate alerts,
+-- the rate offsets from and to, the comparative priority and whether a missing rate alerts.
 CREATE TABLE IF NOT EXISTS RevMgmtSetupCompetitors (
     CompetitorID INTEGER PRIMARY KEY,
     HotelID int NOT NULL,
+    RateAlert int NULL,
+    RateOffsetFrom decimal(19,4) NULL,
+    RateOffsetTo decimal(19,4) NULL,
+    Priority int NULL,
+    RateNAAlert int NULL,
     Monitor bit NOT NULL DEFAULT 1,
     RateLevelID int NULL,
     IncludeInAvg bit NOT NULL DEFAULT 1
@@ -1747,7 +1791,9 @@ CREATE TABLE IF NOT EXISTS RevMgmtRateLevelTiering (
     AllOrOne nvarchar(5) NULL,
     TierLevel int NULL,
     RateLevel1 int NULL, RateLevel2 int NULL, RateLevel3 int NULL, RateLevel4 int NULL, RateLevel5 int NULL,
-    Restriction nvarchar(20) NULL
+    Restriction nvarchar(20) NULL,
+    OOSFromDays int NULL,
+    OOSToDays int NULL
 );
 CREATE TABLE IF NOT EXISTS RateLevel (
     RateLevelID INTEGER PRIMARY KEY,
@@ -1797,21 +1843,50 @@ CREATE TABLE IF NOT EXISTS YieldRateLevelOpenClose (
     IsClose bit NOT NULL DEFAULT 0
 );
 -- The revenue data of each projected day as computed on each report date.
+-- The revenue data of a projected day as the revenue management service reports it on a report date (issue 25: in the
+-- columns' order the revenue details screen reads after its twelve own columns, ProjectedDate first and the alert
+-- messages from the 42nd column): occupancy projected, set by hand and on the books with its rooms, pick-up, revenue,
+-- ADR and RevPAR, last year's and the budget's figures, the competitors' rates, the recommended tier and its rate, how
+-- it was applied, closed to arrival and minimum stay, the rate levels to close and who applied it.
 CREATE TABLE IF NOT EXISTS RevMng_Data (
-    RevMngDataID INTEGER PRIMARY KEY,
-    ReportDate datetime NOT NULL,
     ProjectedDate datetime NOT NULL,
+    ReportDate datetime NOT NULL,
+    RevMngDataID INTEGER PRIMARY KEY,
     ProjectedOcc decimal(9,2) NULL,
     ManualProjectedOcc decimal(9,2) NULL,
+    OnTheBooksOcc decimal(9,2) NULL,
+    RoomsOnTheBooks int NULL,
+    RoomsAvailable int NULL,
+    RoomsOutOfOrder int NULL,
+    GroupRooms int NULL,
+    TransientRooms int NULL,
+    Arrivals int NULL,
+    Departures int NULL,
+    PickUp1Day int NULL,
+    PickUp7Days int NULL,
+    PickUp30Days int NULL,
     RoomRevenue decimal(19,4) NULL,
+    ADR decimal(19,4) NULL,
+    RevPAR decimal(19,4) NULL,
     RackRate decimal(19,4) NULL,
+    LastYearOcc decimal(9,2) NULL,
+    LastYearADR decimal(19,4) NULL,
+    LastYearRevenue decimal(19,4) NULL,
+    BudgetOcc decimal(9,2) NULL,
+    BudgetADR decimal(19,4) NULL,
+    CompetitorRateAvg decimal(19,4) NULL,
+    CompetitorRateMin decimal(19,4) NULL,
+    CompetitorRateMax decimal(19,4) NULL,
     TierLevelRecommendation int NULL,
     NewTier int NULL,
     NewTierRate decimal(19,4) NULL,
-    AppliedType nvarchar(1) NULL,
+    AppliedType nvarchar(1) NULL DEFAULT 'R',
     AppliedStatus int NULL,
+    CTA bit NOT NULL DEFAULT 0,
+    MinLOS int NULL,
     RateLevelsIDClosed1 int NULL, RateLevelsIDClosed2 int NULL, RateLevelsIDClosed3 int NULL,
     RateLevelsIDClosed4 int NULL, RateLevelsIDClosed5 int NULL,
+    EmployeeID int NULL,
     AlertMessage1 nvarchar(100) NULL, AlertMessage2 nvarchar(100) NULL, AlertMessage3 nvarchar(100) NULL,
     AlertMessage4 nvarchar(100) NULL, AlertMessage5 nvarchar(100) NULL
 );
@@ -1828,7 +1903,9 @@ CREATE TABLE IF NOT EXISTS RevMgmtRateTierHistory (
     RateLevelsIDClosed4 int NULL, RateLevelsIDClosed5 int NULL,
     AlertMessage1 nvarchar(100) NULL, AlertMessage2 nvarchar(100) NULL, AlertMessage3 nvarchar(100) NULL,
     AlertMessage4 nvarchar(100) NULL, AlertMessage5 nvarchar(100) NULL,
-    EmployeeID int NULL
+    EmployeeID int NULL,
+    RackRate decimal(19,4) NULL,
+    ManualProjectedOcc decimal(9,2) NULL
 );
 CREATE TABLE IF NOT EXISTS RateTierByDate (
     RateTierByDateID INTEGER PRIMARY KEY,
@@ -3099,7 +3176,6 @@ CREATE TABLE IF NOT EXISTS TW_RateLevel (
     Allocated int NOT NULL DEFAULT 0
 );
 -- A house account on the guest ledger (its folio shows as a guest's).
-ALTER TABLE HouseAccount ADD COLUMN GuestLedger bit NOT NULL DEFAULT 0;
 -- Folio printing (serial numbers, clerk code), the card resettle password and the default travel agent commissions.
 ALTER TABLE SystemParam ADD COLUMN UseSerialNumbers bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN AppendFolioToSerialNumber bit NOT NULL DEFAULT 0;
@@ -4124,7 +4200,7 @@ FROM Room R INNER JOIN Owner O ON O.RoomID = R.RoomID;
 -- Rates: seasons, the room types that have rates in a season (with the offsets a copy starts from), each channel's plan codes.
 CREATE VIEW vw_VM_Seasons AS
 SELECT SeasonID, Season, Description, StartDate, EndDate,
-       Season + ' - ' + ISNULL(Description, '') + ' (' + CONVERT(varchar(10), StartDate, 101) + ' - ' + CONVERT(varchar(10), EndDate, 101) + ')' AS ComboDesc
+       ISNULL(Season, '') + ' - ' + ISNULL(Description, '') + ' (' + CONVERT(varchar(10), StartDate, 101) + ' - ' + CONVERT(varchar(10), EndDate, 101) + ')' AS ComboDesc
 FROM Season;
 CREATE VIEW vw_VM_RoomTypeOfSeason AS
 SELECT DISTINCT S.SeasonID, T.RoomTypeID, T.RoomType, T.Description, 0 AS Weekday_OFFSET, 0 AS Weekend_OFFSET
@@ -4169,17 +4245,16 @@ LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room M
 LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = R.RoomTypeID
 WHERE R.ResStatusID <> 5;
 
--- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog; its grid reads
--- the columns by position: the keys, date, clerk, code, description, reference, amount, override amount, the parent and
--- reversed postings, override date and clerk, the folio it came from, void, then the rest), a posting's
--- taxes, and the advance deposits of a reservation and of a group (payments made on it before the arrival; a deposit is a
--- payment, a refund gives it back), by position: date, time, status, folio, code, amount, account, description.
+-- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog; its grid
+-- reads them by position: the keys, date, clerk, code, description, reference, amount, original amount, two hidden links,
+-- modified, by, from and void), a posting's taxes, and the advance deposits of a reservation and of a group (payments made
+-- on it before the arrival; a deposit is a payment, a refund gives it back), by position: date, time, status, folio, code,
+-- amount, account, description.
 CREATE VIEW vw_VM_UpdCashTransLog AS
 SELECT T.CashTransLogID, T.ResSubFolioID, T.PostedDate, T.PostedByID, T.AcctCodeID, T.Description, T.Reference, T.PostingAmount,
-       T.OverrideAmt, T.ParentTransLogID, T.OriginalTransLogID, T.OverrideDate, T.OverrideBy, T.TransferSubFolioID, T.Void,
-       T.VoidDate, T.VoidByID, T.VoidReason, T.BillFromTransLogID, T.GroupSubFolioID, T.HouseAcctID, T.CityLedgerID, T.CLID,
-       T.CheckNumber, T.CLInvoiceID, T.AutoPostType,
-       C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
+T.OverrideAmt, T.ParentTransLogID, T.OriginalTransLogID, T.OverrideDate, T.OverrideBy, T.TransferSubFolioID, T.Void,
+T.BillFromTransLogID, T.GroupSubFolioID, T.HouseAcctID, T.CityLedgerID, T.VoidDate, T.VoidByID, T.VoidReason, T.CLID, T.CheckNumber,
+T.CLInvoiceID, T.AutoPostType, C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
 FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID;
 CREATE VIEW vw_VM_UpdChildTaxes AS
 SELECT T.* FROM CashieringTransLog T WHERE T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RevTax);
@@ -4379,10 +4454,26 @@ CREATE TABLE IF NOT EXISTS ManFee (
     OneTimeCharge bit NOT NULL DEFAULT 0
 );
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
+CREATE TABLE IF NOT EXISTS EmailDirectory (
+    EmailID INTEGER PRIMARY KEY,
+    EmailName nvarchar(40) NULL,
+    EmailAdd nvarchar(50) NULL,
+    OpTran bit NOT NULL DEFAULT 0,
+    TransLog bit NOT NULL DEFAULT 0,
+    RmTax bit NOT NULL DEFAULT 0,
+    CC bit NOT NULL DEFAULT 0,
+    DailyRep bit NOT NULL DEFAULT 0,
+    GL bit NOT NULL DEFAULT 0,
+    MktSeg bit NOT NULL DEFAULT 0,
+    RFS bit NOT NULL DEFAULT 0,
+    RefCode bit NOT NULL DEFAULT 0,
+    RepFormatID int NOT NULL DEFAULT 1
+);
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
--- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program) and the
--- number of a general ledger account.
+-- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program), the
+-- number of a general ledger account, and the letterhead of the printed forms (PropertyLogo HEADER,
+-- which the folio, registration card, letters and invoices read: no logo image, address and phone shown).
 CREATE TABLE IF NOT EXISTS AirportSchedule (
     AirportScheduleID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
@@ -4394,8 +4485,8 @@ CREATE TABLE IF NOT EXISTS AirportSchedule (
     Airport nvarchar(50) NULL
 );
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
+INSERT INTO PropertyLogo (LogoID, Logo, LogoHeight, LogoWidth, DisplayLogo, DisplayAddress, DisplayPhone) VALUES (1, 'HEADER', 0, 0, 0, 1, 1);
 ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
-ALTER TABLE GLAccount ADD COLUMN GLAcctNumber nvarchar(20) NULL;
 
 -- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
 -- catering server's charge recorded as a group activity (so it is recorded once).
@@ -4404,6 +4495,47 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
     Forecast nvarchar(100) NULL
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
+
+-- Back office (issue 24): a city ledger payment as the payment screen writes it (PaymentAmount is negative for a payment
+-- received), the check posting type of the payment codes, the payment terms an account is given; the travel agents'
+-- source codes, commission defaults (regular and in-house agents) and incentive periods of their set-up screen; the
+-- e-mail addresses the night audit's reports go to (a flag for each report); a room's owner (Room.OwnerID), with the
+-- owners and the rooms (an owner's name as the owner screen writes it) the owner screens pick from; an agent's
+-- commission line under the name the commission screen writes (CommPercentage), its commission kept as the room revenue
+-- times the percentage when either changes; a housekeeping supply item's description and cost; the date an invoice
+-- was posted (printed).
+ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
+ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
+INSERT INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (13, 'Check', 2);
+INSERT INTO TermType (TermTypeID, TermType, Description) VALUES (1, 'DUE', 'Due on receipt'), (2, 'NET 30', 'Net 30 days'), (3, 'NET 60', 'Net 60 days');
+CREATE TABLE IF NOT EXISTS TravelAgentCommTable (
+    TACommTableID INTEGER PRIMARY KEY,
+    RegTAComm decimal(19,4) NOT NULL DEFAULT 0,
+    InHouseComm decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TravelAgentIncentive (
+    TAIncentiveID INTEGER PRIMARY KEY,
+    StartDate datetime NULL,
+    EndDate datetime NULL,
+    RegTAComm decimal(19,4) NULL,
+    InHouseComm decimal(19,4) NULL
+);
+ALTER TABLE Room ADD COLUMN OwnerID int NULL;
+DROP VIEW vw_VM_GenOwners;
+CREATE VIEW vw_VM_GenOwners AS
+SELECT OwnerID, ISNULL(OwnerLName, ISNULL(LastName, '')) + ', ' + ISNULL(OwnerFName, ISNULL(FirstName, '')) AS Owners, RoomID FROM Owner;
+DROP VIEW vw_VM_GenRoomsOwners;
+CREATE VIEW vw_VM_GenRoomsOwners AS
+SELECT R.RoomID, R.RoomNumber + ISNULL(' - ' + ISNULL(O.OwnerLName, O.LastName) + ', ' + ISNULL(O.OwnerFName, ISNULL(O.FirstName, '')), '') AS Owners, O.OwnerID, R.RoomNumber
+FROM Room R LEFT JOIN Owner O ON O.OwnerID = R.OwnerID;
+ALTER TABLE TACurrentDetail RENAME COLUMN CommPercent TO CommPercentage;
+CREATE TRIGGER IF NOT EXISTS trTACurrentDetail_Commission AFTER UPDATE OF RoomRevenue, CommPercentage ON TACurrentDetail
+BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPercentage / 100, 2) WHERE TACurrentDetailID = NEW.TACurrentDetailID; END;
+ALTER TABLE HSKPItem ADD COLUMN Description nvarchar(50) NULL;
+ALTER TABLE HSKPItem ADD COLUMN Cost decimal(19,4) NULL;
+ALTER TABLE CLInvoice ADD COLUMN PostingDate datetime NULL;
+
 
 -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
 -- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
@@ -4414,6 +4546,11 @@ ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+
+-- A new group's allocation drop (the group screen selects the list entry AllocDropCode): days before arrival, 0 days.
+UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE SystemParamID = 1 AND AllocDropCode IS NULL;
+-- Whether a reservation needs a market segment, referral and reason for stay, and the one it gets when none is given
+-- (the sales and marketing set-up).
 ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
 ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
@@ -4424,3 +4561,194 @@ ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
 INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
 INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
 ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
+
+ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
+
+ALTER TABLE SystemParam ADD COLUMN RmTaxPstOnChkIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SupressFolioCodeCLerk bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
+-- The letterhead's header and footer (Management's forms screen edits them; the registration card and letters read the header).
+ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
+ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
+INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('FOOTER', 0, 1, 1);
+ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
+
+
+-- Sales & marketing, management, revenue management and point of sale screens (issue 25): the property's mailing and
+-- dealer addresses, and the settings the set-up screens keep in SystemParam.
+ALTER TABLE PropertyInfo ADD COLUMN PropertyID nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailAddr1 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailAddr2 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailCity nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailState nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailZip nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN MailCountry int NULL;
+ALTER TABLE PropertyInfo ADD COLUMN CountryCode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN TelExt nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN TollFree nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN FaxCountryCode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN FaxAreaCode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN Fax nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN FaxExt nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerName nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerAddr1 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerAddr2 nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerCity nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerState nvarchar(50) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerZip nvarchar(20) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerCountry int NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerContactName nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerCountryCode nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerAreaCode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerTel nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerTelExt nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFaxCountry nvarchar(5) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFaxAreaCode nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFax nvarchar(30) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerFaxExt nvarchar(10) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerEmail nvarchar(100) NULL;
+ALTER TABLE PropertyInfo ADD COLUMN DealerWeb nvarchar(100) NULL;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptComps bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptFreeNights bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TaxExemptDays int NULL;
+ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveDate datetime NULL;
+ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveNewPercent decimal(9,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN MonthlyIsCal bit NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN MonthlyNumDays int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN YieldMgt bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TierByRT bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TierBySeason bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN TotalOcc bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IgnoreOOO bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IncludeNotPickedUp bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN IncludeRmTaxAll bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN GLControlAcctID int NULL;
+ALTER TABLE SystemParam ADD COLUMN LanguagePreference int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN ResOverridePassword nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN InterDialingDigits nvarchar(10) NULL;
+ALTER TABLE SystemParam ADD COLUMN LongDistanceDigits nvarchar(10) NULL;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitAmt money NULL;
+ALTER TABLE SystemParam ADD COLUMN RefundsOverAmt money NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightEquals int NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightExpires int NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
+ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NOT NULL DEFAULT '10:00 am';
+ALTER TABLE SystemParam ADD COLUMN wsActive bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN wsAutoUpgradeURL nvarchar(200) NULL;
+
+ALTER TABLE SecEmployee ADD COLUMN CELL_PHONE nvarchar(30) NULL;
+ALTER TABLE SecEmployee ADD COLUMN CELL_CARRIER_ID int NULL;
+-- The e-mail directory: who gets which audit report by e-mail (set up in Management, Property, Email).
+ALTER TABLE Currency ADD COLUMN CurrencyChar nvarchar(5) NULL;
+UPDATE Currency SET CurrencyChar = Symbol;
+ALTER TABLE AcctType ADD COLUMN ShowOnGuestLedger bit NOT NULL DEFAULT 1;
+ALTER TABLE AcctType ADD COLUMN ShowOnCityLedger bit NOT NULL DEFAULT 1;
+ALTER TABLE TravelAgentType ADD COLUMN TATypeCode nvarchar(10) NULL;
+ALTER TABLE AccountingCode ADD COLUMN PostSeparately bit NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN IsSystemCode bit NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN PlaceinHelp int NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN Quantity int NOT NULL DEFAULT 0;
+ALTER TABLE GuestHistory ADD COLUMN TelExt nvarchar(10) NULL;
+ALTER TABLE GuestHistory ADD COLUMN FaxExt nvarchar(10) NULL;
+ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL;
+ALTER TABLE GuestHistory ADD COLUMN DoNotMail bit NOT NULL DEFAULT 0;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
+INSERT INTO TouristTaxGeneralInfo (TouristTaxGeneralInfoID) VALUES (1);
+-- The security screen's columns of an employee (Tables.SecEmployee with option 1 gives their order): the password shown
+-- masked, the rights to exit and to override rates, the alerts and text messages the employee gets, the four earlier
+-- passwords and the date of the last change.
+ALTER TABLE SecEmployee ADD COLUMN PasswordMask nvarchar(12) NULL;
+ALTER TABLE SecEmployee ADD COLUMN CanExit bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN AllowRateOverRide bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN BackupFail bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN CCnotSettle bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN Password1 nvarchar(50) NULL;
+ALTER TABLE SecEmployee ADD COLUMN Password2 nvarchar(50) NULL;
+ALTER TABLE SecEmployee ADD COLUMN Password3 nvarchar(50) NULL;
+ALTER TABLE SecEmployee ADD COLUMN Password4 nvarchar(50) NULL;
+ALTER TABLE SecEmployee ADD COLUMN PasswordDate datetime NULL;
+ALTER TABLE SecEmployee ADD COLUMN SMS_TurnOn bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_HSKP bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_MAINT bit NOT NULL DEFAULT 0;
+ALTER TABLE SecEmployee ADD COLUMN SMS_MGMT bit NOT NULL DEFAULT 0;
+UPDATE SecEmployee SET CanExit = 1, AllowRateOverRide = 1 WHERE EmployeeID = 1;
+ALTER TABLE SystemParam ADD COLUMN BudgetComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN FinancialComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN ForecastComparisons int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeCC int NOT NULL DEFAULT 365;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeDL int NOT NULL DEFAULT 365;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitType int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN IsMexTax bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ItalyLocal bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN LocalConvertCode nvarchar(5) NULL;
+ALTER TABLE SystemParam ADD COLUMN LocalConvertFactor decimal(19,6) NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN OmitCityLookup bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OmitRoomType bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OwnerStatements bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN Purge_Financial_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN Purge_Reservation_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN RoomRevDistrib bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SMTP_Port int NULL;
+ALTER TABLE SystemParam ADD COLUMN SMTP_Security int NULL;
+ALTER TABLE SystemParam ADD COLUMN SMTP_UserName nvarchar(100) NULL;
+ALTER TABLE SystemParam ADD COLUMN SMTP_UserPassword nvarchar(100) NULL;
+ALTER TABLE SystemParam ADD COLUMN VarFmt bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SerialNumber int NULL;
+ALTER TABLE SystemParam ADD COLUMN FoliosPerInvoice int NULL;
+-- SystemDate, which the rate and set-up screens read as the property's date, is the audit date (as the front
+-- office's GetSystemDate gives it), kept in step when the night audit moves it on.
+UPDATE SystemParam SET SystemDate = AuditDate;
+CREATE TRIGGER SystemParam_SystemDate AFTER UPDATE OF AuditDate ON SystemParam
+BEGIN
+    UPDATE SystemParam SET SystemDate = NEW.AuditDate WHERE SystemParamID = NEW.SystemParamID;
+END;
+ALTER TABLE RoomTypeConfig ADD COLUMN AcctCodeID int NULL;
+ALTER TABLE RoomTypeConfig ADD COLUMN SofaBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN SingleBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN DoubleBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN QueenBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN KingBeds int NOT NULL DEFAULT 0;
+ALTER TABLE RoomTypeConfig ADD COLUMN DefaultGuests int NULL;
+-- A discount code as its set-up screen keeps it (Management.DiscountCodeSetup gives the grid's order).
+ALTER TABLE DiscountCode ADD COLUMN AllowWeekDay bit NOT NULL DEFAULT 1;
+ALTER TABLE DiscountCode ADD COLUMN AllowWeekEnd bit NOT NULL DEFAULT 1;
+ALTER TABLE DiscountCode ADD COLUMN RateTierID int NOT NULL DEFAULT 0;
+ALTER TABLE DiscountCode ADD COLUMN AcctCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN PostSeparately bit NOT NULL DEFAULT 0;
+ALTER TABLE DiscountCode ADD COLUMN ShowAvail bit NOT NULL DEFAULT 0;
+ALTER TABLE DiscountCode ADD COLUMN WD_ConfirmCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN WE_ConfirmCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN WD_CXLCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN WE_CXLCodeID int NULL;
+ALTER TABLE DiscountCode ADD COLUMN Priority int NULL;
+ALTER TABLE DiscountCode ADD COLUMN BW bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN WD_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WD_CXLCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_CXLCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN [LeastUsedRoom#Days] bit NOT NULL DEFAULT 0;
+-- The printed forms' own rows, which the forms set-up reads first: the header format (1 pre-printed paper) and the
+-- copies of the registration card and the folio.
+INSERT INTO FormText (Form, Description, LanguageID, ReportFormatID, DefNumCopies) VALUES
+    ('Registration Card', 'Registration Card', 1, 1, 1), ('Cashiering Folio', 'Cashiering Folio', 1, 1, 1);
+-- The accounting periods: the set-up screen keeps thirteen (the month of the start and the twelve after it).
+INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
+    (2, date('now', 'localtime', 'start of month', '+1 month'), date('now', 'localtime', 'start of month', '+2 months', '-1 day')),
+    (3, date('now', 'localtime', 'start of month', '+2 months'), date('now', 'localtime', 'start of month', '+3 months', '-1 day')),
+    (4, date('now', 'localtime', 'start of month', '+3 months'), date('now', 'localtime', 'start of month', '+4 months', '-1 day')),
+    (5, date('now', 'localtime', 'start of month', '+4 months'), date('now', 'localtime', 'start of month', '+5 months', '-1 day')),
+    (6, date('now', 'localtime', 'start of month', '+5 months'), date('now', 'localtime', 'start of month', '+6 months', '-1 day')),
+    (7, date('now', 'localtime', 'start of month', '+6 months'), date('now', 'localtime', 'start of month', '+7 months', '-1 day')),
+    (8, date('now', 'localtime', 'start of month', '+7 months'), date('now', 'localtime', 'start of month', '+8 months', '-1 day')),
+    (9, date('now', 'localtime', 'start of month', '+8 months'), date('now', 'localtime', 'start of month', '+9 months', '-1 day')),
+    (10, date('now', 'localtime', 'start of month', '+9 months'), date('now', 'localtime', 'start of month', '+10 months', '-1 day')),
+    (11, date('now', 'localtime', 'start of month', '+10 months'), date('now', 'localtime', 'start of month', '+11 months', '-1 day')),
+    (12, date('now', 'localtime', 'start of month', '+11 months'), date('now', 'localtime', 'start of month', '+12 months', '-1 day')),
+    (13, date('now', 'localtime', 'start of month', '+12 months'), date('now', 'localtime', 'start of month', '+13 months', '-1 day'));
+UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
+ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
+ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;
+

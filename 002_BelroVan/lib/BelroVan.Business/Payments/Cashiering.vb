@@ -312,12 +312,13 @@ Public Class Cashiering
         Select Case iFolioType
             Case 1
                 Return QueryDT("SELECT S.*, R.ArrivalDate, R.DepartureDate, ISNULL(S.ResStatusID, R.ResStatusID) AS SubFolioStatusID, ISNULL(ST.ResStatus, '') AS SubFolioStatus, " &
-                               "LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, ISNULL(R.TaxStatus, 0) AS TaxStatus, ISNULL(R.GroupID, 0) AS GroupID, 1 AS GuestLedger " &
+                               "LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, ISNULL(R.TaxStatus, 0) AS TaxStatus, ISNULL(R.GroupID, 0) AS GroupID, 1 AS GuestLedger, M.RoomNumber " &
                                "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(S.GuestHistoryID, R.GuestHistoryID) " &
+                               "LEFT JOIN Room M ON M.RoomID = ISNULL(S.RoomID, R.RoomID) " &
                                "LEFT JOIN ResStatus ST ON ST.ResStatusID = ISNULL(S.ResStatusID, R.ResStatusID) WHERE S.ResSubFolioID = @ID", "Folio", P("@ID", iFolioID))
             Case 2
                 Return QueryDT("SELECT S.*, A.ArrivalDate, A.DepartureDate, 0 AS ResID, ISNULL(S.ResStatusID, A.ResStatusID) AS SubFolioStatusID, ISNULL(ST.ResStatus, '') AS SubFolioStatus, " &
-                               "ISNULL(A.GroupName, '') AS GuestName, A.GuestHistoryID, 0 AS TaxStatus, 1 AS GuestLedger FROM GroupSubFolio S LEFT JOIN GroupAllocation A ON A.GroupAllocationID = S.GroupID " &
+                               "ISNULL(A.GroupName, '') AS GuestName, A.GroupName, A.GuestHistoryID, 0 AS TaxStatus, 1 AS GuestLedger FROM GroupSubFolio S LEFT JOIN GroupAllocation A ON A.GroupAllocationID = S.GroupID " &
                                "LEFT JOIN ResStatus ST ON ST.ResStatusID = ISNULL(S.ResStatusID, A.ResStatusID) WHERE S.GroupSubFolioID = @ID", "Folio", P("@ID", iFolioID))
             Case Else
                 Return QueryDT("SELECT H.*, 0 AS ResID, 0 AS GroupID, H.Description AS GuestName, 0 AS TaxStatus, 0 AS SubFolioStatusID, '' AS SubFolioStatus FROM HouseAccount H WHERE H.HouseAcctID = @ID",
@@ -617,7 +618,7 @@ Public Class Cashiering
 
     ''' <summary>
     ''' Transfers an amount (posted with code iAcctCodeID) from a folio to a city ledger account:
-    ''' a credit on the folio and a charge on the account, both referring to posting iTransLogID.
+    ''' a credit on the folio and a charge on the account (with its invoice line), both referring to posting iTransLogID.
     ''' bReverse moves it back (the folio is charged and the account credited). Returns the
     ''' account's posting.
     ''' </summary>
@@ -632,6 +633,9 @@ Public Class Cashiering
              "VALUES (@C, @Desc, @Amt, @D, @E, @R, @G, @H, @T, @CL)",
              P("@C", NullOrInt(iAcctCodeID)), P("@Desc", sDescription & ""), P("@Amt", -decCL), P("@D", dDate), P("@E", iEmployeeID),
              P("@R", NullOrInt(iResSubFolioID)), P("@G", NullOrInt(iGroupSubFolioID)), P("@H", NullOrInt(iHouseAcctID)), P("@T", NullOrInt(iTransLogID)), P("@CL", iCL))
+        ' The account's posting waits on an invoice line until Print Invoices puts it on an invoice.
+        FrontOfficeDb.Exec("INSERT INTO CLInvoiceDetail (CLID, CashTransLogID, AcctCodeID, PostingDate, InvoiceAmt, Description, PostedByID) VALUES (@CL, @T, @C, @D, @Amt, @Desc, @E)",
+             P("@CL", iCLID), P("@T", iCL), P("@C", NullOrInt(iAcctCodeID)), P("@D", dDate), P("@Amt", decCL), P("@Desc", sDescription & ""), P("@E", iEmployeeID))
         Return iCL
     End Function
 
@@ -641,7 +645,8 @@ Public Class Cashiering
         Dim decPost As Decimal = If(bReverse, Math.Abs(decAmount), -Math.Abs(decAmount))
         Dim iNew As Integer = InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, CLID, OriginalTransLogID) VALUES (@C, @Desc, @Amt, @D, @E, @CL, @T)",
                                         P("@C", iAcctCodeID), P("@Desc", sDescription & ""), P("@Amt", decPost), P("@D", dDate), P("@E", iEmployeeID), P("@CL", iCLID), P("@T", NullOrInt(iTransLogID)))
-        If Not bReverse Then FrontOfficeDb.Exec("INSERT INTO CLPayment (CLID, CashTransLogID, Amount, PaymentDate) VALUES (@CL, @T, @Amt, @D)", P("@CL", iCLID), P("@T", iNew), P("@Amt", Math.Abs(decAmount)), P("@D", dDate))
+        If Not bReverse Then FrontOfficeDb.Exec("INSERT INTO CLPayment (CLID, CashTransLogID, PaymentAmount, PaymentDate, PostedByID, AcctCodeID, AccountInfo) VALUES (@CL, @T, @Amt, @D, @E, @C, @Desc)",
+             P("@CL", iCLID), P("@T", iNew), P("@Amt", decPost), P("@D", dDate), P("@E", iEmployeeID), P("@C", iAcctCodeID), P("@Desc", Strings.Left(sDescription & "", 25)))
         Return iNew
     End Function
 
@@ -664,9 +669,9 @@ Public Class Cashiering
         Return CBool(SystemParamValue("AppendFolioToSerialNumber", False))
     End Function
 
-    ''' <summary>True when the clerk's code is left off the printed folio (SystemParam.SupressCodeClerk).</summary>
+    ''' <summary>True when the clerk's code is left off the printed folio (SystemParam.SupressFolioCodeCLerk, as the parameters screen keeps it).</summary>
     Public Shared Function GetSupressCodeClerk() As Boolean
-        Return CBool(SystemParamValue("SupressCodeClerk", False))
+        Return CBool(SystemParamValue("SupressFolioCodeCLerk", False))
     End Function
 
     ''' <summary>The number of copies a folio prints (FormText of the form "Cashiering Folio"; 1 when not set).</summary>
