@@ -1435,10 +1435,6 @@ CREATE TABLE IF NOT EXISTS ReportCategory (
     CategoryCode nvarchar(10) NULL,
     CategoryType nvarchar(1) NULL,
     CategoryHeading nvarchar(50) NULL
-
-    ReportCategoryID INTEGER PRIMARY KEY,
-    ReportCategory nvarchar(50) NOT NULL DEFAULT '',
-    categoryType nvarchar(1) NULL
 );
 CREATE TABLE IF NOT EXISTS ReportSubCategory (
     ReportSubCatID INTEGER PRIMARY KEY,
