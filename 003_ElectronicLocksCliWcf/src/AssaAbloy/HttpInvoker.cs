@@ -32,6 +32,10 @@ namespace ElectronicLocks.Cli.Wcf.AssaAbloy
             // Headers are applied before the body is written, because Content-Type and content
             // length cannot be changed once the request stream is open.
             ApplyHeaders(request, httpRequest);
+            // A DELETE's empty body is declared, so that Mono sends its headers when the connection opens and not
+            // in GetResponse, where a 204 answer closes the connection under the still pending write.
+            if (httpRequest.Method != "GET")
+                httpRequest.ContentLength = 0;
 
             return await CommonInvoke(httpRequest);
         }
