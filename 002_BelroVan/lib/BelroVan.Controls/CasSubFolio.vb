@@ -66,6 +66,13 @@ Public Class CasSubFolio
         AddHandler txtKey.KeyDown, AddressOf Key_KeyDown
         AddHandler txtFolio.KeyDown, AddressOf Key_KeyDown
         AddHandler lvPostings.DoubleClick, AddressOf Postings_DoubleClick
+        ' A posting dragged onto another folio of the screen moves there (the forms set AllowDrop).
+        lvPostings.AllowDrop = True
+        AddHandler lvPostings.ItemDrag, AddressOf Postings_ItemDrag
+        AddHandler lvPostings.DragEnter, AddressOf Folio_DragEnter
+        AddHandler lvPostings.DragDrop, AddressOf Folio_DragDrop
+        AddHandler DragEnter, AddressOf Folio_DragEnter
+        AddHandler DragDrop, AddressOf Folio_DragDrop
     End Sub
 
     Public Property Mode As SubFolioMode
@@ -201,6 +208,30 @@ Public Class CasSubFolio
             OnLoadSubFolios(NewArgs(InformType.SetGlobals))
             If Kind = FolioType.Guest AndAlso miResID <> 0 Then OnLoadSubFolios(NewArgs(InformType.DetailLoad))
         End If
+    End Sub
+
+    Private Const POSTING_FORMAT As String = "BelroVan.CasSubFolio.Posting"
+
+    ''' <summary>Drags a posting of this folio (its CashTransLogID, this folio and its kind); the folio shows what is left after the drop.</summary>
+    Private Sub Postings_ItemDrag(ByVal sender As Object, ByVal e As ItemDragEventArgs)
+        Dim item As ListViewItem = TryCast(e.Item, ListViewItem)
+        If item Is Nothing OrElse miSubFolioID = 0 Then Exit Sub
+        If lvPostings.DoDragDrop(New DataObject(POSTING_FORMAT, New Integer() {CInt(item.Tag), miSubFolioID, CInt(Kind)}), DragDropEffects.Move) = DragDropEffects.Move Then ShowFolio()
+    End Sub
+
+    Private Sub Folio_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs)
+        e.Effect = If(miSubFolioID <> 0 AndAlso e.Data.GetDataPresent(POSTING_FORMAT), DragDropEffects.Move, DragDropEffects.None)
+    End Sub
+
+    ''' <summary>A posting dropped from another folio moves to this one (Cashiering.TransferToFolio).</summary>
+    Private Sub Folio_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs)
+        Dim a() As Integer = TryCast(e.Data.GetData(POSTING_FORMAT), Integer())
+        If a Is Nothing OrElse miSubFolioID = 0 OrElse (a(1) = miSubFolioID AndAlso a(2) = CInt(Kind)) Then
+            e.Effect = DragDropEffects.None
+            Exit Sub
+        End If
+        Cashiering.TransferToFolio(a(0), CInt(Kind), miSubFolioID, If(miEmpID > 0, miEmpID, Globals.VM_EmpLogIn.EmployeeID))
+        ShowFolio()
     End Sub
 
     Private Sub Postings_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)

@@ -4424,3 +4424,8 @@ ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
 INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1), ('FOOTER', 0, 1, 1);
 ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
+-- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
+-- there from the ledger and type), a code posted with a quantity and one posted on its own.
+ALTER TABLE AccountingCode ADD COLUMN IsSystemCode bit NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN Quantity bit NOT NULL DEFAULT 0;
+ALTER TABLE AccountingCode ADD COLUMN PostSeparately bit NOT NULL DEFAULT 0;

@@ -192,9 +192,15 @@ Public Class Cashiering
              P("@Amt", decAmount), P("@R", iReasonCode), P("@ID", iTransLogID))
     End Sub
 
-    ''' <summary>The override amount of a posting (0 when none).</summary>
+    ''' <summary>
+    ''' The adjustment that brings a posting to decOverrideAmt (the new amount, with its code's
+    ''' sign): what the posting now comes to, with the adjustments already made to it, less the new
+    ''' amount. The folio screen posts it negated, e.g. a 45.50 charge brought to 40.00 gives 5.50
+    ''' and a -5.50 adjustment.
+    ''' </summary>
     Public Shared Sub GetOverrideAmount(ByVal iTransLogID As Integer, ByRef decOverrideAmt As Decimal)
-        decOverrideAmt = ScalarDec("SELECT ISNULL(OverrideAmt, 0) FROM CashieringTransLog WHERE CashTransLogID = @ID", P("@ID", iTransLogID))
+        decOverrideAmt = ScalarDec("SELECT T.PostingAmount + ISNULL((SELECT SUM(A.PostingAmount) FROM CashieringTransLog A WHERE A.OriginalTransLogID = T.CashTransLogID AND A.Void = 0), 0) " &
+                                   "FROM CashieringTransLog T WHERE T.CashTransLogID = @ID", P("@ID", iTransLogID)) - decOverrideAmt
     End Sub
 
     ''' <summary>True when a check number was recorded for the posting (a printed check cannot be voided here).</summary>
@@ -239,14 +245,38 @@ Public Class Cashiering
     End Sub
 
     ''' <summary>
-    ''' Moves a posting to another folio (column sToColumn = iToFolioID): the posting is marked as
-    ''' transferred and a copy is posted on the other folio, referring to it.
+    ''' Moves a posting (with the taxes posted with it) to another folio (column sToColumn =
+    ''' iToFolioID): the other folio gets a copy from the posting's folio (TransferSubFolioID, which
+    ''' the folio screen shows as "From", with BillFromTransLogID the posting), and the posting's
+    ''' folio a reversal to the other folio; the posting is marked as transferred there. So the
+    ''' posting's folio no longer owes it and the other folio does.
     ''' </summary>
     Friend Shared Sub TransferPosting(ByVal iTransLogID As Integer, ByVal sToColumn As String, ByVal iToFolioID As Integer, ByVal dDate As Date, ByVal iEmployeeID As Integer)
-        Dim iNew As Integer = InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, Reference, PostingAmount, PostedDate, PostedByID, " & sToColumn & ", BillFromTransLogID) " &
-                                        "SELECT AcctCodeID, Description, Reference, PostingAmount, @D, @E, @To, CashTransLogID FROM CashieringTransLog WHERE CashTransLogID = @ID",
-                                        P("@D", dDate), P("@E", iEmployeeID), P("@To", iToFolioID), P("@ID", iTransLogID))
-        FrontOfficeDb.Exec("UPDATE CashieringTransLog SET TransferSubFolioID = @To WHERE CashTransLogID = @ID", P("@To", iNew), P("@ID", iTransLogID))
+        Dim lstIDs As New List(Of Integer) From {iTransLogID}
+        For Each dr As DataRow In QueryDT("SELECT CashTransLogID FROM CashieringTransLog WHERE ParentTransLogID = @ID AND OriginalTransLogID IS NULL AND Void = 0 AND TransferSubFolioID IS NULL",
+                                          "TransLog", P("@ID", iTransLogID)).Rows
+            lstIDs.Add(CInt(dr("CashTransLogID")))
+        Next
+        For Each iID As Integer In lstIDs
+            InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, Reference, PostingAmount, PostedDate, PostedByID, " & sToColumn & ", TransferSubFolioID, BillFromTransLogID, CLID) " &
+                      "SELECT AcctCodeID, Description, Reference, PostingAmount, @D, @E, @To, COALESCE(ResSubFolioID, GroupSubFolioID, HouseAcctID), CashTransLogID, CLID FROM CashieringTransLog WHERE CashTransLogID = @ID",
+                      P("@D", dDate), P("@E", iEmployeeID), P("@To", iToFolioID), P("@ID", iID))
+            InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, Reference, PostingAmount, PostedDate, PostedByID, ResSubFolioID, GroupSubFolioID, HouseAcctID, TransferSubFolioID, OriginalTransLogID, CLID) " &
+                      "SELECT AcctCodeID, Description, Reference, -PostingAmount, @D, @E, ResSubFolioID, GroupSubFolioID, HouseAcctID, @To, CashTransLogID, CLID FROM CashieringTransLog WHERE CashTransLogID = @ID",
+                      P("@D", dDate), P("@E", iEmployeeID), P("@To", iToFolioID), P("@ID", iID))
+            FrontOfficeDb.Exec("UPDATE CashieringTransLog SET TransferSubFolioID = @To WHERE CashTransLogID = @ID", P("@To", iToFolioID), P("@ID", iID))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Moves a posting to the folio iToFolioID of kind iFolioType (1 guest, 2 group, 3 house
+    ''' account), as a posting dragged onto another folio of the cashiering screen; one already
+    ''' moved, or dropped on its own folio, stays.
+    ''' </summary>
+    Public Shared Sub TransferToFolio(ByVal iTransLogID As Integer, ByVal iFolioType As Integer, ByVal iToFolioID As Integer, ByVal iEmployeeID As Integer)
+        Dim dt As DataTable = GetTransLog(iTransLogID)
+        If dt.Rows.Count = 0 OrElse Not IsDBNull(dt.Rows(0)("TransferSubFolioID")) OrElse Dec(dt.Rows(0)(FolioColumn(iFolioType))) = iToFolioID Then Return
+        TransferPosting(iTransLogID, FolioColumn(iFolioType), iToFolioID, Utility.AccountingTimeStamp(), iEmployeeID)
     End Sub
 
     ''' <summary>Removes the transfers of a group's folios (the copies on the bill folio are voided, the originals freed).</summary>
@@ -259,24 +289,23 @@ Public Class Cashiering
         Next
     End Sub
 
-    ''' <summary>The postings of a folio that came to it by transfer from guest folio iFolioID's rooms.</summary>
+    ''' <summary>The postings moved out of guest folio iFolioID, as the other folios hold them (in the folio screen's column order), with the folio each went to (XferResSubFolioID).</summary>
     Public Shared Function GetTransferred(ByVal iFolioID As Integer) As DataTable
-        Return QueryDT("SELECT N.* FROM CashieringTransLog N JOIN CashieringTransLog O ON O.CashTransLogID = N.BillFromTransLogID WHERE O.ResSubFolioID = @ID AND N.Void = 0",
+        Return QueryDT("SELECT N.*, N.ResSubFolioID AS XferResSubFolioID FROM vw_VM_UpdCashTransLog N JOIN CashieringTransLog O ON O.CashTransLogID = N.BillFromTransLogID WHERE O.ResSubFolioID = @ID AND N.Void = 0",
                        "CashieringTransLog", P("@ID", iFolioID))
     End Function
 
-    ''' <summary>The rooms whose postings were transferred to a folio.</summary>
+    ''' <summary>The folios whose postings were moved to this folio or from it (FolioID, as the folio screen's "From" column keeps it, with its room).</summary>
     Public Shared Function GetXferRooms(ByVal iFolioID As Integer, ByVal iFolioType As Integer) As DataTable
-        Return QueryDT("SELECT DISTINCT S.ResSubFolioID, M.RoomNumber FROM CashieringTransLog N JOIN CashieringTransLog O ON O.CashTransLogID = N.BillFromTransLogID " &
-                       "JOIN ReservationSubFolio S ON S.ResSubFolioID = O.ResSubFolioID JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room M ON M.RoomID = R.RoomID " &
-                       "WHERE N." & FolioColumn(iFolioType) & " = @ID AND N.Void = 0", "XferRooms", P("@ID", iFolioID))
+        Return QueryDT("SELECT DISTINCT N.TransferSubFolioID AS FolioID, ISNULL(M.RoomNumber, '') AS RoomNumber FROM CashieringTransLog N " &
+                       "JOIN ReservationSubFolio S ON S.ResSubFolioID = N.TransferSubFolioID JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room M ON M.RoomID = ISNULL(S.RoomID, R.RoomID) " &
+                       "WHERE N." & FolioColumn(iFolioType) & " = @ID AND N.TransferSubFolioID IS NOT NULL", "XferRooms", P("@ID", iFolioID))
     End Function
 
-    ''' <summary>The rooms of the folios a guest folio's postings were transferred to.</summary>
+    ''' <summary>The folio a guest folio's postings were moved to (FolioID, its room and folio letter).</summary>
     Public Shared Function GetXfrdRooms(ByVal iResSubFolioID As Integer) As DataTable
-        Return QueryDT("SELECT DISTINCT S.ResSubFolioID, M.RoomNumber FROM CashieringTransLog O JOIN CashieringTransLog N ON N.CashTransLogID = O.TransferSubFolioID " &
-                       "JOIN ReservationSubFolio S ON S.ResSubFolioID = N.ResSubFolioID JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room M ON M.RoomID = R.RoomID " &
-                       "WHERE O.ResSubFolioID = @ID", "XferRooms", P("@ID", iResSubFolioID))
+        Return QueryDT("SELECT S.ResSubFolioID AS FolioID, ISNULL(M.RoomNumber, '') AS RoomNumber, S.FolioNumber FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID " &
+                       "LEFT JOIN Room M ON M.RoomID = ISNULL(S.RoomID, R.RoomID) WHERE S.ResSubFolioID = @ID", "XferRooms", P("@ID", iResSubFolioID))
     End Function
 
 #End Region
