@@ -64,6 +64,16 @@ Friend NotInheritable Class FolioData
                                  "WHERE " & sColumn & " = @ID AND Void = 0 ORDER BY PostedDate, CashTransLogID", "TransLog", "@ID", iSubFolioID)
     End Function
 
+    ''' <summary>
+    ''' Opens folio sFolioNum (B, C...) of reservation iResID under the name sName: a regular folio of
+    ''' the reservation's guest, in its room and status, paid as its folio A is.
+    ''' </summary>
+    Public Shared Sub NewResSubFolio(ByVal iResID As Integer, ByVal sFolioNum As String, ByVal sName As String)
+        ControlData.Execute("INSERT INTO ReservationSubFolio (ResID, FolioNumber, FolioName, GuestHistoryID, ResStatusID, RoomID, SubFolioTypeID, PaymentMethodID, FolioAddID) " &
+                            "SELECT R.ResID, @Num, @Name, R.GuestHistoryID, R.ResStatusID, R.RoomID, 1, (SELECT TOP 1 A.PaymentMethodID FROM ReservationSubFolio A WHERE A.ResID = R.ResID AND A.FolioNumber = 'A'), 1 " &
+                            "FROM Reservation R WHERE R.ResID = @ResID", "@Num", sFolioNum, "@Name", sName, "@ResID", iResID)
+    End Sub
+
     ''' <summary>Writes a folio's name back when it changed.</summary>
     Public Shared Sub SaveName(ByVal eType As CasSubFolio.FolioType, ByVal iSubFolioID As Integer, ByVal sName As String)
         Select Case eType

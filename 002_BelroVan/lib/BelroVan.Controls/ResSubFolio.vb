@@ -42,6 +42,7 @@ Public Class ResSubFolio
         AddHandler lvPostings.DoubleClick, AddressOf Folio_DoubleClick
         AddHandler lblFolio.DoubleClick, AddressOf Folio_DoubleClick
         AddHandler txtName.TextChanged, AddressOf Name_TextChanged
+        AddHandler txtName.KeyDown, AddressOf Name_KeyDown
     End Sub
 
     Public Property Mode As SubFolioMode
@@ -97,9 +98,16 @@ Public Class ResSubFolio
         txtName.BackColor = mcOrigBackColor
     End Sub
 
-    ''' <summary>Writes the folio's name back when it was changed.</summary>
+    ''' <summary>Writes the folio's name back when it was changed (a reservation's folio not open yet is opened with it).</summary>
     Public Sub SaveSubFolio()
-        If miSubFolioID = 0 OrElse txtName.Text = msOrigName Then Exit Sub
+        If txtName.Text = msOrigName Then Exit Sub
+        If miSubFolioID = 0 Then
+            ' A name typed for a reservation's folio that is not open yet opens it.
+            If Kind <> CasSubFolio.FolioType.Guest OrElse miID = 0 OrElse txtName.Text.Trim() = "" Then Exit Sub
+            FolioData.NewResSubFolio(miID, FolioNum, txtName.Text)
+            Populate(miID)
+            Exit Sub
+        End If
         FolioData.SaveName(Kind, miSubFolioID, txtName.Text)
         msOrigName = txtName.Text
         ResetOrigBackColor()
@@ -107,6 +115,13 @@ Public Class ResSubFolio
 
     Private Sub Name_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
         If miSubFolioID <> 0 AndAlso txtName.Text <> msOrigName Then txtName.BackColor = Color.LightYellow
+    End Sub
+
+    ''' <summary>Enter in the name box saves the name at once (and opens a folio not open yet).</summary>
+    Private Sub Name_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        e.Handled = True
+        SaveSubFolio()
     End Sub
 
     Protected Overridable Sub OnLoadRes(ByVal e As ResFolioEventArgs)
