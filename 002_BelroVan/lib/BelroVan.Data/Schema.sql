@@ -4422,7 +4422,7 @@ ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
 -- The letterhead's header and footer (Management's forms screen edits them; the registration card and letters read the header).
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
-INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1), ('FOOTER', 0, 1, 1);
+INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone, LogoHeight, LogoWidth) VALUES ('HEADER', 0, 1, 1, 0, 0), ('FOOTER', 0, 1, 1, 0, 0);
 ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
 -- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
 -- there from the ledger and type), a code posted with a quantity and one posted on its own.
