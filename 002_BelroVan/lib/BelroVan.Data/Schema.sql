@@ -4429,3 +4429,10 @@ ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN IsSystemCode bit NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN Quantity bit NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN PostSeparately bit NOT NULL DEFAULT 0;
+-- A group's TwoWay guarantee methods and cancel policies: the group screen picks the first of each for a new group, so
+-- each list ships with its entries (the program names none: these are the usual ones).
+CREATE TABLE IF NOT EXISTS TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
+INSERT INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Deposit'), (2, 'Credit Card'), (3, 'Direct Bill');
+INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '24 Hours'), (2, '48 Hours'), (3, '72 Hours');
+-- A new group's allocation drops the days before its arrival (drop code 0) that the parameters screen sets, none at first.
+UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
