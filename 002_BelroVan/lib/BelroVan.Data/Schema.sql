@@ -4773,3 +4773,13 @@ ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
+
+INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone, LogoHeight, LogoWidth) VALUES ('HEADER', 0, 1, 1, 0, 0), ('FOOTER', 0, 1, 1, 0, 0);
+-- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
+-- there from the ledger and type), a code posted with a quantity and one posted on its own.
+-- A group's TwoWay guarantee methods and cancel policies: the group screen picks the first of each for a new group, so
+-- each list ships with its entries (the program names none: these are the usual ones).
+INSERT INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Deposit'), (2, 'Credit Card'), (3, 'Direct Bill');
+INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '24 Hours'), (2, '48 Hours'), (3, '72 Hours');
+-- A new group's allocation drops the days before its arrival (drop code 0) that the parameters screen sets, none at first.
+UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
