@@ -18,6 +18,8 @@ Public Class BackOfficeTests
     Private ReadOnly mFolder As String
     Private ReadOnly mMessages As New List(Of String)
     Private ReadOnly mAnswers As New Queue(Of String)
+    ''' <summary>What to do with the next dialog of a type (by its name) that a screen opens.</summary>
+    Private ReadOnly mDialogs As New Dictionary(Of String, Action(Of Form))
     Private ReadOnly mTimer As New Timer With {.Interval = 100}
     Private mHome As Form
     Private Shared ReadOnly NewParent As FieldInfo = GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("NewParent", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
@@ -31,7 +33,9 @@ Public Class BackOfficeTests
         Using frm As New frmMain
             GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
         End Using
-        ' The letterhead the printed forms read (the property's set-up makes it).
+        ' The property's country and the letterhead the printed forms read (the property's set-up
+        ' makes them).
+        SQLServer.ExecSQL("UPDATE PropertyInfo SET PropertyName = 'Hotel Belro', Country = 1")
         SQLServer.ExecSQL("IF NOT EXISTS (SELECT 1 FROM PropertyLogo WHERE Logo = 'HEADER') INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1)")
         AddHandler mTimer.Tick, AddressOf AnswerMessageBoxes
         mTimer.Start()
@@ -51,6 +55,13 @@ Public Class BackOfficeTests
     ''' <summary>Records each message box's text and presses the next queued answer (else its first button).</summary>
     Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If mDialogs.ContainsKey(f.GetType().Name) AndAlso f.Visible Then
+                Dim a As Action(Of Form) = mDialogs(f.GetType().Name)
+                mDialogs.Remove(f.GetType().Name)
+                ' Run after this tick, so that the dialogs it opens are answered by the next ones.
+                f.BeginInvoke(a, f)
+                Continue For
+            End If
             If f.GetType().FullName.Contains("DialogForm") AndAlso f.Visible Then
                 ' A print dialog: print on the printer it offers.
                 mMessages.Add(f.Text)
@@ -260,6 +271,74 @@ Public Class BackOfficeTests
         Assert.Equal({"CK# 1001|-200|-200", "CASH|-100|-100"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0") & "|" & CDec(r(2)).ToString("0")).ToArray())
         Assert.Equal(0D, CDec(CityLedger.GetCLAccDetInvoice_sp(1).Tables(0).Rows(0)("Balance")))
         Assert.Equal(0D, CDec(CityLedger.dtAccLis("").Rows(0)("Balance")))
+    End Sub
+
+#End Region
+
+#Region "Travel agents"
+
+    Private Sub AddAgent(ByVal home As Form, ByVal sIATA As String, ByVal sAgency As String, ByVal sCommission As String)
+        Dim frm As frmAccTra_Home = Screen(Of frmAccTra_Home)(home)
+        Click(frm, "btnAddNew_Click")
+        Type(frm, "txtIATA", sIATA)
+        Type(frm, "txtAGencyName", sAgency)
+        Type(frm, "txtAdd1", "5 Elm St")
+        Type(frm, "txtContactTel", "5550100")
+        Pick(frm, "cboCountry", "United States")
+        Pick(frm, "cboTAType", "REGULAR")
+        Type(frm, "txtComm", sCommission)
+        Click(frm, "pbSave_Click")
+    End Sub
+
+    <Fact>
+    Public Sub TravelAgentsAreAddedOnTheAgentScreenAndADuplicateIATANumberIsRefused()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+
+        AddAgent(home, "11111111", "Go Travel", "10")
+        AddAgent(home, "22222222", "Sun Tours", "8")
+        AddAgent(home, "11111111", "Copy Travel", "10")
+
+        Assert.Equal({"Cannot Add New. Duplicate IATA Number."}, mMessages.Distinct())
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT IATA, AgencyName, Commission, TravelAgentTypeID FROM TravelAgent ORDER BY IATA", "TravelAgent")
+        Assert.Equal({"11111111|Go Travel|10|4", "22222222|Sun Tours|8|4"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0") & "|" & r(3)).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The night audit's commission lines of two agents' stays: one stay's room revenue is changed
+    ''' on the commission screen (its commission follows), then both are paid by check (check
+    ''' 1 and 2 of the check printing); a voided check opens its commission to pay again.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionsArePaidByCheckAndAVoidedCheckOpensThemAgain()
+        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Addr1, City, CommissionPercent, TravelAgentTypeID) VALUES (1, '11111111', 'Go Travel', '5 Elm', 'Austin', 10, 4), (2, '22222222', 'Sun Tours', '7 Oak', 'Dallas', 8, 4)")
+        SQLServer.ExecSQL("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, ArrivalDate, DepartureDate, RoomNumber, GuestName, RoomRevenue, CommPercentage, Commission) VALUES " &
+                          "(1, 1, '1', '2026-12-10', '2026-12-12', '101', 'Smith, John', 400, 10, 40), (2, 2, '2', '2026-12-11', '2026-12-13', '102', 'Jones, Mary', 500, 8, 40)")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_ComPay_Click")
+        Dim pay As frmTraAge_ComPay = Screen(Of frmTraAge_ComPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdTravelAgent")
+        Assert.Equal({"Smith, John|400|40", "Jones, Mary|500|40"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 8) & "|" & CDec(grd(r, 9)).ToString("0") & "|" & CDec(grd(r, 11)).ToString("0")).ToArray())
+        grd(1, 9) = 600D
+        pay.GetType().GetMethod("grdTravelAgent_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pay, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 9)})
+        Assert.Equal(60D, CDec(grd(1, 11)))
+        Click(pay, "btnPayAll_Click")
+        mDialogs("frmAccPrintChecks") = Sub(f) Click(f, "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT TravelAgentID, RoomRevenue, Commission, CheckNumber FROM TACurrentDetail ORDER BY TravelAgentID", "TACurrentDetail")
+        Assert.Equal({"1|600|60|1", "2|500|40|2"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0") & "|" & CDec(r(2)).ToString("0") & "|" & r(3)).ToArray())
+        Assert.Equal(1, grd.Rows.Count)
+
+        Click(home, "mnuTA_VoiChe_Click")
+        Dim voids As frmAccTra_VoiChe = Screen(Of frmAccTra_VoiChe)(home)
+        Type(voids, "txtStart", "2")
+        Type(voids, "txtEnd", "2")
+        mAnswers.Enqueue("Yes")
+        Click(voids, "btnVoid_Click")
+        Assert.Equal({"1", ""}, SQLServer.ExecSQLReturnDT("SELECT ISNULL(CheckNumber, '') AS C FROM TACurrentDetail ORDER BY TravelAgentID", "C").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
     End Sub
 
 #End Region

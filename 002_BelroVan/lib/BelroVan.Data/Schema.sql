@@ -4406,7 +4406,8 @@ ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 -- owners and the rooms (an owner's name as the owner screen writes it) the owner screens pick from; an agent's
 -- commission line under the name the commission screen writes (CommPercentage), its commission kept as the room revenue
 -- times the percentage when either changes; a housekeeping supply item's description and cost; the date an invoice
--- was posted (printed).
+-- was posted (printed); the kinds of travel agents the agent screen offers (its in-house, no-commission, indirect and
+-- regular agents) and an agent's language and phone types.
 ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
 ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
 ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
@@ -4453,6 +4454,10 @@ BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPe
 ALTER TABLE HSKPItem ADD COLUMN Description nvarchar(50) NULL;
 ALTER TABLE HSKPItem ADD COLUMN Cost decimal(19,4) NULL;
 ALTER TABLE CLInvoice ADD COLUMN PostingDate datetime NULL;
+INSERT INTO TravelAgentType (TravelAgentTypeID, Description) VALUES (1, 'IN-HOUSE'), (2, 'NON-COMMISSIONABLE'), (3, 'INDIRECT'), (4, 'REGULAR');
+ALTER TABLE TravelAgent ADD COLUMN LanguageID int NULL;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
 
 -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
 -- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).

@@ -184,9 +184,12 @@ Public Class TravelAgent
         Return ScalarInt("SELECT COUNT(*) FROM TravelAgent WHERE TASourceCodeID = @ID", P("@ID", iSourceID)) = 0
     End Function
 
-    ''' <summary>The agent's address and contact for its check and statement.</summary>
+    ''' <summary>The agent's address and contact for its check and statement (the agent, its country, and Agency, Contact, Phone and Address as the check prints them).</summary>
     Public Shared Function GetTravelAgentContactInfo(ByVal iTAID As Integer) As DataTable
-        Return QueryDT("SELECT T.*, ISNULL(C.CountryName, '') AS Country FROM TravelAgent T LEFT JOIN Country C ON C.CountryID = T.CountryID WHERE T.TravelAgentID = @ID", "TravelAgent", P("@ID", iTAID))
+        Return QueryDT("SELECT T.*, ISNULL(C.CountryName, '') AS Country, ISNULL(C.CountryName, '') AS CountryName, T.AgencyName AS Agency, " &
+                       "LTRIM(RTRIM(ISNULL(T.ContactFName, '') + ' ' + ISNULL(T.ContactLName, ''))) AS Contact, LTRIM(RTRIM(ISNULL(T.AreaCode, '') + ' ' + ISNULL(T.Telephone, ''))) AS Phone, " &
+                       "LTRIM(RTRIM(ISNULL(T.Addr1, '') + ' ' + ISNULL(T.Addr2, ''))) AS Address FROM TravelAgent T LEFT JOIN Country C ON C.CountryID = T.CountryID WHERE T.TravelAgentID = @ID",
+                       "TravelAgent", P("@ID", iTAID))
     End Function
 
     ''' <summary>Voids the checks iStart to iEnd: their commission lines are open to pay again.</summary>

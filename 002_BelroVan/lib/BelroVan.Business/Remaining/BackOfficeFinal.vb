@@ -31,7 +31,8 @@ Partial Public Module Reports
     ''' <summary>
     ''' Records the owner checks just printed: sUpdateChk holds one column per paid detail (from 1):
     ''' row 1 the kind (WO, PWO, F), row 2 the detail (CatID), 3 the check number, 4 the clerk and
-    ''' 5 the date. Each detail gets its check number in CheckLog, where GetCheckNumberOwner reads it.
+    ''' 5 the date. Each detail gets its check number in CheckLog, where GetCheckNumberOwner reads it,
+    ''' and its statement line is paid (OwnerHistoryDetail.CheckNumber).
     ''' </summary>
     Public Sub AssignCheckNumToOwner(ByVal sUpdateChk(,) As String)
         For c As Integer = 1 To sUpdateChk.GetUpperBound(1)
@@ -40,6 +41,11 @@ Partial Public Module Reports
             FrontOfficeDb.Exec("DELETE FROM CheckLog WHERE PayeeType = 'OWNER' AND DetailID = @Detail", P("@Detail", iDetailID))
             FrontOfficeDb.Exec("INSERT INTO CheckLog (PayeeType, DetailID, CheckNumber, ClerkID, UpdateTime) VALUES ('OWNER', @Detail, @Num, @Clerk, @Time)",
                                P("@Detail", iDetailID), P("@Num", CInt(sUpdateChk(3, c))), P("@Clerk", CInt(sUpdateChk(4, c))), P("@Time", CDate(sUpdateChk(5, c))))
+            ' The statement line is paid with the check: a work order's (WO), a preventive work
+            ' order's (PWO) or the line itself (F).
+            Dim sKey As String = If(sUpdateChk(1, c) = "WO", "MaintWorkOrderID", If(sUpdateChk(1, c) = "PWO", "PWorkOrderID", "OwnerHistoryDetailID"))
+            FrontOfficeDb.Exec("UPDATE OwnerHistoryDetail SET CheckNumber = @Num, CheckDate = @Time WHERE CheckNumber IS NULL AND " & sKey & " = @Detail",
+                               P("@Detail", iDetailID), P("@Num", sUpdateChk(3, c)), P("@Time", CDate(sUpdateChk(5, c))))
         Next
     End Sub
 

@@ -855,13 +855,16 @@ Partial Public Module Reports
     ''' <summary>
     ''' Gives the check number to the travel agent's commission details, recording it in CheckLog
     ''' (one row a detail, with the clerk and time), so that the check prints and the number counts
-    ''' as used.
+    ''' as used; each detail is paid (TACurrentDetail.CheckNumber, CheckDate).
     ''' </summary>
     Public Sub AssignCheckNumToTA(ByVal iCheckNumber As Integer, ByVal iClerkID As Integer, ByVal dUpdateTime As Date, ByVal aTADetailIDs() As Integer)
         For Each iDetailID As Integer In aTADetailIDs
             Db.ExecSQL("DELETE FROM CheckLog WHERE PayeeType = 'TA' AND DetailID = @Detail", {Param("@Detail", iDetailID)})
             Db.ExecSQL("INSERT INTO CheckLog (PayeeType, DetailID, CheckNumber, ClerkID, UpdateTime) VALUES ('TA', @Detail, @Num, @Clerk, @Time)",
                        {Param("@Detail", iDetailID), Param("@Num", iCheckNumber), Param("@Clerk", iClerkID), Param("@Time", dUpdateTime)})
+            ' The commission is paid with the check (a void check opens it again).
+            Db.ExecSQL("UPDATE TACurrentDetail SET CheckNumber = @Num, CheckDate = @Time, ModifiedByID = @Clerk, ModifiedDate = @Time WHERE TACurrentDetailID = @Detail",
+                       {Param("@Detail", iDetailID), Param("@Num", CStr(iCheckNumber)), Param("@Clerk", iClerkID), Param("@Time", dUpdateTime)})
         Next
     End Sub
 
