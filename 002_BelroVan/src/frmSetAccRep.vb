@@ -168,10 +168,16 @@ Public Class frmSetAccRep
         Dim iX As Integer
 
         ' The row order in mrTable matches mdsAccountingperiod, because SetupgrdAccountingPeriod
-        ' copied the rows over by index. Row iX is written back to dataset row iX.
+        ' copied the rows over by index. Row iX is written back to dataset row iX; the rows it added
+        ' to make 13 are added to the dataset.
         For iX = 0 To mrTable.Rows.Count - 1
-            mdsAccountingperiod.Tables(0).Rows(iX)("StartDate") = mrTable.Rows(iX).Item(1)
-            mdsAccountingperiod.Tables(0).Rows(iX)("EndDate") = mrTable.Rows(iX).Item(2)
+            If iX < mdsAccountingperiod.Tables(0).Rows.Count Then
+                mdsAccountingperiod.Tables(0).Rows(iX)("StartDate") = mrTable.Rows(iX).Item(1)
+                mdsAccountingperiod.Tables(0).Rows(iX)("EndDate") = mrTable.Rows(iX).Item(2)
+            ElseIf IsDate(mrTable.Rows(iX).Item(1)) AndAlso IsDate(mrTable.Rows(iX).Item(2)) Then
+                ' A blank row the grid added to make 13 becomes a new period once it has its dates.
+                mdsAccountingperiod.Tables(0).Rows.Add(mrTable.Rows(iX).Item(0), CDate(mrTable.Rows(iX).Item(1)), CDate(mrTable.Rows(iX).Item(2)))
+            End If
         Next
 
         ' These pending grid and binding edits must be committed before the HasChanges checks

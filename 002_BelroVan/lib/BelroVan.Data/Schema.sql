@@ -4511,19 +4511,5 @@ ALTER TABLE ReportCategory ADD COLUMN CategoryCode nvarchar(10) NULL;
 ALTER TABLE ReportCategory ADD COLUMN CategoryHeading nvarchar(50) NULL;
 ALTER TABLE SystemParam ADD COLUMN MonthlyIsCal bit NOT NULL DEFAULT 1;
 ALTER TABLE SystemParam ADD COLUMN MonthlyNumDays int NOT NULL DEFAULT 0;
--- The accounting set-up keeps 13 accounting periods (its grid writes back 13 rows): after the first, the months that follow.
-INSERT OR IGNORE INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
-    (2, date('now', 'localtime', 'start of month', '+1 month'), date('now', 'localtime', 'start of month', '+2 month', '-1 day')),
-    (3, date('now', 'localtime', 'start of month', '+2 month'), date('now', 'localtime', 'start of month', '+3 month', '-1 day')),
-    (4, date('now', 'localtime', 'start of month', '+3 month'), date('now', 'localtime', 'start of month', '+4 month', '-1 day')),
-    (5, date('now', 'localtime', 'start of month', '+4 month'), date('now', 'localtime', 'start of month', '+5 month', '-1 day')),
-    (6, date('now', 'localtime', 'start of month', '+5 month'), date('now', 'localtime', 'start of month', '+6 month', '-1 day')),
-    (7, date('now', 'localtime', 'start of month', '+6 month'), date('now', 'localtime', 'start of month', '+7 month', '-1 day')),
-    (8, date('now', 'localtime', 'start of month', '+7 month'), date('now', 'localtime', 'start of month', '+8 month', '-1 day')),
-    (9, date('now', 'localtime', 'start of month', '+8 month'), date('now', 'localtime', 'start of month', '+9 month', '-1 day')),
-    (10, date('now', 'localtime', 'start of month', '+9 month'), date('now', 'localtime', 'start of month', '+10 month', '-1 day')),
-    (11, date('now', 'localtime', 'start of month', '+10 month'), date('now', 'localtime', 'start of month', '+11 month', '-1 day')),
-    (12, date('now', 'localtime', 'start of month', '+11 month'), date('now', 'localtime', 'start of month', '+12 month', '-1 day')),
-    (13, date('now', 'localtime', 'start of month', '+12 month'), date('now', 'localtime', 'start of month', '+13 month', '-1 day'));
 -- A house account's code, which its lists show before the description (the point of sale and room set-ups).
 ALTER TABLE HouseAccount ADD COLUMN HouseAcctCode nvarchar(10) NULL;
