@@ -98,9 +98,9 @@ Public NotInheritable Class RevMan
         Return SelectAll("RateLevel", "RateLevelID")
     End Function
 
-    ''' <summary>The high occupancy dates of the range.</summary>
+    ''' <summary>The high occupancy dates of the range, as its screen's grid shows them: HighOccID, Date, Reason, OneTime and Modif (0; the screen marks the rows it changes).</summary>
     Public Shared Function GetHighOcc(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return Management.ReadDT("SELECT HighOccID, HighOccDate, Reason, OneTime FROM [RevMgmtHighOcc] WHERE CONVERT(date, HighOccDate) >= @From AND CONVERT(date, HighOccDate) <= @To ORDER BY HighOccDate",
+        Return Management.ReadDT("SELECT HighOccID, HighOccDate AS [Date], Reason, OneTime, 0 AS Modif FROM [RevMgmtHighOcc] WHERE CONVERT(date, HighOccDate) >= @From AND CONVERT(date, HighOccDate) <= @To ORDER BY HighOccDate",
                                  "RevMgmtHighOcc", P("@From", Day(dStart)), P("@To", Day(dEnd)))
     End Function
 
