@@ -4685,8 +4685,6 @@ ALTER TABLE GuestHistory ADD COLUMN TelExt nvarchar(10) NULL;
 ALTER TABLE GuestHistory ADD COLUMN FaxExt nvarchar(10) NULL;
 ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL;
 ALTER TABLE GuestHistory ADD COLUMN DoNotMail bit NOT NULL DEFAULT 0;
-ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
-ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
 INSERT INTO TouristTaxGeneralInfo (TouristTaxGeneralInfoID) VALUES (1);
 -- The security screen's columns of an employee (Tables.SecEmployee with option 1 gives their order): the password shown
 -- masked, the rights to exit and to override rates, the alerts and text messages the employee gets, the four earlier
@@ -4768,6 +4766,7 @@ UPDATE SystemParam SET MCI_Cutoff = '10:00 am' WHERE MCI_Cutoff IS NULL;
 -- An employee's cell phone and its carrier's text-message domain (SMSDomains), and the alerts texted to it (the security screen).
 -- A report heading's code and text (the accounting set-up; categoryType is its letter: O operator cash drop, G guest
 -- ledger, C city ledger), and the rate seasons' monthly period (calendar months, or MonthlyNumDays days).
+
 -- A house account's code, which its lists show before the description (the point of sale and room set-ups).
 
 ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID1 int NULL;
