@@ -68,16 +68,16 @@ Public Class UpkeepProceduresTests
     End Sub
 
     <Fact>
-    Public Sub HistoryMergeListsTheDoublesAndMergesThemIntoTheLastStayed()
+    Public Sub HistoryMergeListsTheDoublesAndMergesThemIntoTheFirstRecord()
         Exec("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, Addr1, City, State, Zip, Comments, LastDate, FirstDate, NumberOfNights, TotalRoomRevenue) VALUES " &
              "(1, 'Smith', 'John', '1 Main St', 'Springfield', 'IL', '62701', 'VIP', '2025-01-03', '2024-01-01', 2, 200), " &
              "(2, 'SMITH ', 'john', '1 Main St', 'Springfield', 'IL', '62701', NULL, '2026-03-01', '2026-02-27', 3, 450), " &
              "(3, 'Smith', 'Jane', '1 Main St', 'Springfield', 'IL', '62701', NULL, NULL, NULL, 0, 0), " &
              "(4, 'Smithers', 'Bob', NULL, NULL, NULL, NULL, NULL, NULL, NULL, 0, 0), (5, 'Smithers', 'Bob', NULL, NULL, NULL, NULL, NULL, NULL, NULL, 0, 0), " &
              "(6, 'Jones', 'Al', NULL, NULL, NULL, NULL, NULL, NULL, NULL, 0, 0), (7, 'Jones', 'Al', NULL, NULL, NULL, NULL, NULL, NULL, NULL, 0, 0)",
-             "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, ResStatusID) VALUES (10, 1, '2025-01-01', '2025-01-03', 2), (11, 4, '2025-02-01', '2025-02-02', 2)",
-             "INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber, GuestHistoryID) VALUES (100, 10, 'A', 1)",
-             "INSERT INTO LORDATIX_GuestInfo (GuestHistoryID, GivenName) VALUES (4, 'old'), (5, 'kept')")
+             "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, ResStatusID) VALUES (10, 2, '2026-02-27', '2026-03-01', 2), (11, 5, '2025-02-01', '2025-02-02', 2)",
+             "INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber, GuestHistoryID) VALUES (100, 10, 'A', 2)",
+             "INSERT INTO LORDATIX_GuestInfo (GuestHistoryID, GivenName) VALUES (4, 'kept'), (5, 'dropped')")
 
         ' frmLU_HistoryMerge.RefreshGrid: the doubles of the last names typed.
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("Exec stp_MainDoubleEntry 0,'Smi%' ", "NewTable")
@@ -92,11 +92,11 @@ Public Class UpkeepProceduresTests
         mPar(0) = New SqlParameter("@Param", 1)
         mPar(1) = New SqlParameter("@LastNameLike", "Smi%")
         Assert.Equal(2, SQLServer.ExecSP("stp_MainDoubleEntry", mPar))
-        Assert.Equal("2,3,5,6,7", Ids("SELECT GuestHistoryID FROM GuestHistory ORDER BY 1"))
-        Assert.Equal("2,2", Ids("SELECT GuestHistoryID FROM Reservation WHERE ResID = 10 UNION ALL SELECT GuestHistoryID FROM ReservationSubFolio"))
-        Assert.Equal("5", Ids("SELECT GuestHistoryID FROM Reservation WHERE ResID = 11"))
+        Assert.Equal("1,3,4,6,7", Ids("SELECT GuestHistoryID FROM GuestHistory ORDER BY 1"))
+        Assert.Equal("1,1", Ids("SELECT GuestHistoryID FROM Reservation WHERE ResID = 10 UNION ALL SELECT GuestHistoryID FROM ReservationSubFolio"))
+        Assert.Equal("4", Ids("SELECT GuestHistoryID FROM Reservation WHERE ResID = 11"))
         Assert.Equal("kept", Ids("SELECT GivenName FROM LORDATIX_GuestInfo"))
-        Dim dr As DataRow = SQLServer.ExecSQLReturnDT("SELECT NumberOfNights, TotalRoomRevenue, FirstDate, LastDate FROM GuestHistory WHERE GuestHistoryID = 2", "G").Rows(0)
+        Dim dr As DataRow = SQLServer.ExecSQLReturnDT("SELECT NumberOfNights, TotalRoomRevenue, FirstDate, LastDate FROM GuestHistory WHERE GuestHistoryID = 1", "G").Rows(0)
         Assert.Equal(5, CInt(dr("NumberOfNights")))
         Assert.Equal(650D, CDec(dr("TotalRoomRevenue")))
         Assert.Equal(#1/1/2024#, CDate(dr("FirstDate")))

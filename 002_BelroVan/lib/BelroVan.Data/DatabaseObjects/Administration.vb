@@ -1,14 +1,13 @@
 ''' <summary>
 ''' The database's own upkeep (procedures named stp_...): the purge of old reservation and financial
-''' data at the end of the night audit (the years kept are the property's settings), the guest
-''' history merge of Sales and Marketing, and the security log report. The accounting date is the
-''' day after SystemParam.AuditDate; a stay has ended when it is checked out (2) or canceled (5).
+''' data at the end of the night audit (the years kept are the property's settings) and the
+''' security log report. The accounting date is the day after SystemParam.AuditDate; a stay has
+''' ended when it is checked out (2) or canceled (5).
 ''' </summary>
 Partial Friend NotInheritable Class DatabaseObjects
 
     Private Shared Sub RegisterAdministration(ByVal lst As List(Of DbObject))
         lst.Add(New DbObject("stp_PurgeData", {}, AddressOf PurgeData))
-        lst.Add(New DbObject("stp_MainDoubleEntry", {"@Param", "@LastNameLike"}, AddressOf MainDoubleEntry))
         lst.Add(New DbObject("stp_VM_SecurityLogReport", {"@LogTypeID", "@DateFrom", "@DateTo"}, AddressOf SecurityLogReport))
     End Sub
 
@@ -65,74 +64,6 @@ Partial Friend NotInheritable Class DatabaseObjects
     End Function
 #End Region
 
-#Region "Guest history merge"
-    ''' <summary>The guest histories whose last name is like @Like, each with the key that makes two of them one guest (name and address, as SQL Server compares them).</summary>
-    Private Const GuestKeySQL As String = "UPPER(RTRIM(ISNULL(LastName, ''))) AS K1, UPPER(RTRIM(ISNULL(FirstName, ''))) AS K2, UPPER(RTRIM(ISNULL(Addr1, ''))) AS K3, " &
-        "UPPER(RTRIM(ISNULL(City, ''))) AS K4, UPPER(RTRIM(ISNULL(State, ''))) AS K5, UPPER(RTRIM(ISNULL(Zip, ''))) AS K6 FROM GuestHistory WHERE LastName LIKE @Like"
-
-    ''' <summary>
-    ''' The history merge (frmLU_HistoryMerge). @Param 0: the doubles among the guests whose last
-    ''' name is like @LastNameLike, one row for each guest that has more than one history (same
-    ''' last and first name, address, city, state and zip): [# of Dups], [LAST NAME], [FIRST NAME],
-    ''' ADRRESS, CITY, STATE, ZIP, COMMENTS, as the screen's empty grid names them. @Param 1: each
-    ''' such guest's histories become one, the one stayed in last (else the newest): every table
-    ''' that holds a GuestHistoryID points at it (a table keyed by it keeps the kept one's row when
-    ''' both have one), its nights, room revenue and first and last stay take in the others', and
-    ''' the others are deleted. Returns the histories merged.
-    ''' </summary>
-    Private Shared Function MainDoubleEntry(ByVal db As SQLServerDatabase, ByVal a As DbObjectArgs) As Object
-        Dim oLike As Object = If(a.Has("@LastNameLike"), a.Text("@LastNameLike"), "%")
-        If a.Int("@Param") <> 1 Then
-            Return Query(db, "SELECT COUNT(*) AS [# of Dups], MAX(LastName) AS [LAST NAME], MAX(FirstName) AS [FIRST NAME], MAX(Addr1) AS ADRRESS, MAX(City) AS CITY, " &
-                         "MAX(State) AS STATE, MAX(Zip) AS ZIP, MAX(ISNULL(Comments, '')) AS COMMENTS FROM (SELECT LastName, FirstName, Addr1, City, State, Zip, Comments, " & GuestKeySQL & ") G " &
-                         "GROUP BY K1, K2, K3, K4, K5, K6 HAVING COUNT(*) > 1 ORDER BY K1, K2, K3, K4, K5, K6", "NewTable", P("@Like", oLike))
-        End If
-        Dim dtGuests As DataTable = Query(db, "SELECT GuestHistoryID, " & GuestKeySQL & " ORDER BY K1, K2, K3, K4, K5, K6, CASE WHEN LastDate IS NULL THEN 1 ELSE 0 END, LastDate DESC, GuestHistoryID DESC",
-                                          "GuestHistory", P("@Like", oLike))
-        Dim dtTables As DataTable = Query(db, "SELECT C.TABLE_NAME, (SELECT COUNT(*) FROM INFORMATION_SCHEMA.KEY_COLUMN_USAGE K WHERE K.TABLE_NAME = C.TABLE_NAME AND K.COLUMN_NAME = C.COLUMN_NAME) AS IsKey " &
-                                          "FROM INFORMATION_SCHEMA.COLUMNS C INNER JOIN INFORMATION_SCHEMA.TABLES T ON T.TABLE_NAME = C.TABLE_NAME " &
-                                          "WHERE T.TABLE_TYPE = 'BASE TABLE' AND C.COLUMN_NAME = 'GuestHistoryID' AND C.TABLE_NAME <> 'GuestHistory'", "Tables")
-        Dim iMerged As Integer = 0
-        Dim iKeep As Integer = 0
-        Dim sKey As String = Nothing
-        For Each dr As DataRow In dtGuests.Rows
-            Dim sThis As String = String.Join(ChrW(1), {Str(dr("K1")), Str(dr("K2")), Str(dr("K3")), Str(dr("K4")), Str(dr("K5")), Str(dr("K6"))})
-            If sThis <> sKey Then
-                sKey = sThis
-                iKeep = Int(dr("GuestHistoryID"))
-                Continue For
-            End If
-            MergeGuestHistory(db, dtTables, iKeep, Int(dr("GuestHistoryID")))
-            iMerged += 1
-        Next
-        Return iMerged
-    End Function
-
-    ''' <summary>Moves everything of guest history iDup to iKeep, adds its stays to iKeep's and deletes it.</summary>
-    Private Shared Sub MergeGuestHistory(ByVal db As SQLServerDatabase, ByVal dtTables As DataTable, ByVal iKeep As Integer, ByVal iDup As Integer)
-        For Each drTable As DataRow In dtTables.Rows
-            Dim sTable As String = "[" & Str(drTable("TABLE_NAME")).Replace("]", "]]") & "]"
-            If Int(drTable("IsKey")) > 0 Then
-                Exec(db, "DELETE FROM " & sTable & " WHERE GuestHistoryID = @Dup AND EXISTS (SELECT 1 FROM " & sTable & " WHERE GuestHistoryID = @Keep)", P("@Dup", iDup), P("@Keep", iKeep))
-            End If
-            Exec(db, "UPDATE " & sTable & " SET GuestHistoryID = @Keep WHERE GuestHistoryID = @Dup", P("@Dup", iDup), P("@Keep", iKeep))
-        Next
-        Dim dt As DataTable = Query(db, "SELECT GuestHistoryID, ISNULL(NumberOfNights, 0) AS Nights, ISNULL(TotalRoomRevenue, 0) AS Revenue, FirstDate, LastDate FROM GuestHistory " &
-                                    "WHERE GuestHistoryID IN (@Keep, @Dup)", "GuestHistory", P("@Dup", iDup), P("@Keep", iKeep))
-        Dim oFirst As Object = Nothing, oLast As Object = Nothing
-        Dim iNights As Integer = 0
-        Dim dRevenue As Decimal = 0D
-        For Each dr As DataRow In dt.Rows
-            iNights += Int(dr("Nights"))
-            dRevenue += Dec(dr("Revenue"))
-            If Not IsDBNull(dr("FirstDate")) AndAlso (oFirst Is Nothing OrElse CDate(dr("FirstDate")) < CDate(oFirst)) Then oFirst = CDate(dr("FirstDate"))
-            If Not IsDBNull(dr("LastDate")) AndAlso (oLast Is Nothing OrElse CDate(dr("LastDate")) > CDate(oLast)) Then oLast = CDate(dr("LastDate"))
-        Next
-        Exec(db, "UPDATE GuestHistory SET NumberOfNights = @Nights, TotalRoomRevenue = @Revenue, FirstDate = @First, LastDate = @Last WHERE GuestHistoryID = @Keep",
-             P("@Nights", iNights), P("@Revenue", dRevenue), P("@First", oFirst), P("@Last", oLast), P("@Keep", iKeep))
-        Exec(db, "DELETE FROM GuestHistory WHERE GuestHistoryID = @Dup", P("@Dup", iDup))
-    End Sub
-#End Region
 
 #Region "Security log"
     ''' <summary>

@@ -5,7 +5,7 @@ Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' The stored procedures and functions of the program's SQL Server database (usp_..., stp_..., udf_...),
+''' The stored procedures and functions of the program's SQL Server database (usp_..., udf_...),
 ''' which SQLite has not. Each is written in the files of this folder as queries on the schema's
 ''' tables (DatabaseObjects), and the stand-in runs them where the program calls them: by name
 ''' through ExecSP...; in given SQL, a statement "EXEC name args" (or "name args"); a table
@@ -15,7 +15,7 @@ Imports Mono.Data.Sqlite
 Partial Public Class SQLServerDatabase
 
     ''' <summary>A statement that only calls a procedure or function: "[EXEC] [dbo.]name [args]".</summary>
-    Private Shared ReadOnly DbObjectCall As New Regex("^\s*(?:EXEC(?:UTE)?\s+)?(?:\[?dbo\]?\s*\.\s*)?\[?(?<name>(?:u(?:sp|df)|stp)_\w+)\]?(?<args>(?:\s[\s\S]*)?)$", RegexOptions.IgnoreCase)
+    Private Shared ReadOnly DbObjectCall As New Regex("^\s*(?:EXEC(?:UTE)?\s+)?(?:\[?dbo\]?\s*\.\s*)?\[?(?<name>u(?:sp|df)_\w+)\]?(?<args>(?:\s[\s\S]*)?)$", RegexOptions.IgnoreCase)
     ''' <summary>A call of a function inside a statement: "[dbo.]name (".</summary>
     Private Shared ReadOnly DbFunctionCall As New Regex("(?<![\w\]\.])(?:\[?dbo\]?\s*\.\s*)?\[?(?<name>udf_\w+)\]?\s*\(", RegexOptions.IgnoreCase)
 
@@ -29,8 +29,7 @@ Partial Public Class SQLServerDatabase
 
     ''' <summary>Whether the statement names a procedure or function of DatabaseObjects.</summary>
     Private Shared Function HasDbObject(ByVal sSQL As String) As Boolean
-        If sSQL Is Nothing OrElse (sSQL.IndexOf("usp_", StringComparison.OrdinalIgnoreCase) < 0 AndAlso sSQL.IndexOf("udf_", StringComparison.OrdinalIgnoreCase) < 0 AndAlso
-                                  sSQL.IndexOf("stp_", StringComparison.OrdinalIgnoreCase) < 0) Then Return False
+        If sSQL Is Nothing OrElse (sSQL.IndexOf("usp_", StringComparison.OrdinalIgnoreCase) < 0 AndAlso sSQL.IndexOf("udf_", StringComparison.OrdinalIgnoreCase) < 0) Then Return False
         Dim m As Match = DbObjectCall.Match(sSQL)
         If m.Success AndAlso IsDbObject(m.Groups("name").Value) Then Return True
         ' A scalar function called without "dbo." is the SQLite connection's own function.
