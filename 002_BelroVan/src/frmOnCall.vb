@@ -235,8 +235,9 @@ Public Class frmOnCall
 
         ' A negative row index means a header cell, which has no row to flag.
         If e.RowIndex < 0 Then Exit Sub
-        ' Any edit in the row marks it dirty, which is the only way UpdateByRow will save it.
-        CType(sender, DataGridView).Rows(e.RowIndex).Cells("IsDirty").Value = True
+        ' Any edit in the row marks it dirty, which is the only way UpdateByRow will save it. A row
+        ' already marked is left alone: setting the flag raises this event again under Mono.
+        If Not True.Equals(CType(sender, DataGridView).Rows(e.RowIndex).Cells("IsDirty").Value) Then CType(sender, DataGridView).Rows(e.RowIndex).Cells("IsDirty").Value = True
 
     End Sub
 

@@ -27,6 +27,7 @@ Public Class MgmtScreensTests
         SQLServer.Init(0, "")
         VM_Date.VM_InitDates()
         mMain = New frmMain
+        GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("NewMain", Flags).SetValue(Nothing, mMain)
         SignIn(1)
     End Sub
 
@@ -69,6 +70,7 @@ Public Class MgmtScreensTests
         Find(Of Label)(frm, "lblCS").Text = "Client"
         CObj(frm).LastOption = -1
         frm.Show()
+        frm.Activate()
         Application.DoEvents()
         Return frm
     End Function
@@ -87,12 +89,18 @@ Public Class MgmtScreensTests
     ''' its buttons named in sButtons (else its first), another dialog with oOther. Returns the texts
     ''' of the message boxes and the names of the other dialogs, in order.
     ''' </summary>
+    Private Shared ReadOnly mAnswering As New List(Of Object)
+
     Private Shared Function Answering(ByVal oAction As Action, Optional ByVal oOther As Action(Of Form) = Nothing, Optional ByVal sButtons As String = "OK") As List(Of String)
         Dim seen As New List(Of String)
         Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim busy As New HashSet(Of Form)
+        Dim token As New Object
+        mAnswering.Add(token)
         Dim tmr As New Timer With {.Interval = 150}
         AddHandler tmr.Tick, Sub()
+                                 ' Only the innermost answering (one opened by a dialog's answer) answers.
+                                 If mAnswering.Last() IsNot token Then Return
                                  For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal AndAlso Not before.Contains(x) AndAlso Not busy.Contains(x)).ToList()
                                      Dim oText As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
                                      If oText IsNot Nothing Then
@@ -122,6 +130,7 @@ Public Class MgmtScreensTests
             Application.DoEvents()
         Finally
             tmr.Stop()
+            mAnswering.Remove(token)
         End Try
         Return seen
     End Function
@@ -214,6 +223,40 @@ Public Class MgmtScreensTests
         Assert.Equal(1, iListed)
         Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM GuestHistory WHERE LastName = 'Smith'")))
         Assert.Equal(1, CInt(Scalar("SELECT GuestHistoryID FROM Reservation WHERE ResID = 10")))
+    End Sub
+
+    ''' <summary>
+    ''' The sales and marketing window's own buttons: the on-call list is refused while a group has
+    ''' no one on call and saved once each has; info opens the information screen; the logo says
+    ''' the remote connection utility is not installed; a quick link (F2, new reservation) closes the
+    ''' module and hands its key to the main window.
+    ''' </summary>
+    <Fact>
+    Public Sub SalesAndMarketingButtonsOpenOnCallInfoLogoAndQuickLinks()
+        Dim frmModule As frmSalesMarket = OpenModule(Of frmSalesMarket)()
+        Dim seen As List(Of String) = Answering(Sub() Run(frmModule, "pbOnCall_Click", frmModule, EventArgs.Empty),
+                                               Sub(f)
+                                                   Dim sRefused As List(Of String) = Answering(Sub() Run(f, "btnClose_Click", f, EventArgs.Empty))
+                                                   Assert.Single(sRefused)
+                                                   Assert.StartsWith(CStr(Field(f, "mstr_OnCallGrids_ValidationMessage")), sRefused(0))
+                                                   For Each sGrid As String In {"grdSpecialRequests", "grdManagement", "grdHouseKeeping", "grdMaintenance"}
+                                                       Find(Of DataGridView)(f, sGrid).Rows(0).Cells("OnCall").Value = True
+                                                   Next
+                                                   Run(f, "btnClose_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.Equal("frmOnCall", seen(0))
+        Assert.True(CBool(Scalar("SELECT ONCALL_Management FROM SecEmployee WHERE EmployeeID = 1")))
+
+        Run(frmModule, "pbInfo_Click", frmModule, EventArgs.Empty)
+        Assert.True(frmModule.MdiChildren.OfType(Of frmInfo)().Single().Visible)
+
+        Assert.Equal({"The remote connection utility was not found."}, Answering(Sub() Run(frmModule, "pbLogo_Click", frmModule, EventArgs.Empty)))
+
+        seen = Answering(Sub() Run(frmModule, "btnQL_B_Click", frmModule, EventArgs.Empty),
+                         Sub(f) Run(f, "pbF_Click", Find(Of Control)(f, "pbF2"), EventArgs.Empty))
+        Assert.Equal({"frmKeyPreview"}, seen)
+        Assert.Equal(2, CInt(GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("KeyShortCut", Flags).GetValue(Nothing)))
+        Assert.False(frmModule.Visible)
     End Sub
 
 #End Region
