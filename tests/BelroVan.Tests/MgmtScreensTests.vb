@@ -261,6 +261,53 @@ Public Class MgmtScreensTests
 
 #End Region
 
+#Region "Revenue management"
+    ''' <summary>
+    ''' The revenue details, as the main window opens them: a day's weather in the weather column
+    ''' (11) beside its data from ProjectedDate (12) and its alert (53); the set-up and report screens
+    ''' shown from the menu in the window's area; and the tier recommended for the day applied.
+    ''' </summary>
+    <Fact>
+    Public Sub RevenueDetailsShowTheWeatherOpenTheJoinedScreensAndApplyATier()
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date.AddDays(1)
+        Dim sDay As String = dDay.ToString("yyyy-MM-dd")
+        SQLServer.ExecSQL("INSERT INTO RevMng_Data (ReportDate, ProjectedDate, ProjectedOcc, NewTier, NewTierRate, AppliedType, AlertMessage1) VALUES ('" &
+                          Utility.AccountingTimeStamp().Date.ToString("yyyy-MM-dd") & "', '" & sDay & "', 85, 3, 129.5, 'R', 'High demand')")
+        SQLServer.ExecSQL("INSERT INTO RevMgmtWeather (WeatherDate, Forecast) VALUES ('" & sDay & "', 'Sunny" & vbLf & "10 / 20')")
+        Dim frm As frmRevDetail = Nothing
+        ' Without the property's ZIP code the window says it cannot get the weather.
+        Assert.Equal({"Cannot obtain weather data at this time.Please check Internet connectivity!"},
+                     Answering(Sub()
+                                   frm = New frmRevDetail
+                                   frm.Show()
+                               End Sub))
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
+        Dim iRow As Integer = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dDay)
+        Assert.Equal("Sunny" & vbLf & "10 / 20", grd.Columns(11).CellText(iRow))
+        Assert.Equal("High demand", grd.Columns(53).CellText(iRow))
+
+        Dim mnu As MenuStrip = frm.MainMenuStrip
+        Dim Item = Function(sMenu As String, sItem As String) CType(mnu.Items.Cast(Of ToolStripMenuItem)().Single(Function(m) m.Text = sMenu).DropDownItems.Cast(Of ToolStripItem)().Single(Function(m) m.Text = sItem), ToolStripMenuItem)
+        Dim pnl As Panel = Find(Of Panel)(frm, "pnlScreen")
+        For Each oScreen In {New With {.Menu = "Setup", .Item = "Budget", .Form = GetType(frmRevSetupBudget)}, New With {.Menu = "Reports", .Item = "Change Log", .Form = GetType(frmRevMngChangeLog)}}
+            Item(oScreen.Menu, oScreen.Item).PerformClick()
+            Assert.True(pnl.Visible)
+            Assert.IsType(oScreen.Form, pnl.Controls(0))
+        Next
+        Item("Revenue", "Details").PerformClick()
+        Assert.False(pnl.Visible)
+
+        grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
+        iRow = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dDay)
+        grd.Row = iRow
+        Assert.Equal("3", grd.Columns(1).Text)
+        grd.Columns(2).Value = True
+        Run(frm, "pbProcess_C_Click", frm, EventArgs.Empty)
+        Assert.Equal(3, CInt(Scalar("SELECT TierLevel FROM RateTierByDate WHERE CONVERT(date, TierDate) = '" & sDay & "' AND RoomTypeID = 0")))
+        Assert.Equal(3, CInt(Scalar("SELECT TierLevelRecommendation FROM RevMgmtRateTierHistory WHERE CONVERT(date, ProjectedDate) = '" & sDay & "'")))
+    End Sub
+#End Region
+
 #Region "Management"
     ''' <summary>
     ''' Security: a new employee is added, given the sales and marketing area and a password (the

@@ -291,7 +291,7 @@ Public NotInheritable Class RevMan
     ''' The revenue data of each day from dStart to dEnd on the days of sDays, from the latest
     ''' report (or every report with bAllReports), in the columns' order the revenue details screen
     ''' reads: its twelve own columns (the day, the tier to apply and whether to apply it, the
-    ''' occupancy to keep, the new tier's text, the tier in force, "*" for a day with alerts, the
+    ''' occupancy to keep, the new tier's text, the tier in force (0, the base rate, when none is set), "*" for a day with alerts, the
     ''' occupancy on the books, the day's budget occupancy (iBudget 1) or the revenue of the same day
     ''' a year before, the competitors' rate, the estimated occupancy and the weather forecast
     ''' (ProcessWeatherDetails)), then the day's RevMng_Data row from ProjectedDate on, then
@@ -312,7 +312,7 @@ Public NotInheritable Class RevMan
                              "ISNULL(CONVERT(varchar(2), d.NewTier), '') AS NewTierEdit, CONVERT(bit, " & sApplied & ") AS ApplyStatusEdit, " &
                              "ISNULL(d.ManualProjectedOcc, d.ProjectedOcc) AS ProjectedOccEdit, " &
                              "CASE WHEN d.NewTier IS NULL THEN '' ELSE 'Tier: ' + CONVERT(varchar(2), d.NewTier) + CHAR(10) + '$ ' + CONVERT(varchar(20), CONVERT(decimal(19,2), ISNULL(d.NewTierRate, 0))) + CHAR(10) END AS NewTierText, " &
-                             "t.TierLevel AS CurrentTier, CASE WHEN " & sAlerts & " <> '' THEN '*' ELSE '' END AS Alerts, d.OnTheBooksOcc AS OnTheBooks, " &
+                             "ISNULL(t.TierLevel, 0) AS CurrentTier, CASE WHEN " & sAlerts & " <> '' THEN '*' ELSE '' END AS Alerts, d.OnTheBooksOcc AS OnTheBooks, " &
                              sCompare & " AS CompareValue, d.CompetitorRateAvg AS Competitor, ISNULL(d.ManualProjectedOcc, d.ProjectedOcc) AS Estimated, '' AS Weather, " &
                              "d.*, " & sApplied & " AS ApplyStatus FROM [RevMng_Data] d " &
                              "LEFT JOIN [RateTierByDate] t ON CONVERT(date, t.TierDate) = CONVERT(date, d.ProjectedDate) AND t.RoomTypeID = 0 " &
