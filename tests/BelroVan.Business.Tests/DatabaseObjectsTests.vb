@@ -384,7 +384,6 @@ Public Class DatabaseObjectsTests
              "(1, 'A100', 'ACME', 'Doe', 'Jo', '416', '5551234', 'jo@acme.test', 1), (2, 'B200', 'Beta', NULL, NULL, NULL, NULL, NULL, NULL), (3, 'C300', 'Gamma', NULL, NULL, NULL, NULL, NULL, 1)",
              "INSERT INTO SalesSourceCategoryCode (ID, Code) VALUES (1, 'CORP'), (2, 'LEIS')",
              "INSERT INTO SalesSourceCode (SourceCodeID, SourceCode, CategoryCodeID, CompanyName, ContactFName, ContactLName) VALUES (1, 'AAA', 1, 'Alpha', 'Ann', 'Lee'), (2, 'BBB', 2, 'Bravo', NULL, NULL)",
-             "INSERT INTO TravelAgentType (TravelAgentTypeID, Description) VALUES (1, 'Online')",
              "INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, TravelAgentTypeID, TASourceCodeID, ContactLName) VALUES (1, '111', 'Trips', 1, 5, 'Hall'), (2, '222', 'Tours', NULL, 6, NULL)")
         ' frmSAMCitLis: the account range and member code.
         Dim params(2) As SqlParameter

@@ -115,6 +115,8 @@ Public Class StartTests
             End Sub
         tmr.Start()
 
+        ' A new process starts with nobody signed in (other tests of this run sign employees in).
+        VM_EmpLogIn.EmployeeID = 0
         ModMain.GetMethod("Main", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
 
         Assert.Equal(New String() {"main window", "refused as employee 0", "signed in as ADMIN, buttons True",

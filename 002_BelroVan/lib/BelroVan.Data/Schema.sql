@@ -4068,9 +4068,6 @@ CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc n
 CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
--- A group's guarantee at the CRS (the group screen selects the first when it opens).
-INSERT OR IGNORE INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Group Master'), (2, 'Individual');
-INSERT OR IGNORE INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, 'Group Master'), (2, 'Individual');
 INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
 -- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
 INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
@@ -4575,7 +4572,7 @@ ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
 -- The letterhead's header and footer (Management's forms screen edits them; the registration card and letters read the header).
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
 ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
-INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('FOOTER', 0, 1, 1);
+INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone, LogoHeight, LogoWidth) VALUES ('FOOTER', 0, 1, 1, 0, 0);
 ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
 
 
@@ -4778,7 +4775,6 @@ ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
 
-INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone, LogoHeight, LogoWidth) VALUES ('HEADER', 0, 1, 1, 0, 0), ('FOOTER', 0, 1, 1, 0, 0);
 -- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
 -- there from the ledger and type), a code posted with a quantity and one posted on its own.
 -- A group's TwoWay guarantee methods and cancel policies: the group screen picks the first of each for a new group, so
