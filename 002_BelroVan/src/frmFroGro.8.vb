@@ -143,7 +143,7 @@ Partial Public Class frmFroGro
             ' An empty cell and a cell that was never set both compare equal to "", so either one
             ' blocks the save. Both group boxes are raised so the grid can be seen when it gets
             ' focus.
-            If grdRmAllocation(2, 2) = "" Then
+            If CStr(grdRmAllocation(2, 2)) = "" Then
                 grpComments.BringToFront()
                 grpAllocations.BringToFront()
                 grdRmAllocation.Focus()

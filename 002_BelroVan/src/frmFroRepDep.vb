@@ -28,7 +28,7 @@ Public Class frmFroRepDep
 
     Private m_dtDeparts As DataTable = New DataTable
     Private m_dtGrpDeparts As DataTable = New DataTable("m_dsGroupDep")
-    Private arrGroupName As ArrayList
+    Private arrGroupName As New ArrayList
     Private m_rpt As ReportDocument
 #Region "Refresh"
     ''' <summary>

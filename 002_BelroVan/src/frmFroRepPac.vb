@@ -21,7 +21,7 @@ Public Class frmFroRepPac
 	Public m_sMsg_0x675d7126_Packages As String = "Packages"
     Private m_dtArrivals As New DataTable("Departures")
 	Private m_dtGrpArrivals As New DataTable
-	Private arrGroupName As ArrayList
+	Private arrGroupName As New ArrayList
 	Private arrPackageName As ArrayList
 	Private m_rpt As ReportDocument
 

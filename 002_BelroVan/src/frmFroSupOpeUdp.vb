@@ -37,6 +37,9 @@ Public Class frmFroSupOpeUdp
         Me.grdDeposits.ForeColor = Business.Utility.GridTextColor
 
         'Load deposits grid
+        ' The designer leaves the start date empty: it starts at the accounting date, as the other
+        ' supervisor screens' dates do.
+        If txtStartDate.Text = "" Then txtStartDate.Text = Business.Utility.AccountingTimeStamp.ToShortDateString
         mdtDeposits = Business.Supervisor.Get_HS_CashOnHand(CDate(txtStartDate.Text))
         Me.grdDeposits.DataSource = mdtDeposits
 

@@ -138,7 +138,7 @@ namespace C1.Win.C1TrueDBGrid
         public int Width
         {
             get { return DataColumn._dgvCol?.Width ?? _width; }
-            set { _width = value; if (DataColumn._dgvCol != null) DataColumn._dgvCol.Width = Math.Max(2, value); }
+            set { _width = value; var c = DataColumn._dgvCol; if (c != null) { int w = Math.Max(2, value); if (w < c.MinimumWidth) c.MinimumWidth = w; c.Width = w; } }
         }
         int _width = 75;
         public bool Visible
@@ -346,7 +346,7 @@ namespace C1.Win.C1TrueDBGrid
             var dc = new DataGridViewTextBoxColumn
             {
                 HeaderText = c.Caption, Name = c.DataField ?? c.Caption, DataPropertyName = c._pd?.Name ?? "",
-                Width = Math.Max(2, d.Width), Visible = d.Visible, ReadOnly = d.Locked || (c._pd != null && c._pd.IsReadOnly),
+                MinimumWidth = 2, Width = Math.Max(2, d.Width), Visible = d.Visible, ReadOnly = d.Locked || (c._pd != null && c._pd.IsReadOnly),
                 SortMode = AllowSort ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.NotSortable,
             };
             c._dgvCol = dc;

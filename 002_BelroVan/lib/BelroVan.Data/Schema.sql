@@ -512,7 +512,7 @@ CREATE TABLE GuestHistory (
     Fax nvarchar(30) NULL,
     Email nvarchar(100) NULL,
     EMailOptIn bit NULL,
-    AllowNotification bit NULL,
+    AllowNotification bit NOT NULL DEFAULT 0,
     BWOptIn bit NULL,
     PartnerOptIn bit NULL,
     BirthDay datetime NULL,
@@ -525,7 +525,7 @@ CREATE TABLE GuestHistory (
     GuestIncentiveEffDate datetime NULL,
     FranchiseMemberCode nvarchar(30) NULL,
     GCCITier nvarchar(20) NULL,
-    LORDATIX_PromotionID int NULL,
+    LORDATIX_PromotionID int NOT NULL DEFAULT 0,
     PaymentMethodID int NULL,
     AccountNumber nvarchar(255) NULL,
     ExpirationDate nvarchar(10) NULL,
@@ -4436,3 +4436,12 @@ INSERT INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, '
 INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '24 Hours'), (2, '48 Hours'), (3, '72 Hours');
 -- A new group's allocation drops the days before its arrival (drop code 0) that the parameters screen sets, none at first.
 UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
+-- A group's guest history row (GroupHistory 1) keeps the group's name (the advance deposit screen lists the groups by it)
+-- and its tax status.
+ALTER TABLE GuestHistory ADD COLUMN GroupName nvarchar(50) NULL;
+ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NOT NULL DEFAULT 0;
+-- The group's custom confirmation letter and deposit paid, and its TwoWay rate plan code and online booking address.
+ALTER TABLE GroupAllocation ADD COLUMN ConfLetter int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN DepositPaid decimal(19,4) NULL;
+ALTER TABLE TW_GroupInfo ADD COLUMN RatePlanCode nvarchar(20) NULL;
+ALTER TABLE TW_GroupInfo ADD COLUMN GroupOnlineURL nvarchar(500) NULL;

@@ -44,9 +44,22 @@ Partial Public NotInheritable Class Reservation
         Return ds
     End Function
 
-    ''' <summary>Writes the group rows of ds (a new one gets its GroupAllocationID, also as GroupID).</summary>
+    ''' <summary>
+    ''' Writes the group rows of ds (a new one gets its GroupAllocationID, also as GroupID). The
+    ''' group screen keeps the group's name on its guest history row (GuestHistory.GroupName); the
+    ''' group row takes it from there.
+    ''' </summary>
     Private Shared Sub SaveGroupAllocation(ByVal ds As DataSet)
         Dim dt As DataTable = ds.Tables("GroupAllocation")
+        Dim dtGuest As DataTable = ds.Tables("GuestHistory")
+        If dtGuest IsNot Nothing AndAlso dtGuest.Columns.Contains("GroupName") AndAlso dt.Columns.Contains("GroupName") Then
+            For Each r As DataRow In dt.Rows
+                If r.RowState = DataRowState.Deleted Then Continue For
+                For Each g As DataRow In dtGuest.Rows
+                    If g.RowState <> DataRowState.Deleted AndAlso Not IsDBNull(g("GroupName")) AndAlso Equals(g("GuestHistoryID"), r("GuestHistoryID")) AndAlso Not Equals(r("GroupName"), g("GroupName")) Then r("GroupName") = g("GroupName")
+                Next
+            Next
+        End If
         SaveTable(dt, "GroupAllocation", "GroupAllocationID")
         For Each r As DataRow In dt.Rows
             If dt.Columns.Contains("GroupID") AndAlso Not Equals(r("GroupID"), r("GroupAllocationID")) Then r("GroupID") = r("GroupAllocationID")
