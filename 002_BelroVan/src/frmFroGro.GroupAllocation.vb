@@ -2,8 +2,8 @@ Partial Public Class frmFroGro
 
     ''' <summary>
     ''' Fills grdRmAllocation from the group's GroupAllocationDetail rows: one row a room type from
-    ''' row 2 (column 2 the room type, 3 the rate's adults, 4 the extra per adult) and a blank last row
-    ''' for a new room type; for each night the block of four columns from column 5 (rooms allocated,
+    ''' row 2 (column 2 the room type, 3 the rate's adults, 4 the extra per adult), empty rows for the
+    ''' other room types and a blank last row; for each night the block of four columns from column 5 (rooms allocated,
     ''' rate, rooms reserved, GroupDetailID) whose second column has the night as its caption
     ''' (ResetGridDateHeader).
     ''' </summary>
@@ -19,7 +19,9 @@ Partial Public Class frmFroGro
 
         With grdRmAllocation
             .Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
-            .Rows.Count = 2 + lstRoomTypes.Count + 1
+            ' A row for each room type of the hotel (the allocation dialog fills the first empty
+            ' one) and the blank last row the screen never reads as an allocation.
+            .Rows.Count = 2 + Math.Max(lstRoomTypes.Count, mlstDicRoomType.Count) + 1
             .Cols(2).DataMap = mlstDicRoomType
             ResetGridDateHeader()
             For i As Integer = 0 To lstRoomTypes.Count - 1
