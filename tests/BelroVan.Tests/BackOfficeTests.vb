@@ -136,7 +136,7 @@ Public Class BackOfficeTests
                 Return
             End If
         Next
-        Throw New ArgumentException(sName & " lists no " & sText)
+        Throw New ArgumentException(sName & " lists no " & sText & ": " & String.Join(", ", cbo.Items.Cast(Of Object)().Select(Function(o) cbo.GetItemText(o))))
     End Sub
 
     Private Shared Function Value(ByVal sSQL As String) As Object
@@ -339,6 +339,67 @@ Public Class BackOfficeTests
         mAnswers.Enqueue("Yes")
         Click(voids, "btnVoid_Click")
         Assert.Equal({"1", ""}, SQLServer.ExecSQLReturnDT("SELECT ISNULL(CheckNumber, '') AS C FROM TACurrentDetail ORDER BY TravelAgentID", "C").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+    End Sub
+
+#End Region
+
+#Region "Owners"
+
+    Private Sub AddOwner(ByVal home As Form, ByVal sFirst As String, ByVal sLast As String, ByVal sRoom As String, ByVal sCategory As String)
+        Dim frm As frmAccOwn_Home = Screen(Of frmAccOwn_Home)(home)
+        Click(frm, "btnAddNew_Click")
+        Type(frm, "txtFName", sFirst)
+        Type(frm, "txtLName", sLast)
+        Type(frm, "txtAdd1", "9 Pine St")
+        Type(frm, "txtCity", "Austin")
+        Pick(frm, "cboCountry", "United States")
+        If sCategory <> "" Then Pick(frm, "cboCategory", sCategory)
+        If sRoom <> "" Then Pick(frm, "cboRoom", sRoom)
+        Click(frm, "pbSave_Click")
+    End Sub
+
+    ''' <summary>
+    ''' Owners are added to their rooms (one without a category code is refused); a charge posted
+    ''' to a room's statement and the room revenue the night audit gave it are paid with the
+    ''' owner's check.
+    ''' </summary>
+    <Fact>
+    Public Sub OwnersAreAddedToTheirRoomsAndTheirStatementIsPaidByCheck()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, Active) VALUES (1, 'KING', 'King', 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
+        SQLServer.ExecSQL("INSERT INTO OwnerCategoryCode (OwnerCatCodeID, CategoryCode, Description) VALUES (1, 'STD', 'Standard')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnOwnSta_B_Click")
+
+        AddOwner(home, "Olga", "Owner", "101", "STD")
+        AddOwner(home, "Oscar", "Owens", "102", "STD")
+        AddOwner(home, "Nora", "Nocat", "", "")
+        Assert.Equal({"Category Code Required"}, mMessages)
+        Assert.Equal({"101|Owner", "102|Owens"}, SQLServer.ExecSQLReturnDT("SELECT R.RoomNumber, O.OwnerLName FROM Room R JOIN Owner O ON O.OwnerID = R.OwnerID ORDER BY R.RoomNumber", "Owners").Rows.Cast(Of DataRow)().
+                     Select(Function(r) r(0) & "|" & r(1)).ToArray())
+
+        Dim iOwner As Integer = CInt(Value("SELECT OwnerID FROM Owner WHERE OwnerLName = 'Owner'"))
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        SQLServer.ExecSQL("INSERT INTO OwnerHistoryDetail (OwnerID, RoomNumber, DetailDate, Description, Amount, RoomRevenue, Nights, ConfNumber) VALUES (" & iOwner & ", '101', '" & VM_Date.ToSql(dDay) & "', 'Room revenue', 300, 500, 2, '7')")
+        Click(home, "mnuOwnSta_PosCha_Click")
+        Dim post As frmAccOwn_PosCha = Screen(Of frmAccOwn_PosCha)(home)
+        Pick(post, "cboRoom", "101")
+        Type(post, "txtDescription", "Pool cleaning")
+        Type(post, "txtAmount", "25")
+        Click(post, "btnPost_Click")
+        Assert.Equal("Charge posted.", mMessages.Last())
+
+        Click(home, "mnuOwnSta_OwnPay_Click")
+        Dim pay As frmAccOwn_OwnPay = Screen(Of frmAccOwn_OwnPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdOwner")
+        Assert.Equal({"101|300", "101|-25"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 1) & "|" & CDec(grd(r, 9)).ToString("0")).ToArray())
+        Click(pay, "btnPayAll_Click")
+        mDialogs("frmAccPrintChecksOwn") = Sub(f) Click(f, "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+
+        Assert.Equal({"1|300", "1|-25"}, SQLServer.ExecSQLReturnDT("SELECT CheckNumber, Amount FROM OwnerHistoryDetail ORDER BY OwnerHistoryDetailID", "Lines").Rows.Cast(Of DataRow)().
+                     Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).ToArray())
     End Sub
 
 #End Region
