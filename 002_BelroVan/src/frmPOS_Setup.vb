@@ -186,8 +186,9 @@ Public Class frmPOS_Setup
     Private Sub grdRevenueCenters_CellValueChanged(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdRevenueCenters.CellValueChanged, grdPayCodes.CellValueChanged, grdLocations.CellValueChanged, grdAccountingCodes.CellValueChanged
         If e.RowIndex >= 0 Then
             ' One handler serves all four grids, so every bound type must expose an IsDirty
-            ' column.
-            sender.Rows(e.RowIndex).Cells("IsDirty").Value = True
+            ' column. A row already marked is left alone: setting the flag raises this event
+            ' again under Mono.
+            If Not True.Equals(sender.Rows(e.RowIndex).Cells("IsDirty").Value) Then sender.Rows(e.RowIndex).Cells("IsDirty").Value = True
         End If
     End Sub
 

@@ -85,8 +85,8 @@ Public Class MgmtScreensTests
     End Function
 
     ''' <summary>
-    ''' Runs an action while a timer answers the dialogs it opens: a message box with the first of
-    ''' its buttons named in sButtons (else its first), another dialog with oOther. Returns the texts
+    ''' Runs an action while a timer answers the dialogs it opens: the nth message box with the nth
+    ''' button named in sButtons (the last one for the rest; else its first), another dialog with oOther. Returns the texts
     ''' of the message boxes and the names of the other dialogs, in order.
     ''' </summary>
     Private Shared ReadOnly mAnswering As New List(Of Object)
@@ -95,6 +95,8 @@ Public Class MgmtScreensTests
         Dim seen As New List(Of String)
         Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim busy As New HashSet(Of Form)
+        Dim shown As New HashSet(Of Form)
+        Dim answers As New Queue(Of String)(sButtons.Split(","c))
         Dim token As New Object
         mAnswering.Add(token)
         Dim tmr As New Timer With {.Interval = 150}
@@ -102,12 +104,15 @@ Public Class MgmtScreensTests
                                  ' Only the innermost answering (one opened by a dialog's answer) answers.
                                  If mAnswering.Last() IsNot token Then Return
                                  For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal AndAlso Not before.Contains(x) AndAlso Not busy.Contains(x)).ToList()
+                                     ' A dialog is answered from the tick after the one that first sees it, once it has finished opening.
+                                     If shown.Add(f) Then Continue For
                                      Dim oText As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
                                      If oText IsNot Nothing Then
                                          before.Add(f)
                                          seen.Add(CStr(oText.GetValue(f)))
                                          Dim buttons = AllButtons(f)
-                                         Dim b As Button = buttons.FirstOrDefault(Function(x) sButtons.Split(","c).Contains(x.Text.Replace("&", "")))
+                                         Dim sButton As String = If(answers.Count > 1, answers.Dequeue(), answers.Peek())
+                                         Dim b As Button = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = sButton)
                                          If b Is Nothing Then b = buttons.First()
                                          b.PerformClick()
                                      Else
@@ -117,6 +122,10 @@ Public Class MgmtScreensTests
                                          f.BeginInvoke(Sub()
                                                            Try
                                                                If oOther IsNot Nothing Then oOther(f) Else f.Close()
+                                                           Catch ex As Exception
+                                                               ' The failure shows in what was seen, and the dialog is closed.
+                                                               seen.Add(ex.ToString())
+                                                               f.Close()
                                                            Finally
                                                                busy.Remove(f)
                                                            End Try
@@ -130,7 +139,13 @@ Public Class MgmtScreensTests
             Application.DoEvents()
         Finally
             tmr.Stop()
+            tmr.Dispose()
             mAnswering.Remove(token)
+            ' A closed dialog is hidden, not disposed; left to the finalizer, Mono disposes it off
+            ' the window thread and fails there.
+            For Each f As Form In shown.Where(Function(x) Not x.IsDisposed AndAlso Not x.Visible)
+                f.Dispose()
+            Next
         End Try
         Return seen
     End Function
@@ -305,6 +320,167 @@ Public Class MgmtScreensTests
         Run(frm, "pbProcess_C_Click", frm, EventArgs.Empty)
         Assert.Equal(3, CInt(Scalar("SELECT TierLevel FROM RateTierByDate WHERE CONVERT(date, TierDate) = '" & sDay & "' AND RoomTypeID = 0")))
         Assert.Equal(3, CInt(Scalar("SELECT TierLevelRecommendation FROM RevMgmtRateTierHistory WHERE CONVERT(date, ProjectedDate) = '" & sDay & "'")))
+    End Sub
+#End Region
+
+#Region "Point of sale"
+    ''' <summary>The accounting codes a restaurant sells and is paid with, and its house account.</summary>
+    Private Shared Sub SeedPosCodes()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID, IsDebit, GuestLedger, TaxableTypeID, Active) VALUES " &
+                          "(102, 'FB', 'Food', 1, 6, NULL, 1, 1, 0, 1), (201, 'CA', 'Cash', 2, NULL, 12, 0, 1, 0, 1), (203, 'RC', 'Room Charge', 2, NULL, 18, 0, 1, 0, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, HouseAcctCode, Description, GuestLedger) VALUES (1, 'REST', 'Restaurant', 1)")
+    End Sub
+
+    ''' <summary>A restaurant as its set-up keeps it: a table, a burger (12.50, sent to the monitor) and cash and room charges.</summary>
+    Private Shared Sub SeedPos(Optional ByVal bLocationRequired As Boolean = False)
+        SeedPosCodes()
+        SQLServer.ExecSQL("INSERT INTO POS_RevenueCenter (RevenueCenterID, RevenueCenterDescription, HouseAcctID, LocationRequired, Active) VALUES (1, 'Restaurant', 1, " & If(bLocationRequired, 1, 0) & ", 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_Location (LocationID, RevenueCenterID, LocationDescription, Active) VALUES (1, 1, 'Table 1', 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_AcctCode (POS_AcctCodeID, RevenueCenterID, POS_AcctCode, POS_AcctCodeDescription, AcctCodeID, Price, MonitorStatus, Active) VALUES (1, 1, 'BURG', 'Burger', 102, 12.5, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_PayCode (RevenueCenterID, AcctCodeID) VALUES (1, 201), (1, 203)")
+    End Sub
+
+    ''' <summary>The point of sale window, as the main window opens it; its only revenue center is picked at once.</summary>
+    Private Shared Function OpenPos() As frmPOS_Home
+        Dim frm As New frmPOS_Home
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>A new ticket with iQty burgers, entered as the window takes an item: picked, its quantity typed, saved.</summary>
+    Private Shared Function NewTicketWithBurgers(ByVal frm As frmPOS_Home, ByVal iQty As Integer, Optional ByVal oLocation As Action(Of Form) = Nothing) As Integer
+        Answering(Sub() Run(frm, "btnNewTicket_Click", frm, EventArgs.Empty), oLocation)
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, "cboAcctCodes")
+        cbo.SelectedValue = 1
+        Run(frm, "cboAcctCodes_SelectionChangeCommitted", cbo, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtQty").Text = iQty.ToString()
+        Run(frm, "btnSave_Click", frm, EventArgs.Empty)
+        Return CInt(Field(frm, "ticketID"))
+    End Function
+
+    ''' <summary>
+    ''' Set-up: a revenue center is added, then its table, its item and its cash pay type; the
+    ''' window then lists the center and takes a ticket with the item.
+    ''' </summary>
+    <Fact>
+    Public Sub PosSetupAddsARevenueCenterWithItsTableItemAndPayType()
+        SeedPosCodes()
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnSetup_Click", frm, EventArgs.Empty),
+                  Sub(f)
+                      ' The row is added to the grid's list, as a row typed into its new row is (Mono's grid keeps no typed new row).
+                      CType(Field(f, "revenueCenters"), List(Of [Shared].Contracts.Models.POS.POS_RevenueCenter)).Add(
+                          New [Shared].Contracts.Models.POS.POS_RevenueCenter With {.RevenueCenterDescription = "Restaurant", .HouseAcctID = 1, .Active = True, .IsDirty = True})
+                      Run(f, "btnExit_Click", f, EventArgs.Empty)
+                  End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_Setup"}), String.Join(vbLf, seen))
+        seen = Answering(Sub() Run(frm, "btnSetup_Click", frm, EventArgs.Empty),
+                  Sub(f)
+                      Dim grd As DataGridView = Find(Of DataGridView)(f, "grdRevenueCenters")
+                      grd.Rows(0).Selected = True
+                      Run(f, "grdRevenueCenters_SelectionChanged", grd, EventArgs.Empty)
+                      Dim iCenter As Integer = CInt(Field(f, "revenueCenterID"))
+                      CType(Field(f, "locations"), List(Of [Shared].Contracts.Models.POS.POS_Location)).Add(
+                          New [Shared].Contracts.Models.POS.POS_Location With {.RevenueCenterID = iCenter, .LocationDescription = "Table 1", .Active = True})
+                      CType(Field(f, "accountingCodes"), List(Of [Shared].Contracts.Models.POS.POS_AcctCode)).Add(
+                          New [Shared].Contracts.Models.POS.POS_AcctCode With {.RevenueCenterID = iCenter, .POS_AcctCode = "BURG", .POS_AcctCodeDescription = "Burger", .AcctCodeID = 102, .Price = 12.5D, .Active = True})
+                      ' The pay types list the payment codes; cash is ticked.
+                      Dim grdPay As DataGridView = Find(Of DataGridView)(f, "grdPayCodes")
+                      Dim iCash As Integer = grdPay.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("AcctCodeID").Value) = 201).Index
+                      grdPay.Rows(iCash).Cells("Selected").Value = True
+                      Run(f, "btnExit_Click", f, EventArgs.Empty)
+                  End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_Setup"}), String.Join(vbLf, seen))
+        Assert.Equal("Restaurant", Scalar("SELECT RevenueCenterDescription FROM POS_RevenueCenter"))
+        Assert.Equal("Table 1", Scalar("SELECT LocationDescription FROM POS_Location"))
+        Assert.Equal(12.5D, CDec(Scalar("SELECT Price FROM POS_AcctCode WHERE POS_AcctCode = 'BURG'")))
+        Assert.Equal(201, CInt(Scalar("SELECT AcctCodeID FROM POS_PayCode")))
+        Assert.Equal("Restaurant", Find(Of GroupBox)(frm, "grpRevenueCenters").Controls.OfType(Of Button)().Single().Text)
+    End Sub
+
+    ''' <summary>
+    ''' A ticket of two burgers (25.00) paid in cash: a payment above the balance is refused; the
+    ''' exact one closes it. The items and the payment post to the restaurant's house account.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketPaidInCashClosesAndPostsToTheHouseAccount()
+        SeedPos()
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Assert.True(iTicket > 0)
+        Assert.Equal("25.00", Find(Of TextBox)(frm, "txtTicketBalance").Text)
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnCloseTicket_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtPayment").Text = "30.00"
+                                                   Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboPaymentMethod")
+                                                   cbo.SelectedValue = 201
+                                                   ' Cash opens the change calculator.
+                                                   Assert.Equal({"frmFroChange"}, Answering(Sub() Run(f, "cboPaymentMethod_SelectionChangeCommitted", cbo, EventArgs.Empty),
+                                                                                           Sub(c) Run(c, "pbOK_Click", c, EventArgs.Empty)))
+                                                   Run(f, "btnOK_Click", f, EventArgs.Empty)
+                                                   Find(Of TextBox)(f, "txtPayment").Text = "25.00"
+                                                   Run(f, "btnOK_Click", f, EventArgs.Empty)
+                                               End Sub, "OK,OK,Yes,No")
+        ' An overpayment empties the payment box, which the same check then refuses.
+        Assert.Equal({"frmPOS_CloseTicket", "Payment is greater than the Balance!", "Invalid payment amount!", "Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, seen)
+        Assert.Equal(1, CInt(Scalar("SELECT TicketStatus FROM POS_Ticket WHERE TicketID = " & iTicket)))
+        Assert.Equal(0D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE HouseAcctID = 1")))
+        Assert.Equal(-25D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE AcctCodeID = 201")))
+    End Sub
+
+    ''' <summary>A ticket charged to a guest's room: the room's folio is picked and carries the amount.</summary>
+    <Fact>
+    Public Sub TicketChargedToARoomPostsToTheGuestsFolio()
+        SeedPos()
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus) VALUES (1, '101', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'John')")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, RoomID, ResStatusID, ArrivalDate, DepartureDate) VALUES (10, 1, 1, 1, '2026-12-14', '2026-12-20')")
+        SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID) VALUES (55, 10)")
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 1)
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnCloseTicket_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboPaymentMethod")
+                                                   cbo.SelectedValue = 203
+                                                   Run(f, "cboPaymentMethod_SelectionChangeCommitted", cbo, EventArgs.Empty)
+                                                   Find(Of TextBox)(f, "txtPayment").Text = "12.50"
+                                                   Dim cboTo As ComboBox = Find(Of ComboBox)(f, "cboChargeTo")
+                                                   cboTo.SelectedIndex = 0
+                                                   Run(f, "cboChargeTo_SelectionChangeCommitted", cboTo, EventArgs.Empty)
+                                                   Find(Of TextBox)(f, "txtAccountNumber").Text = "101"
+                                                   ' Leaving the room number looks up its folios.
+                                                   Answering(Sub()
+                                                                 Find(Of TextBox)(f, "txtAccountNumber").Focus()
+                                                                 Find(Of ComboBox)(f, "cboPaymentMethod").Focus()
+                                                             End Sub,
+                                                             Sub(p)
+                                                                 Dim cboFolios As ComboBox = Find(Of ComboBox)(p, "cboFolios")
+                                                                 cboFolios.SelectedIndex = 0
+                                                                 Run(p, "cboFolios_SelectionChangeCommitted", cboFolios, EventArgs.Empty)
+                                                                 Run(p, "pbOK_Click", p, EventArgs.Empty)
+                                                             End Sub)
+                                                   Run(f, "btnOK_Click", f, EventArgs.Empty)
+                                               End Sub, "Yes,No")
+        Assert.Equal({"frmPOS_CloseTicket", "Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, seen)
+        Assert.Equal(1, CInt(Scalar("SELECT TicketStatus FROM POS_Ticket WHERE TicketID = " & iTicket)))
+        Assert.Equal(12.5D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE ResSubFolioID = 55")))
+    End Sub
+
+    ''' <summary>Picking a location: a center that requires one refuses a ticket without it and takes the table picked.</summary>
+    <Fact>
+    Public Sub NewTicketTakesTheLocationPickedWhereOneIsRequired()
+        SeedPos(True)
+        Dim frm As frmPOS_Home = OpenPos()
+        Assert.Equal({"frmPOS_PickLocation", "Location is required!"}, Answering(Sub() Run(frm, "btnNewTicket_Click", frm, EventArgs.Empty), Sub(f) Run(f, "pbCancel_Click", f, EventArgs.Empty)))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM POS_Ticket")))
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 1, Sub(f)
+                                                                  Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboLocations")
+                                                                  cbo.SelectedValue = 1
+                                                                  Run(f, "cboTickets_SelectionChangeCommitted", cbo, EventArgs.Empty)
+                                                                  Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                                              End Sub)
+        Assert.Equal(1, CInt(Scalar("SELECT LocationID FROM POS_Ticket WHERE TicketID = " & iTicket)))
     End Sub
 #End Region
 

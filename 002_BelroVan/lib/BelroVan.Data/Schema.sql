@@ -4704,3 +4704,4 @@ ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
+ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;

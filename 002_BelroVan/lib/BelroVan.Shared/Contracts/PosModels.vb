@@ -30,6 +30,8 @@ Namespace Contracts.Models.POS
         Public Property RevenueCenterID As Integer
         Public Property LocationDescription As String
         Public Property Active As Boolean
+        ''' <summary>Whether the location may have more than one open ticket.</summary>
+        Public Property AllowMultipleTickets As Boolean
         Public Property IsDirty As Boolean
     End Class
 
@@ -41,10 +43,13 @@ Namespace Contracts.Models.POS
         Public Property POS_AcctCodeDescription As String
         Public Property AcctCodeID As Integer?
         Public Property BarCode As String
-        Public Property Price As Decimal?
+        Public Property Price As Decimal
         ''' <summary>Whether the item goes to the kitchen monitor.</summary>
         Public Property MonitorStatus As Boolean
         Public Property Active As Boolean
+        ''' <summary>Whether its accounting code is a charge, and that code's posting type (the set-up's hidden columns).</summary>
+        Public Property IsDebit As Boolean
+        Public Property AcctPostingTypeID As Integer?
         Public Property IsDirty As Boolean
     End Class
 

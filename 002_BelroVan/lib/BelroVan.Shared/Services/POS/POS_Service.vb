@@ -61,7 +61,9 @@ Namespace Services.POS
         End Function
 
         Public Sub SaveRevenueCenters(revenueCenters As List(Of POS_RevenueCenter)) Implements IPOSService.SaveRevenueCenters
-            For Each rc As POS_RevenueCenter In revenueCenters.Where(Function(r) r.IsDirty OrElse r.RevenueCenterID = 0)
+            If revenueCenters Is Nothing Then Return
+            ' A new center without a description is the grid's empty new row, which is not kept.
+            For Each rc As POS_RevenueCenter In revenueCenters.Where(Function(r) r.IsDirty OrElse (r.RevenueCenterID = 0 AndAlso Not String.IsNullOrEmpty(r.RevenueCenterDescription)))
                 Dim values As Object() = {rc.RevenueCenterDescription, rc.HouseAcctID, rc.TipAcctCodeID, rc.TipPercent, rc.LocationRequired, rc.AllowMultipleTickets, rc.ReceiptFooter, rc.Active, rc.RevenueCenterID}
                 If rc.RevenueCenterID = 0 Then
                     rc.RevenueCenterID = Db.Insert("INSERT INTO POS_RevenueCenter (RevenueCenterDescription, HouseAcctID, TipAcctCodeID, TipPercent, LocationRequired, AllowMultipleTickets, ReceiptFooter, Active) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", values)
@@ -82,24 +84,27 @@ Namespace Services.POS
         End Function
 
         Public Sub SaveLocations(locations As List(Of POS_Location)) Implements IPOSService.SaveLocations
-            For Each l As POS_Location In locations.Where(Function(x) x.IsDirty OrElse x.LocationID = 0)
+            If locations Is Nothing Then Return
+            For Each l As POS_Location In locations.Where(Function(x) x.IsDirty OrElse (x.LocationID = 0 AndAlso Not String.IsNullOrEmpty(x.LocationDescription)))
                 If l.LocationID = 0 Then
-                    l.LocationID = Db.Insert("INSERT INTO POS_Location (RevenueCenterID, LocationDescription, Active) VALUES (@p0, @p1, @p2)", l.RevenueCenterID, l.LocationDescription, l.Active)
+                    l.LocationID = Db.Insert("INSERT INTO POS_Location (RevenueCenterID, LocationDescription, Active, AllowMultipleTickets) VALUES (@p0, @p1, @p2, @p3)", l.RevenueCenterID, l.LocationDescription, l.Active, l.AllowMultipleTickets)
                 Else
-                    Db.Execute("UPDATE POS_Location SET RevenueCenterID = @p0, LocationDescription = @p1, Active = @p2 WHERE LocationID = @p3", l.RevenueCenterID, l.LocationDescription, l.Active, l.LocationID)
+                    Db.Execute("UPDATE POS_Location SET RevenueCenterID = @p0, LocationDescription = @p1, Active = @p2, AllowMultipleTickets = @p3 WHERE LocationID = @p4", l.RevenueCenterID, l.LocationDescription, l.Active, l.AllowMultipleTickets, l.LocationID)
                 End If
                 l.IsDirty = False
             Next
         End Sub
 
-        ''' <summary>The items of a revenue center: all, one (posAcctCodeID), or those with a bar code.</summary>
+        ''' <summary>The items of a revenue center: all, one (posAcctCodeID), or the one of a bar code or item code (the window's "Bar / Item Code" box).</summary>
         Public Function GetAcctCodes(revenueCenterID As Integer, posAcctCodeID As Integer, barCode As String) As List(Of POS_AcctCode) Implements IPOSService.GetAcctCodes
-            Return RowMapper.Map(Of POS_AcctCode)(Db.Query("SELECT * FROM POS_AcctCode WHERE RevenueCenterID = @p0 AND (@p1 = 0 OR POS_AcctCodeID = @p1) AND (@p2 = '' OR BarCode = @p2) ORDER BY POS_AcctCode",
+            Return RowMapper.Map(Of POS_AcctCode)(Db.Query("SELECT p.*, ISNULL(a.IsDebit, 0) AS IsDebit, a.AcctPostingTypeID FROM POS_AcctCode p LEFT JOIN AccountingCode a ON a.AcctCodeID = p.AcctCodeID " &
+                                                           "WHERE p.RevenueCenterID = @p0 AND (@p1 = 0 OR p.POS_AcctCodeID = @p1) AND (@p2 = '' OR p.BarCode = @p2 OR p.POS_AcctCode = @p2) ORDER BY p.POS_AcctCode",
                                                            revenueCenterID, posAcctCodeID, If(barCode, "")))
         End Function
 
         Public Sub SaveAcctCodes(acctCodes As List(Of POS_AcctCode)) Implements IPOSService.SaveAcctCodes
-            For Each a As POS_AcctCode In acctCodes.Where(Function(x) x.IsDirty OrElse x.POS_AcctCodeID = 0)
+            If acctCodes Is Nothing Then Return
+            For Each a As POS_AcctCode In acctCodes.Where(Function(x) x.IsDirty OrElse (x.POS_AcctCodeID = 0 AndAlso Not String.IsNullOrEmpty(x.POS_AcctCode)))
                 Dim values As Object() = {a.RevenueCenterID, a.POS_AcctCode, a.POS_AcctCodeDescription, a.AcctCodeID, a.BarCode, a.Price, a.MonitorStatus, a.Active, a.POS_AcctCodeID}
                 If a.POS_AcctCodeID = 0 Then
                     a.POS_AcctCodeID = Db.Insert("INSERT INTO POS_AcctCode (RevenueCenterID, POS_AcctCode, POS_AcctCodeDescription, AcctCodeID, BarCode, Price, MonitorStatus, Active) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", values)
@@ -124,14 +129,20 @@ Namespace Services.POS
             Db.Execute("DELETE FROM POS_AcctCode WHERE POS_AcctCodeID = @p0", posAcctCodeID)
         End Sub
 
+        ''' <summary>
+        ''' The pay types of a revenue center: every active payment code (AcctTypeID 2), Selected where the
+        ''' center takes it (a POS_PayCode row, whose ID it carries; 0 for the others).
+        ''' </summary>
         Public Function GetPayCodes(revenueCenterID As Integer) As List(Of POS_PayCode) Implements IPOSService.GetPayCodes
             Return RowMapper.Map(Of POS_PayCode)(Db.Query(
-                "SELECT p.POS_PayCodeID, p.RevenueCenterID, p.AcctCodeID, a.AcctPostingTypeID, a.Description AS AcctPostingType, ISNULL(a.IsDebit, 0) AS IsDebit, 1 AS Selected " &
-                "FROM POS_PayCode p LEFT JOIN AccountingCode a ON a.AcctCodeID = p.AcctCodeID WHERE p.RevenueCenterID = @p0 ORDER BY a.Description", revenueCenterID))
+                "SELECT ISNULL(p.POS_PayCodeID, 0) AS POS_PayCodeID, @p0 AS RevenueCenterID, a.AcctCodeID, a.AcctPostingTypeID, a.Description AS AcctPostingType, ISNULL(a.IsDebit, 0) AS IsDebit, " &
+                "CASE WHEN p.POS_PayCodeID IS NULL THEN 0 ELSE 1 END AS Selected " &
+                "FROM AccountingCode a LEFT JOIN POS_PayCode p ON p.AcctCodeID = a.AcctCodeID AND p.RevenueCenterID = @p0 WHERE a.AcctTypeID = 2 AND a.Active = 1 ORDER BY a.Description", revenueCenterID))
         End Function
 
         ''' <summary>Stores the selected pay codes of each revenue center; unselected ones are removed.</summary>
         Public Sub SavePayCodes(payCodes As List(Of POS_PayCode)) Implements IPOSService.SavePayCodes
+            If payCodes Is Nothing Then Return
             For Each p As POS_PayCode In payCodes.Where(Function(x) x.IsDirty OrElse x.POS_PayCodeID = 0)
                 If Not p.Selected Then
                     If p.POS_PayCodeID > 0 Then Db.Execute("DELETE FROM POS_PayCode WHERE POS_PayCodeID = @p0", p.POS_PayCodeID)
@@ -206,9 +217,13 @@ Namespace Services.POS
             Db.Execute("UPDATE POS_Ticket SET TicketStatus = 1 WHERE TicketID = @p0", ticketID)
         End Sub
 
-        ''' <summary>The sum of the ticket's postings that are not voided (charges less payments).</summary>
+        ''' <summary>
+        ''' The sum of the ticket's postings that are not voided (charges less payments). A charge to a guest's
+        ''' or group's folio (a room charge's other side) is the folio's, not the ticket's.
+        ''' </summary>
         Public Function GetTicketBalance(ticketID As Integer) As Decimal Implements IPOSService.GetTicketBalance
-            Return Convert.ToDecimal(If(Db.Scalar("SELECT SUM(ISNULL(c.OverrideAmt, c.PostingAmount)) FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID WHERE i.TicketID = @p0 AND ISNULL(c.Void, 0) = 0", ticketID), 0D), CultureInfo.InvariantCulture)
+            Return Convert.ToDecimal(If(Db.Scalar("SELECT SUM(ISNULL(c.OverrideAmt, c.PostingAmount)) FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID " &
+                                                  "WHERE i.TicketID = @p0 AND ISNULL(c.Void, 0) = 0 AND c.ResSubFolioID IS NULL AND c.GroupSubFolioID IS NULL", ticketID), 0D), CultureInfo.InvariantCulture)
         End Function
 
         Public Function HasPendingItems(ticketID As Integer) As Boolean Implements IPOSService.HasPendingItems
