@@ -51,7 +51,7 @@ Public Class DatabaseObjectsTests
         Exec("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType) VALUES (1, 'KING')",
              "INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)",
              "INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, City, CountryID) VALUES (5, 'Rossi', 'Anna', 'Roma', 31)",
-             "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, RoomTypeID, RoomID, ResStatusID, NumAdults) VALUES (10, 5, '2026-12-14', '2026-12-16', 1, 1, 1, 2)",
+             "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, RoomTypeID, RoomID, ResStatusID, Adults) VALUES (10, 5, '2026-12-14', '2026-12-16', 1, 1, 1, 2)",
              "INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber, GuestHistoryID, RoomID) VALUES (100, 10, 'A', 5, 1)")
     End Sub
 
@@ -300,8 +300,8 @@ Public Class DatabaseObjectsTests
         Exec("INSERT INTO CityLedger (CLID, Company) VALUES (1, 'ACME')",
              "INSERT INTO CLInvoice (CLInvoiceID, CLID, InvoiceNumber, InvoiceDate) VALUES (1, 1, 'INV1', '2026-12-02'), (2, 1, 'INV2', '2026-11-20')",
              "INSERT INTO CLInvoiceDetail (CLID, CLInvoiceID, InvoiceAmt, Description, PostingDate) VALUES (1, 1, 300, 'Room', '2026-12-01'), (1, 1, 45, 'Food', '2026-12-01'), (1, 2, 99, 'Room', '2026-11-19')",
-             "INSERT INTO CLPayment (CLPaymentID, CLID, Amount) VALUES (1, 1, 100)",
-             "INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (1, 1, 100)")
+             "INSERT INTO CLPayment (CLPaymentID, CLID, PaymentAmount) VALUES (1, 1, -100)",
+             "INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (1, 1, -100)")
         ' CLStatement: Reports.CityLedgerInvoiceListing (usp_VM_AcctListing).
         Dim dt As DataTable = Reports.CityLedgerInvoiceListing(1, #12/1/2026#, #12/31/2026#, False)
         Assert.Equal(1, dt.Rows.Count)
@@ -384,7 +384,6 @@ Public Class DatabaseObjectsTests
              "(1, 'A100', 'ACME', 'Doe', 'Jo', '416', '5551234', 'jo@acme.test', 1), (2, 'B200', 'Beta', NULL, NULL, NULL, NULL, NULL, NULL), (3, 'C300', 'Gamma', NULL, NULL, NULL, NULL, NULL, 1)",
              "INSERT INTO SalesSourceCategoryCode (ID, Code) VALUES (1, 'CORP'), (2, 'LEIS')",
              "INSERT INTO SalesSourceCode (SourceCodeID, SourceCode, CategoryCodeID, CompanyName, ContactFName, ContactLName) VALUES (1, 'AAA', 1, 'Alpha', 'Ann', 'Lee'), (2, 'BBB', 2, 'Bravo', NULL, NULL)",
-             "INSERT INTO TravelAgentType (TravelAgentTypeID, Description) VALUES (1, 'Online')",
              "INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, TravelAgentTypeID, TASourceCodeID, ContactLName) VALUES (1, '111', 'Trips', 1, 5, 'Hall'), (2, '222', 'Tours', NULL, 6, NULL)")
         ' frmSAMCitLis: the account range and member code.
         Dim params(2) As SqlParameter

@@ -29,7 +29,7 @@ Public Class ReportsTests
             "INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'Ann'), (2, 'Jones', 'Bob'), (3, 'Brown', 'Cy'), (4, 'Green', 'Di'), (5, 'White', 'Ed'), (6, 'Acme', 'Tour')",
             "INSERT INTO GroupAllocation (GroupAllocationID, GroupName, GuestHistoryID, ArrivalDate, DepartureDate, ResStatusID) VALUES (7, 'Acme Tour', 6, '2026-03-10', '2026-03-12', 4)",
             "INSERT INTO GroupAllocationDetail (GroupID, RoomTypeID, DateReserved, RoomRate, NumberRoomsAllocated) VALUES (7, 1, '2026-03-10', 80, 4), (7, 1, '2026-03-11', 80, 4)",
-            "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, NumAdults, RoomTypeID, RoomID, ResStatusID, GroupID, DateMade) VALUES " &
+            "INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, Adults, RoomTypeID, RoomID, ResStatusID, GroupID, DateMade) VALUES " &
                 "(1, 1, '2026-03-10', '2026-03-12', 2, 1, 1, 3, NULL, '2026-02-01'), (2, 2, '2026-03-08', '2026-03-10', 1, 1, 2, 1, NULL, '2026-03-08'), " &
                 "(3, 3, '2026-03-10', '2026-03-11', 1, 2, 4, 5, NULL, '2026-02-02'), (4, 4, '2026-03-10', '2026-03-12', 2, 1, NULL, 4, 7, '2026-02-03'), " &
                 "(5, 5, '2026-03-10', '2026-03-12', 1, 1, NULL, 4, 7, '2026-02-03')",
@@ -85,7 +85,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub GuestsAreInTheHouseFromArrivalToTheirCheckOut()
-        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, NumAdults, RoomTypeID, RoomID, ResStatusID) VALUES (6, 3, '2026-03-05', '2026-03-09', 1, 1, 3, 2)")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, Adults, RoomTypeID, RoomID, ResStatusID) VALUES (6, 3, '2026-03-05', '2026-03-09', 1, 1, 3, 2)")
         Assert.Equal("Brown,Jones", Names(Reports.InHouseList(Mar8, "", "Name")))
         ' Checked out on the 9th: in the house that day only with the day's check-outs.
         Assert.Equal("Jones", Names(Reports.InHouseList(Mar9, "", "ROOM")))
@@ -161,7 +161,7 @@ Public Class ReportsTests
         Assert.Equal(95D, Reports.RegCardAvgRate(11))
         Assert.Equal(50D, Reports.RegCard_AmtPaidOnCI(11))
         ' Guaranteed with a deposit: the advance deposit letter.
-        SQLServer.ExecSQL("INSERT INTO FormText (FormTextID, Form, LanguageID, Text) VALUES (1, 'GTD', 1, 'Guaranteed'), (2, 'ADVDEP', 1, 'Deposit received')")
+        SQLServer.ExecSQL("INSERT INTO FormText (FormTextID, Form, LanguageID, Text) VALUES (101, 'GTD', 1, 'Guaranteed'), (102, 'ADVDEP', 1, 'Deposit received')")
         Dim dtHdr As DataTable = Reports.RegConfirmHeader(11, 1)
         Assert.Equal(50D, CDec(dtHdr.Rows(0)("AdvDeposit")))
         Assert.Equal("Deposit received", CStr(dtHdr.Rows(0)("Text")))
@@ -176,8 +176,8 @@ Public Class ReportsTests
         SQLServer.ExecSQL("INSERT INTO CashieringTransLog (CashTransLogID, AcctCodeID, PostingAmount, PostedDate, CLID, Void) VALUES (31, 1, 200, '2026-01-15', 5, 0), (32, 1, 100, '2026-03-20', 5, 0)")
         SQLServer.ExecSQL("INSERT INTO CLInvoice (CLInvoiceID, CLID, InvoiceNumber) VALUES (41, 5, 'INV41')")
         SQLServer.ExecSQL("INSERT INTO CLInvoiceDetail (CLID, CLInvoiceID, CashTransLogID, AcctCodeID, PostingDate, InvoiceAmt) VALUES (5, 41, 31, 1, '2026-01-15', 200)")
-        SQLServer.ExecSQL("INSERT INTO CLPayment (CLPaymentID, CLID, Amount, PaymentDate, Void) VALUES (51, 5, 150, '2026-03-01', 0), (52, 5, 70, '2026-03-02', 1)")
-        SQLServer.ExecSQL("INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (51, 41, 100), (52, 41, 70)")
+        SQLServer.ExecSQL("INSERT INTO CLPayment (CLPaymentID, CLID, PaymentAmount, PaymentDate, Void) VALUES (51, 5, -150, '2026-03-01', 0), (52, 5, -70, '2026-03-02', 1)")
+        SQLServer.ExecSQL("INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (51, 41, -100), (52, 41, -70)")
 
         Dim r As DataRow = Reports.CityLedgerInvoiceSummary(5, VM_Date.gdatDefaultDate, #3/31/2026#, 1).Rows(0)
         Assert.Equal(300D, CDec(r("Balance")))
@@ -238,6 +238,7 @@ Public Class ReportsTests
         ' Jones' two nights in March by his market segment, none a year before.
         SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment, Description) VALUES (1, 'CORP', 'Corporate'), (2, 'LEIS', 'Leisure')")
         SQLServer.ExecSQL("UPDATE Reservation SET MarketSegmentID = 1 WHERE ResID = 2")
+        SQLServer.ExecSQL("DELETE FROM AccountingPeriod")
         SQLServer.ExecSQL("INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES (3, '2026-03-01', '2026-03-31')")
         Dim dtHist As DataTable = Reports.GetHistoryReports(3, 3, False, "MTDCurrentRev <> 0", 0)
         Assert.Equal("CORP", Names(dtHist, "AcctID"))

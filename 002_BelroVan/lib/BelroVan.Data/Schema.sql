@@ -4068,9 +4068,6 @@ CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc n
 CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
--- A group's guarantee at the CRS (the group screen selects the first when it opens).
-INSERT OR IGNORE INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Group Master'), (2, 'Individual');
-INSERT OR IGNORE INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, 'Group Master'), (2, 'Individual');
 INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
 -- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
 INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
@@ -4245,11 +4242,16 @@ LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room M
 LEFT JOIN RoomTypeConfig T ON T.RoomTypeID = R.RoomTypeID
 WHERE R.ResStatusID <> 5;
 
--- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog), a posting's
--- taxes, and the advance deposits of a reservation and of a group (payments made on it before the arrival; a deposit is a
--- payment, a refund gives it back), by position: date, time, status, folio, code, amount, account, description.
+-- Folios: the postings of a folio with their code (the cashiering screen, written back to CashieringTransLog; its grid
+-- reads them by position: the keys, date, clerk, code, description, reference, amount, original amount, two hidden links,
+-- modified, by, from and void), a posting's taxes, and the advance deposits of a reservation and of a group (payments made
+-- on it before the arrival; a deposit is a payment, a refund gives it back), by position: date, time, status, folio, code,
+-- amount, account, description.
 CREATE VIEW vw_VM_UpdCashTransLog AS
-SELECT T.*, C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
+SELECT T.CashTransLogID, T.ResSubFolioID, T.PostedDate, T.PostedByID, T.AcctCodeID, T.Description, T.Reference, T.PostingAmount,
+T.OverrideAmt, T.ParentTransLogID, T.OriginalTransLogID, T.OverrideDate, T.OverrideBy, T.TransferSubFolioID, T.Void,
+T.BillFromTransLogID, T.GroupSubFolioID, T.HouseAcctID, T.CityLedgerID, T.VoidDate, T.VoidByID, T.VoidReason, T.CLID, T.CheckNumber,
+T.CLInvoiceID, T.AutoPostType, C.AcctCode, C.AcctTypeID, C.IsDebit, C.AllowVoid, C.AllowVoidSup, C.AcctPostingTypeID, C.GuestLedger
 FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID;
 CREATE VIEW vw_VM_UpdChildTaxes AS
 SELECT T.* FROM CashieringTransLog T WHERE T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RevTax);
@@ -4449,10 +4451,26 @@ CREATE TABLE IF NOT EXISTS ManFee (
     OneTimeCharge bit NOT NULL DEFAULT 0
 );
 ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
+CREATE TABLE IF NOT EXISTS EmailDirectory (
+    EmailID INTEGER PRIMARY KEY,
+    EmailName nvarchar(40) NULL,
+    EmailAdd nvarchar(50) NULL,
+    OpTran bit NOT NULL DEFAULT 0,
+    TransLog bit NOT NULL DEFAULT 0,
+    RmTax bit NOT NULL DEFAULT 0,
+    CC bit NOT NULL DEFAULT 0,
+    DailyRep bit NOT NULL DEFAULT 0,
+    GL bit NOT NULL DEFAULT 0,
+    MktSeg bit NOT NULL DEFAULT 0,
+    RFS bit NOT NULL DEFAULT 0,
+    RefCode bit NOT NULL DEFAULT 0,
+    RepFormatID int NOT NULL DEFAULT 1
+);
 
 -- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
--- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program) and the
--- number of a general ledger account.
+-- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program), the
+-- number of a general ledger account, and the letterhead of the printed forms (PropertyLogo HEADER,
+-- which the folio, registration card, letters and invoices read: no logo image, address and phone shown).
 CREATE TABLE IF NOT EXISTS AirportSchedule (
     AirportScheduleID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
@@ -4464,6 +4482,7 @@ CREATE TABLE IF NOT EXISTS AirportSchedule (
     Airport nvarchar(50) NULL
 );
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
+INSERT INTO PropertyLogo (LogoID, Logo, LogoHeight, LogoWidth, DisplayLogo, DisplayAddress, DisplayPhone) VALUES (1, 'HEADER', 0, 0, 0, 1, 1);
 ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
 
 -- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
@@ -4473,6 +4492,51 @@ CREATE TABLE IF NOT EXISTS RevMgmtWeather (
     Forecast nvarchar(100) NULL
 );
 ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
+
+-- Back office (issue 24): a city ledger payment as the payment screen writes it (PaymentAmount is negative for a payment
+-- received), the check posting type of the payment codes, the payment terms an account is given; the travel agents'
+-- source codes, commission defaults (regular and in-house agents) and incentive periods of their set-up screen; the
+-- e-mail addresses the night audit's reports go to (a flag for each report); a room's owner (Room.OwnerID), with the
+-- owners and the rooms (an owner's name as the owner screen writes it) the owner screens pick from; an agent's
+-- commission line under the name the commission screen writes (CommPercentage), its commission kept as the room revenue
+-- times the percentage when either changes; a housekeeping supply item's description and cost; the date an invoice
+-- was posted (printed); the kinds of travel agents the agent screen offers (its in-house, no-commission, indirect and
+-- regular agents) and an agent's language and phone types.
+ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
+ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
+ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
+INSERT INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (13, 'Check', 2);
+INSERT INTO TermType (TermTypeID, TermType, Description) VALUES (1, 'DUE', 'Due on receipt'), (2, 'NET 30', 'Net 30 days'), (3, 'NET 60', 'Net 60 days');
+CREATE TABLE IF NOT EXISTS TravelAgentCommTable (
+    TACommTableID INTEGER PRIMARY KEY,
+    RegTAComm decimal(19,4) NOT NULL DEFAULT 0,
+    InHouseComm decimal(19,4) NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS TravelAgentIncentive (
+    TAIncentiveID INTEGER PRIMARY KEY,
+    StartDate datetime NULL,
+    EndDate datetime NULL,
+    RegTAComm decimal(19,4) NULL,
+    InHouseComm decimal(19,4) NULL
+);
+ALTER TABLE Room ADD COLUMN OwnerID int NULL;
+DROP VIEW vw_VM_GenOwners;
+CREATE VIEW vw_VM_GenOwners AS
+SELECT OwnerID, ISNULL(OwnerLName, ISNULL(LastName, '')) + ', ' + ISNULL(OwnerFName, ISNULL(FirstName, '')) AS Owners, RoomID FROM Owner;
+DROP VIEW vw_VM_GenRoomsOwners;
+CREATE VIEW vw_VM_GenRoomsOwners AS
+SELECT R.RoomID, R.RoomNumber + ISNULL(' - ' + ISNULL(O.OwnerLName, O.LastName) + ', ' + ISNULL(O.OwnerFName, ISNULL(O.FirstName, '')), '') AS Owners, O.OwnerID, R.RoomNumber
+FROM Room R LEFT JOIN Owner O ON O.OwnerID = R.OwnerID;
+ALTER TABLE TACurrentDetail RENAME COLUMN CommPercent TO CommPercentage;
+CREATE TRIGGER IF NOT EXISTS trTACurrentDetail_Commission AFTER UPDATE OF RoomRevenue, CommPercentage ON TACurrentDetail
+BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPercentage / 100, 2) WHERE TACurrentDetailID = NEW.TACurrentDetailID; END;
+ALTER TABLE HSKPItem ADD COLUMN Description nvarchar(50) NULL;
+ALTER TABLE HSKPItem ADD COLUMN Cost decimal(19,4) NULL;
+ALTER TABLE CLInvoice ADD COLUMN PostingDate datetime NULL;
+INSERT INTO TravelAgentType (TravelAgentTypeID, Description) VALUES (1, 'IN-HOUSE'), (2, 'NON-COMMISSIONABLE'), (3, 'INDIRECT'), (4, 'REGULAR');
+ALTER TABLE TravelAgent ADD COLUMN LanguageID int NULL;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
 
 
 -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
@@ -4484,6 +4548,11 @@ ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
+
+-- A new group's allocation drop (the group screen selects the list entry AllocDropCode): days before arrival, 0 days.
+UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE SystemParamID = 1 AND AllocDropCode IS NULL;
+-- Whether a reservation needs a market segment, referral and reason for stay, and the one it gets when none is given
+-- (the sales and marketing set-up).
 ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
 ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
@@ -4494,6 +4563,17 @@ ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
 INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
 INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
 ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
+
+ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
+
+ALTER TABLE SystemParam ADD COLUMN RmTaxPstOnChkIn bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN SupressFolioCodeCLerk bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
+-- The letterhead's header and footer (Management's forms screen edits them; the registration card and letters read the header).
+ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
+ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
+INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone, LogoHeight, LogoWidth) VALUES ('FOOTER', 0, 1, 1, 0, 0);
+ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
 
 
 -- Sales & marketing, management, revenue management and point of sale screens (issue 25): the property's mailing and
@@ -4537,6 +4617,38 @@ ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveDate datetime NULL;
 ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveNewPercent decimal(9,4) NULL;
 ALTER TABLE SystemParam ADD COLUMN MonthlyIsCal bit NOT NULL DEFAULT 1;
 ALTER TABLE SystemParam ADD COLUMN MonthlyNumDays int NOT NULL DEFAULT 0;
+
+-- The management set-up screens' settings that the schema above lacks (the property's parameters, taxes, yield and
+-- rate settings; its mailing and dealer address), with the values a new database starts with.
+ALTER TABLE SystemParam ADD COLUMN BudgetComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN FinancialComparison int NOT NULL DEFAULT 1;
+ALTER TABLE SystemParam ADD COLUMN ForecastComparisons int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DepForfeitType int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN VarFmt int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OwnerStatements bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RoomRevDistrib bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN Purge_Financial_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN Purge_Reservation_Years int NULL;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeCC int NOT NULL DEFAULT 365;
+ALTER TABLE SystemParam ADD COLUMN DaysToPurgeDL int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NULL;
+ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
+ALTER TABLE SystemParam ADD COLUMN GLControlAcctID int NULL;
+ALTER TABLE SystemParam ADD COLUMN IsMexTax bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN ItalyLocal bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OmitCityLookup bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN OmitRoomType bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RMSOverride bit NOT NULL DEFAULT 0;
+ALTER TABLE SystemParam ADD COLUMN RefundsOverAmt decimal(19,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN FoliosPerInvoice int NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontName nvarchar(50) NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontSize decimal(19,4) NULL;
+ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontColor nvarchar(20) NULL;
+ALTER TABLE SystemParam ADD COLUMN WD_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_ConfirmCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WD_CXLCodeID int NULL;
+ALTER TABLE SystemParam ADD COLUMN WE_CXLCodeID int NULL;
 ALTER TABLE SystemParam ADD COLUMN YieldMgt bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN TierByRT bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN TierBySeason bit NOT NULL DEFAULT 0;
@@ -4544,41 +4656,19 @@ ALTER TABLE SystemParam ADD COLUMN TotalOcc bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IgnoreOOO bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IncludeNotPickedUp bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN IncludeRmTaxAll bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN GLControlAcctID int NULL;
 ALTER TABLE SystemParam ADD COLUMN LanguagePreference int NOT NULL DEFAULT 1;
 ALTER TABLE SystemParam ADD COLUMN ResOverridePassword nvarchar(50) NULL;
-ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN InterDialingDigits nvarchar(10) NULL;
 ALTER TABLE SystemParam ADD COLUMN LongDistanceDigits nvarchar(10) NULL;
 ALTER TABLE SystemParam ADD COLUMN DepForfeitAmt money NULL;
-ALTER TABLE SystemParam ADD COLUMN RefundsOverAmt money NULL;
 ALTER TABLE SystemParam ADD COLUMN FreeNightEquals int NULL;
 ALTER TABLE SystemParam ADD COLUMN FreeNightExpires int NULL;
-ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
-ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NOT NULL DEFAULT '10:00 am';
 ALTER TABLE SystemParam ADD COLUMN wsActive bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN wsAutoUpgradeURL nvarchar(200) NULL;
-ALTER TABLE SystemParam ADD COLUMN SupressFolioCodeCLerk bit NOT NULL DEFAULT 0;
 
 ALTER TABLE SecEmployee ADD COLUMN CELL_PHONE nvarchar(30) NULL;
 ALTER TABLE SecEmployee ADD COLUMN CELL_CARRIER_ID int NULL;
 -- The e-mail directory: who gets which audit report by e-mail (set up in Management, Property, Email).
-CREATE TABLE IF NOT EXISTS EmailDirectory (
-    EmailID INTEGER PRIMARY KEY,
-    EmailName nvarchar(50) NULL,
-    EmailAdd nvarchar(100) NULL,
-    OpTran bit NOT NULL DEFAULT 0,
-    TransLog bit NOT NULL DEFAULT 0,
-    RmTax bit NOT NULL DEFAULT 0,
-    CC bit NOT NULL DEFAULT 0,
-    DailyRep bit NOT NULL DEFAULT 0,
-    GL bit NOT NULL DEFAULT 0,
-    MktSeg bit NOT NULL DEFAULT 0,
-    RFS bit NOT NULL DEFAULT 0,
-    RefCode bit NOT NULL DEFAULT 0,
-    RepFormatID int NOT NULL DEFAULT 1
-);
 ALTER TABLE Currency ADD COLUMN CurrencyChar nvarchar(5) NULL;
 UPDATE Currency SET CurrencyChar = Symbol;
 ALTER TABLE AcctType ADD COLUMN ShowOnGuestLedger bit NOT NULL DEFAULT 1;
@@ -4592,8 +4682,6 @@ ALTER TABLE GuestHistory ADD COLUMN TelExt nvarchar(10) NULL;
 ALTER TABLE GuestHistory ADD COLUMN FaxExt nvarchar(10) NULL;
 ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL;
 ALTER TABLE GuestHistory ADD COLUMN DoNotMail bit NOT NULL DEFAULT 0;
-ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
-ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
 INSERT INTO TouristTaxGeneralInfo (TouristTaxGeneralInfoID) VALUES (1);
 -- The security screen's columns of an employee (Tables.SecEmployee with option 1 gives their order): the password shown
 -- masked, the rights to exit and to override rates, the alerts and text messages the employee gets, the four earlier
@@ -4613,33 +4701,14 @@ ALTER TABLE SecEmployee ADD COLUMN SMS_HSKP bit NOT NULL DEFAULT 0;
 ALTER TABLE SecEmployee ADD COLUMN SMS_MAINT bit NOT NULL DEFAULT 0;
 ALTER TABLE SecEmployee ADD COLUMN SMS_MGMT bit NOT NULL DEFAULT 0;
 UPDATE SecEmployee SET CanExit = 1, AllowRateOverRide = 1 WHERE EmployeeID = 1;
-ALTER TABLE SystemParam ADD COLUMN BudgetComparison int NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN FinancialComparison int NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN ForecastComparisons int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN DaysToPurgeCC int NOT NULL DEFAULT 365;
-ALTER TABLE SystemParam ADD COLUMN DaysToPurgeDL int NOT NULL DEFAULT 365;
-ALTER TABLE SystemParam ADD COLUMN DepForfeitType int NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN DepForfeitCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN IsMexTax bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN ItalyLocal bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN LocalConvertCode nvarchar(5) NULL;
 ALTER TABLE SystemParam ADD COLUMN LocalConvertFactor decimal(19,6) NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN OmitCityLookup bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN OmitRoomType bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN OwnerStatements bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN Purge_Financial_Years int NULL;
-ALTER TABLE SystemParam ADD COLUMN Purge_Reservation_Years int NULL;
-ALTER TABLE SystemParam ADD COLUMN RmTaxPstOnChkIn bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN RoomRevDistrib bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN SMTP_Port int NULL;
 ALTER TABLE SystemParam ADD COLUMN SMTP_Security int NULL;
 ALTER TABLE SystemParam ADD COLUMN SMTP_UserName nvarchar(100) NULL;
 ALTER TABLE SystemParam ADD COLUMN SMTP_UserPassword nvarchar(100) NULL;
-ALTER TABLE SystemParam ADD COLUMN VarFmt bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN SerialNumber int NULL;
-ALTER TABLE SystemParam ADD COLUMN FoliosPerInvoice int NULL;
-ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter int NOT NULL DEFAULT 0;
-ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter int NOT NULL DEFAULT 0;
 -- SystemDate, which the rate and set-up screens read as the property's date, is the audit date (as the front
 -- office's GetSystemDate gives it), kept in step when the night audit moves it on.
 UPDATE SystemParam SET SystemDate = AuditDate;
@@ -4665,13 +4734,8 @@ ALTER TABLE DiscountCode ADD COLUMN WD_ConfirmCodeID int NULL;
 ALTER TABLE DiscountCode ADD COLUMN WE_ConfirmCodeID int NULL;
 ALTER TABLE DiscountCode ADD COLUMN WD_CXLCodeID int NULL;
 ALTER TABLE DiscountCode ADD COLUMN WE_CXLCodeID int NULL;
-ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
 ALTER TABLE DiscountCode ADD COLUMN Priority int NULL;
 ALTER TABLE DiscountCode ADD COLUMN BW bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN WD_ConfirmCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WE_ConfirmCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WD_CXLCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WE_CXLCodeID int NULL;
 ALTER TABLE SystemParam ADD COLUMN [LeastUsedRoom#Days] bit NOT NULL DEFAULT 0;
 -- The printed forms' own rows, which the forms set-up reads first: the header format (1 pre-printed paper) and the
 -- copies of the registration card and the folio.
@@ -4694,7 +4758,13 @@ INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
 UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
 ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;
-ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
+
+UPDATE SystemParam SET MCI_Cutoff = '10:00 am' WHERE MCI_Cutoff IS NULL;
+-- An employee's cell phone and its carrier's text-message domain (SMSDomains), and the alerts texted to it (the security screen).
+-- A report heading's code and text (the accounting set-up; categoryType is its letter: O operator cash drop, G guest
+-- ledger, C city ledger), and the rate seasons' monthly period (calendar months, or MonthlyNumDays days).
+
+-- A house account's code, which its lists show before the description (the point of sale and room set-ups).
 
 ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID1 int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID2 int NULL;
@@ -4704,4 +4774,14 @@ ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
+-- Whether a point of sale location may have more than one open ticket (the set-up's locations grid).
 ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;
+
+-- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
+-- there from the ledger and type), a code posted with a quantity and one posted on its own.
+-- A group's TwoWay guarantee methods and cancel policies: the group screen picks the first of each for a new group, so
+-- each list ships with its entries (the program names none: these are the usual ones).
+INSERT INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Deposit'), (2, 'Credit Card'), (3, 'Direct Bill');
+INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '24 Hours'), (2, '48 Hours'), (3, '72 Hours');
+-- A new group's allocation drops the days before its arrival (drop code 0) that the parameters screen sets, none at first.
+UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
