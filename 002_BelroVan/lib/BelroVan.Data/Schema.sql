@@ -4776,6 +4776,8 @@ ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
+-- Whether a point of sale location may have more than one open ticket (the set-up's locations grid).
+ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;
 
 -- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
 -- there from the ledger and type), a code posted with a quantity and one posted on its own.
