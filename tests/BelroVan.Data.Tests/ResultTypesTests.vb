@@ -80,4 +80,14 @@ Public Class ResultTypesTests
         Assert.IsType(Of Integer)(DataAccess.Current.Scalar("SELECT COUNT(*) FROM CashieringTransLog WHERE PostingAmount > @p0", 0))
         Assert.IsType(Of Decimal)(DataAccess.Current.Scalar("SELECT ISNULL(SUM(PostingAmount), 0) FROM CashieringTransLog"))
     End Sub
+
+    ''' <summary>An empty text written to a date column is SQL Server's day zero: the row reads back, and compares with '' as SQL Server compares it.</summary>
+    <Fact>
+    Public Sub AnEmptyDateIsDayZero()
+        Globals.SQLServer.ExecSQL("INSERT INTO CashieringTransLog (AcctCodeID, PostingAmount, PostedDate, VoidDate) VALUES (1, 5, '2026-12-14', '')")
+        Dim dt As DataTable = Globals.SQLServer.ExecSQLReturnDT("SELECT CashTransLogID, VoidDate, CONVERT(datetime, '') AS Zero FROM CashieringTransLog WHERE VoidDate = ''", "T")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal(#1/1/1900#, dt.Rows(0)("VoidDate"))
+        Assert.Equal(#1/1/1900#, dt.Rows(0)("Zero"))
+    End Sub
 End Class

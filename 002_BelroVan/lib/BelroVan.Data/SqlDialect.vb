@@ -993,6 +993,8 @@ Friend NotInheritable Class SqlDialect
 
     Private Shared Function LiteralFor(ByVal n As SqlNode, ByVal other As SqlClass, ByVal ctx As SqlContext) As SqlNode
         If other = SqlClass.Text OrElse other = SqlClass.Number Then Return n
+        ' '' compared with a date is SQL Server's day zero.
+        If other = SqlClass.DateTime AndAlso n.Token.StrValue.Trim() = "" Then Return SqlNode.Leaf(SqlTokenKind.Str, SqlToken.Quote(SqlServerDates.Key(SqlServerDates.DayZero)))
         Dim d As Date
         If Not SqlServerDates.TryParseText(n.Token.StrValue, ctx.DayFirst, other = SqlClass.DateTime, d) Then Return n
         Return SqlNode.Leaf(SqlTokenKind.Str, SqlToken.Quote(SqlServerDates.Key(d)))

@@ -114,10 +114,13 @@ Friend NotInheritable Class SqlServerDates
         Return Date.TryParse(s, CultureInfo.CurrentCulture, styles, result) OrElse Date.TryParse(s, CultureInfo.InvariantCulture, styles, result)
     End Function
 
-    ''' <summary>The stored form of a value written into a date column, or the value as it is when it is no date.</summary>
+    ''' <summary>
+    ''' The stored form of a value written into a date column, or the value as it is when it is no
+    ''' date. An empty text is SQL Server's day zero, as a datetime column takes it.
+    ''' </summary>
     Public Shared Function StoredForm(ByVal value As Object) As Object
         Dim d As Date
-        If TypeOf value Is String AndAlso CStr(value).Trim() = "" Then Return value
+        If TypeOf value Is String AndAlso CStr(value).Trim() = "" Then Return Key(DayZero)
         If TryRead(value, CultureDayFirst(), d) Then Return Key(d)
         Return value
     End Function

@@ -236,7 +236,11 @@ Friend NotInheritable Class SqlServerFunctions
                     Case 1, 101, 10, 110, 22 : dayFirst = False
                     Case Else : dayFirst = SqlServerDates.CultureDayFirst()
                 End Select
-                If Not SqlServerDates.TryRead(value, dayFirst, d) Then Return DBNull.Value
+                If TypeOf value Is String AndAlso CStr(value).Trim() = "" Then
+                    d = SqlServerDates.DayZero
+                ElseIf Not SqlServerDates.TryRead(value, dayFirst, d) Then
+                    Return DBNull.Value
+                End If
                 If t = "date" Then d = d.Date
                 If t = "smalldatetime" Then d = New Date(d.Year, d.Month, d.Day, d.Hour, d.Minute, 0).AddMinutes(If(d.Second >= 30, 1, 0))
                 Return SqlServerDates.Key(d)

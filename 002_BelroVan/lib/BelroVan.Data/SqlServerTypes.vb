@@ -59,7 +59,8 @@ Friend NotInheritable Class SqlServerTypes
                     bAsked = True
                     Try
                         inferred = infer(types.Length)
-                    Catch ex As SqliteException
+                    Catch ex As Exception
+                        ' A statement the reading does not follow leaves the types to the values.
                         inferred = Nothing
                     End Try
                 End If
