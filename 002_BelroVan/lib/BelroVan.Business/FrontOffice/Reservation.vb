@@ -477,7 +477,7 @@ Partial Public NotInheritable Class Reservation
 
     Private Const GUEST_RES As String =
         "SELECT R.ResID, S.ResSubFolioID, S.FolioNumber, G.GuestHistoryID, G.LastName, G.FirstName, R.ArrivalDate, R.DepartureDate, " &
-        "Room.RoomNumber AS ROOM, R.RoomID, ST.ResStatus AS STATUS, GA.GroupName AS [Group], R.CentralConfNumber, R.Comments, R.InternalComment, " &
+        "Room.RoomNumber AS ROOM, R.RoomID, ST.ResStatus AS STATUS, GA.GroupName AS [Group], ISNULL(R.CentralConfNumber, CONVERT(varchar(20), R.ResID)) AS CentralConfNumber, R.Comments, R.InternalComment, " &
         "R.DoNotDisturb, R.MultiRoomRes, CASE WHEN S.FolioNumber = 'A' THEN 0 ELSE 1 END AS SHARE " &
         "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID JOIN GuestHistory G ON G.GuestHistoryID = S.GuestHistoryID " &
         "LEFT JOIN Room ON Room.RoomID = R.RoomID LEFT JOIN ResStatus ST ON ST.ResStatusID = S.ResStatusID " &
