@@ -4503,7 +4503,8 @@ ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 -- owners and the rooms (an owner's name as the owner screen writes it) the owner screens pick from; an agent's
 -- commission line under the name the commission screen writes (CommPercentage), its commission kept as the room revenue
 -- times the percentage when either changes; a housekeeping supply item's description and cost; the date an invoice
--- was posted (printed).
+-- was posted (printed); the kinds of travel agents the agent screen offers (its in-house, no-commission, indirect and
+-- regular agents) and an agent's language and phone types.
 ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
 ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
 ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
@@ -4535,6 +4536,10 @@ BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPe
 ALTER TABLE HSKPItem ADD COLUMN Description nvarchar(50) NULL;
 ALTER TABLE HSKPItem ADD COLUMN Cost decimal(19,4) NULL;
 ALTER TABLE CLInvoice ADD COLUMN PostingDate datetime NULL;
+INSERT INTO TravelAgentType (TravelAgentTypeID, Description) VALUES (1, 'IN-HOUSE'), (2, 'NON-COMMISSIONABLE'), (3, 'INDIRECT'), (4, 'REGULAR');
+ALTER TABLE TravelAgent ADD COLUMN LanguageID int NULL;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
+ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
 
 
 -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
@@ -4680,8 +4685,6 @@ ALTER TABLE GuestHistory ADD COLUMN TelExt nvarchar(10) NULL;
 ALTER TABLE GuestHistory ADD COLUMN FaxExt nvarchar(10) NULL;
 ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL;
 ALTER TABLE GuestHistory ADD COLUMN DoNotMail bit NOT NULL DEFAULT 0;
-ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
-ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
 INSERT INTO TouristTaxGeneralInfo (TouristTaxGeneralInfoID) VALUES (1);
 -- The security screen's columns of an employee (Tables.SecEmployee with option 1 gives their order): the password shown
 -- masked, the rights to exit and to override rates, the alerts and text messages the employee gets, the four earlier
@@ -4763,6 +4766,7 @@ UPDATE SystemParam SET MCI_Cutoff = '10:00 am' WHERE MCI_Cutoff IS NULL;
 -- An employee's cell phone and its carrier's text-message domain (SMSDomains), and the alerts texted to it (the security screen).
 -- A report heading's code and text (the accounting set-up; categoryType is its letter: O operator cash drop, G guest
 -- ledger, C city ledger), and the rate seasons' monthly period (calendar months, or MonthlyNumDays days).
+
 -- A house account's code, which its lists show before the description (the point of sale and room set-ups).
 
 ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID1 int NULL;
@@ -4773,3 +4777,13 @@ ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
+
+INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone, LogoHeight, LogoWidth) VALUES ('HEADER', 0, 1, 1, 0, 0), ('FOOTER', 0, 1, 1, 0, 0);
+-- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
+-- there from the ledger and type), a code posted with a quantity and one posted on its own.
+-- A group's TwoWay guarantee methods and cancel policies: the group screen picks the first of each for a new group, so
+-- each list ships with its entries (the program names none: these are the usual ones).
+INSERT INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, 'Deposit'), (2, 'Credit Card'), (3, 'Direct Bill');
+INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '24 Hours'), (2, '48 Hours'), (3, '72 Hours');
+-- A new group's allocation drops the days before its arrival (drop code 0) that the parameters screen sets, none at first.
+UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
