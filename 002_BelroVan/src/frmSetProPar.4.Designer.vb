@@ -1232,7 +1232,7 @@ Partial Class frmSetProPar
         'txtCorpRepURL
         '
         Me.txtCorpRepURL.AllowNull = BelroVan.Controls.DataColumnBox.YesNo.YES
-        Me.txtCorpRepURL.DataType = BelroVan.Controls.DataColumnBox.DataTypes.tinyint
+        Me.txtCorpRepURL.DataType = BelroVan.Controls.DataColumnBox.DataTypes.Text
         Me.txtCorpRepURL.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.txtCorpRepURL.Format = BelroVan.Controls.DataColumnBox.FormatTypes.NoFormat
         Me.txtCorpRepURL.Location = New System.Drawing.Point(136, 22)

@@ -4787,3 +4787,5 @@ INSERT INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, '
 INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '24 Hours'), (2, '48 Hours'), (3, '72 Hours');
 -- A new group's allocation drops the days before its arrival (drop code 0) that the parameters screen sets, none at first.
 UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
+-- The paper sizes the parameters screen lists (SystemParam.PaperSizeID, 1 at first): without them it saves no size and is refused.
+INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
