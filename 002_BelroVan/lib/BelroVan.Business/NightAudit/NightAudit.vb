@@ -874,14 +874,14 @@ Partial Public Class NightAudit
 
     ''' <summary>
     ''' The day's transactions, posted or voided that day (all of them, or with bCashOnly only the
-    ''' payments an operator cashes out), in the columns of the transaction grid after its fixed
-    ''' column: the operator and code IDs, code, room, folio, guest, amount, adjusted amount, void,
+    ''' payments an operator cashes out), in the columns of the transaction grid (the grid
+    ''' has no fixed column): the posting's ID, the operator and code IDs, code, room, folio, guest, amount, adjusted amount, void,
     ''' the date of the posting it adjusts or moves, the room it came from, description, account information
     ''' (reference), clerk, time, then the code's type, the guest and group folio IDs and their
     ''' statuses, the code's posting type and whether the folio's tax receipt was stamped (SAT).
     ''' </summary>
     Public Shared Function GetOTTransLog(ByVal dAuditDate As Date, ByVal bCashOnly As Boolean) As DataTable
-        Return Query("SELECT t.PostedByID, t.AcctCodeID, ISNULL(c.AcctCode, '') AS Code, ISNULL(ISNULL(rm.RoomNumber, gs.Description), '') AS Room, " &
+        Return Query("SELECT t.CashTransLogID, t.PostedByID, t.AcctCodeID, ISNULL(c.AcctCode, '') AS Code, ISNULL(ISNULL(rm.RoomNumber, gs.Description), '') AS Room, " &
                      "ISNULL(ISNULL(f.FolioNumber, gs.FolioNumber), '') AS Folio, " & GUEST_NAME_SQL & " AS GuestName, t.PostingAmount AS Amount, t.OverrideAmt AS Adjusted, t.Void AS VD, " &
                      "o.PostedDate AS OrigDate, ISNULL(xm.RoomNumber, '') AS FromRoom, t.Description, ISNULL(t.Reference, '') AS AccountInfo, ISNULL(e.EmpLogIn, '') AS Clerk, " &
                      "t.PostedDate AS PostedTime, c.AcctTypeID, ISNULL(t.ResSubFolioID, 0) AS ResSubFolioID, ISNULL(t.GroupSubFolioID, 0) AS GroupSubFolioID, " &
