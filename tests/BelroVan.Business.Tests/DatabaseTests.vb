@@ -58,7 +58,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub SecurityLogAndLoginTakeValuesAsParameters()
-        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, StatusActive) VALUES (5, 'o''neil', 'pw', 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, StatusActive) VALUES (5, 'o''neil', '" & Crypto2011.EncryptPassword("pw") & "', 1)")
         Assert.Equal(1, Utility.GetEmpByLogin("o'neil", "pw").Rows.Count)
         Assert.Equal(0, Utility.GetEmpByLogin("o'neil", "' OR '1'='1").Rows.Count)
 
@@ -72,6 +72,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub AccountingDateIsTheDayAfterTheAudit()
         SQLServer.ExecSQL("UPDATE SystemParam SET AuditDate = '2026-03-31'")
+        SQLServer.ExecSQL("DELETE FROM AccountingPeriod")
         SQLServer.ExecSQL("INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES (7, '2026-04-01', '2026-04-30')")
         Assert.Equal(#4/1/2026#, Utility.AccountingTimeStamp().Date)
         Assert.Equal(7, Utility.GetSysCurrentPeriod())
@@ -83,7 +84,7 @@ Public Class DatabaseTests
         Dim arr As ArrayList = Utility.BuildComboArray("Country", "CountryName", "CountryID", "CountryCode3", "", "CountryID > 0", "CountryName", True)
         Assert.Equal(2, arr.Count)
         Assert.Equal("CAN - Canada", CType(arr(0), Utility.ComboArray).Description)
-        Assert.IsType(Of Long)(CType(arr(0), Utility.ComboArray).ID)
+        Assert.IsType(Of Integer)(CType(arr(0), Utility.ComboArray).ID)
         Assert.Equal("USA - United States", Utility.GetComboArrayDescByID(1, arr))
     End Sub
 

@@ -480,6 +480,15 @@ Friend NotInheritable Class SqlBatch
 
     Private Shared ReadOnly ChangingStatements As New HashSet(Of String) From {"INSERT", "UPDATE", "DELETE", "REPLACE", "MERGE"}
 
+    ''' <summary>The SQL Server type of a variable of the batch: its declared type, else its value's.</summary>
+    Private Function VariableType(ByVal sName As String) As String
+        Dim sType As String = Nothing
+        If mTypes.TryGetValue(sName, sType) Then Return SqlServerTypes.Normal(sType)
+        Dim v As Object = Nothing
+        If mVars.TryGetValue(sName, v) Then Return SqlServerTypes.TypeOfValue(v)
+        Return Nothing
+    End Function
+
     ''' <summary>Runs one statement; the first result of the batch is kept for the caller.</summary>
     Private Sub RunSql(ByVal s As List(Of SqlToken), ByVal g As List(Of SqlToken))
         Dim sText As String = SqlDialect.Rewrite(s, mCtx)
@@ -487,12 +496,13 @@ Friend NotInheritable Class SqlBatch
         Dim bQuery As Boolean = first = "SELECT" OrElse first = "VALUES" OrElse first = "PRAGMA" OrElse (first = "WITH" AndAlso WordOf(g, 0) = "WITH" AndAlso Not g.Exists(Function(t) ChangingStatements.Contains(t.Word)))
         Using oCmd As SqliteCommand = Command(sText)
             If bQuery AndAlso Not mHasResult AndAlso mMode <> RunMode.NonQuery Then
+                ' The columns in the types SQL Server's provider gives them (SqlServerTypes).
+                Dim r As SqlServerTypes.Result = SqlServerTypes.Read(oCmd, mMode = RunMode.Scalar)
+                Dim infer As Func(Of Integer, String()) = Function(n) SqlServerTypes.Infer(sText, n, mConn, mTrans, AddressOf VariableType)
                 If mMode = RunMode.Table Then
-                    Using da As New SqliteDataAdapter(oCmd)
-                        da.Fill(mResult)
-                    End Using
+                    SqlServerTypes.Fill(r, mResult, infer)
                 Else
-                    mScalar = oCmd.ExecuteScalar()
+                    mScalar = SqlServerTypes.FirstValue(r, infer)
                 End If
                 mHasResult = True
             Else

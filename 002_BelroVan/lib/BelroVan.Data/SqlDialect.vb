@@ -308,6 +308,15 @@ Friend NotInheritable Class SqlDialect
                 list.Add(New SqlToken(kind, s))
             Else
                 Dim two As String = If(i + 1 < n, sql.Substring(i, 2), "")
+                ' SQL Server also reads "> =", "< =" and "! =" with blanks between the two signs.
+                Dim j As Integer = i + 1
+                While (c = "<"c OrElse c = ">"c OrElse c = "!"c) AndAlso j < n AndAlso Char.IsWhiteSpace(sql(j))
+                    j += 1
+                End While
+                If j > i + 1 AndAlso j < n AndAlso sql(j) = "="c Then
+                    two = c & "="
+                    i = j - 1
+                End If
                 Select Case two
                     Case "<=", ">=", "<>", "!=", "!<", "!>", "||", "::", "+=", "-=", "*=", "/="
                         i += 2
@@ -716,7 +725,7 @@ Friend NotInheritable Class SqlDialect
 #End Region
 
 #Region "Expressions"
-    Private Shared ReadOnly Keywords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+    Friend Shared ReadOnly Keywords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
         "SELECT", "FROM", "WHERE", "AND", "OR", "NOT", "AS", "ON", "JOIN", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "FULL",
         "GROUP", "ORDER", "BY", "HAVING", "UNION", "ALL", "EXCEPT", "INTERSECT", "WHEN", "THEN", "ELSE", "END", "IS", "IN",
         "LIKE", "BETWEEN", "ESCAPE", "SET", "VALUES", "INTO", "TOP", "DISTINCT", "UPDATE", "DELETE", "INSERT", "ASC", "DESC",

@@ -1,0 +1,271 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' The sales and marketing, management, revenue management and point of sale screens, opened from
+''' their module windows on a new database after the program's own start-up steps (its container,
+''' database and the sign-in of ADMIN), as a user works them: values typed into the screens'
+''' controls, their buttons and handlers run, and what they save read back.
+''' </summary>
+<Collection("Database")>
+Public Class MgmtScreensTests
+    Implements IDisposable
+
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+    Private ReadOnly mFolder As String
+    Private ReadOnly mMain As frmMain
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvmgmt" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", Flags).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+        VM_Date.VM_InitDates()
+        mMain = New frmMain
+        SignIn(1)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+#Region "Helpers"
+    ''' <summary>The main window's sign-in of an employee: VM_EmpLogIn from the record and the rights.</summary>
+    Private Sub SignIn(ByVal iEmployeeID As Integer)
+        Run(mMain, "SignIn", iEmployeeID)
+    End Sub
+
+    Private Shared Function Run(ByVal o As Object, ByVal sMethod As String, ByVal ParamArray args() As Object) As Object
+        Dim t As Type = If(TypeOf o Is Type, CType(o, Type), o.GetType())
+        Return t.GetMethods(Flags).First(Function(m) m.Name = sMethod AndAlso m.GetParameters().Length = args.Length).Invoke(If(TypeOf o Is Type, Nothing, o), args)
+    End Function
+
+    Private Shared Function Field(ByVal o As Object, ByVal sName As String) As Object
+        Dim t As Type = o.GetType()
+        While t.GetField(sName, Flags) Is Nothing
+            t = t.BaseType
+        End While
+        Return t.GetField(sName, Flags).GetValue(o)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal c As Control, ByVal sName As String) As T
+        Return CType(c.Controls.Find(sName, True).First(), T)
+    End Function
+
+    ''' <summary>A module window, opened as the main window opens it (LastOption -1: its first screen).</summary>
+    Private Function OpenModule(Of T As {Form, New})() As T
+        Dim frm As New T
+        Find(Of Label)(frm, "lblUser").Text = VM_EmpLogIn.EmpLogIn
+        Find(Of Label)(frm, "lblCS").Text = "Client"
+        CObj(frm).LastOption = -1
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>The screen of a menu value of a module window (its ScreenSettings), as its menu picture opens it.</summary>
+    Private Shared Function OpenScreen(Of T As Form)(ByVal frmModule As Form, ByVal sValue As String) As T
+        Dim sParts() As String = sValue.Split("."c)
+        Dim eValue As Object = [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+" & sParts(0)), sParts(1))
+        Run(frmModule, If(TypeOf frmModule Is frmAccounting, "ScrSettings", "ScreenSettings"), eValue)
+        Application.DoEvents()
+        Return frmModule.MdiChildren.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>
+    ''' Runs an action while a timer answers the dialogs it opens: a message box with the first of
+    ''' its buttons named in sButtons (else its first), another dialog with oOther. Returns the texts
+    ''' of the message boxes and the names of the other dialogs, in order.
+    ''' </summary>
+    Private Shared Function Answering(ByVal oAction As Action, Optional ByVal oOther As Action(Of Form) = Nothing, Optional ByVal sButtons As String = "OK") As List(Of String)
+        Dim seen As New List(Of String)
+        Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim busy As New HashSet(Of Form)
+        Dim tmr As New Timer With {.Interval = 150}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal AndAlso Not before.Contains(x) AndAlso Not busy.Contains(x)).ToList()
+                                     Dim oText As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
+                                     If oText IsNot Nothing Then
+                                         before.Add(f)
+                                         seen.Add(CStr(oText.GetValue(f)))
+                                         Dim buttons = AllButtons(f)
+                                         Dim b As Button = buttons.FirstOrDefault(Function(x) sButtons.Split(","c).Contains(x.Text.Replace("&", "")))
+                                         If b Is Nothing Then b = buttons.First()
+                                         b.PerformClick()
+                                     Else
+                                         seen.Add(f.GetType().Name)
+                                         busy.Add(f)
+                                         ' Answered after this tick, so that the message boxes the answer opens are answered too.
+                                         f.BeginInvoke(Sub()
+                                                           Try
+                                                               If oOther IsNot Nothing Then oOther(f) Else f.Close()
+                                                           Finally
+                                                               busy.Remove(f)
+                                                           End Try
+                                                       End Sub)
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            oAction()
+            Application.DoEvents()
+        Finally
+            tmr.Stop()
+        End Try
+        Return seen
+    End Function
+
+    Private Shared Function AllButtons(ByVal c As Control) As List(Of Button)
+        Dim l As New List(Of Button)
+        For Each x As Control In c.Controls
+            If TypeOf x Is Button Then l.Add(CType(x, Button))
+            l.AddRange(AllButtons(x))
+        Next
+        Return l
+    End Function
+
+    Private Shared Function Scalar(ByVal sSQL As String) As Object
+        Return SQLServer.ExecSQLReturnDT(sSQL).Rows(0)(0)
+    End Function
+#End Region
+
+#Region "Sales and marketing"
+    ''' <summary>A new source (company code): refused without the company's name, saved with it.</summary>
+    <Fact>
+    Public Sub SourceIsRefusedWithoutItsCompanyNameAndSavedWithIt()
+        Dim frm As frmSAMSource = OpenScreen(Of frmSAMSource)(OpenModule(Of frmSalesMarket)(), "SAM.Source")
+        frm.GetType().GetField("m_bFormHasFocus", Flags).SetValue(frm, True)
+        Run(frm, "pbNew_Delete_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtSource").Text = "ACME"
+        Find(Of RadioButton)(frm, "rdoOverrideNo").Checked = True
+        Find(Of ComboBox)(frm, "cboRatPrivate").Text = "No"
+        Find(Of ComboBox)(frm, "cboTax").SelectedValue = 0
+        Assert.Equal({"Company name must not be blank"}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtCompany").Text = "Acme Travel Corp"
+        Find(Of TextBox)(frm, "txtCity").Text = "Austin"
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Assert.Equal("Acme Travel Corp", Scalar("SELECT CompanyName FROM SalesSourceCode WHERE SourceCode = 'ACME'"))
+        Assert.Equal("Austin", Scalar("SELECT City FROM SalesSourceCode WHERE SourceCode = 'ACME'"))
+    End Sub
+
+    ''' <summary>A new travel agent: refused without the agency's name, saved with it and its commission.</summary>
+    <Fact>
+    Public Sub TravelAgentIsRefusedWithoutItsAgencyAndSavedWithIt()
+        Dim frm As frmSAMTraAgt = OpenScreen(Of frmSAMTraAgt)(OpenModule(Of frmSalesMarket)(), "SAM.TravelAgent")
+        Run(frm, "pbNew_Delete_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtIATA").Text = "12345678"
+        Find(Of TextBox)(frm, "txtAddr1").Text = "1 Main St"
+        Find(Of TextBox)(frm, "txtCommission").Text = "10"
+        Find(Of TextBox)(frm, "txtAreaCode").Text = "512"
+        Find(Of TextBox)(frm, "txtPhone").Text = "5550100"
+        Assert.Equal({"Agency name must not be blank"}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtAgency").Text = "Sunny Trips"
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT AgencyName, Commission FROM TravelAgent WHERE IATA = '12345678'")
+        Assert.Equal("Sunny Trips", dt.Rows(0)("AgencyName"))
+        Assert.Equal(10D, CDec(dt.Rows(0)("Commission")))
+    End Sub
+
+    ''' <summary>A company (city ledger account): its phone may not be cleared; its address is changed.</summary>
+    <Fact>
+    Public Sub CompanyKeepsItsPhoneAndTakesANewAddress()
+        SQLServer.ExecSQL("INSERT INTO CityLedger (CLID, CLAcct, Company, Addr1, AreaCode, Telephone, PaymentTerms, StatusActive) VALUES (7, 'C100', 'Globex', '5 Elm St', '512', '5550199', 1, 1)")
+        Dim frm As frmSAMCitLed = OpenScreen(Of frmSAMCitLed)(OpenModule(Of frmSalesMarket)(), "SAM.CityLedger")
+        Find(Of ComboBox)(frm, "cboAccount").SelectedValue = 7
+        Assert.Equal("Globex", Find(Of TextBox)(frm, "txtCompany").Text)
+        Find(Of TextBox)(frm, "txtPhone").Text = ""
+        Assert.Contains("Phone # must not be blank", Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtPhone").Text = "5550199"
+        Find(Of TextBox)(frm, "txtAddress1").Text = "9 Oak Ave"
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Assert.Equal("9 Oak Ave", Scalar("SELECT Addr1 FROM CityLedger WHERE CLID = 7"))
+    End Sub
+    ''' <summary>
+    ''' The history merge, opened from its picture of the sales and marketing window: it lists the
+    ''' guest entered twice with the same name and address, and merges the two into the first one,
+    ''' which then holds the second one's reservation.
+    ''' </summary>
+    <Fact>
+    Public Sub HistoryMergeJoinsAGuestEnteredTwice()
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, Addr1, City) VALUES (1, 'Smith', 'John', '1 Elm', 'Austin'), (2, 'Smith', 'John', '1 Elm', 'Austin'), (3, 'Smith', 'Anna', '1 Elm', 'Austin')")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, ResStatusID, ArrivalDate, DepartureDate) VALUES (10, 2, 3, '2026-12-20', '2026-12-22')")
+        Dim frmModule As frmSalesMarket = OpenModule(Of frmSalesMarket)()
+        Dim iListed As Integer
+        Dim seen As List(Of String) = Answering(Sub() Run(frmModule, "pbHistoryMerge_Click", frmModule, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtLastName").Text = "Smi"
+                                                   Run(f, "btnGueDue_Click", f, EventArgs.Empty)
+                                                   iListed = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdGuest").DataSource, DataTable).Rows.Count
+                                                   Run(f, "btnProcess_Click", f, EventArgs.Empty)
+                                                   f.Close()
+                                               End Sub)
+        Assert.Equal("frmLU_HistoryMerge", seen(0))
+        Assert.Equal(1, iListed)
+        Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM GuestHistory WHERE LastName = 'Smith'")))
+        Assert.Equal(1, CInt(Scalar("SELECT GuestHistoryID FROM Reservation WHERE ResID = 10")))
+    End Sub
+
+#End Region
+
+#Region "Management"
+    ''' <summary>
+    ''' Security: a new employee is added, given the sales and marketing area and a password (the
+    ''' screen first refuses one without a digit), and signs in with it through the sign-in dialog,
+    ''' getting that area and not management.
+    ''' </summary>
+    <Fact>
+    Public Sub SecurityAddsAnEmployeeWithRightsAndAPasswordHeSignsInWith()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmAdmSec = OpenScreen(Of frmAdmSec)(frmModule, "Management.Security")
+        Dim dtEmployees As DataTable = Field(frm, "m_dtEmployees")
+        Dim dr As DataRow = dtEmployees.NewRow()
+        dr("EmpLogIn") = "JDOE" : dr("FirstName") = "Jane" : dr("LastName") = "Doe"
+        dtEmployees.Rows.Add(dr)
+        Run(frm, "grdEmployee_AfterInsert", frm, EventArgs.Empty)
+        Dim iEmployeeID As Integer = CInt(Scalar("SELECT EmployeeID FROM SecEmployee WHERE EmpLogIn = 'JDOE'"))
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdEmployee")
+        Assert.Equal(iEmployeeID, CInt(grd.Columns(0).Value))
+
+        Find(Of CheckBox)(frm, "cbSAM").Checked = True
+        Find(Of CheckBox)(frm, "cbSAM_GP").Checked = True
+        ' The password: double-click on its column opens the password dialog.
+        Dim sPasswords As New Queue(Of String)({"abcdefg", "abc1234"})
+        grd.Col = 2
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdEmployee_DoubleClick", grd, EventArgs.Empty),
+                                               Sub(f)
+                                                   Dim sPw As String = sPasswords.Dequeue()
+                                                   Find(Of TextBox)(f, "txtUsr").Text = sPw
+                                                   Find(Of TextBox)(f, "txtPwd").Text = sPw
+                                                   Run(f, "pbOK_Click", Nothing, Nothing)
+                                               End Sub)
+        Assert.Equal({"frmIsSupervisor", "Invalid password! Password must be at least 7 alphanumeric characters and can not be one of 4 passwords used in the past.", "frmIsSupervisor"}, seen)
+        frmModule.Close()
+        frmModule.Dispose()
+
+        Assert.Equal(Crypto2011.EncryptPassword("abc1234"), Scalar("SELECT Password FROM SecEmployee WHERE EmpLogIn = 'JDOE'"))
+        Using frmLogIn As New AutoLogOff
+            frmLogIn.Show()
+            Find(Of TextBox)(frmLogIn, "txtUserName").Text = "JDOE"
+            Find(Of TextBox)(frmLogIn, "txtPassword").Text = "abc1234"
+            Run(frmLogIn, "cmdOK_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(iEmployeeID, frmLogIn.EmpID)
+        End Using
+        SignIn(iEmployeeID)
+        Assert.True(VM_EmpLogIn.AccessSAM)
+        Assert.True(VM_EmpLogIn.AccessSAM_GUESTPROFILER)
+        Assert.False(VM_EmpLogIn.AccessMGT)
+    End Sub
+#End Region
+
+End Class
