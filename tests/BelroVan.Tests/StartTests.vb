@@ -18,6 +18,9 @@ Public Class StartTests
         mFolder = Path.Combine(Path.GetTempPath(), "bvstart" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(mFolder)
         Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        ' A program that starts has nobody signed in; other tests of this process may have left someone.
+        VM_EmpLogIn.EmployeeID = 0
+        VM_EmpLogIn.EmpLogIn = ""
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

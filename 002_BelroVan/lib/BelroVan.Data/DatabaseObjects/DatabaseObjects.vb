@@ -428,6 +428,7 @@ Friend NotInheritable Class DatabaseObjects
         RegisterAccounting(lst)
         RegisterSales(lst)
         RegisterRevenue(lst)
+        RegisterAdministration(lst)
         Dim d As New Dictionary(Of String, DbObject)(StringComparer.OrdinalIgnoreCase)
         For Each o As DbObject In lst
             d.Add(o.Name, o)
