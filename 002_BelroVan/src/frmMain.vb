@@ -187,7 +187,7 @@ Public Class frmMain
     End Sub
 
     Private Sub pbBtn7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbBtn7.Click
-        OpenModule(New frmRevMng_Home, eMode.RevManagement)
+        OpenModule(New frmRevDetail, eMode.RevManagement)
     End Sub
 
     Private Sub pbBtn8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbBtn8.Click
