@@ -161,7 +161,7 @@ Public Class ReportsTests
         Assert.Equal(95D, Reports.RegCardAvgRate(11))
         Assert.Equal(50D, Reports.RegCard_AmtPaidOnCI(11))
         ' Guaranteed with a deposit: the advance deposit letter.
-        SQLServer.ExecSQL("INSERT INTO FormText (FormTextID, Form, LanguageID, Text) VALUES (1, 'GTD', 1, 'Guaranteed'), (2, 'ADVDEP', 1, 'Deposit received')")
+        SQLServer.ExecSQL("INSERT INTO FormText (FormTextID, Form, LanguageID, Text) VALUES (101, 'GTD', 1, 'Guaranteed'), (102, 'ADVDEP', 1, 'Deposit received')")
         Dim dtHdr As DataTable = Reports.RegConfirmHeader(11, 1)
         Assert.Equal(50D, CDec(dtHdr.Rows(0)("AdvDeposit")))
         Assert.Equal("Deposit received", CStr(dtHdr.Rows(0)("Text")))
@@ -176,8 +176,8 @@ Public Class ReportsTests
         SQLServer.ExecSQL("INSERT INTO CashieringTransLog (CashTransLogID, AcctCodeID, PostingAmount, PostedDate, CLID, Void) VALUES (31, 1, 200, '2026-01-15', 5, 0), (32, 1, 100, '2026-03-20', 5, 0)")
         SQLServer.ExecSQL("INSERT INTO CLInvoice (CLInvoiceID, CLID, InvoiceNumber) VALUES (41, 5, 'INV41')")
         SQLServer.ExecSQL("INSERT INTO CLInvoiceDetail (CLID, CLInvoiceID, CashTransLogID, AcctCodeID, PostingDate, InvoiceAmt) VALUES (5, 41, 31, 1, '2026-01-15', 200)")
-        SQLServer.ExecSQL("INSERT INTO CLPayment (CLPaymentID, CLID, Amount, PaymentDate, Void) VALUES (51, 5, 150, '2026-03-01', 0), (52, 5, 70, '2026-03-02', 1)")
-        SQLServer.ExecSQL("INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (51, 41, 100), (52, 41, 70)")
+        SQLServer.ExecSQL("INSERT INTO CLPayment (CLPaymentID, CLID, PaymentAmount, PaymentDate, Void) VALUES (51, 5, -150, '2026-03-01', 0), (52, 5, -70, '2026-03-02', 1)")
+        SQLServer.ExecSQL("INSERT INTO CLPayDis (CLPaymentID, CLInvoiceID, Amount) VALUES (51, 41, -100), (52, 41, -70)")
 
         Dim r As DataRow = Reports.CityLedgerInvoiceSummary(5, VM_Date.gdatDefaultDate, #3/31/2026#, 1).Rows(0)
         Assert.Equal(300D, CDec(r("Balance")))
@@ -238,6 +238,7 @@ Public Class ReportsTests
         ' Jones' two nights in March by his market segment, none a year before.
         SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment, Description) VALUES (1, 'CORP', 'Corporate'), (2, 'LEIS', 'Leisure')")
         SQLServer.ExecSQL("UPDATE Reservation SET MarketSegmentID = 1 WHERE ResID = 2")
+        SQLServer.ExecSQL("DELETE FROM AccountingPeriod")
         SQLServer.ExecSQL("INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES (3, '2026-03-01', '2026-03-31')")
         Dim dtHist As DataTable = Reports.GetHistoryReports(3, 3, False, "MTDCurrentRev <> 0", 0)
         Assert.Equal("CORP", Names(dtHist, "AcctID"))

@@ -84,6 +84,8 @@ Public Class DevicesTests
         tmr.Start()
         Try
             frm.Show()
+            ' The scanner SDK's licence verifies no key here: the test begins behind that check.
+            GetType(frmFroRes).GetField("mblnIDScanner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, True)
             seen.Clear()
             Find(Of Button)(frm, "btnScanID").PerformClick()
         Finally
@@ -111,6 +113,7 @@ Public Class DevicesTests
             Assert.Equal("12 Oak St", Find(Of TextBox)(frm, "txtAddr1").Text)
             Assert.Equal("Austin", Find(Of TextBox)(frm, "txtCity").Text)
             Assert.Equal("787011234", Find(Of TextBox)(frm, "txtZip").Text)
+            Assert.Equal(New Date(1980, 4, 12).ToLongDateString(), Find(Of TextBox)(frm, "txtBirthDate").Text)
             ' A new guest's photo and signature wait in the working folder until the guest is saved.
             Assert.Equal(New Size(40, 50), Image.FromStream(New MemoryStream(File.ReadAllBytes("ID_Pic.jpg"))).Size)
             Assert.True(File.Exists("ID_Sig.jpg"))

@@ -308,6 +308,15 @@ Friend NotInheritable Class SqlDialect
                 list.Add(New SqlToken(kind, s))
             Else
                 Dim two As String = If(i + 1 < n, sql.Substring(i, 2), "")
+                ' SQL Server also reads "> =", "< =" and "! =" with blanks between the two signs.
+                Dim j As Integer = i + 1
+                While (c = "<"c OrElse c = ">"c OrElse c = "!"c) AndAlso j < n AndAlso Char.IsWhiteSpace(sql(j))
+                    j += 1
+                End While
+                If j > i + 1 AndAlso j < n AndAlso sql(j) = "="c Then
+                    two = c & "="
+                    i = j - 1
+                End If
                 Select Case two
                     Case "<=", ">=", "<>", "!=", "!<", "!>", "||", "::", "+=", "-=", "*=", "/="
                         i += 2
@@ -716,7 +725,7 @@ Friend NotInheritable Class SqlDialect
 #End Region
 
 #Region "Expressions"
-    Private Shared ReadOnly Keywords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+    Friend Shared ReadOnly Keywords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
         "SELECT", "FROM", "WHERE", "AND", "OR", "NOT", "AS", "ON", "JOIN", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "FULL",
         "GROUP", "ORDER", "BY", "HAVING", "UNION", "ALL", "EXCEPT", "INTERSECT", "WHEN", "THEN", "ELSE", "END", "IS", "IN",
         "LIKE", "BETWEEN", "ESCAPE", "SET", "VALUES", "INTO", "TOP", "DISTINCT", "UPDATE", "DELETE", "INSERT", "ASC", "DESC",
@@ -984,6 +993,8 @@ Friend NotInheritable Class SqlDialect
 
     Private Shared Function LiteralFor(ByVal n As SqlNode, ByVal other As SqlClass, ByVal ctx As SqlContext) As SqlNode
         If other = SqlClass.Text OrElse other = SqlClass.Number Then Return n
+        ' '' compared with a date is SQL Server's day zero.
+        If other = SqlClass.DateTime AndAlso n.Token.StrValue.Trim() = "" Then Return SqlNode.Leaf(SqlTokenKind.Str, SqlToken.Quote(SqlServerDates.Key(SqlServerDates.DayZero)))
         Dim d As Date
         If Not SqlServerDates.TryParseText(n.Token.StrValue, ctx.DayFirst, other = SqlClass.DateTime, d) Then Return n
         Return SqlNode.Leaf(SqlTokenKind.Str, SqlToken.Quote(SqlServerDates.Key(d)))

@@ -44,10 +44,20 @@ Partial Public Module Globals
 
         ''' <summary>
         ''' The employees, as the security screen (iOption 1) and the interface logs (0) ask for
-        ''' them; both get every column of the rows of sWhere.
+        ''' them. The security screen's grid reads its first twenty columns by position: the ID, log-in,
+        ''' the password shown masked and the password itself, first and last name, department,
+        ''' language, active, may exit, supervisor, may override rates, the two alerts, the four
+        ''' earlier passwords, the date of the last change and the lock-out; the other columns follow.
         ''' </summary>
         Public Shared Function SecEmployee(ByVal sWhere As String, ByVal iOption As Integer) As DataTable
-            Return SelectFrom("SecEmployee", sWhere)
+            If iOption <> 1 Then Return SelectFrom("SecEmployee", sWhere)
+            Dim sColumns As New List(Of String)({"EmployeeID", "EmpLogIn", "PasswordMask", "Password", "FirstName", "LastName", "DeptID", "LanguagePrefID",
+                "StatusActive", "CanExit", "Supervisor", "AllowRateOverRide", "BackupFail", "CCnotSettle", "Password1", "Password2", "Password3",
+                "Password4", "PasswordDate", "LockedOutDate"})
+            For Each dc As DataColumn In SelectFrom("SecEmployee", "WHERE 1 = 0").Columns
+                If Not sColumns.Contains(dc.ColumnName) Then sColumns.Add(dc.ColumnName)
+            Next
+            Return SQLServer.ExecSQLReturnDT("SELECT [" & String.Join("], [", sColumns) & "] FROM [SecEmployee] " & sWhere, "SecEmployee")
         End Function
 
         Public Shared Function DeviceInterface_CR(Optional ByVal sWhere As String = "") As DataTable
@@ -159,8 +169,9 @@ Partial Public Module Globals
             Return SelectFrom("vw_VM_Verify_CR_Lookup", sWhere)
         End Function
 
+        ''' <summary>The travel agents' commission lines (TACurrentDetail).</summary>
         Public Shared Function TravelAgentCurrentDetail(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("TravelAgentCurrentDetail", sWhere)
+            Return SelectFrom("TACurrentDetail", sWhere)
         End Function
 
         Public Shared Function TravelAgentCommTable(Optional ByVal sWhere As String = "") As DataTable
@@ -199,8 +210,9 @@ Partial Public Module Globals
             Return SelectFrom("CityLedger", sWhere)
         End Function
 
+        ''' <summary>The agent source codes in the set-up grid's column order: ID, code, description.</summary>
         Public Shared Function TravelAgentSourceCode(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("TravelAgentSourceCode", sWhere)
+            Return SQLServer.ExecSQLReturnDT("SELECT TASourceCodeID, SourceCode, Description FROM TravelAgentSourceCode " & sWhere, "TravelAgentSourceCode")
         End Function
 
         Public Shared Function TravelAgentIncentive(Optional ByVal sWhere As String = "") As DataTable
@@ -251,8 +263,9 @@ Partial Public Module Globals
             Return SelectFrom("Country", sWhere)
         End Function
 
+        ''' <summary>The owners' category codes (OwnerCategoryCode).</summary>
         Public Shared Function CategoryCode(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("CategoryCode", sWhere)
+            Return SelectFrom("OwnerCategoryCode", sWhere)
         End Function
 
         Public Shared Function CLMemberCode(Optional ByVal sWhere As String = "") As DataTable

@@ -761,7 +761,8 @@ Partial Public Module Reports
     ''' <summary>
     ''' One row: the account's Balance at dTo (its postings up to then), aged against dTo by the
     ''' invoice date (iAgingBase 0) or the posting date: CurrentTo30, ThirtyToSixty, SixtyToNinety,
-    ''' NinetyPlus, and its UnappliedCredits (payments not distributed to invoices).
+    ''' NinetyPlus, and its UnappliedCredits (payments not distributed to invoices; a payment and its
+    ''' distributions are stored negative).
     ''' </summary>
     Public Function CityLedgerInvoiceSummary(ByVal iCLID As Integer, ByVal dFrom As Date, ByVal dTo As Date, ByVal iAgingBase As Integer) As DataTable
         Dim sAge As String = "SELECT T.PostingAmount AS Amt, DATEDIFF(day, CASE WHEN @Base = 0 THEN ISNULL(I.InvoiceDate, T.PostedDate) ELSE T.PostedDate END, @EndDate) AS Age " &
@@ -770,8 +771,8 @@ Partial Public Module Reports
         Return Query("usp_VM_CityLedgerInvoiceSummary", "SELECT @CLID AS CLID, ISNULL(SUM(A.Amt), 0) AS Balance, ISNULL(SUM(CASE WHEN A.Age <= 30 THEN A.Amt ELSE 0 END), 0) AS CurrentTo30, " &
             "ISNULL(SUM(CASE WHEN A.Age > 30 AND A.Age <= 60 THEN A.Amt ELSE 0 END), 0) AS ThirtyToSixty, ISNULL(SUM(CASE WHEN A.Age > 60 AND A.Age <= 90 THEN A.Amt ELSE 0 END), 0) AS SixtyToNinety, " &
             "ISNULL(SUM(CASE WHEN A.Age > 90 THEN A.Amt ELSE 0 END), 0) AS NinetyPlus, " &
-            "(SELECT ISNULL(SUM(P.Amount), 0) FROM CLPayment P WHERE P.CLID = @CLID AND P.Void = 0 AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) - " &
-            "(SELECT ISNULL(SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE P.CLID = @CLID AND P.Void = 0 " &
+            "(SELECT ISNULL(-SUM(P.PaymentAmount), 0) FROM CLPayment P WHERE P.CLID = @CLID AND P.Void = 0 AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) - " &
+            "(SELECT ISNULL(-SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE P.CLID = @CLID AND P.Void = 0 " &
             "AND CAST(P.PaymentDate AS date) <= CAST(@EndDate AS date)) AS UnappliedCredits FROM (" & sAge & ") AS A",
             Param("@CLID", iCLID), Param("@EndDate", dTo.Date), Param("@Base", iAgingBase))
     End Function
@@ -785,14 +786,15 @@ Partial Public Module Reports
             "ISNULL(D.Description, AC.Description) AS Description, AC.AcctCode, D.InvoiceAmt, F.ResID, F.FolioNumber, Rm.RoomNumber, " & GUEST_NAME & " AS GuestName, " &
             "R.ArrivalDate, R.DepartureDate FROM CLInvoice I JOIN CLInvoiceDetail D ON D.CLInvoiceID = I.CLInvoiceID LEFT JOIN CityLedger CL ON CL.CLID = I.CLID " &
             "LEFT JOIN AccountingCode AC ON AC.AcctCodeID = D.AcctCodeID LEFT JOIN CashieringTransLog C ON C.CashTransLogID = D.CashTransLogID " &
-            "LEFT JOIN ReservationSubFolio F ON F.ResSubFolioID = ISNULL(C.ResSubFolioID, C.TransferSubFolioID) LEFT JOIN Reservation R ON R.ResID = F.ResID " &
+            "LEFT JOIN CashieringTransLog X ON X.TransferSubFolioID = D.CashTransLogID AND X.CLID IS NULL " &
+            "LEFT JOIN ReservationSubFolio F ON F.ResSubFolioID = ISNULL(C.ResSubFolioID, X.ResSubFolioID) LEFT JOIN Reservation R ON R.ResID = F.ResID " &
             "LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(F.GuestHistoryID, R.GuestHistoryID) LEFT JOIN Room Rm ON Rm.RoomID = ISNULL(F.RoomID, R.RoomID)"
         Return Query("vw_VM_CLInvoicePrint", Filtered(sSQL, sWhere, "PostingDate, CLInvoiceDetailID"))
     End Function
 
-    ''' <summary>The payments distributed to the invoice (CLPayDis of payments that are not void).</summary>
+    ''' <summary>The payments distributed to the invoice (CLPayDis of payments that are not void, stored negative).</summary>
     Public Function CLTotalPaymentDist(ByVal iInvoiceID As Integer) As Decimal
-        Return QueryDecimal("SELECT ISNULL(SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE PD.CLInvoiceID = @CLInvoiceID AND P.Void = 0",
+        Return QueryDecimal("SELECT ISNULL(-SUM(PD.Amount), 0) FROM CLPayDis PD JOIN CLPayment P ON P.CLPaymentID = PD.CLPaymentID WHERE PD.CLInvoiceID = @CLInvoiceID AND P.Void = 0",
                             Param("@CLInvoiceID", iInvoiceID))
     End Function
     Private Function FormTextValue(ByVal sForm As String, ByVal iLanguageID As Integer) As String
@@ -853,13 +855,16 @@ Partial Public Module Reports
     ''' <summary>
     ''' Gives the check number to the travel agent's commission details, recording it in CheckLog
     ''' (one row a detail, with the clerk and time), so that the check prints and the number counts
-    ''' as used.
+    ''' as used; each detail is paid (TACurrentDetail.CheckNumber, CheckDate).
     ''' </summary>
     Public Sub AssignCheckNumToTA(ByVal iCheckNumber As Integer, ByVal iClerkID As Integer, ByVal dUpdateTime As Date, ByVal aTADetailIDs() As Integer)
         For Each iDetailID As Integer In aTADetailIDs
             Db.ExecSQL("DELETE FROM CheckLog WHERE PayeeType = 'TA' AND DetailID = @Detail", {Param("@Detail", iDetailID)})
             Db.ExecSQL("INSERT INTO CheckLog (PayeeType, DetailID, CheckNumber, ClerkID, UpdateTime) VALUES ('TA', @Detail, @Num, @Clerk, @Time)",
                        {Param("@Detail", iDetailID), Param("@Num", iCheckNumber), Param("@Clerk", iClerkID), Param("@Time", dUpdateTime)})
+            ' The commission is paid with the check (a void check opens it again).
+            Db.ExecSQL("UPDATE TACurrentDetail SET CheckNumber = @Num, CheckDate = @Time, ModifiedByID = @Clerk, ModifiedDate = @Time WHERE TACurrentDetailID = @Detail",
+                       {Param("@Detail", iDetailID), Param("@Num", CStr(iCheckNumber)), Param("@Clerk", iClerkID), Param("@Time", dUpdateTime)})
         Next
     End Sub
 
@@ -1315,6 +1320,7 @@ Partial Public Module Reports
     Private Function TaxedRevenue(ByVal dFrom As Date, ByVal dTo As Date, ByVal aTaxList As ArrayList) As String
         Dim dtTaxes As DataTable = Query("Taxes", "SELECT TOP 5 AC.AcctCodeID, AC.AcctCode FROM AccountingCode AC LEFT JOIN RevTaxReportOrder O ON O.AcctCodeID = AC.AcctCodeID " &
                                          "WHERE AC.AcctRevTypeID = 1 ORDER BY CASE WHEN O.RTOrderID IS NULL THEN 1 ELSE 0 END, O.RTOrderID, AC.AcctCode")
+        If aTaxList Is Nothing Then aTaxList = New ArrayList(5)
         aTaxList.Clear()
         Dim sTaxes As String = ""
         For i As Integer = 0 To 4

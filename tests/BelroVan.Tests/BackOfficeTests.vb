@@ -1,0 +1,407 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' The back office's jobs (accounting, housekeeping, maintenance) on a new database, after the
+''' program's own start-up steps (its container, its database and ADMIN's sign-in): each screen is
+''' opened from its home form as its menu opens it, filled in and saved through its own handlers,
+''' and the message boxes it shows are answered and recorded.
+''' </summary>
+<Collection("Database")>
+Public Class BackOfficeTests
+    Implements IDisposable
+
+    Private ReadOnly mFolder As String
+    Private ReadOnly mMessages As New List(Of String)
+    Private ReadOnly mAnswers As New Queue(Of String)
+    ''' <summary>What to do with the next dialog of a type (by its name) that a screen opens.</summary>
+    Private ReadOnly mDialogs As New Dictionary(Of String, Action(Of Form))
+    Private ReadOnly mTimer As New Timer With {.Interval = 100}
+    Private mHome As Form
+    Private Shared ReadOnly NewParent As FieldInfo = GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("NewParent", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvbo" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+        Using frm As New frmMain
+            GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
+        End Using
+        ' The property's country and the letterhead the printed forms read (the property's set-up
+        ' makes them).
+        SQLServer.ExecSQL("UPDATE PropertyInfo SET PropertyName = 'Hotel Belro', Country = 1")
+        SQLServer.ExecSQL("IF NOT EXISTS (SELECT 1 FROM PropertyLogo WHERE Logo = 'HEADER') INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1)")
+        AddHandler mTimer.Tick, AddressOf AnswerMessageBoxes
+        mTimer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mTimer.Stop()
+        If mHome IsNot Nothing Then mHome.Dispose()
+        NewParent.SetValue(Nothing, Nothing)
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+#Region "Driving the screens"
+
+    ''' <summary>Records each message box's text and presses the next queued answer (else its first button).</summary>
+    Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If mDialogs.ContainsKey(f.GetType().Name) AndAlso f.Visible Then
+                Dim a As Action(Of Form) = mDialogs(f.GetType().Name)
+                mDialogs.Remove(f.GetType().Name)
+                ' Run after this tick, so that the dialogs it opens are answered by the next ones.
+                f.BeginInvoke(a, f)
+                Continue For
+            End If
+            If f.GetType().FullName.Contains("DialogForm") AndAlso f.Visible Then
+                ' A print dialog: print on the printer it offers.
+                mMessages.Add(f.Text)
+                Dim btnPrint As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Print" OrElse b.Text.Replace("&", "") = "OK")
+                If btnPrint IsNot Nothing Then btnPrint.PerformClick()
+                Continue For
+            End If
+            If Not f.GetType().FullName.Contains("MessageBox") Then Continue For
+            Dim sText As String = f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).
+                Select(Function(x) CStr(x.GetValue(f))).FirstOrDefault(Function(s) Not String.IsNullOrEmpty(s))
+            mMessages.Add(sText)
+            Dim sAnswer As String = If(mAnswers.Count > 0, mAnswers.Dequeue(), Nothing)
+            Dim buttons = f.Controls.OfType(Of Button)().ToList()
+            If buttons.Count = 0 Then Continue For
+            Dim btn As Button = buttons.FirstOrDefault(Function(b) sAnswer IsNot Nothing AndAlso b.Text.Replace("&", "") = sAnswer)
+            If btn Is Nothing Then btn = buttons.First()
+            btn.PerformClick()
+        Next
+    End Sub
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    Private Shared Sub Pump()
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+        Next
+    End Sub
+
+    ''' <summary>Opens a module's home form as the main window does (LastOption -1: its default screen).</summary>
+    Private Function OpenHome(Of T As {Form, New})() As T
+        Dim home As New T
+        home.Controls.Find("lblUser", True)(0).Text = VM_EmpLogIn.EmpLogIn
+        home.Controls.Find("lblCS", True)(0).Text = "Client"
+        CObj(home).LastOption = -1
+        NewParent.SetValue(Nothing, home)
+        mHome = home
+        home.Show()
+        Pump()
+        Return home
+    End Function
+
+    ''' <summary>The open screen of the home form (its MDI child) of the type asked for.</summary>
+    Private Shared Function Screen(Of T As Form)(ByVal home As Form) As T
+        Return home.MdiChildren.OfType(Of T)().Single(Function(f) Not f.IsDisposed)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Control, ByVal sName As String) As T
+        Return CType(frm.Controls.Find(sName, True).Single(), T)
+    End Function
+
+    ''' <summary>Runs a control's event handler as a click on it does (sHandler names the method).</summary>
+    Private Shared Sub Click(ByVal frm As Object, ByVal sHandler As String)
+        frm.GetType().GetMethod(sHandler, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+        Pump()
+    End Sub
+
+    Private Shared Sub Type(ByVal frm As Control, ByVal sName As String, ByVal sText As String)
+        Find(Of Control)(frm, sName).Text = sText
+    End Sub
+
+    Private Shared Sub Pick(ByVal frm As Control, ByVal sName As String, ByVal sText As String)
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, sName)
+        ' A combo box keeps its text once it has its window, as one the user picks from has.
+        cbo.CreateControl()
+        Dim h As IntPtr = cbo.Handle
+        For i As Integer = 0 To cbo.Items.Count - 1
+            If cbo.GetItemText(cbo.Items(i)) = sText Then
+                cbo.SelectedIndex = -1
+                cbo.SelectedIndex = i
+                Return
+            End If
+        Next
+        Throw New ArgumentException(sName & " lists no " & sText & ": " & String.Join(", ", cbo.Items.Cast(Of Object)().Select(Function(o) cbo.GetItemText(o))))
+    End Sub
+
+    Private Shared Function Value(ByVal sSQL As String) As Object
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT(sSQL, "Value")
+        Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
+    End Function
+
+#End Region
+
+#Region "City ledger"
+
+    ''' <summary>Adds a city ledger account on the account screen, filling what it requires.</summary>
+    Private Sub AddAccount(ByVal home As Form, ByVal sAcct As String, ByVal sCompany As String, ByVal sAddress As String)
+        Dim frm As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Click(frm, "btnAddNew_Click")
+        Type(frm, "txtAccNum", sAcct)
+        ' The user goes on to the company name, which checks the number.
+        Find(Of Control)(frm, "txtAcc_ComName").Focus()
+        Pump()
+        Type(frm, "txtAcc_ComName", sCompany)
+        Type(frm, "txtAdd1_ComAdd", sAddress)
+        Type(frm, "txtCity_ComAdd", "Austin")
+        Pick(frm, "cboAcc_Terms", "NET 30")
+        Type(frm, "txtTel_ConInf", "5551234")
+        Type(frm, "txtCreLim_CreInf", "500")
+        Find(Of RadioButton)(frm, "RadioButton1").Checked = True
+        Pick(frm, "cboAcc_RatOve", "No")
+        Pick(frm, "cboAcc_RatPri", "No")
+        Pick(frm, "cboAcc_Status", "Active")
+        Click(frm, "btnSave_Click")
+    End Sub
+
+    <Fact>
+    Public Sub CityLedgerAccountsAreAddedOnTheAccountScreenAndADuplicateNumberIsRefused()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        AddAccount(home, "BETA", "Beta LLC", "2 Oak St")
+        AddAccount(home, "ACME", "Another Acme", "3 Elm St")
+
+        Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT CLAcct, Company, Addr1, TermTypeID, CreditLimit, StatusActive FROM CityLedger ORDER BY CLAcct", "CityLedger")
+        Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|2 Oak St|2|500|True"},
+                     dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o))))).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The postings of two stays moved to an account at check-out (as the folio screen moves them)
+    ''' and one billed to the members of a code on the member billing screen: the print invoices
+    ''' screen lists the three lines and puts each account's lines on one invoice.
+    ''' </summary>
+    <Fact>
+    Public Sub MemberBillingAndTransfersAreInvoicedOneInvoiceAnAccount()
+        SQLServer.ExecSQL("INSERT INTO CLMemberCode (MemberCodeID, MemberCode, Description) VALUES (1, 'GOLF', 'Golf club')")
+        SQLServer.ExecSQL("INSERT INTO CityLedger (CLID, CLAcct, Company, MemberCodeID, StatusActive) VALUES (1, 'ACME', 'Acme Corp', 0, 1), (2, 'BETA', 'Beta LLC', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, IsDebit, GuestLedger, Active) VALUES (3, '300', 'Restaurant', 1, 1, 1, 1), (13, '400', 'Membership', 1, 1, 0, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, Description) VALUES (1, 'CITY LEDGER')")
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        Cashiering.PostCLXfer(dDay, 1, 1, 7, 0, 0, 0, 3, "Dinner", 60D, False)
+        Cashiering.PostCLXfer(dDay, 1, 1, 8, 0, 0, 0, 3, "Lunch", 25D, False)
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+
+        Click(home, "mnuSubAcc_Membil_Click")
+        Dim bill As frmAccCLAcc_MemBil = Screen(Of frmAccCLAcc_MemBil)(home)
+        Pick(bill, "cboMember", "GOLF")
+        Pick(bill, "cboAccCode", "400")
+        Click(bill, "btnPost_Click")
+        Type(bill, "txtAmount", "150")
+        Click(bill, "btnPost_Click")
+
+        Click(home, "mnuSubAcc_PriInv_Click")
+        Dim inv As frmAccCLAcc_PriInv = Screen(Of frmAccCLAcc_PriInv)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(inv, "fgrdAcc_PriInv")
+        Assert.Equal({"ACME|60", "ACME|25", "BETA|150"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 1) & "|" & CDec(grd(r, 8)).ToString("0")).ToArray())
+        Click(inv, "btnSelAll_Click")
+
+        Click(inv, "btnPrint_Click")
+
+        Assert.Equal("Please select MemberCode, AccountingCode and Enter Valid Amount to Post!", mMessages.First())
+        Assert.Equal(1, grd.Rows.Count)
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT I.CLID, COUNT(*) AS Lines, SUM(D.InvoiceAmt) AS Amount FROM CLInvoice I JOIN CLInvoiceDetail D ON D.CLInvoiceID = I.CLInvoiceID GROUP BY I.CLInvoiceID, I.CLID ORDER BY I.CLID", "Invoices")
+        Assert.Equal({"1|2|85", "2|1|150"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0")).ToArray())
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM CLTransactionLog WHERE EventTypeID = 4")))
+    End Sub
+
+    ''' <summary>Applies the selected payment to the invoice of a row by ticking its Apply cell.</summary>
+    Private Shared Sub Apply(ByVal frm As frmAccCLAcc_Pay, ByVal iInvoiceRow As Integer)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdAcc_Pay_Inv")
+        grd(iInvoiceRow, 7) = True
+        frm.GetType().GetMethod("grdAcc_Pay_Inv_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(iInvoiceRow, 7)})
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Payments are taken from the account's screen: a check needs its number, then 200 by check
+    ''' and 100 in cash are applied to the account's 300 invoice, which is paid; the account owes
+    ''' nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentsAreTakenAndAppliedToTheAccountsInvoice()
+
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctPostingTypeID, IsDebit, GuestLedger, Active) VALUES " &
+                          "(3, '300', 'Restaurant', 1, NULL, 1, 1, 1), (10, '900', 'Cash', 2, 12, 0, 1, 1), (11, '910', 'Check', 2, 13, 0, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, Description) VALUES (1, 'CITY LEDGER')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        Cashiering.PostCLXfer(Utility.AccountingTimeStamp().Date, 1, 1, 7, 0, 0, 0, 3, "Banquet", 300D, False)
+        CityLedger.UpdateDetailWithInvoiceID(1, CityLedger.AddANewToCLInvoiceTbl())
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Pick(acct, "cboAccNum", "ACME")
+        acct.GetType().GetMethod("cboAccNum_SelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(acct, New Object() {acct, EventArgs.Empty})
+
+        Click(home, "tabPay_Click")
+        Dim pay As frmAccCLAcc_Pay = Screen(Of frmAccCLAcc_Pay)(home)
+        Assert.Equal("Acme Corp", Find(Of TextBox)(pay, "txtCompany").Text)
+        Pick(pay, "cboPayment", "910 - Check")
+        Type(pay, "txtAmount", "200")
+        Click(pay, "pbPost_Click")
+        Pick(pay, "cboPayment", "910 - Check")
+        Type(pay, "txtAmount", "200")
+        Type(pay, "txtAccountInfo", "1001")
+        Click(pay, "pbPost_Click")
+        Apply(pay, 1)
+        Pick(pay, "cboPayment", "900 - Cash")
+        Type(pay, "txtAmount", "100")
+        Click(pay, "pbPost_Click")
+        Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdAcc_Pay_Pay").Select(2, 1)
+        Apply(pay, 1)
+
+        Assert.Equal(1, mMessages.Where(Function(s) s = "Please enter the Check Number").Count())
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT P.AccountInfo, P.PaymentAmount, D.Amount FROM CLPayment P JOIN CLPayDis D ON D.CLPaymentID = P.CLPaymentID ORDER BY P.CLPaymentID", "Payments")
+        Assert.Equal({"CK# 1001|-200|-200", "CASH|-100|-100"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0") & "|" & CDec(r(2)).ToString("0")).ToArray())
+        Assert.Equal(0D, CDec(CityLedger.GetCLAccDetInvoice_sp(1).Tables(0).Rows(0)("Balance")))
+        Assert.Equal(0D, CDec(CityLedger.dtAccLis("").Rows(0)("Balance")))
+    End Sub
+
+#End Region
+
+#Region "Travel agents"
+
+    Private Sub AddAgent(ByVal home As Form, ByVal sIATA As String, ByVal sAgency As String, ByVal sCommission As String)
+        Dim frm As frmAccTra_Home = Screen(Of frmAccTra_Home)(home)
+        Click(frm, "btnAddNew_Click")
+        Type(frm, "txtIATA", sIATA)
+        Type(frm, "txtAGencyName", sAgency)
+        Type(frm, "txtAdd1", "5 Elm St")
+        Type(frm, "txtContactTel", "5550100")
+        Pick(frm, "cboCountry", "United States")
+        Pick(frm, "cboTAType", "REGULAR")
+        Type(frm, "txtComm", sCommission)
+        Click(frm, "pbSave_Click")
+    End Sub
+
+    <Fact>
+    Public Sub TravelAgentsAreAddedOnTheAgentScreenAndADuplicateIATANumberIsRefused()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+
+        AddAgent(home, "11111111", "Go Travel", "10")
+        AddAgent(home, "22222222", "Sun Tours", "8")
+        AddAgent(home, "11111111", "Copy Travel", "10")
+
+        Assert.Equal({"Cannot Add New. Duplicate IATA Number."}, mMessages.Distinct())
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT IATA, AgencyName, Commission, TravelAgentTypeID FROM TravelAgent ORDER BY IATA", "TravelAgent")
+        Assert.Equal({"11111111|Go Travel|10|4", "22222222|Sun Tours|8|4"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0") & "|" & r(3)).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The night audit's commission lines of two agents' stays: one stay's room revenue is changed
+    ''' on the commission screen (its commission follows), then both are paid by check (check
+    ''' 1 and 2 of the check printing); a voided check opens its commission to pay again.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionsArePaidByCheckAndAVoidedCheckOpensThemAgain()
+        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Addr1, City, CommissionPercent, TravelAgentTypeID) VALUES (1, '11111111', 'Go Travel', '5 Elm', 'Austin', 10, 4), (2, '22222222', 'Sun Tours', '7 Oak', 'Dallas', 8, 4)")
+        SQLServer.ExecSQL("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, ArrivalDate, DepartureDate, RoomNumber, GuestName, RoomRevenue, CommPercentage, Commission) VALUES " &
+                          "(1, 1, '1', '2026-12-10', '2026-12-12', '101', 'Smith, John', 400, 10, 40), (2, 2, '2', '2026-12-11', '2026-12-13', '102', 'Jones, Mary', 500, 8, 40)")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_ComPay_Click")
+        Dim pay As frmTraAge_ComPay = Screen(Of frmTraAge_ComPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdTravelAgent")
+        Assert.Equal({"Smith, John|400|40", "Jones, Mary|500|40"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 8) & "|" & CDec(grd(r, 9)).ToString("0") & "|" & CDec(grd(r, 11)).ToString("0")).ToArray())
+        grd(1, 9) = 600D
+        pay.GetType().GetMethod("grdTravelAgent_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pay, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 9)})
+        Assert.Equal(60D, CDec(grd(1, 11)))
+        Click(pay, "btnPayAll_Click")
+        mDialogs("frmAccPrintChecks") = Sub(f) Click(f, "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT TravelAgentID, RoomRevenue, Commission, CheckNumber FROM TACurrentDetail ORDER BY TravelAgentID", "TACurrentDetail")
+        Assert.Equal({"1|600|60|1", "2|500|40|2"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0") & "|" & CDec(r(2)).ToString("0") & "|" & r(3)).ToArray())
+        Assert.Equal(1, grd.Rows.Count)
+
+        Click(home, "mnuTA_VoiChe_Click")
+        Dim voids As frmAccTra_VoiChe = Screen(Of frmAccTra_VoiChe)(home)
+        Type(voids, "txtStart", "2")
+        Type(voids, "txtEnd", "2")
+        mAnswers.Enqueue("Yes")
+        Click(voids, "btnVoid_Click")
+        Assert.Equal({"1", ""}, SQLServer.ExecSQLReturnDT("SELECT ISNULL(CheckNumber, '') AS C FROM TACurrentDetail ORDER BY TravelAgentID", "C").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+    End Sub
+
+#End Region
+
+#Region "Owners"
+
+    Private Sub AddOwner(ByVal home As Form, ByVal sFirst As String, ByVal sLast As String, ByVal sRoom As String, ByVal sCategory As String)
+        Dim frm As frmAccOwn_Home = Screen(Of frmAccOwn_Home)(home)
+        Click(frm, "btnAddNew_Click")
+        Type(frm, "txtFName", sFirst)
+        Type(frm, "txtLName", sLast)
+        Type(frm, "txtAdd1", "9 Pine St")
+        Type(frm, "txtCity", "Austin")
+        Pick(frm, "cboCountry", "United States")
+        If sCategory <> "" Then Pick(frm, "cboCategory", sCategory)
+        If sRoom <> "" Then Pick(frm, "cboRoom", sRoom)
+        Click(frm, "pbSave_Click")
+    End Sub
+
+    ''' <summary>
+    ''' Owners are added to their rooms (one without a category code is refused); a charge posted
+    ''' to a room's statement and the room revenue the night audit gave it are paid with the
+    ''' owner's check.
+    ''' </summary>
+    <Fact>
+    Public Sub OwnersAreAddedToTheirRoomsAndTheirStatementIsPaidByCheck()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, Active) VALUES (1, 'KING', 'King', 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
+        SQLServer.ExecSQL("INSERT INTO OwnerCategoryCode (OwnerCatCodeID, CategoryCode, Description) VALUES (1, 'STD', 'Standard')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnOwnSta_B_Click")
+
+        AddOwner(home, "Olga", "Owner", "101", "STD")
+        AddOwner(home, "Oscar", "Owens", "102", "STD")
+        AddOwner(home, "Nora", "Nocat", "", "")
+        Assert.Equal({"Category Code Required"}, mMessages)
+        Assert.Equal({"101|Owner", "102|Owens"}, SQLServer.ExecSQLReturnDT("SELECT R.RoomNumber, O.OwnerLName FROM Room R JOIN Owner O ON O.OwnerID = R.OwnerID ORDER BY R.RoomNumber", "Owners").Rows.Cast(Of DataRow)().
+                     Select(Function(r) r(0) & "|" & r(1)).ToArray())
+
+        Dim iOwner As Integer = CInt(Value("SELECT OwnerID FROM Owner WHERE OwnerLName = 'Owner'"))
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        SQLServer.ExecSQL("INSERT INTO OwnerHistoryDetail (OwnerID, RoomNumber, DetailDate, Description, Amount, RoomRevenue, Nights, ConfNumber) VALUES (" & iOwner & ", '101', '" & VM_Date.ToSql(dDay) & "', 'Room revenue', 300, 500, 2, '7')")
+        Click(home, "mnuOwnSta_PosCha_Click")
+        Dim post As frmAccOwn_PosCha = Screen(Of frmAccOwn_PosCha)(home)
+        Pick(post, "cboRoom", "101")
+        Type(post, "txtDescription", "Pool cleaning")
+        Type(post, "txtAmount", "25")
+        Click(post, "btnPost_Click")
+        Assert.Equal("Charge posted.", mMessages.Last())
+
+        Click(home, "mnuOwnSta_OwnPay_Click")
+        Dim pay As frmAccOwn_OwnPay = Screen(Of frmAccOwn_OwnPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdOwner")
+        Assert.Equal({"101|300", "101|-25"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 1) & "|" & CDec(grd(r, 9)).ToString("0")).ToArray())
+        Click(pay, "btnPayAll_Click")
+        mDialogs("frmAccPrintChecksOwn") = Sub(f) Click(f, "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+
+        Assert.Equal({"1|300", "1|-25"}, SQLServer.ExecSQLReturnDT("SELECT CheckNumber, Amount FROM OwnerHistoryDetail ORDER BY OwnerHistoryDetailID", "Lines").Rows.Cast(Of DataRow)().
+                     Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).ToArray())
+    End Sub
+
+#End Region
+
+End Class
