@@ -82,6 +82,21 @@ Public Class BackOfficeTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' On the next dialog of the type named that a screen opens, runs the button's handler; a
+    ''' failure is recorded and closes the dialog, so that the test goes on to report it.
+    ''' </summary>
+    Private Sub PressOn(ByVal sDialog As String, ByVal sHandler As String)
+        mDialogs(sDialog) = Sub(f)
+                                Try
+                                    Click(f, sHandler)
+                                Catch ex As Exception
+                                    mMessages.Add(If(ex.InnerException, ex).ToString())
+                                    f.Close()
+                                End Try
+                            End Sub
+    End Sub
+
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
@@ -324,7 +339,7 @@ Public Class BackOfficeTests
         pay.GetType().GetMethod("grdTravelAgent_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pay, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 9)})
         Assert.Equal(60D, CDec(grd(1, 11)))
         Click(pay, "btnPayAll_Click")
-        mDialogs("frmAccPrintChecks") = Sub(f) Click(f, "pbPrint_Click")
+        PressOn("frmAccPrintChecks", "pbPrint_Click")
         mAnswers.Enqueue("Yes")
         Click(pay, "btnPrint_Click")
 
@@ -394,7 +409,7 @@ Public Class BackOfficeTests
         Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdOwner")
         Assert.Equal({"101|300", "101|-25"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 1) & "|" & CDec(grd(r, 9)).ToString("0")).ToArray())
         Click(pay, "btnPayAll_Click")
-        mDialogs("frmAccPrintChecksOwn") = Sub(f) Click(f, "pbPrint_Click")
+        PressOn("frmAccPrintChecksOwn", "pbPrint_Click")
         mAnswers.Enqueue("Yes")
         Click(pay, "btnPrint_Click")
 

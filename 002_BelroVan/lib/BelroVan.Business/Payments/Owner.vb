@@ -92,16 +92,18 @@ Public Class Owner
                        "LEFT JOIN Country C ON C.CountryID = O.CountryID) OwnerListing" & AsWhere(sFilter), "OwnerListing")
     End Function
 
-    ''' <summary>The owner's contact (address) for checks and statements.</summary>
+    ''' <summary>The owner's contact for checks and statements (the owner, its country, and ID, OwnerName, Phone and Address as they print).</summary>
     Public Shared Function GetOwnerContactInfo(ByVal iOwnerID As Integer) As DataTable
-        Return QueryDT("SELECT O.*, ISNULL(C.CountryName, '') AS Country FROM Owner O LEFT JOIN Country C ON C.CountryID = O.CountryID WHERE O.OwnerID = @O", "Owner", P("@O", iOwnerID))
+        Return QueryDT("SELECT O.*, ISNULL(C.CountryName, '') AS Country, ISNULL(C.CountryName, '') AS CountryName, O.OwnerID AS ID, " &
+                       "LTRIM(RTRIM(ISNULL(O.OwnerFName, '') + ' ' + ISNULL(O.OwnerLName, ''))) AS OwnerName, LTRIM(RTRIM(ISNULL(O.AreaCode, '') + ' ' + ISNULL(O.Telephone, ''))) AS Phone, " &
+                       "LTRIM(RTRIM(ISNULL(O.Addr1, '') + ' ' + ISNULL(O.Addr2, ''))) AS Address FROM Owner O LEFT JOIN Country C ON C.CountryID = O.CountryID WHERE O.OwnerID = @O", "Owner", P("@O", iOwnerID))
     End Function
 
     ''' <summary>
     ''' The statement lines not paid of a room (0 all) and owner category (0 all) between two dates:
     ''' confirmation, room, arrival, departure, owner, what the line is, room revenue, amount, work
     ''' order amount, check amount (Total), the Pay tick, the stay's folio, the line's record (CatID:
-    ''' the work order, or the line), the line, owner and room.
+    ''' the work order, or the line), the line, owner, room and the line's date (PostedDate).
     ''' </summary>
     Public Shared Function GetOwnersPayable(ByVal iRoomID As Integer, ByVal iCatCodeID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return QueryDT("SELECT H.ConfNumber, H.RoomNumber AS Room, H.ArrivalDate, H.DepartureDate, LTRIM(RTRIM(ISNULL(O.OwnerFName, '') + ' ' + ISNULL(O.OwnerLName, ''))) AS OwnerName, " &
@@ -109,7 +111,7 @@ Public Class Owner
                        "H.RoomRevenue, H.Amount, CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 OR ISNULL(H.PWorkOrderID, 0) <> 0 THEN H.Amount ELSE 0 END AS WorkOrder, H.Amount AS Total, 0 AS Pay, " &
                        "(SELECT MIN(S.ResSubFolioID) FROM ReservationSubFolio S WHERE CAST(S.ResID AS nvarchar(20)) = H.ConfNumber) AS FolioID, " &
                        "CASE WHEN ISNULL(H.MaintWorkOrderID, 0) <> 0 THEN H.MaintWorkOrderID WHEN ISNULL(H.PWorkOrderID, 0) <> 0 THEN H.PWorkOrderID ELSE H.OwnerHistoryDetailID END AS CatID, " &
-                       "H.OwnerHistoryDetailID, H.OwnerID, R.RoomID FROM OwnerHistoryDetail H LEFT JOIN Room R ON R.RoomNumber = H.RoomNumber LEFT JOIN Owner O ON O.OwnerID = H.OwnerID " &
+                       "H.OwnerHistoryDetailID, H.OwnerID, R.RoomID, H.DetailDate AS PostedDate FROM OwnerHistoryDetail H LEFT JOIN Room R ON R.RoomNumber = H.RoomNumber LEFT JOIN Owner O ON O.OwnerID = H.OwnerID " &
                        "WHERE H.CheckNumber IS NULL AND (@R = 0 OR R.RoomID = @R) AND (@C = 0 OR O.OwnerCatCodeID = @C) AND CONVERT(date, H.DetailDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) " &
                        "ORDER BY H.RoomNumber, H.DetailDate", "Payable", P("@R", iRoomID), P("@C", iCatCodeID), P("@S", dStart), P("@E", dEnd))
     End Function

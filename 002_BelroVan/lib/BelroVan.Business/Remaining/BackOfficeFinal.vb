@@ -29,13 +29,13 @@ End Module
 Partial Public Module Reports
 
     ''' <summary>
-    ''' Records the owner checks just printed: sUpdateChk holds one column per paid detail (from 1):
+    ''' Records the owner checks just printed: sUpdateChk holds one column per paid detail (from 0):
     ''' row 1 the kind (WO, PWO, F), row 2 the detail (CatID), 3 the check number, 4 the clerk and
     ''' 5 the date. Each detail gets its check number in CheckLog, where GetCheckNumberOwner reads it,
     ''' and its statement line is paid (OwnerHistoryDetail.CheckNumber).
     ''' </summary>
     Public Sub AssignCheckNumToOwner(ByVal sUpdateChk(,) As String)
-        For c As Integer = 1 To sUpdateChk.GetUpperBound(1)
+        For c As Integer = 0 To sUpdateChk.GetUpperBound(1)
             If String.IsNullOrEmpty(sUpdateChk(2, c)) Then Continue For
             Dim iDetailID As Integer = CInt(sUpdateChk(2, c))
             FrontOfficeDb.Exec("DELETE FROM CheckLog WHERE PayeeType = 'OWNER' AND DetailID = @Detail", P("@Detail", iDetailID))
