@@ -4773,3 +4773,13 @@ ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
+
+-- What the first commit's SQL reads and no block held (found running the screens): a confirmation preference's code (the
+-- folio is e-mailed at check-out when it is 'E'), a reservation whose prepaid CRS payment must be refunded by hand (the
+-- night audit's CRS error log lists them, then clears the flag), the supervisor's shift schedule (StaffSchedule, which
+-- keeps a shift from being deleted while it is scheduled) and the groups the events calendar lists by their stay.
+ALTER TABLE ConfirmationPref ADD COLUMN ConPref nchar(1) NULL;
+UPDATE ConfirmationPref SET ConPref = CASE ConPrefID WHEN 1 THEN 'M' WHEN 2 THEN 'E' WHEN 3 THEN 'F' WHEN 4 THEN 'W' END;
+ALTER TABLE Reservation ADD COLUMN CRS_CANCEL_REFUND bit NOT NULL DEFAULT 0;
+CREATE VIEW SupervisorShiftSchedule AS SELECT StaffScheduleID, EmployeeID, ShiftDate, ShiftID FROM StaffSchedule;
+CREATE VIEW GroupForEventsList AS SELECT GroupAllocationID AS GroupID, GroupName, ArrivalDate, DepartureDate, ResStatusID FROM GroupAllocation;
