@@ -4752,3 +4752,7 @@ UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
 ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
 ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;
 
+-- The group screen's own columns: a group's guest history row (GroupHistory = 1) keeps its name, the group its custom letter and deposit paid.
+ALTER TABLE GuestHistory ADD COLUMN GroupName nvarchar(50) NULL;
+ALTER TABLE GroupAllocation ADD COLUMN ConfLetter int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN DepositPaid decimal(19,4) NULL;

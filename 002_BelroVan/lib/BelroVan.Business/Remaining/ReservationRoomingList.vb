@@ -22,13 +22,13 @@ Partial Public NotInheritable Class Reservation
     ''' list's column order (GroupID, GroupName, ArrivalDate, RoomTypeID, RoomID, ResID,
     ''' FolioNumber, SubFolioTypeID, LastName, FirstName, ResStatus, ExtraOneID, ExtraTwoID,
     ''' Comments, FolioStatusID, DepartureDate, GuaranteeType, ResSubFolioID, GuestHistoryID,
-    ''' DoNotMove, Modified), with the look-ups of the list.
+    ''' DNM (DoNotMove, under the name the list reads), Modified), with the look-ups of the list.
     ''' </summary>
     Public Shared Function GetGroupRoomingList(ByVal iGroupID As Integer) As DataSet
         Dim ds As New DataSet
         Dim dt As DataTable = QueryDT("SELECT R.GroupID, A.GroupName, R.ArrivalDate, R.RoomTypeID, ISNULL(S.RoomID, R.RoomID) AS RoomID, R.ResID, S.FolioNumber, S.SubFolioTypeID, " &
                                       "G.LastName, G.FirstName, T.ResStatus, R.ExtraOneID, R.ExtraTwoID, R.Comments, ISNULL(S.ResStatusID, R.ResStatusID) AS FolioStatusID, R.DepartureDate, " &
-                                      "R.GuaranteeType, S.ResSubFolioID, ISNULL(S.GuestHistoryID, R.GuestHistoryID) AS GuestHistoryID, R.DoNotMove " &
+                                      "R.GuaranteeType, S.ResSubFolioID, ISNULL(S.GuestHistoryID, R.GuestHistoryID) AS GuestHistoryID, R.DoNotMove AS DNM " &
                                       "FROM Reservation R JOIN ReservationSubFolio S ON S.ResID = R.ResID LEFT JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID " &
                                       "LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(S.GuestHistoryID, R.GuestHistoryID) LEFT JOIN ResStatus T ON T.ResStatusID = R.ResStatusID " &
                                       "WHERE R.GroupID = @G AND R.ResStatusID <> 5 ORDER BY R.ResID, S.FolioNumber", "Reservation", P("@G", iGroupID))
