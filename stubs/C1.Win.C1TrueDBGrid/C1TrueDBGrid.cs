@@ -154,7 +154,7 @@ namespace C1.Win.C1TrueDBGrid
         public int Width
         {
             get { return DataColumn._dgvCol?.Width ?? _width; }
-            set { _width = value; if (DataColumn._dgvCol != null) DataColumn._dgvCol.Width = Math.Max(2, value); }
+            set { _width = value; var c = DataColumn._dgvCol; if (c != null) { int w = Math.Max(2, value); if (w < c.MinimumWidth) c.MinimumWidth = w; c.Width = w; } }
         }
         int _width = 75;
         public bool Visible

@@ -18,6 +18,8 @@ Public Class BackOfficeTests
     Private ReadOnly mFolder As String
     Private ReadOnly mMessages As New List(Of String)
     Private ReadOnly mAnswers As New Queue(Of String)
+    ''' <summary>What to do with the next dialog of a type (by its name) that a screen opens.</summary>
+    Private ReadOnly mDialogs As New Dictionary(Of String, Action(Of Form))
     Private ReadOnly mTimer As New Timer With {.Interval = 100}
     Private mHome As Form
     Private Shared ReadOnly NewParent As FieldInfo = GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("NewParent", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
@@ -31,7 +33,9 @@ Public Class BackOfficeTests
         Using frm As New frmMain
             GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
         End Using
-        ' The letterhead the printed forms read (the property's set-up makes it).
+        ' The property's country and the letterhead the printed forms read (the property's set-up
+        ' makes them).
+        SQLServer.ExecSQL("UPDATE PropertyInfo SET PropertyName = 'Hotel Belro', Country = 1")
         SQLServer.ExecSQL("IF NOT EXISTS (SELECT 1 FROM PropertyLogo WHERE Logo = 'HEADER') INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1)")
         AddHandler mTimer.Tick, AddressOf AnswerMessageBoxes
         mTimer.Start()
@@ -51,6 +55,13 @@ Public Class BackOfficeTests
     ''' <summary>Records each message box's text and presses the next queued answer (else its first button).</summary>
     Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If mDialogs.ContainsKey(f.GetType().Name) AndAlso f.Visible Then
+                Dim a As Action(Of Form) = mDialogs(f.GetType().Name)
+                mDialogs.Remove(f.GetType().Name)
+                ' Run after this tick, so that the dialogs it opens are answered by the next ones.
+                f.BeginInvoke(a, f)
+                Continue For
+            End If
             If f.GetType().FullName.Contains("DialogForm") AndAlso f.Visible Then
                 ' A print dialog: print on the printer it offers.
                 mMessages.Add(f.Text)
@@ -125,7 +136,7 @@ Public Class BackOfficeTests
                 Return
             End If
         Next
-        Throw New ArgumentException(sName & " lists no " & sText)
+        Throw New ArgumentException(sName & " lists no " & sText & ": " & String.Join(", ", cbo.Items.Cast(Of Object)().Select(Function(o) cbo.GetItemText(o))))
     End Sub
 
     Private Shared Function Value(ByVal sSQL As String) As Object
@@ -142,6 +153,9 @@ Public Class BackOfficeTests
         Dim frm As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
         Click(frm, "btnAddNew_Click")
         Type(frm, "txtAccNum", sAcct)
+        ' The user goes on to the company name, which checks the number.
+        Find(Of Control)(frm, "txtAcc_ComName").Focus()
+        Pump()
         Type(frm, "txtAcc_ComName", sCompany)
         Type(frm, "txtAdd1_ComAdd", sAddress)
         Type(frm, "txtCity_ComAdd", "Austin")
@@ -163,7 +177,7 @@ Public Class BackOfficeTests
         AddAccount(home, "BETA", "Beta LLC", "2 Oak St")
         AddAccount(home, "ACME", "Another Acme", "3 Elm St")
 
-        Assert.Equal({"Account Number is already used, Please try another!"}, mMessages)
+        Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT CLAcct, Company, Addr1, TermTypeID, CreditLimit, StatusActive FROM CityLedger ORDER BY CLAcct", "CityLedger")
         Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|2 Oak St|2|500|True"},
                      dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o))))).ToArray())
@@ -206,6 +220,186 @@ Public Class BackOfficeTests
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT I.CLID, COUNT(*) AS Lines, SUM(D.InvoiceAmt) AS Amount FROM CLInvoice I JOIN CLInvoiceDetail D ON D.CLInvoiceID = I.CLInvoiceID GROUP BY I.CLInvoiceID, I.CLID ORDER BY I.CLID", "Invoices")
         Assert.Equal({"1|2|85", "2|1|150"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0")).ToArray())
         Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM CLTransactionLog WHERE EventTypeID = 4")))
+    End Sub
+
+    ''' <summary>Applies the selected payment to the invoice of a row by ticking its Apply cell.</summary>
+    Private Shared Sub Apply(ByVal frm As frmAccCLAcc_Pay, ByVal iInvoiceRow As Integer)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdAcc_Pay_Inv")
+        grd(iInvoiceRow, 7) = True
+        frm.GetType().GetMethod("grdAcc_Pay_Inv_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(iInvoiceRow, 7)})
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Payments are taken from the account's screen: a check needs its number, then 200 by check
+    ''' and 100 in cash are applied to the account's 300 invoice, which is paid; the account owes
+    ''' nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentsAreTakenAndAppliedToTheAccountsInvoice()
+
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctPostingTypeID, IsDebit, GuestLedger, Active) VALUES " &
+                          "(3, '300', 'Restaurant', 1, NULL, 1, 1, 1), (10, '900', 'Cash', 2, 12, 0, 1, 1), (11, '910', 'Check', 2, 13, 0, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, Description) VALUES (1, 'CITY LEDGER')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        Cashiering.PostCLXfer(Utility.AccountingTimeStamp().Date, 1, 1, 7, 0, 0, 0, 3, "Banquet", 300D, False)
+        CityLedger.UpdateDetailWithInvoiceID(1, CityLedger.AddANewToCLInvoiceTbl())
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Pick(acct, "cboAccNum", "ACME")
+        acct.GetType().GetMethod("cboAccNum_SelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(acct, New Object() {acct, EventArgs.Empty})
+
+        Click(home, "tabPay_Click")
+        Dim pay As frmAccCLAcc_Pay = Screen(Of frmAccCLAcc_Pay)(home)
+        Assert.Equal("Acme Corp", Find(Of TextBox)(pay, "txtCompany").Text)
+        Pick(pay, "cboPayment", "910 - Check")
+        Type(pay, "txtAmount", "200")
+        Click(pay, "pbPost_Click")
+        Pick(pay, "cboPayment", "910 - Check")
+        Type(pay, "txtAmount", "200")
+        Type(pay, "txtAccountInfo", "1001")
+        Click(pay, "pbPost_Click")
+        Apply(pay, 1)
+        Pick(pay, "cboPayment", "900 - Cash")
+        Type(pay, "txtAmount", "100")
+        Click(pay, "pbPost_Click")
+        Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdAcc_Pay_Pay").Select(2, 1)
+        Apply(pay, 1)
+
+        Assert.Equal(1, mMessages.Where(Function(s) s = "Please enter the Check Number").Count())
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT P.AccountInfo, P.PaymentAmount, D.Amount FROM CLPayment P JOIN CLPayDis D ON D.CLPaymentID = P.CLPaymentID ORDER BY P.CLPaymentID", "Payments")
+        Assert.Equal({"CK# 1001|-200|-200", "CASH|-100|-100"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0") & "|" & CDec(r(2)).ToString("0")).ToArray())
+        Assert.Equal(0D, CDec(CityLedger.GetCLAccDetInvoice_sp(1).Tables(0).Rows(0)("Balance")))
+        Assert.Equal(0D, CDec(CityLedger.dtAccLis("").Rows(0)("Balance")))
+    End Sub
+
+#End Region
+
+#Region "Travel agents"
+
+    Private Sub AddAgent(ByVal home As Form, ByVal sIATA As String, ByVal sAgency As String, ByVal sCommission As String)
+        Dim frm As frmAccTra_Home = Screen(Of frmAccTra_Home)(home)
+        Click(frm, "btnAddNew_Click")
+        Type(frm, "txtIATA", sIATA)
+        Type(frm, "txtAGencyName", sAgency)
+        Type(frm, "txtAdd1", "5 Elm St")
+        Type(frm, "txtContactTel", "5550100")
+        Pick(frm, "cboCountry", "United States")
+        Pick(frm, "cboTAType", "REGULAR")
+        Type(frm, "txtComm", sCommission)
+        Click(frm, "pbSave_Click")
+    End Sub
+
+    <Fact>
+    Public Sub TravelAgentsAreAddedOnTheAgentScreenAndADuplicateIATANumberIsRefused()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+
+        AddAgent(home, "11111111", "Go Travel", "10")
+        AddAgent(home, "22222222", "Sun Tours", "8")
+        AddAgent(home, "11111111", "Copy Travel", "10")
+
+        Assert.Equal({"Cannot Add New. Duplicate IATA Number."}, mMessages.Distinct())
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT IATA, AgencyName, Commission, TravelAgentTypeID FROM TravelAgent ORDER BY IATA", "TravelAgent")
+        Assert.Equal({"11111111|Go Travel|10|4", "22222222|Sun Tours|8|4"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0") & "|" & r(3)).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The night audit's commission lines of two agents' stays: one stay's room revenue is changed
+    ''' on the commission screen (its commission follows), then both are paid by check (check
+    ''' 1 and 2 of the check printing); a voided check opens its commission to pay again.
+    ''' </summary>
+    <Fact>
+    Public Sub CommissionsArePaidByCheckAndAVoidedCheckOpensThemAgain()
+        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Addr1, City, CommissionPercent, TravelAgentTypeID) VALUES (1, '11111111', 'Go Travel', '5 Elm', 'Austin', 10, 4), (2, '22222222', 'Sun Tours', '7 Oak', 'Dallas', 8, 4)")
+        SQLServer.ExecSQL("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, ArrivalDate, DepartureDate, RoomNumber, GuestName, RoomRevenue, CommPercentage, Commission) VALUES " &
+                          "(1, 1, '1', '2026-12-10', '2026-12-12', '101', 'Smith, John', 400, 10, 40), (2, 2, '2', '2026-12-11', '2026-12-13', '102', 'Jones, Mary', 500, 8, 40)")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_ComPay_Click")
+        Dim pay As frmTraAge_ComPay = Screen(Of frmTraAge_ComPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdTravelAgent")
+        Assert.Equal({"Smith, John|400|40", "Jones, Mary|500|40"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 8) & "|" & CDec(grd(r, 9)).ToString("0") & "|" & CDec(grd(r, 11)).ToString("0")).ToArray())
+        grd(1, 9) = 600D
+        pay.GetType().GetMethod("grdTravelAgent_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pay, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 9)})
+        Assert.Equal(60D, CDec(grd(1, 11)))
+        Click(pay, "btnPayAll_Click")
+        mDialogs("frmAccPrintChecks") = Sub(f) Click(f, "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT TravelAgentID, RoomRevenue, Commission, CheckNumber FROM TACurrentDetail ORDER BY TravelAgentID", "TACurrentDetail")
+        Assert.Equal({"1|600|60|1", "2|500|40|2"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0") & "|" & CDec(r(2)).ToString("0") & "|" & r(3)).ToArray())
+        Assert.Equal(1, grd.Rows.Count)
+
+        Click(home, "mnuTA_VoiChe_Click")
+        Dim voids As frmAccTra_VoiChe = Screen(Of frmAccTra_VoiChe)(home)
+        Type(voids, "txtStart", "2")
+        Type(voids, "txtEnd", "2")
+        mAnswers.Enqueue("Yes")
+        Click(voids, "btnVoid_Click")
+        Assert.Equal({"1", ""}, SQLServer.ExecSQLReturnDT("SELECT ISNULL(CheckNumber, '') AS C FROM TACurrentDetail ORDER BY TravelAgentID", "C").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+    End Sub
+
+#End Region
+
+#Region "Owners"
+
+    Private Sub AddOwner(ByVal home As Form, ByVal sFirst As String, ByVal sLast As String, ByVal sRoom As String, ByVal sCategory As String)
+        Dim frm As frmAccOwn_Home = Screen(Of frmAccOwn_Home)(home)
+        Click(frm, "btnAddNew_Click")
+        Type(frm, "txtFName", sFirst)
+        Type(frm, "txtLName", sLast)
+        Type(frm, "txtAdd1", "9 Pine St")
+        Type(frm, "txtCity", "Austin")
+        Pick(frm, "cboCountry", "United States")
+        If sCategory <> "" Then Pick(frm, "cboCategory", sCategory)
+        If sRoom <> "" Then Pick(frm, "cboRoom", sRoom)
+        Click(frm, "pbSave_Click")
+    End Sub
+
+    ''' <summary>
+    ''' Owners are added to their rooms (one without a category code is refused); a charge posted
+    ''' to a room's statement and the room revenue the night audit gave it are paid with the
+    ''' owner's check.
+    ''' </summary>
+    <Fact>
+    Public Sub OwnersAreAddedToTheirRoomsAndTheirStatementIsPaidByCheck()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, Active) VALUES (1, 'KING', 'King', 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
+        SQLServer.ExecSQL("INSERT INTO OwnerCategoryCode (OwnerCatCodeID, CategoryCode, Description) VALUES (1, 'STD', 'Standard')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnOwnSta_B_Click")
+
+        AddOwner(home, "Olga", "Owner", "101", "STD")
+        AddOwner(home, "Oscar", "Owens", "102", "STD")
+        AddOwner(home, "Nora", "Nocat", "", "")
+        Assert.Equal({"Category Code Required"}, mMessages)
+        Assert.Equal({"101|Owner", "102|Owens"}, SQLServer.ExecSQLReturnDT("SELECT R.RoomNumber, O.OwnerLName FROM Room R JOIN Owner O ON O.OwnerID = R.OwnerID ORDER BY R.RoomNumber", "Owners").Rows.Cast(Of DataRow)().
+                     Select(Function(r) r(0) & "|" & r(1)).ToArray())
+
+        Dim iOwner As Integer = CInt(Value("SELECT OwnerID FROM Owner WHERE OwnerLName = 'Owner'"))
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        SQLServer.ExecSQL("INSERT INTO OwnerHistoryDetail (OwnerID, RoomNumber, DetailDate, Description, Amount, RoomRevenue, Nights, ConfNumber) VALUES (" & iOwner & ", '101', '" & VM_Date.ToSql(dDay) & "', 'Room revenue', 300, 500, 2, '7')")
+        Click(home, "mnuOwnSta_PosCha_Click")
+        Dim post As frmAccOwn_PosCha = Screen(Of frmAccOwn_PosCha)(home)
+        Pick(post, "cboRoom", "101")
+        Type(post, "txtDescription", "Pool cleaning")
+        Type(post, "txtAmount", "25")
+        Click(post, "btnPost_Click")
+        Assert.Equal("Charge posted.", mMessages.Last())
+
+        Click(home, "mnuOwnSta_OwnPay_Click")
+        Dim pay As frmAccOwn_OwnPay = Screen(Of frmAccOwn_OwnPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdOwner")
+        Assert.Equal({"101|300", "101|-25"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 1) & "|" & CDec(grd(r, 9)).ToString("0")).ToArray())
+        Click(pay, "btnPayAll_Click")
+        mDialogs("frmAccPrintChecksOwn") = Sub(f) Click(f, "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+
+        Assert.Equal({"1|300", "1|-25"}, SQLServer.ExecSQLReturnDT("SELECT CheckNumber, Amount FROM OwnerHistoryDetail ORDER BY OwnerHistoryDetailID", "Lines").Rows.Cast(Of DataRow)().
+                     Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).ToArray())
     End Sub
 
 #End Region

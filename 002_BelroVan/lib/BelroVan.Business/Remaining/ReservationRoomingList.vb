@@ -22,7 +22,7 @@ Partial Public NotInheritable Class Reservation
     ''' list's column order (GroupID, GroupName, ArrivalDate, RoomTypeID, RoomID, ResID,
     ''' FolioNumber, SubFolioTypeID, LastName, FirstName, ResStatus, ExtraOneID, ExtraTwoID,
     ''' Comments, FolioStatusID, DepartureDate, GuaranteeType, ResSubFolioID, GuestHistoryID,
-    ''' DNM (DoNotMove, under the name the list reads), Modified), with the look-ups of the list.
+    ''' DNM (its DoNotMove), Modified), with the look-ups of the list.
     ''' </summary>
     Public Shared Function GetGroupRoomingList(ByVal iGroupID As Integer) As DataSet
         Dim ds As New DataSet
