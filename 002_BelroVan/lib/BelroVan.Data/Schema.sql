@@ -4789,3 +4789,5 @@ INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '
 UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
 -- The paper sizes the parameters screen lists (SystemParam.PaperSizeID, 1 at first): without them it saves no size and is refused.
 INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
+-- The card kinds an accounting code of a card payment names (AccountingCode.CreditCardTypeID, the accounting set-up lists them; CreditCard.CCType).
+INSERT INTO AcctCreditCardType (CreditCardTypeID, Description) VALUES (1, 'Visa'), (2, 'MasterCard'), (3, 'Discover'), (4, 'American Express');

@@ -10,6 +10,8 @@ Partial Public Module Globals
         Public Shared SN As Integer
         Public Shared VM_Lite As Boolean
         Public Shared TokenizeOnly As Boolean
+        ''' <summary>The card processor interface; TokenizeOnly narrows it to tokenizing the cards.</summary>
+        Public Shared CC As Boolean
 
         Public Shared CallAcc As Boolean
         Public Shared ImageCallAcc As Boolean
@@ -87,7 +89,7 @@ Partial Public Module Globals
         End Function
 
         Private Shared Sub ClearFlags()
-            VM_Lite = False : TokenizeOnly = False
+            VM_Lite = False : TokenizeOnly = False : CC = False
             CallAcc = False : ImageCallAcc = False : PBX = False : VoiceMail = False : InRoomMovies = False
             InetCharges = False : Restaurant = False : ElectricLocks = False : EnergyManagement = False
             MiniBar = False : DigitalAlchemy = False : Cendyn = False

@@ -15,12 +15,13 @@ Partial Public Module CreditCard
 #Region "Processor settings"
 
     ''' <summary>
-    ''' True when the licence grants the card processor interface. Only a verified product key
-    ''' switches licensed features on (LicenseKey); the card interface is granted to a key with
-    ''' TokenizeOnly (the tokenize-only form of the card licence). Without a key it is off.
+    ''' True when the licence grants the card processor interface (LicenseKey.CC), or its
+    ''' tokenize-only form (TokenizeOnly), with which the screens tokenize cards but send no
+    ''' payment to the processor. Only a verified product key switches either on; without a key
+    ''' it is off.
     ''' </summary>
     Public Function IsCCLicensed() As Boolean
-        Return LicenseKey.TokenizeOnly
+        Return LicenseKey.CC OrElse LicenseKey.TokenizeOnly
     End Function
 
     ''' <summary>The processor settings in use (the DeviceInterface_CC row with is_used set).</summary>

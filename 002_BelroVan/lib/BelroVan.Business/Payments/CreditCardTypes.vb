@@ -111,7 +111,6 @@ Partial Public Module CreditCard
         Extend
         ExpiredCard
         Credit
-        CCChargeNoDepDiff
         Verify
         Save
         [Return]
@@ -161,6 +160,8 @@ Partial Public Module CreditCard
         AdjustmentAuth
         Adjustment
         Adjust
+        ' The folio's card payment (its caller marks it "4 CHARGE") is a charge.
+        CCChargeNoDepDiff = Charge
     End Enum
 
     ''' <summary>How an amount is asked of the processor.</summary>
@@ -171,19 +172,12 @@ Partial Public Module CreditCard
         Reversal
         Incremental
         Credit
-        Sale
-        InitialCharge
-        SubsequentCharge
         Authorization
-        AdditionalCharge
-        PartialRefund
-        ChargeReversal
         Charge
         Tokenize
         Reverse
         Reve
         PreCharge
-        PartialCredit
         NoCharge
         Mode_Validate
         Mode_Unknown
@@ -198,6 +192,15 @@ Partial Public Module CreditCard
         Auth
         Advice
         Accept
+        ' The card screens name a first charge, a further charge, a charge taken back and a credit
+        ' by the request they send: an authorization, an incremental, a reversal and a credit.
+        InitialCharge = Authorization
+        Sale = Authorization
+        SubsequentCharge = Incremental
+        AdditionalCharge = Incremental
+        PartialRefund = Reversal
+        ChargeReversal = Reversal
+        PartialCredit = Credit
     End Enum
 
     ''' <summary>
