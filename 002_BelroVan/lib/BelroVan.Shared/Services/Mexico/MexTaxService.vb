@@ -131,9 +131,13 @@ Namespace Services.Mexico
             End Using
         End Function
 
-        ''' <summary>Builds the receipt of a sub-folio from its postings that are not voided.</summary>
+        ''' <summary>
+        ''' Builds the receipt of a sub-folio from its charges that are not voided (the postings of charge
+        ''' codes, AcctTypeID 1; the payments settle the receipt and are not on it).
+        ''' </summary>
         Public Function BuildComprobante(subFolioId As Integer, folioType As Integer, useOfCfdi As String, receptorRfc As String, serie As String, folio As String) As XElement
-            Dim total As Decimal = Convert.ToDecimal(If(DataAccess.Current.Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE " & FolioColumn(folioType) & " = @p0 AND ISNULL(Void, 0) = 0", subFolioId), 0D), CultureInfo.InvariantCulture)
+            Dim total As Decimal = Convert.ToDecimal(If(DataAccess.Current.Scalar("SELECT SUM(t.PostingAmount) FROM CashieringTransLog t JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID " &
+                                                                                   "WHERE t." & FolioColumn(folioType) & " = @p0 AND ISNULL(t.Void, 0) = 0 AND c.AcctTypeID = 1", subFolioId), 0D), CultureInfo.InvariantCulture)
             Return Comprobante(total, useOfCfdi, receptorRfc, serie, folio, Date.Now)
         End Function
 
@@ -189,13 +193,13 @@ Namespace Services.Mexico
         End Function
 
         ''' <summary>
-        ''' Stamps one receipt to the general public (the general RFC) for the day's postings of
+        ''' Stamps one receipt to the general public (the general RFC) for the day's charges of
         ''' the folios that were not stamped on their own.
         ''' </summary>
         Public Sub StampGenInfo(auditDate As Date) Implements IMexTaxService.StampGenInfo
             If IsGenInfoStamped(auditDate) Then Throw New InvalidOperationException("The general information of the day is already stamped.")
             Dim total As Decimal = Convert.ToDecimal(If(DataAccess.Current.Scalar(
-                "SELECT SUM(t.PostingAmount) FROM CashieringTransLog t WHERE CONVERT(date, t.PostedDate) = CONVERT(date, @p0) AND ISNULL(t.Void, 0) = 0 " &
+                "SELECT SUM(t.PostingAmount) FROM CashieringTransLog t JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID WHERE CONVERT(date, t.PostedDate) = CONVERT(date, @p0) AND ISNULL(t.Void, 0) = 0 AND c.AcctTypeID = 1 " &
                 "AND NOT EXISTS (SELECT 1 FROM MexTaxCfdi c WHERE (c.FolioType = 1 AND c.SubFolioID = t.ResSubFolioID) OR (c.FolioType = 2 AND c.SubFolioID = t.GroupSubFolioID))",
                 auditDate.Date), 0D), CultureInfo.InvariantCulture)
             Dim cfdi As MexTaxCfdi = StampDocument(Comprobante(total, "P01", _configRepository.Retrieve().GeneralRfc, "GI", auditDate.ToString("yyyyMMdd"), auditDate.Date))
