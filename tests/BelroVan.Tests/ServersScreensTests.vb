@@ -1,0 +1,177 @@
+Imports System.Collections.Concurrent
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Text
+Imports System.Threading
+Imports System.Windows.Forms
+Imports BelroVan.Business
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' The screens whose jobs end at a server or device: the card screen of a folio payment (behind
+''' the card licence) and the PBX screen's guest search, on a new database after the program's
+''' own start-up steps, with a device server on the port of the settings (App.config).
+''' </summary>
+<Collection("Database")>
+Public Class ServersScreensTests
+    Implements IDisposable
+
+    Private ReadOnly mFolder As String
+    Private ReadOnly mDataHome As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvsrs" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        ' The card key store of this database (the user's local application data).
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mFolder)
+        GetType(frmFroCC).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+        SQLServer.ExecSQL("UPDATE DeviceSRV SET ServerIP = '127.0.0.1'")
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (7, 'Lee', 'Ann')")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1)")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, RoomID, ArrivalDate, DepartureDate, ResStatusID, Comments, InternalComment) VALUES (3, 7, 1, '2026-12-10', '2026-12-16', 1, '', '')")
+        SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber, GuestHistoryID, RoomID, ResStatusID) VALUES (11, 3, 'A', 7, 1, 1)")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        LicenseKey.CC = False
+        DeviceServer.StopSCK(True)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mDataHome)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Form, ByVal sName As String) As T
+        Return CType(frm.Controls.Find(sName, True).Single(), T)
+    End Function
+
+    ''' <summary>
+    ''' The folio's card payment as the cashiering detail opens it (a charge on a Visa code of
+    ''' the folio), with a card typed in and Authorize pressed; the status and code it shows.
+    ''' </summary>
+    Private Shared Function PayByCard(ByVal sCardNum As String) As String()
+        Dim frm As New frmFroCC With {.Mode = CreditCard.CCFormMode.CCChargeNoDepDiff, .CCPayTypeID = CreditCard.CCType.VISA, .ResSubFolioID = 11, .ChargeAmount = 110D}
+        Dim aShown() As String = Nothing
+        AddHandler frm.Shown, Sub()
+                                  Find(Of MaskedTextBox)(frm, "txtCCNum").Text = sCardNum
+                                  Find(Of TextBox)(frm, "txtExpDate").Text = Date.Today.AddYears(1).ToString("MMyy")
+                                  GetType(frmFroCC).GetMethod("txtExpDate_Validated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {frm, EventArgs.Empty})
+                                  Find(Of Button)(frm, "btnAuthorize").PerformClick()
+                                  aShown = {Find(Of Label)(frm, "lblStatus").Text, Find(Of TextBox)(frm, "txtAuthCode").Text}
+                                  frm.Close()
+                              End Sub
+        Application.Run(frm)
+        Return aShown
+    End Function
+
+    ''' <summary>
+    ''' Behind the card licence (a verified key would set LicenseKey.CC; none verifies here) with
+    ''' a processor in use: the payment is sent to the card interface, approved with the
+    ''' processor's code and recorded as a charge of the folio's card; a declined card is reported
+    ''' and nothing is charged.
+    ''' </summary>
+    <Fact>
+    Public Sub FolioCardPaymentIsApprovedWithTheProcessorsCodeAndADeclineIsReported()
+        SQLServer.ExecSQL("INSERT INTO DeviceInterface_CC (INTID, acnt_type, Is_Used) VALUES (4, 'Shift4', 1)")
+        LicenseKey.CC = True
+        Using oServer As New FakeDeviceServer(Function(m) If(m.EndsWith("CC_CardNum=4000000000000002"),
+                                                              "1|CC|ND:DECLINED" & vbLf & "Ret_AuthCodeXTRA=Do not honour",
+                                                              "1|CC|AA:654321" & vbLf & "Ret_AuthCode=654321"))
+            Dim aApproved() As String = PayByCard("4111111111111111")
+            Dim sRequest As String = oServer.NextMessage()
+            Assert.StartsWith("1|CC|", sRequest)
+            Assert.Contains("CC_Amount=110.00`", sRequest)
+            Assert.Equal({"Card has been charged!", "654321"}, aApproved)
+            Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT d.ResponseCode, d.AuthCode, d.ChargeAmount FROM CCAuthDtl d JOIN CCAuth a ON a.CCAuthID = d.CCAuthID WHERE a.ResSubFolioID = 11 AND d.ResponseCode = 'AA'", "T")
+            Assert.Equal("654321", dt.Rows.Cast(Of DataRow)().Single()("AuthCode"))
+
+            Dim aDeclined() As String = PayByCard("4000000000000002")
+            Assert.StartsWith("Declined!", aDeclined(0))
+            Assert.Equal("", aDeclined(1))
+            Assert.Equal(1, SQLServer.ExecSQLReturnDT("SELECT d.CCAuthDtlID FROM CCAuthDtl d WHERE d.ResponseCode = 'AA'", "T").Rows.Count)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A reservation made here has no central confirmation number: the PBX screen lists its guest
+    ''' under its own number, so a wake-up call can be set for the room.
+    ''' </summary>
+    <Fact>
+    Public Sub PbxScreenListsALocalReservationUnderItsOwnNumber()
+        Using frm As New frmFroPBXGue
+            frm.Show()
+            frm.RequestedResID = 3
+            Application.DoEvents()
+
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGuestInfo")
+            Assert.Equal("Lee, Ann", grd(1, 0))
+            Assert.Equal("3", grd(1, 1))
+            Assert.Equal("3", Find(Of TextBox)(frm, "txtConfNum").Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A device server on the port of the settings for one test: it takes the program's link,
+    ''' keeps each message and sends what fAnswer gives for it (Nothing: no answer).
+    ''' </summary>
+    Private Class FakeDeviceServer
+        Implements IDisposable
+
+        Private ReadOnly mListener As New TcpListener(IPAddress.Loopback, 47365)
+        Private ReadOnly mAnswer As Func(Of String, String)
+        Private ReadOnly mMessages As New BlockingCollection(Of String)
+        Private mClient As TcpClient
+
+        Public Sub New(ByVal fAnswer As Func(Of String, String))
+            mAnswer = fAnswer
+            mListener.Start()
+            Call New Thread(AddressOf Run) With {.IsBackground = True}.Start()
+        End Sub
+
+        Private Sub Run()
+            Try
+                mClient = mListener.AcceptTcpClient()
+                Dim s As NetworkStream = mClient.GetStream()
+                Dim ms As New MemoryStream
+                Dim b As Integer = s.ReadByte()
+                While b >= 0
+                    If b = 1 Then
+                        Dim sMessage As String = Encoding.UTF8.GetString(ms.ToArray())
+                        ms.SetLength(0)
+                        Dim sAnswer As String = If(sMessage.Split("|"c)(1) = "CC", mAnswer(sMessage), Nothing)
+                        If sAnswer IsNot Nothing Then
+                            mMessages.Add(sMessage)
+                            Dim buf() As Byte = Encoding.UTF8.GetBytes(sAnswer & ChrW(1))
+                            s.Write(buf, 0, buf.Length)
+                        End If
+                    Else
+                        ms.WriteByte(CByte(b))
+                    End If
+                    b = s.ReadByte()
+                End While
+            Catch
+            End Try
+        End Sub
+
+        Public Function NextMessage() As String
+            Dim sMessage As String = Nothing
+            Assert.True(mMessages.TryTake(sMessage, 5000), "The card processor got no request.")
+            Return sMessage
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            DeviceServer.StopSCK(True)
+            If mClient IsNot Nothing Then mClient.Close()
+            mListener.Stop()
+        End Sub
+    End Class
+
+End Class
