@@ -4808,3 +4808,6 @@ UPDATE ConfirmationPref SET ConPref = CASE ConPrefID WHEN 1 THEN 'M' WHEN 2 THEN
 ALTER TABLE Reservation ADD COLUMN CRS_CANCEL_REFUND bit NOT NULL DEFAULT 0;
 CREATE VIEW SupervisorShiftSchedule AS SELECT StaffScheduleID, EmployeeID, ShiftDate, ShiftID FROM StaffSchedule;
 CREATE VIEW GroupForEventsList AS SELECT GroupAllocationID AS GroupID, GroupName, ArrivalDate, DepartureDate, ResStatusID FROM GroupAllocation;
+
+-- The card kinds an accounting code of a card payment names (AccountingCode.CreditCardTypeID, the accounting set-up lists them; CreditCard.CCType).
+INSERT INTO AcctCreditCardType (CreditCardTypeID, Description) VALUES (1, 'Visa'), (2, 'MasterCard'), (3, 'Discover'), (4, 'American Express');
