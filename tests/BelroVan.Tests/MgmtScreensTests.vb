@@ -96,6 +96,7 @@ Public Class MgmtScreensTests
         Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim busy As New HashSet(Of Form)
         Dim shown As New HashSet(Of Form)
+        Dim tries As New Dictionary(Of Form, Integer)
         Dim answers As New Queue(Of String)(sButtons.Split(","c))
         Dim token As New Object
         mAnswering.Add(token)
@@ -127,7 +128,13 @@ Public Class MgmtScreensTests
                                                                seen.Add(ex.ToString())
                                                                f.Close()
                                                            Finally
+                                                               ' A dialog its answer left open is answered again (a retry), up to five times, then closed.
                                                                busy.Remove(f)
+                                                               tries(f) = If(tries.ContainsKey(f), tries(f), 0) + 1
+                                                               If f.Visible AndAlso tries(f) >= 5 Then
+                                                                   seen.Add(f.GetType().Name & " left open")
+                                                                   f.Close()
+                                                               End If
                                                            End Try
                                                        End Sub)
                                      End If
@@ -481,6 +488,123 @@ Public Class MgmtScreensTests
                                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
                                                               End Sub)
         Assert.Equal(1, CInt(Scalar("SELECT LocationID FROM POS_Ticket WHERE TicketID = " & iTicket)))
+    End Sub
+
+    ''' <summary>
+    ''' The kitchen monitor: sending with no item ticked is refused; the ticked burgers go to the
+    ''' monitor, which shows the ticket with them pending, and its COMPLETE button completes them.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemsSentToTheMonitorAreCompletedThere()
+        SeedPos()
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Assert.Equal({"No Items have been selected!"}, Answering(Sub() Run(frm, "btnSendToMonitor_Click", frm, EventArgs.Empty)))
+        Find(Of CheckBox)(frm, "chkSelectAll").Checked = True
+        Assert.Equal({"Items sent to Monitor"}, Answering(Sub() Run(frm, "btnSendToMonitor_Click", frm, EventArgs.Empty)))
+        Assert.Equal(1, CInt(Scalar("SELECT MonitorStatus FROM POS_Item WHERE TicketID = " & iTicket)))
+        Dim sShown As String = ""
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnMonitor_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Dim grp As GroupBox = Find(Of Panel)(f, "pnlTickets").Controls.OfType(Of GroupBox)().Single()
+                                                   Dim lv As ListView = grp.Controls.OfType(Of ListView)().Single()
+                                                   sShown = grp.Text & "|" & String.Join(" ", lv.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(x) x.Text))
+                                                   grp.Controls.OfType(Of Button)().Single(Function(b) b.Text = "COMPLETE").PerformClick()
+                                                   Run(f, "btnExit_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_Monitor"}), String.Join(vbLf, seen))
+        Assert.Equal("Administrator, System / " & iTicket & "|BURG Burger PENDING", sShown)
+        Assert.Equal(2, CInt(Scalar("SELECT MonitorStatus FROM POS_Item WHERE TicketID = " & iTicket)))
+    End Sub
+
+    ''' <summary>
+    ''' An item moved to another open ticket: the transfer dialog takes no OK before a ticket is
+    ''' picked; then the burgers and their amount go to the ticket picked.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemTransferredToAnotherOpenTicket()
+        SeedPos()
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTo As Integer = NewTicketWithBurgers(frm, 1)
+        Dim iFrom As Integer = NewTicketWithBurgers(frm, 2)
+        Find(Of CheckBox)(frm, "chkSelectAll").Checked = True
+        Dim sOffered As String = ""
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnTransfer_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboTickets")
+                                                   sOffered = String.Join(",", cbo.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("TransferToDescription"))))
+                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                                   Assert.True(f.Visible)
+                                                   cbo.SelectedValue = iTo
+                                                   Run(f, "cboTickets_SelectionChangeCommitted", cbo, EventArgs.Empty)
+                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_TransferItem", "Items transferred"}), String.Join(vbLf, seen))
+        Assert.Equal("#" & iTo, sOffered)
+        Dim oService As New [Shared].Services.POS.POS_Service(Nothing)
+        Assert.Equal(0D, oService.GetTicketBalance(iFrom))
+        Assert.Equal(37.5D, oService.GetTicketBalance(iTo))
+    End Sub
+
+    ''' <summary>
+    ''' A ticket authorised on a card for its total and the restaurant's 15% tip, then paid with
+    ''' that card: the authorisation asks for the total, tip and any added tip (25.00 + 3.75 +
+    ''' 1.25); the card screen refuses it without the voice code it needs with the card interface
+    ''' off, and takes it with one; closing the ticket by card picks that authorisation.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketAuthorisedOnACardForItsTotalAndTipIsPaidWithIt()
+        SeedPos()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID, IsDebit, GuestLedger, TaxableTypeID, CreditCardTypeID, Active) VALUES " &
+                          "(105, 'TIP', 'Tips', 1, 6, NULL, 1, 1, 0, NULL, 1), (204, 'VI', 'Visa', 2, NULL, 16, 0, 1, 0, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_PayCode (RevenueCenterID, AcctCodeID) VALUES (1, 204)")
+        SQLServer.ExecSQL("UPDATE POS_RevenueCenter SET TipAcctCodeID = 105, TipPercent = 15")
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Dim sAsked As String = ""
+        Dim card As New List(Of String)
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnAuthTicket_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtAddlTip").Text = "1.25"
+                                                   sAsked = Find(Of TextBox)(f, "txtTotal").Text & "+" & Find(Of TextBox)(f, "txtTip").Text & "=" & Find(Of TextBox)(f, "txtAuthAmount").Text
+                                                   card = Answering(Sub() Run(f, "pbOK_Click", f, EventArgs.Empty),
+                                                                    Sub(c)
+                                                                        Find(Of Control)(c, "txtCCNum").Text = "4111111111111111"
+                                                                        Find(Of Control)(c, "txtExpDate").Text = "1229"
+                                                                        Run(c, "txtExpDate_Validated", c, EventArgs.Empty)
+                                                                        Find(Of Control)(c, "txtNameOnCard").Text = "John Smith"
+                                                                        Run(c, "btnAuthorize_Click", c, EventArgs.Empty)
+                                                                        Find(Of Control)(c, "txtAuthCode").Text = "123456"
+                                                                        Run(c, "btnAuthorize_Click", c, EventArgs.Empty)
+                                                                        Run(c, "cmdOK_Click", c, EventArgs.Empty)
+                                                                    End Sub)
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_AuthTicket"}), String.Join(vbLf, seen))
+        Assert.Equal("25.00+3.75=30.00", sAsked)
+        Assert.True(card.Select(Function(x) x.Trim()).SequenceEqual({"frmFroCC", "Valid Auth Code must be entered while Offline!"}), String.Join(vbLf, card))
+        Assert.Equal(30D, CDec(Scalar("SELECT SUM(d.AuthAmount) FROM CCAuth a INNER JOIN CCAuthDtl d ON d.CCAuthID = a.CCAuthID WHERE a.TicketID = " & iTicket)))
+        ' Closing: the tip written (5.00) and the payment of the ticket with it, by the card authorised.
+        Dim sPicked As String = ""
+        seen = Answering(Sub() Run(frm, "btnCloseTicket_Click", frm, EventArgs.Empty),
+                         Sub(f)
+                             Find(Of TextBox)(f, "txtAddlTip").Text = "5.00"
+                             Find(Of TextBox)(f, "txtPayment").Text = "30.00"
+                             Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboPaymentMethod")
+                             cbo.SelectedValue = 204
+                             Assert.Equal({"frmPOS_PickAuth"}, Answering(Sub() Run(f, "cboPaymentMethod_SelectionChangeCommitted", cbo, EventArgs.Empty),
+                                                                         Sub(p)
+                                                                             Dim cboAuth As ComboBox = Find(Of ComboBox)(p, "cboAuthorizations")
+                                                                             sPicked = cboAuth.Text
+                                                                             Run(p, "pbOK_Click", p, EventArgs.Empty)
+                                                                         End Sub))
+                             Run(f, "btnOK_Click", f, EventArgs.Empty)
+                         End Sub, "Yes,No")
+        Assert.Equal({"frmPOS_CloseTicket", "Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, seen)
+        Assert.Equal("1111 - 30.00 - John Smith", sPicked)
+        Assert.Equal(1, CInt(Scalar("SELECT TicketStatus FROM POS_Ticket WHERE TicketID = " & iTicket)))
+        Assert.Equal(5D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE AcctCodeID = 105")))
+        Assert.Equal("1111 - 123456:#" & iTicket, Scalar("SELECT Reference FROM CashieringTransLog WHERE AcctCodeID = 204 AND PostingAmount = -30"))
+        Assert.Equal(Scalar("SELECT CashTransLogID FROM CashieringTransLog WHERE AcctCodeID = 204"), Scalar("SELECT CashTransLogID FROM CCAuth WHERE TicketID = " & iTicket))
     End Sub
 #End Region
 

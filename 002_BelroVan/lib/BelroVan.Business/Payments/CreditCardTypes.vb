@@ -131,13 +131,11 @@ Partial Public Module CreditCard
         StoreCard
         SecurityDeposit
         PreAuth
-        Pay
         CheckIn
         ChargeBack
         CCSwipeForm
         CCHouseTransFER
         CCAuth
-        AuthOnly
         AddCreditCharge
         AddCCPreAuth
         AddCC
@@ -161,6 +159,10 @@ Partial Public Module CreditCard
         AdjustmentAuth
         Adjustment
         Adjust
+        ' The point of sale opens the card screen to authorise a ticket (AuthOnly) and to pay one (Pay), which the card screen
+        ' carries out as its Authorize and Charge.
+        AuthOnly = Authorize
+        Pay = Charge
     End Enum
 
     ''' <summary>How an amount is asked of the processor.</summary>
@@ -171,19 +173,12 @@ Partial Public Module CreditCard
         Reversal
         Incremental
         Credit
-        Sale
-        InitialCharge
-        SubsequentCharge
         Authorization
-        AdditionalCharge
-        PartialRefund
-        ChargeReversal
         Charge
         Tokenize
         Reverse
         Reve
         PreCharge
-        PartialCredit
         NoCharge
         Mode_Validate
         Mode_Unknown
@@ -198,6 +193,16 @@ Partial Public Module CreditCard
         Auth
         Advice
         Accept
+        ' The card screens set a request by what the amount does to the card's hold (frmFroCC: InitialCharge, SubsequentCharge,
+        ' PartialRefund, PartialCredit; frmFroCC_EMV: Sale, AdditionalCharge, ChargeReversal) and send it by the processor's
+        ' request (Authorization, Incremental, Reversal, Credit): the same requests under two names.
+        InitialCharge = Authorization
+        Sale = Authorization
+        SubsequentCharge = Incremental
+        AdditionalCharge = Incremental
+        PartialRefund = Reversal
+        ChargeReversal = Reversal
+        PartialCredit = Credit
     End Enum
 
     ''' <summary>
@@ -213,9 +218,11 @@ Partial Public Module CreditCard
         DISC = 3
         AMEX = 4
         RIU = 5
-        NotACard = 6
         Cash = 7
         PaymentType = 8
+        ''' <summary>No particular kind: the point of sale's ticket authorisation asks for it, and the card screen takes
+        ''' any card for it, as for PaymentType.</summary>
+        NotACard = PaymentType
         PrimaryTerminal = DISC
     End Enum
 

@@ -322,16 +322,26 @@ Namespace Services.POS
             End Select
         End Function
 
-        ''' <summary>The payments of a ticket with their card authorizations (account numbers as stored).</summary>
+        ''' <summary>
+        ''' The ticket's payments (IsPayment 1), and the card authorisations taken for it and not yet
+        ''' used by a payment (IsPayment 0, as a card payment, 16), which the card payment offers to
+        ''' pick. The card columns are the card screens' (CCNum encrypted, NameOnCard, the approval
+        ''' code of the authorisation's last answer).
+        ''' </summary>
         Public Function GetTicketPayments(ticketID As Integer) As List(Of POS_Payment) Implements IPOSService.GetTicketPayments
+            Const CardColumns As String = "au.CCAuthID, au.CCNum AS AccountNumber, (SELECT TOP 1 d.AuthCode FROM CCAuthDtl d WHERE d.CCAuthID = au.CCAuthID ORDER BY d.CCAuthDtlID DESC) AS AuthCode, " &
+                                          "au.CreditCardTypeID, au.NameOnCard AS CardHolderName"
             Return RowMapper.Map(Of POS_Payment)(Db.Query(
-                "SELECT c.CashTransLogID, a.AcctPostingTypeID, -c.PostingAmount AS PaymentAmount, 1 AS IsPayment, au.CCAuthID, au.AccountNumber, au.AuthCode, au.CreditCardTypeID, au.CardHolderName " &
+                "SELECT c.CashTransLogID, a.AcctPostingTypeID, -c.PostingAmount AS PaymentAmount, 1 AS IsPayment, " & CardColumns & " " &
                 "FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID INNER JOIN AccountingCode a ON a.AcctCodeID = c.AcctCodeID " &
-                "LEFT JOIN CCAuth au ON au.CashTransLogID = c.CashTransLogID WHERE i.TicketID = @p0 AND c.PostingAmount < 0 AND ISNULL(c.Void, 0) = 0 ORDER BY c.CashTransLogID", ticketID))
+                "LEFT JOIN CCAuth au ON au.CashTransLogID = c.CashTransLogID WHERE i.TicketID = @p0 AND c.PostingAmount < 0 AND ISNULL(c.Void, 0) = 0 " &
+                "UNION ALL SELECT 0, 16, ISNULL((SELECT SUM(d.AuthAmount) FROM CCAuthDtl d WHERE d.CCAuthID = au.CCAuthID), 0), 0, " & CardColumns & " " &
+                "FROM CCAuth au WHERE au.TicketID = @p0 AND au.CashTransLogID IS NULL ORDER BY 1", ticketID))
         End Function
 
+        ''' <summary>An authorisation's state (the card screens' CCAuthStatusID) and the payment that used it.</summary>
         Public Sub UpdateCCAuthStatus(ccAuthID As Integer, status As Integer, cashTransLogID As Integer) Implements IPOSService.UpdateCCAuthStatus
-            Db.Execute("UPDATE CCAuth SET CCAuthStatus = @p0, CashTransLogID = @p1 WHERE CCAuthID = @p2", status, cashTransLogID, ccAuthID)
+            Db.Execute("UPDATE CCAuth SET CCAuthStatusID = @p0, CashTransLogID = @p1 WHERE CCAuthID = @p2", status, cashTransLogID, ccAuthID)
         End Sub
 #End Region
 
