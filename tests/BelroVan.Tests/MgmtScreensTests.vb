@@ -606,6 +606,39 @@ Public Class MgmtScreensTests
         Assert.Equal("1111 - 123456:#" & iTicket, Scalar("SELECT Reference FROM CashieringTransLog WHERE AcctCodeID = 204 AND PostingAmount = -30"))
         Assert.Equal(Scalar("SELECT CashTransLogID FROM CashieringTransLog WHERE AcctCodeID = 204"), Scalar("SELECT CashTransLogID FROM CCAuth WHERE TicketID = " & iTicket))
     End Sub
+    ''' <summary>
+    ''' The reports: after a ticket of two burgers paid in cash, the sales and items reports of the
+    ''' day list it; the tip report, with no tips taken, says no records match.
+    ''' </summary>
+    <Fact>
+    Public Sub PosReportsListTheDaysTicket()
+        SeedPos()
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Answering(Sub() Run(frm, "btnCloseTicket_Click", frm, EventArgs.Empty),
+                  Sub(f)
+                      Find(Of TextBox)(f, "txtPayment").Text = "25.00"
+                      Find(Of ComboBox)(f, "cboPaymentMethod").SelectedValue = 201
+                      Run(f, "btnOK_Click", f, EventArgs.Empty)
+                  End Sub, "Yes,No")
+        Dim rows As New List(Of String)
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnReports_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   For i As Integer = 0 To 2
+                                                       Find(Of ComboBox)(f, "cboReportName").SelectedIndex = i
+                                                       Find(Of Label)(f, "lblWarning").Visible = False
+                                                       Run(f, "pbRefresh_Click", f, EventArgs.Empty)
+                                                       Dim dt As DataTable = CType(Field(f, "m_dt"), DataTable)
+                                                       rows.Add(If(Find(Of Label)(f, "lblWarning").Visible, Find(Of Label)(f, "lblWarning").Text, String.Join(";", dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Skip(1))))))
+                                                   Next
+                                                   f.Close()
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_Reports"}), String.Join(vbLf, seen))
+        ' Sales: the restaurant's day with its one ticket; items: the two burgers for 25.00; tips: none.
+        Assert.StartsWith("Restaurant|1|", rows(0))
+        Assert.Contains("BURG|Burger|2|25", rows(1).Split(";"c))
+        Assert.Equal("No Records match selected criteria.", rows(2))
+    End Sub
 #End Region
 
 #Region "Management"
