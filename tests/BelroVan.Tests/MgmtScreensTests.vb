@@ -689,6 +689,34 @@ Public Class MgmtScreensTests
         Assert.True(VM_EmpLogIn.AccessSAM_GUESTPROFILER)
         Assert.False(VM_EmpLogIn.AccessMGT)
     End Sub
+
+    ''' <summary>
+    ''' Property: a new hotel name is refused on closing without its product key (the licence stays
+    ''' off) and not kept; the parameters refuse a deposit purge of 15 days and keep one of 45.
+    ''' </summary>
+    <Fact>
+    Public Sub PropertyNameNeedsItsKeyAndParametersKeepTheirPurgeDays()
+        Dim sName As String = CStr(Scalar("SELECT PropertyName FROM PropertyInfo"))
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProGen = OpenScreen(Of frmSetProGen)(frmModule, "Management.PropertyGeneral")
+        Find(Of TextBox)(frm, "TxtPropertyName").Text = "Grand Hotel"
+        Assert.Equal({"Product Key, Name and S/N are invalid for this property " & vbNewLine & "'Grand Hotel'"}, Answering(Sub() frm.Close()))
+        Assert.True(frm.Visible)
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal(sName, Scalar("SELECT PropertyName FROM PropertyInfo"))
+
+        Dim frmPar As frmSetProPar = OpenScreen(Of frmSetProPar)(frmModule, "Management.PropertyParameters")
+        Find(Of TextBox)(frmPar, "txtDaysToPurgeDL").Text = "15"
+        Assert.Equal({"DL Purge must be between 30 and 365"}, Answering(Sub() frmPar.Close()))
+        Assert.Equal(0, CInt(Scalar("SELECT DaysToPurgeDL FROM SystemParam")))
+        frmPar = OpenScreen(Of frmSetProPar)(frmModule, "Management.PropertyParameters")
+        ' Typing in the box (its key down) marks it changed.
+        Run(frmPar, "AddedKeyDownHandler", Find(Of TextBox)(frmPar, "txtDaysToPurgeDL"), New KeyEventArgs(Keys.D4))
+        Find(Of TextBox)(frmPar, "txtDaysToPurgeDL").Text = "45"
+        Dim sClosed As List(Of String) = Answering(Sub() frmPar.Close())
+        Assert.True(sClosed.Count = 0, String.Join(vbLf, sClosed))
+        Assert.Equal(45, CInt(Scalar("SELECT DaysToPurgeDL FROM SystemParam")))
+    End Sub
 #End Region
 
 End Class

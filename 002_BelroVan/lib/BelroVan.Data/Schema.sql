@@ -4559,7 +4559,7 @@ ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
 ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
-ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
+ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime nvarchar(20) NULL;
 INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
 INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
 ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
@@ -4776,6 +4776,9 @@ ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
 -- Whether a point of sale location may have more than one open ticket (the set-up's locations grid).
 ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;
+-- The report paper sizes the parameters screen offers (SystemParam.PaperSizeID, 1 at first; the program names none: these
+-- are the usual ones). Without them its list is empty and closing the screen writes no size.
+INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
 
 -- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
 -- there from the ledger and type), a code posted with a quantity and one posted on its own.
