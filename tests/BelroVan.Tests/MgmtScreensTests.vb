@@ -717,6 +717,85 @@ Public Class MgmtScreensTests
         Assert.True(sClosed.Count = 0, String.Join(vbLf, sClosed))
         Assert.Equal(45, CInt(Scalar("SELECT DaysToPurgeDL FROM SystemParam")))
     End Sub
+
+    ''' <summary>
+    ''' Room types and rooms: a room type renamed to seven letters is refused, one of six kept; two
+    ''' rooms added with one number are refused, then kept once the second is renumbered, of the
+    ''' room type picked.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomTypeAndRoomsAreKeptOnceTheirCodesAreRight()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (101, 'RM', 'Room', 1, 2, 1, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount, AcctCodeID) VALUES (1, 'DBL', 'Double', 1, 0, 101)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frmType As frmSetRooRooT = OpenScreen(Of frmSetRooRooT)(frmModule, "Management.RoomTypeConfig")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmType, "grdRoomTypeConfig")
+        grd.Row = 0
+        grd.Columns(1).Text = "DOUBLEX"
+        Assert.Equal({"RM TYPE is restricted to 6 characters."}, Answering(Sub() grd.UpdateData()))
+        grd.Columns(1).Text = "double"
+        Assert.Empty(Answering(Sub() grd.UpdateData()))
+        frmType.Close()
+        Assert.Equal("DOUBLE", Scalar("SELECT RoomType FROM RoomTypeConfig WHERE RoomTypeID = 1"))
+
+        Dim frmRooms As frmSetRooRoo = OpenScreen(Of frmSetRooRoo)(frmModule, "Management.RoomSetup")
+        Dim grdRooms = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frmRooms, "grdRooms")
+        For Each sNumber As String In {"101", "101"}
+            Run(frmRooms, "btnAdd_Click", frmRooms, EventArgs.Empty)
+            grdRooms(grdRooms.Row, "RoomNumber") = sNumber
+            grdRooms(grdRooms.Row, "RoomTypeID") = 1
+        Next
+        Assert.Equal({"Room number used twice: 101"}, Answering(Sub() Run(frmRooms, "btnSave_Click", frmRooms, EventArgs.Empty)))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Room")))
+        grdRooms(grdRooms.Row, "RoomNumber") = "102"
+        Assert.Empty(Answering(Sub() frmRooms.Close()))
+        Assert.Equal("101:1,102:1", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RoomNumber, RoomTypeID FROM Room ORDER BY RoomNumber").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1))))
+    End Sub
+
+    ''' <summary>
+    ''' Rates and discounts: a season moved to overlap the one before it is refused and kept once it
+    ''' does not; the room rates typed for a season and room type (base and tier 1) are saved; a
+    ''' discount code emptied of its description is refused and kept with a new one.
+    ''' </summary>
+    <Fact>
+    Public Sub SeasonsRatesAndDiscountsAreCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'LOW', 'Low 2027', '2027-01-01', '2027-06-30'), (2, 'HIGH', 'High 2027', '2027-07-01', '2027-12-31')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, DiscountPercentage, AllowWeekDay, AllowWeekEnd, RateTierID, AcctCodeID, PostSeparately, Active) VALUES (1, 'AAA', 'Auto club', 1, 10, 1, 1, 0, 101, 0, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+
+        Dim frmSeason As frmSetRatSea = OpenScreen(Of frmSetRatSea)(frmModule, "Management.RateSeasons")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmSeason, "grdSeason")
+        grd.Row = 1
+        grd.Columns(1).Text = "2027-06-15"
+        Dim seen As List(Of String) = Answering(Sub() grd.UpdateData())
+        Assert.Single(seen)
+        Assert.StartsWith("Date range must not overlap", seen(0))
+        grd.Columns(1).Text = "2027-07-01"
+        grd.Columns(2).Text = "2028-01-31"
+        Assert.Empty(Answering(Sub() grd.UpdateData()))
+        Assert.Empty(Answering(Sub() frmSeason.Close()))
+        Assert.Equal(New Date(2028, 1, 31), CDate(Scalar("SELECT EndDate FROM Season WHERE SeasonID = 2")))
+
+        Dim frmRates As frmSetRatRoo = OpenScreen(Of frmSetRatRoo)(frmModule, "Management.RateRoomRates")
+        Find(Of ComboBox)(frmRates, "cboSeason").SelectedValue = 2
+        Find(Of ComboBox)(frmRates, "cboRoomType").SelectedValue = 1
+        For Each t In {Tuple.Create("txtBox1", "150"), Tuple.Create("txtBox2", "165.5"), Tuple.Create("txtBox11", "120")}
+            Find(Of TextBox)(frmRates, t.Item1).Text = t.Item2
+        Next
+        Assert.Equal({"Rates saved."}, Answering(Sub() Run(frmRates, "btnSave_Click", frmRates, EventArgs.Empty)))
+        Assert.Equal("0:150.0000:165.5000,1:120.0000:", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT TierLevel, RatePerOne, RatePerTwo FROM SeasonRate WHERE SeasonID = 2 AND RoomTypeID = 1 ORDER BY TierLevel").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & Format(r(1), "0.0000") & ":" & If(IsDBNull(r(2)), "", Format(r(2), "0.0000")))))
+        frmRates.Close()
+
+        Dim frmDis As frmSetRatDis = OpenScreen(Of frmSetRatDis)(frmModule, "Management.RateDiscountSetup")
+        Dim grdDis = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmDis, "grdDiscountCode")
+        grdDis.Row = 0
+        grdDis.Columns(2).Text = ""
+        Assert.Equal({"Description is required!"}, Answering(Sub() grdDis.UpdateData()))
+        grdDis.Columns(2).Text = "Automobile club"
+        Assert.Empty(Answering(Sub() grdDis.UpdateData()))
+        Assert.Equal("Automobile club", Scalar("SELECT Description FROM DiscountCode WHERE DiscountCodeID = 1"))
+    End Sub
 #End Region
 
 End Class
