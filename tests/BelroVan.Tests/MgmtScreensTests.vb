@@ -796,6 +796,42 @@ Public Class MgmtScreensTests
         Assert.Empty(Answering(Sub() grdDis.UpdateData()))
         Assert.Equal("Automobile club", Scalar("SELECT Description FROM DiscountCode WHERE DiscountCodeID = 1"))
     End Sub
+
+    ''' <summary>
+    ''' Accounting codes and taxes: a new code with the code of another is refused, one with its own
+    ''' code kept with its ledger, side, category and description; the tax screen refuses a new tax
+    ''' rate that is no number and keeps the tax's name and the rate typed.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountingCodeAndTaxesAreCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (102, 'FB', 'Food', 1, 6, 1, 1, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetAccSet = OpenScreen(Of frmSetAccSet)(frmModule, "Management.AccountingCodeSetup")
+        Run(frm, "btnAddNew_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtAccountingCode").Text = "fb"
+        Assert.Equal({"Accounting code in use."}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtAccountingCode").Text = "BAR"
+        Find(Of TextBox)(frm, "txtDescription").Text = "Bar"
+        For Each t In {Tuple.Create("cboLedgerType", 0), Tuple.Create("cboDebit", 1), Tuple.Create("cboOverrideDesc", 0), Tuple.Create("cboAllowVoid", 1),
+                       Tuple.Create("cboAllowVoidSup", 1), Tuple.Create("cboSupervisorCodeOnly", 0), Tuple.Create("cbocodeActive", 1)}
+            Find(Of ComboBox)(frm, t.Item1).SelectedIndex = t.Item2
+        Next
+        Find(Of ComboBox)(frm, "cboPostingCat").SelectedValue = 1
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("Bar|False|True|1", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Description, GuestLedger, IsDebit, AcctTypeID FROM AccountingCode WHERE AcctCode = 'BAR'").Rows(0).ItemArray))
+
+        Dim frmTax As frmSetProTax = OpenScreen(Of frmSetProTax)(frmModule, "Management.PropertyTaxes")
+        Find(Of TextBox)(frmTax, "txtNewTaxPercent").Text = "8,5%"
+        Assert.Equal({"NEW REV. TAX % is not valid."}, Answering(Sub() Run(frmTax, "txtNewTaxPercent_Leave", frmTax, EventArgs.Empty)))
+        Find(Of TextBox)(frmTax, "txtNewTaxPercent").Text = "8.5"
+        Run(frmTax, "txtNewTaxPercent_Leave", frmTax, EventArgs.Empty)
+        Find(Of TextBox)(frmTax, "txtTaxName").Text = "VAT"
+        Run(frmTax, "txtTaxName_Leave", frmTax, EventArgs.Empty)
+        seen = Answering(Sub() frmTax.Close())
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("VAT|8.5", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT TaxName, EffectiveRevTaxInclusiveNewPercent FROM SystemParam").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal OrElse TypeOf o Is Double, CDec(o).ToString("0.##", Globalization.CultureInfo.InvariantCulture), CStr(o)))))
+    End Sub
 #End Region
 
 End Class
