@@ -832,6 +832,43 @@ Public Class MgmtScreensTests
         Assert.True(seen.Count = 0, String.Join(vbLf, seen))
         Assert.Equal("VAT|8.5", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT TaxName, EffectiveRevTaxInclusiveNewPercent FROM SystemParam").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal OrElse TypeOf o Is Double, CDec(o).ToString("0.##", Globalization.CultureInfo.InvariantCulture), CStr(o)))))
     End Sub
+    ''' <summary>
+    ''' The interfaces list: the licensed interfaces (PBX, call accounting, cards, locks) stay off
+    ''' the list with the licence off; a reservation channel picked opens its set-up with no channel
+    ''' to set (they are licensed too); the text messages set-up keeps what is typed there.
+    ''' </summary>
+    <Fact>
+    Public Sub InterfacesListLeavesTheLicensedOnesOffAndOpensThePickedOne()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetInt = OpenScreen(Of frmSetInt)(frmModule, "Management.Interfaces")
+        Dim lv As ListView = Find(Of ListView)(frm, "lvDevices")
+        Dim sListed As String() = lv.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+        Assert.Equal("BW WebLink", sListed(0))
+        For Each sLicensed As String In {VM_App.sCA, VM_App.sICA, VM_App.sCC, VM_App.sPBX, VM_App.sVM, VM_App.sIRM, VM_App.sIC, VM_App.sR, VM_App.sEL, VM_App.sEM, VM_App.sMB}
+            Assert.DoesNotContain(sLicensed, sListed)
+        Next
+        ' A channel picked opens its set-up, which offers no channel to set while they are unlicensed.
+        lv.Items(0).Selected = True
+        Application.DoEvents()
+        Dim frmCR As frmSetIntAccCR = frmModule.MdiChildren.OfType(Of frmSetIntAccCR)().Single()
+        Assert.Equal(0, Find(Of ListBox)(frmCR, "lstAccType").Items.Count)
+        frmCR.Close()
+        ' The text messages set-up keeps the number and welcome text typed there.
+        For Each sText As String In {"+15550100", ""}
+            frm = OpenScreen(Of frmSetInt)(frmModule, "Management.Interfaces")
+            lv = Find(Of ListView)(frm, "lvDevices")
+            lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "SMS").Selected = True
+            Application.DoEvents()
+            Dim frmSMS As frmSetIntSMS = frmModule.MdiChildren.OfType(Of frmSetIntSMS)().Single()
+            If sText <> "" Then
+                Find(Of TextBox)(frmSMS, "txtPhoneNumber").Text = sText
+                Find(Of TextBox)(frmSMS, "txtWelcomeText").Text = "Welcome, @@FName@@!"
+            Else
+                Assert.Equal("+15550100|Welcome, @@FName@@!", Find(Of TextBox)(frmSMS, "txtPhoneNumber").Text & "|" & Find(Of TextBox)(frmSMS, "txtWelcomeText").Text)
+            End If
+            frmSMS.Close()
+        Next
+    End Sub
 #End Region
 
 End Class

@@ -4779,6 +4779,30 @@ ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;
 -- The report paper sizes the parameters screen offers (SystemParam.PaperSizeID, 1 at first; the program names none: these
 -- are the usual ones). Without them its list is empty and closing the screen writes no size.
 INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
+-- A COM port's number and the interface it serves (the interfaces' set-up screens tag the port they pick with their name).
+ALTER TABLE DevicePortAssignment ADD COLUMN PortNum int NULL;
+ALTER TABLE DevicePortAssignment ADD COLUMN Description nvarchar(50) NULL;
+-- A central reservation channel's room allocations and its room type codes mapped to the property's (the channel set-up
+-- screen's two grids; AcntType is the channel's DEVID), and the defaults its reservations are booked with.
+CREATE TABLE IF NOT EXISTS DeviceInterface_CR_LUTa (
+    LUTaID INTEGER PRIMARY KEY,
+    AcntType int NOT NULL,
+    vmRoomTypeID int NULL,
+    allocation int NULL
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_CR_LUTt (
+    LUTtID INTEGER PRIMARY KEY,
+    AcntType int NOT NULL,
+    RoomType nvarchar(20) NULL,
+    RoomQual nvarchar(20) NULL,
+    vmRoomTypeID int NULL
+);
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN market_segment int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN referal_method int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN room_type int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN def_city_ledger int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN reason_code int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN pay_ta bit NOT NULL DEFAULT 0;
 
 -- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
 -- there from the ledger and type), a code posted with a quantity and one posted on its own.

@@ -121,8 +121,9 @@ Partial Public Module Globals
             Return SelectFrom("SalesMarketSegment", sWhere)
         End Function
 
+        ''' <summary>The COM ports and the interface each serves (Description): DevicePortAssignment, as the interfaces list reads it.</summary>
         Public Shared Function PortAssignment(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("PortAssignment", sWhere)
+            Return SelectFrom("DevicePortAssignment", sWhere)
         End Function
 
         Public Shared Function Owner(Optional ByVal sWhere As String = "") As DataTable
