@@ -869,6 +869,35 @@ Public Class MgmtScreensTests
             frmSMS.Close()
         Next
     End Sub
+    ''' <summary>
+    ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
+    ''' the one room a reservation holds; the statistics recap of those days lists them too.
+    ''' </summary>
+    <Fact>
+    Public Sub OccupancyForecastAndStatisticsListTheDaysBooked()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus) VALUES (1, '101', 1, 1), (2, '102', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'John')")
+        Dim dFrom As Date = Date.Today.AddDays(10)
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, RoomTypeID, RoomID, ResStatusID, ArrivalDate, DepartureDate, Adults) VALUES (10, 1, 1, 1, 3, '" & dFrom.ToString("yyyy-MM-dd") & "', '" & dFrom.AddDays(2).ToString("yyyy-MM-dd") & "', 2)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmAdmForOcc = OpenScreen(Of frmAdmForOcc)(frmModule, "Management.ForecastOccupancy")
+        Find(Of TextBox)(frm, "txtResArrival1").Text = dFrom.ToShortDateString()
+        Find(Of TextBox)(frm, "txtResArrival2").Text = dFrom.AddDays(2).ToShortDateString()
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbRefresh_Click", frm, EventArgs.Empty))
+        Dim dt As DataTable = CType(Field(frm, "m_dtStats"), DataTable)
+        Assert.Empty(seen)
+        ' The whole house by day: rooms occupied, arrivals, departures and occupancy.
+        Assert.Equal("1|1|0|50;1|0|0|50;0|0|1|0", String.Join(";", dt.Select("RoomType = 'ALL'", "ForecastDate").Select(Function(r) String.Join("|", r("RoomsOccupied"), r("Arrivals"), r("Departures"), r("OccPercent")))))
+
+        Dim frmSta As frmAdmRepSta = OpenScreen(Of frmAdmRepSta)(frmModule, "Management.ReportsStatistic")
+        Find(Of TextBox)(frmSta, "txtResArrival1").Text = dFrom.ToShortDateString()
+        Find(Of TextBox)(frmSta, "txtResArrival2").Text = dFrom.AddDays(2).ToShortDateString()
+        seen = Answering(Sub() Run(frmSta, "pbRefresh_Click", frmSta, EventArgs.Empty))
+        dt = CType(Field(frmSta, "m_dtStats"), DataTable)
+        Assert.Empty(seen)
+        Assert.Equal("1|50|2;1|50|2;0|0|0", String.Join(";", dt.Select("", "ForecastDate").Select(Function(r) String.Join("|", r("RoomsOccupied"), r("OccPercent"), r("Adults")))))
+    End Sub
 #End Region
 
 End Class
