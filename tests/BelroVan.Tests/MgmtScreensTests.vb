@@ -898,6 +898,24 @@ Public Class MgmtScreensTests
         Assert.Empty(seen)
         Assert.Equal("1|50|2;1|50|2;0|0|0", String.Join(";", dt.Select("", "ForecastDate").Select(Function(r) String.Join("|", r("RoomsOccupied"), r("OccPercent"), r("Adults")))))
     End Sub
+    ''' <summary>
+    ''' Letters: a new promotional letter without its body is refused, one with its body and title
+    ''' kept and offered in the promotional letters' list.
+    ''' </summary>
+    <Fact>
+    Public Sub PromotionalLetterNeedsItsBodyAndIsKept()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProLet = OpenScreen(Of frmSetProLet)(frmModule, "Management.PropertyLetters")
+        Run(frm, "rdoPromo_Click", frm, EventArgs.Empty)
+        Run(frm, "pbAddNew_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtLetterDesc").Text = "Spring offer"
+        Assert.Equal({"Please enter body of content for this letter"}, Answering(Sub() Run(frm, "pbAddNew_Click", frm, EventArgs.Empty)))
+        Find(Of Control)(frm, "txtBody").Text = "Stay three nights, pay two."
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbAddNew_Click", frm, EventArgs.Empty))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("PROMO|Stay three nights, pay two.", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Form, Text FROM FormText WHERE Description = 'Spring offer'").Rows(0).ItemArray))
+        Assert.Contains("Spring offer", Find(Of ComboBox)(frm, "cboPromo").Items.Cast(Of Object)().Select(Function(o) Find(Of ComboBox)(frm, "cboPromo").GetItemText(o)))
+    End Sub
 #End Region
 
 End Class
