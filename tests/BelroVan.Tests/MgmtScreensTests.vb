@@ -223,6 +223,31 @@ Public Class MgmtScreensTests
         Assert.Equal("9 Oak Ave", Scalar("SELECT Addr1 FROM CityLedger WHERE CLID = 7"))
     End Sub
     ''' <summary>
+    ''' Guest profiles: a guest looked up by the first letters of his last name is shown; saved
+    ''' without his first name he is refused, then kept with a new first name and incentive code.
+    ''' </summary>
+    <Fact>
+    Public Sub GuestProfileIsLookedUpAndKeptWithItsFirstName()
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, Addr1, City) VALUES (1, 'Smith', 'John', '1 Elm', 'Austin'), (2, 'Jones', 'Mary', '2 Oak', 'Dallas')")
+        Dim frm As frmSAMGuestP = OpenScreen(Of frmSAMGuestP)(OpenModule(Of frmSalesMarket)(), "SAM.GuestProfiler")
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbLookup_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtLastName").Text = "Smi"
+                                                   Run(f, "txtLastName_KeyUp", f, New KeyEventArgs(Keys.I))
+                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmLU_Guest"}), String.Join(vbLf, seen))
+        Assert.Equal("John Smith", Find(Of TextBox)(frm, "txtGuestFName").Text & " " & Find(Of TextBox)(frm, "txtGuestLName").Text)
+        Find(Of TextBox)(frm, "txtGuestFName").Text = ""
+        Assert.Equal({"Guest first name must not be blank"}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)).Select(Function(x) x.TrimEnd("."c, "!"c)))
+        Find(Of TextBox)(frm, "txtGuestFName").Text = "Jonathan"
+        Find(Of TextBox)(frm, "txtIncentive").Text = "VIP7"
+        seen = Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("Jonathan|VIP7", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT FirstName, GuestIncentiveCode FROM GuestHistory WHERE GuestHistoryID = 1").Rows(0).ItemArray))
+    End Sub
+
+    ''' <summary>
     ''' The history merge, opened from its picture of the sales and marketing window: it lists the
     ''' guest entered twice with the same name and address, and merges the two into the first one,
     ''' which then holds the second one's reservation.

@@ -4680,7 +4680,7 @@ ALTER TABLE AccountingCode ADD COLUMN PlaceinHelp int NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN Quantity int NOT NULL DEFAULT 0;
 ALTER TABLE GuestHistory ADD COLUMN TelExt nvarchar(10) NULL;
 ALTER TABLE GuestHistory ADD COLUMN FaxExt nvarchar(10) NULL;
-ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL;
+ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL DEFAULT 0;
 ALTER TABLE GuestHistory ADD COLUMN DoNotMail bit NOT NULL DEFAULT 0;
 INSERT INTO TouristTaxGeneralInfo (TouristTaxGeneralInfoID) VALUES (1);
 -- The security screen's columns of an employee (Tables.SecEmployee with option 1 gives their order): the password shown
