@@ -248,6 +248,24 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' Marketing and history reports: the history by source of this month lists the company with
+    ''' the two nights its guest stayed and their revenue, and the other company with none.
+    ''' </summary>
+    <Fact>
+    Public Sub HistoryBySourceListsTheNightsAndRevenueOfTheMonth()
+        SQLServer.ExecSQL("INSERT INTO SalesSourceCode (SourceCodeID, SourceCode, CompanyName) VALUES (1, 'ACME', 'Acme Corp'), (2, 'GLOBEX', 'Globex')")
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'John')")
+        Dim dArrival As Date = New Date(Date.Today.Year, Date.Today.Month, 1)
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, SourceCodeID, ResStatusID, ArrivalDate, DepartureDate) VALUES (10, 1, 1, 2, '" & dArrival.ToString("yyyy-MM-dd") & "', '" & dArrival.AddDays(2).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO ResRateTier (ResID, TierDate, RoomRate) VALUES (10, '" & dArrival.ToString("yyyy-MM-dd") & "', 100), (10, '" & dArrival.AddDays(1).ToString("yyyy-MM-dd") & "', 120)")
+        Dim frm As frmSAMRepHistOth = OpenScreen(Of frmSAMRepHistOth)(OpenModule(Of frmSalesMarket)(), "SAM.ReportsHistorySource")
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbRefresh_Click", frm, EventArgs.Empty))
+        Dim dt As DataTable = CType(Field(frm, "m_dtStats"), DataTable)
+        Assert.Empty(seen)
+        Assert.Equal("ACME|2|220;GLOBEX|0|0", String.Join(";", dt.Select("", "AcctID").Select(Function(r) String.Join("|", r("AcctID"), r("MTDCurrentNights"), CDec(r("MTDCurrentRev")).ToString("0.##")))))
+    End Sub
+
+    ''' <summary>
     ''' The history merge, opened from its picture of the sales and marketing window: it lists the
     ''' guest entered twice with the same name and address, and merges the two into the first one,
     ''' which then holds the second one's reservation.
