@@ -78,10 +78,13 @@ Public Class frmRevMng_Home
         frm.Show()
     End Sub
 
-    ''' <summary>Shows a view of the details screen, which stays open while only its tab changes.</summary>
+    ''' <summary>
+    ''' Shows a view of the details screen, which stays open while only its tab changes. The view is
+    ''' read again (the details load only when asked to refresh; the other views on every change).
+    ''' </summary>
     Private Sub ShowTab(ByVal eTab As RevMan.RevenueManagement)
         If Not TypeOf mfrmScreen Is frmRevDetail OrElse mfrmScreen.IsDisposed Then ShowScreen(New frmRevDetail)
-        CType(mfrmScreen, frmRevDetail).ChangeTab(eTab)
+        CType(mfrmScreen, frmRevDetail).ChangeTab(eTab, True)
     End Sub
 
 End Class

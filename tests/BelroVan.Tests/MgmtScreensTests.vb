@@ -328,9 +328,10 @@ Public Class MgmtScreensTests
 
 #Region "Revenue management"
     ''' <summary>
-    ''' The revenue details, as the main window opens them: a day's weather in the weather column
-    ''' (11) beside its data from ProjectedDate (12) and its alert (53); the set-up and report screens
-    ''' shown from the menu in the window's area; and the tier recommended for the day applied.
+    ''' The revenue management window, as the main window opens it: the details show a day's
+    ''' weather in the weather column (11) beside its data from ProjectedDate (12) and its alert
+    ''' (53); the window's buttons show the set-up and report screens nothing else opens in place
+    ''' of the details, and back; and the tier recommended for the day is applied.
     ''' </summary>
     <Fact>
     Public Sub RevenueDetailsShowTheWeatherOpenTheJoinedScreensAndApplyATier()
@@ -339,28 +340,25 @@ Public Class MgmtScreensTests
         SQLServer.ExecSQL("INSERT INTO RevMng_Data (ReportDate, ProjectedDate, ProjectedOcc, NewTier, NewTierRate, AppliedType, AlertMessage1) VALUES ('" &
                           Utility.AccountingTimeStamp().Date.ToString("yyyy-MM-dd") & "', '" & sDay & "', 85, 3, 129.5, 'R', 'High demand')")
         SQLServer.ExecSQL("INSERT INTO RevMgmtWeather (WeatherDate, Forecast) VALUES ('" & sDay & "', 'Sunny" & vbLf & "10 / 20')")
-        Dim frm As frmRevDetail = Nothing
-        ' Without the property's ZIP code the window says it cannot get the weather.
+        Dim frmHome As frmRevMng_Home = Nothing
+        ' Without the property's ZIP code the details say they cannot get the weather.
         Assert.Equal({"Cannot obtain weather data at this time.Please check Internet connectivity!"},
                      Answering(Sub()
-                                   frm = New frmRevDetail
-                                   frm.Show()
+                                   frmHome = New frmRevMng_Home
+                                   frmHome.Show()
                                End Sub))
+        Dim frm As frmRevDetail = frmHome.MdiChildren.OfType(Of frmRevDetail)().Single()
         Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
         Dim iRow As Integer = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dDay)
         Assert.Equal("Sunny" & vbLf & "10 / 20", grd.Columns(11).CellText(iRow))
         Assert.Equal("High demand", grd.Columns(53).CellText(iRow))
 
-        Dim mnu As MenuStrip = frm.MainMenuStrip
-        Dim Item = Function(sMenu As String, sItem As String) CType(mnu.Items.Cast(Of ToolStripMenuItem)().Single(Function(m) m.Text = sMenu).DropDownItems.Cast(Of ToolStripItem)().Single(Function(m) m.Text = sItem), ToolStripMenuItem)
-        Dim pnl As Panel = Find(Of Panel)(frm, "pnlScreen")
-        For Each oScreen In {New With {.Menu = "Setup", .Item = "Budget", .Form = GetType(frmRevSetupBudget)}, New With {.Menu = "Reports", .Item = "Change Log", .Form = GetType(frmRevMngChangeLog)}}
-            Item(oScreen.Menu, oScreen.Item).PerformClick()
-            Assert.True(pnl.Visible)
-            Assert.IsType(oScreen.Form, pnl.Controls(0))
+        For Each oScreen In {New With {.Button = "btnBudget", .Form = GetType(frmRevSetupBudget)}, New With {.Button = "btnChangeLog", .Form = GetType(frmRevMngChangeLog)}}
+            Find(Of Button)(frmHome, oScreen.Button).PerformClick()
+            Assert.Equal({oScreen.Form}, frmHome.MdiChildren.Where(Function(f) f.Visible).Select(Function(f) f.GetType()))
         Next
-        Item("Revenue", "Details").PerformClick()
-        Assert.False(pnl.Visible)
+        Assert.Empty(Answering(Sub() Find(Of Button)(frmHome, "btnDetails").PerformClick()).Where(Function(x) Not x.StartsWith("Cannot obtain weather")))
+        frm = frmHome.MdiChildren.OfType(Of frmRevDetail)().Single()
 
         grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
         iRow = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dDay)
