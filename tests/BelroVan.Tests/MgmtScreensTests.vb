@@ -959,4 +959,78 @@ Public Class MgmtScreensTests
     End Sub
 #End Region
 
+#Region "Rules"
+    ''' <summary>
+    ''' Rights: an employee given the sales and marketing area with its source function only is
+    ''' refused management at the main window and the travel agents inside sales and marketing, and
+    ''' gets sales and marketing and its sources.
+    ''' </summary>
+    <Fact>
+    Public Sub RightsOpenOnlyTheAreasAndFunctionsGiven()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, FirstName, LastName, StatusActive, Supervisor, LanguagePrefID) VALUES (7, 'CLERK', '', 'Sam', 'Clerk', 1, 0, 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES (7, 5, 42)")
+        SignIn(7)
+        Assert.Equal({"Access Denied"}, Answering(Sub() Run(mMain, "pbBtn6_Click", mMain, EventArgs.Empty)))
+        Assert.Empty(Application.OpenForms.OfType(Of frmManagement)())
+        Dim inModule As New List(Of String)
+        Dim seen As List(Of String) = Answering(Sub() Run(mMain, "pbBtn5_Click", mMain, EventArgs.Empty),
+                                               Sub(f)
+                                                   inModule.AddRange(Answering(Sub() Run(f, "pbTravel_Click", f, EventArgs.Empty)))
+                                                   inModule.AddRange(Answering(Sub() Run(f, "pbSource_Click", f, EventArgs.Empty)))
+                                                   inModule.AddRange(CType(f, Form).MdiChildren.Select(Function(c) c.GetType().Name))
+                                                   f.Close()
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmSalesMarket"}), String.Join(vbLf, seen))
+        Assert.Equal({"Access Denied", "frmBackground", "frmSAMSource"}, inModule)
+    End Sub
+
+    ''' <summary>
+    ''' The rate limits of the property (SystemParam) that the rate screens check a typed rate
+    ''' against: above the highest, below the lowest, changed from the rate before by more than the
+    ''' step allowed, and a limit of 0 not checked.
+    ''' </summary>
+    <Theory>
+    <InlineData(150, 0, 200, 50, 30, Management.enRateValidResult.enValid)>
+    <InlineData(250, 0, 200, 50, 30, Management.enRateValidResult.enGreaterThanLimit)>
+    <InlineData(40, 0, 200, 50, 30, Management.enRateValidResult.enLessThanLimit)>
+    <InlineData(150, 100, 200, 50, 30, Management.enRateValidResult.enChangeGreaterLimit)>
+    <InlineData(125, 100, 200, 50, 30, Management.enRateValidResult.enValid)>
+    <InlineData(900, 100, 0, 0, 0, Management.enRateValidResult.enValid)>
+    Public Sub RateLimitsRefuseRatesOutsideThemOrChangedTooMuch(ByVal decRate As Decimal, ByVal decPrev As Decimal, ByVal decMax As Decimal, ByVal decMin As Decimal, ByVal decDelta As Decimal, ByVal eResult As Management.enRateValidResult)
+        SQLServer.ExecSQL("UPDATE SystemParam SET FixedDiscountMax = " & decMax & ", FixedDiscountMin = " & decMin & ", FixedDiscountDelta = " & decDelta)
+        Management.ResetRateLimitParms()
+        Assert.Equal(eResult, Management.ValidateRateLimits(decRate, decPrev))
+    End Sub
+
+    ''' <summary>
+    ''' A ticket's balance: a voided burger leaves it, and a payment charged to a room leaves the
+    ''' room's folio the charge; voiding that payment voids the folio's charge with it and the
+    ''' balance is owed again.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketBalanceLeavesOutVoidsAndTheFolioSideOfARoomCharge()
+        SeedPos()
+        SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID) VALUES (55, 10)")
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Dim items = CType(Field(frm, "items"), List(Of [Shared].Contracts.Models.POS.POS_Item))
+        items(0).Selected = True
+        Run(frm, "btnVoid_Click", frm, EventArgs.Empty)
+        Assert.Equal("12.50", Find(Of TextBox)(frm, "txtTicketBalance").Text)
+        ' The room charge as the close ticket screen posts it: the payment on the ticket, the charge on the folio.
+        Dim oService As New [Shared].Services.POS.POS_Service(Nothing)
+        Dim payment As New [Shared].Contracts.Models.POS.POS_Item With {.TicketID = iTicket, .AcctCodeID = 203, .Description = "RC-Room Charge", .Reference = "#" & iTicket, .PostingAmount = -12.5D, .HouseAcctID = 1, .IsDirty = True}
+        oService.SaveItems(New List(Of [Shared].Contracts.Models.POS.POS_Item) From {payment})
+        oService.SaveItems(New List(Of [Shared].Contracts.Models.POS.POS_Item) From {New [Shared].Contracts.Models.POS.POS_Item With {.TicketID = iTicket, .AcctCodeID = 203, .Description = "RC-Room Charge", .Reference = "#" & iTicket, .PostingAmount = 12.5D, .ResSubFolioID = 55, .BillFromTransLogID = payment.CashTransLogID, .IsDirty = True}})
+        Assert.Equal(0D, oService.GetTicketBalance(iTicket))
+        Assert.Equal(12.5D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE ResSubFolioID = 55 AND ISNULL(Void, 0) = 0")))
+        Run(frm, "LoadTicketItems")
+        items = CType(Field(frm, "items"), List(Of [Shared].Contracts.Models.POS.POS_Item))
+        items.Single(Function(i) i.CashTransLogID = payment.CashTransLogID).Selected = True
+        Run(frm, "btnVoid_Click", frm, EventArgs.Empty)
+        Assert.Equal(12.5D, oService.GetTicketBalance(iTicket))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM CashieringTransLog WHERE ResSubFolioID = 55 AND ISNULL(Void, 0) = 0")))
+    End Sub
+#End Region
+
 End Class
