@@ -96,6 +96,7 @@ Public Class MgmtScreensTests
         Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim busy As New HashSet(Of Form)
         Dim shown As New HashSet(Of Form)
+        Dim tries As New Dictionary(Of Form, Integer)
         Dim answers As New Queue(Of String)(sButtons.Split(","c))
         Dim token As New Object
         mAnswering.Add(token)
@@ -127,7 +128,13 @@ Public Class MgmtScreensTests
                                                                seen.Add(ex.ToString())
                                                                f.Close()
                                                            Finally
+                                                               ' A dialog its answer left open is answered again (a retry), up to five times, then closed.
                                                                busy.Remove(f)
+                                                               tries(f) = If(tries.ContainsKey(f), tries(f), 0) + 1
+                                                               If f.Visible AndAlso tries(f) >= 5 Then
+                                                                   seen.Add(f.GetType().Name & " left open")
+                                                                   f.Close()
+                                                               End If
                                                            End Try
                                                        End Sub)
                                      End If
@@ -216,6 +223,49 @@ Public Class MgmtScreensTests
         Assert.Equal("9 Oak Ave", Scalar("SELECT Addr1 FROM CityLedger WHERE CLID = 7"))
     End Sub
     ''' <summary>
+    ''' Guest profiles: a guest looked up by the first letters of his last name is shown; saved
+    ''' without his first name he is refused, then kept with a new first name and incentive code.
+    ''' </summary>
+    <Fact>
+    Public Sub GuestProfileIsLookedUpAndKeptWithItsFirstName()
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, Addr1, City) VALUES (1, 'Smith', 'John', '1 Elm', 'Austin'), (2, 'Jones', 'Mary', '2 Oak', 'Dallas')")
+        Dim frm As frmSAMGuestP = OpenScreen(Of frmSAMGuestP)(OpenModule(Of frmSalesMarket)(), "SAM.GuestProfiler")
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbLookup_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtLastName").Text = "Smi"
+                                                   Run(f, "txtLastName_KeyUp", f, New KeyEventArgs(Keys.I))
+                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmLU_Guest"}), String.Join(vbLf, seen))
+        Assert.Equal("John Smith", Find(Of TextBox)(frm, "txtGuestFName").Text & " " & Find(Of TextBox)(frm, "txtGuestLName").Text)
+        Find(Of TextBox)(frm, "txtGuestFName").Text = ""
+        Assert.Equal({"Guest first name must not be blank"}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)).Select(Function(x) x.TrimEnd("."c, "!"c)))
+        Find(Of TextBox)(frm, "txtGuestFName").Text = "Jonathan"
+        Find(Of TextBox)(frm, "txtIncentive").Text = "VIP7"
+        seen = Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("Jonathan|VIP7", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT FirstName, GuestIncentiveCode FROM GuestHistory WHERE GuestHistoryID = 1").Rows(0).ItemArray))
+    End Sub
+
+    ''' <summary>
+    ''' Marketing and history reports: the history by source of this month lists the company with
+    ''' the two nights its guest stayed and their revenue, and the other company with none.
+    ''' </summary>
+    <Fact>
+    Public Sub HistoryBySourceListsTheNightsAndRevenueOfTheMonth()
+        SQLServer.ExecSQL("INSERT INTO SalesSourceCode (SourceCodeID, SourceCode, CompanyName) VALUES (1, 'ACME', 'Acme Corp'), (2, 'GLOBEX', 'Globex')")
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'John')")
+        Dim dArrival As Date = New Date(Date.Today.Year, Date.Today.Month, 1)
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, SourceCodeID, ResStatusID, ArrivalDate, DepartureDate) VALUES (10, 1, 1, 2, '" & dArrival.ToString("yyyy-MM-dd") & "', '" & dArrival.AddDays(2).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO ResRateTier (ResID, TierDate, RoomRate) VALUES (10, '" & dArrival.ToString("yyyy-MM-dd") & "', 100), (10, '" & dArrival.AddDays(1).ToString("yyyy-MM-dd") & "', 120)")
+        Dim frm As frmSAMRepHistOth = OpenScreen(Of frmSAMRepHistOth)(OpenModule(Of frmSalesMarket)(), "SAM.ReportsHistorySource")
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbRefresh_Click", frm, EventArgs.Empty))
+        Dim dt As DataTable = CType(Field(frm, "m_dtStats"), DataTable)
+        Assert.Empty(seen)
+        Assert.Equal("ACME|2|220;GLOBEX|0|0", String.Join(";", dt.Select("", "AcctID").Select(Function(r) String.Join("|", r("AcctID"), r("MTDCurrentNights"), CDec(r("MTDCurrentRev")).ToString("0.##")))))
+    End Sub
+
+    ''' <summary>
     ''' The history merge, opened from its picture of the sales and marketing window: it lists the
     ''' guest entered twice with the same name and address, and merges the two into the first one,
     ''' which then holds the second one's reservation.
@@ -278,9 +328,10 @@ Public Class MgmtScreensTests
 
 #Region "Revenue management"
     ''' <summary>
-    ''' The revenue details, as the main window opens them: a day's weather in the weather column
-    ''' (11) beside its data from ProjectedDate (12) and its alert (53); the set-up and report screens
-    ''' shown from the menu in the window's area; and the tier recommended for the day applied.
+    ''' The revenue management window, as the main window opens it: the details show a day's
+    ''' weather in the weather column (11) beside its data from ProjectedDate (12) and its alert
+    ''' (53); the window's buttons show the set-up and report screens nothing else opens in place
+    ''' of the details, and back; and the tier recommended for the day is applied.
     ''' </summary>
     <Fact>
     Public Sub RevenueDetailsShowTheWeatherOpenTheJoinedScreensAndApplyATier()
@@ -289,28 +340,25 @@ Public Class MgmtScreensTests
         SQLServer.ExecSQL("INSERT INTO RevMng_Data (ReportDate, ProjectedDate, ProjectedOcc, NewTier, NewTierRate, AppliedType, AlertMessage1) VALUES ('" &
                           Utility.AccountingTimeStamp().Date.ToString("yyyy-MM-dd") & "', '" & sDay & "', 85, 3, 129.5, 'R', 'High demand')")
         SQLServer.ExecSQL("INSERT INTO RevMgmtWeather (WeatherDate, Forecast) VALUES ('" & sDay & "', 'Sunny" & vbLf & "10 / 20')")
-        Dim frm As frmRevDetail = Nothing
-        ' Without the property's ZIP code the window says it cannot get the weather.
+        Dim frmHome As frmRevMng_Home = Nothing
+        ' Without the property's ZIP code the details say they cannot get the weather.
         Assert.Equal({"Cannot obtain weather data at this time.Please check Internet connectivity!"},
                      Answering(Sub()
-                                   frm = New frmRevDetail
-                                   frm.Show()
+                                   frmHome = New frmRevMng_Home
+                                   frmHome.Show()
                                End Sub))
+        Dim frm As frmRevDetail = frmHome.MdiChildren.OfType(Of frmRevDetail)().Single()
         Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
         Dim iRow As Integer = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dDay)
         Assert.Equal("Sunny" & vbLf & "10 / 20", grd.Columns(11).CellText(iRow))
         Assert.Equal("High demand", grd.Columns(53).CellText(iRow))
 
-        Dim mnu As MenuStrip = frm.MainMenuStrip
-        Dim Item = Function(sMenu As String, sItem As String) CType(mnu.Items.Cast(Of ToolStripMenuItem)().Single(Function(m) m.Text = sMenu).DropDownItems.Cast(Of ToolStripItem)().Single(Function(m) m.Text = sItem), ToolStripMenuItem)
-        Dim pnl As Panel = Find(Of Panel)(frm, "pnlScreen")
-        For Each oScreen In {New With {.Menu = "Setup", .Item = "Budget", .Form = GetType(frmRevSetupBudget)}, New With {.Menu = "Reports", .Item = "Change Log", .Form = GetType(frmRevMngChangeLog)}}
-            Item(oScreen.Menu, oScreen.Item).PerformClick()
-            Assert.True(pnl.Visible)
-            Assert.IsType(oScreen.Form, pnl.Controls(0))
+        For Each oScreen In {New With {.Button = "btnBudget", .Form = GetType(frmRevSetupBudget)}, New With {.Button = "btnChangeLog", .Form = GetType(frmRevMngChangeLog)}}
+            Find(Of Button)(frmHome, oScreen.Button).PerformClick()
+            Assert.Equal({oScreen.Form}, frmHome.MdiChildren.Where(Function(f) f.Visible).Select(Function(f) f.GetType()))
         Next
-        Item("Revenue", "Details").PerformClick()
-        Assert.False(pnl.Visible)
+        Assert.Empty(Answering(Sub() Find(Of Button)(frmHome, "btnDetails").PerformClick()).Where(Function(x) Not x.StartsWith("Cannot obtain weather")))
+        frm = frmHome.MdiChildren.OfType(Of frmRevDetail)().Single()
 
         grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
         iRow = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dDay)
@@ -482,6 +530,156 @@ Public Class MgmtScreensTests
                                                               End Sub)
         Assert.Equal(1, CInt(Scalar("SELECT LocationID FROM POS_Ticket WHERE TicketID = " & iTicket)))
     End Sub
+
+    ''' <summary>
+    ''' The kitchen monitor: sending with no item ticked is refused; the ticked burgers go to the
+    ''' monitor, which shows the ticket with them pending, and its COMPLETE button completes them.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemsSentToTheMonitorAreCompletedThere()
+        SeedPos()
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Assert.Equal({"No Items have been selected!"}, Answering(Sub() Run(frm, "btnSendToMonitor_Click", frm, EventArgs.Empty)))
+        Find(Of CheckBox)(frm, "chkSelectAll").Checked = True
+        Assert.Equal({"Items sent to Monitor"}, Answering(Sub() Run(frm, "btnSendToMonitor_Click", frm, EventArgs.Empty)))
+        Assert.Equal(1, CInt(Scalar("SELECT MonitorStatus FROM POS_Item WHERE TicketID = " & iTicket)))
+        Dim sShown As String = ""
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnMonitor_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Dim grp As GroupBox = Find(Of Panel)(f, "pnlTickets").Controls.OfType(Of GroupBox)().Single()
+                                                   Dim lv As ListView = grp.Controls.OfType(Of ListView)().Single()
+                                                   sShown = grp.Text & "|" & String.Join(" ", lv.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(x) x.Text))
+                                                   grp.Controls.OfType(Of Button)().Single(Function(b) b.Text = "COMPLETE").PerformClick()
+                                                   Run(f, "btnExit_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_Monitor"}), String.Join(vbLf, seen))
+        Assert.Equal("Administrator, System / " & iTicket & "|BURG Burger PENDING", sShown)
+        Assert.Equal(2, CInt(Scalar("SELECT MonitorStatus FROM POS_Item WHERE TicketID = " & iTicket)))
+    End Sub
+
+    ''' <summary>
+    ''' An item moved to another open ticket: the transfer dialog takes no OK before a ticket is
+    ''' picked; then the burgers and their amount go to the ticket picked.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemTransferredToAnotherOpenTicket()
+        SeedPos()
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTo As Integer = NewTicketWithBurgers(frm, 1)
+        Dim iFrom As Integer = NewTicketWithBurgers(frm, 2)
+        Find(Of CheckBox)(frm, "chkSelectAll").Checked = True
+        Dim sOffered As String = ""
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnTransfer_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboTickets")
+                                                   sOffered = String.Join(",", cbo.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("TransferToDescription"))))
+                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                                   Assert.True(f.Visible)
+                                                   cbo.SelectedValue = iTo
+                                                   Run(f, "cboTickets_SelectionChangeCommitted", cbo, EventArgs.Empty)
+                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_TransferItem", "Items transferred"}), String.Join(vbLf, seen))
+        Assert.Equal("#" & iTo, sOffered)
+        Dim oService As New [Shared].Services.POS.POS_Service(Nothing)
+        Assert.Equal(0D, oService.GetTicketBalance(iFrom))
+        Assert.Equal(37.5D, oService.GetTicketBalance(iTo))
+    End Sub
+
+    ''' <summary>
+    ''' A ticket authorised on a card for its total and the restaurant's 15% tip, then paid with
+    ''' that card: the authorisation asks for the total, tip and any added tip (25.00 + 3.75 +
+    ''' 1.25); the card screen refuses it without the voice code it needs with the card interface
+    ''' off, and takes it with one; closing the ticket by card picks that authorisation.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketAuthorisedOnACardForItsTotalAndTipIsPaidWithIt()
+        SeedPos()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID, IsDebit, GuestLedger, TaxableTypeID, CreditCardTypeID, Active) VALUES " &
+                          "(105, 'TIP', 'Tips', 1, 6, NULL, 1, 1, 0, NULL, 1), (204, 'VI', 'Visa', 2, NULL, 16, 0, 1, 0, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_PayCode (RevenueCenterID, AcctCodeID) VALUES (1, 204)")
+        SQLServer.ExecSQL("UPDATE POS_RevenueCenter SET TipAcctCodeID = 105, TipPercent = 15")
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Dim sAsked As String = ""
+        Dim card As New List(Of String)
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnAuthTicket_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtAddlTip").Text = "1.25"
+                                                   sAsked = Find(Of TextBox)(f, "txtTotal").Text & "+" & Find(Of TextBox)(f, "txtTip").Text & "=" & Find(Of TextBox)(f, "txtAuthAmount").Text
+                                                   card = Answering(Sub() Run(f, "pbOK_Click", f, EventArgs.Empty),
+                                                                    Sub(c)
+                                                                        Find(Of Control)(c, "txtCCNum").Text = "4111111111111111"
+                                                                        Find(Of Control)(c, "txtExpDate").Text = "1229"
+                                                                        Run(c, "txtExpDate_Validated", c, EventArgs.Empty)
+                                                                        Find(Of Control)(c, "txtNameOnCard").Text = "John Smith"
+                                                                        Run(c, "btnAuthorize_Click", c, EventArgs.Empty)
+                                                                        Find(Of Control)(c, "txtAuthCode").Text = "123456"
+                                                                        Run(c, "btnAuthorize_Click", c, EventArgs.Empty)
+                                                                        Run(c, "cmdOK_Click", c, EventArgs.Empty)
+                                                                    End Sub)
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_AuthTicket"}), String.Join(vbLf, seen))
+        Assert.Equal("25.00+3.75=30.00", sAsked)
+        Assert.True(card.Select(Function(x) x.Trim()).SequenceEqual({"frmFroCC", "Valid Auth Code must be entered while Offline!"}), String.Join(vbLf, card))
+        Assert.Equal(30D, CDec(Scalar("SELECT SUM(d.AuthAmount) FROM CCAuth a INNER JOIN CCAuthDtl d ON d.CCAuthID = a.CCAuthID WHERE a.TicketID = " & iTicket)))
+        ' Closing: the tip written (5.00) and the payment of the ticket with it, by the card authorised.
+        Dim sPicked As String = ""
+        seen = Answering(Sub() Run(frm, "btnCloseTicket_Click", frm, EventArgs.Empty),
+                         Sub(f)
+                             Find(Of TextBox)(f, "txtAddlTip").Text = "5.00"
+                             Find(Of TextBox)(f, "txtPayment").Text = "30.00"
+                             Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboPaymentMethod")
+                             cbo.SelectedValue = 204
+                             Assert.Equal({"frmPOS_PickAuth"}, Answering(Sub() Run(f, "cboPaymentMethod_SelectionChangeCommitted", cbo, EventArgs.Empty),
+                                                                         Sub(p)
+                                                                             Dim cboAuth As ComboBox = Find(Of ComboBox)(p, "cboAuthorizations")
+                                                                             sPicked = cboAuth.Text
+                                                                             Run(p, "pbOK_Click", p, EventArgs.Empty)
+                                                                         End Sub))
+                             Run(f, "btnOK_Click", f, EventArgs.Empty)
+                         End Sub, "Yes,No")
+        Assert.Equal({"frmPOS_CloseTicket", "Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, seen)
+        Assert.Equal("1111 - 30.00 - John Smith", sPicked)
+        Assert.Equal(1, CInt(Scalar("SELECT TicketStatus FROM POS_Ticket WHERE TicketID = " & iTicket)))
+        Assert.Equal(5D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE AcctCodeID = 105")))
+        Assert.Equal("1111 - 123456:#" & iTicket, Scalar("SELECT Reference FROM CashieringTransLog WHERE AcctCodeID = 204 AND PostingAmount = -30"))
+        Assert.Equal(Scalar("SELECT CashTransLogID FROM CashieringTransLog WHERE AcctCodeID = 204"), Scalar("SELECT CashTransLogID FROM CCAuth WHERE TicketID = " & iTicket))
+    End Sub
+    ''' <summary>
+    ''' The reports: after a ticket of two burgers paid in cash, the sales and items reports of the
+    ''' day list it; the tip report, with no tips taken, says no records match.
+    ''' </summary>
+    <Fact>
+    Public Sub PosReportsListTheDaysTicket()
+        SeedPos()
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Answering(Sub() Run(frm, "btnCloseTicket_Click", frm, EventArgs.Empty),
+                  Sub(f)
+                      Find(Of TextBox)(f, "txtPayment").Text = "25.00"
+                      Find(Of ComboBox)(f, "cboPaymentMethod").SelectedValue = 201
+                      Run(f, "btnOK_Click", f, EventArgs.Empty)
+                  End Sub, "Yes,No")
+        Dim rows As New List(Of String)
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnReports_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   For i As Integer = 0 To 2
+                                                       Find(Of ComboBox)(f, "cboReportName").SelectedIndex = i
+                                                       Find(Of Label)(f, "lblWarning").Visible = False
+                                                       Run(f, "pbRefresh_Click", f, EventArgs.Empty)
+                                                       Dim dt As DataTable = CType(Field(f, "m_dt"), DataTable)
+                                                       rows.Add(If(Find(Of Label)(f, "lblWarning").Visible, Find(Of Label)(f, "lblWarning").Text, String.Join(";", dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Skip(1))))))
+                                                   Next
+                                                   f.Close()
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmPOS_Reports"}), String.Join(vbLf, seen))
+        ' Sales: the restaurant's day with its one ticket; items: the two burgers for 25.00; tips: none.
+        Assert.StartsWith("Restaurant|1|", rows(0))
+        Assert.Contains("BURG|Burger|2|25", rows(1).Split(";"c))
+        Assert.Equal("No Records match selected criteria.", rows(2))
+    End Sub
 #End Region
 
 #Region "Management"
@@ -531,6 +729,307 @@ Public Class MgmtScreensTests
         Assert.True(VM_EmpLogIn.AccessSAM)
         Assert.True(VM_EmpLogIn.AccessSAM_GUESTPROFILER)
         Assert.False(VM_EmpLogIn.AccessMGT)
+    End Sub
+
+    ''' <summary>
+    ''' Property: a new hotel name is refused on closing without its product key (the licence stays
+    ''' off) and not kept; the parameters refuse a deposit purge of 15 days and keep one of 45.
+    ''' </summary>
+    <Fact>
+    Public Sub PropertyNameNeedsItsKeyAndParametersKeepTheirPurgeDays()
+        Dim sName As String = CStr(Scalar("SELECT PropertyName FROM PropertyInfo"))
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProGen = OpenScreen(Of frmSetProGen)(frmModule, "Management.PropertyGeneral")
+        Find(Of TextBox)(frm, "TxtPropertyName").Text = "Grand Hotel"
+        Assert.Equal({"Product Key, Name and S/N are invalid for this property " & vbNewLine & "'Grand Hotel'"}, Answering(Sub() frm.Close()))
+        Assert.True(frm.Visible)
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal(sName, Scalar("SELECT PropertyName FROM PropertyInfo"))
+
+        Dim frmPar As frmSetProPar = OpenScreen(Of frmSetProPar)(frmModule, "Management.PropertyParameters")
+        Find(Of TextBox)(frmPar, "txtDaysToPurgeDL").Text = "15"
+        Assert.Equal({"DL Purge must be between 30 and 365"}, Answering(Sub() frmPar.Close()))
+        Assert.Equal(0, CInt(Scalar("SELECT DaysToPurgeDL FROM SystemParam")))
+        frmPar = OpenScreen(Of frmSetProPar)(frmModule, "Management.PropertyParameters")
+        ' Typing in the box (its key down) marks it changed.
+        Run(frmPar, "AddedKeyDownHandler", Find(Of TextBox)(frmPar, "txtDaysToPurgeDL"), New KeyEventArgs(Keys.D4))
+        Find(Of TextBox)(frmPar, "txtDaysToPurgeDL").Text = "45"
+        Dim sClosed As List(Of String) = Answering(Sub() frmPar.Close())
+        Assert.True(sClosed.Count = 0, String.Join(vbLf, sClosed))
+        Assert.Equal(45, CInt(Scalar("SELECT DaysToPurgeDL FROM SystemParam")))
+    End Sub
+
+    ''' <summary>
+    ''' Room types and rooms: a room type renamed to seven letters is refused, one of six kept; two
+    ''' rooms added with one number are refused, then kept once the second is renumbered, of the
+    ''' room type picked.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomTypeAndRoomsAreKeptOnceTheirCodesAreRight()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (101, 'RM', 'Room', 1, 2, 1, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount, AcctCodeID) VALUES (1, 'DBL', 'Double', 1, 0, 101)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frmType As frmSetRooRooT = OpenScreen(Of frmSetRooRooT)(frmModule, "Management.RoomTypeConfig")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmType, "grdRoomTypeConfig")
+        grd.Row = 0
+        grd.Columns(1).Text = "DOUBLEX"
+        Assert.Equal({"RM TYPE is restricted to 6 characters."}, Answering(Sub() grd.UpdateData()))
+        grd.Columns(1).Text = "double"
+        Assert.Empty(Answering(Sub() grd.UpdateData()))
+        frmType.Close()
+        Assert.Equal("DOUBLE", Scalar("SELECT RoomType FROM RoomTypeConfig WHERE RoomTypeID = 1"))
+
+        Dim frmRooms As frmSetRooRoo = OpenScreen(Of frmSetRooRoo)(frmModule, "Management.RoomSetup")
+        Dim grdRooms = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frmRooms, "grdRooms")
+        For Each sNumber As String In {"101", "101"}
+            Run(frmRooms, "btnAdd_Click", frmRooms, EventArgs.Empty)
+            grdRooms(grdRooms.Row, "RoomNumber") = sNumber
+            grdRooms(grdRooms.Row, "RoomTypeID") = 1
+        Next
+        Assert.Equal({"Room number used twice: 101"}, Answering(Sub() Run(frmRooms, "btnSave_Click", frmRooms, EventArgs.Empty)))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Room")))
+        grdRooms(grdRooms.Row, "RoomNumber") = "102"
+        Assert.Empty(Answering(Sub() frmRooms.Close()))
+        Assert.Equal("101:1,102:1", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RoomNumber, RoomTypeID FROM Room ORDER BY RoomNumber").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1))))
+    End Sub
+
+    ''' <summary>
+    ''' Rates and discounts: a season moved to overlap the one before it is refused and kept once it
+    ''' does not; the room rates typed for a season and room type (base and tier 1) are saved; a
+    ''' discount code emptied of its description is refused and kept with a new one.
+    ''' </summary>
+    <Fact>
+    Public Sub SeasonsRatesAndDiscountsAreCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'LOW', 'Low 2027', '2027-01-01', '2027-06-30'), (2, 'HIGH', 'High 2027', '2027-07-01', '2027-12-31')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, DiscountPercentage, AllowWeekDay, AllowWeekEnd, RateTierID, AcctCodeID, PostSeparately, Active) VALUES (1, 'AAA', 'Auto club', 1, 10, 1, 1, 0, 101, 0, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+
+        Dim frmSeason As frmSetRatSea = OpenScreen(Of frmSetRatSea)(frmModule, "Management.RateSeasons")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmSeason, "grdSeason")
+        grd.Row = 1
+        grd.Columns(1).Text = "2027-06-15"
+        Dim seen As List(Of String) = Answering(Sub() grd.UpdateData())
+        Assert.Single(seen)
+        Assert.StartsWith("Date range must not overlap", seen(0))
+        grd.Columns(1).Text = "2027-07-01"
+        grd.Columns(2).Text = "2028-01-31"
+        Assert.Empty(Answering(Sub() grd.UpdateData()))
+        Assert.Empty(Answering(Sub() frmSeason.Close()))
+        Assert.Equal(New Date(2028, 1, 31), CDate(Scalar("SELECT EndDate FROM Season WHERE SeasonID = 2")))
+
+        Dim frmRates As frmSetRatRoo = OpenScreen(Of frmSetRatRoo)(frmModule, "Management.RateRoomRates")
+        Find(Of ComboBox)(frmRates, "cboSeason").SelectedValue = 2
+        Find(Of ComboBox)(frmRates, "cboRoomType").SelectedValue = 1
+        For Each t In {Tuple.Create("txtBox1", "150"), Tuple.Create("txtBox2", "165.5"), Tuple.Create("txtBox11", "120")}
+            Find(Of TextBox)(frmRates, t.Item1).Text = t.Item2
+        Next
+        Assert.Equal({"Rates saved."}, Answering(Sub() Run(frmRates, "btnSave_Click", frmRates, EventArgs.Empty)))
+        Assert.Equal("0:150.0000:165.5000,1:120.0000:", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT TierLevel, RatePerOne, RatePerTwo FROM SeasonRate WHERE SeasonID = 2 AND RoomTypeID = 1 ORDER BY TierLevel").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & Format(r(1), "0.0000") & ":" & If(IsDBNull(r(2)), "", Format(r(2), "0.0000")))))
+        frmRates.Close()
+
+        Dim frmDis As frmSetRatDis = OpenScreen(Of frmSetRatDis)(frmModule, "Management.RateDiscountSetup")
+        Dim grdDis = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmDis, "grdDiscountCode")
+        grdDis.Row = 0
+        grdDis.Columns(2).Text = ""
+        Assert.Equal({"Description is required!"}, Answering(Sub() grdDis.UpdateData()))
+        grdDis.Columns(2).Text = "Automobile club"
+        Assert.Empty(Answering(Sub() grdDis.UpdateData()))
+        Assert.Equal("Automobile club", Scalar("SELECT Description FROM DiscountCode WHERE DiscountCodeID = 1"))
+    End Sub
+
+    ''' <summary>
+    ''' Accounting codes and taxes: a new code with the code of another is refused, one with its own
+    ''' code kept with its ledger, side, category and description; the tax screen refuses a new tax
+    ''' rate that is no number and keeps the tax's name and the rate typed.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountingCodeAndTaxesAreCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (102, 'FB', 'Food', 1, 6, 1, 1, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetAccSet = OpenScreen(Of frmSetAccSet)(frmModule, "Management.AccountingCodeSetup")
+        Run(frm, "btnAddNew_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtAccountingCode").Text = "fb"
+        Assert.Equal({"Accounting code in use."}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtAccountingCode").Text = "BAR"
+        Find(Of TextBox)(frm, "txtDescription").Text = "Bar"
+        For Each t In {Tuple.Create("cboLedgerType", 0), Tuple.Create("cboDebit", 1), Tuple.Create("cboOverrideDesc", 0), Tuple.Create("cboAllowVoid", 1),
+                       Tuple.Create("cboAllowVoidSup", 1), Tuple.Create("cboSupervisorCodeOnly", 0), Tuple.Create("cbocodeActive", 1)}
+            Find(Of ComboBox)(frm, t.Item1).SelectedIndex = t.Item2
+        Next
+        Find(Of ComboBox)(frm, "cboPostingCat").SelectedValue = 1
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("Bar|False|True|1", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Description, GuestLedger, IsDebit, AcctTypeID FROM AccountingCode WHERE AcctCode = 'BAR'").Rows(0).ItemArray))
+
+        Dim frmTax As frmSetProTax = OpenScreen(Of frmSetProTax)(frmModule, "Management.PropertyTaxes")
+        Find(Of TextBox)(frmTax, "txtNewTaxPercent").Text = "8,5%"
+        Assert.Equal({"NEW REV. TAX % is not valid."}, Answering(Sub() Run(frmTax, "txtNewTaxPercent_Leave", frmTax, EventArgs.Empty)))
+        Find(Of TextBox)(frmTax, "txtNewTaxPercent").Text = "8.5"
+        Run(frmTax, "txtNewTaxPercent_Leave", frmTax, EventArgs.Empty)
+        Find(Of TextBox)(frmTax, "txtTaxName").Text = "VAT"
+        Run(frmTax, "txtTaxName_Leave", frmTax, EventArgs.Empty)
+        seen = Answering(Sub() frmTax.Close())
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("VAT|8.5", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT TaxName, EffectiveRevTaxInclusiveNewPercent FROM SystemParam").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal OrElse TypeOf o Is Double, CDec(o).ToString("0.##", Globalization.CultureInfo.InvariantCulture), CStr(o)))))
+    End Sub
+    ''' <summary>
+    ''' The interfaces list: the licensed interfaces (PBX, call accounting, cards, locks) stay off
+    ''' the list with the licence off; a reservation channel picked opens its set-up with no channel
+    ''' to set (they are licensed too); the text messages set-up keeps what is typed there.
+    ''' </summary>
+    <Fact>
+    Public Sub InterfacesListLeavesTheLicensedOnesOffAndOpensThePickedOne()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetInt = OpenScreen(Of frmSetInt)(frmModule, "Management.Interfaces")
+        Dim lv As ListView = Find(Of ListView)(frm, "lvDevices")
+        Dim sListed As String() = lv.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+        Assert.Equal("BW WebLink", sListed(0))
+        For Each sLicensed As String In {VM_App.sCA, VM_App.sICA, VM_App.sCC, VM_App.sPBX, VM_App.sVM, VM_App.sIRM, VM_App.sIC, VM_App.sR, VM_App.sEL, VM_App.sEM, VM_App.sMB}
+            Assert.DoesNotContain(sLicensed, sListed)
+        Next
+        ' A channel picked opens its set-up, which offers no channel to set while they are unlicensed.
+        lv.Items(0).Selected = True
+        Application.DoEvents()
+        Dim frmCR As frmSetIntAccCR = frmModule.MdiChildren.OfType(Of frmSetIntAccCR)().Single()
+        Assert.Equal(0, Find(Of ListBox)(frmCR, "lstAccType").Items.Count)
+        frmCR.Close()
+        ' The text messages set-up keeps the number and welcome text typed there.
+        For Each sText As String In {"+15550100", ""}
+            frm = OpenScreen(Of frmSetInt)(frmModule, "Management.Interfaces")
+            lv = Find(Of ListView)(frm, "lvDevices")
+            lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "SMS").Selected = True
+            Application.DoEvents()
+            Dim frmSMS As frmSetIntSMS = frmModule.MdiChildren.OfType(Of frmSetIntSMS)().Single()
+            If sText <> "" Then
+                Find(Of TextBox)(frmSMS, "txtPhoneNumber").Text = sText
+                Find(Of TextBox)(frmSMS, "txtWelcomeText").Text = "Welcome, @@FName@@!"
+            Else
+                Assert.Equal("+15550100|Welcome, @@FName@@!", Find(Of TextBox)(frmSMS, "txtPhoneNumber").Text & "|" & Find(Of TextBox)(frmSMS, "txtWelcomeText").Text)
+            End If
+            frmSMS.Close()
+        Next
+    End Sub
+    ''' <summary>
+    ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
+    ''' the one room a reservation holds; the statistics recap of those days lists them too.
+    ''' </summary>
+    <Fact>
+    Public Sub OccupancyForecastAndStatisticsListTheDaysBooked()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus) VALUES (1, '101', 1, 1), (2, '102', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'John')")
+        Dim dFrom As Date = Date.Today.AddDays(10)
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, RoomTypeID, RoomID, ResStatusID, ArrivalDate, DepartureDate, Adults) VALUES (10, 1, 1, 1, 3, '" & dFrom.ToString("yyyy-MM-dd") & "', '" & dFrom.AddDays(2).ToString("yyyy-MM-dd") & "', 2)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmAdmForOcc = OpenScreen(Of frmAdmForOcc)(frmModule, "Management.ForecastOccupancy")
+        Find(Of TextBox)(frm, "txtResArrival1").Text = dFrom.ToShortDateString()
+        Find(Of TextBox)(frm, "txtResArrival2").Text = dFrom.AddDays(2).ToShortDateString()
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbRefresh_Click", frm, EventArgs.Empty))
+        Dim dt As DataTable = CType(Field(frm, "m_dtStats"), DataTable)
+        Assert.Empty(seen)
+        ' The whole house by day: rooms occupied, arrivals, departures and occupancy.
+        Assert.Equal("1|1|0|50;1|0|0|50;0|0|1|0", String.Join(";", dt.Select("RoomType = 'ALL'", "ForecastDate").Select(Function(r) String.Join("|", r("RoomsOccupied"), r("Arrivals"), r("Departures"), r("OccPercent")))))
+
+        Dim frmSta As frmAdmRepSta = OpenScreen(Of frmAdmRepSta)(frmModule, "Management.ReportsStatistic")
+        Find(Of TextBox)(frmSta, "txtResArrival1").Text = dFrom.ToShortDateString()
+        Find(Of TextBox)(frmSta, "txtResArrival2").Text = dFrom.AddDays(2).ToShortDateString()
+        seen = Answering(Sub() Run(frmSta, "pbRefresh_Click", frmSta, EventArgs.Empty))
+        dt = CType(Field(frmSta, "m_dtStats"), DataTable)
+        Assert.Empty(seen)
+        Assert.Equal("1|50|2;1|50|2;0|0|0", String.Join(";", dt.Select("", "ForecastDate").Select(Function(r) String.Join("|", r("RoomsOccupied"), r("OccPercent"), r("Adults")))))
+    End Sub
+    ''' <summary>
+    ''' Letters: a new promotional letter without its body is refused, one with its body and title
+    ''' kept and offered in the promotional letters' list.
+    ''' </summary>
+    <Fact>
+    Public Sub PromotionalLetterNeedsItsBodyAndIsKept()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProLet = OpenScreen(Of frmSetProLet)(frmModule, "Management.PropertyLetters")
+        Run(frm, "rdoPromo_Click", frm, EventArgs.Empty)
+        Run(frm, "pbAddNew_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtLetterDesc").Text = "Spring offer"
+        Assert.Equal({"Please enter body of content for this letter"}, Answering(Sub() Run(frm, "pbAddNew_Click", frm, EventArgs.Empty)))
+        Find(Of Control)(frm, "txtBody").Text = "Stay three nights, pay two."
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbAddNew_Click", frm, EventArgs.Empty))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("PROMO|Stay three nights, pay two.", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Form, Text FROM FormText WHERE Description = 'Spring offer'").Rows(0).ItemArray))
+        Assert.Contains("Spring offer", Find(Of ComboBox)(frm, "cboPromo").Items.Cast(Of Object)().Select(Function(o) Find(Of ComboBox)(frm, "cboPromo").GetItemText(o)))
+    End Sub
+#End Region
+
+#Region "Rules"
+    ''' <summary>
+    ''' Rights: an employee given the sales and marketing area with its source function only is
+    ''' refused management at the main window and the travel agents inside sales and marketing, and
+    ''' gets sales and marketing and its sources.
+    ''' </summary>
+    <Fact>
+    Public Sub RightsOpenOnlyTheAreasAndFunctionsGiven()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, FirstName, LastName, StatusActive, Supervisor, LanguagePrefID) VALUES (7, 'CLERK', '', 'Sam', 'Clerk', 1, 0, 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES (7, 5, 42)")
+        SignIn(7)
+        Assert.Equal({"Access Denied"}, Answering(Sub() Run(mMain, "pbBtn6_Click", mMain, EventArgs.Empty)))
+        Assert.Empty(Application.OpenForms.OfType(Of frmManagement)())
+        Dim inModule As New List(Of String)
+        Dim seen As List(Of String) = Answering(Sub() Run(mMain, "pbBtn5_Click", mMain, EventArgs.Empty),
+                                               Sub(f)
+                                                   inModule.AddRange(Answering(Sub() Run(f, "pbTravel_Click", f, EventArgs.Empty)))
+                                                   inModule.AddRange(Answering(Sub() Run(f, "pbSource_Click", f, EventArgs.Empty)))
+                                                   inModule.AddRange(CType(f, Form).MdiChildren.Select(Function(c) c.GetType().Name))
+                                                   f.Close()
+                                               End Sub)
+        Assert.True(seen.SequenceEqual({"frmSalesMarket"}), String.Join(vbLf, seen))
+        Assert.Equal({"Access Denied", "frmBackground", "frmSAMSource"}, inModule)
+    End Sub
+
+    ''' <summary>
+    ''' The rate limits of the property (SystemParam) that the rate screens check a typed rate
+    ''' against: above the highest, below the lowest, changed from the rate before by more than the
+    ''' step allowed, and a limit of 0 not checked.
+    ''' </summary>
+    <Theory>
+    <InlineData(150, 0, 200, 50, 30, Management.enRateValidResult.enValid)>
+    <InlineData(250, 0, 200, 50, 30, Management.enRateValidResult.enGreaterThanLimit)>
+    <InlineData(40, 0, 200, 50, 30, Management.enRateValidResult.enLessThanLimit)>
+    <InlineData(150, 100, 200, 50, 30, Management.enRateValidResult.enChangeGreaterLimit)>
+    <InlineData(125, 100, 200, 50, 30, Management.enRateValidResult.enValid)>
+    <InlineData(900, 100, 0, 0, 0, Management.enRateValidResult.enValid)>
+    Public Sub RateLimitsRefuseRatesOutsideThemOrChangedTooMuch(ByVal decRate As Decimal, ByVal decPrev As Decimal, ByVal decMax As Decimal, ByVal decMin As Decimal, ByVal decDelta As Decimal, ByVal eResult As Management.enRateValidResult)
+        SQLServer.ExecSQL("UPDATE SystemParam SET FixedDiscountMax = " & decMax & ", FixedDiscountMin = " & decMin & ", FixedDiscountDelta = " & decDelta)
+        Management.ResetRateLimitParms()
+        Assert.Equal(eResult, Management.ValidateRateLimits(decRate, decPrev))
+    End Sub
+
+    ''' <summary>
+    ''' A ticket's balance: a voided burger leaves it, and a payment charged to a room leaves the
+    ''' room's folio the charge; voiding that payment voids the folio's charge with it and the
+    ''' balance is owed again.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketBalanceLeavesOutVoidsAndTheFolioSideOfARoomCharge()
+        SeedPos()
+        SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID) VALUES (55, 10)")
+        Dim frm As frmPOS_Home = OpenPos()
+        Dim iTicket As Integer = NewTicketWithBurgers(frm, 2)
+        Dim items = CType(Field(frm, "items"), List(Of [Shared].Contracts.Models.POS.POS_Item))
+        items(0).Selected = True
+        Run(frm, "btnVoid_Click", frm, EventArgs.Empty)
+        Assert.Equal("12.50", Find(Of TextBox)(frm, "txtTicketBalance").Text)
+        ' The room charge as the close ticket screen posts it: the payment on the ticket, the charge on the folio.
+        Dim oService As New [Shared].Services.POS.POS_Service(Nothing)
+        Dim payment As New [Shared].Contracts.Models.POS.POS_Item With {.TicketID = iTicket, .AcctCodeID = 203, .Description = "RC-Room Charge", .Reference = "#" & iTicket, .PostingAmount = -12.5D, .HouseAcctID = 1, .IsDirty = True}
+        oService.SaveItems(New List(Of [Shared].Contracts.Models.POS.POS_Item) From {payment})
+        oService.SaveItems(New List(Of [Shared].Contracts.Models.POS.POS_Item) From {New [Shared].Contracts.Models.POS.POS_Item With {.TicketID = iTicket, .AcctCodeID = 203, .Description = "RC-Room Charge", .Reference = "#" & iTicket, .PostingAmount = 12.5D, .ResSubFolioID = 55, .BillFromTransLogID = payment.CashTransLogID, .IsDirty = True}})
+        Assert.Equal(0D, oService.GetTicketBalance(iTicket))
+        Assert.Equal(12.5D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE ResSubFolioID = 55 AND ISNULL(Void, 0) = 0")))
+        Run(frm, "LoadTicketItems")
+        items = CType(Field(frm, "items"), List(Of [Shared].Contracts.Models.POS.POS_Item))
+        items.Single(Function(i) i.CashTransLogID = payment.CashTransLogID).Selected = True
+        Run(frm, "btnVoid_Click", frm, EventArgs.Empty)
+        Assert.Equal(12.5D, oService.GetTicketBalance(iTicket))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM CashieringTransLog WHERE ResSubFolioID = 55 AND ISNULL(Void, 0) = 0")))
     End Sub
 #End Region
 

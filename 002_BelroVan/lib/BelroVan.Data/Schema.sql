@@ -4561,7 +4561,7 @@ ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
 ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
-ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime datetime NULL;
+ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime nvarchar(20) NULL;
 INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
 INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
 ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
@@ -4682,7 +4682,7 @@ ALTER TABLE AccountingCode ADD COLUMN PlaceinHelp int NOT NULL DEFAULT 0;
 ALTER TABLE AccountingCode ADD COLUMN Quantity int NOT NULL DEFAULT 0;
 ALTER TABLE GuestHistory ADD COLUMN TelExt nvarchar(10) NULL;
 ALTER TABLE GuestHistory ADD COLUMN FaxExt nvarchar(10) NULL;
-ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL;
+ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL DEFAULT 0;
 ALTER TABLE GuestHistory ADD COLUMN DoNotMail bit NOT NULL DEFAULT 0;
 INSERT INTO TouristTaxGeneralInfo (TouristTaxGeneralInfoID) VALUES (1);
 -- The security screen's columns of an employee (Tables.SecEmployee with option 1 gives their order): the password shown
@@ -4778,6 +4778,33 @@ ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
 -- Whether a point of sale location may have more than one open ticket (the set-up's locations grid).
 ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;
+-- The report paper sizes the parameters screen offers (SystemParam.PaperSizeID, 1 at first; the program names none: these
+-- are the usual ones). Without them its list is empty and closing the screen writes no size.
+INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
+-- A COM port's number and the interface it serves (the interfaces' set-up screens tag the port they pick with their name).
+ALTER TABLE DevicePortAssignment ADD COLUMN PortNum int NULL;
+ALTER TABLE DevicePortAssignment ADD COLUMN Description nvarchar(50) NULL;
+-- A central reservation channel's room allocations and its room type codes mapped to the property's (the channel set-up
+-- screen's two grids; AcntType is the channel's DEVID), and the defaults its reservations are booked with.
+CREATE TABLE IF NOT EXISTS DeviceInterface_CR_LUTa (
+    LUTaID INTEGER PRIMARY KEY,
+    AcntType int NOT NULL,
+    vmRoomTypeID int NULL,
+    allocation int NULL
+);
+CREATE TABLE IF NOT EXISTS DeviceInterface_CR_LUTt (
+    LUTtID INTEGER PRIMARY KEY,
+    AcntType int NOT NULL,
+    RoomType nvarchar(20) NULL,
+    RoomQual nvarchar(20) NULL,
+    vmRoomTypeID int NULL
+);
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN market_segment int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN referal_method int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN room_type int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN def_city_ledger int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN reason_code int NULL;
+ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN pay_ta bit NOT NULL DEFAULT 0;
 
 -- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
 -- there from the ledger and type), a code posted with a quantity and one posted on its own.

@@ -130,13 +130,11 @@ Partial Public Module CreditCard
         StoreCard
         SecurityDeposit
         PreAuth
-        Pay
         CheckIn
         ChargeBack
         CCSwipeForm
         CCHouseTransFER
         CCAuth
-        AuthOnly
         AddCreditCharge
         AddCCPreAuth
         AddCC
@@ -162,6 +160,10 @@ Partial Public Module CreditCard
         Adjust
         ' The folio's card payment (its caller marks it "4 CHARGE") is a charge.
         CCChargeNoDepDiff = Charge
+        ' The point of sale opens the card screen to authorise a ticket (AuthOnly) and to pay one (Pay), which the card screen
+        ' carries out as its Authorize and Charge.
+        AuthOnly = Authorize
+        Pay = Charge
     End Enum
 
     ''' <summary>How an amount is asked of the processor.</summary>
@@ -192,8 +194,9 @@ Partial Public Module CreditCard
         Auth
         Advice
         Accept
-        ' The card screens name a first charge, a further charge, a charge taken back and a credit
-        ' by the request they send: an authorization, an incremental, a reversal and a credit.
+        ' The card screens set a request by what the amount does to the card's hold (frmFroCC: InitialCharge, SubsequentCharge,
+        ' PartialRefund, PartialCredit; frmFroCC_EMV: Sale, AdditionalCharge, ChargeReversal) and send it by the processor's
+        ' request (Authorization, Incremental, Reversal, Credit): the same requests under two names.
         InitialCharge = Authorization
         Sale = Authorization
         SubsequentCharge = Incremental
@@ -216,9 +219,11 @@ Partial Public Module CreditCard
         DISC = 3
         AMEX = 4
         RIU = 5
-        NotACard = 6
         Cash = 7
         PaymentType = 8
+        ''' <summary>No particular kind: the point of sale's ticket authorisation asks for it, and the card screen takes
+        ''' any card for it, as for PaymentType.</summary>
+        NotACard = PaymentType
         PrimaryTerminal = DISC
     End Enum
 
