@@ -4823,8 +4823,6 @@ ALTER TABLE GroupAllocation ADD COLUMN DepositPaid decimal(19,4) NULL;
 ALTER TABLE TW_GroupInfo ADD COLUMN RatePlanCode nvarchar(20) NULL;
 ALTER TABLE TW_GroupInfo ADD COLUMN GroupOnlineURL nvarchar(500) NULL;
 
--- The paper sizes the parameters screen lists (SystemParam.PaperSizeID, 1 at first): without them it saves no size and is refused.
-INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
 
 -- What the first commit's SQL reads and no block held (found running the screens): a confirmation preference's code (the
 -- folio is e-mailed at check-out when it is 'E'), a reservation whose prepaid CRS payment must be refunded by hand (the
