@@ -236,7 +236,6 @@ Public Class frmHSKP_SetTimAll
             Else
                 ' No saved record exists for this room type, so a new row is added.
                 dtNewRow = m_dtTimeAllotUpdate.NewRow()
-                dtNewRow.Item("") = ""
                 dtNewRow.Item("RoomTypeID") = m_grdRoomType_RoomTypeID
                 dtNewRow.Item("MinForStayOver") = m_grdRoomType_MinMake
                 dtNewRow.Item("MinForCO") = m_grdRoomType_MinChange

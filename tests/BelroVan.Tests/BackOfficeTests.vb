@@ -419,4 +419,93 @@ Public Class BackOfficeTests
 
 #End Region
 
+#Region "Housekeeping and maintenance"
+
+    ''' <summary>Two room types and four rooms (101 clean, 102 dirty, 201 clean, 202 dirty).</summary>
+    Private Shared Sub AddRooms()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, SortOrder, Active) VALUES (1, 'KING', 'King', 1, 1, 1), (2, 'QQ', 'Two Queens', 1, 2, 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus, OutOfService, SortOrder) VALUES (1, '101', 1, 1, 0, 1), (2, '102', 1, 2, 0, 2), (3, '201', 2, 1, 0, 3), (4, '202', 2, 2, 0, 4)")
+    End Sub
+
+    Private Shared Function Statuses() As String
+        Return String.Join(" ", SQLServer.ExecSQLReturnDT("SELECT RoomNumber, HskpStatus FROM Room ORDER BY RoomNumber", "Room").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "=" & r(1)))
+    End Function
+
+    ''' <summary>
+    ''' On the room status screen a double click on a clean room makes it dirty; declining to set
+    ''' every room clean and inspected changes nothing; the dirty rooms are then made clean. Each
+    ''' change is kept in the room's status history.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomStatusesChangeOnTheRoomStatusScreen()
+        AddRooms()
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_RooSta_B_Click_1")
+        Dim frm As frmHSKP_RooSta = Screen(Of frmHSKP_RooSta)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRooSta")
+        Dim cell = (From r In Enumerable.Range(0, grd.Rows.Count) From c In Enumerable.Range(0, grd.Cols.Count) Where CStr(grd(r, c) & "") = "101" Select New With {r, c}).First()
+        grd.Select(cell.r, cell.c)
+        Click(frm, "grdRooSta_DoubleClick")
+        Assert.Equal("101=2 102=2 201=1 202=2", Statuses())
+
+        mAnswers.Enqueue("No")
+        Click(frm, "btnClnIns_Click")
+        Assert.Equal("101=2 102=2 201=1 202=2", Statuses())
+        mAnswers.Enqueue("Yes")
+        Click(frm, "btnClean_Click")
+
+        Assert.Equal("101=1 102=1 201=1 202=1", Statuses())
+        Assert.Equal({"Set ALL rooms to 'CLEAN & INSPECTED'?", "Set 'ON CHANGE' rooms to 'CLEAN'?"}, mMessages)
+        Assert.Equal(4, CInt(Value("SELECT COUNT(*) FROM RoomStatusHistory")))
+    End Sub
+
+    ''' <summary>
+    ''' A work order is opened for room 102 and assigned to a maintenance employee (one without an
+    ''' item is refused); the room is out of order while it is open. It is then completed.
+    ''' </summary>
+    <Fact>
+    Public Sub WorkOrdersAreOpenedAssignedAndCompleted()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, DeptID, StatusActive) VALUES (5, 'FIX', 'Fred', 'Fixer', 5, 1)")
+        SQLServer.ExecSQL("INSERT INTO MaintItem (MaintItemID, Description) VALUES (1, 'Leaking faucet')")
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Dim frm As frmManWorOrd = Screen(Of frmManWorOrd)(home)
+
+        Pick(frm, "cboRooms", "102")
+        Type(frm, "txtOutOfServiceDate", dDay.ToShortDateString())
+        Type(frm, "txtBackInServiceDate", dDay.AddDays(2).ToShortDateString())
+        Pick(frm, "cboAssignedTo", "5 - Fixer")
+        Type(frm, "txtWorkOrderDetail", "Drips all night")
+        Click(frm, "pbSaveWO_Click")
+        Pick(frm, "cboMaintItem", "Leaking faucet")
+        Click(frm, "pbSaveWO_Click")
+
+        Assert.Equal({"Maintenance item can not be blank."}, mMessages)
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT W.RoomID, W.AssignedToID, W.MaintItemID, W.WorkOrderDetail, W.CompletedDate FROM MaintWorkOrder W", "WO")
+        Assert.Equal("2|5|1|Drips all night|", String.Join("|", dt.Rows(0).ItemArray))
+        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM MaintRoomBlock WHERE RoomID = 2")))
+
+        Click(home, "pbWOSearch_Click")
+        Dim search As frmManWorSea = Screen(Of frmManWorSea)(home)
+        Click(search, "pbRefresh_Click")
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(search, "grdWorkSearchOrders")
+        Assert.Equal("102", CStr(grd(1, 1)))
+        grd.Select(1, 1)
+        Click(search, "grdWorkSearchOrders_DoubleClick")
+        frm = Screen(Of frmManWorOrd)(home)
+        Assert.Equal("Drips all night", Find(Of TextBox)(frm, "txtWorkOrderDetail").Text)
+        Click(frm, "pbCompleteWO_Click")
+        Pick(frm, "cboCompletedBy", "5 - Fixer")
+        Type(frm, "txtLaborCost", "40")
+        Click(frm, "pbSaveWO_Click")
+
+        dt = SQLServer.ExecSQLReturnDT("SELECT CompletedDate, LaborCost FROM MaintWorkOrder", "WO")
+        Assert.False(IsDBNull(dt.Rows(0)(0)))
+        Assert.Equal(40D, CDec(dt.Rows(0)(1)))
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM MaintRoomBlock WHERE RoomID = 2")))
+    End Sub
+
+#End Region
+
 End Class

@@ -4408,7 +4408,7 @@ ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 -- times the percentage when either changes; a housekeeping supply item's description and cost; the date an invoice
 -- was posted (printed); the kinds of travel agents the agent screen offers (its in-house, no-commission, indirect and
 -- regular agents) and an agent's language and phone types; the kinds of telephone numbers the account, agent and owner
--- screens offer (the first number's kind 0 and the second's 1 when nothing is chosen).
+-- screens offer (the first number's kind 0 and the second's 1 when nothing is chosen); the owner of a work order's room.
 ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
 ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
 ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
@@ -4460,6 +4460,7 @@ ALTER TABLE TravelAgent ADD COLUMN LanguageID int NULL;
 ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
 ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
 INSERT INTO PhoneType (PhoneTypeID, PhoneTypeDesc) VALUES (0, 'PHONE'), (1, 'FAX'), (2, 'MOBILE');
+ALTER TABLE MaintWorkOrder ADD COLUMN OwnerID int NULL;
 
 -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
 -- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
