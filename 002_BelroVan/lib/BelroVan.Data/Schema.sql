@@ -512,7 +512,7 @@ CREATE TABLE GuestHistory (
     Fax nvarchar(30) NULL,
     Email nvarchar(100) NULL,
     EMailOptIn bit NULL,
-    AllowNotification bit NULL,
+    AllowNotification bit NOT NULL DEFAULT 0,
     BWOptIn bit NULL,
     PartnerOptIn bit NULL,
     BirthDay datetime NULL,
@@ -525,7 +525,7 @@ CREATE TABLE GuestHistory (
     GuestIncentiveEffDate datetime NULL,
     FranchiseMemberCode nvarchar(30) NULL,
     GCCITier nvarchar(20) NULL,
-    LORDATIX_PromotionID int NULL,
+    LORDATIX_PromotionID int NOT NULL DEFAULT 0,
     PaymentMethodID int NULL,
     AccountNumber nvarchar(255) NULL,
     ExpirationDate nvarchar(10) NULL,
@@ -4501,7 +4501,8 @@ ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 -- commission line under the name the commission screen writes (CommPercentage), its commission kept as the room revenue
 -- times the percentage when either changes; a housekeeping supply item's description and cost; the date an invoice
 -- was posted (printed); the kinds of travel agents the agent screen offers (its in-house, no-commission, indirect and
--- regular agents) and an agent's language and phone types.
+-- regular agents) and an agent's language and phone types; the kinds of telephone numbers the account, agent and owner
+-- screens offer (the first number's kind 0 and the second's 1 when nothing is chosen).
 ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
 ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
 ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
@@ -4537,6 +4538,7 @@ INSERT INTO TravelAgentType (TravelAgentTypeID, Description) VALUES (1, 'IN-HOUS
 ALTER TABLE TravelAgent ADD COLUMN LanguageID int NULL;
 ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
 ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
+INSERT INTO PhoneType (PhoneTypeID, PhoneTypeDesc) VALUES (0, 'PHONE'), (1, 'FAX'), (2, 'MOBILE');
 
 
 -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
@@ -4776,9 +4778,6 @@ ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
 -- Whether a point of sale location may have more than one open ticket (the set-up's locations grid).
 ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;
--- The report paper sizes the parameters screen offers (SystemParam.PaperSizeID, 1 at first; the program names none: these
--- are the usual ones). Without them its list is empty and closing the screen writes no size.
-INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
 -- A COM port's number and the interface it serves (the interfaces' set-up screens tag the port they pick with their name).
 ALTER TABLE DevicePortAssignment ADD COLUMN PortNum int NULL;
 ALTER TABLE DevicePortAssignment ADD COLUMN Description nvarchar(50) NULL;
@@ -4812,3 +4811,14 @@ INSERT INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, '
 INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '24 Hours'), (2, '48 Hours'), (3, '72 Hours');
 -- A new group's allocation drops the days before its arrival (drop code 0) that the parameters screen sets, none at first.
 UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
+-- A group's guest history row (GroupHistory 1) keeps the group's name (the advance deposit screen lists the groups by it)
+-- and its tax status.
+ALTER TABLE GuestHistory ADD COLUMN GroupName nvarchar(50) NULL;
+-- The group's custom confirmation letter and deposit paid, and its TwoWay rate plan code and online booking address.
+ALTER TABLE GroupAllocation ADD COLUMN ConfLetter int NULL;
+ALTER TABLE GroupAllocation ADD COLUMN DepositPaid decimal(19,4) NULL;
+ALTER TABLE TW_GroupInfo ADD COLUMN RatePlanCode nvarchar(20) NULL;
+ALTER TABLE TW_GroupInfo ADD COLUMN GroupOnlineURL nvarchar(500) NULL;
+
+-- The paper sizes the parameters screen lists (SystemParam.PaperSizeID, 1 at first): without them it saves no size and is refused.
+INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
