@@ -337,7 +337,13 @@ Public NotInheritable Class RevMan
         Return Management.ReadDT("SELECT c.*, d.RackRate FROM [RevMgmtCompetitorRates] c LEFT JOIN [RevMng_Data] d ON CONVERT(date, d.ProjectedDate) = CONVERT(date, c.RateDate) AND CONVERT(date, d.ReportDate) = CONVERT(date, c.ReportDate) " &
                                  "WHERE CONVERT(date, c.ReportDate) = @Report AND CONVERT(date, c.RateDate) >= @Start AND c.RateIndex = @Rate AND " & DaysOfWeek("c.RateDate", sDays) &
                                  " ORDER BY c.RateDate, c.HotelID", "RevMgmtCompetitorRates",
-                                 P("@Report", Day(CDate(sReportDate))), P("@Start", Day(CDate(sStartDate))), P("@Rate", iRate))
+                                 P("@Report", DayOrNull(sReportDate)), P("@Start", DayOrNull(sStartDate)), P("@Rate", iRate))
+    End Function
+
+    ''' <summary>The day of a date's text; NULL (matching no day) before the first report, when the report date list is empty.</summary>
+    Private Shared Function DayOrNull(ByVal sDate As String) As Object
+        If Not IsDate(sDate) Then Return DBNull.Value
+        Return Day(CDate(sDate))
     End Function
 
     ''' <summary>The revenue analysis of the days from dStart to dEnd (latest report).</summary>
