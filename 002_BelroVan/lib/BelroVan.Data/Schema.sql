@@ -4779,9 +4779,6 @@ ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
 ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
 -- Whether a point of sale location may have more than one open ticket (the set-up's locations grid).
 ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;
--- The report paper sizes the parameters screen offers (SystemParam.PaperSizeID, 1 at first; the program names none: these
--- are the usual ones). Without them its list is empty and closing the screen writes no size.
-INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
 -- A COM port's number and the interface it serves (the interfaces' set-up screens tag the port they pick with their name).
 ALTER TABLE DevicePortAssignment ADD COLUMN PortNum int NULL;
 ALTER TABLE DevicePortAssignment ADD COLUMN Description nvarchar(50) NULL;
