@@ -4056,6 +4056,9 @@ CREATE TABLE IF NOT EXISTS AcctCreditCardType (CreditCardTypeID INTEGER PRIMARY 
 CREATE TABLE IF NOT EXISTS AutoPostType (AutoPostTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS CrystalFormat (FormatID INTEGER PRIMARY KEY, FormatDesc nvarchar(30) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS PaperSize (PaperSizeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+-- The report paper sizes the parameters screen offers (SystemParam.PaperSizeID, 1 at first; the program names none: these
+-- are the usual ones). Without them its list is empty and closing the screen writes no size.
+INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
 CREATE TABLE IF NOT EXISTS SMSDomains (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS LORDATIX_Partners (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
 CREATE TABLE IF NOT EXISTS Italy_Province (ProvinceCode nvarchar(2) PRIMARY KEY);
