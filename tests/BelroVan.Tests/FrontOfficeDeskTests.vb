@@ -1,0 +1,349 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' The front office desk's jobs from its home form, as the main window opens it for ADMIN on a new
+''' database: reservations, check-in and the room rack, cashiering and the PBX.
+''' </summary>
+<Collection("Database")>
+Public Class FrontOfficeDeskTests
+    Implements IDisposable
+
+    Private ReadOnly mFolder As String
+    Private ReadOnly mMessages As New List(Of String)
+    ''' <summary>The buttons to press on the next message boxes, in turn (the first button once they run out).</summary>
+    Private ReadOnly mAnswers As New Queue(Of String)
+    Private ReadOnly mTimer As New Timer With {.Interval = 100}
+    ''' <summary>What is done on a dialog of the program's own when it shows (by its class name).</summary>
+    Private ReadOnly mHandled As New HashSet(Of Form)
+    Private ReadOnly mDialogs As New Dictionary(Of String, Action(Of Form))
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvfod" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmFrontOffice).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        ' Main's first step: the controls run as in the program, not in a designer.
+        BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = False
+        SQLServer.Init(0, "")
+        VM_Date.VM_InitDates()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, SortOrder) VALUES (1, 'KING', 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, DiscountType, DiscountPercentage) VALUES (1, 'RACK', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment) VALUES (1, 'LEIS')")
+        SQLServer.ExecSQL("INSERT INTO SalesReferralCode (ReferralCodeID, ReferralCode) VALUES (1, 'WEB')")
+        SQLServer.ExecSQL("INSERT INTO SalesReasonForStay (ReasonCodeID, ReasonCode) VALUES (1, 'VAC')")
+        ' The rate plan's nightly rates, as the rate set-up keeps them, for the coming weeks.
+        Dim dToday As Date = Business.Utility.AccountingTimeStamp().Date
+        For i As Integer = -2 To 40
+            SQLServer.ExecSQL("INSERT INTO RoomRate (RoomTypeID, RateDate, TierLevel, Rate) VALUES (1, '" & dToday.AddDays(i).ToString("yyyy-MM-dd") & "', 1, 100)")
+        Next
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID, IsDebit, GuestLedger, TaxableTypeID, Active) VALUES " &
+                          "(102, 'FB', 'Food', 1, 6, NULL, 1, 1, 0, 1), (201, 'CA', 'Cash', 2, NULL, 12, 0, 1, 0, 1)")
+        SQLServer.ExecSQL("UPDATE AccountingCode SET SalesTaxID = 0")
+        Using frm As New frmMain
+            frm.GetType().GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
+        End Using
+        AddHandler mTimer.Tick, Sub()
+                                    Try
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToList()
+                                        mMessages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                        Dim sAnswer As String = If(mAnswers.Count > 0, mAnswers.Dequeue(), Nothing)
+                                        Dim btns = f.Controls.OfType(Of Button)()
+                                        Dim btn As Button = If(sAnswer Is Nothing, Nothing, btns.FirstOrDefault(Function(b) b.Text.Replace("&", "") = sAnswer))
+                                        If btn Is Nothing Then btn = btns.First()
+                                        btn.PerformClick()
+                                    Next
+                                    ' The print dialog (no default printer here) is answered OK: the report goes to the stand-in's printer folder.
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().FullName.Contains("CommonDialog") AndAlso x.Text = "Print").ToList()
+                                        AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                    Next
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal AndAlso mDialogs.ContainsKey(x.GetType().Name)).ToList()
+                                        If Not mHandled.Add(f) Then Continue For
+                                        Dim a As Action(Of Form) = mDialogs(f.GetType().Name)
+                                        ' Run after this tick, so that the message boxes it raises are answered in turn.
+                                        f.BeginInvoke(New Action(Sub() a(f)))
+                                    Next
+                                    Catch ex As Exception
+                                        mMessages.Add("(answering failed: " & ex.Message & ")")
+                                    End Try
+                                End Sub
+        mTimer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mTimer.Stop()
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+    Private Shared Function Invoke(ByVal o As Object, ByVal sMember As String, ByVal ParamArray oArgs() As Object) As Object
+        Return o.GetType().GetMethod(sMember, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, oArgs)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Control, ByVal sName As String) As T
+        Return CType(frm.Controls.Find(sName, True).First(), T)
+    End Function
+
+    ''' <summary>A control of a form by its member name (designers that set no Name).</summary>
+    Private Shared Function Member(Of T)(ByVal o As Object, ByVal sName As String) As T
+        Dim p As PropertyInfo = o.GetType().GetProperty(sName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        If p IsNot Nothing Then Return CType(p.GetValue(o), T)
+        Return CType(o.GetType().GetField(sName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(o), T)
+    End Function
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    Private Shared Sub Click(ByVal fo As frmFrontOffice, ByVal sHandler As String)
+        Invoke(fo, sHandler, fo, EventArgs.Empty)
+    End Sub
+
+    Private Shared Function OpenFrontOffice() As frmFrontOffice
+        Dim fo As New frmFrontOffice
+        Find(Of Label)(fo, "lblUser").Text = VM_EmpLogIn.EmpLogIn
+        fo.Show()
+        Return fo
+    End Function
+
+    ''' <summary>Types a new reservation's guest and stay into the reservation screen.</summary>
+    Private Shared Sub TypeReservation(ByVal res As frmFroRes, ByVal sLast As String, ByVal sFirst As String, ByVal dArrival As Date, ByVal iNights As Integer)
+        Find(Of TextBox)(res, "txtLName").Text = sLast
+        Find(Of TextBox)(res, "txtFName").Text = sFirst
+        Find(Of TextBox)(res, "txtArrival").Text = dArrival.ToShortDateString()
+        Find(Of TextBox)(res, "txtDeparture").Text = dArrival.AddDays(iNights).ToShortDateString()
+        Find(Of ComboBox)(res, "cboRoomType").SelectedValue = 1
+        Find(Of ComboBox)(res, "cboDCodeWk").SelectedValue = 1
+        Find(Of ComboBox)(res, "cboRateType").SelectedValue = 1
+        Find(Of ComboBox)(res, "cboMarket").SelectedValue = 1
+        Find(Of ComboBox)(res, "cboReferral").SelectedValue = 1
+        Find(Of ComboBox)(res, "cboReason").SelectedValue = 1
+    End Sub
+
+    Private Shared Function Scalar(ByVal sSQL As String) As Object
+        Return SQLServer.ExecSQLReturnDT(sSQL).Rows(0)(0)
+    End Function
+
+    Private Shared Function Printed(ByVal sReport As String) As String()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "printer", "default")
+        If Not Directory.Exists(sDir) Then Return New String() {}
+        Return Directory.GetFiles(sDir, "*-" & sReport & ".txt")
+    End Function
+
+    ''' <summary>Opens an entry of a tab of the home form, as its menu does.</summary>
+    Private Shared Function Open(ByVal fo As frmFrontOffice, ByVal sTab As String, ByVal sEntry As String) As Form
+        Click(fo, sTab)
+        Invoke(fo, "ScreenSettings", [Enum].Parse(GetType(frmFrontOffice).Assembly.GetType("BelroVan.modMain+FrontOffice"), sEntry))
+        Return fo.ActiveMdiChild
+    End Function
+
+    ''' <summary>A walk-in: a new reservation arriving today for two nights, saved, given room iRoomID and checked in.</summary>
+    Private Function WalkIn(ByVal fo As frmFrontOffice, ByVal sLast As String, ByVal iRoomID As Integer) As frmFroRes
+        Click(fo, "btnRes_Click")
+        Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+        TypeReservation(res, sLast, "Wendy", Business.Utility.AccountingTimeStamp().Date, 2)
+        res.pbSave_Click(res, EventArgs.Empty)
+        Dim cbo As ComboBox = Find(Of ComboBox)(res, "cboRoomCheckedIn")
+        cbo.Focus()
+        cbo.SelectedValue = iRoomID
+        Invoke(res, "cboRoomCheckedIn_SelectionChangeCommitted", cbo, EventArgs.Empty)
+        mDialogs("frmFroResCheckIn") = Sub(f) Member(Of Button)(f, "cmdOK").PerformClick()
+        Click(fo, "btnResCheckIn_Click")
+        Return res
+    End Function
+
+    ''' <summary>The cashiering screen with the folios of the guest in room sRoom (typed, Enter).</summary>
+    Private Shared Function CashieringOf(ByVal fo As frmFrontOffice, ByVal sRoom As String) As Form
+        Dim cas As Form = Open(fo, "ResCas_Click", "Cashiering")
+        Dim sub1 As Control = cas.Controls.Find("SubFolio1", True).First()
+        Member(Of TextBox)(sub1, "txtKey").Text = sRoom
+        Invoke(sub1, "Key_KeyDown", sub1, New KeyEventArgs(Keys.Enter))
+        Return cas
+    End Function
+
+    ''' <summary>Posts an amount with an account code on the folio detail screen, as its new-posting inputs take it.</summary>
+    Private Shared Sub Post(ByVal det As Form, ByVal iAcctCodeID As Integer, ByVal decAmount As Decimal)
+        Invoke(det, "btnCancel_Click", det, EventArgs.Empty)
+        Dim acct As ComboBox = Find(Of ComboBox)(det, "cboAcctCode")
+        acct.SelectedValue = iAcctCodeID
+        Invoke(det, "cboAcctCode_SelectionChangeCommitted", acct, EventArgs.Empty)
+        Find(Of Control)(det, "txtAmount").Text = decAmount.ToString("0.00")
+        Invoke(det, "btnSave_Click", det, EventArgs.Empty)
+    End Sub
+
+    Private Shared Function Balance() As Decimal
+        Return CDec(Scalar("SELECT ISNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE Void = 0"))
+    End Function
+
+    <Fact>
+    Public Sub ReservationIsMadeFoundChangedAndCancelled()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+            ' A departure before the arrival is refused when the clerk leaves the field.
+            TypeReservation(res, "Lee", "Ann", dArrival, 2)
+            Dim txtDeparture As TextBox = Find(Of TextBox)(res, "txtDeparture")
+            txtDeparture.Focus()
+            txtDeparture.Text = dArrival.AddDays(-1).ToShortDateString()
+            Find(Of TextBox)(res, "txtGuestID").Focus()
+            Assert.Equal({"Departure Date must be greater than the Arrival Date."}, mMessages)
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Reservation")))
+            mMessages.Clear()
+            txtDeparture.Text = dArrival.AddDays(2).ToShortDateString()
+            res.pbSave_Click(res, EventArgs.Empty)
+            Click(fo, "btnRes_Click")
+            res = CType(fo.ActiveMdiChild, frmFroRes)
+            TypeReservation(res, "Kim", "Bo", dArrival.AddDays(1), 3)
+            res.pbSave_Click(res, EventArgs.Empty)
+            Assert.Empty(mMessages)
+            Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM Reservation WHERE ResStatusID = 4")))
+
+            ' Found by the guest's name, and shown on the reservation screen.
+            Click(fo, "btnResSea_Click")
+            Dim sea As Form = fo.ActiveMdiChild
+            Find(Of TextBox)(sea, "txtSearch").Text = "Lee"
+            Invoke(sea, "btnSearch_Click", sea, EventArgs.Empty)
+            Assert.Equal(1, Find(Of DataGridView)(sea, "grdSearch").Rows.Count)
+            Invoke(sea, "grdSearch_CellDoubleClick", sea, New DataGridViewCellEventArgs(0, 0))
+            res = CType(fo.ActiveMdiChild, frmFroRes)
+            Assert.Equal("Lee", Find(Of TextBox)(res, "txtLName").Text)
+            Dim iResID As Integer = CInt(Scalar("SELECT ResID FROM Reservation R JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID WHERE G.LastName = 'Lee'"))
+
+            ' Changed: two nights more, with their rates.
+            Find(Of TextBox)(res, "txtDeparture").Text = dArrival.AddDays(4).ToShortDateString()
+            res.pbSave_Click(res, EventArgs.Empty)
+            Assert.Equal(dArrival.AddDays(4), CDate(Scalar("SELECT DepartureDate FROM Reservation WHERE ResID = " & iResID)).Date)
+            Assert.Equal(4, Business.Reservation.GetResRateTierLevels(iResID).Rows.Count)
+
+            ' Its confirmation letter prints.
+            Dim iLetters As Integer = Printed("FroRegConfirmLetter").Length
+            Click(fo, "btnResConfLetter_Click")
+            Assert.Equal(iLetters + 1, Printed("FroRegConfirmLetter").Length)
+
+            ' Cancelled with a reason; the other stays booked.
+            mDialogs("frmCancelReason") = Sub(f)
+                                              Find(Of TextBox)(f, "txtEntry").Text = "Plans changed"
+                                              Find(Of Button)(f, "cmdOK").PerformClick()
+                                          End Sub
+            Click(fo, "btnResCanRes_Click")
+            Assert.Contains("Cancel Confirmation Number is: " & Business.Reservation.ReverseRes(iResID), mMessages)
+            Assert.Equal(5, CInt(Scalar("SELECT ResStatusID FROM Reservation WHERE ResID = " & iResID)))
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Reservation WHERE ResStatusID = 4")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReservationOfTwoRoomsIsBookedAsOneRowARoom()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(2)
+            TypeReservation(res, "Multi", "Mo", dArrival, 2)
+            Find(Of TextBox)(res, "txtNoRoomResvd").Text = "2"
+            res.pbSave_Click(res, EventArgs.Empty)
+            Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT ResID, MultiRoomResID FROM Reservation WHERE MultiRoomRes = 1 ORDER BY ResID")
+            Assert.Equal(2, dt.Rows.Count)
+            Assert.Equal(dt.Rows(0)("ResID"), dt.Rows(1)("MultiRoomResID"))
+            ' The two rooms of the type are taken on those nights.
+            Assert.Equal(0, Business.Reservation.GetNumRoomsAvail(dArrival, dArrival.AddDays(2), 1, 0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WaitListTakesARequestOnlyWithTheGuestsName()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim wai As Form = Open(fo, "ResRes_Click", "WaitList")
+            mDialogs("frmFroResResWaiList") = Sub(f)
+                                                  Find(Of TextBox)(f, "txtFName").Text = "Pat"
+                                                  Find(Of ComboBox)(f, "cboRoomType").SelectedValue = 1
+                                                  Invoke(f, "cmdOK_Click", f, EventArgs.Empty)
+                                                  Find(Of TextBox)(f, "txtLName").Text = "Wait"
+                                                  Invoke(f, "cmdOK_Click", f, EventArgs.Empty)
+                                              End Sub
+            Click(fo, "cmdAddWai_Click")
+            Assert.Equal({"Please enter the guest's last name."}, mMessages)
+            Assert.Equal("Wait", Scalar("SELECT GuestLName FROM ResWaitList"))
+            Assert.Equal(1, CType(CType(Find(Of Control)(wai, "grdWaitList"), Object).DataSource, DataView).Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WalkInIsCheckedInToItsRoomWithItsCardPrintedAndTakesAWakeUpCall()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim iCards As Integer = Printed("FroRegCard").Length
+            WalkIn(fo, "Walk", 1)
+            Assert.Empty(mMessages)
+            Assert.Equal(1, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
+            Assert.Equal(1, CInt(Scalar("SELECT RoomID FROM ReservationSubFolio")))
+            Assert.Equal(iCards + 1, Printed("FroRegCard").Length)
+
+            ' The room rack shows the room with its type.
+            Dim rack As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(Open(fo, "ResRoo_Click", "RoomRack"), "grdSummary")
+            Assert.Equal("101", rack.GetDataDisplay(1, 0))
+            Assert.Equal("KING", rack.GetDataDisplay(1, 2))
+
+            ' PBX: a wake-up call for the guest in room 101.
+            Dim pbx As Form = Open(fo, "ResPBX_Click", "PBX")
+            Dim room As ComboBox = Find(Of ComboBox)(pbx, "cboRoom")
+            room.SelectedValue = 1
+            Invoke(pbx, "cboRoom_SelectionChangeCommitted", room, EventArgs.Empty)
+            Find(Of DateTimePicker)(pbx, "dtWakeUpTime").Value = Date.Today.AddHours(6.5)
+            mAnswers.Enqueue("Yes")
+            Invoke(pbx, "pbAddNew_Click", pbx, EventArgs.Empty)
+            Assert.Equal(1, CInt(Scalar("SELECT RoomID FROM PBXWakeupCalls")))
+            Assert.Equal("06:30", CDate(Scalar("SELECT WakeUpDate FROM PBXWakeupCalls")).ToString("HH:mm"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CashieringPostsPaysAdjustsPrintsAndChecksOutOnlyAtZero()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walk", 1)
+            CashieringOf(fo, "101")
+            Dim sub1 As Control = fo.ActiveMdiChild.Controls.Find("SubFolio1", True).First()
+            Invoke(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
+            Dim det As Form = fo.ActiveMdiChild
+            Assert.Equal("frmFroCasDet", det.Name)
+            mDialogs("frmFroChange") = Sub(f) Member(Of Button)(f, "btnOK").PerformClick()
+            Post(det, 102, 45.5D)
+            Post(det, 201, 20D)
+            Assert.Equal(25.5D, Balance())
+
+            ' The charge adjusted to 40.50: the difference is posted against it.
+            mDialogs("frmCancelReason") = Sub(f)
+                                              Find(Of TextBox)(f, "txtEntry").Text = "Wrong amount"
+                                              Find(Of Button)(f, "cmdOK").PerformClick()
+                                          End Sub
+            Dim grd As Object = Find(Of Control)(det, "grdCharges")
+            grd.Row = 1
+            grd.Row = 0
+            Find(Of Control)(det, "txtOverride").Text = "40.50"
+            Invoke(det, "btnSave_Click", det, EventArgs.Empty)
+            Assert.Equal(-5D, CDec(Scalar("SELECT PostingAmount FROM CashieringTransLog WHERE ParentTransLogID IS NOT NULL")))
+            Assert.Equal(20.5D, Balance())
+
+            ' The folio prints with its postings.
+            mDialogs("frmFroEmailFolio") = Sub(f) Invoke(f, "pbOK_Click", f, EventArgs.Empty)
+            Dim iFolios As Integer = Printed("FroCashieringFolio").Length
+            Click(fo, "btnCasDetPreview_Click")
+            Assert.Equal(iFolios + 1, Printed("FroCashieringFolio").Length)
+
+            ' Check-out is refused while the folio owes, then done once it is paid.
+            mMessages.Clear()
+            Click(fo, "btnCasDetCheckOut_Click")
+            Assert.Contains("Folio Balance must be 0 before Checking Out", mMessages.Select(Function(m) m.Trim()))
+            Assert.Equal(1, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
+            sub1 = CashieringOf(fo, "101").Controls.Find("SubFolio1", True).First()
+            Invoke(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
+            Post(fo.ActiveMdiChild, 201, 20.5D)
+            Assert.Equal(0D, Balance())
+            Click(fo, "btnCasDetCheckOut_Click")
+            Assert.Equal(2, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
+        End Using
+    End Sub
+
+End Class
