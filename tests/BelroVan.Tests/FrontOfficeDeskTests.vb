@@ -346,4 +346,51 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PostingDraggedToTheGuestsSecondFolioMovesThere()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walk", 1)
+            ' The guest account opens folio B when it is given a name.
+            Dim gue As Form = Open(fo, "ResRes_Click", "GuestAccount")
+            Member(Of TextBox)(gue.Controls.Find("ResSubFolio2", True).First(), "txtName").Text = "Company"
+            Invoke(gue, "UpdateSubFolios")
+            Dim iFolioB As Integer = CInt(Scalar("SELECT ResSubFolioID FROM ReservationSubFolio WHERE FolioNumber = 'B' AND FolioName = 'Company'"))
+
+            Dim sub1 As Control = CashieringOf(fo, "101").Controls.Find("SubFolio1", True).First()
+            Invoke(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
+            mDialogs("frmFroChange") = Sub(f) Member(Of Button)(f, "btnOK").PerformClick()
+            Post(fo.ActiveMdiChild, 102, 30D)
+            Click(fo, "btnCasDetClose_Click")
+
+            Dim cas As Form = CashieringOf(fo, "101")
+            sub1 = cas.Controls.Find("SubFolio1", True).First()
+            Dim sub2 As Control = cas.Controls.Find("SubFolio2", True).First()
+            Dim lv As ListView = Member(Of ListView)(sub1, "lvPostings")
+            Dim data As New DataObject("BelroVan.CasSubFolio.Posting", New Integer() {CInt(lv.Items(0).Tag), Member(Of Integer)(sub1, "miSubFolioID"), 1})
+            Invoke(sub2, "Folio_DragDrop", sub2, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+            Assert.Equal(30D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE ResSubFolioID = " & iFolioB)))
+            Assert.Equal(0D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE ResSubFolioID <> " & iFolioB)))
+            Assert.Equal("BALANCE " & 30D.ToString("C"), Member(Of Label)(sub2, "lblBalance").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AvailabilityAndRoomChartShowTheWalkInsNightsAndARegretNeedsItsReason()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walk", 1)
+            Dim ava As DataGridView = Find(Of DataGridView)(Open(fo, "ResRes_Click", "Availability"), "grdMain")
+            Assert.Equal({"1", "1", "2"}, ava.Rows(0).Cells.Cast(Of DataGridViewCell)().Take(3).Select(Function(c) CStr(c.FormattedValue)))
+            Dim chart As DataGridView = Find(Of DataGridView)(Open(fo, "ResRes_Click", "RoomChart"), "grdMain")
+            Assert.Equal({"Walk", "Walk", ""}, chart.Rows(0).Cells.Cast(Of DataGridViewCell)().Take(3).Select(Function(c) CStr(If(c.FormattedValue, ""))))
+
+            SQLServer.ExecSQL("INSERT INTO RegretReason (RegretReasonID, RegretReason) VALUES (1, 'SOLD OUT')")
+            Dim reg As Form = Open(fo, "ResRes_Click", "Regrets")
+            Invoke(reg, "btnAdd_Click", reg, EventArgs.Empty)
+            Assert.Equal({"Please select the reason for the regret."}, mMessages)
+            Find(Of ComboBox)(reg, "cboReason").SelectedValue = 1
+            Invoke(reg, "btnAdd_Click", reg, EventArgs.Empty)
+            Assert.Equal("SOLD OUT", Find(Of DataGridView)(reg, "grdMain").Rows(0).Cells("REASON").Value)
+        End Using
+    End Sub
+
 End Class
