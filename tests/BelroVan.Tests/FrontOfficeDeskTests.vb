@@ -393,4 +393,18 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RatesScreenShowsTheRoomTypesRateForEachNight()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            SQLServer.ExecSQL("UPDATE RoomRate SET Rate = 120 WHERE CONVERT(date, RateDate) = CONVERT(date, '" & Business.Utility.AccountingTimeStamp().Date.AddDays(1).ToString("yyyy-MM-dd") & "')")
+            Dim rat As Form = Open(fo, "ResRes_Click", "Rate")
+            Dim cbo As ComboBox = Find(Of ComboBox)(rat, "cboRoomType")
+            cbo.SelectedValue = 1
+            Invoke(rat, "cboRoomType_SelectionChangeCommitted", cbo, EventArgs.Empty)
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(rat, "grdRate")
+            Assert.Equal({"100.00", "120.00", "100.00"}, {grd.GetDataDisplay(3, 2), grd.GetDataDisplay(3, 3), grd.GetDataDisplay(3, 4)})
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
 End Class
