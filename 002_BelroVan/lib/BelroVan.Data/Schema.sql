@@ -4837,3 +4837,13 @@ CREATE VIEW GroupForEventsList AS SELECT GroupAllocationID AS GroupID, GroupName
 
 -- The card kinds an accounting code of a card payment names (AccountingCode.CreditCardTypeID, the accounting set-up lists them; CreditCard.CCType).
 INSERT INTO AcctCreditCardType (CreditCardTypeID, Description) VALUES (1, 'Visa'), (2, 'MasterCard'), (3, 'Discover'), (4, 'American Express');
+
+-- The wait list's columns the reservation screen reads and writes when it makes a reservation of a wait-list request (its fax; the status it marks filled).
+ALTER TABLE ResWaitList ADD COLUMN Fax nvarchar(30) NULL;
+ALTER TABLE ResWaitList ADD COLUMN StatusID int NULL;
+ALTER TABLE ResWaitList ADD COLUMN StatusFilled bit NULL;
+-- The wait list's statuses as the wait list screen tells them apart (Constants.ResWaitStatus): a room became available
+-- (the entry may be made a reservation), filled, canceled, expired.
+UPDATE ResWaitListStatus SET WaitStatus = 'Available' WHERE ResWaitStatusID = 2;
+UPDATE ResWaitListStatus SET WaitStatus = 'Filled' WHERE ResWaitStatusID = 3;
+INSERT INTO ResWaitListStatus (ResWaitStatusID, WaitStatus) VALUES (4, 'Canceled'), (5, 'Expired');

@@ -575,10 +575,10 @@ Partial Public NotInheritable Class Reservation
         Return QueryDT("SELECT * FROM ResWaitList WHERE ResWaitListID = @ID", Constants.TblName.ResWaitList, P("@ID", iResWaitListID))
     End Function
 
-    ''' <summary>Marks the wait-list entry as filled (status 2) by the employee, now.</summary>
+    ''' <summary>Marks the wait-list entry as filled (Constants.ResWaitStatus.Filled) by the employee, now.</summary>
     Public Shared Sub SetWaitListFilled(ByVal iResWaitListID As Integer, ByVal iEmployeeID As Integer)
-        Exec("UPDATE ResWaitList SET ResWaitStatusID = 2, FilledDate = @Date, FilledByID = @Emp WHERE ResWaitListID = @ID",
-             P("@Date", Utility.ServerTimeStamp()), P("@Emp", iEmployeeID), P("@ID", iResWaitListID))
+        Exec("UPDATE ResWaitList SET ResWaitStatusID = @Filled, FilledDate = @Date, FilledByID = @Emp WHERE ResWaitListID = @ID",
+             P("@Filled", CInt(Constants.ResWaitStatus.Filled)), P("@Date", Utility.ServerTimeStamp()), P("@Emp", iEmployeeID), P("@ID", iResWaitListID))
     End Sub
 
 #End Region
