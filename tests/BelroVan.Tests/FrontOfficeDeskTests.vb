@@ -407,4 +407,52 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub WaitListRequestWithARoomAvailableBecomesAReservationAndIsFilled()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(5)
+            ' A request whose room became available.
+            SQLServer.ExecSQL("INSERT INTO ResWaitList (RequestDate, ArrivalDate, DepartureDate, ResWaitStatusID, GuestLName, GuestFName, NumberAdults, NumberKids, NumberRooms, RoomTypeID) VALUES (GETDATE(), '" &
+                              dArrival.ToString("yyyy-MM-dd") & "', '" & dArrival.AddDays(2).ToString("yyyy-MM-dd") & "', 2, 'Wait', 'Pat', 2, 0, 1, 1)")
+            Dim wai As Form = Open(fo, "ResRes_Click", "WaitList")
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(wai, "grdWaitList")
+            grd.Row = grd.Rows.Fixed
+            mDialogs("frmFroResResWaiList") = Sub(f) Invoke(f, "cmdOK_Click", f, EventArgs.Empty)
+            Invoke(wai, "grdWaitList_DoubleClick", grd, EventArgs.Empty)
+            Assert.Empty(mMessages)
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Assert.Equal("Wait", Find(Of TextBox)(res, "txtLName").Text)
+            Assert.Equal(dArrival, CDate(Find(Of TextBox)(res, "txtArrival").Text))
+            Assert.Equal(CInt(Constants.ResWaitStatus.Filled), CInt(Scalar("SELECT ResWaitStatusID FROM ResWaitList")))
+
+            Find(Of ComboBox)(res, "cboDCodeWk").SelectedValue = 1
+            Find(Of ComboBox)(res, "cboRateType").SelectedValue = 1
+            Find(Of ComboBox)(res, "cboMarket").SelectedValue = 1
+            Find(Of ComboBox)(res, "cboReferral").SelectedValue = 1
+            Find(Of ComboBox)(res, "cboReason").SelectedValue = 1
+            res.pbSave_Click(res, EventArgs.Empty)
+            Assert.Empty(mMessages)
+            Assert.Equal("Wait", Scalar("SELECT G.LastName FROM Reservation R JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrePrintedRegistrationCardsAreTheDaysArrivals()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            TypeReservation(res, "Later", "Lou", dArrival, 2)
+            res.pbSave_Click(res, EventArgs.Empty)
+            Dim iCards As Integer = Printed("FroRegCard").Length
+            mDialogs("frmFroPreprintReg") = Sub(f)
+                                                Find(Of TextBox)(f, "txtResArrival1").Text = dArrival.ToShortDateString()
+                                                Invoke(f, "pbPrint_Click", f, EventArgs.Empty)
+                                                f.Close()
+                                            End Sub
+            Click(fo, "cmdReg_Click")
+            Assert.Equal({"All Reg Cards have been Printed or Emailed!"}, mMessages)
+            Assert.Equal(iCards + 1, Printed("FroRegCard").Length)
+        End Using
+    End Sub
+
 End Class
