@@ -357,7 +357,8 @@ Partial Public NotInheritable Class Reservation
     ''' The reservation's rate as the reservation screen shows it, one row: the first week-day and
     ''' weekend night's rate (DayRate, WeekendRate) and after discounts (ActualRate,
     ''' ActualWkndRate), a week and a month at the day rate, the discount, the override, the stay's
-    ''' Total, the activities booked, the payments on its folios (Deposit), what its folios were
+    ''' Total, the activities booked, the payments on its folios as the credits they are posted as
+    ''' (Deposit, negative once paid: the screen keeps a deposit-guaranteed reservation so), what its folios were
     ''' charged (CashierTotal) and the Balance still to pay.
     ''' </summary>
     Public Shared Function GetResRates(ByVal iResID As Integer) As DataTable
@@ -404,11 +405,11 @@ Partial Public NotInheritable Class Reservation
         If Not IsDBNull(dtRes.Rows(0)("PackageID")) Then row("PackageID") = dtRes.Rows(0)("PackageID")
         row("TotalActvCharge") = CDec(If(Scalar("SELECT SUM(TotalAmount) FROM ResActivityDetail WHERE ResID = @ResID", P("@ResID", iResID)), 0D))
         Dim sFolios As String = "SELECT ResSubFolioID FROM ReservationSubFolio WHERE ResID = @ResID"
-        row("Deposit") = -CDec(If(Scalar("SELECT SUM(T.PostingAmount) FROM CashieringTransLog T JOIN AccountingCode A ON A.AcctCodeID = T.AcctCodeID " &
+        row("Deposit") = CDec(If(Scalar("SELECT SUM(T.PostingAmount) FROM CashieringTransLog T JOIN AccountingCode A ON A.AcctCodeID = T.AcctCodeID " &
                                          "WHERE T.Void = 0 AND A.AcctTypeID = 2 AND T.ResSubFolioID IN (" & sFolios & ")", P("@ResID", iResID)), 0D))
         row("CashierTotal") = CDec(If(Scalar("SELECT SUM(T.PostingAmount) FROM CashieringTransLog T WHERE T.Void = 0 AND T.ResSubFolioID IN (" & sFolios & ")",
                                              P("@ResID", iResID)), 0D))
-        row("Balance") = nTotal + CDec(row("TotalActvCharge")) - CDec(row("Deposit"))
+        row("Balance") = nTotal + CDec(row("TotalActvCharge")) + CDec(row("Deposit"))
         dt.Rows.Add(row)
         Return dt
     End Function
