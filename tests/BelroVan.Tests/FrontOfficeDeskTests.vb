@@ -455,4 +455,25 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AdvanceDepositGuaranteesTheReservationAndLowersItsBalance()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            TypeReservation(res, "Lee", "Ann", Business.Utility.AccountingTimeStamp().Date.AddDays(3), 2)
+            res.pbSave_Click(res, EventArgs.Empty)
+            mDialogs("frmFroResCheckIn") = Sub(f)
+                                               Member(Of ComboBox)(f, "cboPayType").SelectedValue = 201
+                                               Member(Of TextBox)(f, "txtAmount").Text = "80"
+                                               Member(Of Button)(f, "cmdOK").PerformClick()
+                                           End Sub
+            Click(fo, "btnResAdvDep_Click")
+            Assert.Empty(mMessages)
+            Assert.Equal(-80D, CDec(Scalar("SELECT PostingAmount FROM CashieringTransLog WHERE AcctCodeID = 201")))
+            ' Reloaded, the reservation stays guaranteed by its deposit.
+            Assert.Equal(CInt(Business.Reservation.enResStatus.Guaranteed), res.ResStatus)
+            Assert.Equal(CInt(Business.Reservation.enResStatus.Guaranteed), CInt(Scalar("SELECT ResStatusID FROM Reservation")))
+            Assert.Equal(120D, Decimal.Parse(Find(Of TextBox)(res, "txtBalance").Text, Globalization.NumberStyles.Currency))
+        End Using
+    End Sub
+
 End Class
