@@ -4837,3 +4837,7 @@ CREATE VIEW GroupForEventsList AS SELECT GroupAllocationID AS GroupID, GroupName
 
 -- The card kinds an accounting code of a card payment names (AccountingCode.CreditCardTypeID, the accounting set-up lists them; CreditCard.CCType).
 INSERT INTO AcctCreditCardType (CreditCardTypeID, Description) VALUES (1, 'Visa'), (2, 'MasterCard'), (3, 'Discover'), (4, 'American Express');
+
+-- Revenue management (issue 25, revpos): the medium and high occupancy levels its set-up shows and keeps only in a row of
+-- their own (its defaults, 66 and 80); the reports and the high occupancy days read them.
+INSERT INTO tblRevMgmtSetupGeneralSettings (Description, ParamValue) VALUES ('OccLevelMed', '66'), ('OccLevelHi', '80');
