@@ -175,8 +175,8 @@ Public Class frmRevSetupBudget
 
         dtGeneralSettings = RevMan.GetRevMgmtSetupGeneralSettings("BudgetVal")
 
-        ' Only whether a BudgetVal row exists is checked here, not its stored Paramvalue.
-        If dtGeneralSettings.Rows.Count > 0 Then
+        ' The budget kind saved when the screen last closed (BudgetVal), daily when none is saved.
+        If dtGeneralSettings.Rows.Count > 0 AndAlso dtGeneralSettings.Rows(0).Item("Paramvalue").ToString() = "Monthly" Then
             ' Setting SelectedIndex raises SelectedIndexChanged, which already calls LoadBudget
             ' once before sMonth is set below.
             Me.cboBudgetType.SelectedIndex = 0 'Monthly
