@@ -98,10 +98,20 @@ Public NotInheritable Class RevMan
         Return SelectAll("RateLevel", "RateLevelID")
     End Function
 
-    ''' <summary>The high occupancy dates of the range, with the Modif flag (0) the screen sets on the rows it changes.</summary>
+    ''' <summary>
+    ''' The high occupancy dates of the range: those stored with their reason, and the days the night
+    ''' audit closed (NightAuditStatistics) whose occupancy of the rooms in service reached the high
+    ''' occupancy level (OccLevelHi) and that have no reason yet; with the Modif flag (0) the screen
+    ''' sets on the rows it changes.
+    ''' </summary>
     Public Shared Function GetHighOcc(ByVal dStart As Date, ByVal dEnd As Date) As DataTable
-        Return Management.ReadDT("SELECT HighOccID, HighOccDate, Reason, OneTime, 0 AS Modif FROM [RevMgmtHighOcc] WHERE CONVERT(date, HighOccDate) >= @From AND CONVERT(date, HighOccDate) <= @To ORDER BY HighOccDate",
-                                 "RevMgmtHighOcc", P("@From", Day(dStart)), P("@To", Day(dEnd)))
+        Dim decHigh As Decimal
+        If Not Decimal.TryParse(GetRevMgmtParam("OccLevelHi"), decHigh) Then decHigh = 80D
+        Return Management.ReadDT("SELECT HighOccID, HighOccDate, Reason, OneTime, 0 AS Modif FROM [RevMgmtHighOcc] WHERE CONVERT(date, HighOccDate) >= @From AND CONVERT(date, HighOccDate) <= @To " &
+                                 "UNION ALL SELECT NULL, s.AuditDate, '', 0, 0 FROM [NightAuditStatistics] s WHERE CONVERT(date, s.AuditDate) >= @From AND CONVERT(date, s.AuditDate) <= @To " &
+                                 "AND s.TotalRooms > s.OutOfOrderRooms AND s.OccupiedRooms * 100.0 / (s.TotalRooms - s.OutOfOrderRooms) >= @High " &
+                                 "AND NOT EXISTS (SELECT 1 FROM [RevMgmtHighOcc] h WHERE CONVERT(date, h.HighOccDate) = CONVERT(date, s.AuditDate)) ORDER BY HighOccDate",
+                                 "RevMgmtHighOcc", P("@From", Day(dStart)), P("@To", Day(dEnd)), P("@High", decHigh))
     End Function
 
     ''' <summary>Stores the reason and one-time flag of a high occupancy date (replacing the date's row).</summary>
