@@ -1,0 +1,265 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' Revenue management and the point of sale, opened from the main window's buttons after the
+''' program's own start-up steps and the sign-in of ADMIN on a new database, and worked as a user
+''' works them: values typed into the screens' controls, their handlers run, what they keep read back.
+''' </summary>
+<Collection("Database")>
+Public Class RevenuePosTests
+    Implements IDisposable
+
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+    Private ReadOnly mFolder As String
+    Private ReadOnly mMain As frmMain
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvrevpos" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", Flags).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+        VM_Date.VM_InitDates()
+        mMain = New frmMain
+        GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("NewMain", Flags).SetValue(Nothing, mMain)
+        Run(mMain, "SignIn", 1)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+#Region "Helpers"
+    Private Shared Function Run(ByVal o As Object, ByVal sMethod As String, ByVal ParamArray args() As Object) As Object
+        Return o.GetType().GetMethods(Flags).First(Function(m) m.Name = sMethod AndAlso m.GetParameters().Length = args.Length).Invoke(o, args)
+    End Function
+
+    Private Shared Sub Click(ByVal o As Object, ByVal sHandler As String)
+        Run(o, sHandler, o, EventArgs.Empty)
+    End Sub
+
+    Private Shared Function Field(ByVal o As Object, ByVal sName As String) As Object
+        Return o.GetType().GetField(sName, Flags).GetValue(o)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal c As Control, ByVal sName As String) As T
+        Return CType(c.Controls.Find(sName, True).First(), T)
+    End Function
+
+    Private Shared Function Scalar(ByVal sSQL As String) As Object
+        Return SQLServer.ExecSQLReturnDT(sSQL).Rows(0)(0)
+    End Function
+
+    Private Shared Function Rows(ByVal dt As DataTable, ByVal ParamArray sColumns() As String) As String
+        Return String.Join(";", dt.Rows.Cast(Of DataRow)().Where(Function(r) r.RowState <> DataRowState.Deleted).Select(
+                           Function(r) String.Join("|", sColumns.Select(Function(c) If(TypeOf r(c) Is Date, CDate(r(c)).ToString("yyyy-MM-dd"), Convert.ToString(r(c)))))))
+    End Function
+
+    ''' <summary>Types a cell of a grid as a user does: the cell edited in the grid's own view, then left.</summary>
+    Private Shared Function TypeCell(ByVal grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid, ByVal iRow As Integer, ByVal iCol As Integer, ByVal sText As String) As List(Of String)
+        Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().First()
+        Dim oCol As DataGridViewColumn = CType(Field(grd.Columns(iCol), "_dgvCol"), DataGridViewColumn)
+        Return Answering(Sub()
+                             dgv.CurrentCell = dgv.Rows(iRow).Cells(oCol.Index)
+                             dgv.BeginEdit(True)
+                             dgv.EditingControl.Text = sText
+                             grd.UpdateData()
+                         End Sub)
+    End Function
+
+    Private Shared ReadOnly mAnswering As New List(Of Object)
+
+    ''' <summary>
+    ''' Runs an action while a timer answers what it opens: a message box with the next button of
+    ''' sButtons (the last one for the rest), another modal window with oOther (else it is closed).
+    ''' Returns the message texts and the other windows' names, in order.
+    ''' </summary>
+    Private Shared Function Answering(ByVal oAction As Action, Optional ByVal oOther As Action(Of Form) = Nothing, Optional ByVal sButtons As String = "OK") As List(Of String)
+        Dim seen As New List(Of String)
+        Dim done As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim shown As New HashSet(Of Form)
+        Dim answers As New Queue(Of String)(sButtons.Split(","c))
+        Dim token As New Object
+        mAnswering.Add(token)
+        Dim tmr As New Timer With {.Interval = 150}
+        AddHandler tmr.Tick, Sub()
+                                 If mAnswering.Last() IsNot token Then Return
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal AndAlso Not done.Contains(x)).ToList()
+                                     If shown.Add(f) Then Continue For
+                                     done.Add(f)
+                                     Dim oText As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
+                                     If oText IsNot Nothing Then
+                                         seen.Add(CStr(oText.GetValue(f)).Trim())
+                                         Dim sButton As String = If(answers.Count > 1, answers.Dequeue(), answers.Peek())
+                                         Dim buttons = f.Controls.OfType(Of Button)().ToList()
+                                         Dim b As Button = If(buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = sButton), buttons.First())
+                                         b.PerformClick()
+                                     Else
+                                         seen.Add(f.GetType().Name)
+                                         f.BeginInvoke(Sub()
+                                                           Try
+                                                               If oOther IsNot Nothing Then oOther(f)
+                                                           Catch ex As Exception
+                                                               seen.Add(ex.ToString())
+                                                           Finally
+                                                               If f.Visible Then f.Close()
+                                                           End Try
+                                                       End Sub)
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            oAction()
+            Application.DoEvents()
+        Finally
+            tmr.Stop()
+            tmr.Dispose()
+            mAnswering.Remove(token)
+            For Each f As Form In shown.Where(Function(x) Not x.IsDisposed AndAlso Not x.Visible)
+                f.Dispose()
+            Next
+        End Try
+        Return seen
+    End Function
+#End Region
+
+#Region "Revenue management"
+    ''' <summary>The main window's revenue management button, the window worked by oWork; returns what showed.</summary>
+    Private Function OpenRevenue(ByVal oWork As Action(Of frmRevDetail)) As List(Of String)
+        Return Answering(Sub() Click(mMain, "pbBtn7_Click"), Sub(f) oWork(CType(f, frmRevDetail)))
+    End Function
+
+    ''' <summary>Picks an item of the revenue window's menu and returns the screen it shows (Nothing for a tab).</summary>
+    Private Shared Function Pick(ByVal frm As frmRevDetail, ByVal sMenu As String, ByVal sItem As String) As Form
+        CType(frm.MainMenuStrip.Items.Cast(Of ToolStripMenuItem)().Single(Function(m) m.Text = sMenu).DropDownItems.Cast(Of ToolStripItem)().Single(Function(m) m.Text = sItem), ToolStripMenuItem).PerformClick()
+        Application.DoEvents()
+        Dim pnl As Panel = Find(Of Panel)(frm, "pnlScreen")
+        Return If(pnl.Visible, CType(pnl.Controls(0), Form), Nothing)
+    End Function
+
+    ''' <summary>
+    ''' On a new database (no revenue data, no ZIP code) the revenue window opens from the main
+    ''' window on its details, says it has no weather, and each item of its menu shows its tab or
+    ''' screen; the reports find no rows, and applying with no day listed changes nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub RevenueWindowOpensOnAnEmptyDatabaseWithEachScreenOfItsMenu()
+        Dim shown As New List(Of String)
+        Dim seen As List(Of String) = OpenRevenue(
+            Sub(frm)
+                shown.Add(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails").RowCount.ToString())
+                shown.AddRange(Answering(Sub() Click(frm, "pbProcess_C_Click")))
+                For Each sItem As String In {"Current Occupancy", "Projected Occupancy", "Competitors", "Details"}
+                    shown.Add(If(Pick(frm, "Revenue", sItem) Is Nothing, sItem, "screen"))
+                Next
+                For Each sItem As String In {"Definition", "Budget", "High Occupancy"}
+                    shown.Add(Pick(frm, "Setup", sItem).Name)
+                Next
+                For Each sItem As String In {"Analysis", "Analysis by Occupancy", "Projected Occupancy", "Rate History", "Change Log"}
+                    Dim f As Form = Pick(frm, "Reports", sItem)
+                    shown.AddRange(Answering(Sub() Click(f, "pbRefresh_Click")))
+                    shown.Add(f.Name)
+                Next
+                frm.MainMenuStrip.Items.Cast(Of ToolStripMenuItem)().Single(Function(m) m.Text = "Close").PerformClick()
+            End Sub)
+        Assert.Equal({"frmRevDetail"}, seen.Where(Function(s) Not s.StartsWith("Cannot obtain weather")))
+        Assert.Equal("0|Current Occupancy|Projected Occupancy|Competitors|Details|frmRevSetupDefinition|frmRevSetupBudget|frmRevSetupHighOccupancy|" &
+                     "frmRevMngAnalysis|frmRevMngAnalysis2|frmRevMngProjOcc|frmRevMngRateHistory|frmRevMngChangeLog", String.Join("|", shown))
+    End Sub
+
+    ''' <summary>
+    ''' The set-up definition: a medium occupancy level above the high one is refused and put back;
+    ''' the days to forecast, the comp set ID and the levels typed are kept when another screen is
+    ''' picked and shown again when the definition is.
+    ''' </summary>
+    <Fact>
+    Public Sub DefinitionKeepsItsSettingsAndRefusesAMediumLevelAboveTheHigh()
+        Dim shown As New List(Of String)
+        OpenRevenue(Sub(frm)
+                        Dim f As Form = Pick(frm, "Setup", "Definition")
+                        Find(Of TextBox)(f, "txtForecast").Text = "21"
+                        Find(Of TextBox)(f, "txtCompSet").Text = "4711"
+                        Find(Of TextBox)(f, "txtOccLevelHi").Text = "85"
+                        Find(Of TextBox)(f, "txtOccLevelMed").Text = "90"
+                        shown.AddRange(Answering(Sub() Click(f, "txtOccLevelMed_Leave")))
+                        shown.Add(Find(Of TextBox)(f, "txtOccLevelMed").Text)
+                        Find(Of TextBox)(f, "txtOccLevelMed").Text = "70"
+                        shown.AddRange(Answering(Sub() Click(f, "txtOccLevelMed_Leave")))
+                        Pick(frm, "Setup", "Budget")
+                        f = Pick(frm, "Setup", "Definition")
+                        shown.AddRange({"txtForecast", "txtCompSet", "txtOccLevelMed", "txtOccLevelHi"}.Select(Function(s) Find(Of TextBox)(f, s).Text))
+                    End Sub)
+        Assert.Equal("High Occupancy Level should be greater than Medium|66|21|4711|70|85", String.Join("|", shown))
+        Assert.Equal("21", RevMan.GetRevMgmtParam("Forecastdays"))
+        Assert.Equal("85", RevMan.GetRevMgmtParam("OccLevelHi"))
+    End Sub
+
+    ''' <summary>
+    ''' The daily budget: an occupancy target above 100 is refused; the targets typed for two days
+    ''' are kept and shown again.
+    ''' </summary>
+    <Fact>
+    Public Sub BudgetRefusesAnOccupancyAbove100AndKeepsTheTargetsTyped()
+        Dim shown As New List(Of String)
+        OpenRevenue(Sub(frm)
+                        Dim f As Form = Pick(frm, "Setup", "Budget")
+                        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdBudget")
+                        shown.AddRange(TypeCell(grd, 0, 3, "150"))
+                        shown.AddRange(TypeCell(grd, 0, 3, "75"))
+                        shown.AddRange(TypeCell(grd, 0, 5, "120.5"))
+                        shown.AddRange(TypeCell(grd, 1, 4, "80"))
+                        Pick(frm, "Setup", "High Occupancy")
+                        f = Pick(frm, "Setup", "Budget")
+                        grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdBudget")
+                        shown.Add(grd.Columns(1).CellText(0) & "|" & grd.Columns(3).CellText(0) & "|" & grd.Columns(5).CellText(0) & "|" & grd.Columns(4).CellText(1))
+                    End Sub)
+        Dim dFirst As Date = Utility.AccountingTimeStamp().Date.AddDays(1 - Utility.AccountingTimeStamp().Day)
+        Assert.Equal({"The value should be between 0 and 100.", dFirst.ToString("MM/dd/yyyy") & "|75|120.5|80"}, shown)
+        Assert.Equal(75D, CDec(Scalar("SELECT WeekdayOcc FROM RevMgmtBudget WHERE CONVERT(date, BudgetDate) = '" & dFirst.ToString("yyyy-MM-dd") & "'")))
+    End Sub
+
+    ''' <summary>
+    ''' High occupancy: the audited days of the range at or above the high level (80%: 17 of 20
+    ''' rooms, 9 of 10; not 5 of 10) are listed; a reason of 51 characters is refused; the reasons
+    ''' typed and the one-time flag are kept and listed again.
+    ''' </summary>
+    <Fact>
+    Public Sub HighOccupancyListsTheFullDaysAndKeepsTheirReasons()
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date.AddDays(-1)
+        For Each t In {Tuple.Create(3, 20, 17), Tuple.Create(2, 10, 5), Tuple.Create(1, 10, 9)}
+            SQLServer.ExecSQL("INSERT INTO NightAuditStatistics (AuditDate, TotalRooms, OccupiedRooms) VALUES ('" & dDay.AddDays(1 - t.Item1).ToString("yyyy-MM-dd") & "', " & t.Item2 & ", " & t.Item3 & ")")
+        Next
+        Dim shown As New List(Of String)
+        OpenRevenue(Sub(frm)
+                        Dim f As Form = Pick(frm, "Setup", "High Occupancy")
+                        Find(Of TextBox)(f, "txtStartDate").Text = Format(dDay.AddDays(-3), VM_Date.VM_DateInfo.dtShortFormat)
+                        Find(Of TextBox)(f, "txtEndDate").Text = Format(dDay, VM_Date.VM_DateInfo.dtShortFormat)
+                        Click(f, "pbRefresh_C_Click")
+                        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdHighOcc")
+                        shown.Add(Rows(CType(Field(f, "dtHighOcc"), DataTable), "HighOccDate", "Reason"))
+                        shown.AddRange(TypeCell(grd, 0, 2, "Fair week"))
+                        shown.AddRange(TypeCell(grd, 1, 2, New String("x"c, 51)))
+                        shown.AddRange(TypeCell(grd, 1, 2, "Concert"))
+                        grd.Row = 1
+                        grd.Columns(3).Value = True
+                        Click(f, "pbRefresh_C_Click")
+                        shown.Add(Rows(CType(Field(f, "dtHighOcc"), DataTable), "HighOccDate", "Reason", "OneTime"))
+                    End Sub)
+        Dim s3 As String = dDay.AddDays(-2).ToString("yyyy-MM-dd"), s1 As String = dDay.ToString("yyyy-MM-dd")
+        Assert.Equal({s3 & "|;" & s1 & "|", "The Reason should be maximum 50 Characters.", s3 & "|Fair week|False;" & s1 & "|Concert|True"}, shown)
+        Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM RevMgmtHighOcc")))
+    End Sub
+#End Region
+
+End Class
