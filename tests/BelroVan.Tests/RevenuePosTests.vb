@@ -260,6 +260,44 @@ Public Class RevenuePosTests
         Assert.Equal({s3 & "|;" & s1 & "|", "The Reason should be maximum 50 Characters.", s3 & "|Fair week|False;" & s1 & "|Concert|True"}, shown)
         Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM RevMgmtHighOcc")))
     End Sub
+
+    ''' <summary>
+    ''' The reports after two days of the revenue service's data and a tier applied in the details:
+    ''' the analysis lists both days (and warns of a start before the audit date), the analysis by
+    ''' occupancy only the day at 50% or more, the projected occupancy the booked night (one room of
+    ''' two), the rate history and the change log the tier applied.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportsListTheDaysOfTheRevenueDataAndTheTierApplied()
+        Dim dToday As Date = Utility.AccountingTimeStamp().Date
+        Dim d1 As String = dToday.AddDays(1).ToString("yyyy-MM-dd"), d2 As String = dToday.AddDays(2).ToString("yyyy-MM-dd")
+        SQLServer.ExecSQL("INSERT INTO RevMng_Data (ReportDate, ProjectedDate, ProjectedOcc, NewTier, NewTierRate, AppliedType) VALUES ('" & dToday.ToString("yyyy-MM-dd") & "', '" & d1 & "', 85, 3, 129.5, 'R'), ('" &
+                          dToday.ToString("yyyy-MM-dd") & "', '" & d2 & "', 40, 1, 99, 'R')")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus) VALUES (1, '101', 1, 1), (2, '102', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, RoomID, ResStatusID, ArrivalDate, DepartureDate, Adults, NoShow) VALUES (10, 1, 1, '" & d1 & "', '" & d2 & "', 2, 0)")
+        Dim shown As New List(Of String)
+        OpenRevenue(Sub(frm)
+                        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
+                        grd.Row = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dToday.AddDays(1))
+                        grd.Columns(2).Value = True
+                        Click(frm, "pbProcess_C_Click")
+                        For Each t In {Tuple.Create("Analysis", "m_dtAnalysis", "ProjectedDate|ProjectedOcc"), Tuple.Create("Analysis by Occupancy", "m_dtAnalysis", "ProjectedDate|ProjectedOcc"),
+                                       Tuple.Create("Projected Occupancy", "m_dtStats", "ForecastDate|OccPercent"), Tuple.Create("Rate History", "m_dtStats", "ProjectedDate|TierLevelRecommendation"),
+                                       Tuple.Create("Change Log", "m_dtActionLog", "StayDate|TierLevel")}
+                            Dim f As Form = Pick(frm, "Reports", t.Item1)
+                            Click(f, "pbRefresh_Click")
+                            Dim dt As DataTable = CType(Field(f, t.Item2), DataTable)
+                            If t.Item1 = "Projected Occupancy" Then dt = New DataView(dt, "OccPercent > 0", "", DataViewRowState.CurrentRows).ToTable()
+                            shown.Add(Rows(dt, t.Item3.Split("|"c)))
+                            If t.Item1 = "Analysis" Then
+                                Find(Of TextBox)(f, "txtResArrival1").Text = Format(dToday.AddDays(-1), VM_Date.VM_DateInfo.dtShortFormat)
+                                Click(f, "txtResArrival1_Validated")
+                                shown.Add(Find(Of Label)(f, "lblWarnPriorDays").Visible.ToString())
+                            End If
+                        Next
+                    End Sub)
+        Assert.Equal({d1 & "|85;" & d2 & "|40", "True", d1 & "|85", d1 & "|50", d1 & "|3", d1 & "|3"}, shown)
+    End Sub
 #End Region
 
 End Class
