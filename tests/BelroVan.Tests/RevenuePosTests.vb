@@ -300,4 +300,96 @@ Public Class RevenuePosTests
     End Sub
 #End Region
 
+#Region "Point of sale"
+    ''' <summary>A restaurant (house account 1, a table) selling a burger (12.50) and a soda (3.00), paid in cash or charged to a room.</summary>
+    Private Shared Sub SeedRestaurant()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID, IsDebit, GuestLedger, TaxableTypeID, Active) VALUES " &
+                          "(102, 'FB', 'Food', 1, 6, NULL, 1, 1, 0, 1), (103, 'BV', 'Beverage', 1, 6, NULL, 1, 1, 0, 1), (201, 'CA', 'Cash', 2, NULL, 12, 0, 1, 0, 1), (203, 'RC', 'Room Charge', 2, NULL, 18, 0, 1, 0, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, HouseAcctCode, Description, GuestLedger) VALUES (1, 'REST', 'Restaurant', 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_RevenueCenter (RevenueCenterID, RevenueCenterDescription, HouseAcctID, Active) VALUES (1, 'Restaurant', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_Location (LocationID, RevenueCenterID, LocationDescription, Active) VALUES (1, 1, 'Table 1', 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_AcctCode (POS_AcctCodeID, RevenueCenterID, POS_AcctCode, POS_AcctCodeDescription, AcctCodeID, Price, MonitorStatus, Active) VALUES " &
+                          "(1, 1, 'BURG', 'Burger', 102, 12.5, 1, 1), (2, 1, 'SODA', 'Soda', 103, 3, 0, 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_PayCode (RevenueCenterID, AcctCodeID) VALUES (1, 201), (1, 203)")
+    End Sub
+
+    ''' <summary>The main window's point of sale button, the window worked by oWork; returns what showed.</summary>
+    Private Function OpenPos(ByVal oWork As Action(Of frmPOS_Home)) As List(Of String)
+        Return Answering(Sub() Click(mMain, "pbBtn8_Click"), Sub(f) oWork(CType(f, frmPOS_Home)))
+    End Function
+
+    ''' <summary>An item added to the open ticket as the window takes it: its code typed, its quantity, Save.</summary>
+    Private Shared Function AddItem(ByVal frm As frmPOS_Home, ByVal sCode As String, ByVal iQty As Integer) As List(Of String)
+        Return Answering(Sub()
+                             Find(Of TextBox)(frm, "txtBarCode").Text = sCode
+                             Click(frm, "txtBarCode_LostFocus")
+                             Find(Of TextBox)(frm, "txtQty").Text = iQty.ToString()
+                             Click(frm, "btnSave_Click")
+                         End Sub)
+    End Function
+
+    ''' <summary>
+    ''' A ticket from the main window's point of sale: a code that is no item is refused, a burger
+    ''' and two sodas make 18.50; charged to a room, one with no guest in house is refused, room 101
+    ''' is picked and its folio takes the 18.50; the ticket closes with nothing owed and the house
+    ''' account's charges and payment even out.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketOfTwoItemsIsChargedToTheRoomOfAnInHouseGuest()
+        SeedRestaurant()
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus) VALUES (1, '101', 1, 1), (2, '102', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'John')")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, RoomID, ResStatusID, ArrivalDate, DepartureDate) VALUES (10, 1, 1, 1, '" &
+                          Utility.AccountingTimeStamp().Date.AddDays(-1).ToString("yyyy-MM-dd") & "', '" & Utility.AccountingTimeStamp().Date.AddDays(3).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID) VALUES (55, 10)")
+        Dim shown As New List(Of String)
+        Dim iTicket As Integer
+        Dim seen As List(Of String) = OpenPos(
+            Sub(frm)
+                Click(frm, "btnNewTicket_Click")
+                iTicket = CInt(Field(frm, "ticketID"))
+                Find(Of TextBox)(frm, "txtBarCode").Text = "FRIES"
+                shown.AddRange(Answering(Sub() Click(frm, "txtBarCode_LostFocus")))
+                shown.AddRange(AddItem(frm, "BURG", 1))
+                shown.AddRange(AddItem(frm, "SODA", 2))
+                shown.Add(Find(Of TextBox)(frm, "txtTicketBalance").Text)
+                Dim inner As New List(Of String)
+                shown.AddRange(Answering(Sub() Click(frm, "btnCloseTicket_Click"),
+                    Sub(f)
+                        Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboPaymentMethod")
+                        cbo.SelectedValue = 203
+                        Click(f, "cboPaymentMethod_SelectionChangeCommitted")
+                        Find(Of TextBox)(f, "txtPayment").Text = "18.50"
+                        Find(Of ComboBox)(f, "cboChargeTo").SelectedIndex = 0
+                        Click(f, "cboChargeTo_SelectionChangeCommitted")
+                        For Each sRoom As String In {"102", "101"}
+                            Find(Of TextBox)(f, "txtAccountNumber").Text = sRoom
+                            inner.AddRange(Answering(Sub() Click(f, "txtAccountNumber_Leave"),
+                                                     Sub(p)
+                                                         ' OK takes no room's folio before one is picked.
+                                                         Click(p, "pbOK_Click")
+                                                         inner.Add(p.Visible.ToString())
+                                                         Find(Of ComboBox)(p, "cboFolios").SelectedIndex = 0
+                                                         Click(p, "cboFolios_SelectionChangeCommitted")
+                                                         Click(p, "pbOK_Click")
+                                                     End Sub))
+                        Next
+                        inner.Add(Find(Of TextBox)(f, "txtFolio").Text)
+                        inner.AddRange(Answering(Sub() Click(f, "btnOK_Click"), sButtons:="Yes,No"))
+                    End Sub))
+                shown.AddRange(inner)
+                Click(frm, "btnExit_Click")
+            End Sub)
+        Assert.Equal({"frmPOS_Home"}, seen)
+        Assert.Equal({"Item not found!", "18.50", "frmPOS_CloseTicket", "Room not available for billing!", "True", "frmPOS_PickFolio"}, shown.Take(6))
+        Assert.Contains("Smith", shown(6))
+        Assert.Equal({"Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, shown.Skip(7))
+        Assert.Equal(1, CInt(Scalar("SELECT TicketStatus FROM POS_Ticket WHERE TicketID = " & iTicket)))
+        Assert.Equal(18.5D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE ResSubFolioID = 55")))
+        Assert.Equal(0D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE HouseAcctID = 1")))
+        Assert.Equal("BURG-Burger:12.5,SODA-Soda:3,SODA-Soda:3,RC-Room Charge:-18.5", String.Join(",", SQLServer.ExecSQLReturnDT(
+                     "SELECT Description, PostingAmount FROM CashieringTransLog WHERE HouseAcctID = 1 ORDER BY CashTransLogID").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDec(r(1)).ToString("0.##"))))
+    End Sub
+#End Region
+
 End Class
