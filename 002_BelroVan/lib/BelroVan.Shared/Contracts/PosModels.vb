@@ -19,8 +19,9 @@ Namespace Contracts.Models.POS
         Public Property TipPercent As Decimal?
         Public Property LocationRequired As Boolean
         Public Property AllowMultipleTickets As Boolean
-        Public Property ReceiptFooter As String
+        ''' <summary>In this place among the set-up grid's columns: its eighth (Cells(7)), after the tip account, is Active.</summary>
         Public Property Active As Boolean
+        Public Property ReceiptFooter As String
         Public Property IsDirty As Boolean
     End Class
 
