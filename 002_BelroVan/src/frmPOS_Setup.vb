@@ -184,10 +184,11 @@ Public Class frmPOS_Setup
     End Sub
 
     Private Sub grdRevenueCenters_CellValueChanged(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdRevenueCenters.CellValueChanged, grdPayCodes.CellValueChanged, grdLocations.CellValueChanged, grdAccountingCodes.CellValueChanged
-        If e.RowIndex >= 0 Then
+        If e.RowIndex >= 0 AndAlso Not sender.Rows(e.RowIndex).IsNewRow Then
             ' One handler serves all four grids, so every bound type must expose an IsDirty
             ' column. A row already marked is left alone: setting the flag raises this event
-            ' again under Mono.
+            ' again under Mono. The grid's empty new row holds no item to mark (under Mono a
+            ' value typed there is not kept, and marking it raised this event without end).
             If Not True.Equals(sender.Rows(e.RowIndex).Cells("IsDirty").Value) Then sender.Rows(e.RowIndex).Cells("IsDirty").Value = True
         End If
     End Sub
@@ -389,13 +390,14 @@ Public Class frmPOS_Setup
     End Sub
 
     Private Sub grdLocations_UserAddedRow(sender As Object, e As DataGridViewRowEventArgs) Handles grdLocations.UserAddedRow
-        ' UserAddedRow reports the fresh placeholder row, so the row just committed is the list
-        ' item one index before it.
-        locations.Item(e.Row.Index - 1).RevenueCenterID = revenueCenterID
+        ' The rows added belong to the center shown. Under Mono the grid adds an empty row of its
+        ' own as well, so the row typed in is not always the one before the new row: each added
+        ' row without a center is stamped.
+        locations.ForEach(Sub(l) If l.RevenueCenterID = 0 Then l.RevenueCenterID = revenueCenterID)
     End Sub
 
     Private Sub grdAccountingCodes_UserAddedRow(sender As Object, e As DataGridViewRowEventArgs) Handles grdAccountingCodes.UserAddedRow
-        accountingCodes.Item(e.Row.Index - 1).RevenueCenterID = revenueCenterID
+        accountingCodes.ForEach(Sub(a) If a.RevenueCenterID = 0 Then a.RevenueCenterID = revenueCenterID)
     End Sub
 
     Private Sub txtRefresh_Validated(sender As Object, e As EventArgs) Handles txtRefresh.Validated
