@@ -329,6 +329,83 @@ Public Class RevenuePosTests
     End Function
 
     ''' <summary>
+    ''' Types a cell of a set-up grid's row as a user does (a tick or a pick from a list is the cell's
+    ''' value at once), then leaves the row; iRow -1 is the grid's new row.
+    ''' </summary>
+    Private Shared Function TypeRow(ByVal f As Form, ByVal dgv As DataGridView, ByVal iRow As Integer, ByVal sColumn As String, ByVal oValue As Object) As List(Of String)
+        Return Answering(Sub()
+                             ' Mono's grid adds the row as soon as its new row is entered; a second click edits it.
+                             If iRow < 0 Then
+                                 iRow = dgv.NewRowIndex
+                                 dgv.CurrentCell = dgv.Rows(iRow).Cells(sColumn)
+                             End If
+                             dgv.CurrentCell = dgv.Rows(iRow).Cells(sColumn)
+                             If TypeOf dgv.Columns(sColumn) Is DataGridViewTextBoxColumn Then
+                                 dgv.BeginEdit(True)
+                                 dgv.EditingControl.Text = CStr(oValue)
+                                 dgv.EndEdit()
+                             Else
+                                 dgv.CurrentCell.Value = oValue
+                             End If
+                             ' Leaving the row (Mono raises no row check when the current cell is moved from code).
+                             If dgv.Name = "grdRevenueCenters" Then Run(f, "grdRevenueCenters_RowValidating", dgv, New DataGridViewCellCancelEventArgs(1, iRow))
+                         End Sub)
+    End Function
+
+    ''' <summary>
+    ''' The set-up from the main window's point of sale: the bar typed in before, made active with no
+    ''' house account, is refused and kept with one; its two items are typed and cash ticked; reopened,
+    ''' the soda's code changed to the burger's is refused; the window lists the bar and sells both.
+    ''' </summary>
+    <Fact>
+    Public Sub SetupKeepsABarWithItsHouseAccountAndTwoItems()
+        SeedRestaurant()
+        SQLServer.ExecSQL("DELETE FROM POS_PayCode; DELETE FROM POS_AcctCode; DELETE FROM POS_Location; DELETE FROM POS_RevenueCenter")
+        SQLServer.ExecSQL("INSERT INTO POS_RevenueCenter (RevenueCenterID, RevenueCenterDescription, Active) VALUES (1, 'Bar', 0)")
+        Dim shown As New List(Of String)
+        OpenPos(Sub(frm)
+                    shown.AddRange(Answering(Sub() Click(frm, "btnSetup_Click"),
+                        Sub(f)
+                            Dim dgv As DataGridView = Find(Of DataGridView)(f, "grdRevenueCenters")
+                            shown.AddRange(TypeRow(f, dgv, 0, "Active", True))
+                            shown.AddRange(TypeRow(f, dgv, 0, "HouseAcctID", 1))
+                            dgv = Find(Of DataGridView)(f, "grdAccountingCodes")
+                            Dim iRow As Integer
+                            For Each t In {Tuple.Create("BURG", "Burger", 102, 12.5D), Tuple.Create("SODA", "Soda", 103, 3D)}
+                                iRow = dgv.NewRowIndex
+                                shown.AddRange(TypeRow(f, dgv, -1, "POS_AcctCodeDescription", t.Item2))
+                                shown.AddRange(TypeRow(f, dgv, iRow, "POS_AcctCode", t.Item1))
+                                shown.AddRange(TypeRow(f, dgv, iRow, "AcctCodeID", t.Item3))
+                                shown.AddRange(TypeRow(f, dgv, iRow, "Price", t.Item4.ToString()))
+                                shown.AddRange(TypeRow(f, dgv, iRow, "Active", True))
+                            Next
+                            Dim grdPay As DataGridView = Find(Of DataGridView)(f, "grdPayCodes")
+                            grdPay.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("AcctCodeID").Value) = 201).Cells("Selected").Value = True
+                            Click(f, "btnExit_Click")
+                        End Sub))
+                    frm.Close()
+                End Sub)
+        OpenPos(Sub(frm)
+                    shown.AddRange(Answering(Sub() Click(frm, "btnSetup_Click"),
+                        Sub(f)
+                            Dim dgv As DataGridView = Find(Of DataGridView)(f, "grdAccountingCodes")
+                            Dim iSoda As Integer = dgv.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("POS_AcctCode").Value) = "SODA").Index
+                            shown.AddRange(TypeRow(f, dgv, iSoda, "POS_AcctCode", "BURG"))
+                            Click(f, "btnExit_Click")
+                        End Sub))
+                    shown.Add(Find(Of GroupBox)(frm, "grpRevenueCenters").Controls.OfType(Of Button)().Single().Text)
+                    Click(frm, "btnNewTicket_Click")
+                    AddItem(frm, "BURG", 1)
+                    AddItem(frm, "SODA", 1)
+                    shown.Add(Find(Of TextBox)(frm, "txtTicketBalance").Text)
+                    Click(frm, "btnExit_Click")
+                End Sub)
+        Assert.Equal({"Must select House Account!", "frmPOS_Setup", "Item Code already exists for this Revenue Center!", "frmPOS_Setup", "Bar", "15.50"}, shown)
+        Assert.Equal("Bar:1:True", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RevenueCenterDescription, HouseAcctID, Active FROM POS_RevenueCenter").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & CBool(r(2)))))
+        Assert.Equal(201, CInt(Scalar("SELECT AcctCodeID FROM POS_PayCode")))
+    End Sub
+
+    ''' <summary>
     ''' A ticket from the main window's point of sale: a code that is no item is refused, a burger
     ''' and two sodas make 18.50; charged to a room, one with no guest in house is refused, room 101
     ''' is picked and its folio takes the 18.50; the ticket closes with nothing owed and the house
