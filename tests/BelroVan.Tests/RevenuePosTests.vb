@@ -467,6 +467,35 @@ Public Class RevenuePosTests
         Assert.Equal("BURG-Burger:12.5,SODA-Soda:3,SODA-Soda:3,RC-Room Charge:-18.5", String.Join(",", SQLServer.ExecSQLReturnDT(
                      "SELECT Description, PostingAmount FROM CashieringTransLog WHERE HouseAcctID = 1 ORDER BY CashTransLogID").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDec(r(1)).ToString("0.##"))))
     End Sub
+
+    ''' <summary>
+    ''' The ticket search refuses a number that is no number and one of no ticket; an item with a
+    ''' posting hanging on it (its tax) opens its detail (frmGenSearch); the info button opens the
+    ''' information window.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketSearchRefusesWrongNumbersAndAnItemShowsItsDetail()
+        SeedRestaurant()
+        Dim shown As New List(Of String)
+        OpenPos(Sub(frm)
+                    Click(frm, "btnNewTicket_Click")
+                    AddItem(frm, "BURG", 1)
+                    AddItem(frm, "SODA", 1)
+                    Dim iBurger As Integer = CInt(Scalar("SELECT MIN(CashTransLogID) FROM CashieringTransLog"))
+                    SQLServer.ExecSQL("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, ParentTransLogID, HouseAcctID, Void) VALUES (102, 'Tax', 1.25, " & iBurger & ", 1, 0)")
+                    For Each sNumber As String In {"abc", "999"}
+                        Find(Of TextBox)(frm, "txtTicketNumber").Text = sNumber
+                        shown.AddRange(Answering(Sub() Click(frm, "btnTicketSearch_Click")))
+                    Next
+                    Dim grd As DataGridView = Find(Of DataGridView)(frm, "grdItems")
+                    grd.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("CashTransLogID").Value) = iBurger).Selected = True
+                    shown.Add(Find(Of Button)(frm, "btnDetail").Enabled.ToString())
+                    shown.AddRange(Answering(Sub() Click(frm, "btnDetail_Click")))
+                    shown.AddRange(Answering(Sub() Click(frm, "btnInfo_Click")))
+                    Click(frm, "btnExit_Click")
+                End Sub)
+        Assert.Equal({"Enter valid Ticket #!", "Ticket number not found in this Revenue Center", "True", "frmGenSearch", "frmInfo"}, shown)
+    End Sub
 #End Region
 
 End Class
