@@ -1,6 +1,6 @@
--- The program's database on SQLite, run by SQLServerDatabase when the database file is missing.
--- Only the tables and columns that the start and BelroVan.Business.Utility read and write.
--- Column types use the SQL Server names, so the data tables get the same .NET column types.
+-- The program's database, written as SQL Server reads it; SQLServerDatabase runs it on SQLite (translating as it does the
+-- program's own SQL) when the database file is missing: the tables and columns that the jobs read and write, the rows
+-- the start needs and the views the program names. Its few triggers are in SQLite's form (row by row, NEW and OLD).
 
 CREATE TABLE SystemParam (
     SystemParamID INTEGER PRIMARY KEY,
@@ -39,11 +39,150 @@ CREATE TABLE SystemParam (
     AutoLogOff int NOT NULL DEFAULT 0,
     SharePath nvarchar(255) NULL,
     BackupPath nvarchar(255) NULL,
-    BackupCopyPath nvarchar(255) NULL
+    BackupCopyPath nvarchar(255) NULL,
+    -- The settings for letters e-mailed to guests automatically (the night audit sends them).
+    ASend_GuestArrRem bit NOT NULL DEFAULT 0,
+    EmailSub_GuestArrRem nvarchar(200) NULL,
+    Days_GuestArrRem int NULL,
+    CusLetterId_GuestArrRem int NULL,
+    ASend_CancelRegrLet bit NOT NULL DEFAULT 0,
+    EmailSub_CancelRegrLet nvarchar(200) NULL,
+    Days_CancelRegrLet int NULL,
+    CusLetterId_CancelRegrLet int NULL,
+    ASend_ThanksLetter bit NOT NULL DEFAULT 0,
+    EmailSub_ThanksLetter nvarchar(200) NULL,
+    Days_ThanksLetter int NULL,
+    CusLetterId_ThanksLetter int NULL,
+    ASend_BirthDayLetter bit NOT NULL DEFAULT 0,
+    EmailSub_BirthDayLetter nvarchar(200) NULL,
+    Days_BirthDayLetter int NULL,
+    CusLetterId_BirthDayLetter int NULL,
+    -- Whether CRS amounts in the interface's currency are converted at SystemParam.CurrencyFactor.
+    ConvertCurrency bit NOT NULL DEFAULT 0,
+    -- Minimum night stays kept per room type; restrictions applied at rate level (both for the CRS interfaces).
+    MinNightByRT bit NOT NULL DEFAULT 0,
+    RateLevelEnabled bit NOT NULL DEFAULT 0,
+    -- Management, Maintenance, SAM, revenue management and device interface setup
+    -- (BelroVan.Business Management folder). Rate limits of the rate screens:
+    FixedDiscountMax decimal(19,4) NOT NULL DEFAULT 0,
+    FixedDiscountMin decimal(19,4) NOT NULL DEFAULT 0,
+    FixedDiscountDelta decimal(19,4) NOT NULL DEFAULT 50,
+    SuppressMtdYtd bit NOT NULL DEFAULT 0,
+    NAVarFormat int NOT NULL DEFAULT 0,
+    NightCounter int NOT NULL DEFAULT 0,
+    DaysWOConn int NOT NULL DEFAULT 0,
+    DaysToUpgrade int NULL,
+    wsURL nvarchar(255) NULL,
+    -- Front office settings: the supervisor password that overrides availability and stay rules
+    -- (none: no override) and whether the first night is posted at check-in.
+    OverridePassword nvarchar(50) NULL,
+    PostRoomTaxOnCheckIn bit NOT NULL DEFAULT 0,
+    -- System settings the screens read through Management.GetSystemParam.
+    TaxInclusive bit NOT NULL DEFAULT 0,
+    TaxName nvarchar(20) NULL,
+    NumberAcctPeriods int NOT NULL DEFAULT 12,
+    SetRoomDirtyOnCheckOut bit NOT NULL DEFAULT 1,
+    SMTP_Server nvarchar(100) NULL,
+    SystemDate datetime NULL,
+    -- A house account on the guest ledger (its folio shows as a guest's).
+    -- Folio printing (serial numbers, clerk code), the card resettle password and the default travel agent commissions.
+    UseSerialNumbers bit NOT NULL DEFAULT 0,
+    AppendFolioToSerialNumber bit NOT NULL DEFAULT 0,
+    SupressCodeClerk bit NOT NULL DEFAULT 0,
+    CCResettlePwd nvarchar(255) NULL,
+    TADefCommRegular decimal(19,4) NOT NULL DEFAULT 0,
+    TADefCommInHouse decimal(19,4) NOT NULL DEFAULT 0,
+    RsToAlterGrpAlloc bit NOT NULL DEFAULT 0,
+    merch_id nvarchar(50) NULL,
+    term_id nvarchar(50) NULL,
+    -- Whether the guest's company prints on the folio, registration card and letters (the folio's and letters' given SQL reads it).
+    PrintCompanyOnGuestForms bit NOT NULL DEFAULT 0,
+    -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
+    -- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
+    IsReqAddress1 bit NOT NULL DEFAULT 0,
+    IsReqAddress2 bit NOT NULL DEFAULT 0,
+    IsReqCity bit NOT NULL DEFAULT 0,
+    IsReqState bit NOT NULL DEFAULT 0,
+    IsReqPostalCode bit NOT NULL DEFAULT 0,
+    IsReqPhoneNum bit NOT NULL DEFAULT 0,
+    EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0,
+    MarketRequired bit NOT NULL DEFAULT 0,
+    MarketDefault int NULL,
+    ReferralRequired bit NOT NULL DEFAULT 0,
+    ReferralDefault int NULL,
+    ReasonRequired bit NOT NULL DEFAULT 0,
+    ReasonDefault int NULL,
+    MaxLateCheckoutTime nvarchar(20) NULL,
+    RmTaxPstOnChkIn bit NOT NULL DEFAULT 0,
+    SupressFolioCodeCLerk bit NOT NULL DEFAULT 0,
+    CancelDays int NOT NULL DEFAULT 0,
+    TaxExemptComps bit NOT NULL DEFAULT 0,
+    TaxExemptFreeNights bit NOT NULL DEFAULT 0,
+    TaxExemptDays int NULL,
+    EffectiveRevTaxInclusiveDate datetime NULL,
+    EffectiveRevTaxInclusiveNewPercent decimal(9,4) NULL,
+    MonthlyIsCal bit NOT NULL DEFAULT 1,
+    MonthlyNumDays int NOT NULL DEFAULT 0,
+    -- The management set-up screens' settings that the schema above lacks (the property's parameters, taxes, yield and
+    -- rate settings; its mailing and dealer address), with the values a new database starts with.
+    BudgetComparison int NOT NULL DEFAULT 1,
+    FinancialComparison int NOT NULL DEFAULT 1,
+    ForecastComparisons int NOT NULL DEFAULT 0,
+    DepForfeitType int NOT NULL DEFAULT 0,
+    VarFmt int NOT NULL DEFAULT 0,
+    OwnerStatements bit NOT NULL DEFAULT 0,
+    RoomRevDistrib bit NOT NULL DEFAULT 0,
+    Purge_Financial_Years int NULL,
+    Purge_Reservation_Years int NULL,
+    DaysToPurgeCC int NOT NULL DEFAULT 365,
+    DaysToPurgeDL int NOT NULL DEFAULT 0,
+    DaysForLeastUsedRm int NOT NULL DEFAULT 0,
+    MCI_Cutoff nvarchar(20) NULL,
+    FreeNightAcctCode int NULL,
+    GLControlAcctID int NULL,
+    IsMexTax bit NOT NULL DEFAULT 0,
+    ItalyLocal bit NOT NULL DEFAULT 0,
+    OmitCityLookup bit NOT NULL DEFAULT 0,
+    OmitRoomType bit NOT NULL DEFAULT 0,
+    RMSOverride bit NOT NULL DEFAULT 0,
+    RefundsOverAmt decimal(19,4) NULL,
+    FoliosPerInvoice int NULL,
+    HTMLActivityTextFontName nvarchar(50) NULL,
+    HTMLActivityTextFontSize decimal(19,4) NULL,
+    HTMLActivityTextFontColor nvarchar(20) NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    YieldMgt bit NOT NULL DEFAULT 0,
+    TierByRT bit NOT NULL DEFAULT 0,
+    TierBySeason bit NOT NULL DEFAULT 0,
+    TotalOcc bit NOT NULL DEFAULT 0,
+    IgnoreOOO bit NOT NULL DEFAULT 0,
+    IncludeNotPickedUp bit NOT NULL DEFAULT 0,
+    IncludeRmTaxAll bit NOT NULL DEFAULT 0,
+    LanguagePreference int NOT NULL DEFAULT 1,
+    ResOverridePassword nvarchar(50) NULL,
+    InterDialingDigits nvarchar(10) NULL,
+    LongDistanceDigits nvarchar(10) NULL,
+    DepForfeitAmt money NULL,
+    FreeNightEquals int NULL,
+    FreeNightExpires int NULL,
+    wsActive bit NOT NULL DEFAULT 0,
+    wsAutoUpgradeURL nvarchar(200) NULL,
+    DepForfeitCodeID int NULL,
+    LocalConvertCode nvarchar(5) NULL,
+    LocalConvertFactor decimal(19,6) NOT NULL DEFAULT 1,
+    SMTP_Port int NULL,
+    SMTP_Security int NULL,
+    SMTP_UserName nvarchar(100) NULL,
+    SMTP_UserPassword nvarchar(100) NULL,
+    SerialNumber int NULL,
+    [LeastUsedRoom#Days] bit NOT NULL DEFAULT 0
 );
 
 INSERT INTO SystemParam (SystemParamID, CurrencySymbol, ReportsCurrencySymbol, TimeFormat, DateFormat, HomeCurrencyID, LangID, PaperSizeID, AuditDate)
-VALUES (1, '$', NULL, NULL, 'MM/DD/YY', 1, 1, 1, date('now', 'localtime', '-1 day'));
+VALUES (1, '$', NULL, NULL, 'MM/DD/YY', 1, 1, 1, CONVERT(date, DATEADD(day, -1, GETDATE())));
 
 CREATE TABLE PropertyInfo (
     PropertyInfoID INTEGER PRIMARY KEY,
@@ -58,7 +197,41 @@ CREATE TABLE PropertyInfo (
     Telephone nvarchar(30) NULL,
     Email nvarchar(100) NULL,
     WebAddress nvarchar(100) NULL,
-    TaxID nvarchar(30) NULL
+    TaxID nvarchar(30) NULL,
+    -- Sales & marketing, management, revenue management and point of sale screens (issue 25): the property's mailing and
+    -- dealer addresses, and the settings the set-up screens keep in SystemParam.
+    PropertyID nvarchar(20) NULL,
+    MailAddr1 nvarchar(100) NULL,
+    MailAddr2 nvarchar(100) NULL,
+    MailCity nvarchar(50) NULL,
+    MailState nvarchar(50) NULL,
+    MailZip nvarchar(20) NULL,
+    MailCountry int NULL,
+    CountryCode nvarchar(5) NULL,
+    TelExt nvarchar(10) NULL,
+    TollFree nvarchar(30) NULL,
+    FaxCountryCode nvarchar(5) NULL,
+    FaxAreaCode nvarchar(10) NULL,
+    Fax nvarchar(30) NULL,
+    FaxExt nvarchar(10) NULL,
+    DealerName nvarchar(100) NULL,
+    DealerAddr1 nvarchar(100) NULL,
+    DealerAddr2 nvarchar(100) NULL,
+    DealerCity nvarchar(50) NULL,
+    DealerState nvarchar(50) NULL,
+    DealerZip nvarchar(20) NULL,
+    DealerCountry int NULL,
+    DealerContactName nvarchar(100) NULL,
+    DealerCountryCode nvarchar(5) NULL,
+    DealerAreaCode nvarchar(10) NULL,
+    DealerTel nvarchar(30) NULL,
+    DealerTelExt nvarchar(10) NULL,
+    DealerFaxCountry nvarchar(5) NULL,
+    DealerFaxAreaCode nvarchar(10) NULL,
+    DealerFax nvarchar(30) NULL,
+    DealerFaxExt nvarchar(10) NULL,
+    DealerEmail nvarchar(100) NULL,
+    DealerWeb nvarchar(100) NULL
 );
 
 INSERT INTO PropertyInfo (PropertyInfoID, PropertyName) VALUES (1, '');
@@ -70,7 +243,7 @@ CREATE TABLE AccountingPeriod (
 );
 
 INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate)
-VALUES (1, date('now', 'localtime', 'start of month'), date('now', 'localtime', 'start of month', '+1 month', '-1 day'));
+VALUES (1, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1), EOMONTH(GETDATE()));
 
 -- The machine that runs the device server (ServerIP holds its name).
 CREATE TABLE DeviceSRV (
@@ -90,11 +263,37 @@ CREATE TABLE SecEmployee (
     StatusActive bit NOT NULL DEFAULT 1,
     Supervisor bit NOT NULL DEFAULT 0,
     LanguagePrefID int NOT NULL DEFAULT 1,
-    LockedOutDate datetime NULL
+    LockedOutDate datetime NULL,
+    -- The employee's department (the staff schedule, the log book, the department lists).
+    DeptID int NULL,
+    -- An employee's front desk ID at the TwoWay CRS; a source's rate and tax settings.
+    BW_FDI nvarchar(3) NULL,
+    ONCALL_GuestTexts bit NOT NULL DEFAULT 0,
+    ONCALL_SpecialRequests bit NOT NULL DEFAULT 0,
+    ONCALL_Management bit NOT NULL DEFAULT 0,
+    ONCALL_911 bit NOT NULL DEFAULT 0,
+    ONCALL_HouseKeeping bit NOT NULL DEFAULT 0,
+    ONCALL_Maintenance bit NOT NULL DEFAULT 0,
+    CELL_PHONE nvarchar(30) NULL,
+    CELL_CARRIER_ID int NULL,
+    PasswordMask nvarchar(12) NULL,
+    CanExit bit NOT NULL DEFAULT 0,
+    AllowRateOverRide bit NOT NULL DEFAULT 0,
+    BackupFail bit NOT NULL DEFAULT 0,
+    CCnotSettle bit NOT NULL DEFAULT 0,
+    Password1 nvarchar(50) NULL,
+    Password2 nvarchar(50) NULL,
+    Password3 nvarchar(50) NULL,
+    Password4 nvarchar(50) NULL,
+    PasswordDate datetime NULL,
+    SMS_TurnOn bit NOT NULL DEFAULT 0,
+    SMS_HSKP bit NOT NULL DEFAULT 0,
+    SMS_MAINT bit NOT NULL DEFAULT 0,
+    SMS_MGMT bit NOT NULL DEFAULT 0
 );
 
 CREATE TABLE SecurityLog (
-    SecurityLogID INTEGER PRIMARY KEY AUTOINCREMENT,
+    SecurityLogID int IDENTITY(1,1) PRIMARY KEY,
     LogDateTime datetime NOT NULL,
     Description nvarchar(500) NOT NULL,
     EmployeeID int NOT NULL,
@@ -109,7 +308,14 @@ CREATE TABLE Country (
     CountryID INTEGER PRIMARY KEY,
     CountryCode nvarchar(2) NOT NULL,
     CountryCode3 nvarchar(3) NOT NULL,
-    CountryName nvarchar(100) NOT NULL
+    CountryName nvarchar(100) NOT NULL,
+    -- The codes of the countries for the Italian tax office (IRCode) and police reports, and
+    -- whether a country is black-listed (Spesometro) or in the European Union.
+    ISOCode nvarchar(3) NULL,
+    IRCode nvarchar(10) NULL,
+    ItalyPoliceCode nvarchar(20) NULL,
+    IsBlackListed bit NOT NULL DEFAULT 0,
+    IsEU bit NOT NULL DEFAULT 0
 );
 
 INSERT INTO Country (CountryID, CountryCode, CountryCode3, CountryName) VALUES (1, 'US', 'USA', 'United States'), (31, 'CA', 'CAN', 'Canada');
@@ -134,7 +340,60 @@ CREATE TABLE UKPostCode (
 CREATE TABLE CityLedger (
     CLID INTEGER PRIMARY KEY,
     PaymentTerms int NOT NULL DEFAULT 30,
-    IsEndOfMonth bit NOT NULL DEFAULT 0
+    IsEndOfMonth bit NOT NULL DEFAULT 0,
+    CLAcct nvarchar(20) NULL,
+    Company nvarchar(100) NULL,
+    Addr1 nvarchar(100) NULL,
+    Addr2 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    State nvarchar(50) NULL,
+    Zip nvarchar(20) NULL,
+    CountryID int NULL,
+    CountryCode nvarchar(5) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    TelExt nvarchar(10) NULL,
+    Fax nvarchar(30) NULL,
+    FaxAreaCode nvarchar(10) NULL,
+    FaxExt nvarchar(10) NULL,
+    Email nvarchar(100) NULL,
+    ContactFName nvarchar(50) NULL,
+    ContactLName nvarchar(50) NULL,
+    BillAddr1 nvarchar(100) NULL,
+    BillAddr2 nvarchar(100) NULL,
+    BillCity nvarchar(50) NULL,
+    BillState nvarchar(50) NULL,
+    BillZip nvarchar(20) NULL,
+    BillCountryID int NULL,
+    BillAll bit NOT NULL DEFAULT 0,
+    CreditLimit decimal(19,4) NOT NULL DEFAULT 0,
+    EMailInvoices bit NOT NULL DEFAULT 0,
+    MemberCodeID int NULL,
+    StatusActive bit NOT NULL DEFAULT 1,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    TaxStatus int NOT NULL DEFAULT 0,
+    TaxNumber nvarchar(30) NULL,
+    VATNumber nvarchar(30) NULL,
+    DocType int NULL,
+    CLLanguage int NULL,
+    Remarks nvarchar(500) NULL,
+    EndOfMonth bit NOT NULL DEFAULT 0,
+    TermTypeID int NULL,
+    NetDiscount decimal(19,4) NULL,
+    DiscWithinDays int NULL,
+    SplitPayment bit NOT NULL DEFAULT 0,
+    AllowOverRide bit NOT NULL DEFAULT 0,
+    OverrideRateWkday decimal(19,4) NULL,
+    OverrideRateWkEnd decimal(19,4) NULL,
+    AllowedtoBook1 bit NOT NULL DEFAULT 0,
+    AllowedtoBook2 bit NOT NULL DEFAULT 0,
+    AllowedtoBook3 bit NOT NULL DEFAULT 0,
+    PhoneTypeID1 int NULL,
+    PhoneTypeID2 int NULL,
+    RevTaxExemptCodeID int NULL,
+    SalesTaxExemptCodeID int NULL,
+    ExemptFixedFee bit NOT NULL DEFAULT 0,
+    ExemptFlatTax bit NOT NULL DEFAULT 0
 );
 
 -- Subject and body of the e-mails sent with letters, by language (MailType: MailConfirm, MailCancel).
@@ -150,23 +409,6 @@ INSERT INTO MailText (LangID, MailType, Subject, Body) VALUES
     (1, 'MailConfirm', 'Confirmation', 'Please find your confirmation attached.'),
     (1, 'MailCancel', 'Cancellation', 'Please find your cancellation attached.');
 
--- The settings for letters e-mailed to guests automatically (the night audit sends them).
-ALTER TABLE SystemParam ADD COLUMN ASend_GuestArrRem bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN EmailSub_GuestArrRem nvarchar(200) NULL;
-ALTER TABLE SystemParam ADD COLUMN Days_GuestArrRem int NULL;
-ALTER TABLE SystemParam ADD COLUMN CusLetterId_GuestArrRem int NULL;
-ALTER TABLE SystemParam ADD COLUMN ASend_CancelRegrLet bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN EmailSub_CancelRegrLet nvarchar(200) NULL;
-ALTER TABLE SystemParam ADD COLUMN Days_CancelRegrLet int NULL;
-ALTER TABLE SystemParam ADD COLUMN CusLetterId_CancelRegrLet int NULL;
-ALTER TABLE SystemParam ADD COLUMN ASend_ThanksLetter bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN EmailSub_ThanksLetter nvarchar(200) NULL;
-ALTER TABLE SystemParam ADD COLUMN Days_ThanksLetter int NULL;
-ALTER TABLE SystemParam ADD COLUMN CusLetterId_ThanksLetter int NULL;
-ALTER TABLE SystemParam ADD COLUMN ASend_BirthDayLetter bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN EmailSub_BirthDayLetter nvarchar(200) NULL;
-ALTER TABLE SystemParam ADD COLUMN Days_BirthDayLetter int NULL;
-ALTER TABLE SystemParam ADD COLUMN CusLetterId_BirthDayLetter int NULL;
 
 -- Texts of the screens by language (read by TranslationModel); a phrase with no row stays as written.
 CREATE TABLE Translation (
@@ -375,7 +617,9 @@ CREATE TABLE POS_Location (
     LocationID INTEGER PRIMARY KEY,
     RevenueCenterID int NOT NULL,
     LocationDescription nvarchar(50) NOT NULL DEFAULT '',
-    Active bit NOT NULL DEFAULT 1
+    Active bit NOT NULL DEFAULT 1,
+    -- Whether a point of sale location may have more than one open ticket (the set-up's locations grid).
+    AllowMultipleTickets bit NOT NULL DEFAULT 0
 );
 CREATE TABLE POS_AcctCode (
     POS_AcctCodeID INTEGER PRIMARY KEY,
@@ -488,7 +732,12 @@ CREATE TABLE Reservation (
     DoNotDisturb bit NOT NULL DEFAULT 0,
     ExpressCO bit NOT NULL DEFAULT 0,
     Reactivated bit NOT NULL DEFAULT 0,
-    PackageID int NULL
+    PackageID int NULL,
+    EarlyCheckOut bit NOT NULL DEFAULT 0,
+    EarlyCheckOutDate datetime NULL,
+    FolioUUID nvarchar(50) NULL,
+    LocalConfNumber nvarchar(50) NULL,
+    CRS_CANCEL_REFUND bit NOT NULL DEFAULT 0
 );
 CREATE TABLE GuestHistory (
     GuestHistoryID INTEGER PRIMARY KEY,
@@ -542,7 +791,21 @@ CREATE TABLE GuestHistory (
     FirstDate datetime NULL,
     LastDate datetime NULL,
     NumberOfNights int NOT NULL DEFAULT 0,
-    TotalRoomRevenue decimal(19,4) NOT NULL DEFAULT 0
+    TotalRoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    FMNum nvarchar(30) NULL,
+    -- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
+    -- the database), with the tables and columns they need that the schema above lacks.
+    MailingListID1 int NULL,
+    MailingListID2 int NULL,
+    MailingListID3 int NULL,
+    MailingListID4 int NULL,
+    TelExt nvarchar(10) NULL,
+    FaxExt nvarchar(10) NULL,
+    TaxStatus int NULL DEFAULT 0,
+    DoNotMail bit NOT NULL DEFAULT 0,
+    -- A group's guest history row (GroupHistory 1) keeps the group's name (the advance deposit screen lists the groups by it)
+    -- and its tax status.
+    GroupName nvarchar(50) NULL
 );
 -- HskpStatus: HSKP.eCleanStatus (1 clean, 2 dirty, 3 clean and inspected, 4 out of order);
 -- OutOfService rooms are not sold.
@@ -554,7 +817,8 @@ CREATE TABLE Room (
     HskpStatus int NOT NULL DEFAULT 1,
     OutOfService bit NOT NULL DEFAULT 0,
     SectionID int NULL,
-    SortOrder int NULL
+    SortOrder int NULL,
+    OwnerID int NULL
 );
 
 -- House accounts (issue 25), in the columns' order of the house account set-up grids: the code, the description,
@@ -571,7 +835,7 @@ CREATE TABLE HouseAccount (
 -- use (made only when the core schema above has not made them: a fuller definition of one of
 -- them belongs above this block, not after it). Accounting codes: AcctTypeID 1
 -- revenue, 2 payment; AcctRevTypeID 1 tax. Reservations: ResStatusID 1 checked in.
-CREATE TABLE IF NOT EXISTS AccountingCode (
+CREATE TABLE AccountingCode (
     AcctCodeID INTEGER PRIMARY KEY,
     AcctCode nvarchar(20) NOT NULL DEFAULT '',
     Description nvarchar(50) NULL,
@@ -585,9 +849,30 @@ CREATE TABLE IF NOT EXISTS AccountingCode (
     AllowVoid bit NOT NULL DEFAULT 1,
     AllowVoidSup bit NOT NULL DEFAULT 0,
     CreditCardTypeID int NULL,
-    Active bit NOT NULL DEFAULT 1
+    Active bit NOT NULL DEFAULT 1,
+    DetailDailyCategory int NULL,
+    PaymentMethodID int NULL,
+    IsMgmtFee bit NOT NULL DEFAULT 0,
+    ExtraQty int NULL,
+    -- A posting type's category (AcctType: 1 revenue, 2 payment), and the settings of an accounting code that its set-up lists.
+    AllowDesc bit NOT NULL DEFAULT 0,
+    ChargeAmount decimal(19,4) NULL,
+    TaxableTypeID int NULL,
+    SalesTaxID int NULL,
+    BudgetPercentage decimal(19,4) NULL,
+    TaxExemptCodeID int NULL,
+    GL1 int NULL,
+    GL2 int NULL,
+    OperatorRepCategory int NULL,
+    PerAdult bit NOT NULL DEFAULT 0,
+    PostSeparately bit NOT NULL DEFAULT 0,
+    IsSystemCode bit NOT NULL DEFAULT 0,
+    PlaceinHelp int NOT NULL DEFAULT 0,
+    Quantity int NOT NULL DEFAULT 0,
+    TaxPercent decimal(9,4) NULL,
+    DeductionCodeID int NULL
 );
-CREATE TABLE IF NOT EXISTS CashieringTransLog (
+CREATE TABLE CashieringTransLog (
     CashTransLogID INTEGER PRIMARY KEY,
     AcctCodeID int NULL,
     Description nvarchar(100) NULL,
@@ -609,55 +894,67 @@ CREATE TABLE IF NOT EXISTS CashieringTransLog (
     Void bit NOT NULL DEFAULT 0,
     VoidDate datetime NULL,
     VoidByID int NULL,
-    VoidReason nvarchar(100) NULL
+    VoidReason nvarchar(100) NULL,
+    CLID int NULL,
+    CheckNumber nvarchar(20) NULL,
+    CLInvoiceID int NULL,
+    AutoPostType int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS CCAuth (
+CREATE TABLE CCAuth (
     CCAuthID INTEGER PRIMARY KEY,
     CashTransLogID int NULL,
     CCAuthStatus int NULL,
     AccountNumber nvarchar(255) NULL,
     AuthCode nvarchar(20) NULL,
     CreditCardTypeID int NULL,
-    CardHolderName nvarchar(100) NULL
+    CardHolderName nvarchar(100) NULL,
+    SpecialProgCode nvarchar(10) NULL,
+    DatePosted datetime NULL,
+    CCNum nvarchar(255) NULL,
+    ExpDate nvarchar(10) NULL,
+    TrackOne nvarchar(255) NULL,
+    AuxData nvarchar(255) NULL,
+    CCAuthStatusID int NOT NULL DEFAULT 1,
+    ResSubFolioID int NULL,
+    GroupSubFolioID int NULL,
+    HouseAcctID int NULL,
+    TicketID int NULL,
+    NameOnCard nvarchar(100) NULL,
+    IsOverride bit NOT NULL DEFAULT 0,
+    DriverLicense nvarchar(50) NULL,
+    POSDataCode nvarchar(50) NULL,
+    EmployeeID int NULL,
+    ParentID int NULL,
+    Token nvarchar(100) NULL,
+    Elavon_COF nvarchar(10) NULL,
+    CCSigCaptureID int NULL,
+    TransDate nvarchar(20) NULL,
+    TransTime nvarchar(20) NULL,
+    TransID nvarchar(50) NULL,
+    RetrievalRefNum nvarchar(50) NULL,
+    ACI nvarchar(10) NULL,
+    MLTranID nvarchar(50) NULL,
+    TxnNumber nvarchar(50) NULL,
+    Compliance nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS Room (
-    RoomID INTEGER PRIMARY KEY,
-    RoomNumber nvarchar(10) NOT NULL
-);
-CREATE TABLE IF NOT EXISTS GuestHistory (
-    GuestHistoryID INTEGER PRIMARY KEY,
-    FirstName nvarchar(50) NULL,
-    LastName nvarchar(50) NULL,
-    Address1 nvarchar(100) NULL,
-    City nvarchar(50) NULL,
-    Zip nvarchar(20) NULL,
-    Country nvarchar(50) NULL,
-    BirthDate datetime NULL
-);
-CREATE TABLE IF NOT EXISTS Reservation (
-    ResID INTEGER PRIMARY KEY,
-    GuestHistoryID int NULL,
-    RoomID int NULL,
-    ArrivalDate datetime NOT NULL,
-    DepartureDate datetime NOT NULL,
-    NumAdults int NOT NULL DEFAULT 1,
-    NumKids int NULL,
-    ResStatusID int NOT NULL DEFAULT 1,
-    DoNotDisturb bit NOT NULL DEFAULT 0
-);
-CREATE TABLE IF NOT EXISTS GroupSubFolio (
+CREATE TABLE GroupSubFolio (
     GroupSubFolioID INTEGER PRIMARY KEY,
     GroupID int NOT NULL,
-    Description nvarchar(50) NULL
+    Description nvarchar(50) NULL,
+    FolioNumber nvarchar(2) NULL,
+    ResStatusID int NULL,
+    CurrentCCAuthID int NULL,
+    PaymentMethodID int NULL,
+    GuestHistoryID int NULL,
+    CLID int NULL,
+    FolioAddID int NULL
 );
-CREATE TABLE IF NOT EXISTS HouseAccount (
-    HouseAcctID INTEGER PRIMARY KEY,
-    Description nvarchar(50) NOT NULL DEFAULT ''
-);
-CREATE TABLE IF NOT EXISTS CLInvoice (
+CREATE TABLE CLInvoice (
     CLInvoiceID INTEGER PRIMARY KEY,
     CLID int NOT NULL,
-    InvoiceNumber nvarchar(20) NULL
+    InvoiceNumber nvarchar(20) NULL,
+    InvoiceDate datetime NULL,
+    PostingDate datetime NULL
 );
 -- Italy: the property's police report registration
 CREATE TABLE ItalyPoliceReportConfig (
@@ -668,7 +965,7 @@ CREATE TABLE ItalyPoliceReportConfig (
 -- (CR2 Best Western TwoWay, CRE Expedia, CRY SynXis, CRT Travel Click, CRG GenaRes, CRI InnLink,
 -- CRS SiteMinder, CRZ EZ Yield, CRP Pegasus, CRM MakeRes, CRN ReservIT, CRV RateTiger, CRF
 -- WindSurfer). The interfaces stay off unless the licence grants them.
-CREATE TABLE IF NOT EXISTS DeviceInterface_CR (
+CREATE TABLE DeviceInterface_CR (
     DEVID INTEGER PRIMARY KEY,
     [TYPE] nvarchar(5) NOT NULL,
     hotel_id nvarchar(50) NOT NULL DEFAULT '',
@@ -723,25 +1020,24 @@ INSERT INTO DeviceInterface_CR (DEVID, [TYPE]) VALUES
 
 -- The currencies; SystemParam.HomeCurrencyID names the hotel's own (its CountryCode is the
 -- code the interfaces send, e.g. USD).
-CREATE TABLE IF NOT EXISTS Currency (
+CREATE TABLE Currency (
     CurrencyID INTEGER PRIMARY KEY,
     CountryCode nvarchar(5) NOT NULL DEFAULT '',
     CountryName nvarchar(50) NULL,
     ConversionRateFrom decimal(19,6) NULL,
     ConversionRateTo decimal(19,6) NULL,
     Symbol nvarchar(5) NULL,
-    CurrencyName nvarchar(50) NULL
+    CurrencyName nvarchar(50) NULL,
+    CurrencyChar nvarchar(5) NULL
 );
 
 INSERT INTO Currency (CurrencyID, CountryCode, CountryName, ConversionRateFrom, ConversionRateTo, Symbol, CurrencyName)
 VALUES (1, 'USD', 'United States', 1, 1, '$', 'US Dollar');
 
--- Whether CRS amounts in the interface's currency are converted at SystemParam.CurrencyFactor.
-ALTER TABLE SystemParam ADD COLUMN ConvertCurrency bit NOT NULL DEFAULT 0;
 
 -- The plan (rate) codes of each central reservation channel, mapped to the hotel's discount codes;
 -- UpdateCRSStatus / UpdateCRSRates / UpdateCRSGuarantee say what is sent to the channel for the plan.
-CREATE TABLE IF NOT EXISTS TW_PlanCode (
+CREATE TABLE TW_PlanCode (
     TW_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -760,7 +1056,7 @@ CREATE TABLE IF NOT EXISTS TW_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SY_PlanCode (
+CREATE TABLE SY_PlanCode (
     SY_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -779,7 +1075,7 @@ CREATE TABLE IF NOT EXISTS SY_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TC_PlanCode (
+CREATE TABLE TC_PlanCode (
     TC_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -798,7 +1094,7 @@ CREATE TABLE IF NOT EXISTS TC_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS GR_PlanCode (
+CREATE TABLE GR_PlanCode (
     GR_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -817,7 +1113,7 @@ CREATE TABLE IF NOT EXISTS GR_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IL_PlanCode (
+CREATE TABLE IL_PlanCode (
     IL_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -836,7 +1132,7 @@ CREATE TABLE IF NOT EXISTS IL_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS WI_PlanCode (
+CREATE TABLE WI_PlanCode (
     WI_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -855,7 +1151,7 @@ CREATE TABLE IF NOT EXISTS WI_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SM_PlanCode (
+CREATE TABLE SM_PlanCode (
     SM_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -874,7 +1170,7 @@ CREATE TABLE IF NOT EXISTS SM_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EY_PlanCode (
+CREATE TABLE EY_PlanCode (
     EY_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -893,7 +1189,7 @@ CREATE TABLE IF NOT EXISTS EY_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS PG_PlanCode (
+CREATE TABLE PG_PlanCode (
     PG_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -912,7 +1208,7 @@ CREATE TABLE IF NOT EXISTS PG_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS MR_PlanCode (
+CREATE TABLE MR_PlanCode (
     MR_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -931,7 +1227,7 @@ CREATE TABLE IF NOT EXISTS MR_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IP_PlanCode (
+CREATE TABLE IP_PlanCode (
     IP_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -950,7 +1246,7 @@ CREATE TABLE IF NOT EXISTS IP_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS VM_RT_PlanCode (
+CREATE TABLE VM_RT_PlanCode (
     VM_RT_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -969,7 +1265,7 @@ CREATE TABLE IF NOT EXISTS VM_RT_PlanCode (
     TaxInclusive bit NOT NULL DEFAULT 0,
     PostDaily bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EX_PlanCode (
+CREATE TABLE EX_PlanCode (
     EX_PlanCodeID INTEGER PRIMARY KEY,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
     PlanCodeDesc nvarchar(100) NULL,
@@ -1040,7 +1336,16 @@ CREATE TABLE RoomTypeConfig (
     IncludeInOcc bit NOT NULL DEFAULT 1,
     MaxOccupancy int NULL,
     OverbookCount int NOT NULL DEFAULT 0,
-    SortOrder int NULL
+    SortOrder int NULL,
+    -- Whether a room type is still sold, and whether the front desk may pick up a group's rooms.
+    Active bit NOT NULL DEFAULT 1,
+    AcctCodeID int NULL,
+    SofaBeds int NOT NULL DEFAULT 0,
+    SingleBeds int NOT NULL DEFAULT 0,
+    DoubleBeds int NOT NULL DEFAULT 0,
+    QueenBeds int NOT NULL DEFAULT 0,
+    KingBeds int NOT NULL DEFAULT 0,
+    DefaultGuests int NULL
 );
 CREATE TABLE GroupAllocation (
     GroupAllocationID INTEGER PRIMARY KEY,
@@ -1052,7 +1357,34 @@ CREATE TABLE GroupAllocation (
     ResStatusID int NULL,
     GuaranteeType int NULL,
     InternalComment nvarchar(255) NULL,
-    HSP_GroupID int NULL
+    HSP_GroupID int NULL,
+    EventName nvarchar(100) NULL,
+    AllowFDPickUp bit NOT NULL DEFAULT 1,
+    -- The group screen's group (frmFroGro: contact, codes, tax exemption, deposit, drop rule) and its folio's guest, city ledger account and folio address.
+    AllocDropCode int NULL,
+    AllocDropDays int NULL,
+    TaxStatus int NULL,
+    ExemptFixedFee int NULL,
+    ExemptFlatTax int NULL,
+    ExemptTaxReason nvarchar(100) NULL,
+    SourceCodeID int NULL,
+    TravelAgentID int NULL,
+    ConPrefID int NULL,
+    ContactFName nvarchar(50) NULL,
+    ContactLName nvarchar(50) NULL,
+    ReasonForStayID int NULL,
+    ReferralCodeID int NULL,
+    MarketSegmentID int NULL,
+    DiscountCodeID int NULL,
+    LanguageID int NULL,
+    DateMade datetime NULL,
+    MadeByID int NULL,
+    Comments nvarchar(255) NULL,
+    DepositRequired decimal(19,4) NULL,
+    DepositDueDate datetime NULL,
+    -- The group's custom confirmation letter and deposit paid, and its TwoWay rate plan code and online booking address.
+    ConfLetter int NULL,
+    DepositPaid decimal(19,4) NULL
 );
 -- The nights of a reservation's rate: the rack rate of its tier, an override and the discount.
 CREATE TABLE ResRateTier (
@@ -1087,7 +1419,22 @@ CREATE TABLE DiscountCode (
     DiscountAmount decimal(19,4) NULL,
     Weekend bit NOT NULL DEFAULT 0,
     Private bit NOT NULL DEFAULT 0,
-    Active bit NOT NULL DEFAULT 1
+    Active bit NOT NULL DEFAULT 1,
+    RateLevelID int NULL,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    -- A discount code as its set-up screen keeps it (Management.DiscountCodeSetup gives the grid's order).
+    AllowWeekDay bit NOT NULL DEFAULT 1,
+    AllowWeekEnd bit NOT NULL DEFAULT 1,
+    RateTierID int NOT NULL DEFAULT 0,
+    AcctCodeID int NULL,
+    PostSeparately bit NOT NULL DEFAULT 0,
+    ShowAvail bit NOT NULL DEFAULT 0,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL,
+    Priority int NULL,
+    BW bit NOT NULL DEFAULT 0
 );
 -- Stay rules of a night by room type (and plan code): RestrictionType 1 stay through, 4 minimum
 -- stay from that arrival, 5 closed to arrival; StatusID is the rule's state with the central
@@ -1100,7 +1447,13 @@ CREATE TABLE MinNightStay (
     RateLevel int NULL,
     MinNumberNights int NULL,
     RestrictionType int NOT NULL DEFAULT 4,
-    StatusID int NOT NULL DEFAULT 0
+    StatusID int NOT NULL DEFAULT 0,
+    -- A minimum-stay rule's description and the policy codes the CRS gets with it.
+    MinNightStayDesc nvarchar(100) NULL,
+    WD_ConfirmCodeID int NULL,
+    WE_ConfirmCodeID int NULL,
+    WD_CXLCodeID int NULL,
+    WE_CXLCodeID int NULL
 );
 CREATE TABLE ResWaitListStatus (
     ResWaitStatusID INTEGER PRIMARY KEY,
@@ -1146,14 +1499,11 @@ CREATE TABLE PBXWakeupCalls (
     EnteredDate datetime NULL
 );
 
--- Minimum night stays kept per room type; restrictions applied at rate level (both for the CRS interfaces).
-ALTER TABLE SystemParam ADD COLUMN MinNightByRT bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN RateLevelEnabled bit NOT NULL DEFAULT 0;
 
 -- The sale status each central reservation channel ([TYPE] as in DeviceInterface_CR) holds for a
 -- day, room type (-1 all) and discount code (-1 the rack rate): 0 open, 1 soft close, 2 close,
 -- 3 hard close, 4 minimum length of stay, 5 closed to arrival; no row is open.
-CREATE TABLE IF NOT EXISTS CRS_AvailStatus (
+CREATE TABLE CRS_AvailStatus (
     CRSAvailStatusID INTEGER PRIMARY KEY,
     [TYPE] nvarchar(5) NOT NULL,
     AvailDate datetime NOT NULL,
@@ -1166,7 +1516,7 @@ CREATE TABLE IF NOT EXISTS CRS_AvailStatus (
 -- The rights that the security screen (frmAdmSec) grants: an area (1 front office, 2 housekeeping, 3 maintenance,
 -- 4 accounting, 5 sales and marketing, 6 management, 7 concierge, 8 point of sale) and a function of that area.
 CREATE TABLE SecEmployeePermission (
-    SecEmployeePermissionID INTEGER PRIMARY KEY AUTOINCREMENT,
+    SecEmployeePermissionID int IDENTITY(1,1) PRIMARY KEY,
     EmployeeID int NOT NULL,
     SystemAreaID int NOT NULL,
     FunctionID int NULL,
@@ -1185,7 +1535,7 @@ INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES
     (1, 6, 64), (1, 6, 65), (1, 6, 66), (1, 8, 81);
 
 -- The room types of each central reservation channel (code and qualifier), mapped to the hotel's room types.
-CREATE TABLE IF NOT EXISTS TW_RoomType (
+CREATE TABLE TW_RoomType (
     TW_RoomTypeID INTEGER PRIMARY KEY,
     TW_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1193,7 +1543,7 @@ CREATE TABLE IF NOT EXISTS TW_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS SY_RoomType (
+CREATE TABLE SY_RoomType (
     SY_RoomTypeID INTEGER PRIMARY KEY,
     SY_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1201,7 +1551,7 @@ CREATE TABLE IF NOT EXISTS SY_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS TC_RoomType (
+CREATE TABLE TC_RoomType (
     TC_RoomTypeID INTEGER PRIMARY KEY,
     TC_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1209,7 +1559,7 @@ CREATE TABLE IF NOT EXISTS TC_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS GR_RoomType (
+CREATE TABLE GR_RoomType (
     GR_RoomTypeID INTEGER PRIMARY KEY,
     GR_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1217,7 +1567,7 @@ CREATE TABLE IF NOT EXISTS GR_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS IL_RoomType (
+CREATE TABLE IL_RoomType (
     IL_RoomTypeID INTEGER PRIMARY KEY,
     IL_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1225,7 +1575,7 @@ CREATE TABLE IF NOT EXISTS IL_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS WI_RoomType (
+CREATE TABLE WI_RoomType (
     WI_RoomTypeID INTEGER PRIMARY KEY,
     WI_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1233,7 +1583,7 @@ CREATE TABLE IF NOT EXISTS WI_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS SM_RoomType (
+CREATE TABLE SM_RoomType (
     SM_RoomTypeID INTEGER PRIMARY KEY,
     SM_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1241,7 +1591,7 @@ CREATE TABLE IF NOT EXISTS SM_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS EY_RoomType (
+CREATE TABLE EY_RoomType (
     EY_RoomTypeID INTEGER PRIMARY KEY,
     EY_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1249,7 +1599,7 @@ CREATE TABLE IF NOT EXISTS EY_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS PG_RoomType (
+CREATE TABLE PG_RoomType (
     PG_RoomTypeID INTEGER PRIMARY KEY,
     PG_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1257,7 +1607,7 @@ CREATE TABLE IF NOT EXISTS PG_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS MR_RoomType (
+CREATE TABLE MR_RoomType (
     MR_RoomTypeID INTEGER PRIMARY KEY,
     MR_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1265,7 +1615,7 @@ CREATE TABLE IF NOT EXISTS MR_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS IP_RoomType (
+CREATE TABLE IP_RoomType (
     IP_RoomTypeID INTEGER PRIMARY KEY,
     IP_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1273,7 +1623,7 @@ CREATE TABLE IF NOT EXISTS IP_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS VM_RT_RoomType (
+CREATE TABLE VM_RT_RoomType (
     VM_RT_RoomTypeID INTEGER PRIMARY KEY,
     VM_RT_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1281,7 +1631,7 @@ CREATE TABLE IF NOT EXISTS VM_RT_RoomType (
     MaxAdults int NOT NULL DEFAULT 2,
     VM_RoomTypeID int NULL
 );
-CREATE TABLE IF NOT EXISTS EX_RoomType (
+CREATE TABLE EX_RoomType (
     EX_RoomTypeID INTEGER PRIMARY KEY,
     EX_RoomType nvarchar(20) NOT NULL DEFAULT '',
     RoomQualifier nvarchar(20) NULL,
@@ -1302,7 +1652,10 @@ CREATE TABLE SpecialRequest (
     RequestedByID int NULL,
     FilledDate datetime NULL,
     FilledByID int NULL,
-    DeptID int NULL
+    DeptID int NULL,
+    -- Special requests a guest sent (listed apart on the supervisor's request screen) and the
+    -- event a group comes for.
+    GuestRequest bit NOT NULL DEFAULT 0
 );
 CREATE TABLE PaymentMethod (
     PaymentMethodID INTEGER PRIMARY KEY,
@@ -1310,7 +1663,7 @@ CREATE TABLE PaymentMethod (
 );
 
 -- The Cendyn interface's settings (one row).
-CREATE TABLE IF NOT EXISTS DeviceInterface_CD (
+CREATE TABLE DeviceInterface_CD (
     DeviceInterface_CDID INTEGER PRIMARY KEY,
     ws_url nvarchar(255) NOT NULL DEFAULT '',
     subscription_id nvarchar(100) NOT NULL DEFAULT '',
@@ -1335,7 +1688,13 @@ CREATE TABLE HSKPMaidAssignment (
     MaidAssignmentID INTEGER PRIMARY KEY,
     RoomID int NOT NULL,
     MaidID int NOT NULL,
-    AssignDate datetime NOT NULL
+    AssignDate datetime NOT NULL,
+    SpecialInst nvarchar(255) NULL,
+    ServiceTypeID int NULL,
+    AssignedByID int NULL,
+    ResID int NULL,
+    MaidTimeIn datetime NULL,
+    MaidTimeOut datetime NULL
 );
 CREATE TABLE HSKPAlert (
     HSKPAlertID INTEGER PRIMARY KEY,
@@ -1350,12 +1709,12 @@ CREATE TABLE HSKPAlert (
 -- BelroVan.Controls: the guest types the room member panel offers and the photo files of the
 -- rooms (PhotoFile: a file in the share's Photos folder). Made only when the schema above has
 -- not made them; a fuller definition belongs above this block.
-CREATE TABLE IF NOT EXISTS GuestType (
+CREATE TABLE GuestType (
     GuestTypeID INTEGER PRIMARY KEY,
     GuestType nvarchar(50) NOT NULL
 );
 
-CREATE TABLE IF NOT EXISTS RoomPhoto (
+CREATE TABLE RoomPhoto (
     RoomPhotoID INTEGER PRIMARY KEY,
     RoomID int NOT NULL,
     PhotoFile nvarchar(255) NOT NULL
@@ -1386,15 +1745,8 @@ CREATE TABLE ResActivityDetail (
     GroupID int NULL
 );
 
--- Management, Maintenance, SAM, revenue management and device interface setup
--- (BelroVan.Business Management folder). Rate limits of the rate screens:
-ALTER TABLE SystemParam ADD COLUMN FixedDiscountMax decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN FixedDiscountMin decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN FixedDiscountDelta decimal(19,4) NOT NULL DEFAULT 50;
--- The guest's loyalty (frequent member) number.
-ALTER TABLE GuestHistory ADD COLUMN FMNum nvarchar(30) NULL;
-CREATE TABLE IF NOT EXISTS SysModLog (
-    SysModLogID INTEGER PRIMARY KEY AUTOINCREMENT,
+CREATE TABLE SysModLog (
+    SysModLogID int IDENTITY(1,1) PRIMARY KEY,
     RecordID int NOT NULL DEFAULT 0,
     TableName nvarchar(50) NOT NULL,
     FieldName nvarchar(50) NOT NULL,
@@ -1404,25 +1756,28 @@ CREATE TABLE IF NOT EXISTS SysModLog (
     ModifiedByID int NOT NULL,
     ModifiedBy nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS AcctPostingType (
+CREATE TABLE AcctPostingType (
     AcctPostingTypeID INTEGER PRIMARY KEY,
-    Description nvarchar(30) NOT NULL DEFAULT ''
+    Description nvarchar(30) NOT NULL DEFAULT '',
+    AcctTypeID int NOT NULL DEFAULT 1
 );
 -- Whether a posting type is included in the revenue summary.
-CREATE TABLE IF NOT EXISTS AcctPostingTypeInclude (
+CREATE TABLE AcctPostingTypeInclude (
     AcctPostingTypeID INTEGER PRIMARY KEY,
     IncludeInRep bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS AcctRevType (
+CREATE TABLE AcctRevType (
     AcctRevTypeID INTEGER PRIMARY KEY,
     Description nvarchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE IF NOT EXISTS AcctType (
+CREATE TABLE AcctType (
     AcctTypeID INTEGER PRIMARY KEY,
-    Description nvarchar(50) NOT NULL DEFAULT ''
+    Description nvarchar(50) NOT NULL DEFAULT '',
+    ShowOnGuestLedger bit NOT NULL DEFAULT 1,
+    ShowOnCityLedger bit NOT NULL DEFAULT 1
 );
-INSERT OR IGNORE INTO AcctType (AcctTypeID, Description) VALUES (1, 'Revenue'), (2, 'Payment');
-CREATE TABLE IF NOT EXISTS GLAccount (
+INSERT INTO AcctType (AcctTypeID, Description) VALUES (1, 'Revenue'), (2, 'Payment');
+CREATE TABLE GLAccount (
     GLAccountID INTEGER PRIMARY KEY,
     GLAcctNumber nvarchar(20) NULL,
     Description nvarchar(50) NULL,
@@ -1430,35 +1785,35 @@ CREATE TABLE IF NOT EXISTS GLAccount (
     ReportSubCategoryID int NULL
 );
 -- The report categories (CategoryType: O operator cash-out, C city ledger and G guest ledger daily detail).
-CREATE TABLE IF NOT EXISTS ReportCategory (
+CREATE TABLE ReportCategory (
     ReportCatID INTEGER PRIMARY KEY,
     CategoryCode nvarchar(10) NULL,
     CategoryType nvarchar(1) NULL,
     CategoryHeading nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS ReportSubCategory (
+CREATE TABLE ReportSubCategory (
     ReportSubCatID INTEGER PRIMARY KEY,
     ReportCatID int NULL,
     SubCatHeading nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS RevTaxReportOrder (
+CREATE TABLE RevTaxReportOrder (
     RTOrderID INTEGER PRIMARY KEY,
     AcctCodeID int NULL,
     Description nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS TaxExemptCode (
+CREATE TABLE TaxExemptCode (
     TaxExemptCodeID INTEGER PRIMARY KEY,
     TaxExemptCode nvarchar(10) NOT NULL DEFAULT '',
     TaxExemptCodeDesc nvarchar(50) NULL,
     TaxExemptNature nvarchar(10) NULL
 );
-CREATE TABLE IF NOT EXISTS TaxExemptNatureCode (
+CREATE TABLE TaxExemptNatureCode (
     TaxExemptNatureCodeID INTEGER PRIMARY KEY,
     NatureCode nvarchar(10) NOT NULL,
     NatureCodeDesc nvarchar(100) NULL
 );
 -- City ledger account changes (credit limit, terms) awaiting or past approval.
-CREATE TABLE IF NOT EXISTS CLModDetail (
+CREATE TABLE CLModDetail (
     CLModDetailID INTEGER PRIMARY KEY,
     CLID int NULL,
     FieldName nvarchar(50) NULL,
@@ -1470,7 +1825,7 @@ CREATE TABLE IF NOT EXISTS CLModDetail (
 -- How a room type's rate is split over accounting codes (revenue distribution).
 -- A room type's rate split over accounting codes, in the columns' order of its set-up grid (issue 25): a fixed amount
 -- or a percent, per room or per adult (children included or not), with the tax and service codes charged on it.
-CREATE TABLE IF NOT EXISTS RateDistribution (
+CREATE TABLE RateDistribution (
     RateDistID INTEGER PRIMARY KEY,
     RoomTypeID int NOT NULL,
     AcctCodeID int NULL,
@@ -1482,37 +1837,47 @@ CREATE TABLE IF NOT EXISTS RateDistribution (
     TaxAcctCodeID int NULL,
     ServAcctCodeID int NULL
 );
-CREATE TABLE IF NOT EXISTS DeviceInterfaces (
+CREATE TABLE DeviceInterfaces (
     DevID INTEGER PRIMARY KEY,
     Description nvarchar(50) NOT NULL DEFAULT '',
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterfacePostingCodes (
+CREATE TABLE DeviceInterfacePostingCodes (
     INTID INTEGER PRIMARY KEY,
     local int NULL, long_distance int NULL, international int NULL, toll_free int NULL, calls_900 int NULL,
     directory_assistance int NULL, credit_card int NULL, admin int NULL, admin_house int NULL,
-    lost int NULL, lost_house int NULL, movie_charges int NULL
+    lost int NULL, lost_house int NULL, movie_charges int NULL,
+    guest_charges int NULL,
+    market_segment int NULL,
+    referal_method int NULL,
+    room_type int NULL,
+    def_city_ledger int NULL,
+    reason_code int NULL,
+    pay_ta bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DevicePortAssignment (
+CREATE TABLE DevicePortAssignment (
     DevicePortAssignmentID INTEGER PRIMARY KEY,
     DevID int NOT NULL,
     Port nvarchar(20) NULL,
-    Settings nvarchar(50) NULL
+    Settings nvarchar(50) NULL,
+    -- A COM port's number and the interface it serves (the interfaces' set-up screens tag the port they pick with their name).
+    PortNum int NULL,
+    Description nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS RoomTypeStatistic (
+CREATE TABLE RoomTypeStatistic (
     RoomTypeStatisticID INTEGER PRIMARY KEY,
     RoomTypeID int NOT NULL,
     StatDate datetime NOT NULL,
     RoomsSold int NOT NULL DEFAULT 0,
     RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS RoomQualifier (
+CREATE TABLE RoomQualifier (
     RoomQualifierID INTEGER PRIMARY KEY,
     RoomID int NOT NULL,
     QualifierTypeID int NOT NULL
 );
 -- The seasons, in the columns' order of the season grids (issue 25): start, end, description.
-CREATE TABLE IF NOT EXISTS Season (
+CREATE TABLE Season (
     SeasonID INTEGER PRIMARY KEY,
     StartDate datetime NOT NULL,
     EndDate datetime NOT NULL,
@@ -1524,14 +1889,16 @@ CREATE TABLE IF NOT EXISTS Season (
     WE_CXLCodeID int NULL
 );
 -- A room type's rates in a season, and its discount code rates.
-CREATE TABLE IF NOT EXISTS SeasonRate (
+CREATE TABLE SeasonRate (
     SeasonRateID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
     RatePerOne decimal(19,4) NULL, RatePerTwo decimal(19,4) NULL, RatePerThree decimal(19,4) NULL,
-    RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL
+    RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL,
+    -- Room rates screen: one SeasonRate row per rate tier (0 the base rate, 1..9 the tiers).
+    TierLevel int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SeasonDiscountRate (
+CREATE TABLE SeasonDiscountRate (
     SeasonDiscountRateID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -1542,7 +1909,7 @@ CREATE TABLE IF NOT EXISTS SeasonDiscountRate (
 -- A season's packages and their parts, in the columns' order of the package set-up grids (issue 25): the package's
 -- code, description, accounting code, nights and the discount code of its room revenue; a part's accounting code, its
 -- amount for 1 (Amount) to 6 persons, a child's and whether it posts separately.
-CREATE TABLE IF NOT EXISTS Package (
+CREATE TABLE Package (
     PackageID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     PackageCode nvarchar(10) NOT NULL DEFAULT '',
@@ -1553,7 +1920,7 @@ CREATE TABLE IF NOT EXISTS Package (
     Price decimal(19,4) NOT NULL DEFAULT 0,
     Active bit NOT NULL DEFAULT 1
 );
-CREATE TABLE IF NOT EXISTS PackageDetail (
+CREATE TABLE PackageDetail (
     PackageDetailID INTEGER PRIMARY KEY,
     PackageID int NOT NULL,
     AcctCodeID int NULL,
@@ -1567,18 +1934,18 @@ CREATE TABLE IF NOT EXISTS PackageDetail (
     PostSeperately bit NOT NULL DEFAULT 0,
     Description nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS ReservationPackage (
+CREATE TABLE ReservationPackage (
     ReservationPackageID INTEGER PRIMARY KEY,
     ResID int NOT NULL,
     PackageID int NOT NULL
 );
-CREATE TABLE IF NOT EXISTS DiscountBlockOut (
+CREATE TABLE DiscountBlockOut (
     DiscountBlockOutID INTEGER PRIMARY KEY,
     DiscountCodeID int NOT NULL,
     BlockOutDate datetime NOT NULL
 );
 -- Maintenance
-CREATE TABLE IF NOT EXISTS MaintWorkOrder (
+CREATE TABLE MaintWorkOrder (
     MaintWorkOrderID INTEGER PRIMARY KEY,
     RoomID int NULL,
     CommonAreaCodeID int NULL,
@@ -1595,18 +1962,19 @@ CREATE TABLE IF NOT EXISTS MaintWorkOrder (
     LaborCost decimal(19,4) NULL,
     MiscCost decimal(19,4) NULL,
     CompletedDate datetime NULL,
-    CompletedByID int NULL
+    CompletedByID int NULL,
+    OwnerID int NULL
 );
-CREATE TABLE IF NOT EXISTS MaintItem (
+CREATE TABLE MaintItem (
     MaintItemID INTEGER PRIMARY KEY,
     Description nvarchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE IF NOT EXISTS MaintCommonArea (
+CREATE TABLE MaintCommonArea (
     CommonAreaCodeID INTEGER PRIMARY KEY,
     CommonAreaCode nvarchar(20) NOT NULL DEFAULT '',
     Description nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS MaintPreventativeItem (
+CREATE TABLE MaintPreventativeItem (
     PreventativeItemID INTEGER PRIMARY KEY,
     Description nvarchar(50) NOT NULL DEFAULT '',
     UnitMaterialCost decimal(19,4) NOT NULL DEFAULT 0,
@@ -1615,7 +1983,7 @@ CREATE TABLE IF NOT EXISTS MaintPreventativeItem (
 );
 -- A preventative item assigned to every room of a room type or to a common area, every
 -- FrequencyToChange days from RefStartDate.
-CREATE TABLE IF NOT EXISTS MaintPreventativeAssignment (
+CREATE TABLE MaintPreventativeAssignment (
     PAssignmentID INTEGER PRIMARY KEY,
     PreventativeItemID int NOT NULL,
     RoomTypeID int NULL,
@@ -1624,7 +1992,7 @@ CREATE TABLE IF NOT EXISTS MaintPreventativeAssignment (
     Quantity int NOT NULL DEFAULT 1,
     RefStartDate datetime NULL
 );
-CREATE TABLE IF NOT EXISTS MaintPreventativeWorkOrder (
+CREATE TABLE MaintPreventativeWorkOrder (
     PWorkOrderID INTEGER PRIMARY KEY,
     PAssignmentID int NOT NULL,
     RoomID int NULL,
@@ -1635,9 +2003,10 @@ CREATE TABLE IF NOT EXISTS MaintPreventativeWorkOrder (
     LaborCost decimal(19,4) NULL,
     MiscCost decimal(19,4) NULL,
     CompletedDate datetime NULL,
-    CompletedByID int NULL
+    CompletedByID int NULL,
+    OwnerID int NULL
 );
-CREATE TABLE IF NOT EXISTS MaintWarrantyItem (
+CREATE TABLE MaintWarrantyItem (
     WarrantyItemID INTEGER PRIMARY KEY,
     Description nvarchar(50) NOT NULL DEFAULT '',
     CompanyName nvarchar(50) NULL,
@@ -1651,7 +2020,7 @@ CREATE TABLE IF NOT EXISTS MaintWarrantyItem (
     PurchaseDate datetime NULL,
     WarrantyExpires datetime NULL
 );
-CREATE TABLE IF NOT EXISTS MaintWarrantyList (
+CREATE TABLE MaintWarrantyList (
     MaintWarrantyListID INTEGER PRIMARY KEY,
     WarrantyItemID int NOT NULL,
     RoomID int NULL,
@@ -1659,24 +2028,44 @@ CREATE TABLE IF NOT EXISTS MaintWarrantyList (
     SerialNumber nvarchar(50) NOT NULL DEFAULT ''
 );
 -- The nights a room is out of service for a work order, and the room type availability changes.
-CREATE TABLE IF NOT EXISTS MaintRoomBlock (
+CREATE TABLE MaintRoomBlock (
     MaintRoomBlockID INTEGER PRIMARY KEY,
     RoomID int NOT NULL,
     BlockDate datetime NOT NULL
 );
-CREATE TABLE IF NOT EXISTS RoomTypeAvailUsage (
+CREATE TABLE RoomTypeAvailUsage (
     RoomTypeAvailUsageID INTEGER PRIMARY KEY,
     RoomTypeID int NOT NULL,
     AvailDate datetime NOT NULL,
     AvailAdjust int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS Owner (
+CREATE TABLE Owner (
     OwnerID INTEGER PRIMARY KEY,
     RoomID int NULL,
     FirstName nvarchar(50) NULL,
-    LastName nvarchar(50) NULL
+    LastName nvarchar(50) NULL,
+    OwnerFName nvarchar(50) NULL,
+    OwnerLName nvarchar(50) NULL,
+    Addr1 nvarchar(100) NULL,
+    Addr2 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    State nvarchar(50) NULL,
+    Zip nvarchar(20) NULL,
+    CountryID int NULL,
+    CountryCode nvarchar(5) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    TelExt nvarchar(10) NULL,
+    Fax nvarchar(30) NULL,
+    FaxExt nvarchar(10) NULL,
+    Email nvarchar(100) NULL,
+    FedID nvarchar(30) NULL,
+    Form1099 bit NOT NULL DEFAULT 0,
+    OwnerCatCodeID int NULL,
+    PhoneTypeID1 int NULL,
+    PhoneTypeID2 int NULL
 );
-CREATE TABLE IF NOT EXISTS OwnerHistoryDetail (
+CREATE TABLE OwnerHistoryDetail (
     OwnerHistoryDetailID INTEGER PRIMARY KEY,
     OwnerID int NOT NULL,
     RoomNumber nvarchar(10) NULL,
@@ -1684,25 +2073,75 @@ CREATE TABLE IF NOT EXISTS OwnerHistoryDetail (
     Description nvarchar(100) NULL,
     Amount decimal(19,4) NOT NULL DEFAULT 0,
     MaintWorkOrderID int NOT NULL DEFAULT 0,
-    PWorkOrderID int NOT NULL DEFAULT 0
+    PWorkOrderID int NOT NULL DEFAULT 0,
+    CashTransLogID int NULL,
+    OverrideAmt decimal(19,4) NULL,
+    OverrideReason int NULL,
+    CheckNumber nvarchar(20) NULL,
+    CheckDate datetime NULL,
+    ConfNumber nvarchar(20) NULL,
+    ArrivalDate datetime NULL,
+    DepartureDate datetime NULL,
+    GuestName nvarchar(100) NULL,
+    RoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    FeeAmount decimal(19,4) NOT NULL DEFAULT 0,
+    Nights int NOT NULL DEFAULT 0,
+    PostedByID int NULL,
+    AcctPeriodID int NULL,
+    DetailCatID int NULL
 );
 -- Sales and marketing
-CREATE TABLE IF NOT EXISTS SAMReportForecast (
+CREATE TABLE SAMReportForecast (
     SAMReportForecastID INTEGER PRIMARY KEY,
     grid int NOT NULL,
     Description nvarchar(50) NULL,
     Value decimal(19,4) NULL
 );
-CREATE TABLE IF NOT EXISTS SalesSourceCode (
+CREATE TABLE SalesSourceCode (
     SourceCodeID INTEGER PRIMARY KEY,
     SourceCode nvarchar(20) NOT NULL DEFAULT '',
     Description nvarchar(100) NULL,
     CategoryCodeID int NULL,
     TaxStatus int NULL,
     ContactFName nvarchar(50) NULL,
-    ContactLName nvarchar(50) NULL
+    ContactLName nvarchar(50) NULL,
+    CompanyName nvarchar(100) NULL,
+    SourceActive bit NOT NULL DEFAULT 1,
+    Addr1 nvarchar(100) NULL,
+    Addr2 nvarchar(100) NULL,
+    City nvarchar(50) NULL,
+    State nvarchar(50) NULL,
+    Zip nvarchar(20) NULL,
+    CountryID int NULL,
+    CountryCode nvarchar(5) NULL,
+    AreaCode nvarchar(10) NULL,
+    Telephone nvarchar(30) NULL,
+    TelExt nvarchar(10) NULL,
+    Fax nvarchar(30) NULL,
+    FaxAreaCode nvarchar(10) NULL,
+    FaxExt nvarchar(10) NULL,
+    Email nvarchar(100) NULL,
+    MarketSegmentID int NULL,
+    ReferralCodeID int NULL,
+    DiscountCodeWkDayID int NULL,
+    DiscountCodeWkEndID int NULL,
+    RateOverride bit NOT NULL DEFAULT 0,
+    OverrideRateWkDay decimal(19,4) NULL,
+    OverrideRateWkEnd decimal(19,4) NULL,
+    Remarks nvarchar(255) NULL,
+    RatePrivate bit NOT NULL DEFAULT 0,
+    ExemptFixedFee int NULL,
+    ExemptFlatTax int NULL,
+    PhoneTypeID1 int NULL,
+    PhoneTypeID2 int NULL,
+    TaxNumber nvarchar(30) NULL,
+    VATNumber nvarchar(30) NULL,
+    DocType int NULL,
+    RevTaxExemptCodeID int NULL,
+    SalesTaxExemptCodeID int NULL,
+    TW_UpdateCRS bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SalesSourceTotal (
+CREATE TABLE SalesSourceTotal (
     SourceTotalID INTEGER PRIMARY KEY,
     SourceCodeID int NOT NULL,
     AcctPeriodID int NOT NULL,
@@ -1713,21 +2152,21 @@ CREATE TABLE IF NOT EXISTS SalesSourceTotal (
     LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
     LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SalesMarketSegmentStats (
+CREATE TABLE SalesMarketSegmentStats (
     SalesMarketSegmentStatsID INTEGER PRIMARY KEY,
     MarketSegmentID int NOT NULL,
     AcctPeriodID int NOT NULL,
     RoomNights int NOT NULL DEFAULT 0,
     RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SalesReasonForStayStats (
+CREATE TABLE SalesReasonForStayStats (
     SalesReasonForStayStatsID INTEGER PRIMARY KEY,
     ReasonForStayID int NOT NULL,
     AcctPeriodID int NOT NULL,
     RoomNights int NOT NULL DEFAULT 0,
     RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SalesReferralCodeStats (
+CREATE TABLE SalesReferralCodeStats (
     SalesReferralCodeStatsID INTEGER PRIMARY KEY,
     ReferralCodeID int NOT NULL,
     AcctPeriodID int NOT NULL,
@@ -1735,14 +2174,14 @@ CREATE TABLE IF NOT EXISTS SalesReferralCodeStats (
     RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
 -- Revenue management
-CREATE TABLE IF NOT EXISTS tblRevMgmtSetupGeneralSettings (
+CREATE TABLE tblRevMgmtSetupGeneralSettings (
     GeneralSettingID INTEGER PRIMARY KEY,
     Description nvarchar(50) NOT NULL,
     ParamValue nvarchar(100) NULL
 );
 -- The high occupancy alerts, in the columns' order of their set-up grid (issue 25): the days (month and day) and the
 -- occupancy percent of week days and of weekends that raise the alert.
-CREATE TABLE IF NOT EXISTS RevMgmtHighOccAlerts (
+CREATE TABLE RevMgmtHighOccAlerts (
     HighOccAlertID INTEGER PRIMARY KEY,
     Description nvarchar(50) NULL,
     RoomTypeID int NULL,
@@ -1751,19 +2190,19 @@ CREATE TABLE IF NOT EXISTS RevMgmtHighOccAlerts (
     OccPercentWeekday decimal(9,2) NULL,
     OccPercentWeekend decimal(9,2) NULL
 );
-CREATE TABLE IF NOT EXISTS RevMgmtPacingThresholdAlerts (
+CREATE TABLE RevMgmtPacingThresholdAlerts (
     PacingThresholdAlertID INTEGER PRIMARY KEY,
     Description nvarchar(50) NULL,
     DaysOut int NULL,
     Threshold decimal(9,2) NULL
 );
-CREATE TABLE IF NOT EXISTS RevMgmtHotels (
+CREATE TABLE RevMgmtHotels (
     HotelID INTEGER PRIMARY KEY,
     HotelName nvarchar(100) NOT NULL DEFAULT ''
 );
 -- The competitors watched, in the columns' order of their set-up grid (issue 25): the hotel, whether a rate alerts,
 -- the rate offsets from and to, the comparative priority and whether a missing rate alerts.
-CREATE TABLE IF NOT EXISTS RevMgmtSetupCompetitors (
+CREATE TABLE RevMgmtSetupCompetitors (
     CompetitorID INTEGER PRIMARY KEY,
     HotelID int NOT NULL,
     RateAlert int NULL,
@@ -1775,7 +2214,7 @@ CREATE TABLE IF NOT EXISTS RevMgmtSetupCompetitors (
     RateLevelID int NULL,
     IncludeInAvg bit NOT NULL DEFAULT 1
 );
-CREATE TABLE IF NOT EXISTS RevMgmtCompetitorRates (
+CREATE TABLE RevMgmtCompetitorRates (
     CompetitorRateID INTEGER PRIMARY KEY,
     ReportDate datetime NOT NULL,
     RateDate datetime NOT NULL,
@@ -1783,7 +2222,7 @@ CREATE TABLE IF NOT EXISTS RevMgmtCompetitorRates (
     RateIndex int NOT NULL DEFAULT 0,
     Rate decimal(19,4) NULL
 );
-CREATE TABLE IF NOT EXISTS RevMgmtRateLevelTiering (
+CREATE TABLE RevMgmtRateLevelTiering (
     RateLevelTieringID INTEGER PRIMARY KEY,
     Description nvarchar(50) NULL,
     OccLevel int NULL,
@@ -1795,12 +2234,18 @@ CREATE TABLE IF NOT EXISTS RevMgmtRateLevelTiering (
     OOSFromDays int NULL,
     OOSToDays int NULL
 );
-CREATE TABLE IF NOT EXISTS RateLevel (
+CREATE TABLE RateLevel (
     RateLevelID INTEGER PRIMARY KEY,
     RateLevel nvarchar(10) NOT NULL DEFAULT '',
-    Description nvarchar(50) NULL
+    Description nvarchar(50) NULL,
+    -- The rate levels' code at the two-way channel and whether a level is in use (the rate level allocation screens read both).
+    CodeTW nvarchar(10) NULL,
+    Active bit NOT NULL DEFAULT 1,
+    -- The TwoWay set-up comparison with the CRS (TwoWay.GetTWRateHeaderData): a rate level's code in the program (LVL and
+    -- the level) and the rate level of a discount code.
+    CodeVM nvarchar(10) NULL
 );
-CREATE TABLE IF NOT EXISTS RevMgmtHighOcc (
+CREATE TABLE RevMgmtHighOcc (
     HighOccID INTEGER PRIMARY KEY,
     HighOccDate datetime NOT NULL,
     Reason nvarchar(100) NULL,
@@ -1808,7 +2253,7 @@ CREATE TABLE IF NOT EXISTS RevMgmtHighOcc (
 );
 -- The budget targets of each day (RevMgmtBudget) or month (RevMgmtBudgetMonthly): occupancy
 -- percent and ADR for week days and weekends.
-CREATE TABLE IF NOT EXISTS RevMgmtBudget (
+CREATE TABLE RevMgmtBudget (
     BudgetID INTEGER PRIMARY KEY,
     BudgetDate datetime NOT NULL,
     DOW nvarchar(3) NULL,
@@ -1817,7 +2262,7 @@ CREATE TABLE IF NOT EXISTS RevMgmtBudget (
     WeekdayADR decimal(19,4) NOT NULL DEFAULT 0,
     WeekendADR decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS RevMgmtBudgetMonthly (
+CREATE TABLE RevMgmtBudgetMonthly (
     BudgetMonthlyID INTEGER PRIMARY KEY,
     BudgetMonth datetime NOT NULL,
     DOW nvarchar(3) NULL,
@@ -1826,7 +2271,7 @@ CREATE TABLE IF NOT EXISTS RevMgmtBudgetMonthly (
     WeekdayADR decimal(19,4) NOT NULL DEFAULT 0,
     WeekendADR decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS RevMgmtCTAConfig (
+CREATE TABLE RevMgmtCTAConfig (
     CTAConfigID INTEGER PRIMARY KEY,
     CTAOccPer decimal(9,2) NOT NULL DEFAULT 0,
     CTANumDaysAdv int NOT NULL DEFAULT 0,
@@ -1834,7 +2279,7 @@ CREATE TABLE IF NOT EXISTS RevMgmtCTAConfig (
     CTADowWed bit NOT NULL DEFAULT 0, CTADowThu bit NOT NULL DEFAULT 0, CTADowFri bit NOT NULL DEFAULT 0,
     CTADowSat bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS YieldRateLevelOpenClose (
+CREATE TABLE YieldRateLevelOpenClose (
     YieldRateLevelOpenCloseID INTEGER PRIMARY KEY,
     YieldAvdDaysID int NOT NULL,
     ColumnIndex int NOT NULL,
@@ -1848,7 +2293,7 @@ CREATE TABLE IF NOT EXISTS YieldRateLevelOpenClose (
 -- messages from the 42nd column): occupancy projected, set by hand and on the books with its rooms, pick-up, revenue,
 -- ADR and RevPAR, last year's and the budget's figures, the competitors' rates, the recommended tier and its rate, how
 -- it was applied, closed to arrival and minimum stay, the rate levels to close and who applied it.
-CREATE TABLE IF NOT EXISTS RevMng_Data (
+CREATE TABLE RevMng_Data (
     ProjectedDate datetime NOT NULL,
     ReportDate datetime NOT NULL,
     RevMngDataID INTEGER PRIMARY KEY,
@@ -1890,7 +2335,7 @@ CREATE TABLE IF NOT EXISTS RevMng_Data (
     AlertMessage1 nvarchar(100) NULL, AlertMessage2 nvarchar(100) NULL, AlertMessage3 nvarchar(100) NULL,
     AlertMessage4 nvarchar(100) NULL, AlertMessage5 nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS RevMgmtRateTierHistory (
+CREATE TABLE RevMgmtRateTierHistory (
     RateTieringHistoryID INTEGER PRIMARY KEY,
     RateTieringHistoryDateTime datetime NULL,
     ProjectedDate datetime NULL,
@@ -1907,13 +2352,13 @@ CREATE TABLE IF NOT EXISTS RevMgmtRateTierHistory (
     RackRate decimal(19,4) NULL,
     ManualProjectedOcc decimal(9,2) NULL
 );
-CREATE TABLE IF NOT EXISTS RateTierByDate (
+CREATE TABLE RateTierByDate (
     RateTierByDateID INTEGER PRIMARY KEY,
     TierDate datetime NOT NULL,
     RoomTypeID int NOT NULL DEFAULT 0,
     TierLevel int NOT NULL
 );
-CREATE TABLE IF NOT EXISTS RateLevelStatus (
+CREATE TABLE RateLevelStatus (
     RateLevelStatusID INTEGER PRIMARY KEY,
     StatusDate datetime NOT NULL,
     RoomTypeID int NOT NULL,
@@ -1921,8 +2366,8 @@ CREATE TABLE IF NOT EXISTS RateLevelStatus (
     IsClosed bit NOT NULL DEFAULT 0
 );
 -- ActionType: 1 auto tier, 2 rate level close, 3 rate level open, 4 set CTA.
-CREATE TABLE IF NOT EXISTS RevMgmtActionLog (
-    ActionLogID INTEGER PRIMARY KEY AUTOINCREMENT,
+CREATE TABLE RevMgmtActionLog (
+    ActionLogID int IDENTITY(1,1) PRIMARY KEY,
     LogDate datetime NOT NULL,
     StayDate datetime NULL,
     ActionType int NOT NULL,
@@ -1932,85 +2377,99 @@ CREATE TABLE IF NOT EXISTS RevMgmtActionLog (
     Description nvarchar(100) NULL,
     EmployeeID int NULL
 );
-CREATE TABLE IF NOT EXISTS RevMgmtProjOccOverride (
+CREATE TABLE RevMgmtProjOccOverride (
     RevMgmtProjOccOverrideID INTEGER PRIMARY KEY,
     OverrideDate datetime NOT NULL,
     OCCLevels int NULL
 );
 -- Device interface settings read by the interface list (one row for each configured interface).
-CREATE TABLE IF NOT EXISTS DeviceInterface_CA (
+CREATE TABLE DeviceInterface_CA (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_ICA (
+CREATE TABLE DeviceInterface_ICA (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_ICA_WU (
+CREATE TABLE DeviceInterface_ICA_WU (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_CC (
+CREATE TABLE DeviceInterface_CC (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0,
+    authtype int NOT NULL DEFAULT 0,
+    fa_days int NOT NULL DEFAULT 0,
+    per_day decimal(19,4) NOT NULL DEFAULT 0,
+    maxdaystoauth int NOT NULL DEFAULT 0,
+    one_time bit NOT NULL DEFAULT 0,
+    PartialAuths bit NOT NULL DEFAULT 0,
+    IsHybrid bit NOT NULL DEFAULT 0,
+    TokenFlag bit NOT NULL DEFAULT 0
+);
+CREATE TABLE DeviceInterface_PBX (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_PBX (
+CREATE TABLE DeviceInterface_VM (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_VM (
+CREATE TABLE DeviceInterface_IRM (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_IRM (
+CREATE TABLE DeviceInterface_IRM_LN (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_IRM_LN (
+CREATE TABLE DeviceInterface_IC (
+    INTID INTEGER PRIMARY KEY,
+    DEVID int NULL,
+    acnt_type nvarchar(20) NULL,
+    Is_Used bit NOT NULL DEFAULT 0,
+    -- Internet charges providers' settings and the code internet charges post to.
+    ip_address nvarchar(50) NULL,
+    ip_port nvarchar(10) NULL,
+    allowcash bit NOT NULL DEFAULT 0,
+    username nvarchar(50) NULL,
+    password nvarchar(50) NULL
+);
+CREATE TABLE DeviceInterface_R (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_IC (
+CREATE TABLE DeviceInterface_MB (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_R (
+CREATE TABLE DeviceInterface_MB_LN (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
     Is_Used bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_MB (
-    INTID INTEGER PRIMARY KEY,
-    DEVID int NULL,
-    acnt_type nvarchar(20) NULL,
-    Is_Used bit NOT NULL DEFAULT 0
-);
-CREATE TABLE IF NOT EXISTS DeviceInterface_MB_LN (
-    INTID INTEGER PRIMARY KEY,
-    DEVID int NULL,
-    acnt_type nvarchar(20) NULL,
-    Is_Used bit NOT NULL DEFAULT 0
-);
-CREATE TABLE IF NOT EXISTS DeviceInterface_DA (
+CREATE TABLE DeviceInterface_DA (
     INTID INTEGER PRIMARY KEY,
     DEVID int NULL,
     acnt_type nvarchar(20) NULL,
@@ -2058,7 +2517,9 @@ CREATE TABLE PropertyLogo (
     DisplayPhone bit NULL,
     PrintGuestCountry bit NOT NULL DEFAULT 0,
     PrintPropertyCountry bit NOT NULL DEFAULT 0,
-    SuppressPrintingComanyName bit NOT NULL DEFAULT 0
+    SuppressPrintingComanyName bit NOT NULL DEFAULT 0,
+    AutoSendConfLetter bit NOT NULL DEFAULT 0,
+    AutoSendThankYouLetter bit NOT NULL DEFAULT 0
 );
 
 CREATE TABLE ReportHeaderText (
@@ -2077,7 +2538,7 @@ CREATE TABLE FolioSignature (
 );
 
 CREATE TABLE CheckLog (
-    CheckLogID INTEGER PRIMARY KEY AUTOINCREMENT,
+    CheckLogID int IDENTITY(1,1) PRIMARY KEY,
     PayeeType nvarchar(10) NOT NULL,
     DetailID int NOT NULL,
     CheckNumber int NOT NULL,
@@ -2143,12 +2604,6 @@ CREATE TABLE SecEmpAuditRepPref (
     FormatID int NOT NULL DEFAULT 1
 );
 
-ALTER TABLE SystemParam ADD COLUMN SuppressMtdYtd bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN NAVarFormat int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN NightCounter int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN DaysWOConn int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN DaysToUpgrade int NULL;
-ALTER TABLE SystemParam ADD COLUMN wsURL nvarchar(255) NULL;
 
 -- Italy: the electronic invoices and receipts issued for folios (FolioType 1 reservation, 2 group)
 -- and the fiscal invoices of city ledger invoices (FolioType 4); DocumentType EI, ER, CL.
@@ -2163,11 +2618,10 @@ CREATE TABLE ItalyFiscalDocument (
     IssuedByID int NULL,
     UNIQUE (SubFolioID, FolioType)
 );
-ALTER TABLE CCAuth ADD COLUMN SpecialProgCode nvarchar(10) NULL;
 
 -- The hotel's seasons (Season.SeasonID) as each central reservation channel has them: tier, the
 -- confirmation and cancellation codes for weekdays (WD) and weekends (WE), and whether to reopen.
-CREATE TABLE IF NOT EXISTS TW_Season (
+CREATE TABLE TW_Season (
     TW_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2177,7 +2631,7 @@ CREATE TABLE IF NOT EXISTS TW_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SY_Season (
+CREATE TABLE SY_Season (
     SY_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2188,7 +2642,7 @@ CREATE TABLE IF NOT EXISTS SY_Season (
     SyCommandSeq nvarchar(50) NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TC_Season (
+CREATE TABLE TC_Season (
     TC_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2198,7 +2652,7 @@ CREATE TABLE IF NOT EXISTS TC_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS GR_Season (
+CREATE TABLE GR_Season (
     GR_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2208,7 +2662,7 @@ CREATE TABLE IF NOT EXISTS GR_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IL_Season (
+CREATE TABLE IL_Season (
     IL_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2218,7 +2672,7 @@ CREATE TABLE IF NOT EXISTS IL_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS WI_Season (
+CREATE TABLE WI_Season (
     WI_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2228,7 +2682,7 @@ CREATE TABLE IF NOT EXISTS WI_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SM_Season (
+CREATE TABLE SM_Season (
     SM_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2238,7 +2692,7 @@ CREATE TABLE IF NOT EXISTS SM_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EY_Season (
+CREATE TABLE EY_Season (
     EY_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2248,7 +2702,7 @@ CREATE TABLE IF NOT EXISTS EY_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS PG_Season (
+CREATE TABLE PG_Season (
     PG_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2258,7 +2712,7 @@ CREATE TABLE IF NOT EXISTS PG_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS MR_Season (
+CREATE TABLE MR_Season (
     MR_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2268,7 +2722,7 @@ CREATE TABLE IF NOT EXISTS MR_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IP_Season (
+CREATE TABLE IP_Season (
     IP_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2278,7 +2732,7 @@ CREATE TABLE IF NOT EXISTS IP_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS VM_RT_Season (
+CREATE TABLE VM_RT_Season (
     VM_RT_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2288,7 +2742,7 @@ CREATE TABLE IF NOT EXISTS VM_RT_Season (
     WE_CXLCodeID int NULL,
     Reopen bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EX_Season (
+CREATE TABLE EX_Season (
     EX_SeasonID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     TierLevelID int NULL,
@@ -2312,7 +2766,7 @@ CREATE TABLE RateOverRide (
 
 -- The discount codes a season and room type offer to the central reservation channels, with their
 -- own discount or rates (weekday WD, weekend WE, by number of guests) and minimum stay.
-CREATE TABLE IF NOT EXISTS VM_YieldSeasonDisc (
+CREATE TABLE VM_YieldSeasonDisc (
     VM_YieldSeasonDiscID INTEGER PRIMARY KEY,
     SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2336,7 +2790,7 @@ CREATE TABLE IF NOT EXISTS VM_YieldSeasonDisc (
 
 -- The rate changes of single days (peak dates) by room type and discount code, as the rate
 -- override screens keep them (rates per 1 to 6 persons; _WD week days, _WE weekends).
-CREATE TABLE IF NOT EXISTS TWRateChange (
+CREATE TABLE TWRateChange (
     TW_RateChangeID INTEGER PRIMARY KEY,
     AvailDate datetime NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2358,223 +2812,223 @@ CREATE TABLE IF NOT EXISTS TWRateChange (
 );
 
 -- The confirmation and cancellation policy codes each central reservation channel knows.
-CREATE TABLE IF NOT EXISTS TW_ConfirmationCode (
+CREATE TABLE TW_ConfirmationCode (
     TW_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS TW_CXLCode (
+CREATE TABLE TW_CXLCode (
     TW_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SY_ConfirmationCode (
+CREATE TABLE SY_ConfirmationCode (
     SY_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS SY_CXLCode (
+CREATE TABLE SY_CXLCode (
     SY_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TC_ConfirmationCode (
+CREATE TABLE TC_ConfirmationCode (
     TC_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS TC_CXLCode (
+CREATE TABLE TC_CXLCode (
     TC_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS GR_ConfirmationCode (
+CREATE TABLE GR_ConfirmationCode (
     GR_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS GR_CXLCode (
+CREATE TABLE GR_CXLCode (
     GR_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IL_ConfirmationCode (
+CREATE TABLE IL_ConfirmationCode (
     IL_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS IL_CXLCode (
+CREATE TABLE IL_CXLCode (
     IL_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS WI_ConfirmationCode (
+CREATE TABLE WI_ConfirmationCode (
     WI_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS WI_CXLCode (
+CREATE TABLE WI_CXLCode (
     WI_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SM_ConfirmationCode (
+CREATE TABLE SM_ConfirmationCode (
     SM_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS SM_CXLCode (
+CREATE TABLE SM_CXLCode (
     SM_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EY_ConfirmationCode (
+CREATE TABLE EY_ConfirmationCode (
     EY_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS EY_CXLCode (
+CREATE TABLE EY_CXLCode (
     EY_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS PG_ConfirmationCode (
+CREATE TABLE PG_ConfirmationCode (
     PG_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS PG_CXLCode (
+CREATE TABLE PG_CXLCode (
     PG_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS MR_ConfirmationCode (
+CREATE TABLE MR_ConfirmationCode (
     MR_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS MR_CXLCode (
+CREATE TABLE MR_CXLCode (
     MR_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IP_ConfirmationCode (
+CREATE TABLE IP_ConfirmationCode (
     IP_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS IP_CXLCode (
+CREATE TABLE IP_CXLCode (
     IP_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS VM_RT_ConfirmationCode (
+CREATE TABLE VM_RT_ConfirmationCode (
     VM_RT_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS VM_RT_CXLCode (
+CREATE TABLE VM_RT_CXLCode (
     VM_RT_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EX_ConfirmationCode (
+CREATE TABLE EX_ConfirmationCode (
     EX_ConfirmationCodeID INTEGER PRIMARY KEY,
     ConfCode nvarchar(10) NOT NULL DEFAULT '',
     ConfCodeDesc nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS EX_CXLCode (
+CREATE TABLE EX_CXLCode (
     EX_CXLCodeID INTEGER PRIMARY KEY,
     CodeDesc nvarchar(100) NOT NULL DEFAULT '',
     ListOrderID int NOT NULL DEFAULT 0
 );
 
 -- The cutoff (days before arrival) and threshold each channel season keeps for a room type.
-CREATE TABLE IF NOT EXISTS TW_Cutoff (
+CREATE TABLE TW_Cutoff (
     TW_CutoffID INTEGER PRIMARY KEY,
     TW_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SY_Cutoff (
+CREATE TABLE SY_Cutoff (
     SY_CutoffID INTEGER PRIMARY KEY,
     SY_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TC_Cutoff (
+CREATE TABLE TC_Cutoff (
     TC_CutoffID INTEGER PRIMARY KEY,
     TC_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS GR_Cutoff (
+CREATE TABLE GR_Cutoff (
     GR_CutoffID INTEGER PRIMARY KEY,
     GR_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IL_Cutoff (
+CREATE TABLE IL_Cutoff (
     IL_CutoffID INTEGER PRIMARY KEY,
     IL_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS WI_Cutoff (
+CREATE TABLE WI_Cutoff (
     WI_CutoffID INTEGER PRIMARY KEY,
     WI_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SM_Cutoff (
+CREATE TABLE SM_Cutoff (
     SM_CutoffID INTEGER PRIMARY KEY,
     SM_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EY_Cutoff (
+CREATE TABLE EY_Cutoff (
     EY_CutoffID INTEGER PRIMARY KEY,
     EY_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS PG_Cutoff (
+CREATE TABLE PG_Cutoff (
     PG_CutoffID INTEGER PRIMARY KEY,
     PG_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS MR_Cutoff (
+CREATE TABLE MR_Cutoff (
     MR_CutoffID INTEGER PRIMARY KEY,
     MR_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IP_Cutoff (
+CREATE TABLE IP_Cutoff (
     IP_CutoffID INTEGER PRIMARY KEY,
     IP_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS VM_RT_Cutoff (
+CREATE TABLE VM_RT_Cutoff (
     VM_RT_CutoffID INTEGER PRIMARY KEY,
     VM_RT_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     RTCutoff int NOT NULL DEFAULT 0,
     Threshold int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EX_Cutoff (
+CREATE TABLE EX_Cutoff (
     EX_CutoffID INTEGER PRIMARY KEY,
     EX_SeasonID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
@@ -2601,17 +3055,10 @@ CREATE TABLE DeviceInterface_RM (
     is_used bit NOT NULL DEFAULT 0
 );
 
--- Internet charges providers' settings and the code internet charges post to.
-ALTER TABLE DeviceInterface_IC ADD COLUMN ip_address nvarchar(50) NULL;
-ALTER TABLE DeviceInterface_IC ADD COLUMN ip_port nvarchar(10) NULL;
-ALTER TABLE DeviceInterface_IC ADD COLUMN allowcash bit NOT NULL DEFAULT 0;
-ALTER TABLE DeviceInterface_IC ADD COLUMN username nvarchar(50) NULL;
-ALTER TABLE DeviceInterface_IC ADD COLUMN password nvarchar(50) NULL;
-ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN guest_charges int NULL;
 
 -- The plan codes each channel season offers for a room type (RoomTypeID of the hotel), with the
 -- rooms allocated to them and their confirmation and cancellation codes.
-CREATE TABLE IF NOT EXISTS TW_Discount (
+CREATE TABLE TW_Discount (
     TW_DiscountID INTEGER PRIMARY KEY,
     TW_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2622,7 +3069,7 @@ CREATE TABLE IF NOT EXISTS TW_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SY_Discount (
+CREATE TABLE SY_Discount (
     SY_DiscountID INTEGER PRIMARY KEY,
     SY_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2633,7 +3080,7 @@ CREATE TABLE IF NOT EXISTS SY_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TC_Discount (
+CREATE TABLE TC_Discount (
     TC_DiscountID INTEGER PRIMARY KEY,
     TC_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2644,7 +3091,7 @@ CREATE TABLE IF NOT EXISTS TC_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS GR_Discount (
+CREATE TABLE GR_Discount (
     GR_DiscountID INTEGER PRIMARY KEY,
     GR_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2655,7 +3102,7 @@ CREATE TABLE IF NOT EXISTS GR_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IL_Discount (
+CREATE TABLE IL_Discount (
     IL_DiscountID INTEGER PRIMARY KEY,
     IL_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2666,7 +3113,7 @@ CREATE TABLE IF NOT EXISTS IL_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS WI_Discount (
+CREATE TABLE WI_Discount (
     WI_DiscountID INTEGER PRIMARY KEY,
     WI_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2677,7 +3124,7 @@ CREATE TABLE IF NOT EXISTS WI_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SM_Discount (
+CREATE TABLE SM_Discount (
     SM_DiscountID INTEGER PRIMARY KEY,
     SM_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2688,7 +3135,7 @@ CREATE TABLE IF NOT EXISTS SM_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EY_Discount (
+CREATE TABLE EY_Discount (
     EY_DiscountID INTEGER PRIMARY KEY,
     EY_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2699,7 +3146,7 @@ CREATE TABLE IF NOT EXISTS EY_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS PG_Discount (
+CREATE TABLE PG_Discount (
     PG_DiscountID INTEGER PRIMARY KEY,
     PG_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2710,7 +3157,7 @@ CREATE TABLE IF NOT EXISTS PG_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS MR_Discount (
+CREATE TABLE MR_Discount (
     MR_DiscountID INTEGER PRIMARY KEY,
     MR_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2721,7 +3168,7 @@ CREATE TABLE IF NOT EXISTS MR_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS IP_Discount (
+CREATE TABLE IP_Discount (
     IP_DiscountID INTEGER PRIMARY KEY,
     IP_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2732,7 +3179,7 @@ CREATE TABLE IF NOT EXISTS IP_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS VM_RT_Discount (
+CREATE TABLE VM_RT_Discount (
     VM_RT_DiscountID INTEGER PRIMARY KEY,
     VM_RT_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2743,7 +3190,7 @@ CREATE TABLE IF NOT EXISTS VM_RT_Discount (
     WE_CXLCodeID int NULL,
     Allocated int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS EX_Discount (
+CREATE TABLE EX_Discount (
     EX_DiscountID INTEGER PRIMARY KEY,
     EX_SeasonID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2758,7 +3205,7 @@ CREATE TABLE IF NOT EXISTS EX_Discount (
 -- Payments: card authorizations and their requests (CCAuthDtl), the processor settings in use
 -- (DeviceInterface_CC), the pin pad lanes, settlement batches, folio postings and their taxes,
 -- city ledger accounts, invoices and payments, travel agent commissions and room owners.
-CREATE TABLE IF NOT EXISTS CCAuthDtl (
+CREATE TABLE CCAuthDtl (
     CCAuthDtlID INTEGER PRIMARY KEY,
     CCAuthID int NOT NULL,
     CCTransReqID int NOT NULL DEFAULT 0,
@@ -2778,11 +3225,11 @@ CREATE TABLE IF NOT EXISTS CCAuthDtl (
     TransLogID int NULL,
     CCBatchID int NULL
 );
-CREATE TABLE IF NOT EXISTS CCTransSeq (
+CREATE TABLE CCTransSeq (
     SeqType INTEGER PRIMARY KEY,
     SeqNum int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS CCLane (
+CREATE TABLE CCLane (
     CCLaneID INTEGER PRIMARY KEY,
     WorkStation nvarchar(100) NULL,
     TL_Lane nvarchar(50) NULL,
@@ -2790,29 +3237,33 @@ CREATE TABLE IF NOT EXISTS CCLane (
     ClientMAC nvarchar(50) NULL,
     IsDefault bit NOT NULL DEFAULT 0,
     PinPadID int NULL,
-    SigCapture bit NOT NULL DEFAULT 0
+    SigCapture bit NOT NULL DEFAULT 0,
+    -- The pin pad lanes: whether a lane is in use and the address of its TransactionLink client.
+    Active bit NOT NULL DEFAULT 1,
+    TL_IP_Address nvarchar(50) NULL,
+    TL_IP_Port nvarchar(10) NULL
 );
-CREATE TABLE IF NOT EXISTS CCBatch (
+CREATE TABLE CCBatch (
     CCBatchID INTEGER PRIMARY KEY,
     BatchDate datetime NOT NULL,
     Settled bit NOT NULL DEFAULT 0,
     ItemCount int NOT NULL DEFAULT 0,
     TotalAmount decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS CCSigCapture (
+CREATE TABLE CCSigCapture (
     CCSigCaptureID INTEGER PRIMARY KEY,
     CCAuthID int NULL,
     SignatureImage image NULL,
     CaptureDate datetime NULL
 );
-CREATE TABLE IF NOT EXISTS CashTransLogDtl (
+CREATE TABLE CashTransLogDtl (
     CashTransLogDtlID INTEGER PRIMARY KEY,
     CashTransLogID int NOT NULL,
     AcctCodeID int NOT NULL,
     Amount decimal(19,4) NOT NULL DEFAULT 0,
     PostedDate datetime NULL
 );
-CREATE TABLE IF NOT EXISTS PostFlags (
+CREATE TABLE PostFlags (
     PostFlagsID INTEGER PRIMARY KEY,
     RoomAcctCodeID int NULL,
     TaxExemptDays int NULL,
@@ -2822,13 +3273,13 @@ CREATE TABLE IF NOT EXISTS PostFlags (
     IncentiveRoomAcctCodeID int NULL,
     IncentiveResAcctCodeID int NULL
 );
-CREATE TABLE IF NOT EXISTS RevTax (
+CREATE TABLE RevTax (
     RevTaxID INTEGER PRIMARY KEY,
     RevAcctCodeID int NULL,
     AcctCodeID int NOT NULL,
     TaxPercent decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS YieldSeasonalDiscount (
+CREATE TABLE YieldSeasonalDiscount (
     YieldSeasonalDiscountID INTEGER PRIMARY KEY,
     DiscountCodeID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -2837,7 +3288,7 @@ CREATE TABLE IF NOT EXISTS YieldSeasonalDiscount (
     DiscountPercentage decimal(19,4) NULL,
     DiscountAmount decimal(19,4) NULL
 );
-CREATE TABLE IF NOT EXISTS ResActivity (
+CREATE TABLE ResActivity (
     ResActivityID INTEGER PRIMARY KEY,
     ResID int NULL,
     GroupID int NULL,
@@ -2845,30 +3296,31 @@ CREATE TABLE IF NOT EXISTS ResActivity (
     AcctCodeID int NOT NULL,
     Description nvarchar(100) NULL,
     Amount decimal(19,4) NOT NULL DEFAULT 0,
-    Posted bit NOT NULL DEFAULT 0
+    Posted bit NOT NULL DEFAULT 0,
+    HSPChargeID nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS ECOReason (
+CREATE TABLE ECOReason (
     ECOReasonID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
     Reason nvarchar(255) NULL,
     EmployeeID int NULL,
     ReasonDate datetime NULL
 );
-CREATE TABLE IF NOT EXISTS GuestIncentive (
+CREATE TABLE GuestIncentive (
     GuestIncentiveID INTEGER PRIMARY KEY,
     GuestHistoryID int NOT NULL,
     CashTransLogID int NULL,
     Points decimal(19,4) NOT NULL DEFAULT 0,
     Redeemed bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS FolioSerialNumber (
+CREATE TABLE FolioSerialNumber (
     FolioSerialNumberID INTEGER PRIMARY KEY,
     SubFolioID int NOT NULL,
     FolioType int NOT NULL,
     SerialNumber nvarchar(30) NOT NULL,
     IssueDate datetime NULL
 );
-CREATE TABLE IF NOT EXISTS RevTaxValue (
+CREATE TABLE RevTaxValue (
     RevTaxValueID INTEGER PRIMARY KEY,
     CLID int NULL,
     ResID int NULL,
@@ -2877,12 +3329,12 @@ CREATE TABLE IF NOT EXISTS RevTaxValue (
     Country nvarchar(50) NULL,
     TaxStatus int NULL
 );
-CREATE TABLE IF NOT EXISTS CLMemberCode (
+CREATE TABLE CLMemberCode (
     MemberCodeID INTEGER PRIMARY KEY,
     MemberCode nvarchar(20) NOT NULL,
     Description nvarchar(50) NULL
 );
-CREATE TABLE IF NOT EXISTS CLInvoiceDetail (
+CREATE TABLE CLInvoiceDetail (
     CLInvoiceDetailID INTEGER PRIMARY KEY,
     CLID int NOT NULL,
     CLInvoiceID int NULL,
@@ -2894,7 +3346,7 @@ CREATE TABLE IF NOT EXISTS CLInvoiceDetail (
     Description nvarchar(100) NULL,
     PostedByID int NULL
 );
-CREATE TABLE IF NOT EXISTS CLPayment (
+CREATE TABLE CLPayment (
     CLPaymentID INTEGER PRIMARY KEY,
     CLID int NOT NULL,
     CashTransLogID int NULL,
@@ -2902,15 +3354,18 @@ CREATE TABLE IF NOT EXISTS CLPayment (
     PaymentDate datetime NULL,
     Reference nvarchar(50) NULL,
     AcctCodeID int NULL,
-    Void bit NOT NULL DEFAULT 0
+    Void bit NOT NULL DEFAULT 0,
+    PaymentAmount decimal(19,4) NOT NULL DEFAULT 0,
+    PostedByID int NULL,
+    AccountInfo nvarchar(25) NULL
 );
-CREATE TABLE IF NOT EXISTS CLPayDis (
+CREATE TABLE CLPayDis (
     CLPayDisID INTEGER PRIMARY KEY,
     CLPaymentID int NOT NULL,
     CLInvoiceID int NOT NULL,
     Amount decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS CLTransactionLog (
+CREATE TABLE CLTransactionLog (
     CLTransactionLogID INTEGER PRIMARY KEY,
     PostingDate datetime NULL,
     PostedByID int NULL,
@@ -2921,16 +3376,21 @@ CREATE TABLE IF NOT EXISTS CLTransactionLog (
     StartInvoiceID int NULL,
     EndInvoiceID int NULL
 );
-CREATE TABLE IF NOT EXISTS CLSettings (
+CREATE TABLE CLSettings (
     AgingBase int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS CLStatistic (
+CREATE TABLE CLStatistic (
     CLStatisticID INTEGER PRIMARY KEY,
     CLID int NOT NULL,
     CurrentYearNights int NOT NULL DEFAULT 0,
-    LastYearNights int NOT NULL DEFAULT 0
+    LastYearNights int NOT NULL DEFAULT 0,
+    AcctPeriodID int NULL,
+    CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
+    LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TravelAgent (
+CREATE TABLE TravelAgent (
     TravelAgentID INTEGER PRIMARY KEY,
     IATA nvarchar(20) NOT NULL DEFAULT '',
     AgencyName nvarchar(100) NULL,
@@ -2949,9 +3409,25 @@ CREATE TABLE IF NOT EXISTS TravelAgent (
     Fax nvarchar(30) NULL,
     FedID nvarchar(30) NULL,
     CommissionPercent decimal(19,4) NULL,
-    TASourceID int NULL
+    TASourceID int NULL,
+    -- Travel agents: the agent type and source code, e-mail and company.
+    TravelAgentTypeID int NULL,
+    TASourceCodeID int NULL,
+    Email nvarchar(100) NULL,
+    Company nvarchar(100) NULL,
+    FaxAreaCode nvarchar(10) NULL,
+    FaxExt nvarchar(10) NULL,
+    Commission decimal(19,4) NULL,
+    EnableTAIncentive bit NOT NULL DEFAULT 0,
+    Form1099 bit NOT NULL DEFAULT 0,
+    TaxNumber nvarchar(30) NULL,
+    VATNumber nvarchar(30) NULL,
+    Remarks nvarchar(255) NULL,
+    LanguageID int NULL,
+    PhoneTypeID1 int NULL,
+    PhoneTypeID2 int NULL
 );
-CREATE TABLE IF NOT EXISTS TACurrentDetail (
+CREATE TABLE TACurrentDetail (
     TACurrentDetailID INTEGER PRIMARY KEY,
     TravelAgentID int NOT NULL,
     ResID int NULL,
@@ -2961,7 +3437,7 @@ CREATE TABLE IF NOT EXISTS TACurrentDetail (
     RoomNumber nvarchar(10) NULL,
     GuestName nvarchar(100) NULL,
     RoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
-    CommPercent decimal(19,4) NOT NULL DEFAULT 0,
+    CommPercentage decimal(19,4) NOT NULL DEFAULT 0,
     Commission decimal(19,4) NOT NULL DEFAULT 0,
     CheckNumber nvarchar(20) NULL,
     CheckDate datetime NULL,
@@ -2971,7 +3447,7 @@ CREATE TABLE IF NOT EXISTS TACurrentDetail (
     Void bit NOT NULL DEFAULT 0,
     CashTransLogID int NULL
 );
-CREATE TABLE IF NOT EXISTS TALog (
+CREATE TABLE TALog (
     TALogID INTEGER PRIMARY KEY,
     ActionID int NOT NULL,
     StartCheck int NULL,
@@ -2979,7 +3455,7 @@ CREATE TABLE IF NOT EXISTS TALog (
     EmployeeID int NULL,
     TransDate datetime NULL
 );
-CREATE TABLE IF NOT EXISTS OwnerFeeDetail (
+CREATE TABLE OwnerFeeDetail (
     OwnerFeeDetailID INTEGER PRIMARY KEY,
     OwnerHistoryDetailID int NOT NULL,
     AcctCodeID int NULL,
@@ -2987,7 +3463,7 @@ CREATE TABLE IF NOT EXISTS OwnerFeeDetail (
     FlatAmount decimal(19,4) NULL,
     FeeAmount decimal(19,4) NULL
 );
-CREATE TABLE IF NOT EXISTS OwnerLog (
+CREATE TABLE OwnerLog (
     OwnerLogID INTEGER PRIMARY KEY,
     ActionID int NOT NULL,
     StartCheck int NULL,
@@ -2995,154 +3471,14 @@ CREATE TABLE IF NOT EXISTS OwnerLog (
     EmployeeID int NULL,
     PostingDate datetime NULL
 );
-ALTER TABLE DeviceInterface_CC ADD COLUMN authtype int NOT NULL DEFAULT 0;
-ALTER TABLE DeviceInterface_CC ADD COLUMN fa_days int NOT NULL DEFAULT 0;
-ALTER TABLE DeviceInterface_CC ADD COLUMN per_day decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE DeviceInterface_CC ADD COLUMN maxdaystoauth int NOT NULL DEFAULT 0;
-ALTER TABLE DeviceInterface_CC ADD COLUMN one_time bit NOT NULL DEFAULT 0;
-ALTER TABLE DeviceInterface_CC ADD COLUMN PartialAuths bit NOT NULL DEFAULT 0;
-ALTER TABLE DeviceInterface_CC ADD COLUMN IsHybrid bit NOT NULL DEFAULT 0;
-ALTER TABLE DeviceInterface_CC ADD COLUMN TokenFlag bit NOT NULL DEFAULT 0;
-ALTER TABLE CCAuth ADD COLUMN DatePosted datetime NULL;
-ALTER TABLE CCAuth ADD COLUMN CCNum nvarchar(255) NULL;
-ALTER TABLE CCAuth ADD COLUMN ExpDate nvarchar(10) NULL;
-ALTER TABLE CCAuth ADD COLUMN TrackOne nvarchar(255) NULL;
-ALTER TABLE CCAuth ADD COLUMN AuxData nvarchar(255) NULL;
-ALTER TABLE CCAuth ADD COLUMN CCAuthStatusID int NOT NULL DEFAULT 1;
-ALTER TABLE CCAuth ADD COLUMN ResSubFolioID int NULL;
-ALTER TABLE CCAuth ADD COLUMN GroupSubFolioID int NULL;
-ALTER TABLE CCAuth ADD COLUMN HouseAcctID int NULL;
-ALTER TABLE CCAuth ADD COLUMN TicketID int NULL;
-ALTER TABLE CCAuth ADD COLUMN NameOnCard nvarchar(100) NULL;
-ALTER TABLE CCAuth ADD COLUMN IsOverride bit NOT NULL DEFAULT 0;
-ALTER TABLE CCAuth ADD COLUMN DriverLicense nvarchar(50) NULL;
-ALTER TABLE CCAuth ADD COLUMN POSDataCode nvarchar(50) NULL;
-ALTER TABLE CCAuth ADD COLUMN EmployeeID int NULL;
-ALTER TABLE CCAuth ADD COLUMN ParentID int NULL;
-ALTER TABLE CCAuth ADD COLUMN Token nvarchar(100) NULL;
-ALTER TABLE CCAuth ADD COLUMN Elavon_COF nvarchar(10) NULL;
-ALTER TABLE CCAuth ADD COLUMN CCSigCaptureID int NULL;
-ALTER TABLE CCAuth ADD COLUMN TransDate nvarchar(20) NULL;
-ALTER TABLE CCAuth ADD COLUMN TransTime nvarchar(20) NULL;
-ALTER TABLE CCAuth ADD COLUMN TransID nvarchar(50) NULL;
-ALTER TABLE CCAuth ADD COLUMN RetrievalRefNum nvarchar(50) NULL;
-ALTER TABLE CCAuth ADD COLUMN ACI nvarchar(10) NULL;
-ALTER TABLE CCAuth ADD COLUMN MLTranID nvarchar(50) NULL;
-ALTER TABLE CCAuth ADD COLUMN TxnNumber nvarchar(50) NULL;
-ALTER TABLE CCAuth ADD COLUMN Compliance nvarchar(50) NULL;
-ALTER TABLE CashieringTransLog ADD COLUMN CLID int NULL;
-ALTER TABLE CashieringTransLog ADD COLUMN CheckNumber nvarchar(20) NULL;
-ALTER TABLE CashieringTransLog ADD COLUMN CLInvoiceID int NULL;
-ALTER TABLE AccountingCode ADD COLUMN DetailDailyCategory int NULL;
-ALTER TABLE AccountingCode ADD COLUMN PaymentMethodID int NULL;
-ALTER TABLE AccountingCode ADD COLUMN IsMgmtFee bit NOT NULL DEFAULT 0;
-ALTER TABLE GroupSubFolio ADD COLUMN FolioNumber nvarchar(2) NULL;
-ALTER TABLE GroupSubFolio ADD COLUMN ResStatusID int NULL;
-ALTER TABLE GroupSubFolio ADD COLUMN CurrentCCAuthID int NULL;
-ALTER TABLE GroupSubFolio ADD COLUMN PaymentMethodID int NULL;
-ALTER TABLE Reservation ADD COLUMN EarlyCheckOut bit NOT NULL DEFAULT 0;
-ALTER TABLE Reservation ADD COLUMN EarlyCheckOutDate datetime NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN CashTransLogID int NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN OverrideAmt decimal(19,4) NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN OverrideReason int NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN CheckNumber nvarchar(20) NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN CheckDate datetime NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN ConfNumber nvarchar(20) NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN ArrivalDate datetime NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN DepartureDate datetime NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN GuestName nvarchar(100) NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN RoomRevenue decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN FeeAmount decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN Nights int NOT NULL DEFAULT 0;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN PostedByID int NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN AcctPeriodID int NULL;
-ALTER TABLE OwnerHistoryDetail ADD COLUMN DetailCatID int NULL;
-ALTER TABLE Owner ADD COLUMN OwnerFName nvarchar(50) NULL;
-ALTER TABLE Owner ADD COLUMN OwnerLName nvarchar(50) NULL;
-ALTER TABLE Owner ADD COLUMN Addr1 nvarchar(100) NULL;
-ALTER TABLE Owner ADD COLUMN Addr2 nvarchar(100) NULL;
-ALTER TABLE Owner ADD COLUMN City nvarchar(50) NULL;
-ALTER TABLE Owner ADD COLUMN State nvarchar(50) NULL;
-ALTER TABLE Owner ADD COLUMN Zip nvarchar(20) NULL;
-ALTER TABLE Owner ADD COLUMN CountryID int NULL;
-ALTER TABLE Owner ADD COLUMN CountryCode nvarchar(5) NULL;
-ALTER TABLE Owner ADD COLUMN AreaCode nvarchar(10) NULL;
-ALTER TABLE Owner ADD COLUMN Telephone nvarchar(30) NULL;
-ALTER TABLE Owner ADD COLUMN TelExt nvarchar(10) NULL;
-ALTER TABLE Owner ADD COLUMN Fax nvarchar(30) NULL;
-ALTER TABLE Owner ADD COLUMN FaxExt nvarchar(10) NULL;
-ALTER TABLE Owner ADD COLUMN Email nvarchar(100) NULL;
-ALTER TABLE Owner ADD COLUMN FedID nvarchar(30) NULL;
-ALTER TABLE Owner ADD COLUMN Form1099 bit NOT NULL DEFAULT 0;
-ALTER TABLE Owner ADD COLUMN OwnerCatCodeID int NULL;
-ALTER TABLE Owner ADD COLUMN PhoneTypeID1 int NULL;
-ALTER TABLE Owner ADD COLUMN PhoneTypeID2 int NULL;
-ALTER TABLE CityLedger ADD COLUMN CLAcct nvarchar(20) NULL;
-ALTER TABLE CityLedger ADD COLUMN Company nvarchar(100) NULL;
-ALTER TABLE CityLedger ADD COLUMN Addr1 nvarchar(100) NULL;
-ALTER TABLE CityLedger ADD COLUMN Addr2 nvarchar(100) NULL;
-ALTER TABLE CityLedger ADD COLUMN City nvarchar(50) NULL;
-ALTER TABLE CityLedger ADD COLUMN State nvarchar(50) NULL;
-ALTER TABLE CityLedger ADD COLUMN Zip nvarchar(20) NULL;
-ALTER TABLE CityLedger ADD COLUMN CountryID int NULL;
-ALTER TABLE CityLedger ADD COLUMN CountryCode nvarchar(5) NULL;
-ALTER TABLE CityLedger ADD COLUMN AreaCode nvarchar(10) NULL;
-ALTER TABLE CityLedger ADD COLUMN Telephone nvarchar(30) NULL;
-ALTER TABLE CityLedger ADD COLUMN TelExt nvarchar(10) NULL;
-ALTER TABLE CityLedger ADD COLUMN Fax nvarchar(30) NULL;
-ALTER TABLE CityLedger ADD COLUMN FaxAreaCode nvarchar(10) NULL;
-ALTER TABLE CityLedger ADD COLUMN FaxExt nvarchar(10) NULL;
-ALTER TABLE CityLedger ADD COLUMN Email nvarchar(100) NULL;
-ALTER TABLE CityLedger ADD COLUMN ContactFName nvarchar(50) NULL;
-ALTER TABLE CityLedger ADD COLUMN ContactLName nvarchar(50) NULL;
-ALTER TABLE CityLedger ADD COLUMN BillAddr1 nvarchar(100) NULL;
-ALTER TABLE CityLedger ADD COLUMN BillAddr2 nvarchar(100) NULL;
-ALTER TABLE CityLedger ADD COLUMN BillCity nvarchar(50) NULL;
-ALTER TABLE CityLedger ADD COLUMN BillState nvarchar(50) NULL;
-ALTER TABLE CityLedger ADD COLUMN BillZip nvarchar(20) NULL;
-ALTER TABLE CityLedger ADD COLUMN BillCountryID int NULL;
-ALTER TABLE CityLedger ADD COLUMN BillAll bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN CreditLimit decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN EMailInvoices bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN MemberCodeID int NULL;
-ALTER TABLE CityLedger ADD COLUMN StatusActive bit NOT NULL DEFAULT 1;
-ALTER TABLE CityLedger ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN TaxStatus int NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN TaxNumber nvarchar(30) NULL;
-ALTER TABLE CityLedger ADD COLUMN VATNumber nvarchar(30) NULL;
-ALTER TABLE CityLedger ADD COLUMN DocType int NULL;
-ALTER TABLE CityLedger ADD COLUMN CLLanguage int NULL;
-ALTER TABLE CityLedger ADD COLUMN Remarks nvarchar(500) NULL;
-ALTER TABLE CityLedger ADD COLUMN EndOfMonth bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN TermTypeID int NULL;
-ALTER TABLE CityLedger ADD COLUMN NetDiscount decimal(19,4) NULL;
-ALTER TABLE CityLedger ADD COLUMN DiscWithinDays int NULL;
-ALTER TABLE CityLedger ADD COLUMN SplitPayment bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN AllowOverRide bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN OverrideRateWkday decimal(19,4) NULL;
-ALTER TABLE CityLedger ADD COLUMN OverrideRateWkEnd decimal(19,4) NULL;
-ALTER TABLE CityLedger ADD COLUMN AllowedtoBook1 bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN AllowedtoBook2 bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN AllowedtoBook3 bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN PhoneTypeID1 int NULL;
-ALTER TABLE CityLedger ADD COLUMN PhoneTypeID2 int NULL;
-ALTER TABLE CityLedger ADD COLUMN RevTaxExemptCodeID int NULL;
-ALTER TABLE CityLedger ADD COLUMN SalesTaxExemptCodeID int NULL;
-ALTER TABLE CityLedger ADD COLUMN ExemptFixedFee bit NOT NULL DEFAULT 0;
-ALTER TABLE CityLedger ADD COLUMN ExemptFlatTax bit NOT NULL DEFAULT 0;
-ALTER TABLE CLInvoice ADD COLUMN InvoiceDate datetime NULL;
--- Front office settings: the supervisor password that overrides availability and stay rules
--- (none: no override) and whether the first night is posted at check-in.
-ALTER TABLE SystemParam ADD COLUMN OverridePassword nvarchar(50) NULL;
-ALTER TABLE SystemParam ADD COLUMN PostRoomTaxOnCheckIn bit NOT NULL DEFAULT 0;
 
 -- Settings kept as one serialized value under a key (the electronic locks configuration), and
 -- the key cards made for reservations.
-CREATE TABLE IF NOT EXISTS GeneralStorage (
+CREATE TABLE GeneralStorage (
     StorageKey nvarchar(100) PRIMARY KEY,
     StorageValue ntext NULL
 );
-CREATE TABLE IF NOT EXISTS ElectronicLockKey (
+CREATE TABLE ElectronicLockKey (
     ElectronicLockKeyID INTEGER PRIMARY KEY,
     ResID int NOT NULL,
     RoomNumber nvarchar(10) NULL,
@@ -3151,61 +3487,36 @@ CREATE TABLE IF NOT EXISTS ElectronicLockKey (
     CreatedDate datetime NOT NULL,
     EmployeeID int NULL
 );
-ALTER TABLE MaintPreventativeWorkOrder ADD COLUMN OwnerID int NULL;
 
 -- The loyalty program's tier codes with the description shown on the reservation.
-CREATE TABLE IF NOT EXISTS LORDATIX_Tier (
+CREATE TABLE LORDATIX_Tier (
     LORDATIX_TierID INTEGER PRIMARY KEY,
     Tier nvarchar(10) NOT NULL DEFAULT '',
     Description nvarchar(255) NULL
 );
--- System settings the screens read through Management.GetSystemParam.
-ALTER TABLE SystemParam ADD COLUMN TaxInclusive bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN TaxName nvarchar(20) NULL;
-ALTER TABLE SystemParam ADD COLUMN NumberAcctPeriods int NOT NULL DEFAULT 12;
-ALTER TABLE SystemParam ADD COLUMN SetRoomDirtyOnCheckOut bit NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN SMTP_Server nvarchar(100) NULL;
-ALTER TABLE SystemParam ADD COLUMN SystemDate datetime NULL;
 
 -- The rate levels a TW season offers, for one room type (RoomTypeID) or all of them (NULL), with the rooms allocated.
-CREATE TABLE IF NOT EXISTS TW_RateLevel (
+CREATE TABLE TW_RateLevel (
     TW_RateLevelID INTEGER PRIMARY KEY,
     TW_SeasonID int NOT NULL,
     RoomTypeID int NULL,
     RateLevelID int NOT NULL,
     Allocated int NOT NULL DEFAULT 0
 );
--- A house account on the guest ledger (its folio shows as a guest's).
--- Folio printing (serial numbers, clerk code), the card resettle password and the default travel agent commissions.
-ALTER TABLE SystemParam ADD COLUMN UseSerialNumbers bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN AppendFolioToSerialNumber bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN SupressCodeClerk bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN CCResettlePwd nvarchar(255) NULL;
-ALTER TABLE SystemParam ADD COLUMN TADefCommRegular decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN TADefCommInHouse decimal(19,4) NOT NULL DEFAULT 0;
--- The pin pad lanes: whether a lane is in use and the address of its TransactionLink client.
-ALTER TABLE CCLane ADD COLUMN Active bit NOT NULL DEFAULT 1;
-ALTER TABLE CCLane ADD COLUMN TL_IP_Address nvarchar(50) NULL;
-ALTER TABLE CCLane ADD COLUMN TL_IP_Port nvarchar(10) NULL;
--- Travel agents: the agent type and source code, e-mail and company.
-ALTER TABLE TravelAgent ADD COLUMN TravelAgentTypeID int NULL;
-ALTER TABLE TravelAgent ADD COLUMN TASourceCodeID int NULL;
-ALTER TABLE TravelAgent ADD COLUMN Email nvarchar(100) NULL;
-ALTER TABLE TravelAgent ADD COLUMN Company nvarchar(100) NULL;
 
 -- Activities offered with a stay (BelroVan.Business Activity, frmSetActv, the reservation's and
 -- the group's activity tabs). Times are kept as the setup form's text ("09:00 AM").
-CREATE TABLE IF NOT EXISTS ActivityFrequency (
+CREATE TABLE ActivityFrequency (
     ActivityFrequencyID INTEGER PRIMARY KEY,
     Description nvarchar(30) NOT NULL
 );
-INSERT OR IGNORE INTO ActivityFrequency (ActivityFrequencyID, Description) VALUES (1, 'Daily'), (2, 'Set Times'), (3, 'Revolving'), (4, 'Open Times');
-CREATE TABLE IF NOT EXISTS ActivityChargeType (
+INSERT INTO ActivityFrequency (ActivityFrequencyID, Description) VALUES (1, 'Daily'), (2, 'Set Times'), (3, 'Revolving'), (4, 'Open Times');
+CREATE TABLE ActivityChargeType (
     ActivityChargeTypeID INTEGER PRIMARY KEY,
     Description nvarchar(30) NOT NULL
 );
-INSERT OR IGNORE INTO ActivityChargeType (ActivityChargeTypeID, Description) VALUES (1, 'Item'), (2, 'Person');
-CREATE TABLE IF NOT EXISTS Activity (
+INSERT INTO ActivityChargeType (ActivityChargeTypeID, Description) VALUES (1, 'Item'), (2, 'Person');
+CREATE TABLE Activity (
     ActivityID INTEGER PRIMARY KEY,
     ActivityCode nvarchar(20) NOT NULL,
     Description nvarchar(100) NULL,
@@ -3245,41 +3556,40 @@ CREATE TABLE IF NOT EXISTS Activity (
 );
 
 -- Packages of a group (frmFroRes.21 reads them with their date) and the regrets the front office records.
-CREATE TABLE IF NOT EXISTS GroupPackage (
-    GroupPackageID INTEGER PRIMARY KEY AUTOINCREMENT,
+CREATE TABLE GroupPackage (
+    GroupPackageID int IDENTITY(1,1) PRIMARY KEY,
     GroupID int NOT NULL,
     PackageID int NOT NULL,
-    PackageDate datetime NULL
+    PackageDate datetime NULL,
+    -- The last night of a group's package.
+    Duration datetime NULL
 );
-CREATE TABLE IF NOT EXISTS ResRegret (
-    ResRegretID INTEGER PRIMARY KEY AUTOINCREMENT,
+CREATE TABLE ResRegret (
+    ResRegretID int IDENTITY(1,1) PRIMARY KEY,
     EnteredDate datetime NOT NULL,
     EnteredTime nvarchar(10) NULL,
     RegretReasonID int NOT NULL,
     EnteredByID int NOT NULL
 );
-CREATE TABLE IF NOT EXISTS RegretReason (
+CREATE TABLE RegretReason (
     RegretReasonID INTEGER PRIMARY KEY,
     RegretReason nvarchar(50) NOT NULL
 );
--- Room rates screen: one SeasonRate row per rate tier (0 the base rate, 1..9 the tiers).
-ALTER TABLE SeasonRate ADD COLUMN TierLevel int NOT NULL DEFAULT 0;
--- Allocation overrides of the central reservation channels: rooms offered for a code, room type and night.
-CREATE TABLE IF NOT EXISTS TW_PCOverrideAlloc (
+CREATE TABLE TW_PCOverrideAlloc (
     TW_PCOverrideAllocID INTEGER PRIMARY KEY,
     TW_PlanCodeID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     AllocDate datetime NOT NULL,
     Allocation int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TW_RLOverrideAlloc (
+CREATE TABLE TW_RLOverrideAlloc (
     TW_RLOverrideAllocID INTEGER PRIMARY KEY,
     RateLevelID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
     AllocDate datetime NOT NULL,
     Allocation int NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS VM_RT_PCOverrideAlloc (
+CREATE TABLE VM_RT_PCOverrideAlloc (
     VM_RT_PCOverrideAllocID INTEGER PRIMARY KEY,
     VM_RT_PlanCodeID int NOT NULL,
     VM_RoomTypeID int NOT NULL,
@@ -3289,70 +3599,41 @@ CREATE TABLE IF NOT EXISTS VM_RT_PCOverrideAlloc (
 
 -- The reservation screens' company, travel agent and room qualifier lists
 -- (BelroVan.Business Reservation lookups).
-CREATE TABLE IF NOT EXISTS RoomQualifierType (
+CREATE TABLE RoomQualifierType (
     QualifierTypeID INTEGER PRIMARY KEY,
     Description nvarchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE IF NOT EXISTS TravelAgentType (
+CREATE TABLE TravelAgentType (
     TravelAgentTypeID INTEGER PRIMARY KEY,
-    Description nvarchar(50) NOT NULL DEFAULT ''
+    Description nvarchar(50) NOT NULL DEFAULT '',
+    TATypeCode nvarchar(10) NULL
 );
-CREATE TABLE IF NOT EXISTS TravelAgentSourceCode (
+CREATE TABLE TravelAgentSourceCode (
     TASourceCodeID INTEGER PRIMARY KEY,
-    Description nvarchar(50) NOT NULL DEFAULT ''
+    Description nvarchar(50) NOT NULL DEFAULT '',
+    -- The code of a travel agent's source, which the travel agent screens list (Description stays its text).
+    SourceCode nvarchar(10) NULL
 );
-ALTER TABLE TravelAgent ADD COLUMN FaxAreaCode nvarchar(10) NULL;
-ALTER TABLE TravelAgent ADD COLUMN FaxExt nvarchar(10) NULL;
-ALTER TABLE TravelAgent ADD COLUMN Commission decimal(19,4) NULL;
-ALTER TABLE TravelAgent ADD COLUMN EnableTAIncentive bit NOT NULL DEFAULT 0;
-ALTER TABLE TravelAgent ADD COLUMN Form1099 bit NOT NULL DEFAULT 0;
-ALTER TABLE TravelAgent ADD COLUMN TaxNumber nvarchar(30) NULL;
-ALTER TABLE TravelAgent ADD COLUMN VATNumber nvarchar(30) NULL;
-ALTER TABLE TravelAgent ADD COLUMN Remarks nvarchar(255) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN CompanyName nvarchar(100) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN SourceActive bit NOT NULL DEFAULT 1;
-ALTER TABLE SalesSourceCode ADD COLUMN Addr1 nvarchar(100) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN Addr2 nvarchar(100) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN City nvarchar(50) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN State nvarchar(50) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN Zip nvarchar(20) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN CountryID int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN CountryCode nvarchar(5) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN AreaCode nvarchar(10) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN Telephone nvarchar(30) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN TelExt nvarchar(10) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN Fax nvarchar(30) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN FaxAreaCode nvarchar(10) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN FaxExt nvarchar(10) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN Email nvarchar(100) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN MarketSegmentID int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN ReferralCodeID int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN DiscountCodeWkDayID int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN DiscountCodeWkEndID int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN RateOverride bit NOT NULL DEFAULT 0;
-ALTER TABLE SalesSourceCode ADD COLUMN OverrideRateWkDay decimal(19,4) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN OverrideRateWkEnd decimal(19,4) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN Remarks nvarchar(255) NULL;
 
 -- Housekeeping: the room status names (Room.HskpStatus, RoomStatusHistory.HskpStatus), the
 -- occupancy and clean statuses a discrepancy compares (the names as the screens spell them), the
 -- recorded discrepancies and the maid's special instructions.
-CREATE TABLE IF NOT EXISTS RoomStatus (
+CREATE TABLE RoomStatus (
     RoomStatusID INTEGER PRIMARY KEY,
     Description nvarchar(30) NOT NULL
 );
-INSERT OR IGNORE INTO RoomStatus (RoomStatusID, Description) VALUES (1, 'Clean'), (2, 'Dirty'), (3, 'Clean and Inspected'), (4, 'Out of Order');
-CREATE TABLE IF NOT EXISTS HSKPRoomStatus (
+INSERT INTO RoomStatus (RoomStatusID, Description) VALUES (1, 'Clean'), (2, 'Dirty'), (3, 'Clean and Inspected'), (4, 'Out of Order');
+CREATE TABLE HSKPRoomStatus (
     HSKPRoomStatusID INTEGER PRIMARY KEY,
     Description nvarchar(30) NOT NULL
 );
-INSERT OR IGNORE INTO HSKPRoomStatus (HSKPRoomStatusID, Description) VALUES (1, 'Vacant'), (2, 'Occupied');
-CREATE TABLE IF NOT EXISTS HSKPCleanSatus (
+INSERT INTO HSKPRoomStatus (HSKPRoomStatusID, Description) VALUES (1, 'Vacant'), (2, 'Occupied');
+CREATE TABLE HSKPCleanSatus (
     HSKPCleanStatusID INTEGER PRIMARY KEY,
     Description nvarchar(30) NOT NULL
 );
-INSERT OR IGNORE INTO HSKPCleanSatus (HSKPCleanStatusID, Description) VALUES (1, 'Clean'), (2, 'Dirty'), (3, 'Inspected');
-CREATE TABLE IF NOT EXISTS HSKPDiscrepancy (
+INSERT INTO HSKPCleanSatus (HSKPCleanStatusID, Description) VALUES (1, 'Clean'), (2, 'Dirty'), (3, 'Inspected');
+CREATE TABLE HSKPDiscrepancy (
     HSKPDiscrepancyID INTEGER PRIMARY KEY,
     PostedDate datetime NOT NULL,
     RoomID int NOT NULL,
@@ -3363,23 +3644,23 @@ CREATE TABLE IF NOT EXISTS HSKPDiscrepancy (
     Comment nvarchar(255) NULL,
     ReportedByID int NULL
 );
-ALTER TABLE HSKPMaidAssignment ADD COLUMN SpecialInst nvarchar(255) NULL;
 
 -- The reasons for stay a reservation is given (Reservation.ReasonForStayID).
-CREATE TABLE IF NOT EXISTS SalesReasonForStay (
+CREATE TABLE SalesReasonForStay (
     ReasonCodeID INTEGER PRIMARY KEY,
     ReasonCode nvarchar(20) NOT NULL DEFAULT '',
-    Description nvarchar(100) NULL
+    Description nvarchar(100) NULL,
+    ReasonActive bit NOT NULL DEFAULT 1
 );
 
 -- The information screen: departments, employees' internal mail, the vendors' rolodex and the
 -- hotel log book (BelroVan.Business Supervisor).
-CREATE TABLE IF NOT EXISTS Department (
+CREATE TABLE Department (
     DeptID INTEGER PRIMARY KEY,
     DeptCode nvarchar(5) NULL,
     Description nvarchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE IF NOT EXISTS SupervisorInternalMail (
+CREATE TABLE SupervisorInternalMail (
     SupervisorInternalMailID INTEGER PRIMARY KEY,
     DateSent datetime NOT NULL,
     ToID int NOT NULL,
@@ -3389,12 +3670,12 @@ CREATE TABLE IF NOT EXISTS SupervisorInternalMail (
     ToDeleted bit NOT NULL DEFAULT 0,
     FromDeleted bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS SupervisorRolodexCategory (
+CREATE TABLE SupervisorRolodexCategory (
     CategoryID INTEGER PRIMARY KEY,
     DeptID int NOT NULL,
     Description nvarchar(50) NOT NULL DEFAULT ''
 );
-CREATE TABLE IF NOT EXISTS SupervisorRolodex (
+CREATE TABLE SupervisorRolodex (
     RolodexID INTEGER PRIMARY KEY,
     CategoryID int NOT NULL,
     DeptID int NULL,
@@ -3420,7 +3701,7 @@ CREATE TABLE IF NOT EXISTS SupervisorRolodex (
     Comments nvarchar(1000) NULL,
     EmployeeID int NULL
 );
-CREATE TABLE IF NOT EXISTS SupervisorHotelLogBook (
+CREATE TABLE SupervisorHotelLogBook (
     HotelLogBookID INTEGER PRIMARY KEY,
     PostedDate datetime NOT NULL,
     EnteredByID int NOT NULL,
@@ -3428,7 +3709,7 @@ CREATE TABLE IF NOT EXISTS SupervisorHotelLogBook (
     Comments nvarchar(1000) NULL
 );
 -- The telephone extension of a room (room phone extensions screen).
-CREATE TABLE IF NOT EXISTS RoomPhone (
+CREATE TABLE RoomPhone (
     RoomPhoneID INTEGER PRIMARY KEY,
     RoomID int NOT NULL,
     PhoneExt nvarchar(10) NOT NULL
@@ -3436,7 +3717,7 @@ CREATE TABLE IF NOT EXISTS RoomPhone (
 
 -- The revenue-management service's recommendations (BelroVan.Business Concierge, EasyRMS):
 -- type 1 BAR, 2 STAY; DiscountCodeID -1 the rack rate; StatusID a TW_Status.
-CREATE TABLE IF NOT EXISTS RMSRecommendation (
+CREATE TABLE RMSRecommendation (
     RecommendationID INTEGER PRIMARY KEY,
     RecommendationTypeID int NOT NULL DEFAULT 1,
     PostedDate datetime NOT NULL,
@@ -3449,30 +3730,29 @@ CREATE TABLE IF NOT EXISTS RMSRecommendation (
     Nights int NULL,
     Applied bit NOT NULL DEFAULT 0
 );
--- The rate levels' code at the two-way channel and whether a level is in use (the rate level allocation screens read both).
-ALTER TABLE RateLevel ADD COLUMN CodeTW nvarchar(10) NULL;
-ALTER TABLE RateLevel ADD COLUMN Active bit NOT NULL DEFAULT 1;
 
 -- Housekeeping setup: supply items and their use by room type, the minutes a room type takes
 -- and its service schedule (BelroVan.Business HSKP).
-CREATE TABLE IF NOT EXISTS HSKPItem (
+CREATE TABLE HSKPItem (
     HSKPItemID INTEGER PRIMARY KEY,
-    HSKPItem nvarchar(50) NOT NULL DEFAULT ''
+    HSKPItem nvarchar(50) NOT NULL DEFAULT '',
+    Description nvarchar(50) NULL,
+    Cost decimal(19,4) NULL
 );
-CREATE TABLE IF NOT EXISTS HSKPSupplyUsage (
+CREATE TABLE HSKPSupplyUsage (
     HSKPSupplyUsageID INTEGER PRIMARY KEY,
     HSKPItemID int NOT NULL,
     RoomTypeID int NOT NULL,
     NumberForStayOver decimal(19,4) NULL,
     NumberForCO decimal(19,4) NULL
 );
-CREATE TABLE IF NOT EXISTS HSKPTimeUsage (
+CREATE TABLE HSKPTimeUsage (
     HSKPTimeUsageID INTEGER PRIMARY KEY,
     RoomTypeID int NOT NULL,
     MinForStayOver int NULL,
     MinForCO int NULL
 );
-CREATE TABLE IF NOT EXISTS HSKPServiceSchedule (
+CREATE TABLE HSKPServiceSchedule (
     ServiceScheduleID INTEGER PRIMARY KEY,
     RoomTypeID int NOT NULL,
     DailyDaysChange int NOT NULL DEFAULT 0,
@@ -3486,7 +3766,7 @@ CREATE TABLE IF NOT EXISTS HSKPServiceSchedule (
 );
 
 -- The staff schedule: each department's shifts and the shift an employee works on a day.
-CREATE TABLE IF NOT EXISTS Shift (
+CREATE TABLE Shift (
     ShiftID INTEGER PRIMARY KEY,
     ShiftCode nvarchar(2) NOT NULL DEFAULT '',
     DeptID int NULL,
@@ -3495,18 +3775,16 @@ CREATE TABLE IF NOT EXISTS Shift (
     StartTime2 nvarchar(10) NULL,
     EndTime2 nvarchar(10) NULL
 );
-CREATE TABLE IF NOT EXISTS StaffSchedule (
+CREATE TABLE StaffSchedule (
     StaffScheduleID INTEGER PRIMARY KEY,
     EmployeeID int NOT NULL,
     ShiftDate datetime NOT NULL,
     ShiftID int NOT NULL
 );
--- The employee's department (the staff schedule, the log book, the department lists).
-ALTER TABLE SecEmployee ADD COLUMN DeptID int NULL;
 
 -- The hotel's own web booking pages: their settings (one row), closed days, style sheet file
 -- and arrival times (BelroVan.Business WebRes, WebLinkRes).
-CREATE TABLE IF NOT EXISTS WebConfig (
+CREATE TABLE WebConfig (
     WebConfigID INTEGER PRIMARY KEY,
     AllowChange bit NOT NULL DEFAULT 0,
     AllowCancel bit NOT NULL DEFAULT 0,
@@ -3535,27 +3813,23 @@ CREATE TABLE IF NOT EXISTS WebConfig (
     SessionTimeout int NULL,
     AllowGroups nvarchar(10) NULL
 );
-CREATE TABLE IF NOT EXISTS WebCloseDay (
+CREATE TABLE WebCloseDay (
     CloseDate datetime PRIMARY KEY,
     Description nvarchar(100) NULL
 );
-CREATE TABLE IF NOT EXISTS WebStyleSheet (
+CREATE TABLE WebStyleSheet (
     StyleSheetID INTEGER PRIMARY KEY,
     FileName nvarchar(255) NOT NULL
 );
-CREATE TABLE IF NOT EXISTS WebArrivalTime (
+CREATE TABLE WebArrivalTime (
     ArrivalTimeID INTEGER PRIMARY KEY,
     Hour nvarchar(5) NOT NULL DEFAULT '',
     AMPM nvarchar(2) NOT NULL DEFAULT 'AM'
 );
--- Special requests a guest sent (listed apart on the supervisor's request screen) and the
--- event a group comes for.
-ALTER TABLE SpecialRequest ADD COLUMN GuestRequest bit NOT NULL DEFAULT 0;
-ALTER TABLE GroupAllocation ADD COLUMN EventName nvarchar(100) NULL;
 
 -- The reservations a central reservation interface ([TYPE] of DeviceInterface_CR) could not sync,
 -- as its adapter logs them (the sync log screens read them).
-CREATE TABLE IF NOT EXISTS CRS_ResSyncError (
+CREATE TABLE CRS_ResSyncError (
     CRS_ResSyncErrorID INTEGER PRIMARY KEY,
     [TYPE] nvarchar(5) NOT NULL,
     ResID int NOT NULL,
@@ -3564,7 +3838,7 @@ CREATE TABLE IF NOT EXISTS CRS_ResSyncError (
 );
 
 -- A group's change log (the group screen's GroupModLog rows).
-CREATE TABLE IF NOT EXISTS GroupModLog (
+CREATE TABLE GroupModLog (
     GroupModLogID INTEGER PRIMARY KEY,
     GroupID int NOT NULL,
     ModDate datetime NOT NULL,
@@ -3576,14 +3850,14 @@ CREATE TABLE IF NOT EXISTS GroupModLog (
 
 -- Text message (SMS) settings: each provider's credentials (keyed by Format), the guest text
 -- templates (one row) and the extra number the on-call texts also go to (one row).
-CREATE TABLE IF NOT EXISTS SmsConfiguration (
+CREATE TABLE SmsConfiguration (
     Format nvarchar(50) NOT NULL PRIMARY KEY,
     Active bit NOT NULL DEFAULT 0,
     Sid nvarchar(100) NULL,
     AuthToken nvarchar(100) NULL,
     PhoneNumber nvarchar(30) NULL
 );
-CREATE TABLE IF NOT EXISTS SmsTemplateSettings (
+CREATE TABLE SmsTemplateSettings (
     SmsTemplateSettingsID INTEGER PRIMARY KEY,
     AllowGuestTextRequests bit NOT NULL DEFAULT 0,
     IsSendWelcomeTextEnabled bit NOT NULL DEFAULT 0,
@@ -3598,7 +3872,7 @@ CREATE TABLE IF NOT EXISTS SmsTemplateSettings (
     RoomCheckOutTextTemplate nvarchar(500) NULL,
     DefaultReplayTextTemplate nvarchar(500) NULL
 );
-CREATE TABLE IF NOT EXISTS SmsAlsoNotifyNumber (
+CREATE TABLE SmsAlsoNotifyNumber (
     SmsAlsoNotifyNumberID INTEGER PRIMARY KEY,
     IsAlsoNotifyEnabled bit NOT NULL DEFAULT 0,
     AlsoNotifyNumber nvarchar(30) NULL
@@ -3606,7 +3880,7 @@ CREATE TABLE IF NOT EXISTS SmsAlsoNotifyNumber (
 
 -- Tourist tax rules: ranges by rate, season ("MM/dd"), age and length of stay, and the
 -- exemptions by age, person and maximum nights. DelInd = 1 marks a deleted row.
-CREATE TABLE IF NOT EXISTS TouristTaxRateRange (
+CREATE TABLE TouristTaxRateRange (
     ID INTEGER PRIMARY KEY,
     Code nvarchar(20) NULL,
     [From] decimal(19,4) NULL,
@@ -3617,7 +3891,7 @@ CREATE TABLE IF NOT EXISTS TouristTaxRateRange (
     TaxAmount decimal(19,4) NULL,
     DelInd bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TouristTaxSeasonRange (
+CREATE TABLE TouristTaxSeasonRange (
     ID INTEGER PRIMARY KEY,
     Code nvarchar(20) NULL,
     [From] nvarchar(5) NULL,
@@ -3628,7 +3902,7 @@ CREATE TABLE IF NOT EXISTS TouristTaxSeasonRange (
     TaxAmount decimal(19,4) NULL,
     DelInd bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TouristTaxAgeRange (
+CREATE TABLE TouristTaxAgeRange (
     ID INTEGER PRIMARY KEY,
     Code nvarchar(20) NULL,
     [From] int NULL,
@@ -3639,7 +3913,7 @@ CREATE TABLE IF NOT EXISTS TouristTaxAgeRange (
     TaxAmount decimal(19,4) NULL,
     DelInd bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TouristTaxLOSRange (
+CREATE TABLE TouristTaxLOSRange (
     ID INTEGER PRIMARY KEY,
     Code nvarchar(20) NULL,
     [From] int NULL,
@@ -3650,21 +3924,21 @@ CREATE TABLE IF NOT EXISTS TouristTaxLOSRange (
     TaxAmount decimal(19,4) NULL,
     DelInd bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TouristTaxExemptionAge (
+CREATE TABLE TouristTaxExemptionAge (
     ID INTEGER PRIMARY KEY,
     Code nvarchar(20) NULL,
     Oper nvarchar(1) NULL,
     Value int NULL,
     DelInd bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TouristTaxExemptionPersonal (
+CREATE TABLE TouristTaxExemptionPersonal (
     ID INTEGER PRIMARY KEY,
     Code nvarchar(20) NULL,
     [Desc] nvarchar(100) NULL,
     [Percent] decimal(19,4) NULL,
     DelInd bit NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TouristTaxExemptionMaxNights (
+CREATE TABLE TouristTaxExemptionMaxNights (
     ID INTEGER PRIMARY KEY,
     Code nvarchar(20) NULL,
     Nights int NULL,
@@ -3675,7 +3949,7 @@ CREATE TABLE IF NOT EXISTS TouristTaxExemptionMaxNights (
 
 -- A group's rooms by night and room type (the group screen's allocation grid) and the rooms its
 -- reservations take of them.
-CREATE TABLE IF NOT EXISTS GroupAllocationDetail (
+CREATE TABLE GroupAllocationDetail (
     GroupDetailID INTEGER PRIMARY KEY,
     GroupID int NOT NULL,
     RoomTypeID int NOT NULL,
@@ -3687,7 +3961,7 @@ CREATE TABLE IF NOT EXISTS GroupAllocationDetail (
     NumberRoomsReserved int NOT NULL DEFAULT 0
 );
 -- The plan code the TwoWay CRS gave a group (written from the adapter's answer).
-CREATE TABLE IF NOT EXISTS TW_GroupPlanCode (
+CREATE TABLE TW_GroupPlanCode (
     TW_GroupPlanCodeID INTEGER PRIMARY KEY,
     GroupID int NOT NULL,
     PlanCode nvarchar(20) NOT NULL DEFAULT '',
@@ -3695,7 +3969,7 @@ CREATE TABLE IF NOT EXISTS TW_GroupPlanCode (
 );
 -- A group's TwoWay information and restrictions (the group screen's TW_GroupInfo and
 -- TW_GroupRestriction rows; PMSGroupID the GroupAllocationID).
-CREATE TABLE IF NOT EXISTS TW_GroupInfo (
+CREATE TABLE TW_GroupInfo (
     TW_GroupInfoID INTEGER PRIMARY KEY,
     PMSGroupID int NOT NULL,
     CRSGroupID nvarchar(20) NULL,
@@ -3705,9 +3979,11 @@ CREATE TABLE IF NOT EXISTS TW_GroupInfo (
     GroupGtyMethod int NULL,
     GroupCxlPolicy int NULL,
     GroupComments nvarchar(255) NULL,
-    eLeadID nvarchar(50) NULL
+    eLeadID nvarchar(50) NULL,
+    RatePlanCode nvarchar(20) NULL,
+    GroupOnlineURL nvarchar(500) NULL
 );
-CREATE TABLE IF NOT EXISTS TW_GroupRestriction (
+CREATE TABLE TW_GroupRestriction (
     TW_GroupRestrictionID INTEGER PRIMARY KEY,
     PMSGroupID int NOT NULL,
     RoomTypeID int NULL,
@@ -3716,18 +3992,12 @@ CREATE TABLE IF NOT EXISTS TW_GroupRestriction (
     NumNights int NOT NULL DEFAULT 0
 );
 -- The loyalty promotions (program codes) a guest may be enrolled under.
-CREATE TABLE IF NOT EXISTS LORDATIX_PromotionCode (
+CREATE TABLE LORDATIX_PromotionCode (
     PromotionID INTEGER PRIMARY KEY,
     PromotionCode nvarchar(20) NOT NULL DEFAULT '',
     PromotionDescription nvarchar(100) NULL
 );
--- An employee's front desk ID at the TwoWay CRS; a source's rate and tax settings.
-ALTER TABLE SecEmployee ADD COLUMN BW_FDI nvarchar(3) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
-ALTER TABLE SalesSourceCode ADD COLUMN ExemptFixedFee int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN ExemptFlatTax int NULL;
--- Housekeeping's lost and found lots, and the reservation's folio link (arrivals detail).
-CREATE TABLE IF NOT EXISTS HSKPLostFound (
+CREATE TABLE HSKPLostFound (
     LotNumberID INTEGER PRIMARY KEY,
     RoomID int NULL,
     PublicArea nvarchar(50) NULL,
@@ -3758,16 +4028,7 @@ CREATE TABLE IF NOT EXISTS HSKPLostFound (
     ClaimedByID int NULL,
     ClaimedDate datetime NULL
 );
-ALTER TABLE Reservation ADD COLUMN FolioUUID nvarchar(50) NULL;
--- A minimum-stay rule's description and the policy codes the CRS gets with it.
-ALTER TABLE MinNightStay ADD COLUMN MinNightStayDesc nvarchar(100) NULL;
-ALTER TABLE MinNightStay ADD COLUMN WD_ConfirmCodeID int NULL;
-ALTER TABLE MinNightStay ADD COLUMN WE_ConfirmCodeID int NULL;
-ALTER TABLE MinNightStay ADD COLUMN WD_CXLCodeID int NULL;
-ALTER TABLE MinNightStay ADD COLUMN WE_CXLCodeID int NULL;
--- Yield management: the occupancy at which each of nine tiers starts, for a season and room type
--- (none: every one), and for each tier the rate tier levels by days booked in advance.
-CREATE TABLE IF NOT EXISTS YieldMgtTier (
+CREATE TABLE YieldMgtTier (
     YieldMgtTierID INTEGER PRIMARY KEY,
     SeasonID int NULL,
     RoomTypeID int NULL,
@@ -3775,7 +4036,7 @@ CREATE TABLE IF NOT EXISTS YieldMgtTier (
     TierOccPercent4 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent5 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent6 decimal(9,2) NOT NULL DEFAULT 0,
     TierOccPercent7 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent8 decimal(9,2) NOT NULL DEFAULT 0, TierOccPercent9 decimal(9,2) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS YieldAvdDays (
+CREATE TABLE YieldAvdDays (
     YieldAvdDaysID INTEGER PRIMARY KEY,
     YieldMgtTierID int NOT NULL,
     NumDaysAdv int NOT NULL DEFAULT 0,
@@ -3784,7 +4045,7 @@ CREATE TABLE IF NOT EXISTS YieldAvdDays (
     TierLevelID7 int NOT NULL DEFAULT 0, TierLevelID8 int NOT NULL DEFAULT 0, TierLevelID9 int NOT NULL DEFAULT 0
 );
 -- A loyalty member's profile as the loyalty web service last gave it (one row a guest).
-CREATE TABLE IF NOT EXISTS LORDATIX_GuestInfo (
+CREATE TABLE LORDATIX_GuestInfo (
     GuestHistoryID INTEGER PRIMARY KEY,
     Title nvarchar(50) NULL,
     GivenName nvarchar(50) NULL,
@@ -3799,30 +4060,22 @@ CREATE TABLE IF NOT EXISTS LORDATIX_GuestInfo (
 );
 
 -- The pin pad models that a credit card lane (CCLane.PinPadID) can have.
-CREATE TABLE IF NOT EXISTS CCPinPad (
+CREATE TABLE CCPinPad (
     PinPadID INTEGER PRIMARY KEY,
     PinPadDesc nvarchar(50) NULL
 );
 -- The folio types of a sub-folio (ReservationSubFolio.SubFolioTypeID), the reservation's right to
 -- alter its group's allocation, the stock of an extra and who is on call for each alert text.
-CREATE TABLE IF NOT EXISTS SubFolioType (
+CREATE TABLE SubFolioType (
     SubFolioTypeID INTEGER PRIMARY KEY,
     Description nvarchar(30) NOT NULL
 );
-INSERT OR IGNORE INTO SubFolioType (SubFolioTypeID, Description) VALUES (1, 'Regular'), (2, 'Roomless'), (3, 'Name Only'), (4, 'Incidental');
-ALTER TABLE SystemParam ADD COLUMN RsToAlterGrpAlloc bit NOT NULL DEFAULT 0;
-ALTER TABLE AccountingCode ADD COLUMN ExtraQty int NULL;
-ALTER TABLE SecEmployee ADD COLUMN ONCALL_GuestTexts bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN ONCALL_SpecialRequests bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN ONCALL_Management bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN ONCALL_911 bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN ONCALL_HouseKeeping bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN ONCALL_Maintenance bit NOT NULL DEFAULT 0;
+INSERT INTO SubFolioType (SubFolioTypeID, Description) VALUES (1, 'Regular'), (2, 'Roomless'), (3, 'Name Only'), (4, 'Incidental');
 
 -- The comments that came with a reservation from a central reservation system, and its
 -- pre-registration notes. CommentType: RES, CC, PROD (ServProd names the service or product),
 -- MISC or PREREG; OrigCode is the code the system sent.
-CREATE TABLE IF NOT EXISTS ResCrsComment (
+CREATE TABLE ResCrsComment (
     CommentID INTEGER PRIMARY KEY,
     ResID int NOT NULL,
     CommentType nvarchar(10) NOT NULL DEFAULT 'MISC',
@@ -3831,35 +4084,23 @@ CREATE TABLE IF NOT EXISTS ResCrsComment (
     Comment nvarchar(2000) NULL
 );
 -- The banquet interface's account codes and the hotel account code each posts to.
-CREATE TABLE IF NOT EXISTS DeviceInterface_BC_AcctCode (
+CREATE TABLE DeviceInterface_BC_AcctCode (
     BCMapID INTEGER PRIMARY KEY,
     INTID int NOT NULL,
     AcctCodeBC nvarchar(20) NOT NULL DEFAULT '',
     AcctCodeID int NULL
 );
 
--- The codes of the countries for the Italian tax office (IRCode) and police reports, and
--- whether a country is black-listed (Spesometro) or in the European Union.
-ALTER TABLE Country ADD COLUMN ISOCode nvarchar(3) NULL;
-ALTER TABLE Country ADD COLUMN IRCode nvarchar(10) NULL;
-ALTER TABLE Country ADD COLUMN ItalyPoliceCode nvarchar(20) NULL;
-ALTER TABLE Country ADD COLUMN IsBlackListed bit NOT NULL DEFAULT 0;
-ALTER TABLE Country ADD COLUMN IsEU bit NOT NULL DEFAULT 0;
 
 -- The deduction code of each VAT tax code: its postings take the tax back off the folio of a
 -- tax-exempt reservation.
-CREATE TABLE IF NOT EXISTS VatDeductionCode (
+CREATE TABLE VatDeductionCode (
     TaxAcctCodeID INTEGER PRIMARY KEY,
     DeductionAcctCodeID int NOT NULL
 );
--- Whether a room type is still sold, and whether the front desk may pick up a group's rooms.
-ALTER TABLE RoomTypeConfig ADD COLUMN Active bit NOT NULL DEFAULT 1;
-ALTER TABLE GroupAllocation ADD COLUMN AllowFDPickUp bit NOT NULL DEFAULT 1;
--- The last night of a group's package.
-ALTER TABLE GroupPackage ADD COLUMN Duration datetime NULL;
 
 -- The tourist tax rules a posting (CashTransLogID) of a guest (ResRoomMemberID) was charged by.
-CREATE TABLE IF NOT EXISTS TouristTaxChargeBasis (
+CREATE TABLE TouristTaxChargeBasis (
     CashTransLogID INTEGER PRIMARY KEY,
     ResRoomMemberID int NULL,
     TT_RR_ID int NULL,
@@ -3873,12 +4114,12 @@ CREATE TABLE IF NOT EXISTS TouristTaxChargeBasis (
 );
 
 -- Housekeeping sections and the rooms in each (Room.SectionID follows HSKPRoomSection).
-CREATE TABLE IF NOT EXISTS HSKPSection (
+CREATE TABLE HSKPSection (
     HSKPSectionID INTEGER PRIMARY KEY,
     Code nvarchar(2) NULL,
     Description nvarchar(30) NULL
 );
-CREATE TABLE IF NOT EXISTS HSKPRoomSection (
+CREATE TABLE HSKPRoomSection (
     HSKPRoomSectionID INTEGER PRIMARY KEY,
     RoomID int NOT NULL,
     HSKPSectionID int NOT NULL
@@ -3891,7 +4132,7 @@ CREATE TRIGGER IF NOT EXISTS trHSKPRoomSection_Del AFTER DELETE ON HSKPRoomSecti
 BEGIN UPDATE Room SET SectionID = NULL WHERE RoomID = OLD.RoomID; END;
 
 -- The packages offered on the web booking pages (frmWebPackageSetup: ID, code, title, description).
-CREATE TABLE IF NOT EXISTS WebPackages (
+CREATE TABLE WebPackages (
     WebPackageID INTEGER PRIMARY KEY,
     WebPackageCode nvarchar(20) NULL,
     WebPackageTitle nvarchar(100) NULL,
@@ -3900,7 +4141,7 @@ CREATE TABLE IF NOT EXISTS WebPackages (
 
 -- The room types offered on the web booking pages (frmWebRoomType, frmSetIntAccII); AmenitiesFromMaster
 -- holds the descriptions of the room qualifiers linked in WebRoomTypeQualifiers.
-CREATE TABLE IF NOT EXISTS WebRoomType (
+CREATE TABLE WebRoomType (
     RoomTypeID INTEGER PRIMARY KEY,
     CutOff int NULL,
     Adults int NULL,
@@ -3912,13 +4153,13 @@ CREATE TABLE IF NOT EXISTS WebRoomType (
     Amenities nvarchar(1000) NULL,
     RoomTypeDesc nvarchar(1000) NULL
 );
-CREATE TABLE IF NOT EXISTS WebRoomTypeQualifiers (
+CREATE TABLE WebRoomTypeQualifiers (
     RoomTypeID int NOT NULL,
     QualifierTypeID int NOT NULL,
     PRIMARY KEY (RoomTypeID, QualifierTypeID)
 );
 -- The web promo codes, one a source and discount code (0 the rack rate), and the corporate codes (frmRateSetup).
-CREATE TABLE IF NOT EXISTS WebPromoCode (
+CREATE TABLE WebPromoCode (
     SourceID int NOT NULL,
     DiscountCodeID int NOT NULL DEFAULT 0,
     PromoCode nvarchar(20) NULL,
@@ -3931,7 +4172,7 @@ CREATE TABLE IF NOT EXISTS WebPromoCode (
     DaysInAdvance int NULL,
     PRIMARY KEY (SourceID, DiscountCodeID)
 );
-CREATE TABLE IF NOT EXISTS WebCorpCode (
+CREATE TABLE WebCorpCode (
     WebCorpCodeID INTEGER PRIMARY KEY,
     CorpCode nvarchar(6) NOT NULL,
     SourceCodeID int NULL
@@ -3940,15 +4181,10 @@ CREATE TABLE IF NOT EXISTS WebCorpCode (
 -- The room assignment screen: the service (1 Change, 2 Make, 3 No Serv), who gave the room and
 -- the maid's times on an assignment; the housekeepers (employees with the housekeeping area);
 -- each housekeeper's stored pick criteria; and the assignments in the screen's column names.
-ALTER TABLE HSKPMaidAssignment ADD COLUMN ServiceTypeID int NULL;
-ALTER TABLE HSKPMaidAssignment ADD COLUMN AssignedByID int NULL;
-ALTER TABLE HSKPMaidAssignment ADD COLUMN ResID int NULL;
-ALTER TABLE HSKPMaidAssignment ADD COLUMN MaidTimeIn datetime NULL;
-ALTER TABLE HSKPMaidAssignment ADD COLUMN MaidTimeOut datetime NULL;
-CREATE VIEW IF NOT EXISTS vw_VM_HSKPMaid AS
-SELECT EmployeeID, TRIM(IFNULL(FirstName, '') || ' ' || IFNULL(LastName, '')) AS Name, StatusActive FROM SecEmployee
+CREATE VIEW vw_VM_HSKPMaid AS
+SELECT EmployeeID, LTRIM(RTRIM(ISNULL(FirstName, '') + ' ' + ISNULL(LastName, ''))) AS Name, StatusActive FROM SecEmployee
 WHERE EmployeeID IN (SELECT EmployeeID FROM SecEmployeePermission WHERE SystemAreaID = 2);
-CREATE TABLE IF NOT EXISTS HSKPMaidDefault (
+CREATE TABLE HSKPMaidDefault (
     EmployeeID INTEGER PRIMARY KEY,
     NumRooms int NULL,
     SectionID int NULL,
@@ -3957,7 +4193,7 @@ CREATE TABLE IF NOT EXISTS HSKPMaidDefault (
     RmThru nvarchar(10) NULL,
     Seq nvarchar(10) NULL
 );
-CREATE VIEW IF NOT EXISTS HSKPMaidAssignmentPrimary AS
+CREATE VIEW HSKPMaidAssignmentPrimary AS
 SELECT MaidAssignmentID, AssignDate AS AssignmentDate, MaidID AS AssignedToID, RoomID, ServiceTypeID, AssignedByID, SpecialInst, ResID, MaidTimeIn, MaidTimeOut
 FROM HSKPMaidAssignment;
 CREATE TRIGGER IF NOT EXISTS trHSKPMaidAssignmentPrimary_Ins INSTEAD OF INSERT ON HSKPMaidAssignmentPrimary
@@ -3976,34 +4212,9 @@ BEGIN
     DELETE FROM HSKPMaidAssignment WHERE MaidAssignmentID = OLD.MaidAssignmentID;
 END;
 
--- The group screen's group (frmFroGro: contact, codes, tax exemption, deposit, drop rule) and its folio's guest, city ledger account and folio address.
-ALTER TABLE GroupAllocation ADD COLUMN AllocDropCode int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN AllocDropDays int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN TaxStatus int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN ExemptFixedFee int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN ExemptFlatTax int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN ExemptTaxReason nvarchar(100) NULL;
-ALTER TABLE GroupAllocation ADD COLUMN SourceCodeID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN TravelAgentID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN ConPrefID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN ContactFName nvarchar(50) NULL;
-ALTER TABLE GroupAllocation ADD COLUMN ContactLName nvarchar(50) NULL;
-ALTER TABLE GroupAllocation ADD COLUMN ReasonForStayID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN ReferralCodeID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN MarketSegmentID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN DiscountCodeID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN LanguageID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN DateMade datetime NULL;
-ALTER TABLE GroupAllocation ADD COLUMN MadeByID int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN Comments nvarchar(255) NULL;
-ALTER TABLE GroupAllocation ADD COLUMN DepositRequired decimal(19,4) NULL;
-ALTER TABLE GroupAllocation ADD COLUMN DepositDueDate datetime NULL;
-ALTER TABLE GroupSubFolio ADD COLUMN GuestHistoryID int NULL;
-ALTER TABLE GroupSubFolio ADD COLUMN CLID int NULL;
-ALTER TABLE GroupSubFolio ADD COLUMN FolioAddID int NULL;
 
 -- The events of the event calendar by day and time, with the group they belong to (0 none).
-CREATE TABLE IF NOT EXISTS EventCalendarInf (
+CREATE TABLE EventCalendarInf (
     EventCalendarID INTEGER PRIMARY KEY,
     EventDate datetime NULL,
     EventTime datetime NULL,
@@ -4011,16 +4222,12 @@ CREATE TABLE IF NOT EXISTS EventCalendarInf (
     GroupID int NULL
 );
 
--- The TwoWay set-up comparison with the CRS (TwoWay.GetTWRateHeaderData): a rate level's code in the program (LVL and
--- the level) and the rate level of a discount code.
-ALTER TABLE RateLevel ADD COLUMN CodeVM nvarchar(10) NULL;
-ALTER TABLE DiscountCode ADD COLUMN RateLevelID int NULL;
 
 -- The internet charges provider the setup screen lists (device 7, Internet Access/Charges): the HTNG 2008A interface of 005.
 INSERT INTO DeviceInterface_IC (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 7, 'HTNG 2008A', 0);
 
 -- What the database's procedures and functions (DatabaseObjects) read that no other table holds: travel agents' statistics by period, the CRS reservation worksheet's lines, the card processor's merchant and terminal IDs.
-CREATE TABLE IF NOT EXISTS TravelAgentStatistic (
+CREATE TABLE TravelAgentStatistic (
     TravelAgentStatisticID INTEGER PRIMARY KEY,
     TravelAgentID int NOT NULL,
     AcctPeriodID int NOT NULL,
@@ -4031,69 +4238,57 @@ CREATE TABLE IF NOT EXISTS TravelAgentStatistic (
     LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
     LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TW_GNRSync (
+CREATE TABLE TW_GNRSync (
     TW_GNRSyncID INTEGER PRIMARY KEY,
     CentralConfNumber nvarchar(50) NOT NULL DEFAULT '',
     LocalConf int NULL,
     LocalLeg nvarchar(10) NULL
 );
-ALTER TABLE SystemParam ADD COLUMN merch_id nvarchar(50) NULL;
-ALTER TABLE SystemParam ADD COLUMN term_id nvarchar(50) NULL;
 
 -- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the first commit names
 -- only there, each with the key and text columns they read; languages 1 to 3 are the three of 001_Lang1.
-CREATE TABLE IF NOT EXISTS SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
-CREATE TABLE IF NOT EXISTS SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
-CREATE TABLE IF NOT EXISTS SalesReferralCode (ReferralCodeID INTEGER PRIMARY KEY, ReferralCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, ReferralActive bit NOT NULL DEFAULT 1);
-CREATE TABLE IF NOT EXISTS ConfirmationPref (ConPrefID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS RateType (RateTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS LanguagePreference (LanguagePrefID INTEGER PRIMARY KEY, LanguageDescription nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS PhoneType (PhoneTypeID INTEGER PRIMARY KEY, PhoneTypeDesc nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS TermType (TermTypeID INTEGER PRIMARY KEY, TermType nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
-CREATE TABLE IF NOT EXISTS MailingList (MailingListID INTEGER PRIMARY KEY, MailingList nvarchar(50) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS OwnerCategoryCode (OwnerCatCodeID INTEGER PRIMARY KEY, CategoryCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
-CREATE TABLE IF NOT EXISTS AcctCreditCardType (CreditCardTypeID INTEGER PRIMARY KEY, Description nvarchar(50) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS AutoPostType (AutoPostTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS CrystalFormat (FormatID INTEGER PRIMARY KEY, FormatDesc nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS PaperSize (PaperSizeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
+CREATE TABLE SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE SalesReferralCode (ReferralCodeID INTEGER PRIMARY KEY, ReferralCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, ReferralActive bit NOT NULL DEFAULT 1);
+CREATE TABLE ConfirmationPref (ConPrefID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '', ConPref nchar(1) NULL);
+CREATE TABLE RateType (RateTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE LanguagePreference (LanguagePrefID INTEGER PRIMARY KEY, LanguageDescription nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE PhoneType (PhoneTypeID INTEGER PRIMARY KEY, PhoneTypeDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE TermType (TermTypeID INTEGER PRIMARY KEY, TermType nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE MailingList (MailingListID INTEGER PRIMARY KEY, MailingList nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE OwnerCategoryCode (OwnerCatCodeID INTEGER PRIMARY KEY, CategoryCode nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
+CREATE TABLE AcctCreditCardType (CreditCardTypeID INTEGER PRIMARY KEY, Description nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE AutoPostType (AutoPostTypeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE CrystalFormat (FormatID INTEGER PRIMARY KEY, FormatDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE PaperSize (PaperSizeID INTEGER PRIMARY KEY, Description nvarchar(30) NOT NULL DEFAULT '');
 -- The report paper sizes the parameters screen offers (SystemParam.PaperSizeID, 1 at first; the program names none: these
 -- are the usual ones). Without them its list is empty and closing the screen writes no size.
 INSERT INTO PaperSize (PaperSizeID, Description) VALUES (1, 'Letter'), (2, 'A4'), (3, 'Legal');
-CREATE TABLE IF NOT EXISTS SMSDomains (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS LORDATIX_Partners (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS Italy_Province (ProvinceCode nvarchar(2) PRIMARY KEY);
-CREATE TABLE IF NOT EXISTS DeviceInterface_R_RevCenter (IntID INTEGER PRIMARY KEY, RevCenterDesc nvarchar(50) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS TW_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS EY_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS IL_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS IP_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
-CREATE TABLE IF NOT EXISTS TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
-INSERT OR IGNORE INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
+CREATE TABLE SMSDomains (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
+CREATE TABLE LORDATIX_Partners (ID INTEGER PRIMARY KEY, Name nvarchar(100) NOT NULL DEFAULT '');
+CREATE TABLE Italy_Province (ProvinceCode nvarchar(2) PRIMARY KEY);
+CREATE TABLE DeviceInterface_R_RevCenter (IntID INTEGER PRIMARY KEY, RevCenterDesc nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE TW_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE EY_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IL_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE IP_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE WI_Status (StatusID INTEGER PRIMARY KEY, StatusDesc nvarchar(30) NOT NULL DEFAULT '');
+CREATE TABLE TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
+CREATE TABLE TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
+INSERT INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
 -- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
-INSERT OR IGNORE INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
-INSERT OR IGNORE INTO EY_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
-INSERT OR IGNORE INTO IL_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
-INSERT OR IGNORE INTO IP_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
-INSERT OR IGNORE INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO EY_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO IL_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO IP_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
 -- The posting types the code names (AccountingCode.AcctPostingTypeID), charges (AcctTypeID 1) and payments (2): 1 room,
 -- 2 tax, 5 movies and 8 mini bar (the interfaces' revenue codes), and the payment methods of Business.PaymentMethod.
-ALTER TABLE AcctPostingType ADD COLUMN AcctTypeID int NOT NULL DEFAULT 1;
-INSERT OR IGNORE INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
+INSERT INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
     (12, 'Cash', 2), (16, 'Credit Card', 2), (17, 'City Ledger', 2), (18, 'EMV', 2), (19, 'Credit Card Fax', 2);
--- The code of a travel agent's source, which the travel agent screens list (Description stays its text).
-ALTER TABLE TravelAgentSourceCode ADD COLUMN SourceCode nvarchar(10) NULL;
 
--- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
--- the database), with the tables and columns they need that the schema above lacks.
-ALTER TABLE GuestHistory ADD COLUMN MailingListID1 int NULL;
-ALTER TABLE GuestHistory ADD COLUMN MailingListID2 int NULL;
-ALTER TABLE GuestHistory ADD COLUMN MailingListID3 int NULL;
-ALTER TABLE GuestHistory ADD COLUMN MailingListID4 int NULL;
--- Who made a reservation (Reservation.CentralResTypeID): the hotel's web booking and the central reservation channels.
-CREATE TABLE IF NOT EXISTS CentralResType (
+CREATE TABLE CentralResType (
     CentralResTypeID INTEGER PRIMARY KEY,
     CentralResType nvarchar(5) NOT NULL,
     Description nvarchar(50) NULL
@@ -4102,18 +4297,6 @@ INSERT INTO CentralResType (CentralResTypeID, CentralResType, Description) VALUE
     (3, 'CRE', 'Expedia'), (4, 'CRY', 'SynXis'), (6, 'CRT', 'Travel Click'), (7, 'CRG', 'GenaRes'), (8, 'CRI', 'InnLink'),
     (9, 'CRF', 'WindSurfer'), (10, 'CRS', 'SiteMinder'), (11, 'CRZ', 'EZ Yield'), (12, 'CRP', 'Pegasus'), (13, 'CRM', 'MakeRes'),
     (14, 'CRN', 'ReservIT'), (15, 'CRV', 'RateTiger');
--- Whether the guest's company prints on the folio, registration card and letters (the folio's and letters' given SQL reads it).
-ALTER TABLE SystemParam ADD COLUMN PrintCompanyOnGuestForms bit NOT NULL DEFAULT 0;
--- A posting type's category (AcctType: 1 revenue, 2 payment), and the settings of an accounting code that its set-up lists.
-ALTER TABLE AccountingCode ADD COLUMN AllowDesc bit NOT NULL DEFAULT 0;
-ALTER TABLE AccountingCode ADD COLUMN ChargeAmount decimal(19,4) NULL;
-ALTER TABLE AccountingCode ADD COLUMN TaxableTypeID int NULL;
-ALTER TABLE AccountingCode ADD COLUMN SalesTaxID int NULL;
-ALTER TABLE AccountingCode ADD COLUMN BudgetPercentage decimal(19,4) NULL;
-ALTER TABLE AccountingCode ADD COLUMN TaxExemptCodeID int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL1 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN GL2 int NULL;
-ALTER TABLE AccountingCode ADD COLUMN OperatorRepCategory int NULL;
 
 CREATE VIEW vw_VM_CasRoomList AS
 SELECT RoomID, RoomNumber, RoomTypeID, SortOrder FROM Room;
@@ -4192,10 +4375,10 @@ FROM SecEmployee;
 
 -- Owners and their rooms.
 CREATE VIEW vw_VM_GenOwners AS
-SELECT OwnerID, ISNULL(LastName, '') + ', ' + ISNULL(FirstName, '') AS Owners, RoomID FROM Owner;
+SELECT OwnerID, ISNULL(OwnerLName, ISNULL(LastName, '')) + ', ' + ISNULL(OwnerFName, ISNULL(FirstName, '')) AS Owners, RoomID FROM Owner;
 CREATE VIEW vw_VM_GenRoomsOwners AS
-SELECT R.RoomID, R.RoomNumber + ' - ' + ISNULL(O.LastName, '') + ', ' + ISNULL(O.FirstName, '') AS Owners, O.OwnerID, R.RoomNumber
-FROM Room R INNER JOIN Owner O ON O.RoomID = R.RoomID;
+SELECT R.RoomID, R.RoomNumber + ISNULL(' - ' + ISNULL(O.OwnerLName, O.LastName) + ', ' + ISNULL(O.OwnerFName, ISNULL(O.FirstName, '')), '') AS Owners, O.OwnerID, R.RoomNumber
+FROM Room R LEFT JOIN Owner O ON O.OwnerID = R.OwnerID;
 
 -- Rates: seasons, the room types that have rates in a season (with the offsets a copy starts from), each channel's plan codes.
 CREATE VIEW vw_VM_Seasons AS
@@ -4364,7 +4547,7 @@ CREATE VIEW vw_VM_SAMSourceExport AS
 SELECT * FROM vw_VM_SAMSource;
 
 -- Night audit steps (NightAudit): the room charges of each night, the day's statistics, snapshot and ledger balances, and the figures and settings the steps read and add to.
-CREATE TABLE IF NOT EXISTS NightAuditRoomTax (
+CREATE TABLE NightAuditRoomTax (
     NightAuditRoomTaxID INTEGER PRIMARY KEY,
     AuditDate datetime NOT NULL,
     ResID int NOT NULL,
@@ -4387,11 +4570,11 @@ CREATE TABLE IF NOT EXISTS NightAuditRoomTax (
     CLID int NULL,
     DiscountCodeID int NULL
 );
-CREATE TABLE IF NOT EXISTS NightAuditStepDone (
+CREATE TABLE NightAuditStepDone (
     AuditDate datetime NOT NULL,
     Step nvarchar(50) NOT NULL
 );
-CREATE TABLE IF NOT EXISTS NightAuditStatistics (
+CREATE TABLE NightAuditStatistics (
     NightAuditStatisticsID INTEGER PRIMARY KEY,
     AuditDate datetime NOT NULL,
     TotalRooms int NOT NULL DEFAULT 0,
@@ -4409,7 +4592,7 @@ CREATE TABLE IF NOT EXISTS NightAuditStatistics (
     TotalTax decimal(19,4) NOT NULL DEFAULT 0,
     Payments decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS OccupancySnapshot (
+CREATE TABLE OccupancySnapshot (
     OccupancySnapshotID INTEGER PRIMARY KEY,
     SnapshotDate datetime NOT NULL,
     StayDate datetime NOT NULL,
@@ -4417,7 +4600,7 @@ CREATE TABLE IF NOT EXISTS OccupancySnapshot (
     GroupRoomsSold int NOT NULL DEFAULT 0,
     RoomRevenue decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS NightAuditLedgerBalance (
+CREATE TABLE NightAuditLedgerBalance (
     NightAuditLedgerBalanceID INTEGER PRIMARY KEY,
     AuditDate datetime NOT NULL,
     Ledger nvarchar(10) NOT NULL,
@@ -4427,7 +4610,7 @@ CREATE TABLE IF NOT EXISTS NightAuditLedgerBalance (
     Credits decimal(19,4) NOT NULL DEFAULT 0,
     ClosingBalance decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS DiscountCodeTotal (
+CREATE TABLE DiscountCodeTotal (
     DiscountCodeTotalID INTEGER PRIMARY KEY,
     DiscountCodeID int NOT NULL,
     AcctPeriodID int NOT NULL,
@@ -4438,12 +4621,7 @@ CREATE TABLE IF NOT EXISTS DiscountCodeTotal (
     LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0,
     LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0
 );
-ALTER TABLE CLStatistic ADD COLUMN AcctPeriodID int NULL;
-ALTER TABLE CLStatistic ADD COLUMN CurrentYearRoomRev decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE CLStatistic ADD COLUMN CurrentYearRackRev decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE CLStatistic ADD COLUMN LastYearRoomRev decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE CLStatistic ADD COLUMN LastYearRackRev decimal(19,4) NOT NULL DEFAULT 0;
-CREATE TABLE IF NOT EXISTS ManFee (
+CREATE TABLE ManFee (
     MgmtFeeID INTEGER PRIMARY KEY,
     OwnerCatCodeID int NULL,
     AcctCodeID int NULL,
@@ -4453,8 +4631,7 @@ CREATE TABLE IF NOT EXISTS ManFee (
     FlatAmount decimal(19,4) NULL,
     OneTimeCharge bit NOT NULL DEFAULT 0
 );
-ALTER TABLE AccountingCode ADD COLUMN PerAdult bit NOT NULL DEFAULT 0;
-CREATE TABLE IF NOT EXISTS EmailDirectory (
+CREATE TABLE EmailDirectory (
     EmailID INTEGER PRIMARY KEY,
     EmailName nvarchar(40) NULL,
     EmailAdd nvarchar(50) NULL,
@@ -4474,7 +4651,7 @@ CREATE TABLE IF NOT EXISTS EmailDirectory (
 -- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program), the
 -- number of a general ledger account, and the letterhead of the printed forms (PropertyLogo HEADER,
 -- which the folio, registration card, letters and invoices read: no logo image, address and phone shown).
-CREATE TABLE IF NOT EXISTS AirportSchedule (
+CREATE TABLE AirportSchedule (
     AirportScheduleID INTEGER PRIMARY KEY,
     ResSubFolioID int NOT NULL,
     IsPickUp bit NOT NULL DEFAULT 0,
@@ -4486,15 +4663,13 @@ CREATE TABLE IF NOT EXISTS AirportSchedule (
 );
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
 INSERT INTO PropertyLogo (LogoID, Logo, LogoHeight, LogoWidth, DisplayLogo, DisplayAddress, DisplayPhone) VALUES (1, 'HEADER', 0, 0, 0, 1, 1);
-ALTER TABLE CashieringTransLog ADD COLUMN AutoPostType int NOT NULL DEFAULT 0;
 
 -- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
 -- catering server's charge recorded as a group activity (so it is recorded once).
-CREATE TABLE IF NOT EXISTS RevMgmtWeather (
+CREATE TABLE RevMgmtWeather (
     WeatherDate nvarchar(10) NOT NULL PRIMARY KEY,
     Forecast nvarchar(100) NULL
 );
-ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 
 -- Back office (issue 24): a city ledger payment as the payment screen writes it (PaymentAmount is negative for a payment
 -- received), the check posting type of the payment codes, the payment terms an account is given; the travel agents'
@@ -4506,215 +4681,48 @@ ALTER TABLE ResActivity ADD COLUMN HSPChargeID nvarchar(50) NULL;
 -- was posted (printed); the kinds of travel agents the agent screen offers (its in-house, no-commission, indirect and
 -- regular agents) and an agent's language and phone types; the kinds of telephone numbers the account, agent and owner
 -- screens offer (the first number's kind 0 and the second's 1 when nothing is chosen); the owner of a work order's room.
-ALTER TABLE CLPayment ADD COLUMN PaymentAmount decimal(19,4) NOT NULL DEFAULT 0;
-ALTER TABLE CLPayment ADD COLUMN PostedByID int NULL;
-ALTER TABLE CLPayment ADD COLUMN AccountInfo nvarchar(25) NULL;
 INSERT INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (13, 'Check', 2);
 INSERT INTO TermType (TermTypeID, TermType, Description) VALUES (1, 'DUE', 'Due on receipt'), (2, 'NET 30', 'Net 30 days'), (3, 'NET 60', 'Net 60 days');
-CREATE TABLE IF NOT EXISTS TravelAgentCommTable (
+CREATE TABLE TravelAgentCommTable (
     TACommTableID INTEGER PRIMARY KEY,
     RegTAComm decimal(19,4) NOT NULL DEFAULT 0,
     InHouseComm decimal(19,4) NOT NULL DEFAULT 0
 );
-CREATE TABLE IF NOT EXISTS TravelAgentIncentive (
+CREATE TABLE TravelAgentIncentive (
     TAIncentiveID INTEGER PRIMARY KEY,
     StartDate datetime NULL,
     EndDate datetime NULL,
     RegTAComm decimal(19,4) NULL,
     InHouseComm decimal(19,4) NULL
 );
-ALTER TABLE Room ADD COLUMN OwnerID int NULL;
-DROP VIEW vw_VM_GenOwners;
-CREATE VIEW vw_VM_GenOwners AS
-SELECT OwnerID, ISNULL(OwnerLName, ISNULL(LastName, '')) + ', ' + ISNULL(OwnerFName, ISNULL(FirstName, '')) AS Owners, RoomID FROM Owner;
-DROP VIEW vw_VM_GenRoomsOwners;
-CREATE VIEW vw_VM_GenRoomsOwners AS
-SELECT R.RoomID, R.RoomNumber + ISNULL(' - ' + ISNULL(O.OwnerLName, O.LastName) + ', ' + ISNULL(O.OwnerFName, ISNULL(O.FirstName, '')), '') AS Owners, O.OwnerID, R.RoomNumber
-FROM Room R LEFT JOIN Owner O ON O.OwnerID = R.OwnerID;
-ALTER TABLE TACurrentDetail RENAME COLUMN CommPercent TO CommPercentage;
 CREATE TRIGGER IF NOT EXISTS trTACurrentDetail_Commission AFTER UPDATE OF RoomRevenue, CommPercentage ON TACurrentDetail
 BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPercentage / 100, 2) WHERE TACurrentDetailID = NEW.TACurrentDetailID; END;
-ALTER TABLE HSKPItem ADD COLUMN Description nvarchar(50) NULL;
-ALTER TABLE HSKPItem ADD COLUMN Cost decimal(19,4) NULL;
-ALTER TABLE CLInvoice ADD COLUMN PostingDate datetime NULL;
 INSERT INTO TravelAgentType (TravelAgentTypeID, Description) VALUES (1, 'IN-HOUSE'), (2, 'NON-COMMISSIONABLE'), (3, 'INDIRECT'), (4, 'REGULAR');
-ALTER TABLE TravelAgent ADD COLUMN LanguageID int NULL;
-ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID1 int NULL;
-ALTER TABLE TravelAgent ADD COLUMN PhoneTypeID2 int NULL;
 INSERT INTO PhoneType (PhoneTypeID, PhoneTypeDesc) VALUES (0, 'PHONE'), (1, 'FAX'), (2, 'MOBILE');
-ALTER TABLE MaintWorkOrder ADD COLUMN OwnerID int NULL;
 
 
--- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
--- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
-ALTER TABLE SystemParam ADD COLUMN IsReqAddress1 bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqAddress2 bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqCity bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqState bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqPostalCode bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IsReqPhoneNum bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN EmailReq4DirectCheckIn bit NOT NULL DEFAULT 0;
 
 -- A new group's allocation drop (the group screen selects the list entry AllocDropCode): days before arrival, 0 days.
 UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE SystemParamID = 1 AND AllocDropCode IS NULL;
 -- Whether a reservation needs a market segment, referral and reason for stay, and the one it gets when none is given
 -- (the sales and marketing set-up).
-ALTER TABLE SystemParam ADD COLUMN MarketRequired bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN MarketDefault int NULL;
-ALTER TABLE SystemParam ADD COLUMN ReferralRequired bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN ReferralDefault int NULL;
-ALTER TABLE SystemParam ADD COLUMN ReasonRequired bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN ReasonDefault int NULL;
-ALTER TABLE SystemParam ADD COLUMN MaxLateCheckoutTime nvarchar(20) NULL;
 INSERT INTO RateType (RateTypeID, Description) VALUES (1, 'Daily'), (2, 'Weekly'), (3, 'Monthly');
 INSERT INTO ConfirmationPref (ConPrefID, Description) VALUES (1, 'Mail'), (2, 'Email'), (3, 'Fax'), (4, 'Walk-in');
-ALTER TABLE Reservation ADD COLUMN LocalConfNumber nvarchar(50) NULL;
 
-ALTER TABLE SalesReasonForStay ADD COLUMN ReasonActive bit NOT NULL DEFAULT 1;
 
-ALTER TABLE SystemParam ADD COLUMN RmTaxPstOnChkIn bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN SupressFolioCodeCLerk bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN CancelDays int NOT NULL DEFAULT 0;
 -- The letterhead's header and footer (Management's forms screen edits them; the registration card and letters read the header).
-ALTER TABLE PropertyLogo ADD COLUMN AutoSendConfLetter bit NOT NULL DEFAULT 0;
-ALTER TABLE PropertyLogo ADD COLUMN AutoSendThankYouLetter bit NOT NULL DEFAULT 0;
 INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone, LogoHeight, LogoWidth) VALUES ('FOOTER', 0, 1, 1, 0, 0);
-ALTER TABLE DiscountCode ADD COLUMN RatePrivate bit NOT NULL DEFAULT 0;
 
 
--- Sales & marketing, management, revenue management and point of sale screens (issue 25): the property's mailing and
--- dealer addresses, and the settings the set-up screens keep in SystemParam.
-ALTER TABLE PropertyInfo ADD COLUMN PropertyID nvarchar(20) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN MailAddr1 nvarchar(100) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN MailAddr2 nvarchar(100) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN MailCity nvarchar(50) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN MailState nvarchar(50) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN MailZip nvarchar(20) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN MailCountry int NULL;
-ALTER TABLE PropertyInfo ADD COLUMN CountryCode nvarchar(5) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN TelExt nvarchar(10) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN TollFree nvarchar(30) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN FaxCountryCode nvarchar(5) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN FaxAreaCode nvarchar(10) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN Fax nvarchar(30) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN FaxExt nvarchar(10) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerName nvarchar(100) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerAddr1 nvarchar(100) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerAddr2 nvarchar(100) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerCity nvarchar(50) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerState nvarchar(50) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerZip nvarchar(20) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerCountry int NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerContactName nvarchar(100) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerCountryCode nvarchar(5) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerAreaCode nvarchar(10) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerTel nvarchar(30) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerTelExt nvarchar(10) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerFaxCountry nvarchar(5) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerFaxAreaCode nvarchar(10) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerFax nvarchar(30) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerFaxExt nvarchar(10) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerEmail nvarchar(100) NULL;
-ALTER TABLE PropertyInfo ADD COLUMN DealerWeb nvarchar(100) NULL;
-ALTER TABLE SystemParam ADD COLUMN TaxExemptComps bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN TaxExemptFreeNights bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN TaxExemptDays int NULL;
-ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveDate datetime NULL;
-ALTER TABLE SystemParam ADD COLUMN EffectiveRevTaxInclusiveNewPercent decimal(9,4) NULL;
-ALTER TABLE SystemParam ADD COLUMN MonthlyIsCal bit NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN MonthlyNumDays int NOT NULL DEFAULT 0;
 
--- The management set-up screens' settings that the schema above lacks (the property's parameters, taxes, yield and
--- rate settings; its mailing and dealer address), with the values a new database starts with.
-ALTER TABLE SystemParam ADD COLUMN BudgetComparison int NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN FinancialComparison int NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN ForecastComparisons int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN DepForfeitType int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN VarFmt int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN OwnerStatements bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN RoomRevDistrib bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN Purge_Financial_Years int NULL;
-ALTER TABLE SystemParam ADD COLUMN Purge_Reservation_Years int NULL;
-ALTER TABLE SystemParam ADD COLUMN DaysToPurgeCC int NOT NULL DEFAULT 365;
-ALTER TABLE SystemParam ADD COLUMN DaysToPurgeDL int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN DaysForLeastUsedRm int NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN MCI_Cutoff nvarchar(20) NULL;
-ALTER TABLE SystemParam ADD COLUMN FreeNightAcctCode int NULL;
-ALTER TABLE SystemParam ADD COLUMN GLControlAcctID int NULL;
-ALTER TABLE SystemParam ADD COLUMN IsMexTax bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN ItalyLocal bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN OmitCityLookup bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN OmitRoomType bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN RMSOverride bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN RefundsOverAmt decimal(19,4) NULL;
-ALTER TABLE SystemParam ADD COLUMN FoliosPerInvoice int NULL;
-ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontName nvarchar(50) NULL;
-ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontSize decimal(19,4) NULL;
-ALTER TABLE SystemParam ADD COLUMN HTMLActivityTextFontColor nvarchar(20) NULL;
-ALTER TABLE SystemParam ADD COLUMN WD_ConfirmCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WE_ConfirmCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WD_CXLCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN WE_CXLCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN YieldMgt bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN TierByRT bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN TierBySeason bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN TotalOcc bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IgnoreOOO bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IncludeNotPickedUp bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN IncludeRmTaxAll bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN LanguagePreference int NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN ResOverridePassword nvarchar(50) NULL;
-ALTER TABLE SystemParam ADD COLUMN InterDialingDigits nvarchar(10) NULL;
-ALTER TABLE SystemParam ADD COLUMN LongDistanceDigits nvarchar(10) NULL;
-ALTER TABLE SystemParam ADD COLUMN DepForfeitAmt money NULL;
-ALTER TABLE SystemParam ADD COLUMN FreeNightEquals int NULL;
-ALTER TABLE SystemParam ADD COLUMN FreeNightExpires int NULL;
-ALTER TABLE SystemParam ADD COLUMN wsActive bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN wsAutoUpgradeURL nvarchar(200) NULL;
 
-ALTER TABLE SecEmployee ADD COLUMN CELL_PHONE nvarchar(30) NULL;
-ALTER TABLE SecEmployee ADD COLUMN CELL_CARRIER_ID int NULL;
 -- The e-mail directory: who gets which audit report by e-mail (set up in Management, Property, Email).
-ALTER TABLE Currency ADD COLUMN CurrencyChar nvarchar(5) NULL;
 UPDATE Currency SET CurrencyChar = Symbol;
-ALTER TABLE AcctType ADD COLUMN ShowOnGuestLedger bit NOT NULL DEFAULT 1;
-ALTER TABLE AcctType ADD COLUMN ShowOnCityLedger bit NOT NULL DEFAULT 1;
-ALTER TABLE TravelAgentType ADD COLUMN TATypeCode nvarchar(10) NULL;
-ALTER TABLE AccountingCode ADD COLUMN PostSeparately bit NOT NULL DEFAULT 0;
-ALTER TABLE AccountingCode ADD COLUMN IsSystemCode bit NOT NULL DEFAULT 0;
-ALTER TABLE AccountingCode ADD COLUMN PlaceinHelp int NOT NULL DEFAULT 0;
-ALTER TABLE AccountingCode ADD COLUMN Quantity int NOT NULL DEFAULT 0;
-ALTER TABLE GuestHistory ADD COLUMN TelExt nvarchar(10) NULL;
-ALTER TABLE GuestHistory ADD COLUMN FaxExt nvarchar(10) NULL;
-ALTER TABLE GuestHistory ADD COLUMN TaxStatus int NULL DEFAULT 0;
-ALTER TABLE GuestHistory ADD COLUMN DoNotMail bit NOT NULL DEFAULT 0;
 INSERT INTO TouristTaxGeneralInfo (TouristTaxGeneralInfoID) VALUES (1);
 -- The security screen's columns of an employee (Tables.SecEmployee with option 1 gives their order): the password shown
 -- masked, the rights to exit and to override rates, the alerts and text messages the employee gets, the four earlier
 -- passwords and the date of the last change.
-ALTER TABLE SecEmployee ADD COLUMN PasswordMask nvarchar(12) NULL;
-ALTER TABLE SecEmployee ADD COLUMN CanExit bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN AllowRateOverRide bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN BackupFail bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN CCnotSettle bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN Password1 nvarchar(50) NULL;
-ALTER TABLE SecEmployee ADD COLUMN Password2 nvarchar(50) NULL;
-ALTER TABLE SecEmployee ADD COLUMN Password3 nvarchar(50) NULL;
-ALTER TABLE SecEmployee ADD COLUMN Password4 nvarchar(50) NULL;
-ALTER TABLE SecEmployee ADD COLUMN PasswordDate datetime NULL;
-ALTER TABLE SecEmployee ADD COLUMN SMS_TurnOn bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN SMS_HSKP bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN SMS_MAINT bit NOT NULL DEFAULT 0;
-ALTER TABLE SecEmployee ADD COLUMN SMS_MGMT bit NOT NULL DEFAULT 0;
 UPDATE SecEmployee SET CanExit = 1, AllowRateOverRide = 1 WHERE EmployeeID = 1;
-ALTER TABLE SystemParam ADD COLUMN DepForfeitCodeID int NULL;
-ALTER TABLE SystemParam ADD COLUMN LocalConvertCode nvarchar(5) NULL;
-ALTER TABLE SystemParam ADD COLUMN LocalConvertFactor decimal(19,6) NOT NULL DEFAULT 1;
-ALTER TABLE SystemParam ADD COLUMN SMTP_Port int NULL;
-ALTER TABLE SystemParam ADD COLUMN SMTP_Security int NULL;
-ALTER TABLE SystemParam ADD COLUMN SMTP_UserName nvarchar(100) NULL;
-ALTER TABLE SystemParam ADD COLUMN SMTP_UserPassword nvarchar(100) NULL;
-ALTER TABLE SystemParam ADD COLUMN SerialNumber int NULL;
 -- SystemDate, which the rate and set-up screens read as the property's date, is the audit date (as the front
 -- office's GetSystemDate gives it), kept in step when the night audit moves it on.
 UPDATE SystemParam SET SystemDate = AuditDate;
@@ -4722,90 +4730,38 @@ CREATE TRIGGER SystemParam_SystemDate AFTER UPDATE OF AuditDate ON SystemParam
 BEGIN
     UPDATE SystemParam SET SystemDate = NEW.AuditDate WHERE SystemParamID = NEW.SystemParamID;
 END;
-ALTER TABLE RoomTypeConfig ADD COLUMN AcctCodeID int NULL;
-ALTER TABLE RoomTypeConfig ADD COLUMN SofaBeds int NOT NULL DEFAULT 0;
-ALTER TABLE RoomTypeConfig ADD COLUMN SingleBeds int NOT NULL DEFAULT 0;
-ALTER TABLE RoomTypeConfig ADD COLUMN DoubleBeds int NOT NULL DEFAULT 0;
-ALTER TABLE RoomTypeConfig ADD COLUMN QueenBeds int NOT NULL DEFAULT 0;
-ALTER TABLE RoomTypeConfig ADD COLUMN KingBeds int NOT NULL DEFAULT 0;
-ALTER TABLE RoomTypeConfig ADD COLUMN DefaultGuests int NULL;
--- A discount code as its set-up screen keeps it (Management.DiscountCodeSetup gives the grid's order).
-ALTER TABLE DiscountCode ADD COLUMN AllowWeekDay bit NOT NULL DEFAULT 1;
-ALTER TABLE DiscountCode ADD COLUMN AllowWeekEnd bit NOT NULL DEFAULT 1;
-ALTER TABLE DiscountCode ADD COLUMN RateTierID int NOT NULL DEFAULT 0;
-ALTER TABLE DiscountCode ADD COLUMN AcctCodeID int NULL;
-ALTER TABLE DiscountCode ADD COLUMN PostSeparately bit NOT NULL DEFAULT 0;
-ALTER TABLE DiscountCode ADD COLUMN ShowAvail bit NOT NULL DEFAULT 0;
-ALTER TABLE DiscountCode ADD COLUMN WD_ConfirmCodeID int NULL;
-ALTER TABLE DiscountCode ADD COLUMN WE_ConfirmCodeID int NULL;
-ALTER TABLE DiscountCode ADD COLUMN WD_CXLCodeID int NULL;
-ALTER TABLE DiscountCode ADD COLUMN WE_CXLCodeID int NULL;
-ALTER TABLE DiscountCode ADD COLUMN Priority int NULL;
-ALTER TABLE DiscountCode ADD COLUMN BW bit NOT NULL DEFAULT 0;
-ALTER TABLE SystemParam ADD COLUMN [LeastUsedRoom#Days] bit NOT NULL DEFAULT 0;
--- The printed forms' own rows, which the forms set-up reads first: the header format (1 pre-printed paper) and the
--- copies of the registration card and the folio.
 INSERT INTO FormText (Form, Description, LanguageID, ReportFormatID, DefNumCopies) VALUES
     ('Registration Card', 'Registration Card', 1, 1, 1), ('Cashiering Folio', 'Cashiering Folio', 1, 1, 1);
 -- The accounting periods: the set-up screen keeps thirteen (the month of the start and the twelve after it).
 INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
-    (2, date('now', 'localtime', 'start of month', '+1 month'), date('now', 'localtime', 'start of month', '+2 months', '-1 day')),
-    (3, date('now', 'localtime', 'start of month', '+2 months'), date('now', 'localtime', 'start of month', '+3 months', '-1 day')),
-    (4, date('now', 'localtime', 'start of month', '+3 months'), date('now', 'localtime', 'start of month', '+4 months', '-1 day')),
-    (5, date('now', 'localtime', 'start of month', '+4 months'), date('now', 'localtime', 'start of month', '+5 months', '-1 day')),
-    (6, date('now', 'localtime', 'start of month', '+5 months'), date('now', 'localtime', 'start of month', '+6 months', '-1 day')),
-    (7, date('now', 'localtime', 'start of month', '+6 months'), date('now', 'localtime', 'start of month', '+7 months', '-1 day')),
-    (8, date('now', 'localtime', 'start of month', '+7 months'), date('now', 'localtime', 'start of month', '+8 months', '-1 day')),
-    (9, date('now', 'localtime', 'start of month', '+8 months'), date('now', 'localtime', 'start of month', '+9 months', '-1 day')),
-    (10, date('now', 'localtime', 'start of month', '+9 months'), date('now', 'localtime', 'start of month', '+10 months', '-1 day')),
-    (11, date('now', 'localtime', 'start of month', '+10 months'), date('now', 'localtime', 'start of month', '+11 months', '-1 day')),
-    (12, date('now', 'localtime', 'start of month', '+11 months'), date('now', 'localtime', 'start of month', '+12 months', '-1 day')),
-    (13, date('now', 'localtime', 'start of month', '+12 months'), date('now', 'localtime', 'start of month', '+13 months', '-1 day'));
+    (2, DATEADD(month, 1, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 1)),
+    (3, DATEADD(month, 2, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 2)),
+    (4, DATEADD(month, 3, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 3)),
+    (5, DATEADD(month, 4, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 4)),
+    (6, DATEADD(month, 5, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 5)),
+    (7, DATEADD(month, 6, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 6)),
+    (8, DATEADD(month, 7, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 7)),
+    (9, DATEADD(month, 8, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 8)),
+    (10, DATEADD(month, 9, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 9)),
+    (11, DATEADD(month, 10, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 10)),
+    (12, DATEADD(month, 11, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 11)),
+    (13, DATEADD(month, 12, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 12));
 UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
-ALTER TABLE AccountingCode ADD COLUMN TaxPercent decimal(9,4) NULL;
-ALTER TABLE AccountingCode ADD COLUMN DeductionCodeID int NULL;
 
 UPDATE SystemParam SET MCI_Cutoff = '10:00 am' WHERE MCI_Cutoff IS NULL;
--- An employee's cell phone and its carrier's text-message domain (SMSDomains), and the alerts texted to it (the security screen).
--- A report heading's code and text (the accounting set-up; categoryType is its letter: O operator cash drop, G guest
--- ledger, C city ledger), and the rate seasons' monthly period (calendar months, or MonthlyNumDays days).
-
--- A house account's code, which its lists show before the description (the point of sale and room set-ups).
-
-ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID1 int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN PhoneTypeID2 int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN TaxNumber nvarchar(30) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN VATNumber nvarchar(30) NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN DocType int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN RevTaxExemptCodeID int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN SalesTaxExemptCodeID int NULL;
-ALTER TABLE SalesSourceCode ADD COLUMN TW_UpdateCRS bit NOT NULL DEFAULT 0;
--- Whether a point of sale location may have more than one open ticket (the set-up's locations grid).
-ALTER TABLE POS_Location ADD COLUMN AllowMultipleTickets bit NOT NULL DEFAULT 0;
--- A COM port's number and the interface it serves (the interfaces' set-up screens tag the port they pick with their name).
-ALTER TABLE DevicePortAssignment ADD COLUMN PortNum int NULL;
-ALTER TABLE DevicePortAssignment ADD COLUMN Description nvarchar(50) NULL;
--- A central reservation channel's room allocations and its room type codes mapped to the property's (the channel set-up
--- screen's two grids; AcntType is the channel's DEVID), and the defaults its reservations are booked with.
-CREATE TABLE IF NOT EXISTS DeviceInterface_CR_LUTa (
+CREATE TABLE DeviceInterface_CR_LUTa (
     LUTaID INTEGER PRIMARY KEY,
     AcntType int NOT NULL,
     vmRoomTypeID int NULL,
     allocation int NULL
 );
-CREATE TABLE IF NOT EXISTS DeviceInterface_CR_LUTt (
+CREATE TABLE DeviceInterface_CR_LUTt (
     LUTtID INTEGER PRIMARY KEY,
     AcntType int NOT NULL,
     RoomType nvarchar(20) NULL,
     RoomQual nvarchar(20) NULL,
     vmRoomTypeID int NULL
 );
-ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN market_segment int NULL;
-ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN referal_method int NULL;
-ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN room_type int NULL;
-ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN def_city_ledger int NULL;
-ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN reason_code int NULL;
-ALTER TABLE DeviceInterfacePostingCodes ADD COLUMN pay_ta bit NOT NULL DEFAULT 0;
 
 -- The settings of an accounting code that the folio screens read (Accounting's set-up writes them): a system code (derived
 -- there from the ledger and type), a code posted with a quantity and one posted on its own.
@@ -4815,23 +4771,13 @@ INSERT INTO TW_GroupGtyMethod (TW_GroupGtyMethodID, GroupGtyMethod) VALUES (1, '
 INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '24 Hours'), (2, '48 Hours'), (3, '72 Hours');
 -- A new group's allocation drops the days before its arrival (drop code 0) that the parameters screen sets, none at first.
 UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
--- A group's guest history row (GroupHistory 1) keeps the group's name (the advance deposit screen lists the groups by it)
--- and its tax status.
-ALTER TABLE GuestHistory ADD COLUMN GroupName nvarchar(50) NULL;
--- The group's custom confirmation letter and deposit paid, and its TwoWay rate plan code and online booking address.
-ALTER TABLE GroupAllocation ADD COLUMN ConfLetter int NULL;
-ALTER TABLE GroupAllocation ADD COLUMN DepositPaid decimal(19,4) NULL;
-ALTER TABLE TW_GroupInfo ADD COLUMN RatePlanCode nvarchar(20) NULL;
-ALTER TABLE TW_GroupInfo ADD COLUMN GroupOnlineURL nvarchar(500) NULL;
 
 
 -- What the first commit's SQL reads and no block held (found running the screens): a confirmation preference's code (the
 -- folio is e-mailed at check-out when it is 'E'), a reservation whose prepaid CRS payment must be refunded by hand (the
 -- night audit's CRS error log lists them, then clears the flag), the supervisor's shift schedule (StaffSchedule, which
 -- keeps a shift from being deleted while it is scheduled) and the groups the events calendar lists by their stay.
-ALTER TABLE ConfirmationPref ADD COLUMN ConPref nchar(1) NULL;
 UPDATE ConfirmationPref SET ConPref = CASE ConPrefID WHEN 1 THEN 'M' WHEN 2 THEN 'E' WHEN 3 THEN 'F' WHEN 4 THEN 'W' END;
-ALTER TABLE Reservation ADD COLUMN CRS_CANCEL_REFUND bit NOT NULL DEFAULT 0;
 CREATE VIEW SupervisorShiftSchedule AS SELECT StaffScheduleID, EmployeeID, ShiftDate, ShiftID FROM StaffSchedule;
 CREATE VIEW GroupForEventsList AS SELECT GroupAllocationID AS GroupID, GroupName, ArrivalDate, DepartureDate, ResStatusID FROM GroupAllocation;
 
