@@ -322,19 +322,22 @@ Public Module Maintenance
 #Region "Preventative maintenance"
     ''' <summary>
     ''' The preventative jobs due by dDate: for each assignment, every room of its room type (or its
-    ''' common area) whose last job (or the assignment's RefStartDate) is FrequencyToChange days or
-    ''' more before dDate and that has no open job. DateAssigned starts empty; the screen sets it.
+    ''' common area) whose last completed job (or the assignment's RefStartDate) is
+    ''' FrequencyToChange days or more before dDate, with the DateAssigned and CompletedDate of its
+    ''' open job (null while none is given), as the screen colours an assigned job and undoes it.
     ''' </summary>
     Public Function GetPreventativeMaintenance(ByVal dDate As Date) As DataTable
-        Return Management.ReadDT(PreventativeDueSQL() & " WHERE NOT EXISTS (SELECT 1 FROM [MaintPreventativeWorkOrder] pw WHERE pw.PAssignmentID = d.pAssignmentID " &
-                                 "AND ISNULL(pw.RoomID, -1) = ISNULL(d.RoomID, -1) AND ISNULL(pw.CommonAreaCodeID, -1) = ISNULL(d.CommonAreaCodeID, -1) AND pw.CompletedDate IS NULL) " &
-                                 "AND d.DueDate <= CAST(@Date AS date) ORDER BY d.RoomTypeDescription, d.RoomNumber, d.CommonArea", "PreventativeMaintenance", P("@Date", Day(dDate)))
+        Return Management.ReadDT(PreventativeDueSQL("d.pAssignmentID, d.PreventativeItemID, d.MaintenanceItem, d.RoomID, d.RoomNumber, d.RoomType, d.RoomTypeDescription, d.CommonAreaCodeID, " &
+                                                    "d.CommonArea, d.AreaDescription, d.FrequencyToChange, d.DueDate, d.Quantity, pw.DateAssigned, pw.CompletedDate") &
+                                 " LEFT JOIN [MaintPreventativeWorkOrder] pw ON pw.PAssignmentID = d.pAssignmentID AND ISNULL(pw.RoomID, -1) = ISNULL(d.RoomID, -1) " &
+                                 "AND ISNULL(pw.CommonAreaCodeID, -1) = ISNULL(d.CommonAreaCodeID, -1) AND pw.CompletedDate IS NULL " &
+                                 "WHERE d.DueDate <= CAST(@Date AS date) ORDER BY d.RoomTypeDescription, d.RoomNumber, d.CommonArea", "PreventativeMaintenance", P("@Date", Day(dDate)))
     End Function
 
     ''' <summary>The rooms and areas, with their due date, for every assignment (DueDate from the last completed job).</summary>
-    Private Function PreventativeDueSQL() As String
+    Private Function PreventativeDueSQL(Optional ByVal sColumns As String = "*") As String
         Const sLast As String = "(SELECT MAX(CAST(pw.CompletedDate AS date)) FROM [MaintPreventativeWorkOrder] pw WHERE pw.PAssignmentID = pa.PAssignmentID AND {0})"
-        Return "SELECT * FROM (" &
+        Return "SELECT " & sColumns & " FROM (" &
                "SELECT pa.PAssignmentID AS pAssignmentID, pa.PreventativeItemID, pi.Description AS MaintenanceItem, rm.RoomID, rm.RoomNumber, rt.RoomType, rt.Description AS RoomTypeDescription, " &
                "NULL AS CommonAreaCodeID, NULL AS CommonArea, NULL AS AreaDescription, pa.FrequencyToChange, " &
                "CAST(DATEADD(day, ISNULL(pa.FrequencyToChange, 0), ISNULL(" & String.Format(sLast, "pw.RoomID = rm.RoomID") & ", pa.RefStartDate)) AS date) AS DueDate, pa.Quantity, NULL AS DateAssigned " &

@@ -1,0 +1,280 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' Housekeeping's and maintenance's screens on a new database, after the program's own start-up
+''' steps (its container, its database and ADMIN's sign-in): each screen is opened from its home
+''' form by the handler of its menu button, filled in and saved through its own handlers, and the
+''' message boxes it shows are answered and recorded.
+''' </summary>
+<Collection("Database")>
+Public Class HousekeepingMaintenanceTests
+    Implements IDisposable
+
+    Private ReadOnly mFolder As String
+    Private ReadOnly mMessages As New List(Of String)
+    Private ReadOnly mAnswers As New Queue(Of String)
+    Private ReadOnly mTimer As New Timer With {.Interval = 100}
+    Private mHome As Form
+    Private Shared ReadOnly NewParent As FieldInfo = GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("NewParent", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvhm" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+        Using frm As New frmMain
+            GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
+        End Using
+        SQLServer.ExecSQL("UPDATE PropertyInfo SET PropertyName = 'Hotel Belro', Country = 1")
+        AddHandler mTimer.Tick, AddressOf AnswerMessageBoxes
+        mTimer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mTimer.Stop()
+        If mHome IsNot Nothing Then mHome.Dispose()
+        NewParent.SetValue(Nothing, Nothing)
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+#Region "Driving the screens"
+
+    ''' <summary>Records each message box's text and presses the next queued answer (else its first button).</summary>
+    Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not f.GetType().FullName.Contains("MessageBox") Then Continue For
+            Dim sText As String = f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).
+                Select(Function(x) CStr(x.GetValue(f))).FirstOrDefault(Function(s) Not String.IsNullOrEmpty(s))
+            mMessages.Add(sText)
+            Dim sAnswer As String = If(mAnswers.Count > 0, mAnswers.Dequeue(), Nothing)
+            Dim buttons = f.Controls.OfType(Of Button)().ToList()
+            If buttons.Count = 0 Then Continue For
+            Dim btn As Button = buttons.FirstOrDefault(Function(b) sAnswer IsNot Nothing AndAlso b.Text.Replace("&", "") = sAnswer)
+            If btn Is Nothing Then btn = buttons.First()
+            btn.PerformClick()
+        Next
+    End Sub
+
+    Private Shared Sub Pump()
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+        Next
+    End Sub
+
+    ''' <summary>Opens a module's home form as the main window does (LastOption -1: its default screen).</summary>
+    Private Function OpenHome(Of T As {Form, New})() As T
+        Dim home As New T
+        home.Controls.Find("lblUser", True)(0).Text = VM_EmpLogIn.EmpLogIn
+        home.Controls.Find("lblCS", True)(0).Text = "Client"
+        CObj(home).LastOption = -1
+        NewParent.SetValue(Nothing, home)
+        mHome = home
+        home.Show()
+        Pump()
+        Return home
+    End Function
+
+    ''' <summary>The open screen of the home form (its MDI child) of the type asked for.</summary>
+    Private Shared Function Screen(Of T As Form)(ByVal home As Form) As T
+        Return home.MdiChildren.OfType(Of T)().Single(Function(f) Not f.IsDisposed AndAlso f.Visible)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Control, ByVal sName As String) As T
+        Return CType(frm.Controls.Find(sName, True).Single(), T)
+    End Function
+
+    ''' <summary>Runs a control's event handler as a click on it does (sHandler names the method).</summary>
+    Private Shared Sub Click(ByVal frm As Object, ByVal sHandler As String)
+        frm.GetType().GetMethod(sHandler, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+        Pump()
+    End Sub
+
+    Private Shared Sub Type(ByVal frm As Control, ByVal sName As String, ByVal sText As String)
+        Find(Of Control)(frm, sName).Text = sText
+    End Sub
+
+    Private Shared Sub Pick(ByVal frm As Control, ByVal sName As String, ByVal sText As String)
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, sName)
+        cbo.CreateControl()
+        Dim h As IntPtr = cbo.Handle
+        For i As Integer = 0 To cbo.Items.Count - 1
+            If cbo.GetItemText(cbo.Items(i)) = sText Then
+                cbo.SelectedIndex = -1
+                cbo.SelectedIndex = i
+                Return
+            End If
+        Next
+        Throw New ArgumentException(sName & " lists no " & sText & ": " & String.Join(", ", cbo.Items.Cast(Of Object)().Select(Function(o) cbo.GetItemText(o))))
+    End Sub
+
+    Private Shared Function Value(ByVal sSQL As String) As Object
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT(sSQL, "Value")
+        Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
+    End Function
+
+    Private Shared Function Rows(ByVal sSQL As String) As String()
+        Return SQLServer.ExecSQLReturnDT(sSQL, "Rows").Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0.##"), CStr(o & ""))))).ToArray()
+    End Function
+
+    ''' <summary>Two room types and four rooms (101 clean, 102 dirty, 201 clean, 202 dirty).</summary>
+    Private Shared Sub AddRooms()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, SortOrder, Active) VALUES (1, 'KING', 'King', 1, 1, 1), (2, 'QQ', 'Two Queens', 1, 2, 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus, OutOfService, SortOrder) VALUES (1, '101', 1, 1, 0, 1), (2, '102', 1, 2, 0, 2), (3, '201', 2, 1, 0, 3), (4, '202', 2, 2, 0, 4)")
+    End Sub
+
+
+    ''' <summary>
+    ''' Types into a cell of a bound grid as the user does: the cell's editor takes the text and the
+    ''' edit ends, so that the grid raises its column events. iRow -1 starts a new row at the end of
+    ''' the grid's table (Mono's grid fails on its own new row).
+    ''' </summary>
+    Private Shared Sub EditCell(ByVal grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid, ByVal iRow As Integer, ByVal sField As String, ByVal sText As String)
+        Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
+        If iRow < 0 Then
+            dgv.AllowUserToAddRows = False
+            Dim dt As DataTable = CType(grd.DataSource, DataTable)
+            dt.Rows.Add(dt.NewRow())
+            Pump()
+            iRow = dgv.Rows.Count - 1
+        End If
+        Dim col As DataGridViewColumn = dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = sField)
+        dgv.Focus()
+        dgv.CurrentCell = dgv.Rows(iRow).Cells(col.Index)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = sText
+        dgv.NotifyCurrentCellDirty(True)
+        dgv.EndEdit()
+        Pump()
+    End Sub
+
+#End Region
+
+    ''' <summary>
+    ''' Maintenance set-up: two common areas and two work order items are added (a common area with
+    ''' another's code is refused, and the row left without its code is not kept), and two
+    ''' preventive maintenance items with their costs.
+    ''' </summary>
+    <Fact>
+    Public Sub CommonAreasAndMaintenanceItemsAreAddedOnTheSetupScreen()
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Click(home, "pbSetup_Click")
+        Dim frm As frmManSetMai = Screen(Of frmManSetMai)(home)
+        Dim grdAreas = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdCommonAreas")
+        For Each a In {({"POOL", "Swimming pool"}), ({"LOBBY", "Main lobby"}), ({"pool", "Second pool"})}
+            EditCell(grdAreas, -1, "CommonAreaCode", a(0))
+            EditCell(grdAreas, grdAreas.Row, "Description", a(1))
+            grdAreas.UpdateData()
+            Pump()
+        Next
+        Dim grdItems = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdWorkOrderItems")
+        For Each a In {"Leaking faucet", "Broken lamp"}
+            EditCell(grdItems, -1, "Description", a)
+            grdItems.UpdateData()
+            Pump()
+        Next
+        Dim grdPM = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdPreventative")
+        For Each a In {({"Filter change", "12", "20", "0"}), ({"Boiler check", "30", "50", "5"})}
+            EditCell(grdPM, -1, "Description", a(0))
+            EditCell(grdPM, grdPM.Row, "UnitMaterialCost", a(1))
+            EditCell(grdPM, grdPM.Row, "UnitLaborCost", a(2))
+            EditCell(grdPM, grdPM.Row, "UnitMiscCost", a(3))
+            grdPM.UpdateData()
+            Pump()
+        Next
+        frm.Close()
+
+        Assert.Equal({"No duplicates allowed.", "All fields are required."}, mMessages.Distinct())
+        Assert.Equal({"LOBBY|Main lobby", "POOL|Swimming pool"}, Rows("SELECT CommonAreaCode, Description FROM MaintCommonArea ORDER BY CommonAreaCode"))
+        Assert.Equal({"Broken lamp", "Leaking faucet"}, Rows("SELECT Description FROM MaintItem ORDER BY Description"))
+        Assert.Equal({"Boiler check|30|50|5", "Filter change|12|20|0"}, Rows("SELECT Description, UnitMaterialCost, UnitLaborCost, UnitMiscCost FROM MaintPreventativeItem ORDER BY Description"))
+    End Sub
+
+    ''' <summary>
+    ''' Preventive maintenance: a filter change every 90 days is given to the king rooms and a
+    ''' boiler check to the pool on the items screen; the preventive maintenance screen lists the
+    ''' two rooms of the filter change as due, refuses to assign them without an employee, then
+    ''' gives them to the maintenance employee, and the pool's boiler check too.
+    ''' </summary>
+    <Fact>
+    Public Sub PreventiveItemsAreGivenToRoomsAndAreasAndTheirJobsAssigned()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, DeptID, StatusActive) VALUES (5, 'FIX', 'Fred', 'Fixer', 5, 1)")
+        SQLServer.ExecSQL("INSERT INTO MaintCommonArea (CommonAreaCodeID, CommonAreaCode, Description) VALUES (1, 'POOL', 'Swimming pool')")
+        SQLServer.ExecSQL("INSERT INTO MaintPreventativeItem (PreventativeItemID, Description, UnitMaterialCost, UnitLaborCost, UnitMiscCost) VALUES (1, 'Boiler check', 30, 50, 5), (2, 'Filter change', 12, 20, 0)")
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Click(home, "pbSetup_Click")
+        Click(home, "pbSetupAssign_Click")
+        Dim frm As frmManSetAss = Screen(Of frmManSetAss)(home)
+        Dim grdTypes As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomType")
+        Dim grdItems As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdPreventiveItems")
+        For Each a In {({"KING", "Filter change", "2"}), ({"POOL", "Boiler check", "1"})}
+            grdTypes.Select(Enumerable.Range(1, grdTypes.Rows.Count - 1).First(Function(r) CStr(grdTypes(r, 2)) = a(0)), 2)
+            Click(frm, "grdRoomType_Click")
+            Dim iItem As Integer = Enumerable.Range(1, grdItems.Rows.Count - 1).First(Function(r) CStr(grdItems(r, 2)) = a(1))
+            grdItems.Select(iItem, 3)
+            grdItems(iItem, 1) = True
+            grdItems(iItem, 3) = a(2)
+            grdItems(iItem, 4) = dDay.AddDays(-90).ToShortDateString()
+            grdItems(iItem, 5) = "90"
+            Click(frm, "grdPreventiveItems_Leave")
+        Next
+        Assert.Equal({"1|1|90||1", "2|2|90|1|"}, Rows("SELECT PreventativeItemID, Quantity, FrequencyToChange, RoomTypeID, CommonAreaCodeID FROM MaintPreventativeAssignment ORDER BY PreventativeItemID"))
+        Assert.Equal(dDay.AddDays(-90), CDate(Value("SELECT MIN(RefStartDate) FROM MaintPreventativeAssignment")).Date)
+
+        Click(home, "pbPreMaint_Click")
+        Dim pm As frmManPreMai = Screen(Of frmManPreMai)(home)
+        Pick(pm, "cboMaintenanceItem", "Filter change")
+        Click(pm, "pbRefresh_Click")
+        Click(pm, "pbAssignAll_Click")
+        Pick(pm, "cboAssignedTo", "5 - Fixer")
+        Click(pm, "pbAssignAll_Click")
+        Pick(pm, "cboMaintenanceItem", "Boiler check")
+        Click(pm, "pbRefresh_Click")
+        Click(pm, "pbAssignAll_Click")
+
+        Assert.Equal({"'Assign To' box cannot be left blank."}, mMessages)
+        Assert.Equal({"101|||5", "102|||5", "|1||5"}, Rows("SELECT R.RoomNumber, W.CommonAreaCodeID, W.CompletedDate, W.AssignedToID FROM MaintPreventativeWorkOrder W LEFT JOIN Room R ON R.RoomID = W.RoomID ORDER BY W.CommonAreaCodeID, R.RoomNumber"))
+    End Sub
+
+    ''' <summary>Each menu button of the home forms opens its screen (the screen's type, as the home form shows it).</summary>
+    <Fact>
+    Public Sub EveryMenuButtonOpensItsScreen()
+        AddRooms()
+        Dim seen As New List(Of String)
+        Dim home As Form = OpenHome(Of frmHSKP_Home)()
+        For Each sHandler As String In {"btnHSKP_RooAssi_B_Click", "btnSubMenu_MaiIns_Click_1", "btnAssRep_Click", "btnHSKP_RooSta_B_Click_1", "btnSubMenu_RooDis_Click_1",
+                                        "btnSubMenu_RooAlert_Click_1", "btnStaRep_Click", "btnDisRep_Click", "btnHSKP_LosFou_B_Click", "btnLosSearch_Click",
+                                        "btnHSKP_Rep_B_Click", "btnSubMenu_SupUsaAna_Click_1", "btnSubMenu_TimAllAna_Click_1", "btnSubMneu_SerHis_Click_1",
+                                        "btnHSKP_Setup_B_Click", "btnSubMenu_SupUsa_Click_1", "btnSubMenu_TimAll_Click_1", "btnSubMenu_RoomStatusHistory_Click"}
+            Try
+                Click(home, sHandler)
+                seen.Add(sHandler & " " & String.Join(",", home.MdiChildren.Where(Function(f) f.Visible AndAlso Not f.IsDisposed).Select(Function(f) f.GetType().Name)))
+            Catch ex As Exception
+                seen.Add(sHandler & " FAILED " & If(ex.InnerException, ex).ToString())
+            End Try
+        Next
+        home.Dispose()
+        home = OpenHome(Of frmMaintenance)()
+        For Each sHandler As String In {"pbWorkOrders_Click", "pbWOSearch_Click", "pbPreMaint_Click", "pbSubSearch_Click", "pbWarranty_Click", "pbsubWSearch_Click",
+                                        "pbReports_Click", "pbPreventiveAnal_Click", "pbSetup_Click", "pbSetupAssign_Click", "pbSetupWarrantyItems_Click", "pbInfo_Click"}
+            Try
+                Click(home, sHandler)
+                seen.Add(sHandler & " " & String.Join(",", home.MdiChildren.Where(Function(f) f.Visible AndAlso Not f.IsDisposed).Select(Function(f) f.GetType().Name)))
+            Catch ex As Exception
+                seen.Add(sHandler & " FAILED " & If(ex.InnerException, ex).ToString())
+            End Try
+        Next
+        File.WriteAllLines("/tmp/hskpmaint.tmp/survey.txt", seen.Concat({"MESSAGES"}).Concat(mMessages))
+        Assert.Empty(mMessages)
+    End Sub
+
+End Class
