@@ -245,10 +245,9 @@ Public Class HousekeepingMaintenanceTests
         Assert.Equal({"101|||5", "102|||5", "|1||5"}, Rows("SELECT R.RoomNumber, W.CommonAreaCodeID, W.CompletedDate, W.AssignedToID FROM MaintPreventativeWorkOrder W LEFT JOIN Room R ON R.RoomID = W.RoomID ORDER BY W.CommonAreaCodeID, R.RoomNumber"))
     End Sub
 
-    ''' <summary>Each menu button of the home forms opens its screen (the screen's type, as the home form shows it).</summary>
+    ''' <summary>On a new database, each menu button of the two home forms opens its screen with no message.</summary>
     <Fact>
     Public Sub EveryMenuButtonOpensItsScreen()
-        AddRooms()
         Dim seen As New List(Of String)
         Dim home As Form = OpenHome(Of frmHSKP_Home)()
         For Each sHandler As String In {"btnHSKP_RooAssi_B_Click", "btnSubMenu_MaiIns_Click_1", "btnAssRep_Click", "btnHSKP_RooSta_B_Click_1", "btnSubMenu_RooDis_Click_1",
@@ -257,9 +256,9 @@ Public Class HousekeepingMaintenanceTests
                                         "btnHSKP_Setup_B_Click", "btnSubMenu_SupUsa_Click_1", "btnSubMenu_TimAll_Click_1", "btnSubMenu_RoomStatusHistory_Click"}
             Try
                 Click(home, sHandler)
-                seen.Add(sHandler & " " & String.Join(",", home.MdiChildren.Where(Function(f) f.Visible AndAlso Not f.IsDisposed).Select(Function(f) f.GetType().Name)))
+                seen.Add(home.MdiChildren.Last(Function(f) f.Visible AndAlso Not f.IsDisposed).GetType().Name)
             Catch ex As Exception
-                seen.Add(sHandler & " FAILED " & If(ex.InnerException, ex).ToString())
+                seen.Add(sHandler & " failed: " & If(ex.InnerException, ex).Message)
             End Try
         Next
         home.Dispose()
@@ -268,12 +267,16 @@ Public Class HousekeepingMaintenanceTests
                                         "pbReports_Click", "pbPreventiveAnal_Click", "pbSetup_Click", "pbSetupAssign_Click", "pbSetupWarrantyItems_Click", "pbInfo_Click"}
             Try
                 Click(home, sHandler)
-                seen.Add(sHandler & " " & String.Join(",", home.MdiChildren.Where(Function(f) f.Visible AndAlso Not f.IsDisposed).Select(Function(f) f.GetType().Name)))
+                seen.Add(home.MdiChildren.Last(Function(f) f.Visible AndAlso Not f.IsDisposed).GetType().Name)
             Catch ex As Exception
-                seen.Add(sHandler & " FAILED " & If(ex.InnerException, ex).ToString())
+                seen.Add(sHandler & " failed: " & If(ex.InnerException, ex).Message)
             End Try
         Next
-        File.WriteAllLines("/tmp/hskpmaint.tmp/survey.txt", seen.Concat({"MESSAGES"}).Concat(mMessages))
+        Assert.Equal({"frmHSKP_RooAss", "frmHSKP_RooAssMai", "frmHSKP_RooAssReport", "frmHSKP_RooSta", "frmHSKP_RooStaDis", "frmHSKP_RepAlert", "frmRooStaRep",
+                      "frmHSKP_RooStaDisRep", "frmHSKP_LosFou", "frmHSKP_LosFouSea", "frmHSKP_RepArivals", "frmHSKP_RepSupAna", "frmHSKP_RepTimAna", "frmHSKP_RepSerHis",
+                      "frmHSKP_SetHouSec", "frmHSKP_SetSupUsa", "frmHSKP_SetTimAll", "frmHSKP_RepRoomStatusHistory",
+                      "frmManWorOrd", "frmManWorSea", "frmManPreMai", "frmManPreSea", "frmManWarranNew", "frmManWarSea", "frmManRepWor", "frmManRepPre", "frmManSetMai",
+                      "frmManSetAss", "frmManSetWar", "frmInfo"}, seen.ToArray())
         Assert.Empty(mMessages)
     End Sub
 
