@@ -157,6 +157,63 @@ Public Class HousekeepingMaintenanceTests
 
 #End Region
 
+    ''' <summary>The grid row (from 1) whose column holds the text.</summary>
+    Private Shared Function RowOf(ByVal grd As C1.Win.C1FlexGrid.C1FlexGrid, ByVal iCol As Integer, ByVal sText As String) As Integer
+        Return Enumerable.Range(1, grd.Rows.Count - 1).First(Function(r) CStr(grd(r, iCol) & "") = sText)
+    End Function
+
+    ''' <summary>
+    ''' Housekeeping sections and room assignment: two sections are set up (a second "N" is
+    ''' refused) and the rooms put in them; on the room assignment screen a maid is refused
+    ''' rooms without their number, then given the two rooms of the north section, another maid
+    ''' one room of the south section, and a room of the first maid is refused to the second.
+    ''' </summary>
+    <Fact>
+    Public Sub SectionsAreSetUpAndMaidsAssignedTheirRooms()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive) VALUES (6, 'MIA', 'Mia', 'Maid', 1), (7, 'NINA', 'Nina', 'Neat', 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES (6, 2, 11), (7, 2, 11)")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_Setup_B_Click")
+        Dim frm As frmHSKP_SetHouSec = Screen(Of frmHSKP_SetHouSec)(home)
+        Dim grdSections = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdSections")
+        For Each a In {({"N", "North wing"}), ({"S", "South wing"}), ({"N", "Annex"})}
+            EditCell(grdSections, -1, "Code", a(0))
+            EditCell(grdSections, grdSections.Row, "Description", a(1))
+        Next
+        Assert.Equal({"No duplicates allowed."}, mMessages.Distinct())
+        Assert.Equal({"N|North wing", "S|South wing"}, Rows("SELECT Code, Description FROM HSKPSection ORDER BY Code"))
+        Dim iNorth As Integer = CInt(Value("SELECT HSKPSectionID FROM HSKPSection WHERE Code = 'N'"))
+        Dim iSouth As Integer = CInt(Value("SELECT HSKPSectionID FROM HSKPSection WHERE Code = 'S'"))
+        Dim grdRooms = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRooms")
+        For r As Integer = 0 To 3
+            grdRooms(r, "HSKPSectionID") = If(r < 2, iNorth, iSouth)
+        Next
+        frm.Close()
+        Assert.Equal({"101|" & iNorth, "102|" & iNorth, "201|" & iSouth, "202|" & iSouth}, Rows("SELECT RoomNumber, SectionID FROM Room ORDER BY RoomNumber"))
+        mMessages.Clear()
+
+        Click(home, "btnHSKP_RooAssi_B_Click")
+        Dim ass As frmHSKP_RooAss = Screen(Of frmHSKP_RooAss)(home)
+        Click(ass, "btnRefresh_Click")
+        Dim grdMaids As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(ass, "grdMaids")
+        For Each a In {({"Mia Maid", "0", iNorth}), ({"Mia Maid", "2", iNorth}), ({"Nina Neat", "1", iSouth})}
+            Dim r As Integer = RowOf(grdMaids, 1, CStr(a(0)))
+            grdMaids.Select(r, 2)
+            grdMaids(r, 2) = a(1)
+            grdMaids(r, 3) = a(2)
+            ass.GetType().GetMethod("grdMaids_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ass, New Object() {grdMaids, New C1.Win.C1FlexGrid.RowColEventArgs(r, 2)})
+            Click(ass, "btnAutAssign_Click")
+        Next
+        Dim grdTiles As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(ass, "grdDirtyRooms")
+        Dim tile = (From r In Enumerable.Range(0, grdTiles.Rows.Count) From c In Enumerable.Range(0, grdTiles.Cols.Count) Where CStr(grdTiles(r, c) & "").StartsWith("101") Select New With {r, c}).First()
+        grdTiles.Select(tile.r, tile.c)
+        Click(ass, "grdDirtyRooms_DoubleClick")
+
+        Assert.Equal({"Please select Number of Rooms to assign. (2nd column)", "This room is already assigned."}, mMessages)
+        Assert.Equal({"101|6|1", "102|6|1", "201|7|1"}, Rows("SELECT R.RoomNumber, A.MaidID, A.ServiceTypeID FROM HSKPMaidAssignment A JOIN Room R ON R.RoomID = A.RoomID ORDER BY R.RoomNumber"))
+    End Sub
+
     ''' <summary>
     ''' Maintenance set-up: two common areas and two work order items are added (a common area with
     ''' another's code is refused, and the row left without its code is not kept), and two
