@@ -215,6 +215,41 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' Time allotments: the minutes of a stay-over and of a check-out are typed for the two room
+    ''' types (minutes that are no number are refused and set to 0); the time analysis of the
+    ''' week then gives a king stay of two nights its stay-over and its check-out: 30 + 45 minutes.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeAllotmentsAreKeptAndTheTimeAnalysisCountsTheStaysMinutes()
+        AddRooms()
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, RoomTypeID, RoomID, ArrivalDate, DepartureDate, ResStatusID) VALUES (1, 1, 1, '" & VM_Date.ToSql(dDay) & "', '" & VM_Date.ToSql(dDay.AddDays(2)) & "', 1)")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_Setup_B_Click")
+        Click(home, "btnSubMenu_TimAll_Click_1")
+        Dim frm As frmHSKP_SetTimAll = Screen(Of frmHSKP_SetTimAll)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTimAllot")
+        For Each a In {({"KING", "abc", "45"}), ({"KING", "30", "45"}), ({"QQ", "20", "40"})}
+            Dim r As Integer = RowOf(grd, 2, a(0))
+            grd.Select(r, 3)
+            grd(r, 3) = a(1)
+            grd(r, 4) = a(2)
+            frm.GetType().GetMethod("grdTimAllot_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(r, 3)})
+        Next
+        frm.Close()
+        Assert.Equal({"Only Numeric entries are valid"}, mMessages)
+        Assert.Equal({"1|30|45", "2|20|40"}, Rows("SELECT RoomTypeID, MinForStayOver, MinForCO FROM HSKPTimeUsage ORDER BY RoomTypeID"))
+
+        Click(home, "btnHSKP_Rep_B_Click")
+        Click(home, "btnSubMenu_TimAllAna_Click_1")
+        Dim rep As frmHSKP_RepTimAna = Screen(Of frmHSKP_RepTimAna)(home)
+        Click(rep, "btnRefresh_Click")
+        Dim doc As Object = rep.GetType().GetField("m_rpt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(rep)
+        Assert.Equal({"KING|1|1|75|1.25", "QQ|0|0|0|0"}, CType(doc.GetType().GetProperty("DataSource", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc), DataTable).Rows.Cast(Of DataRow)().
+                     Select(Function(r) r("RoomType") & "|" & r("StayOvers") & "|" & r("CheckOuts") & "|" & CDec(r("Minutes")).ToString("0.##") & "|" & CDec(r("Hours")).ToString("0.##")).ToArray())
+    End Sub
+
+    ''' <summary>
     ''' Maintenance set-up: two common areas and two work order items are added (a common area with
     ''' another's code is refused, and the row left without its code is not kept), and two
     ''' preventive maintenance items with their costs.
