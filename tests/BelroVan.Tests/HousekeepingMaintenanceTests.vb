@@ -337,6 +337,42 @@ Public Class HousekeepingMaintenanceTests
         Assert.Equal({"101|||5", "102|||5", "|1||5"}, Rows("SELECT R.RoomNumber, W.CommonAreaCodeID, W.CompletedDate, W.AssignedToID FROM MaintPreventativeWorkOrder W LEFT JOIN Room R ON R.RoomID = W.RoomID ORDER BY W.CommonAreaCodeID, R.RoomNumber"))
     End Sub
 
+    ''' <summary>
+    ''' The work order analysis lists the period's work orders (a room's and the pool's), then the
+    ''' pending one alone, then those of the employee they are assigned to; a start date that is no
+    ''' date is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub TheWorkOrderAnalysisListsThePeriodsWorkOrdersByStatus()
+        AddRooms()
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, DeptID, StatusActive) VALUES (5, 'FIX', 'Fred', 'Fixer', 5, 1)")
+        SQLServer.ExecSQL("INSERT INTO MaintItem (MaintItemID, Description) VALUES (1, 'Leaking faucet'), (2, 'Broken lamp')")
+        SQLServer.ExecSQL("INSERT INTO MaintCommonArea (CommonAreaCodeID, CommonAreaCode, Description) VALUES (1, 'POOL', 'Swimming pool')")
+        SQLServer.ExecSQL("INSERT INTO MaintWorkOrder (MaintWorkOrderID, RoomID, CommonAreaCodeID, MaintItemID, WorkOrderDetail, AssignedToID, OutOfServiceDate, BackInServiceDate, LaborCost, CompletedDate) VALUES " &
+                          "(1, 2, NULL, 1, 'Drips', 5, '" & VM_Date.ToSql(dDay) & "', '" & VM_Date.ToSql(dDay.AddDays(1)) & "', 40, '" & VM_Date.ToSql(dDay) & "'), " &
+                          "(2, NULL, 1, 2, 'Dark', 5, '" & VM_Date.ToSql(dDay) & "', '" & VM_Date.ToSql(dDay) & "', NULL, NULL)")
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Click(home, "pbReports_Click")
+        Dim rep As frmManRepWor = Screen(Of frmManRepWor)(home)
+        Dim Listed = Function() As String()
+                         Dim doc As Object = rep.GetType().GetField("m_rpt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(rep)
+                         Dim dt As DataTable = CType(doc.GetType().GetProperty("DataSource", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc), DataTable)
+                         Return dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", {r("RoomNumber"), r("Area"), r("Description")}.Select(Function(o) If(IsDBNull(o), "", CStr(o))))).ToArray()
+                     End Function
+        Assert.Equal({"|Swimming pool|Broken lamp", "102||Leaking faucet"}, Listed())
+        Pick(rep, "cboStatus", "PENDING")
+        Click(rep, "pbRefresh_Click")
+        Assert.Equal({"|Swimming pool|Broken lamp"}, Listed())
+        Pick(rep, "cboStatus", "ALL")
+        Pick(rep, "cboAssignedTo", "5 - Fixer")
+        Click(rep, "pbRefresh_Click")
+        Assert.Equal(2, Listed().Length)
+        Type(rep, "txtStartDate", "31/31/x")
+        Click(rep, "pbRefresh_Click")
+        Assert.Equal({"Invalid date!"}, mMessages.Distinct())
+    End Sub
+
     ''' <summary>On a new database, each menu button of the two home forms opens its screen with no message.</summary>
     <Fact>
     Public Sub EveryMenuButtonOpensItsScreen()

@@ -134,10 +134,10 @@ Public Module Maintenance
         Return Management.ReadDT("SELECT * FROM (" & sSelect & ") AS X" & If(Trim(sWhere & "") = "", "", " WHERE (" & sWhere & ")") & " ORDER BY " & sOrderBy, sName)
     End Function
 
-    ''' <summary>The work orders: the room (RoomNumber) or common area (Area), the item (Description), who it is assigned to, the dates and costs.</summary>
+    ''' <summary>The work orders: the room (RoomNumber) or common area (Area), the item (Description), who it is assigned to (AssignedTo as the screens' employee lists show it, "5 - Fixer"), the dates and costs.</summary>
     Private Const WORK_ORDERS As String =
         "SELECT wo.MaintWorkOrderID, wo.RoomID, rm.RoomNumber, wo.CommonAreaCodeID, ca.Description AS Area, wo.MaintItemID, mi.Description, wo.WorkOrderDetail, wo.ReportedDate, " &
-        "wo.AssignedToID, RTRIM(ISNULL(se.FirstName, '') + ' ' + ISNULL(se.LastName, '')) AS AssignedTo, wo.OutOfServiceDate, wo.BackInServiceDate, wo.ReferredTo, " &
+        "wo.AssignedToID, CONVERT(varchar(10), wo.AssignedToID) + ' - ' + ISNULL(se.LastName, '') AS AssignedTo, wo.OutOfServiceDate, wo.BackInServiceDate, wo.ReferredTo, " &
         "wo.MaterialCost, wo.LaborCost, wo.MiscCost, ISNULL(wo.MaterialCost, 0) + ISNULL(wo.LaborCost, 0) + ISNULL(wo.MiscCost, 0) AS TotalCost, wo.CompletedDate, wo.CompletedByID " &
         "FROM [MaintWorkOrder] wo LEFT JOIN [Room] rm ON rm.RoomID = wo.RoomID LEFT JOIN [MaintCommonArea] ca ON ca.CommonAreaCodeID = wo.CommonAreaCodeID " &
         "LEFT JOIN [MaintItem] mi ON mi.MaintItemID = wo.MaintItemID LEFT JOIN [SecEmployee] se ON se.EmployeeID = wo.AssignedToID"
@@ -173,10 +173,10 @@ Public Module Maintenance
         Return Search("vw_VM_ManWarAreaSearch", WarrantyRecords(), "Area IS NOT NULL", "Area, Description")
     End Function
 
-    ''' <summary>The preventative jobs: the room or common area, the item (MaintenanceItem), who it is assigned to, the dates and costs.</summary>
+    ''' <summary>The preventative jobs: the room or common area, the item (MaintenanceItem), who it is assigned to (AssignedTo as the screens' employee lists show it), the dates and costs.</summary>
     Private Const PREVENTATIVE_JOBS As String =
         "SELECT pw.PWorkOrderID, pw.PAssignmentID, pw.RoomID, rm.RoomNumber, pw.CommonAreaCodeID, ca.Description AS CommonArea, pi.Description AS MaintenanceItem, pa.Quantity, " &
-        "pw.DateAssigned, pw.AssignedToID, RTRIM(ISNULL(se.FirstName, '') + ' ' + ISNULL(se.LastName, '')) AS AssignedTo, pw.MaterialCost, pw.LaborCost, pw.MiscCost, " &
+        "pw.DateAssigned, pw.AssignedToID, CONVERT(varchar(10), pw.AssignedToID) + ' - ' + ISNULL(se.LastName, '') AS AssignedTo, pw.MaterialCost, pw.LaborCost, pw.MiscCost, " &
         "ISNULL(pw.MaterialCost, 0) + ISNULL(pw.LaborCost, 0) + ISNULL(pw.MiscCost, 0) AS TotalCost, pw.CompletedDate, pw.CompletedByID " &
         "FROM [MaintPreventativeWorkOrder] pw LEFT JOIN [MaintPreventativeAssignment] pa ON pa.PAssignmentID = pw.PAssignmentID " &
         "LEFT JOIN [MaintPreventativeItem] pi ON pi.PreventativeItemID = pa.PreventativeItemID LEFT JOIN [Room] rm ON rm.RoomID = pw.RoomID " &
