@@ -249,6 +249,61 @@ Public Class HousekeepingMaintenanceTests
                      Select(Function(r) r("RoomType") & "|" & r("StayOvers") & "|" & r("CheckOuts") & "|" & CDec(r("Minutes")).ToString("0.##") & "|" & CDec(r("Hours")).ToString("0.##")).ToArray())
     End Sub
 
+    ''' <summary>The rows a report screen handed to its report (its m_rpt's data), by the columns named.</summary>
+    Private Shared Function Reported(ByVal frm As Form, ByVal ParamArray sColumns() As String) As String()
+        Dim doc As Object = frm.GetType().GetField("m_rpt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)
+        Dim dt As DataTable = CType(doc.GetType().GetProperty("DataSource", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc), DataTable)
+        Return dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", sColumns.Select(Function(c) If(IsDBNull(r(c)), "", CStr(r(c)))))).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' The housekeeping reports after two rooms' statuses are changed on the room status screen
+    ''' and two rooms given to a maid: the status report shows each room's status, the room status
+    ''' history the two changes (a range that is no date is refused), and the assignment report the
+    ''' maid's rooms.
+    ''' </summary>
+    <Fact>
+    Public Sub TheHousekeepingReportsShowTheStatusesTheirChangesAndTheMaidsRooms()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive) VALUES (6, 'MIA', 'Mia', 'Maid', 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES (6, 2, 11)")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_RooSta_B_Click_1")
+        Dim sta As frmHSKP_RooSta = Screen(Of frmHSKP_RooSta)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sta, "grdRooSta")
+        For Each sRoom As String In {"101", "102"}
+            Dim cell = (From r In Enumerable.Range(0, grd.Rows.Count) From c In Enumerable.Range(0, grd.Cols.Count) Where CStr(grd(r, c) & "") = sRoom Select New With {r, c}).First()
+            grd.Select(cell.r, cell.c)
+            Click(sta, "grdRooSta_DoubleClick")
+        Next
+        Click(home, "btnHSKP_RooAssi_B_Click")
+        Dim ass As frmHSKP_RooAss = Screen(Of frmHSKP_RooAss)(home)
+        Click(ass, "btnRefresh_Click")
+        Dim grdMaids As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(ass, "grdMaids")
+        Dim iMia As Integer = RowOf(grdMaids, 1, "Mia Maid")
+        grdMaids.Select(iMia, 2)
+        grdMaids(iMia, 2) = 2
+        ass.GetType().GetMethod("grdMaids_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ass, New Object() {grdMaids, New C1.Win.C1FlexGrid.RowColEventArgs(iMia, 2)})
+        Click(ass, "btnAutAssign_Click")
+
+        Click(home, "btnStaRep_Click")
+        Assert.Equal({"101|D|Mia Maid", "102|I|Mia Maid", "201|C|", "202|D|"}, Reported(Screen(Of frmRooStaRep)(home), "Room", "CleanStatus", "Maid"))
+        Click(home, "btnSubMenu_RoomStatusHistory_Click")
+        Dim hist As frmHSKP_RepRoomStatusHistory = Screen(Of frmHSKP_RepRoomStatusHistory)(home)
+        Type(hist, "txtStartDate", Utility.ServerTimeStamp().ToShortDateString())
+        Type(hist, "txtEndDate", Utility.ServerTimeStamp().ToShortDateString())
+        Click(hist, "btnRefresh_Click")
+        Assert.Equal({"101|ADMIN", "102|ADMIN"}, Reported(hist, "RoomNumber", "ChangedBy"))
+        Type(hist, "txtStartDate", "x")
+        Click(hist, "btnRefresh_Click")
+        Click(home, "btnAssRep_Click")
+        Dim assRep As frmHSKP_RooAssReport = Screen(Of frmHSKP_RooAssReport)(home)
+        Pick(assRep, "cboMaid", "Mia Maid")
+        Click(assRep, "pbRefresh_Click")
+        Assert.Equal({"101|D|Mia Maid", "102|I|Mia Maid"}, Reported(assRep, "Room", "Status", "Maid"))
+        Assert.Equal({"Invalid Date Range"}, mMessages)
+    End Sub
+
     ''' <summary>
     ''' Maintenance set-up: two common areas and two work order items are added (a common area with
     ''' another's code is refused, and the row left without its code is not kept), and two
