@@ -305,6 +305,49 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' Lost and found: an item found by a maid without any item typed is refused; a watch found in
+    ''' room 101 (its guest's name) and an umbrella in the lobby are kept as lots 1 and 2; the
+    ''' search lists both and opens the watch's lot, which is claimed.
+    ''' </summary>
+    <Fact>
+    Public Sub LostItemsAreFiledFoundAgainAndClaimed()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive) VALUES (6, 'MIA', 'Mia', 'Maid', 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES (6, 2, 11)")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_LosFou_B_Click")
+        Dim frm As frmHSKP_LosFou = Screen(Of frmHSKP_LosFou)(home)
+        Pick(frm, "cboFoundBy", "Mia Maid")
+        Pick(frm, "cboRoom", "101")
+        Type(frm, "txtLName", "Smith")
+        Type(frm, "txtFName", "John")
+        Click(frm, "btnSave_Click")
+        Type(frm, "txtKeyItem1", "Gold watch")
+        Click(frm, "btnSave_Click")
+        Pick(frm, "cboFoundBy", "Mia Maid")
+        Find(Of RadioButton)(frm, "rbYes").Checked = True
+        Type(frm, "txtLocation", "Lobby")
+        Type(frm, "txtKeyItem1", "Umbrella")
+        Click(frm, "btnSave_Click")
+        Assert.Equal({"Please enter 1 or more lost items."}, mMessages)
+        Assert.Equal({"1|1|Smith|Gold watch||6", "2||Lobby|Umbrella||6"}, Rows("SELECT LotNumberID, RoomID, ISNULL(LastName, PublicLocation), KeyItem1, ClaimedByID, ItemFoundByID FROM HSKPLostFound ORDER BY LotNumberID"))
+
+        Click(home, "btnLosSearch_Click")
+        Dim sea As frmHSKP_LosFouSea = Screen(Of frmHSKP_LosFouSea)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sea, "grdLots")
+        Assert.Equal(2, grd.Rows.Count - grd.Rows.Fixed)
+        Type(sea, "txtSearch", "watch")
+        Pump()
+        Assert.Equal(1, grd.Rows.Count - grd.Rows.Fixed)
+        grd.Select(grd.Rows.Fixed, 1)
+        Click(sea, "grdLots_DoubleClick")
+        frm = Screen(Of frmHSKP_LosFou)(home)
+        Assert.Equal("Gold watch", Find(Of TextBox)(frm, "txtKeyItem1").Text)
+        Click(frm, "btnClaim_Click")
+        Assert.Equal({"1|1", "2|"}, Rows("SELECT LotNumberID, ClaimedByID FROM HSKPLostFound ORDER BY LotNumberID"))
+    End Sub
+
+    ''' <summary>
     ''' Maintenance set-up: two common areas and two work order items are added (a common area with
     ''' another's code is refused, and the row left without its code is not kept), and two
     ''' preventive maintenance items with their costs.
