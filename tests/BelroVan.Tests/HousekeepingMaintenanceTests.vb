@@ -436,6 +436,66 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' Warranties: two warranty items are set up with their company, invoice and dates (a second
+    ''' item with the first one's invoice number is refused); the boiler's serial number is given
+    ''' to room 101 and the fridge's to the pool on the warranty screen; the warranty search lists
+    ''' both, then the serial number asked for alone.
+    ''' </summary>
+    <Fact>
+    Public Sub WarrantyItemsAreSetUpGivenTheirSerialNumbersAndFound()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO MaintCommonArea (CommonAreaCodeID, CommonAreaCode, Description) VALUES (1, 'POOL', 'Swimming pool')")
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Click(home, "pbSetup_Click")
+        Click(home, "pbSetupWarrantyItems_Click")
+        Dim frm As frmManSetWar = Screen(Of frmManSetWar)(home)
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdWarrantyItems")
+        For Each a In {({"Boiler", "Acme Heating", "Bob", "5551234", "C1", "INV1"}), ({"Fridge", "Cold Co", "Cara", "5559876", "C2", "INV1"})}
+            EditCell(grd, -1, "Description", a(0))
+            For Each f In {"CompanyName", "Contact", "Telephone", "CustomerNumber", "InvoiceNumber"}.Select(Function(x, i) Tuple.Create(x, a(i + 1)))
+                EditCell(grd, grd.Row, f.Item1, f.Item2)
+            Next
+            If a(0) = "Fridge" Then EditCell(grd, grd.Row, "InvoiceNumber", "INV2")
+            EditCell(grd, grd.Row, "PurchaseDate", dDay.AddYears(-1).ToShortDateString())
+            EditCell(grd, grd.Row, "WarrantyExpires", dDay.AddYears(2).ToShortDateString())
+            grd.UpdateData()
+            Pump()
+        Next
+        frm.Close()
+        Assert.Equal({"Invoice numbers must be unique."}, mMessages.Distinct())
+        Assert.Equal({"Boiler|Acme Heating|INV1", "Fridge|Cold Co|INV2"}, Rows("SELECT Description, CompanyName, InvoiceNumber FROM MaintWarrantyItem ORDER BY Description"))
+
+        Click(home, "pbWarranty_Click")
+        Dim war As frmManWarranNew = Screen(Of frmManWarranNew)(home)
+        Dim grdItem As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(war, "grdWarrantyItem")
+        Dim grdRooms As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(war, "grdRoomLocations")
+        Dim grdAreas As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(war, "grdCommonLocations")
+        ' The screen loads its lists as focus enters it (an event Mono does not raise for the
+        ' home form's screen, so it is raised here).
+        Click(war, "frmManWarranNew_Enter")
+        For Each a In {({"Boiler", "101", "SN-100"}), ({"Fridge", "POOL", "SN-200"})}
+            grdItem.Select(RowOf(grdItem, 1, a(0)), 1)
+            Click(war, "grdWarrantyItem_SelChange")
+            Dim grdAt As C1.Win.C1FlexGrid.C1FlexGrid = If(a(1) = "POOL", grdAreas, grdRooms)
+            Dim r As Integer = RowOf(grdAt, 2, a(1))
+            grdAt.Select(r, 4)
+            grdAt(r, 4) = a(2)
+            war.GetType().GetMethod(If(a(1) = "POOL", "grdCommonLocations_AfterEdit", "grdRoomLocations_AfterEdit"), BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(war, New Object() {grdAt, New C1.Win.C1FlexGrid.RowColEventArgs(r, 4)})
+        Next
+        Assert.Equal({"Boiler|101||SN-100", "Fridge||1|SN-200"}, Rows("SELECT I.Description, R.RoomNumber, L.CommonAreaCodeID, L.SerialNumber FROM MaintWarrantyList L JOIN MaintWarrantyItem I ON I.WarrantyItemID = L.WarrantyItemID LEFT JOIN Room R ON R.RoomID = L.RoomID ORDER BY I.Description"))
+
+        Click(home, "pbsubWSearch_Click")
+        Dim sea As frmManWarSea = Screen(Of frmManWarSea)(home)
+        Click(sea, "pbRefresh_Click")
+        Dim grdSea As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sea, "grdWarrantyItemSearch")
+        Assert.Equal({"101|SN-100", "Swimming pool|SN-200"}, Enumerable.Range(1, grdSea.Rows.Count - 1).Select(Function(r) grdSea(r, 1) & "|" & grdSea(r, 5)).ToArray())
+        Type(sea, "txtSerialNumber", "200")
+        Click(sea, "pbRefresh_Click")
+        Assert.Equal({"Swimming pool|SN-200"}, Enumerable.Range(1, grdSea.Rows.Count - 1).Select(Function(r) grdSea(r, 1) & "|" & grdSea(r, 5)).ToArray())
+    End Sub
+
+    ''' <summary>
     ''' The work order analysis lists the period's work orders (a room's and the pool's), then the
     ''' pending one alone, then those of the employee they are assigned to; a start date that is no
     ''' date is refused.

@@ -108,7 +108,11 @@ Public Module Maintenance
         Return False
     End Function
 
-    ''' <summary>Stores the serial number of the item in the room and in the common area (each when its ID is above 0).</summary>
+    ''' <summary>
+    ''' Stores the serial number of the item in the room and in the common area (each when its ID
+    ''' is above 0). The screen sends both grids' current rows on every edit, so a blank serial
+    ''' number keeps no record there (clearing one takes the item off the location).
+    ''' </summary>
     Public Function InsertUpdateSerNum_MaintWarrantyList(ByVal iWarrantyItemID As Integer, ByVal iRoomID As Integer, ByVal sRoomSerialNumber As String,
                                                          ByVal iCommonAreaCodeID As Integer, ByVal sCommonAreaSerialNumber As String) As Boolean
         If iWarrantyItemID <= 0 Then Return False
@@ -119,7 +123,9 @@ Public Module Maintenance
 
     Private Sub SaveSerialNumber(ByVal iWarrantyItemID As Integer, ByVal sLocationColumn As String, ByVal iLocationID As Integer, ByVal sSerialNumber As String)
         Dim sWhere As String = " WHERE WarrantyItemID = @Item AND " & sLocationColumn & " = @Loc"
-        If Management.Count("SELECT COUNT(*) FROM [MaintWarrantyList]" & sWhere, P("@Item", iWarrantyItemID), P("@Loc", iLocationID)) > 0 Then
+        If Trim(sSerialNumber & "") = "" Then
+            Management.Exec("DELETE FROM [MaintWarrantyList]" & sWhere, P("@Item", iWarrantyItemID), P("@Loc", iLocationID))
+        ElseIf Management.Count("SELECT COUNT(*) FROM [MaintWarrantyList]" & sWhere, P("@Item", iWarrantyItemID), P("@Loc", iLocationID)) > 0 Then
             Management.Exec("UPDATE [MaintWarrantyList] SET SerialNumber = @Serial" & sWhere, P("@Serial", If(sSerialNumber, "")), P("@Item", iWarrantyItemID), P("@Loc", iLocationID))
         Else
             Management.Exec("INSERT INTO [MaintWarrantyList] (WarrantyItemID, " & sLocationColumn & ", SerialNumber) VALUES (@Item, @Loc, @Serial)",
