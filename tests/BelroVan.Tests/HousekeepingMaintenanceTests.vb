@@ -348,6 +348,40 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' Supply usage: the soaps a king room and a two-queen room use for a stay-over and a
+    ''' check-out are typed (a count that is no number is refused and set to 0); the supply
+    ''' analysis of the week gives a king stay of two nights 2 + 1 soaps.
+    ''' </summary>
+    <Fact>
+    Public Sub SupplyUsageIsKeptAndTheSupplyAnalysisCountsTheStaysSupplies()
+        AddRooms()
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        SQLServer.ExecSQL("INSERT INTO HSKPItem (HSKPItemID, HSKPItem, Description, Cost) VALUES (1, 'SOAP', 'Bath soap', 0.5), (2, 'TOWEL', 'Bath towel', 3)")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, RoomTypeID, RoomID, ArrivalDate, DepartureDate, ResStatusID) VALUES (1, 1, 1, '" & VM_Date.ToSql(dDay) & "', '" & VM_Date.ToSql(dDay.AddDays(2)) & "', 1)")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_Setup_B_Click")
+        Click(home, "btnSubMenu_SupUsa_Click_1")
+        Dim frm As frmHSKP_SetSupUsa = Screen(Of frmHSKP_SetSupUsa)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomType")
+        For Each a In {({"KING", "x", "1"}), ({"KING", "2", "1"}), ({"QQ", "3", "2"}), ({"KING", "2", "1"})}
+            Dim r As Integer = RowOf(grd, 3, a(0))
+            grd.Select(r, 4)
+            Pump()
+            grd(r, 4) = a(1)
+            grd(r, 5) = a(2)
+            frm.GetType().GetMethod("grdRoomType_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(r, 4)})
+        Next
+        Assert.Equal({"Only Numeric entries are valid"}, mMessages)
+        Assert.Equal({"1|1|2|1", "1|2|3|2"}, Rows("SELECT HSKPItemID, RoomTypeID, NumberForStayOver, NumberForCO FROM HSKPSupplyUsage ORDER BY RoomTypeID"))
+
+        Click(home, "btnHSKP_Rep_B_Click")
+        Click(home, "btnSubMenu_SupUsaAna_Click_1")
+        Dim rep As frmHSKP_RepSupAna = Screen(Of frmHSKP_RepSupAna)(home)
+        Click(rep, "btnRefresh_Click")
+        Assert.Equal({"SOAP|KING|1|1|3", "SOAP|QQ|0|0|0"}, Reported(rep, "HSKPItem", "RoomType", "StayOvers", "CheckOuts", "Quantity").Where(Function(s) s.StartsWith("SOAP")).Select(Function(s) s.Replace(".00", "")).ToArray())
+    End Sub
+
+    ''' <summary>
     ''' Maintenance set-up: two common areas and two work order items are added (a common area with
     ''' another's code is refused, and the row left without its code is not kept), and two
     ''' preventive maintenance items with their costs.
