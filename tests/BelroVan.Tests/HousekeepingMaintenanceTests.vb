@@ -107,7 +107,8 @@ Public Class HousekeepingMaintenanceTests
         Dim h As IntPtr = cbo.Handle
         For i As Integer = 0 To cbo.Items.Count - 1
             If cbo.GetItemText(cbo.Items(i)) = sText Then
-                cbo.SelectedIndex = -1
+                ' The same entry picked again is picked anew (its change handlers run again).
+                If cbo.SelectedIndex = i Then cbo.SelectedIndex = -1
                 cbo.SelectedIndex = i
                 Return
             End If
@@ -379,6 +380,36 @@ Public Class HousekeepingMaintenanceTests
         Dim rep As frmHSKP_RepSupAna = Screen(Of frmHSKP_RepSupAna)(home)
         Click(rep, "btnRefresh_Click")
         Assert.Equal({"SOAP|KING|1|1|3", "SOAP|QQ|0|0|0"}, Reported(rep, "HSKPItem", "RoomType", "StayOvers", "CheckOuts", "Quantity").Where(Function(s) s.StartsWith("SOAP")).Select(Function(s) s.Replace(".00", "")).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Room discrepancies: a room the maid finds as the front desk shows it is refused; room 101
+    ''' found dirty (the front desk shows it clean) becomes dirty, and room 201 found occupied is
+    ''' recorded; the discrepancy report lists both.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscrepanciesAreRecordedAndReported()
+        AddRooms()
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_RooSta_B_Click_1")
+        Click(home, "btnSubMenu_RooDis_Click_1")
+        Dim frm As frmHSKP_RooStaDis = Screen(Of frmHSKP_RooStaDis)(home)
+        For Each a In {({"101", "Clean", ""}), ({"101", "Dirty", ""}), ({"201", "", "Occupied"})}
+            Pick(frm, "cboRoom", a(0))
+            If a(1) <> "" Then Pick(frm, "cboRmSta_Dis", a(1))
+            If a(2) <> "" Then Pick(frm, "cboInStatus_Dis", a(2))
+            Type(frm, "txtComments", "Checked at noon")
+            Click(frm, "btnSave_Click")
+            If a(1) = "Clean" Then Pick(frm, "cboRoom", "")
+        Next
+        Assert.Equal({"Occupancy Status or Clean Status must differ from front desk status."}, mMessages)
+        Assert.Equal({"1|1|1|1|2", "3|1|2|1|1"}, Rows("SELECT RoomID, FDRoomStatusID, HSKPRoomStatusID, FDCleanStatusID, HSKPCleanStatusID FROM HSKPDiscrepancy ORDER BY RoomID"))
+        Assert.Equal("2", CStr(Value("SELECT HskpStatus FROM Room WHERE RoomNumber = '101'")))
+
+        Click(home, "btnDisRep_Click")
+        Dim rep As frmHSKP_RooStaDisRep = Screen(Of frmHSKP_RooStaDisRep)(home)
+        Click(rep, "btnRefresh_Click")
+        Assert.Equal({"101|Checked at noon", "201|Checked at noon"}, Reported(rep, "RoomNumber", "Comment"))
     End Sub
 
     ''' <summary>
