@@ -413,6 +413,27 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' Maid instructions: the day's two rooms of a maid are listed with her name, and the
+    ''' instructions typed for each are kept with the room's assignment.
+    ''' </summary>
+    <Fact>
+    Public Sub MaidInstructionsAreKeptWithTheRoomsAssignment()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive) VALUES (6, 'MIA', 'Mia', 'Maid', 1)")
+        SQLServer.ExecSQL("INSERT INTO HSKPMaidAssignment (MaidAssignmentID, AssignDate, MaidID, RoomID, ServiceTypeID, AssignedByID) VALUES (1, '" & VM_Date.ToSql(Utility.AccountingTimeStamp()) & "', 6, 1, 1, 1), (2, '" & VM_Date.ToSql(Utility.AccountingTimeStamp()) & "', 6, 2, 1, 1)")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnSubMenu_MaiIns_Click_1")
+        Dim frm As frmHSKP_RooAssMai = Screen(Of frmHSKP_RooAssMai)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMaidInst")
+        Assert.Equal({"101|Mia Maid", "102|Mia Maid"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 1) & "|" & grd(r, 3)).ToArray())
+        For Each a In {Tuple.Create(1, "Extra towels"), Tuple.Create(2, "Baby crib")}
+            grd(a.Item1, 5) = a.Item2
+            frm.GetType().GetMethod("grdMaidInst_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(a.Item1, 5)})
+        Next
+        Assert.Equal({"1|Extra towels", "2|Baby crib"}, Rows("SELECT RoomID, SpecialInst FROM HSKPMaidAssignment ORDER BY RoomID"))
+    End Sub
+
+    ''' <summary>
     ''' Maintenance set-up: two common areas and two work order items are added (a common area with
     ''' another's code is refused, and the row left without its code is not kept), and two
     ''' preventive maintenance items with their costs.
