@@ -434,6 +434,49 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' The other housekeeping reports: the arrivals list the guaranteed stay arriving today and
+    ''' not the stay arriving tomorrow; the service history lists the rooms the maid was given (a
+    ''' range that is no date is refused); the alert report lists a room move and an early check-out
+    ''' told by the front office, then the early check-out alone.
+    ''' </summary>
+    <Fact>
+    Public Sub ArrivalsServiceHistoryAndAlertsAreReported()
+        AddRooms()
+        Dim dNow As Date = Utility.AccountingTimeStamp()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive) VALUES (6, 'MIA', 'Mia', 'Maid', 1)")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, RoomTypeID, RoomID, ArrivalDate, DepartureDate, ResStatusID) VALUES " &
+                          "(1, 1, 1, '" & VM_Date.ToSql(dNow.Date) & "', '" & VM_Date.ToSql(dNow.Date.AddDays(2)) & "', 3), (2, 2, 3, '" & VM_Date.ToSql(dNow.Date.AddDays(1)) & "', '" & VM_Date.ToSql(dNow.Date.AddDays(3)) & "', 3)")
+        SQLServer.ExecSQL("INSERT INTO HSKPMaidAssignment (MaidAssignmentID, AssignDate, MaidID, RoomID, ServiceTypeID, AssignedByID) VALUES (1, '" & VM_Date.ToSql(dNow) & "', 6, 2, 1, 1), (2, '" & VM_Date.ToSql(dNow) & "', 6, 4, 1, 1)")
+        HSKP.HSKPAlert_Update(1, "Room Move", "101", "102")
+        HSKP.HSKPAlert_Update(2, "Early Check Out", "201", "201")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+
+        Click(home, "btnHSKP_Rep_B_Click")
+        Dim arr As frmHSKP_RepArivals = Screen(Of frmHSKP_RepArivals)(home)
+        Click(arr, "btnRefresh_Click")
+        Assert.Equal({"1|101|KING"}, Reported(arr, "ResID", "Room", "RoomType"))
+
+        Click(home, "btnSubMneu_SerHis_Click_1")
+        Dim his As frmHSKP_RepSerHis = Screen(Of frmHSKP_RepSerHis)(home)
+        Click(his, "btnRefresh_Click")
+        Assert.Equal({"102|Mia Maid", "202|Mia Maid"}, Reported(his, "RoomNumber", "Maid"))
+        Type(his, "txtEndDate", "x")
+        Click(his, "btnRefresh_Click")
+        Assert.Equal({"Invalid Date Range"}, mMessages)
+
+        Click(home, "btnHSKP_RooSta_B_Click_1")
+        Click(home, "btnSubMenu_RooAlert_Click_1")
+        Dim alert As frmHSKP_RepAlert = Screen(Of frmHSKP_RepAlert)(home)
+        Type(alert, "txtStartDate", Utility.ServerTimeStamp().ToShortDateString())
+        Type(alert, "txtEndDate", Utility.ServerTimeStamp().ToShortDateString())
+        Click(alert, "btnRefresh_Click")
+        Assert.Equal({"Room Move|101|102", "Early Check Out|201|201"}, Reported(alert, "AlertType", "RoomFrom", "RoomTo"))
+        Find(Of ComboBox)(alert, "cboType").SelectedIndex = 2
+        Click(alert, "btnRefresh_Click")
+        Assert.Equal({"Early Check Out|201|201"}, Reported(alert, "AlertType", "RoomFrom", "RoomTo"))
+    End Sub
+
+    ''' <summary>
     ''' Maintenance set-up: two common areas and two work order items are added (a common area with
     ''' another's code is refused, and the row left without its code is not kept), and two
     ''' preventive maintenance items with their costs.
