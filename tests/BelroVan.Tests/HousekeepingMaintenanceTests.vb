@@ -520,7 +520,9 @@ Public Class HousekeepingMaintenanceTests
     ''' Preventive maintenance: a filter change every 90 days is given to the king rooms and a
     ''' boiler check to the pool on the items screen; the preventive maintenance screen lists the
     ''' two rooms of the filter change as due, refuses to assign them without an employee, then
-    ''' gives them to the maintenance employee, and the pool's boiler check too.
+    ''' gives them to the maintenance employee, and the pool's boiler check too; the search lists
+    ''' the three jobs and completes them, and the preventive maintenance analysis reports them (an
+    ''' end date that is no date refused).
     ''' </summary>
     <Fact>
     Public Sub PreventiveItemsAreGivenToRoomsAndAreasAndTheirJobsAssigned()
@@ -562,6 +564,24 @@ Public Class HousekeepingMaintenanceTests
 
         Assert.Equal({"'Assign To' box cannot be left blank."}, mMessages)
         Assert.Equal({"101|||5", "102|||5", "|1||5"}, Rows("SELECT R.RoomNumber, W.CommonAreaCodeID, W.CompletedDate, W.AssignedToID FROM MaintPreventativeWorkOrder W LEFT JOIN Room R ON R.RoomID = W.RoomID ORDER BY W.CommonAreaCodeID, R.RoomNumber"))
+
+        Click(home, "pbSubSearch_Click")
+        Dim sea As frmManPreSea = Screen(Of frmManPreSea)(home)
+        Dim grdRooms As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sea, "grdRooms")
+        Dim grdAreas As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sea, "grdAreas")
+        Assert.Equal({"101", "102", "Swimming pool"}, Enumerable.Range(1, grdRooms.Rows.Count - 1).Select(Function(r) CStr(grdRooms(r, 1))).Concat(
+                     Enumerable.Range(1, grdAreas.Rows.Count - 1).Select(Function(r) CStr(grdAreas(r, 2)))).ToArray())
+        Click(sea, "pbComplete_Click")
+        sea.Close()
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM MaintPreventativeWorkOrder WHERE CompletedDate IS NULL")))
+
+        Click(home, "pbReports_Click")
+        Click(home, "pbPreventiveAnal_Click")
+        Dim rep As frmManRepPre = Screen(Of frmManRepPre)(home)
+        Assert.Equal(3, Reported(rep, "MaintenanceItem").Length)
+        Type(rep, "txtEndDate", "x")
+        Click(rep, "pbRefresh_Click")
+        Assert.Equal("Invalid date!", mMessages.Last())
     End Sub
 
     ''' <summary>
