@@ -77,11 +77,12 @@ Public Class frmExportOps
 
         sSharePath = Trim(UCase(Utility.VM_SharePath))
 
-        m_sSelectedPath = Trim(UCase(txtExportPath.Text))
+        m_sSelectedPath = Trim(txtExportPath.Text)
 
         ' Both sides are trimmed and uppercased, so leaving the preloaded share folder unchanged,
-        ' in any case or spacing, is rejected.
-        If sSharePath = m_sSelectedPath Then
+        ' in any case or spacing, is rejected. The path itself is kept as typed: a file system
+        ' that tells case apart finds no uppercased folder.
+        If sSharePath = UCase(m_sSelectedPath) Then
             MsgBox(m_sMsg_Please_enter_valid_filename)
             Exit Sub
 

@@ -282,6 +282,34 @@ Public Class SalesMarketingTests
         Assert.True(seen.Count = 0, String.Join(vbLf, seen))
         Assert.Equal("frmSAMMarCitLis:C200", Listed(frmModule, "CLAcct"))
     End Sub
+
+    ''' <summary>
+    ''' A marketing list exported: the share folder left as the file name is refused; a file named
+    ''' in it (its name in lower case, on a file system that tells case apart) gets both sources.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketingListIsExportedToTheFileNamed()
+        Seed()
+        Dim frmModule As frmSalesMarket = OpenModule()
+        Dim frm As frmSAMMarSou = OpenScreen(Of frmSAMMarSou)(frmModule, "pbMarketSource_Click")
+        Answering(Sub() Click(frm, "pbProcess_Click"))
+        Dim frmList As frmSAMMarSouLis = CType(frmModule.ActiveMdiChild, frmSAMMarSouLis)
+        Dim sFile As String = Path.Combine(mFolder, "sources.csv")
+        Dim seen As List(Of String) = Answering(Sub() Click(frmList, "pbExport_Click"),
+                                               Sub(f)
+                                                   Dim refused As List(Of String) = Answering(Sub() Click(f, "pbOK_Click"))
+                                                   Assert.Equal({"Please enter a valid filename."}, refused)
+                                                   Find(Of TextBox)(f, "txtExportPath").Text = sFile
+                                                   Click(f, "pbOK_Click")
+                                               End Sub, "No")
+        Assert.Equal(2, seen.Count)
+        Assert.Equal("frmExportOps", seen(0))
+        Assert.EndsWith("Would you like to merge the company names and remove duplicates?", seen(1))
+        Dim lines() As String = File.ReadAllLines(sFile)
+        Assert.Equal(3, lines.Length)
+        Assert.StartsWith("""ACME"",", lines(1))
+        Assert.StartsWith("""GLOBEX"",", lines(2))
+    End Sub
 #End Region
 
 #Region "Listings, reports and set-up"
