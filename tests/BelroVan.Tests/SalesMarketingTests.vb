@@ -192,7 +192,7 @@ Public Class SalesMarketingTests
         Dim dToday As Date = Utility.AccountingTimeStamp().Date
         Dim D = Function(x As Date) "'" & x.ToString("yyyy-MM-dd") & "'"
         SQLServer.ExecSQL("INSERT INTO SalesSourceCode (SourceCodeID, SourceCode, CompanyName, City) VALUES (1, 'ACME', 'Acme Corp', 'Austin'), (2, 'GLOBEX', 'Globex', 'Dallas')")
-        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, City, Commission) VALUES (1, '11111111', 'Sunny Trips', 'Austin', 10), (2, '22222222', 'Blue Sky Travel', 'Dallas', 8)")
+        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Addr1, City, AreaCode, Telephone, Commission) VALUES (1, '11111111', 'Sunny Trips', '3 Pine St', 'Austin', '512', '5550111', 10), (2, '22222222', 'Blue Sky Travel', '4 Lake Rd', 'Dallas', '214', '5550122', 8)")
         SQLServer.ExecSQL("INSERT INTO CityLedger (CLID, CLAcct, Company, Addr1, City, AreaCode, Telephone, PaymentTerms, StatusActive) VALUES (1, 'C100', 'Initech', '5 Elm St', 'Austin', '512', '5550199', 30, 1), (2, 'C200', 'Umbrella', '7 Oak St', 'Dallas', '214', '5550100', 30, 1)")
         SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, Addr1, City, State, Zip, Email, SourceCodeID) VALUES (1, 'Smith', 'John', '1 Elm', 'Austin', 'TX', '78701', 'john@example.com', 1), (2, 'Jones', 'Mary', '2 Oak', 'Dallas', 'TX', '75201', 'mary@example.com', 2)")
         SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment, Description) VALUES (1, 'CORP', 'Corporate'), (2, 'LEIS', 'Leisure')")
@@ -313,6 +313,49 @@ Public Class SalesMarketingTests
 #End Region
 
 #Region "Listings, reports and set-up"
+    ''' <summary>
+    ''' Travel agents: an agent with a reservation is not deleted; the other one, once its
+    ''' reservation is gone, is deleted after the question is answered yes.
+    ''' </summary>
+    <Fact>
+    Public Sub TravelAgentWithAReservationIsNotDeleted()
+        Seed()
+        SQLServer.ExecSQL("DELETE FROM Reservation WHERE TravelAgentID = 1")
+        Dim frm As frmSAMTraAgt = OpenScreen(Of frmSAMTraAgt)(OpenModule(), "pbTravel_Click")
+        Find(Of ComboBox)(frm, "cboIATA").SelectedValue = 2
+        Assert.Equal("Blue Sky Travel", Find(Of TextBox)(frm, "txtAgency").Text)
+        Dim seen = Answering(Sub() Click(frm, "pbNew_Delete_Click"), sButtons:="Yes")
+        Assert.Equal(2, seen.Count)
+        Assert.StartsWith("Can not delete souce code. This Agent has reservations", seen(1))
+        Find(Of ComboBox)(frm, "cboIATA").SelectedValue = 1
+        seen = Answering(Sub() Click(frm, "pbNew_Delete_Click"), sButtons:="Yes")
+        Assert.Equal({"Delete Travel Agent 11111111?"}, seen)
+        Assert.Equal("22222222", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT IATA FROM TravelAgent").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
+    End Sub
+
+    ''' <summary>Sources: a code already in use is refused as the code box is left; a new source under its own code is kept beside the two.</summary>
+    <Fact>
+    Public Sub SourceUnderACodeInUseIsRefused()
+        Seed()
+        Dim frm As frmSAMSource = OpenScreen(Of frmSAMSource)(OpenModule(), "pbSource_Click")
+        frm.GetType().GetField("m_bFormHasFocus", Flags).SetValue(frm, True)
+        Click(frm, "pbNew_Delete_Click")
+        Dim txtSource As TextBox = Find(Of TextBox)(frm, "txtSource")
+        txtSource.Text = "acme"
+        Dim seen = Answering(Sub() Run(frm, "txtSource_Leave", txtSource, EventArgs.Empty))
+        Assert.True(seen.SequenceEqual({"ACME is already in use."}), String.Join(vbLf, seen))
+        Assert.Equal("", txtSource.Text)
+        txtSource.Text = "initech"
+        Assert.Empty(Answering(Sub() Run(frm, "txtSource_Leave", txtSource, EventArgs.Empty)))
+        Find(Of TextBox)(frm, "txtCompany").Text = "Initech"
+        Find(Of RadioButton)(frm, "rdoOverrideNo").Checked = True
+        Find(Of ComboBox)(frm, "cboRatPrivate").Text = "No"
+        Find(Of ComboBox)(frm, "cboTax").SelectedValue = 0
+        seen = Answering(Sub() Click(frm, "pbSave_Click"))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("ACME,GLOBEX,INITECH", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT SourceCode FROM SalesSourceCode ORDER BY SourceCode").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
+    End Sub
+
     ''' <summary>
     ''' The source listing lists both sources; a double click on the second shows it in the source
     ''' screen behind the listing.
@@ -477,5 +520,4 @@ Public Class SalesMarketingTests
         Next
         Assert.Equal(lExpected, seen)
     End Sub
-
 End Class
