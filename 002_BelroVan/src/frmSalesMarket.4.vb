@@ -634,10 +634,9 @@ Partial Public Class frmSalesMarket
                 End If
             Next
             If Not guestProfiler Is Nothing Then
-                ' The ID is copied through the type names, not through the instance found above.
-                ' PopulateForm on that instance then reloads from it.
-                frmSAMGuestP.mGuestHistoryID = frmLU_Guest.mGuestHistoryID
-                guestProfiler.PopulateForm()
+                ' The ID is read through the frmLU_Guest type name. GenID loads that guest's row
+                ' into the profiler found above and shows it (its table holds only the guest shown).
+                guestProfiler.GenID = frmLU_Guest.mGuestHistoryID
 
             End If
         End If

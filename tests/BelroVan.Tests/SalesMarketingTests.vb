@@ -314,6 +314,28 @@ Public Class SalesMarketingTests
 
 #Region "Listings, reports and set-up"
     ''' <summary>
+    ''' Guest profiles: the members' list offers only the guest with an incentive number, of the
+    ''' two; picked there, he is shown in the open guest profile.
+    ''' </summary>
+    <Fact>
+    Public Sub MembersListShowsAMemberInTheGuestProfile()
+        Seed()
+        SQLServer.ExecSQL("UPDATE GuestHistory SET GuestIncentiveCode = 'M100' WHERE GuestHistoryID = 2")
+        Dim frmModule As frmSalesMarket = OpenModule()
+        Dim frm As frmSAMGuestP = OpenScreen(Of frmSAMGuestP)(frmModule, "pbGuest_Click")
+        Dim iOffered As Integer
+        Dim seen = Answering(Sub() Click(frmModule, "pbIncentiveList_Click"),
+                             Sub(f)
+                                 iOffered = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdGuest").RowCount
+                                 Click(f, "pbOK_Click")
+                             End Sub)
+        Assert.True(seen.SequenceEqual({"frmLU_Guest"}), String.Join(vbLf, seen))
+        Assert.Equal(1, iOffered)
+        Assert.Equal("Mary Jones", Find(Of TextBox)(frm, "txtGuestFName").Text & " " & Find(Of TextBox)(frm, "txtGuestLName").Text)
+        Assert.Equal("M100", Find(Of TextBox)(frm, "txtIncentive").Text)
+    End Sub
+
+    ''' <summary>
     ''' Travel agents: an agent with a reservation is not deleted; the other one, once its
     ''' reservation is gone, is deleted after the question is answered yes.
     ''' </summary>
