@@ -413,6 +413,28 @@ Public Class SalesMarketingTests
     End Sub
 
     ''' <summary>
+    ''' The group forecast: a range of one day is refused; over the month each of the two groups is
+    ''' listed with its rooms allocated, picked up by its reservation and still to pick up.
+    ''' </summary>
+    <Fact>
+    Public Sub GroupForecastRefusesOneDayAndListsBothGroups()
+        Seed()
+        Dim dToday As Date = Utility.AccountingTimeStamp().Date
+        Dim D = Function(x As Date) "'" & x.ToString("yyyy-MM-dd") & "'"
+        SQLServer.ExecSQL("INSERT INTO GroupAllocation (GroupAllocationID, GroupName, ArrivalDate, DepartureDate, ResStatusID) VALUES (1, 'Smith Wedding', " & D(dToday.AddDays(2)) & ", " & D(dToday.AddDays(4)) & ", 3), (2, 'Acme Meeting', " & D(dToday.AddDays(6)) & ", " & D(dToday.AddDays(7)) & ", 3)")
+        SQLServer.ExecSQL("INSERT INTO GroupAllocationDetail (GroupID, RoomTypeID, DateReserved, NumberRoomsAllocated, RoomRate) VALUES (1, 2, " & D(dToday.AddDays(2)) & ", 5, 99), (1, 2, " & D(dToday.AddDays(3)) & ", 5, 99), (2, 1, " & D(dToday.AddDays(6)) & ", 3, 80)")
+        SQLServer.ExecSQL("UPDATE Reservation SET GroupID = 1 WHERE ResID = 11")
+        Dim frm As frmSAMRepFor = OpenScreen(Of frmSAMRepFor)(OpenModule(), "pbForecastGroups_Click")
+        Find(Of TextBox)(frm, "txtResArrival1").Text = dToday.ToShortDateString()
+        Find(Of TextBox)(frm, "txtResArrival2").Text = dToday.ToShortDateString()
+        Assert.Equal({"Invalid Date Range."}, Answering(Sub() Click(frm, "pbRefresh_Click")))
+        Find(Of TextBox)(frm, "txtResArrival2").Text = dToday.AddDays(20).ToShortDateString()
+        Assert.Empty(Answering(Sub() Click(frm, "pbRefresh_Click")))
+        Dim dt As DataTable = CType(Field(frm, "m_dtStats"), DataTable)
+        Assert.Equal("Acme Meeting|KING|1|3|0|3|0;Smith Wedding|QQ|2|10|2|8|185", String.Join(";", dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r("GroupName"), r("RoomType"), r("Nights"), r("Allocated"), r("PickedUp"), r("Remaining"), CDec(r("Revenue")).ToString("0.##")))))
+    End Sub
+
+    ''' <summary>
     ''' The set-up: a new market segment typed into its list; closing is refused while a default is
     ''' blank, then the screen closes with its defaults picked and keeps the segment and the defaults.
     ''' </summary>
