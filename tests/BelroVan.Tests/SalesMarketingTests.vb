@@ -315,7 +315,7 @@ Public Class SalesMarketingTests
 #Region "Listings, reports and set-up"
     ''' <summary>
     ''' Guest profiles: the members' list offers only the guest with an incentive number, of the
-    ''' two; picked there, he is shown in the open guest profile.
+    ''' two; picked there, she is shown in the open guest profile.
     ''' </summary>
     <Fact>
     Public Sub MembersListShowsAMemberInTheGuestProfile()
