@@ -113,6 +113,22 @@ Public Class SqlDialectTests
         Assert.Contains("Could not find stored procedure 'usp_NotHere'", ex.Message)
     End Sub
 
+    ''' <summary>The schema's triggers, written as SQL Server's (inserted, deleted, IF UPDATE(column)), run row by row.</summary>
+    <Fact>
+    Public Sub SchemaTriggersRunAsSqlServers()
+        Globals.SQLServer.ExecSQL("UPDATE SystemParam SET AuditDate = '2027-01-05'")
+        Assert.Equal(#1/5/2027#, CDate(Rows("SELECT SystemDate FROM SystemParam").Rows(0)(0)))
+        Globals.SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber) VALUES (901, '901') INSERT INTO HSKPRoomSection (RoomID, HSKPSectionID) VALUES (901, 4)")
+        Assert.Equal({"4"}, Column(Rows("SELECT SectionID FROM Room WHERE RoomID = 901"), "SectionID"))
+        Globals.SQLServer.ExecSQL("DELETE FROM HSKPRoomSection")
+        Assert.Equal({""}, Column(Rows("SELECT SectionID FROM Room WHERE RoomID = 901"), "SectionID"))
+        Globals.SQLServer.ExecSQL("INSERT INTO TACurrentDetail (TACurrentDetailID, TravelAgentID, RoomRevenue, CommPercentage, Commission) VALUES (1, 1, 0, 10, 0) " &
+                                  "UPDATE TACurrentDetail SET RoomRevenue = 250 WHERE TACurrentDetailID = 1")
+        Assert.Equal(25D, CDec(Rows("SELECT Commission FROM TACurrentDetail").Rows(0)(0)))
+        Globals.SQLServer.ExecSQL("UPDATE TACurrentDetail SET Commission = 20 WHERE TACurrentDetailID = 1")
+        Assert.Equal(20D, CDec(Rows("SELECT Commission FROM TACurrentDetail").Rows(0)(0)))
+    End Sub
+
     <Fact>
     Public Sub SetDateFormatReadsTheDayFirst()
         Globals.SQLServer.ExecSQL("INSERT INTO PBXWakeupCalls (RoomID, WakeUpDate) VALUES (1, '2026-02-03 07:00')")

@@ -1,6 +1,6 @@
 -- The program's database, written as SQL Server reads it; SQLServerDatabase runs it on SQLite (translating as it does the
 -- program's own SQL) when the database file is missing: the tables and columns that the jobs read and write, the rows
--- the start needs and the views the program names. Its few triggers are in SQLite's form (row by row, NEW and OLD).
+-- the start needs, the views the program names and a few triggers.
 
 CREATE TABLE SystemParam (
     SystemParamID INTEGER PRIMARY KEY,
@@ -4124,12 +4124,12 @@ CREATE TABLE HSKPRoomSection (
     RoomID int NOT NULL,
     HSKPSectionID int NOT NULL
 );
-CREATE TRIGGER IF NOT EXISTS trHSKPRoomSection_Ins AFTER INSERT ON HSKPRoomSection
-BEGIN UPDATE Room SET SectionID = NEW.HSKPSectionID WHERE RoomID = NEW.RoomID; END;
-CREATE TRIGGER IF NOT EXISTS trHSKPRoomSection_Upd AFTER UPDATE ON HSKPRoomSection
-BEGIN UPDATE Room SET SectionID = NEW.HSKPSectionID WHERE RoomID = NEW.RoomID; END;
-CREATE TRIGGER IF NOT EXISTS trHSKPRoomSection_Del AFTER DELETE ON HSKPRoomSection
-BEGIN UPDATE Room SET SectionID = NULL WHERE RoomID = OLD.RoomID; END;
+CREATE TRIGGER trHSKPRoomSection_Ins ON HSKPRoomSection AFTER INSERT AS
+UPDATE Room SET SectionID = i.HSKPSectionID FROM inserted i WHERE Room.RoomID = i.RoomID;
+CREATE TRIGGER trHSKPRoomSection_Upd ON HSKPRoomSection AFTER UPDATE AS
+UPDATE Room SET SectionID = i.HSKPSectionID FROM inserted i WHERE Room.RoomID = i.RoomID;
+CREATE TRIGGER trHSKPRoomSection_Del ON HSKPRoomSection AFTER DELETE AS
+UPDATE Room SET SectionID = NULL FROM deleted d WHERE Room.RoomID = d.RoomID;
 
 -- The packages offered on the web booking pages (frmWebPackageSetup: ID, code, title, description).
 CREATE TABLE WebPackages (
@@ -4196,21 +4196,15 @@ CREATE TABLE HSKPMaidDefault (
 CREATE VIEW HSKPMaidAssignmentPrimary AS
 SELECT MaidAssignmentID, AssignDate AS AssignmentDate, MaidID AS AssignedToID, RoomID, ServiceTypeID, AssignedByID, SpecialInst, ResID, MaidTimeIn, MaidTimeOut
 FROM HSKPMaidAssignment;
-CREATE TRIGGER IF NOT EXISTS trHSKPMaidAssignmentPrimary_Ins INSTEAD OF INSERT ON HSKPMaidAssignmentPrimary
-BEGIN
-    INSERT INTO HSKPMaidAssignment (MaidAssignmentID, AssignDate, MaidID, RoomID, ServiceTypeID, AssignedByID, SpecialInst, ResID, MaidTimeIn, MaidTimeOut)
-    VALUES (NEW.MaidAssignmentID, NEW.AssignmentDate, NEW.AssignedToID, NEW.RoomID, NEW.ServiceTypeID, NEW.AssignedByID, NEW.SpecialInst, NEW.ResID, NEW.MaidTimeIn, NEW.MaidTimeOut);
-END;
-CREATE TRIGGER IF NOT EXISTS trHSKPMaidAssignmentPrimary_Upd INSTEAD OF UPDATE ON HSKPMaidAssignmentPrimary
-BEGIN
-    UPDATE HSKPMaidAssignment SET AssignDate = NEW.AssignmentDate, MaidID = NEW.AssignedToID, RoomID = NEW.RoomID, ServiceTypeID = NEW.ServiceTypeID,
-        AssignedByID = NEW.AssignedByID, SpecialInst = NEW.SpecialInst, ResID = NEW.ResID, MaidTimeIn = NEW.MaidTimeIn, MaidTimeOut = NEW.MaidTimeOut
-    WHERE MaidAssignmentID = OLD.MaidAssignmentID;
-END;
-CREATE TRIGGER IF NOT EXISTS trHSKPMaidAssignmentPrimary_Del INSTEAD OF DELETE ON HSKPMaidAssignmentPrimary
-BEGIN
-    DELETE FROM HSKPMaidAssignment WHERE MaidAssignmentID = OLD.MaidAssignmentID;
-END;
+CREATE TRIGGER trHSKPMaidAssignmentPrimary_Ins ON HSKPMaidAssignmentPrimary INSTEAD OF INSERT AS
+INSERT INTO HSKPMaidAssignment (MaidAssignmentID, AssignDate, MaidID, RoomID, ServiceTypeID, AssignedByID, SpecialInst, ResID, MaidTimeIn, MaidTimeOut)
+SELECT MaidAssignmentID, AssignmentDate, AssignedToID, RoomID, ServiceTypeID, AssignedByID, SpecialInst, ResID, MaidTimeIn, MaidTimeOut FROM inserted;
+CREATE TRIGGER trHSKPMaidAssignmentPrimary_Upd ON HSKPMaidAssignmentPrimary INSTEAD OF UPDATE AS
+UPDATE HSKPMaidAssignment SET AssignDate = i.AssignmentDate, MaidID = i.AssignedToID, RoomID = i.RoomID, ServiceTypeID = i.ServiceTypeID,
+    AssignedByID = i.AssignedByID, SpecialInst = i.SpecialInst, ResID = i.ResID, MaidTimeIn = i.MaidTimeIn, MaidTimeOut = i.MaidTimeOut
+FROM inserted i WHERE HSKPMaidAssignment.MaidAssignmentID = i.MaidAssignmentID;
+CREATE TRIGGER trHSKPMaidAssignmentPrimary_Del ON HSKPMaidAssignmentPrimary INSTEAD OF DELETE AS
+DELETE FROM HSKPMaidAssignment WHERE MaidAssignmentID IN (SELECT MaidAssignmentID FROM deleted);
 
 
 -- The events of the event calendar by day and time, with the group they belong to (0 none).
@@ -4695,8 +4689,8 @@ CREATE TABLE TravelAgentIncentive (
     RegTAComm decimal(19,4) NULL,
     InHouseComm decimal(19,4) NULL
 );
-CREATE TRIGGER IF NOT EXISTS trTACurrentDetail_Commission AFTER UPDATE OF RoomRevenue, CommPercentage ON TACurrentDetail
-BEGIN UPDATE TACurrentDetail SET Commission = ROUND(NEW.RoomRevenue * NEW.CommPercentage / 100, 2) WHERE TACurrentDetailID = NEW.TACurrentDetailID; END;
+CREATE TRIGGER trTACurrentDetail_Commission ON TACurrentDetail AFTER UPDATE AS IF UPDATE(RoomRevenue) OR UPDATE(CommPercentage)
+UPDATE TACurrentDetail SET Commission = ROUND(i.RoomRevenue * i.CommPercentage / 100, 2) FROM inserted i WHERE TACurrentDetail.TACurrentDetailID = i.TACurrentDetailID;
 INSERT INTO TravelAgentType (TravelAgentTypeID, Description) VALUES (1, 'IN-HOUSE'), (2, 'NON-COMMISSIONABLE'), (3, 'INDIRECT'), (4, 'REGULAR');
 INSERT INTO PhoneType (PhoneTypeID, PhoneTypeDesc) VALUES (0, 'PHONE'), (1, 'FAX'), (2, 'MOBILE');
 
@@ -4726,10 +4720,8 @@ UPDATE SecEmployee SET CanExit = 1, AllowRateOverRide = 1 WHERE EmployeeID = 1;
 -- SystemDate, which the rate and set-up screens read as the property's date, is the audit date (as the front
 -- office's GetSystemDate gives it), kept in step when the night audit moves it on.
 UPDATE SystemParam SET SystemDate = AuditDate;
-CREATE TRIGGER SystemParam_SystemDate AFTER UPDATE OF AuditDate ON SystemParam
-BEGIN
-    UPDATE SystemParam SET SystemDate = NEW.AuditDate WHERE SystemParamID = NEW.SystemParamID;
-END;
+CREATE TRIGGER SystemParam_SystemDate ON SystemParam AFTER UPDATE AS IF UPDATE(AuditDate)
+UPDATE SystemParam SET SystemDate = i.AuditDate FROM inserted i WHERE SystemParam.SystemParamID = i.SystemParamID;
 INSERT INTO FormText (Form, Description, LanguageID, ReportFormatID, DefNumCopies) VALUES
     ('Registration Card', 'Registration Card', 1, 1, 1), ('Cashiering Folio', 'Cashiering Folio', 1, 1, 1);
 -- The accounting periods: the set-up screen keeps thirteen (the month of the start and the twelve after it).

@@ -155,7 +155,7 @@ Friend NotInheritable Class SqlBatch
                         Case "SET"
                             startNew = Not (first = "UPDATE" OrElse first = "MERGE" OrElse inDefinition)
                         Case "IF"
-                            startNew = Not (prev = "TABLE" OrElse prev = "VIEW" OrElse prev = "INDEX" OrElse prev = "TRIGGER" OrElse prev = "PROCEDURE" OrElse prev = "FUNCTION")
+                            startNew = Not (prev = "TABLE" OrElse prev = "VIEW" OrElse prev = "INDEX" OrElse prev = "TRIGGER" OrElse prev = "PROCEDURE" OrElse prev = "FUNCTION" OrElse (inDefinition AndAlso prev = "AS"))
                         Case "WITH"
                             startNew = Not inDefinition AndAlso nextWord <> "(" AndAlso nextWord <> "TIES" AndAlso nextWord <> "CHECK" AndAlso nextWord <> "SCHEMABINDING"
                         Case "DROP"
@@ -303,6 +303,8 @@ Friend NotInheritable Class SqlBatch
                 If mTrans Is Nothing Then RunText(If(WordOf(g, 0) = "BEGIN", "BEGIN", WordOf(g, 0)))
             Case "SELECT"
                 If Not SelectAssign(s) Then RunSql(s, g)
+            Case "CREATE"
+                If WordOf(g, 1) = "TRIGGER" AndAlso WordOf(g, 3) = "ON" Then CreateTrigger(s, g) Else RunSql(s, g)
             Case Else
                 RunSql(s, g)
         End Select
@@ -471,6 +473,43 @@ Friend NotInheritable Class SqlBatch
         Next
         Return oCmd
     End Function
+
+    ''' <summary>
+    ''' CREATE TRIGGER t ON table {AFTER|FOR|INSTEAD OF} event AS [IF UPDATE(c) [OR UPDATE(c) ...]] statement, SQL
+    ''' Server's form, as SQLite's row trigger (AFTER|INSTEAD OF event [OF c, ...]): inserted and deleted are the row's
+    ''' NEW and OLD values.
+    ''' </summary>
+    Private Sub CreateTrigger(ByVal s As List(Of SqlToken), ByVal g As List(Of SqlToken))
+        Dim sTable As String = g(4).NameValue
+        Dim k As Integer = 5
+        Dim bInstead As Boolean = WordOf(g, k) = "INSTEAD"
+        k += If(bInstead, 2, 1)
+        Dim sEvent As String = WordOf(g, k)
+        If WordOf(g, k + 1) <> "AS" Then Throw New SqliteException("A trigger of one event (INSERT, UPDATE or DELETE) is expected.")
+        k += 2
+        Dim cols As New List(Of String)
+        While (WordOf(g, k) = "IF" OrElse WordOf(g, k) = "OR") AndAlso WordOf(g, k + 1) = "UPDATE"
+            cols.Add("[" & g(k + 3).NameValue & "]")
+            k += 5
+        End While
+        Dim names As New List(Of String)
+        Using oCmd As New SqliteCommand("PRAGMA table_info([" & sTable & "])", mConn, mTrans)
+            Using r As IDataReader = oCmd.ExecuteReader()
+                While r.Read()
+                    names.Add(r.GetString(1))
+                End While
+            End Using
+        End Using
+        Dim row = Function(sWhich As String) "(SELECT " & String.Join(", ", names.Select(Function(n) sWhich & ".[" & n & "] AS [" & n & "]")) & ")"
+        Dim body As New System.Text.StringBuilder
+        For Each t As SqlToken In SqlDialect.Tokenize(SqlDialect.Rewrite(s.Skip(s.IndexOf(g(k))).ToList(), mCtx))
+            Dim w As String = If(t.Kind = SqlTokenKind.Word OrElse t.Kind = SqlTokenKind.Name, t.NameValue.ToLowerInvariant(), "")
+            body.Append(If(w = "inserted", row("NEW"), If(w = "deleted", row("OLD"), t.Text)))
+        Next
+        RunText("CREATE TRIGGER [" & g(2).NameValue & "] " & If(bInstead, "INSTEAD OF ", "AFTER ") & sEvent &
+                If(cols.Count > 0, " OF " & String.Join(", ", cols), "") & " ON [" & sTable & "] FOR EACH ROW BEGIN " & body.ToString() & "; END")
+        mCtx.Stale = True
+    End Sub
 
     Private Sub RunText(ByVal sText As String)
         Using oCmd As SqliteCommand = Command(sText)
