@@ -138,22 +138,27 @@ Public Class frmAccCLAcc_AgiRep
         grdTotals.ShowSortPosition = C1.Win.C1FlexGrid.ShowSortPositionEnum.None
     End Sub
 
+    ''' <summary>A column's total over the accounts (Compute answers DBNull when no row matches).</summary>
+    Private Function SumOf(ByVal sExpr As String) As Decimal
+        Dim o As Object = mdtAgiRep.Compute(sExpr, "CLAcct IS NOT NULL")
+        Return If(IsDBNull(o), 0D, CDec(o))
+    End Function
+
     Private Sub CalcTotals()
 
-        ' Compute returns DBNull when no row matches, and the Decimal cast does not accept DBNull.
-        ' Rows with a null CLAcct are left out of every total.
-        Dim dCurrent As Decimal = CType(mdtAgiRep.Compute("Sum(CURRENT)", "CLAcct IS NOT NULL"), Decimal)
+        ' Rows with a null CLAcct are left out of every total; with no account the totals are 0.
+        Dim dCurrent As Decimal = SumOf("Sum(CURRENT)")
         ' Decimal.Round defaults to banker's rounding, so 10.125 becomes 10.12 and 10.135 becomes
         ' 10.14.
         dCurrent = Decimal.Round(dCurrent, 2)
         ' Column names containing spaces or a plus sign must be bracketed in Compute expressions.
-        Dim d30days As Decimal = CType(mdtAgiRep.Compute("Sum([30 DAYS])", "CLAcct IS NOT NULL"), Decimal)
+        Dim d30days As Decimal = SumOf("Sum([30 DAYS])")
         d30days = Decimal.Round(d30days, 2)
-        Dim d60Days As Decimal = CType(mdtAgiRep.Compute("Sum([60 DAYS])", "CLAcct IS NOT NULL"), Decimal)
+        Dim d60Days As Decimal = SumOf("Sum([60 DAYS])")
         d60Days = Decimal.Round(d60Days, 2)
-        Dim d90Days As Decimal = CType(mdtAgiRep.Compute("Sum([90+ DAYS])", "CLAcct IS NOT NULL"), Decimal)
+        Dim d90Days As Decimal = SumOf("Sum([90+ DAYS])")
         d90Days = Decimal.Round(d90Days, 2)
-        Dim dBalance As Decimal = CType(mdtAgiRep.Compute("Sum(BALANCE)", "CLAcct IS NOT NULL"), Decimal)
+        Dim dBalance As Decimal = SumOf("Sum(BALANCE)")
         dBalance = Decimal.Round(dBalance, 2)
 
         grdTotals(0, 1) = m_sMsg_CURRENT
