@@ -27,15 +27,16 @@ Public Class TravelAgent
         "0 AS Pay, T.TravelAgentTypeID, T.TASourceCodeID, T.AgencyName, D.CheckNumber, D.CheckDate, D.ModifiedByID, D.Void " &
         "FROM TACurrentDetail D JOIN TravelAgent T ON T.TravelAgentID = D.TravelAgentID WHERE ISNULL(D.Void, 0) = 0 AND D.CheckNumber IS NULL) TACommission"
     ''' <summary>
-    ''' The agents: ID, type, IATA number ([IATA #]), agency ([Agency Name]), source, type, contact,
+    ''' The agents: ID, type ID, source ID, IATA number ([IATA #]), agency ([Agency Name]), source, type, contact,
     ''' address, city, state, zip, telephone, e-mail, company and the names of the contact;
     ''' sFilter is the listing's clause (WHERE on TravelAgentTypeID, TASourceCodeID and these names,
     ''' and/or ORDER BY).
     ''' </summary>
     Public Shared Function GetTAListing(Optional ByVal sFilter As String = "") As DataTable
-        Dim sSQL As String = "SELECT * FROM (SELECT TravelAgentID, TravelAgentTypeID, IATA AS [IATA #], AgencyName AS [Agency Name], ISNULL(TASourceCodeID, '') AS Source, " &
-                             "ISNULL(TravelAgentTypeID, '') AS Type, LTRIM(RTRIM(ISNULL(ContactFName, '') + ' ' + ISNULL(ContactLName, ''))) AS Contact, Addr1 AS Address, City, State, Zip, " &
-                             "LTRIM(RTRIM(ISNULL(AreaCode, '') + ' ' + ISNULL(Telephone, ''))) AS Telephone, Email, Company, ContactLName, ContactFName, TASourceCodeID FROM TravelAgent) TravelAgent" & AsWhere(sFilter)
+        Dim sSQL As String = "SELECT * FROM (SELECT A.TravelAgentID, A.TravelAgentTypeID, A.TASourceCodeID, A.IATA AS [IATA #], A.AgencyName AS [Agency Name], ISNULL(S.SourceCode, '') AS Source, " &
+                             "ISNULL(Y.Description, '') AS Type, LTRIM(RTRIM(ISNULL(A.ContactFName, '') + ' ' + ISNULL(A.ContactLName, ''))) AS Contact, A.Addr1 AS Address, A.City, A.State, A.Zip, " &
+                             "LTRIM(RTRIM(ISNULL(A.AreaCode, '') + ' ' + ISNULL(A.Telephone, ''))) AS Telephone, A.Email, A.Company, A.ContactLName, A.ContactFName FROM TravelAgent A " &
+                             "LEFT JOIN TravelAgentSourceCode S ON S.TASourceCodeID = A.TASourceCodeID LEFT JOIN TravelAgentType Y ON Y.TravelAgentTypeID = A.TravelAgentTypeID) TravelAgent" & AsWhere(sFilter)
         If Not (sFilter & "").ToUpper().Contains("ORDER BY") Then sSQL &= " ORDER BY [Agency Name]"
         Return QueryDT(sSQL, "TravelAgent")
     End Function
