@@ -431,6 +431,8 @@ Public Class frmAccPrintChecksOwn
             If PrintChecks(m_aRoomsList, iCheckNumber, pMode) Then
                 If MsgBox(m_sMsg_Update_the_printed_owner_fees_as_paid, vbQuestion + vbYesNo) = vbYes Then
                     AssignCheckNumToOwner(sUpdateChk)
+                    ' The log keeps how many room and owner checks the run printed.
+                    iRowCount = intRow + 1
                     Business.Owner.OwnerLogAction(eOwnAction.PRINT_CHECKS, CInt(txtStartChkNum.Text), iRowCount, Globals.VM_EmpLogIn.EmployeeID, Utility.AccountingTimeStamp.ToShortDateString)
                     SaveChanges = True
                 Else

@@ -123,10 +123,14 @@ Public Class Owner
                        "WHERE H.RoomNumber = (SELECT RoomNumber FROM Room WHERE RoomID = @R) ORDER BY H.DetailDate DESC", "RoomAcctDetail", P("@R", iRoomID))
     End Function
 
-    ''' <summary>The statement lines paid with a check.</summary>
+    ''' <summary>
+    ''' The statement lines paid with a check, in the check screen's column order: line,
+    ''' confirmation, arrival, departure, room, guest, nights, revenue, fee, amount, check date and
+    ''' the posting date.
+    ''' </summary>
     Public Shared Function GetAccOwnerHistoryCheckDetail(ByVal iCheckNumber As Integer) As DataTable
-        Return QueryDT("SELECT H.OwnerHistoryDetailID, H.ConfNumber, H.ArrivalDate, H.DepartureDate, H.Amount AS CheckAmount, H.GuestName, H.Nights, H.RoomRevenue, H.FeeAmount, " &
-                       "H.DetailDate AS PostingDate, H.CheckDate FROM OwnerHistoryDetail H WHERE CAST(H.CheckNumber AS int) = @C ORDER BY H.DetailDate", "CheckDetail", P("@C", iCheckNumber))
+        Return QueryDT("SELECT H.OwnerHistoryDetailID, H.ConfNumber, H.ArrivalDate, H.DepartureDate, H.RoomNumber AS Room, H.GuestName, H.Nights, H.RoomRevenue, H.FeeAmount, " &
+                       "H.Amount AS CheckAmount, H.CheckDate, H.DetailDate AS PostingDate FROM OwnerHistoryDetail H WHERE CAST(H.CheckNumber AS int) = @C ORDER BY H.DetailDate", "CheckDetail", P("@C", iCheckNumber))
     End Function
 
     ''' <summary>The fees of a statement line: code, description, percentage, flat amount.</summary>
