@@ -140,7 +140,7 @@ Public Class NightAuditStepsTests
         Assert.Equal(-50D + 190D, Ledger("GUEST", Day1, "ClosingBalance"))
         Dim dtCash As DataTable = NightAudit.GetOTCashOutTotal(Day1, 0)
         Assert.Equal(50D, CDec(dtCash.Select("Type = 'SYSTEM'")(0)("Cash")))
-        Dim dtTrans As DataTable = NightAudit.GetOTTransLog(Day1, True)
+        Dim dtTrans As DataTable = NightAudit.GetOTTransLog(Day1, False)
         Assert.Equal(1, dtTrans.Rows.Count)
         Assert.Equal("101", dtTrans.Rows(0)("Room"))
         Assert.Equal(Day1.AddDays(1), NightAudit.GetAuditDate())

@@ -735,19 +735,24 @@ Partial Public Class NightAudit
 #Region "Purges and letters"
     ''' <summary>
     ''' The card authorisations (CCAuth rows) whose card number the audit masks: those of the
-    ''' folios of stays that ended (checked out or canceled) before the accounting date.
+    ''' folios of stays that ended (checked out or canceled) the parameters' days to keep a card
+    ''' (SystemParam.DaysToPurgeCC) or more before the audit date.
     ''' </summary>
     Public Shared Function GetCCNumToPurge() As DataTable
         Return Query("SELECT a.* FROM CCAuth a WHERE a.CCNum IS NOT NULL AND a.ResSubFolioID IN (SELECT f.ResSubFolioID FROM ReservationSubFolio f JOIN Reservation r ON r.ResID = f.ResID " &
-                     "WHERE r.ResStatusID IN (@Out, @Cxl) AND CONVERT(date, r.DepartureDate) < CONVERT(date, @Day))", "CCAuth",
+                     "WHERE r.ResStatusID IN (@Out, @Cxl) AND DATEDIFF(day, r.DepartureDate, @Day) >= (SELECT TOP 1 DaysToPurgeCC FROM SystemParam))", "CCAuth",
                      Param("@Out", RES_CHECKED_OUT), Param("@Cxl", RES_CANCELED), Param("@Day", GetAuditDate()))
     End Function
 
-    ''' <summary>The guests (GuestHistoryID, DriverLicense) whose licence number the audit masks: those with no stay that has not ended before the accounting date.</summary>
+    ''' <summary>
+    ''' The guests (GuestHistoryID, DriverLicense) whose licence number the audit masks: those whose
+    ''' every stay ended the parameters' days to keep a licence (SystemParam.DaysToPurgeDL) or more
+    ''' before the audit date; 0 keeps every licence number.
+    ''' </summary>
     Public Shared Function GetDLNumToPurge() As DataTable
         Return Query("SELECT g.GuestHistoryID, g.DriverLicense FROM GuestHistory g WHERE g.DriverLicense IS NOT NULL AND g.DriverLicense <> '' " &
-                     "AND EXISTS (SELECT 1 FROM Reservation r WHERE r.GuestHistoryID = g.GuestHistoryID) " &
-                     "AND NOT EXISTS (SELECT 1 FROM Reservation r WHERE r.GuestHistoryID = g.GuestHistoryID AND (r.ResStatusID NOT IN (@Out, @Cxl) OR CONVERT(date, r.DepartureDate) >= CONVERT(date, @Day)))",
+                     "AND (SELECT TOP 1 DaysToPurgeDL FROM SystemParam) > 0 AND EXISTS (SELECT 1 FROM Reservation r WHERE r.GuestHistoryID = g.GuestHistoryID) " &
+                     "AND NOT EXISTS (SELECT 1 FROM Reservation r WHERE r.GuestHistoryID = g.GuestHistoryID AND (r.ResStatusID NOT IN (@Out, @Cxl) OR DATEDIFF(day, r.DepartureDate, @Day) < (SELECT TOP 1 DaysToPurgeDL FROM SystemParam)))",
                      "GuestHistory", Param("@Out", RES_CHECKED_OUT), Param("@Cxl", RES_CANCELED), Param("@Day", GetAuditDate()))
     End Function
 
@@ -873,14 +878,14 @@ Partial Public Class NightAudit
     End Function
 
     ''' <summary>
-    ''' The day's transactions, posted or voided that day (all of them, or with bCashOnly only the
-    ''' payments an operator cashes out), in the columns of the transaction grid (the grid
+    ''' The day's transactions, posted or voided that day (with bAllTrans all of them, as the operator
+    ''' transactions show them, else only the payments an operator cashes out), in the columns of the transaction grid (the grid
     ''' has no fixed column): the posting's ID, the operator and code IDs, code, room, folio, guest, amount, adjusted amount, void,
     ''' the date of the posting it adjusts or moves, the room it came from, description, account information
     ''' (reference), clerk, time, then the code's type, the guest and group folio IDs and their
     ''' statuses, the code's posting type and whether the folio's tax receipt was stamped (SAT).
     ''' </summary>
-    Public Shared Function GetOTTransLog(ByVal dAuditDate As Date, ByVal bCashOnly As Boolean) As DataTable
+    Public Shared Function GetOTTransLog(ByVal dAuditDate As Date, ByVal bAllTrans As Boolean) As DataTable
         Return Query("SELECT t.CashTransLogID, t.PostedByID, t.AcctCodeID, ISNULL(c.AcctCode, '') AS Code, ISNULL(ISNULL(rm.RoomNumber, gs.Description), '') AS Room, " &
                      "ISNULL(ISNULL(f.FolioNumber, gs.FolioNumber), '') AS Folio, " & GUEST_NAME_SQL & " AS GuestName, t.PostingAmount AS Amount, t.OverrideAmt AS Adjusted, t.Void AS VD, " &
                      "o.PostedDate AS OrigDate, ISNULL(xm.RoomNumber, '') AS FromRoom, t.Description, ISNULL(t.Reference, '') AS AccountInfo, ISNULL(e.EmpLogIn, '') AS Clerk, " &
@@ -892,7 +897,7 @@ Partial Public Class NightAudit
                      "LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID LEFT JOIN GroupSubFolio gs ON gs.GroupSubFolioID = t.GroupSubFolioID " &
                      "LEFT JOIN CashieringTransLog o ON o.CashTransLogID = t.OriginalTransLogID LEFT JOIN ReservationSubFolio xf ON xf.ResSubFolioID = t.TransferSubFolioID " &
                      "LEFT JOIN Reservation xr ON xr.ResID = xf.ResID LEFT JOIN Room xm ON xm.RoomID = xr.RoomID LEFT JOIN SecEmployee e ON e.EmployeeID = t.PostedByID " &
-                     "WHERE (" & OnDay("t.PostedDate") & " OR " & OnDay("t.VoidDate") & ")" & If(bCashOnly, " AND " & CASH_OUT_SQL, "") & " ORDER BY t.PostedDate, t.CashTransLogID",
+                     "WHERE (" & OnDay("t.PostedDate") & " OR " & OnDay("t.VoidDate") & ")" & If(bAllTrans, "", " AND " & CASH_OUT_SQL) & " ORDER BY t.PostedDate, t.CashTransLogID",
                      "TransLog", Param("@Day", dAuditDate.Date))
     End Function
 
