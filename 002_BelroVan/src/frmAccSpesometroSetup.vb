@@ -204,10 +204,10 @@ Public Class frmAccSpesometroSetup
     End Sub
 
     ''' <summary>
-    ''' Spesometro settings and the split-payment config are written only when focus leaves this
-    ''' form. UpdateObjects must run first so the model holds the current control values.
+    ''' Spesometro settings and the split-payment config are written when focus leaves this form
+    ''' or it closes (Mono raises no Leave for a screen inside the management window). UpdateObjects must run first so the model holds the current control values.
     ''' </summary>
-    Private Sub frmAccSpesometroSetup_Leave(sender As Object, e As EventArgs) Handles MyBase.Leave
+    Private Sub frmAccSpesometroSetup_Leave(sender As Object, e As EventArgs) Handles MyBase.Leave, MyBase.FormClosed
         UpdateObjects()
         _spesometroService.SaveSpesometro(_spesometroModel)
 
