@@ -45,9 +45,9 @@ Partial Public Class frmAccounting
 
         ' The screen to go back to depends on the active child's name. Reservation and night audit
         ' lists return to night audit, the adjust/void log returns to the account detail for
-        ' gCLID, and anything else returns to the last section. This reads ActiveMdiChild.Name, so
-        ' a child must be active when the button is clicked.
-        Select Case ActiveMdiChild.Name
+        ' gCLID, and anything else returns to the last section. A listing that closes itself to open
+        ' its selection calls this after it closed, when Mono has no active child left.
+        Select Case If(ActiveMdiChild Is Nothing, "", ActiveMdiChild.Name)
 
             Case "frmFroRes", "frmAccNig_PreAud", "frmAccNig_GueDue", "frmAccNig_NoShows", "frmAccNig_OpeTra", "frmFroSysIntMonCR2"
 
