@@ -433,8 +433,10 @@ Partial Public Class frmAccCL_Home
 
     Private Sub txtAccNum_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtAccNum.Validating
         ' Setting e.Cancel keeps focus in the field until the number is no longer reported as a
-        ' duplicate. An empty number is checked too.
-        If BUSCityLedger.IsDupCLAcct(Me.txtAccNum.Text, -1) Then
+        ' duplicate. An empty number is checked too. The field shows only while an account is added:
+        ' Mono validates every field when the screen closes, and a shown account's own number is no
+        ' duplicate.
+        If Me.txtAccNum.Visible AndAlso BUSCityLedger.IsDupCLAcct(Me.txtAccNum.Text, -1) Then
             MsgBox(m_sMsg_0x3b3c556f_Account_Number_is_already_used)
             e.Cancel = True
         End If
