@@ -177,9 +177,19 @@ namespace CrystalDecisions.CrystalReports.Engine
         }
     }
 
-    /// <summary>A report class compiled from a layout; here only a ReportDocument under another name.</summary>
+    /// <summary>
+    /// A report class compiled from a layout: a ReportDocument that also names its sections
+    /// (Section2 ... Section9, the ones the program's callers reach by name).
+    /// </summary>
     public class ReportClass : ReportDocument
     {
+        public Section Section2 { get { return ReportDefinition.Sections["Section2"]; } }
+        public Section Section3 { get { return ReportDefinition.Sections["Section3"]; } }
+        public Section Section4 { get { return ReportDefinition.Sections["Section4"]; } }
+        public Section Section6 { get { return ReportDefinition.Sections["Section6"]; } }
+        public Section Section7 { get { return ReportDefinition.Sections["Section7"]; } }
+        public Section Section8 { get { return ReportDefinition.Sections["Section8"]; } }
+        public Section Section9 { get { return ReportDefinition.Sections["Section9"]; } }
     }
 
     public class PrintOptions
