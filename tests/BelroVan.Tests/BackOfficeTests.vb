@@ -415,6 +415,250 @@ Public Class BackOfficeTests
 
         Assert.Equal({"1|300", "1|-25"}, SQLServer.ExecSQLReturnDT("SELECT CheckNumber, Amount FROM OwnerHistoryDetail ORDER BY OwnerHistoryDetailID", "Lines").Rows.Cast(Of DataRow)().
                      Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).ToArray())
+        ' The check run's log: one check, number 1.
+        Dim drLog As DataRow = Owner.OwnerTransLogDisplay("").Rows(0)
+        Assert.Equal("PRINT CHECKS|1|1", drLog("TransType") & "|" & drLog("StartCheck") & "|" & drLog("EndCheck"))
+    End Sub
+
+#End Region
+
+#Region "Accounting reports, histories and the night audit"
+
+    ''' <summary>
+    ''' Two accounts: ACME with a banquet of 300 (invoiced) and a lunch and a dinner moved to it at
+    ''' check-out (25 and 60), BETA with a cash payment of 100 taken on the payment screen.
+    ''' </summary>
+    Private Function AddAccountsWithPostings() As frmAccounting
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctPostingTypeID, PaymentMethodID, IsDebit, GuestLedger, Active) VALUES " &
+                          "(3, '300', 'Restaurant', 1, NULL, NULL, 1, 1, 1), (10, '900', 'Cash', 2, 12, 12, 0, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, Description) VALUES (1, 'CITY LEDGER')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        AddAccount(home, "BETA", "Beta LLC", "2 Oak St")
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        Cashiering.PostCLXfer(dDay, 1, 1, 7, 0, 0, 0, 3, "Banquet", 300D, False)
+        Cashiering.PostCLXfer(dDay, 1, 1, 8, 0, 0, 0, 3, "Lunch", 25D, False)
+        Cashiering.PostCLXfer(dDay, 1, 1, 8, 0, 0, 0, 3, "Dinner", 60D, False)
+        CityLedger.UpdateDetailWithInvoiceID(1, CityLedger.AddANewToCLInvoiceTbl())
+        Click(home, "tabPay_Click")
+        Dim pay As frmAccCLAcc_Pay = Screen(Of frmAccCLAcc_Pay)(home)
+        Pick(pay, "cboPayment", "900 - Cash")
+        Type(pay, "txtAmount", "100")
+        Click(pay, "pbPost_Click")
+        mMessages.Clear()
+        Return home
+    End Function
+
+    ''' <summary>
+    ''' The aging report opens with no account (totals 0); with the two accounts it ages each
+    ''' balance (ACME 385, BETA's payment -100, 285 in all), and the over credit list holds the
+    ''' account above its limit only.
+    ''' </summary>
+    <Fact>
+    Public Sub AgingAndOverCreditReportsShowEachAccountsBalance()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "mnuSubAcc_AgiRep_Click")
+        Dim totals As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(Screen(Of frmAccCLAcc_AgiRep)(home), "grdTotals")
+        Assert.Equal(Format(0D, "C"), CStr(totals(1, 5)))
+        home.Dispose()
+
+        home = AddAccountsWithPostings()
+        SQLServer.ExecSQL("UPDATE CityLedger SET CreditLimit = 200 WHERE CLAcct = 'ACME'")
+        Click(home, "mnuSubAcc_AgiRep_Click")
+        Dim aging As frmAccCLAcc_AgiRep = Screen(Of frmAccCLAcc_AgiRep)(home)
+        Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(aging, "grdAcc_AgiRep")
+        Assert.Equal({"ACME|385|385", "BETA|-100|-100"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 0) & "|" & CDec(grd(r, 3)).ToString("0") & "|" & CDec(grd(r, 7)).ToString("0")).ToArray())
+        Assert.Equal(Format(285D, "C"), CStr(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(aging, "grdTotals")(1, 5)))
+        Click(home, "mnuSubAcc_OveCre_Click")
+        grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_OveCre)(home), "grdAcc_OveCre")
+        Assert.Equal({"ACME|200|385"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 0) & "|" & CDec(grd(r, 5)).ToString("0") & "|" & CDec(grd(r, 6)).ToString("0")).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' An account opened on the account screen is left for its invoice history (its number is no
+    ''' duplicate of itself): invoice 1 of 300 with its banquet line; the printed statement holds
+    ''' the open invoice.
+    ''' </summary>
+    <Fact>
+    Public Sub AnOpenedAccountShowsItsInvoiceHistoryAndStatement()
+        Dim home As frmAccounting = AddAccountsWithPostings()
+        Click(home, "btnCitLed_B_Click")
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Pick(acct, "cboAccNum", "ACME")
+        acct.GetType().GetMethod("cboAccNum_SelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(acct, New Object() {acct, EventArgs.Empty})
+
+        Click(home, "tabInvLisHis_Click")
+        Dim his As frmAccCLAcc_InvLisHis = Screen(Of frmAccCLAcc_InvLisHis)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(his, "grdAccCLAcc_InvHis")
+        grd.Select(1, 1)
+        Click(his, "grdAccCLAcc_InvHis_Click")
+        Dim lines As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(his, "grdAccCLAcc_InvDetHis")
+        Click(home, "mnuSubAcc_PriSta_Click")
+        Dim sta As frmAccCLAcc_PriSta = Screen(Of frmAccCLAcc_PriSta)(home)
+        Pick(sta, "cboAccount", "ACME")
+        Click(sta, "btnPrint_Click")
+
+        Assert.Empty(mMessages.Where(Function(s) s <> "Print"))
+        Assert.True(acct.IsDisposed)
+        Assert.Equal({"1|300|300"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 2) & "|" & CDec(grd(r, 3)).ToString("0") & "|" & CDec(grd(r, 7)).ToString("0")).ToArray())
+        Assert.Equal({"Banquet|300"}, Enumerable.Range(1, lines.Rows.Count - 1).Select(Function(r) lines(r, 4) & "|" & CDec(lines(r, 5)).ToString("0")).ToArray())
+        Dim sPrinted As String = File.ReadAllText(Directory.GetFiles(Path.Combine(Path.GetTempPath(), "printer"), "*-CLStatement.txt", SearchOption.AllDirectories).OrderBy(Function(f) File.GetLastWriteTime(f)).Last())
+        Assert.Contains("Data CLStatement (1 rows):", sPrinted)
+        Assert.Contains(vbTab & "300" & vbTab & "0" & vbTab & "ADMIN" & vbTab & "300" & vbTab & "ACME" & vbTab & "Acme Corp", sPrinted)
+    End Sub
+
+    ''' <summary>Two agents with a commission line each; Go Travel's is paid with check 1.</summary>
+    Private Function AddAgentsWithCommissions() As frmAccounting
+        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Addr1, City, CommissionPercent, TravelAgentTypeID) VALUES (1, '11111111', 'Go Travel', '5 Elm', 'Austin', 10, 4), (2, '22222222', 'Sun Tours', '7 Oak', 'Dallas', 8, 1)")
+        Dim sDay As String = VM_Date.ToSql(Utility.AccountingTimeStamp().Date)
+        SQLServer.ExecSQL("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, ArrivalDate, DepartureDate, RoomNumber, GuestName, RoomRevenue, CommPercentage, Commission, CheckNumber, CheckDate) VALUES " &
+                          "(1, 1, '1', '" & sDay & "', '" & sDay & "', '101', 'Smith, John', 400, 10, 40, 1, '" & sDay & "'), (2, 2, '2', '" & sDay & "', '" & sDay & "', '102', 'Jones, Mary', 500, 8, 40, NULL, NULL)")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Return home
+    End Function
+
+    ''' <summary>
+    ''' The agent listing shows each agent under its captions (IATA, agency, type); the agent picked
+    ''' there opens on the agent screen, and its history lists the commission paid with check 1.
+    ''' </summary>
+    <Fact>
+    Public Sub AgentPickedInTheListingOpensWithItsHistory()
+        Dim home As frmAccounting = AddAgentsWithCommissions()
+        Click(home, "mnuTA_Listing_Click")
+        Dim lis As frmAccTra_TAListing = Screen(Of frmAccTra_TAListing)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(lis, "grdTravelAgent")
+        Assert.Equal({"11111111|Go Travel|REGULAR", "22222222|Sun Tours|IN-HOUSE"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 3) & "|" & grd(r, 4) & "|" & grd(r, 6)).ToArray())
+        grd.Select(1, 4)
+        Click(lis, "grdTravelAgent_DoubleClick")
+
+        Assert.Equal("Go Travel", Find(Of Control)(Screen(Of frmAccTra_Home)(home), "txtAGencyName").Text)
+        Click(home, "tabHis_TraAge_Click")
+        Dim his As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(Screen(Of frmAccTra_History)(home), "grdHistory")
+        Assert.Equal({"1|Smith, John|40"}, Enumerable.Range(1, his.Rows.Count - 1).Select(Function(r) his(r, 0) & "|" & his(r, 6) & "|" & CDec(his(r, 8)).ToString("0")).ToArray())
+    End Sub
+
+    ''' <summary>A check ticked on the reconcile screen is kept as reconciled and leaves the unreconciled list.</summary>
+    <Fact>
+    Public Sub ReconciledCheckIsKeptAndLeavesTheUnreconciledChecks()
+        Dim home As frmAccounting = AddAgentsWithCommissions()
+        Click(home, "mnuTA_Reconcile_Click")
+        Dim frm As frmTACheckReconcile = Screen(Of frmTACheckReconcile)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTravelAgent")
+        Assert.Equal({"1|Go Travel|40"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 4) & "|" & grd(r, 6) & "|" & CDec(grd(r, 11)).ToString("0")).ToArray())
+        grd.Select(1, 2)
+        frm.GetType().GetMethod("grdTravelAgent_ValidateEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.ValidateEditEventArgs(1, 2, C1.Win.C1FlexGrid.CheckEnum.None)})
+        grd(1, 2) = True
+        mAnswers.Enqueue("Yes")
+        Click(frm, "btnRefresh_Click")
+
+        Assert.Equal({"Update the reconcile status for checks?"}, mMessages)
+        Assert.Equal(1, grd.Rows.Count)
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT Reconciled, ModifiedByID FROM TACurrentDetail WHERE CheckNumber = 1", "Check")
+        Assert.Equal("True|1", dt.Rows(0)(0) & "|" & dt.Rows(0)(1))
+    End Sub
+
+    ''' <summary>
+    ''' The operator cash-out screen lists the day's cash payments (the folio's 50 and the city
+    ''' ledger's 100) and their system total; the operator transactions screen lists every posting.
+    ''' </summary>
+    <Fact>
+    Public Sub OperatorCashOutListsThePaymentsAndTransactionsEveryPosting()
+        Dim home As frmAccounting = AddAccountsWithPostings()
+        SQLServer.ExecSQL("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID) VALUES (10, 'Cash', -50, '" & VM_Date.ToSql(Utility.AccountingTimeStamp()) & "', 1, 11)")
+        Click(home, "btnNigAud_B_Click")
+        Click(Screen(Of frmAccNig_Home)(home), "btnOpeCsh_Click")
+        Dim frm As frmAccNig_OpeTra = Screen(Of frmAccNig_OpeTra)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTransDetail")
+        Dim cash As String() = Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) CStr(grd(r, 3)) & "|" & CDec(grd(r, 7)).ToString("0")).ToArray()
+        Dim total As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdCashOutTotal")
+        Dim sSystem As String = total(1, 2) & "|" & CDec(total(1, 3)).ToString("0")
+
+        Click(home, "btnNigAud_B_Click")
+        Click(Screen(Of frmAccNig_Home)(home), "btnOpeTra_Click")
+        grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(Screen(Of frmAccNig_OpeTra)(home), "grdTransDetail")
+
+        Assert.Equal({"900|-100", "900|-50"}, cash.OrderBy(Function(s) s).ToArray())
+        Assert.Equal("SYSTEM|150", sSystem)
+        Assert.Equal(8, grd.Rows.Count - 1)
+    End Sub
+
+    ''' <summary>
+    ''' Two stays in house (one exempt from the room tax of 10 %), a guaranteed arrival that did not
+    ''' come and a cash payment. The one-button audit is refused while the no-show is open; once
+    ''' it is canceled and the audit's screens were seen, it posts each room its rate and tax once,
+    ''' and the accounting date is the next day. The day's reports show the figures.
+    ''' </summary>
+    <Fact>
+    Public Sub OneButtonAuditWaitsForTheNoShowThenClosesTheDay()
+        Dim dDay As Date = Utility.AccountingTimeStamp().Date
+        Dim q As Func(Of Integer, String) = Function(n) "'" & VM_Date.ToSql(dDay.AddDays(n)) & "'"
+        For Each sSQL As String In {
+            "INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, PaymentMethodID, Active) VALUES (1, 'RM', 'Room', 1, NULL, NULL, 1), (2, 'TX', 'Room tax', 1, 1, NULL, 1), (3, 'CA', 'Cash', 2, NULL, 12, 1)",
+            "INSERT INTO PostFlags (RoomAcctCodeID) VALUES (1)",
+            "INSERT INTO RevTax (RevAcctCodeID, AcctCodeID, TaxPercent) VALUES (1, 2, 10)",
+            "INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, Active, IncludeInOcc) VALUES (1, 'KING', 'King', 1, 1)",
+            "INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1), (3, '103', 1)",
+            "INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Rossi', 'Anna'), (2, 'Berg', 'Ola'), (3, 'Kim', 'Lee')",
+            "INSERT INTO Reservation (ResID, GuestHistoryID, RoomID, RoomTypeID, ArrivalDate, DepartureDate, ResStatusID, Adults, TaxStatus) VALUES " &
+            "(1, 1, 1, 1, " & q(-1) & ", " & q(2) & ", 1, 2, 0), (2, 2, 2, 1, " & q(0) & ", " & q(1) & ", 1, 1, 1), (3, 3, 3, 1, " & q(0) & ", " & q(1) & ", 3, 1, 0)",
+            "INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber, ResStatusID) VALUES (11, 1, 'A', 1), (12, 2, 'A', 1), (13, 3, 'A', 3)",
+            "INSERT INTO ResRateTier (ResID, TierDate, RoomRate, OverrideRate) VALUES (1, " & q(0) & ", 120, 100), (2, " & q(0) & ", 90, 80), (3, " & q(0) & ", 70, NULL)",
+            "INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID) VALUES (3, 'Cash', -50, " & q(0) & ", 1, 11)"}
+            SQLServer.ExecSQL(sSQL)
+        Next
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnNigAud_B_Click")
+        Click(Screen(Of frmAccNig_Home)(home), "btnOneBut_Click")
+        Assert.Contains("1 No Shows are unresolved.", mMessages.Single())
+        ' The front office cancels the reservation that did not come.
+        SQLServer.ExecSQL("UPDATE Reservation SET ResStatusID = 5 WHERE ResID = 3")
+        For Each sScreen As String In {"btnPreAud_Click", "btnGueDue_Click", "btnNoShow_Click", "btnOpeCsh_Click", "btnOpeTra_Click"}
+            Click(home, "btnNigAud_B_Click")
+            Click(Screen(Of frmAccNig_Home)(home), sScreen)
+        Next
+        mMessages.Clear()
+        Click(home, "btnNigAud_B_Click")
+        Click(Screen(Of frmAccNig_Home)(home), "btnOneBut_Click")
+        mDialogs("frmVM_Msg") = Sub(f)
+                                    mMessages.Add(String.Join(" ", AllControls(f).Where(Function(c) c.Text <> "").Select(Function(c) c.Text)))
+                                    Click(f, "pbOK_Click")
+                                End Sub
+        Click(Screen(Of frmAccNig_OneBut)(home), "btnProcess_Click")
+
+        Assert.Equal({"Successfully Completed the One Button Audit!"}, mMessages)
+        Assert.Equal({"11|1|100", "11|2|10", "12|1|80"}, SQLServer.ExecSQLReturnDT("SELECT ResSubFolioID, AcctCodeID, PostingAmount FROM CashieringTransLog WHERE AcctCodeID <> 3 ORDER BY CashTransLogID", "Posted").Rows.Cast(Of DataRow)().
+                     Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0")).ToArray())
+        Assert.Equal(dDay.AddDays(1), Utility.AccountingTimeStamp().Date)
+        Click(home, "btnNigAud_B_Click")
+        GetType(frmAccounting).GetMethod("ScrSettings", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(home, New Object() {[Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+Accounting"), "naNADRRoomTax")})
+        Dim viewer = Find(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(Screen(Of frmAccNARep)(home), "m_CrystalViewer")
+        Dim sFile As String = Path.Combine(mFolder, "report.txt")
+        CType(viewer.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, sFile)
+        Assert.Contains("usp_VM_DailyReportRmTaxListing (2 rows)", File.ReadAllText(sFile))
+    End Sub
+
+    ''' <summary>
+    ''' The audit masks the card numbers of stays that ended the parameters' days to keep a card
+    ''' ago or more, and licence numbers only when a number of days is set (0 keeps them).
+    ''' </summary>
+    <Fact>
+    Public Sub AuditMasksCardAndLicenceNumbersAfterTheParametersDays()
+        Dim dAudit As Date = NightAudit.GetAuditDate()
+        Dim q As Func(Of Integer, String) = Function(n) "'" & VM_Date.ToSql(dAudit.AddDays(-n)) & "'"
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, DriverLicense) VALUES (1, 'Old', 'D1234567'), (2, 'Recent', 'D7654321')")
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, ArrivalDate, DepartureDate, ResStatusID) VALUES (1, 1, " & q(102) & ", " & q(100) & ", 2), (2, 2, " & q(12) & ", " & q(10) & ", 2)")
+        SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber) VALUES (11, 1, 'A'), (12, 2, 'A')")
+        SQLServer.ExecSQL("INSERT INTO CCAuth (CCAuthID, ResSubFolioID, CCNum) VALUES (1, 11, '4111111111111111'), (2, 12, '4222222222222222')")
+        SQLServer.ExecSQL("UPDATE SystemParam SET DaysToPurgeCC = 90, DaysToPurgeDL = 0")
+        Dim sCards As String = String.Join(",", NightAudit.GetCCNumToPurge().Rows.Cast(Of DataRow)().Select(Function(r) r("CCAuthID")))
+        Dim iLicences As Integer = NightAudit.GetDLNumToPurge().Rows.Count
+        SQLServer.ExecSQL("UPDATE SystemParam SET DaysToPurgeCC = 5, DaysToPurgeDL = 30")
+
+        Assert.Equal("1", sCards)
+        Assert.Equal(0, iLicences)
+        Assert.Equal(2, NightAudit.GetCCNumToPurge().Rows.Count)
+        Assert.Equal({"Old"}, NightAudit.GetDLNumToPurge().Rows.Cast(Of DataRow)().Select(Function(r) CStr(Value("SELECT LastName FROM GuestHistory WHERE GuestHistoryID = " & r("GuestHistoryID")))).ToArray())
     End Sub
 
 #End Region
