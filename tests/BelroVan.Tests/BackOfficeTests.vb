@@ -235,6 +235,9 @@ Public Class BackOfficeTests
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT I.CLID, COUNT(*) AS Lines, SUM(D.InvoiceAmt) AS Amount FROM CLInvoice I JOIN CLInvoiceDetail D ON D.CLInvoiceID = I.CLInvoiceID GROUP BY I.CLInvoiceID, I.CLID ORDER BY I.CLID", "Invoices")
         Assert.Equal({"1|2|85", "2|1|150"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(2)).ToString("0")).ToArray())
         Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM CLTransactionLog WHERE EventTypeID = 4")))
+        ' The log screen's line of the run: from ACME's invoice to BETA's.
+        Dim drLog As DataRow = CityLedger.dsTransLog().Tables(0).Rows(0)
+        Assert.Equal("PRINT INVOICES|ACME|BETA", drLog("Event") & "|" & drLog("StartCLAcct") & "|" & drLog("EndCLAcct"))
     End Sub
 
     ''' <summary>Applies the selected payment to the invoice of a row by ticking its Apply cell.</summary>

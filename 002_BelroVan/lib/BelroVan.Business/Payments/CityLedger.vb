@@ -173,7 +173,8 @@ Public Class CityLedger
     ''' </summary>
     Public Shared Function dsTransLog() As DataSet
         Return DS(QueryDT("SELECT L.PostingDate AS [Date], L.PostingDate AS [Time], CASE L.EventTypeID WHEN 4 THEN 'PRINT INVOICES' WHEN 5 THEN 'MEMBER BILLING' ELSE '' END AS Event, " &
-                          "CAST(NULL AS nvarchar(20)) AS StartCLAcct, CAST(NULL AS nvarchar(20)) AS EndCLAcct, L.StartInvoiceID, L.EndInvoiceID, CAST(NULL AS datetime) AS CutOffDate, " &
+                          "(SELECT A.CLAcct FROM CLInvoice I JOIN CityLedger A ON A.CLID = I.CLID WHERE I.CLInvoiceID = L.StartInvoiceID) AS StartCLAcct, " &
+                          "(SELECT A.CLAcct FROM CLInvoice I JOIN CityLedger A ON A.CLID = I.CLID WHERE I.CLInvoiceID = L.EndInvoiceID) AS EndCLAcct, L.StartInvoiceID, L.EndInvoiceID, CAST(NULL AS datetime) AS CutOffDate, " &
                           "C.AcctCode, L.MemberAmount, M.MemberCode, E.EmpLogIn AS Clerk, L.CLTransactionLogID FROM CLTransactionLog L " &
                           "LEFT JOIN AccountingCode C ON C.AcctCodeID = L.AcctCodeID LEFT JOIN CLMemberCode M ON M.MemberCodeID = L.MemberCodeID " &
                           "LEFT JOIN SecEmployee E ON E.EmployeeID = L.PostedByID ORDER BY L.PostingDate DESC, L.CLTransactionLogID DESC", "TransLog"))
