@@ -284,7 +284,7 @@ Partial Public Class frmSetTWOverrideRate
             m_dtPrimary = TWRateChange("")
             ' Row states are committed here whether or not the save worked, so the same grid edits
             ' are not applied again on the next call.
-            m_PC.AcceptChanges()
+            m_PC?.AcceptChanges()
             m_dtRT.AcceptChanges()
             bChangesMade = False
         End Try
