@@ -959,6 +959,43 @@ Public Class MgmtScreensTests
         Assert.Equal("PROMO|Stay three nights, pay two.", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Form, Text FROM FormText WHERE Description = 'Spring offer'").Rows(0).ItemArray))
         Assert.Contains("Spring offer", Find(Of ComboBox)(frm, "cboPromo").Items.Cast(Of Object)().Select(Function(o) Find(Of ComboBox)(frm, "cboPromo").GetItemText(o)))
     End Sub
+
+    ''' <summary>
+    ''' Forms: the registration card's text, typed in its dialog from the forms set-up, is kept for the
+    ''' card (the shipped row had no text, and the dialog failed to open on it).
+    ''' </summary>
+    <Fact>
+    Public Sub RegistrationCardTextIsTypedAndKept()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProFor = OpenScreen(Of frmSetProFor)(frmModule, "Management.PropertyForms")
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbRegCards_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtMessage").Text = "Check-out is at 11 am. "
+                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.Equal({"frmAdmRegCardText"}, seen)
+        Assert.Equal("Check-out is at 11 am.", Scalar("SELECT Text FROM FormText WHERE Form = 'Registration Card' AND LanguageID = 1"))
+    End Sub
+
+    ''' <summary>
+    ''' The override rates screen, left for the minimum night stay before any room type exists (no
+    ''' discount list loaded), closes and the next screen opens.
+    ''' </summary>
+    <Fact>
+    Public Sub OverrideRatesCloseBeforeAnyRoomTypeExists()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        Dim errors As New List(Of Exception)
+        Dim handler As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, handler
+        Try
+            Assert.Empty(Answering(Sub() OpenScreen(Of frmSetRatMin)(frmModule, "Management.RateMinNightStay")))
+        Finally
+            RemoveHandler Application.ThreadException, handler
+        End Try
+        Assert.Empty(errors)
+        Assert.True(frm.IsDisposed)
+    End Sub
 #End Region
 
 #Region "Rules"

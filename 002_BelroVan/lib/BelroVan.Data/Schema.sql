@@ -4744,9 +4744,9 @@ ALTER TABLE DiscountCode ADD COLUMN Priority int NULL;
 ALTER TABLE DiscountCode ADD COLUMN BW bit NOT NULL DEFAULT 0;
 ALTER TABLE SystemParam ADD COLUMN [LeastUsedRoom#Days] bit NOT NULL DEFAULT 0;
 -- The printed forms' own rows, which the forms set-up reads first: the header format (1 pre-printed paper) and the
--- copies of the registration card and the folio.
-INSERT INTO FormText (Form, Description, LanguageID, ReportFormatID, DefNumCopies) VALUES
-    ('Registration Card', 'Registration Card', 1, 1, 1), ('Cashiering Folio', 'Cashiering Folio', 1, 1, 1);
+-- copies of the registration card and the folio, and their text (empty until it is typed in their text dialog).
+INSERT INTO FormText (Form, Description, LanguageID, ReportFormatID, DefNumCopies, Text) VALUES
+    ('Registration Card', 'Registration Card', 1, 1, 1, ''), ('Cashiering Folio', 'Cashiering Folio', 1, 1, 1, '');
 -- The accounting periods: the set-up screen keeps thirteen (the month of the start and the twelve after it).
 INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
     (2, date('now', 'localtime', 'start of month', '+1 month'), date('now', 'localtime', 'start of month', '+2 months', '-1 day')),
