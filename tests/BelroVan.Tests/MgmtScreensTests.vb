@@ -996,6 +996,56 @@ Public Class MgmtScreensTests
         Assert.Empty(errors)
         Assert.True(frm.IsDisposed)
     End Sub
+
+    ''' <summary>
+    ''' Yield management: tiering switched on (confirmed), the occupancy tiers and a row of 7 days in advance
+    ''' typed are kept on leaving; opened again, the tier shows and the rate levels of the first occupancy
+    ''' column, picked in their dialog, are refused while one is unset and kept once each is open or closed,
+    ''' and the column shows Complete when the screen is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub YieldTiersAndTheirRateLevelsAreKept()
+        SQLServer.ExecSQL("INSERT INTO RateLevel (RateLevelID, RateLevel, Description) VALUES (1, 'RACK', 'Rack'), (2, 'CORP', 'Corporate')")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetRatYie = OpenScreen(Of frmSetRatYie)(frmModule, "Management.RateYieldMgmt")
+        Assert.Single(Answering(Sub() Find(Of CheckBox)(frm, "cbYieldMgt").Checked = True, Nothing, "Yes"))
+        Dim grdOcc = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTierOcc")
+        For iCol As Integer = 2 To 10
+            grdOcc(1, iCol) = 10 * (iCol - 1)
+        Next
+        Run(frm, "grdTierOcc_AfterEdit", grdOcc, New C1.Win.C1FlexGrid.RowColEventArgs(1, 2))
+        Dim grdDays = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTierDays")
+        grdDays(1, 2) = 7
+        grdDays(1, 3) = 1
+        Run(frm, "grdTierDays_AfterEdit", grdDays, New C1.Win.C1FlexGrid.RowColEventArgs(1, 2))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("10|90", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT TierOccPercent1, TierOccPercent9 FROM YieldMgtTier").Rows(0).ItemArray.Select(Function(o) CDec(o).ToString("0"))))
+
+        For Each bPick As Boolean In {True, False}
+            frm = OpenScreen(Of frmSetRatYie)(frmModule, "Management.RateYieldMgmt")
+            Dim grdLevels = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRateLevelOpenClose")
+            Assert.Equal(7, CInt(grdLevels(1, 2)))
+            If Not bPick Then
+                Assert.Equal("Complete", CStr(grdLevels(1, 3)))
+                Exit For
+            End If
+            ' A click on the first occupancy column of the 7 days row opens the rate levels dialog.
+            Dim oCell As Drawing.Point = Enumerable.Range(0, grdLevels.Height).SelectMany(Function(y) Enumerable.Range(0, grdLevels.Width).Select(Function(x) New Drawing.Point(x, y))).
+                First(Function(p) grdLevels.HitTest(p.X, p.Y).Row = 1 AndAlso grdLevels.HitTest(p.X, p.Y).Column = 3)
+            Dim inDialog As New List(Of String)
+            Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdRateLevelOpenClose_MouseClick", grdLevels, New MouseEventArgs(MouseButtons.Left, 1, oCell.X, oCell.Y, 0)),
+                                                   Sub(f)
+                                                       Find(Of RadioButton)(f, "rbOpen1").Checked = True
+                                                       inDialog.AddRange(Answering(Sub() Run(f, "pbSave_Click", f, EventArgs.Empty)))
+                                                       Find(Of RadioButton)(f, "rbClose2").Checked = True
+                                                       inDialog.AddRange(Answering(Sub() Run(f, "pbSave_Click", f, EventArgs.Empty)))
+                                                   End Sub)
+            Assert.Equal({"frmRevSelectRateLevels"}, seen)
+            Assert.Equal({"Every Rate Level must be configured before saving!"}, inDialog)
+            Assert.Equal("1:True:False,2:False:True", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RateLevelID, IsOpen, IsClose FROM YieldRateLevelOpenClose WHERE ColumnIndex = 1 ORDER BY RateLevelID").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray))))
+            Assert.Empty(Answering(Sub() frm.Close()))
+        Next
+    End Sub
 #End Region
 
 #Region "Rules"

@@ -17,15 +17,23 @@ Partial Public NotInheritable Class TwoWay
         Return SQLServer.ExecSQLReturnDT("SELECT * FROM YieldAvdDays" & If(Trim(sWhere & "") = "", "", " WHERE " & sWhere), "YieldAvdDays")
     End Function
 
-    ''' <summary>The tier row of the season (0 or less: none) and room type (-1: none).</summary>
+    ''' <summary>The tier row of the season (0 or less: none) and room type (-1: none, as the screen reads a room type stored as NULL).</summary>
     Public Shared Function YieldMgtOcc(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer) As DataTable
-        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT * FROM YieldMgtTier WHERE ISNULL(SeasonID, 0) = @S AND ISNULL(RoomTypeID, -1) = @RT ORDER BY YieldMgtTierID",
+        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT YieldMgtTierID, SeasonID, ISNULL(RoomTypeID, -1) AS RoomTypeID, TierOccPercent1, TierOccPercent2, TierOccPercent3, TierOccPercent4, TierOccPercent5, TierOccPercent6, TierOccPercent7, TierOccPercent8, TierOccPercent9 FROM YieldMgtTier WHERE ISNULL(SeasonID, 0) = @S AND ISNULL(RoomTypeID, -1) = @RT ORDER BY YieldMgtTierID",
                                                                   {P("@S", If(iSeasonID <= 0, 0, iSeasonID)), P("@RT", iRoomTypeID)}, "YieldMgtTier")
     End Function
 
-    ''' <summary>The days-in-advance rows of the tier, fewest days first.</summary>
+    ''' <summary>
+    ''' The days-in-advance rows of the tier, fewest days first, each with IsComplete1 to IsComplete9: whether every
+    ''' rate level is set to open or to close for that occupancy column (RevMan.IsComplete, which the screen shows).
+    ''' </summary>
     Public Shared Function YieldMgtDay(ByVal iYieldMgtTierID As Integer) As DataTable
-        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT * FROM YieldAvdDays WHERE YieldMgtTierID = @T ORDER BY NumDaysAdv, YieldAvdDaysID",
+        Dim sComplete As String = ""
+        For i As Integer = 1 To 9
+            sComplete &= ", CASE WHEN EXISTS (SELECT 1 FROM RateLevel) AND NOT EXISTS (SELECT 1 FROM RateLevel rl WHERE NOT EXISTS (SELECT 1 FROM YieldRateLevelOpenClose oc " &
+                         "WHERE oc.YieldAvdDaysID = d.YieldAvdDaysID AND oc.ColumnIndex = " & i & " AND oc.RateLevelID = rl.RateLevelID AND (oc.IsOpen = 1 OR oc.IsClose = 1))) THEN 1 ELSE 0 END AS IsComplete" & i
+        Next
+        Return BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT d.*" & sComplete & " FROM YieldAvdDays d WHERE d.YieldMgtTierID = @T ORDER BY d.NumDaysAdv, d.YieldAvdDaysID",
                                                                   {P("@T", iYieldMgtTierID)}, "YieldAvdDays")
     End Function
 

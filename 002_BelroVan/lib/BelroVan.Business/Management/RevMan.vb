@@ -147,7 +147,7 @@ Public NotInheritable Class RevMan
     End Function
 
     Public Shared Function GetCTAConfig() As DataTable
-        Return SelectAll("RevMgmtCTAConfig", "CTAConfigID")
+        Return SelectAll("RevMgmtCTAConfig", "YieldCTAConfigID")
     End Function
 
     Public Shared Sub SaveCTAConfig(ByVal dt As DataTable)
