@@ -1046,6 +1046,39 @@ Public Class MgmtScreensTests
             Assert.Empty(Answering(Sub() frm.Close()))
         Next
     End Sub
+
+    ''' <summary>
+    ''' Override rates: a day typed with its description, then the double room's rate: 0 is refused (the rate
+    ''' typed before comes back), 180 kept as the user's override of that day on leaving; opened again, the day
+    ''' is listed and the room type shows USER and 180.
+    ''' </summary>
+    <Fact>
+    Public Sub OverrideRateOfADayIsCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        Dim dDay As Date = Date.Today.AddDays(3)
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        Dim grdDay = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDay")
+        grdDay(1, 0) = dDay
+        grdDay(1, 1) = "Festival"
+        Run(frm, "grdDay_AfterEdit", grdDay, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
+        Dim grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        grdRT.Select(1, 8)
+        For Each decRate As Decimal In {0D, 180D}
+            grdRT(1, 8) = decRate
+            Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdRoomTypeConfig_AfterEdit", grdRT, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8)), Nothing, "Cancel")
+            Assert.Equal(If(decRate = 0D, {"Invalid Peak Override Rate!"}, New String() {}), seen)
+        Next
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("Festival|180|180|True", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Description, RatePerOne_WD, RatePerOne_WE, UserOverride FROM TWRateChange WHERE RoomTypeID = 1 AND DiscountCodeID IS NULL").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o)))))
+
+        frm = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        grdDay = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDay")
+        Assert.Equal(dDay & "|Festival", CStr(grdDay(1, 0)) & "|" & CStr(grdDay(1, 1)))
+        Run(frm, "grdDay_AfterRowColChange", grdDay, New C1.Win.C1FlexGrid.RangeEventArgs(New C1.Win.C1FlexGrid.CellRange(), grdDay.GetCellRange(1, 0)))
+        grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        Assert.Equal("DBL|USER|180", CStr(grdRT(1, 2)) & "|" & CStr(grdRT(1, 4)) & "|" & CDec(grdRT(1, 8)).ToString("0"))
+    End Sub
 #End Region
 
 #Region "Rules"

@@ -812,14 +812,19 @@ Public NotInheritable Class TwoWay
     ''' <summary>
     ''' Each hotel room type with its rack rate change of the night (TWRateChange without a discount
     ''' code): TW_RateChangeID (-1 when none), Status (USER for a user override, SYSTEM, N/A when
-    ''' none), TierLevelID (N/A when none) and the rates for one to six persons (the change's, else
-    ''' the night's rack rates).
+    ''' none), TierLevelID (N/A when none), its discount, the rates for one to six persons (the change's,
+    ''' else the night's rack rates) and Modified (False), which the override screen sets on an edit.
     ''' </summary>
     Public Shared Function RateOverrideRoomTypeList(ByVal dDate As Date) As DataTable
+        ' The screen keeps a room type's override as its weekday (and same weekend) rates.
+        Dim sRates As String = ""
+        For Each sN As String In {"One", "Two", "Three", "Four", "Five", "Six"}
+            sRates &= ", ISNULL(c.RatePer" & sN & "_WD, c.RatePer" & sN & ") AS RatePer" & sN
+        Next
         Dim dt As DataTable = WithAvailDate(BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
             "SELECT rtc.RoomTypeID, rtc.RoomType, ISNULL(rtc.Description, '') AS Description, ISNULL(c.TW_RateChangeID, -1) AS TW_RateChangeID, " &
             "CASE WHEN c.TW_RateChangeID IS NULL THEN 'N/A' WHEN c.UserOverride = 1 THEN 'USER' ELSE 'SYSTEM' END AS Status, " &
-            "ISNULL(CAST(c.TierLevelID AS nvarchar(50)), 'N/A') AS TierLevelID, c.RatePerOne, c.RatePerTwo, c.RatePerThree, c.RatePerFour, c.RatePerFive, c.RatePerSix " &
+            "ISNULL(CAST(c.TierLevelID AS nvarchar(50)), 'N/A') AS TierLevelID, c.DiscountPercentage, c.DiscountAmount" & sRates & " " &
             "FROM RoomTypeConfig rtc LEFT JOIN TWRateChange c ON c.RoomTypeID = rtc.RoomTypeID AND CONVERT(date, c.AvailDate) = CONVERT(date, @D) AND ISNULL(c.DiscountCodeID, -1) = -1 " &
             "ORDER BY rtc.RoomType", {New SqlClient.SqlParameter("@D", dDate.Date)}, "TWRateChange"), dDate)
         Dim aWords() As String = {"One", "Two", "Three", "Four", "Five", "Six"}
@@ -828,24 +833,33 @@ Public NotInheritable Class TwoWay
                 If IsDBNull(dr("RatePer" & aWords(p - 1))) Then dr("RatePer" & aWords(p - 1)) = CRSSetup.RackRate(dDate, CInt(dr("RoomTypeID")), p)
             Next
         Next
+        dt.Columns.Add(New DataColumn("Modified", GetType(Boolean)) With {.DefaultValue = False})
         dt.AcceptChanges()
         Return dt
     End Function
 
     ''' <summary>
     ''' Each active discount code with its rate change of the night for the room type (TWRateChange):
-    ''' TW_RateChangeID (-1 when none), the discount and the weekday rates for one to six persons
-    ''' (null where it sets none).
+    ''' TW_RateChangeID (-1 when none), the discount and the weekday and weekend rates for one to six
+    ''' persons (null where it sets none), and what the override screen edits: Active (a change is kept)
+    ''' and Modified (False).
     ''' </summary>
     Public Shared Function TWPlanCodeSelect(ByVal dDate As Date, ByVal iRoomTypeID As Integer) As DataTable
         Dim sRates As String = ""
         For Each sN As String In {"One", "Two", "Three", "Four", "Five", "Six"}
-            sRates &= ", c.RatePer" & sN & "_WD"
+            sRates &= ", c.RatePer" & sN & "_WD, c.RatePer" & sN & "_WE"
         Next
-        Return WithAvailDate(BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
+        Dim dt As DataTable = WithAvailDate(BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
             "SELECT ISNULL(c.TW_RateChangeID, -1) AS TW_RateChangeID, dc.DiscountCodeID, dc.DiscountCode, @RT AS RoomTypeID, c.DiscountPercentage, c.DiscountAmount" & sRates & " " &
             "FROM DiscountCode dc LEFT JOIN TWRateChange c ON c.DiscountCodeID = dc.DiscountCodeID AND c.RoomTypeID = @RT AND CONVERT(date, c.AvailDate) = CONVERT(date, @D) " &
             "WHERE dc.Active = 1 ORDER BY dc.DiscountCode", {New SqlClient.SqlParameter("@D", dDate.Date), New SqlClient.SqlParameter("@RT", iRoomTypeID)}, "TWRateChange"), dDate)
+        dt.Columns.Add(New DataColumn("Active", GetType(Boolean)) With {.DefaultValue = False})
+        dt.Columns.Add(New DataColumn("Modified", GetType(Boolean)) With {.DefaultValue = False})
+        For Each dr As DataRow In dt.Rows
+            dr("Active") = CInt(dr("TW_RateChangeID")) <> -1
+        Next
+        dt.AcceptChanges()
+        Return dt
     End Function
 
     ''' <summary>The weekdays, Sunday to Saturday, as seven characters: 1 for a week night, 0 for a weekend night (Utility.IsWeekEnd).</summary>
