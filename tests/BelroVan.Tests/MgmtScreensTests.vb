@@ -959,6 +959,126 @@ Public Class MgmtScreensTests
         Assert.Equal("PROMO|Stay three nights, pay two.", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Form, Text FROM FormText WHERE Description = 'Spring offer'").Rows(0).ItemArray))
         Assert.Contains("Spring offer", Find(Of ComboBox)(frm, "cboPromo").Items.Cast(Of Object)().Select(Function(o) Find(Of ComboBox)(frm, "cboPromo").GetItemText(o)))
     End Sub
+
+    ''' <summary>
+    ''' Forms: the registration card's text, typed in its dialog from the forms set-up, is kept for the
+    ''' card (the shipped row had no text, and the dialog failed to open on it).
+    ''' </summary>
+    <Fact>
+    Public Sub RegistrationCardTextIsTypedAndKept()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProFor = OpenScreen(Of frmSetProFor)(frmModule, "Management.PropertyForms")
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbRegCards_Click", frm, EventArgs.Empty),
+                                               Sub(f)
+                                                   Find(Of TextBox)(f, "txtMessage").Text = "Check-out is at 11 am. "
+                                                   Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                               End Sub)
+        Assert.Equal({"frmAdmRegCardText"}, seen)
+        Assert.Equal("Check-out is at 11 am.", Scalar("SELECT Text FROM FormText WHERE Form = 'Registration Card' AND LanguageID = 1"))
+    End Sub
+
+    ''' <summary>
+    ''' The override rates screen, left for the minimum night stay before any room type exists (no
+    ''' discount list loaded), closes and the next screen opens.
+    ''' </summary>
+    <Fact>
+    Public Sub OverrideRatesCloseBeforeAnyRoomTypeExists()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        Dim errors As New List(Of Exception)
+        Dim handler As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, handler
+        Try
+            Assert.Empty(Answering(Sub() OpenScreen(Of frmSetRatMin)(frmModule, "Management.RateMinNightStay")))
+        Finally
+            RemoveHandler Application.ThreadException, handler
+        End Try
+        Assert.Empty(errors)
+        Assert.True(frm.IsDisposed)
+    End Sub
+
+    ''' <summary>
+    ''' Yield management: tiering switched on (confirmed), the occupancy tiers and a row of 7 days in advance
+    ''' typed are kept on leaving; opened again, the tier shows and the rate levels of the first occupancy
+    ''' column, picked in their dialog, are refused while one is unset and kept once each is open or closed,
+    ''' and the column shows Complete when the screen is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub YieldTiersAndTheirRateLevelsAreKept()
+        SQLServer.ExecSQL("INSERT INTO RateLevel (RateLevelID, RateLevel, Description) VALUES (1, 'RACK', 'Rack'), (2, 'CORP', 'Corporate')")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetRatYie = OpenScreen(Of frmSetRatYie)(frmModule, "Management.RateYieldMgmt")
+        Assert.Single(Answering(Sub() Find(Of CheckBox)(frm, "cbYieldMgt").Checked = True, Nothing, "Yes"))
+        Dim grdOcc = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTierOcc")
+        For iCol As Integer = 2 To 10
+            grdOcc(1, iCol) = 10 * (iCol - 1)
+        Next
+        Run(frm, "grdTierOcc_AfterEdit", grdOcc, New C1.Win.C1FlexGrid.RowColEventArgs(1, 2))
+        Dim grdDays = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTierDays")
+        grdDays(1, 2) = 7
+        grdDays(1, 3) = 1
+        Run(frm, "grdTierDays_AfterEdit", grdDays, New C1.Win.C1FlexGrid.RowColEventArgs(1, 2))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("10|90", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT TierOccPercent1, TierOccPercent9 FROM YieldMgtTier").Rows(0).ItemArray.Select(Function(o) CDec(o).ToString("0"))))
+
+        For Each bPick As Boolean In {True, False}
+            frm = OpenScreen(Of frmSetRatYie)(frmModule, "Management.RateYieldMgmt")
+            Dim grdLevels = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRateLevelOpenClose")
+            Assert.Equal(7, CInt(grdLevels(1, 2)))
+            If Not bPick Then
+                Assert.Equal("Complete", CStr(grdLevels(1, 3)))
+                Exit For
+            End If
+            ' A click on the first occupancy column of the 7 days row opens the rate levels dialog.
+            Dim oCell As Drawing.Point = Enumerable.Range(0, grdLevels.Height).SelectMany(Function(y) Enumerable.Range(0, grdLevels.Width).Select(Function(x) New Drawing.Point(x, y))).
+                First(Function(p) grdLevels.HitTest(p.X, p.Y).Row = 1 AndAlso grdLevels.HitTest(p.X, p.Y).Column = 3)
+            Dim inDialog As New List(Of String)
+            Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdRateLevelOpenClose_MouseClick", grdLevels, New MouseEventArgs(MouseButtons.Left, 1, oCell.X, oCell.Y, 0)),
+                                                   Sub(f)
+                                                       Find(Of RadioButton)(f, "rbOpen1").Checked = True
+                                                       inDialog.AddRange(Answering(Sub() Run(f, "pbSave_Click", f, EventArgs.Empty)))
+                                                       Find(Of RadioButton)(f, "rbClose2").Checked = True
+                                                       inDialog.AddRange(Answering(Sub() Run(f, "pbSave_Click", f, EventArgs.Empty)))
+                                                   End Sub)
+            Assert.Equal({"frmRevSelectRateLevels"}, seen)
+            Assert.Equal({"Every Rate Level must be configured before saving!"}, inDialog)
+            Assert.Equal("1:True:False,2:False:True", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RateLevelID, IsOpen, IsClose FROM YieldRateLevelOpenClose WHERE ColumnIndex = 1 ORDER BY RateLevelID").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray))))
+            Assert.Empty(Answering(Sub() frm.Close()))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Override rates: a day typed with its description, then the double room's rate: 0 is refused (the rate
+    ''' typed before comes back), 180 kept as the user's override of that day on leaving; opened again, the day
+    ''' is listed and the room type shows USER and 180.
+    ''' </summary>
+    <Fact>
+    Public Sub OverrideRateOfADayIsCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        Dim dDay As Date = Date.Today.AddDays(3)
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        Dim grdDay = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDay")
+        grdDay(1, 0) = dDay
+        grdDay(1, 1) = "Festival"
+        Run(frm, "grdDay_AfterEdit", grdDay, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
+        Dim grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        grdRT.Select(1, 8)
+        For Each decRate As Decimal In {0D, 180D}
+            grdRT(1, 8) = decRate
+            Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdRoomTypeConfig_AfterEdit", grdRT, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8)), Nothing, "Cancel")
+            Assert.Equal(If(decRate = 0D, {"Invalid Peak Override Rate!"}, New String() {}), seen)
+        Next
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("Festival|180|180|True", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Description, RatePerOne_WD, RatePerOne_WE, UserOverride FROM TWRateChange WHERE RoomTypeID = 1 AND DiscountCodeID IS NULL").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o)))))
+
+        frm = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        grdDay = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDay")
+        Assert.Equal(dDay & "|Festival", CStr(grdDay(1, 0)) & "|" & CStr(grdDay(1, 1)))
+        Run(frm, "grdDay_AfterRowColChange", grdDay, New C1.Win.C1FlexGrid.RangeEventArgs(New C1.Win.C1FlexGrid.CellRange(), grdDay.GetCellRange(1, 0)))
+        grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        Assert.Equal("DBL|USER|180", CStr(grdRT(1, 2)) & "|" & CStr(grdRT(1, 4)) & "|" & CDec(grdRT(1, 8)).ToString("0"))
+    End Sub
 #End Region
 
 #Region "Rules"

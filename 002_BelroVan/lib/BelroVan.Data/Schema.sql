@@ -2272,7 +2272,7 @@ CREATE TABLE RevMgmtBudgetMonthly (
     WeekendADR decimal(19,4) NOT NULL DEFAULT 0
 );
 CREATE TABLE RevMgmtCTAConfig (
-    CTAConfigID INTEGER PRIMARY KEY,
+    YieldCTAConfigID INTEGER PRIMARY KEY,
     CTAOccPer decimal(9,2) NOT NULL DEFAULT 0,
     CTANumDaysAdv int NOT NULL DEFAULT 0,
     CTADowSun bit NOT NULL DEFAULT 0, CTADowMon bit NOT NULL DEFAULT 0, CTADowTue bit NOT NULL DEFAULT 0,
@@ -4722,8 +4722,9 @@ UPDATE SecEmployee SET CanExit = 1, AllowRateOverRide = 1 WHERE EmployeeID = 1;
 UPDATE SystemParam SET SystemDate = AuditDate;
 CREATE TRIGGER SystemParam_SystemDate ON SystemParam AFTER UPDATE AS IF UPDATE(AuditDate)
 UPDATE SystemParam SET SystemDate = i.AuditDate FROM inserted i WHERE SystemParam.SystemParamID = i.SystemParamID;
-INSERT INTO FormText (Form, Description, LanguageID, ReportFormatID, DefNumCopies) VALUES
-    ('Registration Card', 'Registration Card', 1, 1, 1), ('Cashiering Folio', 'Cashiering Folio', 1, 1, 1);
+-- The registration card's and folio's own form rows (header format, copies), their text empty until typed in its dialog.
+INSERT INTO FormText (Form, Description, LanguageID, ReportFormatID, DefNumCopies, Text) VALUES
+    ('Registration Card', 'Registration Card', 1, 1, 1, ''), ('Cashiering Folio', 'Cashiering Folio', 1, 1, 1, '');
 -- The accounting periods: the set-up screen keeps thirteen (the month of the start and the twelve after it).
 INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
     (2, DATEADD(month, 1, DATEFROMPARTS(YEAR(GETDATE()), MONTH(GETDATE()), 1)), EOMONTH(GETDATE(), 1)),
