@@ -133,6 +133,41 @@ Public Class DevicesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The scanner SDK's licence verifies no key, so Scan ID takes the keyboard barcode scanner's path:
+    ''' the licence's barcode text typed into frmScanDL fills the new guest's name, address, ZIP and
+    ''' birth date; typed text that is no licence (no '@' header) closes the dialog and fills nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub BarcodeScannersLicenceTextFillsTheNewGuestAndOtherTextNothing()
+        Dim sLicence As String = "@" & vbLf & ChrW(30) & vbCr & "ANSI 636015090002DL00410278ZT03190007DLDAQD1234567" & vbLf &
+                                 "DCSLEE" & vbLf & "DACANN" & vbLf & "DAG12 OAK ST" & vbLf & "DAIAUSTIN" & vbLf & "DAJTX" & vbLf & "DAK78701-1234" & vbLf & "DBB04121980" & vbLf
+        For Each sTyped As String In {"not a licence", sLicence}
+            Dim tmr As New Timer With {.Interval = 100}
+            AddHandler tmr.Tick, Sub()
+                                     For Each dlg As frmScanDL In Application.OpenForms.OfType(Of frmScanDL)().Where(Function(f) f.Visible AndAlso f.scanString = "").ToList()
+                                         Dim txt As TextBox = Find(Of TextBox)(dlg, "txtScanID")
+                                         For Each ch As Char In sTyped
+                                             dlg.GetType().GetMethod("txtScanID_KeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dlg, {txt, New KeyPressEventArgs(ch)})
+                                         Next
+                                         dlg.lastKey = Date.Now
+                                     Next
+                                 End Sub
+            tmr.Start()
+            Using frm As New frmFroRes
+                frm.Show()
+                Find(Of Button)(frm, "btnScanID").PerformClick()
+                tmr.Stop()
+                If sTyped = sLicence Then
+                    Assert.Equal({"ANN", "LEE", "12 OAK ST", "AUSTIN", "787011234", New Date(1980, 4, 12).ToLongDateString()},
+                                 {"txtFName", "txtLName", "txtAddr1", "txtCity", "txtZip", "txtBirthDate"}.Select(Function(s) Find(Of TextBox)(frm, s).Text))
+                Else
+                    Assert.Equal("", Find(Of TextBox)(frm, "txtLName").Text & Find(Of TextBox)(frm, "txtAddr1").Text)
+                End If
+            End Using
+        Next
+    End Sub
+
     <Fact>
     Public Sub ASignatureSignedOnThePadIsKept()
         Dim sStrokes As String = Path.Combine(mFolder, "signature.txt")
