@@ -108,7 +108,11 @@ Public Module Maintenance
         Return False
     End Function
 
-    ''' <summary>Stores the serial number of the item in the room and in the common area (each when its ID is above 0).</summary>
+    ''' <summary>
+    ''' Stores the serial number of the item in the room and in the common area (each when its ID
+    ''' is above 0). The screen sends both grids' current rows on every edit, so a blank serial
+    ''' number keeps no record there (clearing one takes the item off the location).
+    ''' </summary>
     Public Function InsertUpdateSerNum_MaintWarrantyList(ByVal iWarrantyItemID As Integer, ByVal iRoomID As Integer, ByVal sRoomSerialNumber As String,
                                                          ByVal iCommonAreaCodeID As Integer, ByVal sCommonAreaSerialNumber As String) As Boolean
         If iWarrantyItemID <= 0 Then Return False
@@ -119,7 +123,9 @@ Public Module Maintenance
 
     Private Sub SaveSerialNumber(ByVal iWarrantyItemID As Integer, ByVal sLocationColumn As String, ByVal iLocationID As Integer, ByVal sSerialNumber As String)
         Dim sWhere As String = " WHERE WarrantyItemID = @Item AND " & sLocationColumn & " = @Loc"
-        If Management.Count("SELECT COUNT(*) FROM [MaintWarrantyList]" & sWhere, P("@Item", iWarrantyItemID), P("@Loc", iLocationID)) > 0 Then
+        If Trim(sSerialNumber & "") = "" Then
+            Management.Exec("DELETE FROM [MaintWarrantyList]" & sWhere, P("@Item", iWarrantyItemID), P("@Loc", iLocationID))
+        ElseIf Management.Count("SELECT COUNT(*) FROM [MaintWarrantyList]" & sWhere, P("@Item", iWarrantyItemID), P("@Loc", iLocationID)) > 0 Then
             Management.Exec("UPDATE [MaintWarrantyList] SET SerialNumber = @Serial" & sWhere, P("@Serial", If(sSerialNumber, "")), P("@Item", iWarrantyItemID), P("@Loc", iLocationID))
         Else
             Management.Exec("INSERT INTO [MaintWarrantyList] (WarrantyItemID, " & sLocationColumn & ", SerialNumber) VALUES (@Item, @Loc, @Serial)",
@@ -134,10 +140,10 @@ Public Module Maintenance
         Return Management.ReadDT("SELECT * FROM (" & sSelect & ") AS X" & If(Trim(sWhere & "") = "", "", " WHERE (" & sWhere & ")") & " ORDER BY " & sOrderBy, sName)
     End Function
 
-    ''' <summary>The work orders: the room (RoomNumber) or common area (Area), the item (Description), who it is assigned to, the dates and costs.</summary>
+    ''' <summary>The work orders: the room (RoomNumber) or common area (Area), the item (Description), who it is assigned to (AssignedTo as the screens' employee lists show it, "5 - Fixer"), the dates and costs.</summary>
     Private Const WORK_ORDERS As String =
         "SELECT wo.MaintWorkOrderID, wo.RoomID, rm.RoomNumber, wo.CommonAreaCodeID, ca.Description AS Area, wo.MaintItemID, mi.Description, wo.WorkOrderDetail, wo.ReportedDate, " &
-        "wo.AssignedToID, RTRIM(ISNULL(se.FirstName, '') + ' ' + ISNULL(se.LastName, '')) AS AssignedTo, wo.OutOfServiceDate, wo.BackInServiceDate, wo.ReferredTo, " &
+        "wo.AssignedToID, CONVERT(varchar(10), wo.AssignedToID) + ' - ' + ISNULL(se.LastName, '') AS AssignedTo, wo.OutOfServiceDate, wo.BackInServiceDate, wo.ReferredTo, " &
         "wo.MaterialCost, wo.LaborCost, wo.MiscCost, ISNULL(wo.MaterialCost, 0) + ISNULL(wo.LaborCost, 0) + ISNULL(wo.MiscCost, 0) AS TotalCost, wo.CompletedDate, wo.CompletedByID " &
         "FROM [MaintWorkOrder] wo LEFT JOIN [Room] rm ON rm.RoomID = wo.RoomID LEFT JOIN [MaintCommonArea] ca ON ca.CommonAreaCodeID = wo.CommonAreaCodeID " &
         "LEFT JOIN [MaintItem] mi ON mi.MaintItemID = wo.MaintItemID LEFT JOIN [SecEmployee] se ON se.EmployeeID = wo.AssignedToID"
@@ -173,10 +179,10 @@ Public Module Maintenance
         Return Search("vw_VM_ManWarAreaSearch", WarrantyRecords(), "Area IS NOT NULL", "Area, Description")
     End Function
 
-    ''' <summary>The preventative jobs: the room or common area, the item (MaintenanceItem), who it is assigned to, the dates and costs.</summary>
+    ''' <summary>The preventative jobs: the room or common area, the item (MaintenanceItem), who it is assigned to (AssignedTo as the screens' employee lists show it), the dates and costs.</summary>
     Private Const PREVENTATIVE_JOBS As String =
         "SELECT pw.PWorkOrderID, pw.PAssignmentID, pw.RoomID, rm.RoomNumber, pw.CommonAreaCodeID, ca.Description AS CommonArea, pi.Description AS MaintenanceItem, pa.Quantity, " &
-        "pw.DateAssigned, pw.AssignedToID, RTRIM(ISNULL(se.FirstName, '') + ' ' + ISNULL(se.LastName, '')) AS AssignedTo, pw.MaterialCost, pw.LaborCost, pw.MiscCost, " &
+        "pw.DateAssigned, pw.AssignedToID, CONVERT(varchar(10), pw.AssignedToID) + ' - ' + ISNULL(se.LastName, '') AS AssignedTo, pw.MaterialCost, pw.LaborCost, pw.MiscCost, " &
         "ISNULL(pw.MaterialCost, 0) + ISNULL(pw.LaborCost, 0) + ISNULL(pw.MiscCost, 0) AS TotalCost, pw.CompletedDate, pw.CompletedByID " &
         "FROM [MaintPreventativeWorkOrder] pw LEFT JOIN [MaintPreventativeAssignment] pa ON pa.PAssignmentID = pw.PAssignmentID " &
         "LEFT JOIN [MaintPreventativeItem] pi ON pi.PreventativeItemID = pa.PreventativeItemID LEFT JOIN [Room] rm ON rm.RoomID = pw.RoomID " &
@@ -322,19 +328,22 @@ Public Module Maintenance
 #Region "Preventative maintenance"
     ''' <summary>
     ''' The preventative jobs due by dDate: for each assignment, every room of its room type (or its
-    ''' common area) whose last job (or the assignment's RefStartDate) is FrequencyToChange days or
-    ''' more before dDate and that has no open job. DateAssigned starts empty; the screen sets it.
+    ''' common area) whose last completed job (or the assignment's RefStartDate) is
+    ''' FrequencyToChange days or more before dDate, with the DateAssigned and CompletedDate of its
+    ''' open job (null while none is given), as the screen colours an assigned job and undoes it.
     ''' </summary>
     Public Function GetPreventativeMaintenance(ByVal dDate As Date) As DataTable
-        Return Management.ReadDT(PreventativeDueSQL() & " WHERE NOT EXISTS (SELECT 1 FROM [MaintPreventativeWorkOrder] pw WHERE pw.PAssignmentID = d.pAssignmentID " &
-                                 "AND ISNULL(pw.RoomID, -1) = ISNULL(d.RoomID, -1) AND ISNULL(pw.CommonAreaCodeID, -1) = ISNULL(d.CommonAreaCodeID, -1) AND pw.CompletedDate IS NULL) " &
-                                 "AND d.DueDate <= CAST(@Date AS date) ORDER BY d.RoomTypeDescription, d.RoomNumber, d.CommonArea", "PreventativeMaintenance", P("@Date", Day(dDate)))
+        Return Management.ReadDT(PreventativeDueSQL("d.pAssignmentID, d.PreventativeItemID, d.MaintenanceItem, d.RoomID, d.RoomNumber, d.RoomType, d.RoomTypeDescription, d.CommonAreaCodeID, " &
+                                                    "d.CommonArea, d.AreaDescription, d.FrequencyToChange, d.DueDate, d.Quantity, pw.DateAssigned, pw.CompletedDate") &
+                                 " LEFT JOIN [MaintPreventativeWorkOrder] pw ON pw.PAssignmentID = d.pAssignmentID AND ISNULL(pw.RoomID, -1) = ISNULL(d.RoomID, -1) " &
+                                 "AND ISNULL(pw.CommonAreaCodeID, -1) = ISNULL(d.CommonAreaCodeID, -1) AND pw.CompletedDate IS NULL " &
+                                 "WHERE d.DueDate <= CAST(@Date AS date) ORDER BY d.RoomTypeDescription, d.RoomNumber, d.CommonArea", "PreventativeMaintenance", P("@Date", Day(dDate)))
     End Function
 
     ''' <summary>The rooms and areas, with their due date, for every assignment (DueDate from the last completed job).</summary>
-    Private Function PreventativeDueSQL() As String
+    Private Function PreventativeDueSQL(Optional ByVal sColumns As String = "*") As String
         Const sLast As String = "(SELECT MAX(CAST(pw.CompletedDate AS date)) FROM [MaintPreventativeWorkOrder] pw WHERE pw.PAssignmentID = pa.PAssignmentID AND {0})"
-        Return "SELECT * FROM (" &
+        Return "SELECT " & sColumns & " FROM (" &
                "SELECT pa.PAssignmentID AS pAssignmentID, pa.PreventativeItemID, pi.Description AS MaintenanceItem, rm.RoomID, rm.RoomNumber, rt.RoomType, rt.Description AS RoomTypeDescription, " &
                "NULL AS CommonAreaCodeID, NULL AS CommonArea, NULL AS AreaDescription, pa.FrequencyToChange, " &
                "CAST(DATEADD(day, ISNULL(pa.FrequencyToChange, 0), ISNULL(" & String.Format(sLast, "pw.RoomID = rm.RoomID") & ", pa.RefStartDate)) AS date) AS DueDate, pa.Quantity, NULL AS DateAssigned " &
