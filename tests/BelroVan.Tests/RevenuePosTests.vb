@@ -180,8 +180,8 @@ Public Class RevenuePosTests
 
     ''' <summary>
     ''' The set-up definition: a medium occupancy level above the high one is refused and put back;
-    ''' the days to forecast, the comp set ID and the levels typed are kept when another screen is
-    ''' picked and shown again when the definition is.
+    ''' its Optimize button opens the optimization list; the days to forecast, the comp set ID and the
+    ''' levels typed are kept when another screen is picked and shown again when the definition is.
     ''' </summary>
     <Fact>
     Public Sub DefinitionKeepsItsSettingsAndRefusesAMediumLevelAboveTheHigh()
@@ -196,11 +196,12 @@ Public Class RevenuePosTests
                         shown.Add(Find(Of TextBox)(f, "txtOccLevelMed").Text)
                         Find(Of TextBox)(f, "txtOccLevelMed").Text = "70"
                         shown.AddRange(Answering(Sub() Click(f, "txtOccLevelMed_Leave")))
+                        shown.AddRange(Answering(Sub() Click(f, "btnOptimize_Click"), Sub(o) Click(o, "pbRefresh_Click")))
                         Pick(frm, "Setup", "Budget")
                         f = Pick(frm, "Setup", "Definition")
                         shown.AddRange({"txtForecast", "txtCompSet", "txtOccLevelMed", "txtOccLevelHi"}.Select(Function(s) Find(Of TextBox)(f, s).Text))
                     End Sub)
-        Assert.Equal("High Occupancy Level should be greater than Medium|66|21|4711|70|85", String.Join("|", shown))
+        Assert.Equal("High Occupancy Level should be greater than Medium|66|frmRevMngOptimize|21|4711|70|85", String.Join("|", shown))
         Assert.Equal("21", RevMan.GetRevMgmtParam("Forecastdays"))
         Assert.Equal("85", RevMan.GetRevMgmtParam("OccLevelHi"))
     End Sub
