@@ -72,7 +72,10 @@ Public Class RevenuePosTests
         Return Answering(Sub()
                              dgv.CurrentCell = dgv.Rows(iRow).Cells(oCol.Index)
                              dgv.BeginEdit(True)
-                             dgv.EditingControl.Text = sText
+                             ' A column with a list is edited in the list box the grid puts over the cell.
+                             Application.DoEvents()
+                             Dim oEditor As Control = If(dgv.EditingControl, dgv.Controls.OfType(Of ComboBox)().LastOrDefault())
+                             oEditor.Text = sText
                              grd.UpdateData()
                          End Sub)
     End Function
@@ -263,7 +266,8 @@ Public Class RevenuePosTests
     End Sub
 
     ''' <summary>
-    ''' The reports after two days of the revenue service's data and a tier applied in the details:
+    ''' The reports after two days of the revenue service's data and a tier picked in the details (4,
+    ''' not the 3 recommended) and applied:
     ''' the analysis lists both days (and warns of a start before the audit date), the analysis by
     ''' occupancy only the day at 50% or more, the projected occupancy the booked night (one room of
     ''' two), the rate history and the change log the tier applied.
@@ -279,7 +283,10 @@ Public Class RevenuePosTests
         Dim shown As New List(Of String)
         OpenRevenue(Sub(frm)
                         Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
-                        grd.Row = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dToday.AddDays(1))
+                        Dim iRow As Integer = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dToday.AddDays(1))
+                        ' The new tier picked from its list (which offers only the tiers) in place of the 3 recommended.
+                        shown.AddRange(TypeCell(grd, iRow, 1, "4"))
+                        grd.Row = iRow
                         grd.Columns(2).Value = True
                         Click(frm, "pbProcess_C_Click")
                         For Each t In {Tuple.Create("Analysis", "m_dtAnalysis", "ProjectedDate|ProjectedOcc"), Tuple.Create("Analysis by Occupancy", "m_dtAnalysis", "ProjectedDate|ProjectedOcc"),
@@ -297,7 +304,7 @@ Public Class RevenuePosTests
                             End If
                         Next
                     End Sub)
-        Assert.Equal({d1 & "|85;" & d2 & "|40", "True", d1 & "|85", d1 & "|50", d1 & "|3", d1 & "|3"}, shown)
+        Assert.Equal({d1 & "|85;" & d2 & "|40", "True", d1 & "|85", d1 & "|50", d1 & "|4", d1 & "|4"}, shown)
     End Sub
 #End Region
 
