@@ -76,6 +76,10 @@ Public Class FrontOfficeDeskTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mTimer.Stop()
+        ' The dialogs the program shows and leaves undisposed are disposed here, not by the finalizer (off the UI thread).
+        For Each f As Form In mHandled
+            If Not f.IsDisposed Then f.Dispose()
+        Next
         SQLServer.Dispose()
         Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
         Directory.Delete(mFolder, True)
