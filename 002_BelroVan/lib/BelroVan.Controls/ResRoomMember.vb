@@ -107,13 +107,20 @@ Public Class ResRoomMember
         cboIssuer.SelectedIndex = -1
     End Sub
 
-    ''' <summary>Writes the boxes into the guest shown (a new one for the reservation when none is) and returns it.</summary>
+    ''' <summary>
+    ''' Writes the boxes into the guest shown (a new one for the reservation when none is, or when the
+    ''' place is empty: the screen shows one empty guest in every empty place), stores it with the
+    ''' reservation when it has a name (the screen reads its members back from the database) and returns it.
+    ''' </summary>
     Public Function SaveRoomMember() As [Shared].Contracts.RoomMember
-        If moGuest Is Nothing Then moGuest = New [Shared].Contracts.RoomMember With {.ResID = miResID}
+        If moGuest Is Nothing OrElse (moGuest.RoomMemberID = 0 AndAlso Not moGuest.ResRoomMemberID.HasValue AndAlso Not moGuest.GuestHistoryID.HasValue) Then
+            moGuest = New [Shared].Contracts.RoomMember With {.ResID = If(moGuest Is Nothing OrElse moGuest.ResID = 0, miResID, moGuest.ResID)}
+        End If
         moGuest.FirstName = txtFirstName.Text
         moGuest.LastName = txtLastName.Text
         If GuestTypeCombo <> 0 Then moGuest.GuestTypeID = GuestTypeCombo
         If cboIssuer.SelectedItem IsNot Nothing Then moGuest.Issuer = CType(cboIssuer.SelectedItem, [Shared].Contracts.Issuer)
+        If Trim(moGuest.FirstName & moGuest.LastName) <> "" Then moGuest = New Data.Front_Office.RoomMember.RoomMemberService().SaveRoomMember(moGuest)
         Return moGuest
     End Function
 
