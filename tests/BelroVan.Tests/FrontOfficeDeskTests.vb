@@ -480,4 +480,26 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RoomMembersTypedForTheRoomAreKeptWithTheReservation()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walk", 1)
+            Dim mem As Form = Open(fo, "ResRes_Click", "ResRoomMember")
+            Assert.Equal("101", Find(Of TextBox)(mem, "txtRoomNumber").Text)
+            Dim names = {{"Amy", "Walk"}, {"Bob", "Walk"}}
+            For i As Integer = 0 To 1
+                Dim ctl As Control = mem.Controls.Find("ResRoomMember" & (i + 1), True).First()
+                Member(Of TextBox)(ctl, "txtFirstName").Text = names(i, 0)
+                Member(Of TextBox)(ctl, "txtLastName").Text = names(i, 1)
+            Next
+            ' The arrow to the next guests keeps the ones shown.
+            Invoke(mem, "pbArrowR_Click", mem, EventArgs.Empty)
+            Assert.Equal({"Amy", "Bob"}, SQLServer.ExecSQLReturnDT("SELECT M.FirstName FROM ResRoomMember R JOIN RoomMember M ON M.RoomMemberID = R.RoomMemberID ORDER BY R.ResRoomMemberID").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+
+            mem = Open(fo, "ResRes_Click", "ResRoomMember")
+            Assert.Equal("Bob", Member(Of TextBox)(mem.Controls.Find("ResRoomMember2", True).First(), "txtFirstName").Text)
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
 End Class
