@@ -6,10 +6,11 @@ Imports BelroVan.Business.Globals
 ''' </summary>
 Partial Public NotInheritable Class Reservation
 
-    ''' <summary>The group ("GroupAllocation").</summary>
+    ''' <summary>The group ("GroupAllocation") and what the reservation screen shows of it ("GroupAllocationInfo": Group Name).</summary>
     Public Shared Function GetGroupByID(ByVal iGroupAllocationID As Integer) As DataSet
         Dim ds As New DataSet
         ds.Tables.Add(QueryDT("SELECT * FROM GroupAllocation WHERE GroupAllocationID = @ID", "GroupAllocation", P("@ID", iGroupAllocationID)))
+        ds.Tables.Add(QueryDT("SELECT GroupAllocationID AS [Group ID], GroupName AS [Group Name] FROM GroupAllocation WHERE GroupAllocationID = @ID", "GroupAllocationInfo", P("@ID", iGroupAllocationID)))
         Return ds
     End Function
 
