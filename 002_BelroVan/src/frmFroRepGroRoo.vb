@@ -98,7 +98,7 @@ Public Class frmFroRepGroRoo
     ''' Releases the report and clears the viewer's references to it.
     ''' </summary>
     Private Sub frmFroRepGroRoo_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
-        If Not m_dtRoomList Is Nothing Then
+        If Not m_dtRoomList Is Nothing AndAlso m_dtRoomList.Rows.Count > 0 Then
             m_dtRoomList = Nothing
             m_rpt.Close()
         End If

@@ -52,7 +52,7 @@ Public Class frmFroRepGroRooLabel
         pbRefresh_Click(sender, e)
     End Sub
     Private Sub frmFroRepGroRooLabel_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
-        If Not m_dtRoomList Is Nothing Then
+        If Not m_dtRoomList Is Nothing AndAlso m_dtRoomList.Rows.Count > 0 Then
             m_dtRoomList = Nothing
             m_rpt.Close()
         End If
