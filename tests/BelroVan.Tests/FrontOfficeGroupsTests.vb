@@ -1,0 +1,360 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business.Globals
+Imports Xunit
+
+''' <summary>
+''' The front office's groups, supervisor, reports and other entries, opened from its home form as the main window
+''' opens it for ADMIN on a new database after the program's start-up steps; message boxes are answered and kept.
+''' </summary>
+<Collection("Database")>
+Public Class FrontOfficeGroupsTests
+    Implements IDisposable
+
+    Private ReadOnly mFolder As String
+    Private ReadOnly mMessages As New List(Of String)
+    Private ReadOnly mTimer As New Timer With {.Interval = 100}
+    ''' <summary>What is typed into a dialog the screen opens (by its class name) before it is answered.</summary>
+    ''' <summary>The button (by its text) that answers each next message box; the first button where none is queued.</summary>
+    Private ReadOnly mAnswers As New Queue(Of String)
+    Private ReadOnly mDialogs As New Dictionary(Of String, Action(Of Form))
+
+    Public Sub New()
+        mFolder = Path.Combine(Path.GetTempPath(), "bvfog" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
+        GetType(frmFrontOffice).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        SQLServer.Init(0, "")
+        VM_Date.VM_InitDates()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, SortOrder) VALUES (1, 'KING', 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, DiscountType, DiscountPercentage) VALUES (1, 'RACK', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment) VALUES (1, 'GRP')")
+        SQLServer.ExecSQL("INSERT INTO SalesReferralCode (ReferralCodeID, ReferralCode) VALUES (1, 'WEB')")
+        SQLServer.ExecSQL("INSERT INTO SalesReasonForStay (ReasonCodeID, ReasonCode) VALUES (1, 'VAC')")
+        Using frm As New frmMain
+            frm.GetType().GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
+        End Using
+        AddHandler mTimer.Tick, AddressOf AnswerMessageBoxes
+        mTimer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mTimer.Stop()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        SQLServer.Dispose()
+        Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+        Directory.Delete(mFolder, True)
+    End Sub
+
+    ''' <summary>Answers what a screen opens: a dialog with its queued action, a print dialog with Print, a message box
+    ''' with the next queued answer (else its first button), its text kept.</summary>
+    Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If mDialogs.ContainsKey(f.GetType().Name) AndAlso f.Visible Then
+                Dim a As Action(Of Form) = mDialogs(f.GetType().Name)
+                mDialogs.Remove(f.GetType().Name)
+                f.BeginInvoke(a, f)
+                Continue For
+            End If
+            If f.GetType().FullName.Contains("DialogForm") AndAlso f.Visible Then
+                AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Print" OrElse b.Text.Replace("&", "") = "OK")?.PerformClick()
+                Continue For
+            End If
+            If Not f.GetType().FullName.Contains("MessageBox") Then Continue For
+            mMessages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            Dim sAnswer As String = If(mAnswers.Count > 0, mAnswers.Dequeue(), "")
+            Dim buttons = f.Controls.OfType(Of Button)().ToList()
+            If buttons.Count > 0 Then
+                Dim btn As Button = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = sAnswer), buttons.First())
+                btn.PerformClick()
+            End If
+        Next
+    End Sub
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    Private Shared Sub Invoke(ByVal frm As Object, ByVal sMember As String, ByVal ParamArray oArgs() As Object)
+        frm.GetType().GetMethod(sMember, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(frm, oArgs)
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Form, ByVal sName As String) As T
+        Return CType(frm.Controls.Find(sName, True).First(), T)
+    End Function
+
+    Private Shared Function OpenFrontOffice() As frmFrontOffice
+        Dim fo As New frmFrontOffice
+        Find(Of Label)(fo, "lblUser").Text = VM_EmpLogIn.EmpLogIn
+        fo.Show()
+        Return fo
+    End Function
+
+    ''' <summary>Text typed into a box and the box left, as the Tab key leaves it.</summary>
+    Private Shared Sub TypeInto(ByVal frm As Form, ByVal sName As String, ByVal sText As String)
+        Dim ctl As Control = Find(Of Control)(frm, sName)
+        ctl.Text = sText
+        For Each sEvent In {"OnLeave", "OnValidating", "OnValidated"}
+            Dim oArgs As EventArgs = If(sEvent = "OnValidating", New System.ComponentModel.CancelEventArgs(), EventArgs.Empty)
+            GetType(Control).GetMethod(sEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {oArgs})
+        Next
+    End Sub
+
+    ''' <summary>An item picked in a drop-down list, as a click on it commits it.</summary>
+    Private Shared Sub Choose(ByVal frm As Form, ByVal sName As String, ByVal iIndex As Integer)
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, sName)
+        cbo.SelectedIndex = iIndex
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbo, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Its tab's button, then the entry as its menu button opens it.</summary>
+    Private Shared Sub OpenEntry(ByVal fo As frmFrontOffice, ByVal sTab As String, ByVal sEntry As String)
+        If sTab IsNot Nothing Then Invoke(fo, sTab, fo, EventArgs.Empty)
+        Invoke(fo, "ScreenSettings", [Enum].Parse(GetType(frmFrontOffice).Assembly.GetType("BelroVan.modMain+FrontOffice"), sEntry))
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The rows of a grid, each as its cells joined with ";".</summary>
+    Private Shared Function Rows(ByVal grd As C1.Win.C1FlexGrid.C1FlexGrid) As List(Of String)
+        Return Enumerable.Range(0, grd.Rows.Count).Select(Function(r) String.Join(";", Enumerable.Range(0, grd.Cols.Count).Select(Function(c) Convert.ToString(grd(r, c))))).ToList()
+    End Function
+
+    ''' <summary>A new group from the group tab's Add button, as a user types it: Choir, Concert, two nights from dArrival,
+    ''' its contact, its codes, and a block of two KING rooms a night (100 a weekday, 120 a weekend night) from the room
+    ''' allocation dialog. Not saved.</summary>
+    Private Function NewGroup(ByVal fo As frmFrontOffice, ByVal dArrival As Date) As frmFroGro
+        Invoke(fo, "ResGro_Click", fo, EventArgs.Empty)
+        Invoke(fo, "btnGroupAdd_Click", fo, EventArgs.Empty)
+        Dim gro As frmFroGro = CType(fo.ActiveMdiChild, frmFroGro)
+        TypeInto(gro, "txtGroupName", "Choir")
+        TypeInto(gro, "txtEventName", "Concert")
+        TypeInto(gro, "txtDeparture", dArrival.AddDays(2).ToShortDateString())
+        TypeInto(gro, "txtArrival", dArrival.ToShortDateString())
+        TypeInto(gro, "txtContactLName", "Holm")
+        TypeInto(gro, "txtContactFName", "Kari")
+        Choose(gro, "cboGuaranteeType", 0)
+        Choose(gro, "cboAllocDropCode", 2)
+        For Each n In {"cboMarket", "cboReferral", "cboReason", "cboDiscount"}
+            Find(Of ComboBox)(gro, n).SelectedValue = 1
+        Next
+        mDialogs("frmFroGroRoomAll") = Sub(d)
+                                           CType(d.Controls.Find("cmbRoomType", True)(0), ComboBox).SelectedValue = 1
+                                           d.Controls.Find("txtNumRooms", True)(0).Text = "2"
+                                           d.Controls.Find("txtRateWkDay", True)(0).Text = "100"
+                                           d.Controls.Find("txtRateWkEnd", True)(0).Text = "120"
+                                           CType(d.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                       End Sub
+        Invoke(gro, "btnRoomAll_Click", gro, EventArgs.Empty)
+        Return gro
+    End Function
+
+    ''' <summary>A new reservation for the guest sLast over the group's two nights, joined to the group by its Group
+    ''' button (the group picked in the search, Yes to join it), then saved.</summary>
+    Private Sub NewGroupReservation(ByVal fo As frmFrontOffice, ByVal sLast As String, ByVal dArrival As Date)
+        Invoke(fo, "ResRes_Click", fo, EventArgs.Empty)
+        Invoke(fo, "btnRes_Click", fo, EventArgs.Empty)
+        Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+        Find(Of TextBox)(res, "txtFName").Text = "Ann"
+        Find(Of TextBox)(res, "txtLName").Text = sLast
+        Find(Of TextBox)(res, "txtArrival").Text = dArrival.ToShortDateString()
+        Find(Of TextBox)(res, "txtDeparture").Text = dArrival.AddDays(2).ToShortDateString()
+        For Each n In {"cboRoomType", "cboDCodeWk", "cboRateType", "cboMarket", "cboReferral", "cboReason"}
+            Find(Of ComboBox)(res, n).SelectedValue = 1
+        Next
+        mDialogs("GenSearch") = Sub(d) d.AcceptButton.PerformClick()
+        mAnswers.Enqueue("Yes")
+        Invoke(res, "btnGroupAdd_Click", res, EventArgs.Empty)
+        res.pbSave_Click(res, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>The group tab's search: the name's start typed, the first group found double-clicked.</summary>
+    Private Shared Function SearchGroup(ByVal fo As frmFrontOffice, ByVal sName As String) As frmFroGro
+        Invoke(fo, "ResGro_Click", fo, EventArgs.Empty)
+        Invoke(fo, "btnGroSea_Click", fo, EventArgs.Empty)
+        Dim sea As Form = fo.ActiveMdiChild
+        Find(Of TextBox)(sea, "txtSearch").Text = sName
+        Invoke(sea, "btnSearch_Click", sea, EventArgs.Empty)
+        Invoke(sea, "grdSearch_CellDoubleClick", sea, New DataGridViewCellEventArgs(0, 0))
+        Return CType(fo.ActiveMdiChild, frmFroGro)
+    End Function
+
+    ''' <summary>The text the Crystal stand-in printed last for the report sReport, Nothing when none.</summary>
+    Private Shared Function Printed(ByVal sReport As String) As String
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "printer")
+        If Not Directory.Exists(sDir) Then Return Nothing
+        Dim f = New DirectoryInfo(sDir).GetFiles("*-" & sReport & ".txt", SearchOption.AllDirectories).OrderBy(Function(x) x.LastWriteTimeUtc).LastOrDefault()
+        Return If(f Is Nothing, Nothing, File.ReadAllText(f.FullName))
+    End Function
+
+    <Fact>
+    Public Sub NewGroupIsCheckedThenSavedWithItsBlock()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Invoke(fo, "ResGro_Click", fo, EventArgs.Empty)
+            Invoke(fo, "btnGroupAdd_Click", fo, EventArgs.Empty)
+            Dim gro As frmFroGro = CType(fo.ActiveMdiChild, frmFroGro)
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            Assert.Equal({"Please select the Market Segment"}, mMessages)
+            ' A departure typed before the arrival moves the arrival to the night before it.
+            TypeInto(gro, "txtArrival", dArr.ToShortDateString())
+            TypeInto(gro, "txtDeparture", dArr.AddDays(-1).ToShortDateString())
+            Assert.Equal(dArr.AddDays(-2).ToShortDateString(), Find(Of TextBox)(gro, "txtArrival").Text)
+
+            mMessages.Clear()
+            gro = NewGroup(fo, dArr)
+            TypeInto(gro, "txtContactLName", "")
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            ' A name that no group has yet starts a new group.
+            Assert.Equal({"No match was found. New Group will be created...", "Please enter Contact Last Name"}, mMessages)
+            Assert.Equal(0, CInt(SQLServer.ExecSQLReturnDT("SELECT COUNT(*) FROM GroupAllocation").Rows(0)(0)))
+
+            mMessages.Clear()
+            TypeInto(gro, "txtContactLName", "Holm")
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            Assert.Empty(mMessages)
+            Assert.Equal("HLD", Find(Of TextBox)(gro, "txtGroupStatus").Text)
+        End Using
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT A.GroupName, A.EventName, G.LastName, F.FolioNumber FROM GroupAllocation A JOIN GuestHistory G ON G.GuestHistoryID = A.GuestHistoryID JOIN GroupSubFolio F ON F.GroupID = A.GroupAllocationID")
+        Assert.Equal({"Choir", "Concert", "Holm", "A"}, dt.Rows(0).ItemArray.Select(Function(o) CStr(o)))
+        ' The block: two rooms each night at the weekday or weekend rate of the night.
+        dt = SQLServer.ExecSQLReturnDT("SELECT DateReserved, NumberRoomsAllocated, RoomRate FROM GroupAllocationDetail ORDER BY DateReserved")
+        Assert.Equal(Enumerable.Range(0, 2).Select(Function(i) dArr.AddDays(i).ToShortDateString() & "|2|" & If(Business.Cashiering.IsWeekEnd(dArr.AddDays(i)), 120, 100)),
+                     dt.Rows.Cast(Of DataRow).Select(Function(r) CDate(r(0)).ToShortDateString() & "|" & CInt(r(1)) & "|" & CDec(r(2)).ToString("0")))
+    End Sub
+
+    <Fact>
+    Public Sub GroupReservationsFillItsRoomingListPickUpsAndHotList()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, dArr)
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            NewGroupReservation(fo, "Lee", dArr)
+            NewGroupReservation(fo, "Berg", dArr)
+            Assert.Equal({"No match was found. New Group will be created...", "Do you want to associate this reservation to CHOIR?", "Do you want to associate this reservation to CHOIR?"}, mMessages)
+            mMessages.Clear()
+
+            gro = SearchGroup(fo, "Cho")
+            Assert.Equal("Choir", Find(Of TextBox)(gro, "txtGroupName").Text)
+            Invoke(fo, "picGroRoom_Click", fo, EventArgs.Empty)
+            Dim lst = Rows(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(fo.ActiveMdiChild, "grdRoomList"))
+            Assert.Equal({"Lee", "Berg"}, lst.Skip(1).Select(Function(r) r.Split(";"c)(8)))
+
+            ' The pick-ups (as the group screen's Show Pick-ups button opens them): each night two rooms allocated,
+            ' two picked up, none left.
+            OpenEntry(fo, Nothing, "GroupPickUps")
+            lst = Rows(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(fo.ActiveMdiChild, "grdRoomList"))
+            Assert.Equal({";;KING;ALLOCATION;2;2", ";;;PICKUP;2;2", ";;;REMAINING;0;0"}, lst.Skip(2).Take(3))
+
+            ' The hot list checks its dates, lists the group with its two rooms picked up, and prints it.
+            Invoke(fo, "btnGroHot_Click", fo, EventArgs.Empty)
+            Dim hot As Form = fo.ActiveMdiChild
+            Find(Of TextBox)(hot, "txtTo").Text = dArr.AddDays(-1).ToShortDateString()
+            Invoke(hot, "btnRefresh_Click", hot, EventArgs.Empty)
+            Assert.Equal({"Please enter valid dates."}, mMessages)
+            Find(Of TextBox)(hot, "txtTo").Text = dArr.AddDays(5).ToShortDateString()
+            Invoke(hot, "btnRefresh_Click", hot, EventArgs.Empty)
+            Dim dtHot As DataTable = CType(Find(Of DataGridView)(hot, "grdMain").DataSource, DataTable)
+            Assert.Equal({"Choir", "HLD", "2"}, {CStr(dtHot.Rows(0)("GROUP NAME")), CStr(dtHot.Rows(0)("STATUS")), CStr(dtHot.Rows(0)("PICKED UP"))})
+            Invoke(hot, "btnPrint_Click", hot, EventArgs.Empty)
+            Assert.Contains("1" & vbTab & "Choir" & vbTab, Printed("ResGroHotList"))
+
+            ' The proforma of the held group prints its block's nights and rates.
+            Invoke(fo, "picGroup_Click", fo, EventArgs.Empty)
+            Invoke(fo, "btnGroupProforma_Click", fo, EventArgs.Empty)
+            Dim sProforma As String = Printed("FroProformaInvoice")
+            Assert.Contains("Choir" & vbTab & "Concert", sProforma)
+            Assert.Contains(dArr.ToString() & vbTab & "KING" & vbTab, sProforma)
+            Assert.Single(mMessages)
+        End Using
+    End Sub
+
+    ''' <summary>The report screen's viewer's Print button pressed (the print dialog answered Print).</summary>
+    Private Shared Sub PrintViewer(ByVal frm As Form)
+        For Each v In AllControls(frm).OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)()
+            AllControls(v).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.OfType(Of ToolStripButton)()).First(Function(b) b.Text = "Print").PerformClick()
+            Application.DoEvents()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ReportsPrintTheDaysGroupArrivals()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, dArr)
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            NewGroupReservation(fo, "Lee", dArr)
+            NewGroupReservation(fo, "Berg", dArr)
+            SearchGroup(fo, "Cho")
+            mMessages.Clear()
+
+            ' The group's rooming list and its forecast (the group tab's report buttons).
+            OpenEntry(fo, Nothing, "GroRepRoomList")
+            PrintViewer(fo.ActiveMdiChild)
+            Dim sText As String = Printed("FroRepGroRoo")
+            Assert.Contains("Berg" & vbTab & "Ann" & vbTab & "Berg, Ann", sText)
+            Assert.Contains("Lee" & vbTab & "Ann" & vbTab & "Lee, Ann", sText)
+            OpenEntry(fo, Nothing, "GroRepForecast")
+            PrintViewer(fo.ActiveMdiChild)
+            sText = Printed("SAMRepGrpForecast")
+            Assert.Contains("Title = Group Forecast", sText)
+            Assert.Contains("Data usp_VM_GetGroupForeCast (2 rows)", sText)
+            Assert.Contains(dArr.AddDays(1).ToString() & vbTab & "KING" & vbTab & "2" & vbTab & "2" & vbTab, sText)
+
+            ' The front office's arrivals of the day: both guests and the group's arrival.
+            OpenEntry(fo, "ResRep_Click", "Reports")
+            Invoke(fo.ActiveMdiChild, "pbRefresh_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            PrintViewer(fo.ActiveMdiChild)
+            sText = Printed("FroRepArrivals")
+            Assert.Contains("Data usp_VM_GetArrivalInfobyDate (2 rows)", sText)
+            Assert.Contains("Lee, Ann", sText)
+            Assert.Contains("1" & vbTab & "Choir" & vbTab & dArr.ToString(), sText)
+
+            ' The supervisor's reservations by operator: the two made by ADMIN.
+            OpenEntry(fo, "ResSup_Click", "SupReports")
+            Invoke(fo.ActiveMdiChild, "pbRefresh_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            PrintViewer(fo.ActiveMdiChild)
+            sText = Printed("SupResByOperator")
+            Assert.Contains("Data usp_VM_GetResByOperator (2 rows)", sText)
+            Assert.Contains(vbTab & "ADMIN" & vbTab, sText)
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EachEntryOfGroupsSupervisorAndReportsOpensItsScreen()
+        ' Each entry: its tab's button, the entry, the screen it opens.
+        Dim entries As String() = ("ResGro_Click Group frmFroGro; ResGro_Click GroSearch frmFroGroSea; ResGro_Click GroHotList frmFroGroGroHot;" &
+            "ResGro_Click GroupAccount frmFroGroAcc; ResGro_Click GroupActivities frmFroGro; ResGro_Click GroupRoom frmFroGroRoo;" &
+            "ResGro_Click GroCheckIn frmFroGroRoo; ResGro_Click GroCancel frmFroGroRoo; ResGro_Click GroupPickUps frmFroGroPic;" &
+            "ResGro_Click GroupDeposit frmFroGro; ResGro_Click GroupModDetail frmFroGro; ResGro_Click GroRepRoomList frmFroRepGroRoo;" &
+            "ResGro_Click GroRepRoomListLabel frmFroRepGroRooLabel; ResGro_Click GroRepForecast frmSAMRepFor; ResSup_Click SupResPre frmFroSupResPre;" &
+            "ResSup_Click SupGueReq frmFroSupResSrq; ResSup_Click SupResSpe frmFroSupResSrq; ResSup_Click SupResNon frmFroSupResNgt;" &
+            "ResSup_Click SupResHot frmFroSupResSta; ResSup_Click SupResLos frmFroSupResLos; ResSup_Click SupResRea frmFroSupResRea;" &
+            "ResSup_Click SupStaSch frmFroSupStfSch; ResSup_Click SupStaShf frmFroSupStfShf; ResSup_Click SupGuestServices frmFroSupGue;" &
+            "ResSup_Click SupOpeDepUnv frmFroSupOpeUdp; ResSup_Click SupOpeDepVer frmFroSupOpeVdp; ResSup_Click SupOpeBnk frmFroSupOpeBnk;" &
+            "ResSup_Click SupReports frmSupRepResOper; ResSup_Click SupReport2 frmSupRepResRateOver; ResSup_Click SupReport3 frmSupRepMarArr;" &
+            "ResSup_Click SupReport4 frmSupForOcc; ResSup_Click SupReport5 frmSupRepYldMgt; ResSup_Click SupReport6 frmSupAdvDelDep;" &
+            "ResSup_Click SupReport7 frmSupRoomHistPD; ResSup_Click SupReport8 frmSupRepMarArr; ResSup_Click SupReport9 frmSupActRep;" &
+            "ResSup_Click SubReport10 frmSupAdvSellout; ResSup_Click SupSystemMaint frmFroSysInt; ResSup_Click SupSysInt frmFroSysInt;" &
+            "ResRep_Click Reports frmFroRepArr; ResRep_Click Report2 frmFroRepPac; ResRep_Click Report3 frmFroRepDep;" &
+            "ResRep_Click Report4 frmRepInHouse; ResRep_Click Report5 frmRepOCLR; ResRep_Click Report6 frmFroRepTWFC;" &
+            "ResRep_Click Report8 frmAccNig_OpeTra; ResRep_Click Report9 frmAccNig_OpeTra; ResRep_Click ReportAirport frmFroRepAirport;" &
+            "ResRep_Click ReportActivity frmFroRepActivity; ResRep_Click Help frmFroSysInt").Split(";"c).Select(Function(x) x.Trim()).ToArray()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            For Each sLine In entries
+                Dim entry As String() = sLine.Split(" "c)
+                OpenEntry(fo, entry(0), entry(1))
+                Assert.Equal(entry(1) & " " & entry(2), entry(1) & " " & fo.ActiveMdiChild.GetType().Name)
+            Next
+            Assert.Empty(mMessages)
+            ' The group history needs a group picked first.
+            OpenEntry(fo, "ResGro_Click", "GroReportsHistory")
+            Assert.Equal({"Please select a group on Group Tab."}, mMessages)
+        End Using
+    End Sub
+
+End Class
