@@ -325,6 +325,51 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub RoomGivenToAnArrivalBySupervisorIsTextedRoomReady()
+        ' The text provider (Twilio) as its set-up screen saves it, its room-ready text switched on; the guest's number;
+        ' room 101 clean. The provider's address (App.config Twilio.ServiceUrl) is answered here like the provider does.
+        SQLServer.ExecSQL("INSERT INTO SmsConfiguration (Format, Active, Sid, AuthToken, PhoneNumber) VALUES ('Twilio', 1, 'AC1', 'tok', '+15550100')")
+        SQLServer.ExecSQL("INSERT INTO SmsTemplateSettings (SmsTemplateSettingsID, IsSendRoomReadyTextEnabled, RoomReadyTextTemplate) VALUES (1, 1, 'Room @@RoomNum@@ is ready, @@FName@@')")
+        SQLServer.ExecSQL("UPDATE Room SET HskpStatus = 1 WHERE RoomID = 1")
+        Dim lstTexts As New List(Of String)
+        Using oListener As New Net.HttpListener
+            oListener.Prefixes.Add("http://127.0.0.1:47812/")
+            oListener.Start()
+            oListener.BeginGetContext(Sub(ar)
+                                          Dim c = oListener.EndGetContext(ar)
+                                          lstTexts.Add(c.Request.Url.AbsolutePath & " " & New StreamReader(c.Request.InputStream).ReadToEnd())
+                                          Dim aAnswer() As Byte = Text.Encoding.UTF8.GetBytes("<TwilioResponse><Message><Sid>SM1</Sid><Status>queued</Status></Message></TwilioResponse>")
+                                          c.Response.StatusCode = 201
+                                          c.Response.OutputStream.Write(aAnswer, 0, aAnswer.Length)
+                                          c.Response.Close()
+                                      End Sub, Nothing)
+            Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date
+            Using fo As frmFrontOffice = OpenFrontOffice()
+                Dim gro As frmFroGro = NewGroup(fo, dArr)
+                Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+                NewGroupReservation(fo, "Lee", dArr)
+                SQLServer.ExecSQL("UPDATE GuestHistory SET AreaCode = '555', Telephone = '0123456' WHERE LastName = 'Lee'")
+                mMessages.Clear()
+
+                OpenEntry(fo, "ResSup_Click", "SupResPre")
+                Dim sup As Form = fo.ActiveMdiChild
+                Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sup, "grdArrivals")
+                Assert.Equal("Lee, Ann", Rows(grd).Skip(1).Single().Split(";"c)(1))
+                grd.Row = 1
+                grd.RowSel = 1
+                Invoke(sup, "grdArrivals_AfterSelChange", grd, Nothing)
+                Dim cbo As ComboBox = Find(Of ComboBox)(sup, "cboRoom")
+                Assert.Contains("101", cbo.Items.Cast(Of Object).Select(Function(x) cbo.GetItemText(x)))
+                cbo.SelectedValue = 1
+                GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbo, New Object() {EventArgs.Empty})
+                Assert.Empty(mMessages)
+            End Using
+            Assert.Equal(1, CInt(SQLServer.ExecSQLReturnDT("SELECT RoomID FROM Reservation").Rows(0)(0)))
+            Assert.Equal({"/2010-04-01/Accounts/AC1/Messages To=5550123456&From=%2B15550100&Body=Room%20101%20is%20ready%2C%20Ann"}, lstTexts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EachEntryOfGroupsSupervisorAndReportsOpensItsScreen()
         ' Each entry: its tab's button, the entry, the screen it opens.
         Dim entries As String() = ("ResGro_Click Group frmFroGro; ResGro_Click GroSearch frmFroGroSea; ResGro_Click GroHotList frmFroGroGroHot;" &
