@@ -26,6 +26,8 @@ Public Class FrontOfficeGroupsTests
         Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
         GetType(frmFrontOffice).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
         SQLServer.Init(0, "")
+        ' As Main does first: the controls read the database when they are built.
+        BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = False
         VM_Date.VM_InitDates()
         SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, SortOrder) VALUES (1, 'KING', 1)")
         SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
@@ -42,6 +44,7 @@ Public Class FrontOfficeGroupsTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mTimer.Stop()
+        BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = True
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next
@@ -269,6 +272,12 @@ Public Class FrontOfficeGroupsTests
             Assert.Contains("Choir" & vbTab & "Concert", sProforma)
             Assert.Contains(dArr.ToString() & vbTab & "KING" & vbTab, sProforma)
             Assert.Single(mMessages)
+
+            ' The group's account: its folio A, nothing posted yet.
+            Invoke(fo, "picGroupAcct_Click", fo, EventArgs.Empty)
+            Dim acc As Form = fo.ActiveMdiChild
+            Dim folio As Control = Find(Of Control)(acc, "ResSubFolio1")
+            Assert.Equal({"FOLIO A", "BALANCE " & 0D.ToString("C")}, folio.Controls.OfType(Of Label)().Select(Function(l) l.Text))
         End Using
     End Sub
 
