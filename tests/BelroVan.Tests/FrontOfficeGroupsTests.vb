@@ -322,6 +322,16 @@ Public Class FrontOfficeGroupsTests
             Assert.Contains("Lee, Ann", sText)
             Assert.Contains("1" & vbTab & "Choir" & vbTab & dArr.ToString(), sText)
 
+            ' The departures of the day after tomorrow, typed into its range: the two guests.
+            OpenEntry(fo, "ResRep_Click", "Report3")
+            Find(Of Control)(fo.ActiveMdiChild, "txtResDepart1").Text = dArr.AddDays(2).ToShortDateString()
+            Find(Of Control)(fo.ActiveMdiChild, "txtResDepart2").Text = dArr.AddDays(2).ToShortDateString()
+            Invoke(fo.ActiveMdiChild, "pbRefresh_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            PrintViewer(fo.ActiveMdiChild)
+            sText = Printed("FroRepDepartures")
+            Assert.Contains("Berg, Ann", sText)
+            Assert.Contains("Lee, Ann", sText)
+
             ' The supervisor's reservations by operator: the two made by ADMIN.
             OpenEntry(fo, "ResSup_Click", "SupReports")
             Invoke(fo.ActiveMdiChild, "pbRefresh_Click", fo.ActiveMdiChild, EventArgs.Empty)
