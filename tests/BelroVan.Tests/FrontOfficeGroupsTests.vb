@@ -281,6 +281,31 @@ Public Class FrontOfficeGroupsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GroupCancelCancelsTheMarkedReservations()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, dArr)
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            NewGroupReservation(fo, "Lee", dArr)
+            NewGroupReservation(fo, "Berg", dArr)
+            SearchGroup(fo, "Cho")
+            mMessages.Clear()
+
+            ' The group menu's CANCEL: the group still has reservations, so their list opens to mark them.
+            Invoke(fo, "btnGroupCancel_Click", fo, EventArgs.Empty)
+            Dim cxl As Form = fo.ActiveMdiChild
+            Assert.Equal("frmFroGroRoo", cxl.GetType().Name)
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(cxl, "grdRoomList")
+            Assert.Equal({"Lee, Ann", "Berg, Ann"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) CStr(grd(r, "GuestName"))))
+            grd(1, 0) = True
+            Invoke(cxl, "pbOKBox_Click", cxl, EventArgs.Empty)
+            Assert.Empty(mMessages)
+        End Using
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT G.LastName, R.ResStatusID FROM Reservation R JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID ORDER BY R.ResID")
+        Assert.Equal({"Lee|5", "Berg|3"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & CInt(r(1))))
+    End Sub
+
     ''' <summary>The report screen's viewer's Print button pressed (the print dialog answered Print).</summary>
     Private Shared Sub PrintViewer(ByVal frm As Form)
         For Each v In AllControls(frm).OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)()
