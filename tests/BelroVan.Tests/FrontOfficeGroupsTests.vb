@@ -306,6 +306,44 @@ Public Class FrontOfficeGroupsTests
         Assert.Equal({"Lee|5", "Berg|3"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & CInt(r(1))))
     End Sub
 
+    <Fact>
+    Public Sub GroupCheckInChecksInTheMarkedReservationsWithTheirRooms()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, dArr)
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            NewGroupReservation(fo, "Lee", dArr)
+            NewGroupReservation(fo, "Berg", dArr)
+            ' Room 101 given to Lee in the supervisor's reservation management; Berg has none.
+            OpenEntry(fo, "ResSup_Click", "SupResPre")
+            Dim sup As Form = fo.ActiveMdiChild
+            Dim grdArr = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sup, "grdArrivals")
+            Dim iRow As Integer = Rows(grdArr).FindIndex(Function(r) r.Contains(";Lee, Ann;"))
+            grdArr.Row = iRow
+            grdArr.RowSel = iRow
+            Invoke(sup, "grdArrivals_AfterSelChange", grdArr, Nothing)
+            Dim cbo As ComboBox = Find(Of ComboBox)(sup, "cboRoom")
+            cbo.SelectedValue = 1
+            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbo, New Object() {EventArgs.Empty})
+            SearchGroup(fo, "Cho")
+            mMessages.Clear()
+
+            ' The group menu's CHECKIN (not a group master): only a reservation with a room may be marked.
+            Invoke(fo, "btnGroupCheckIn_Click", fo, EventArgs.Empty)
+            Dim chk As Form = fo.ActiveMdiChild
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(chk, "grdRoomList")
+            Dim lst = Enumerable.Range(1, grd.Rows.Count - 1).ToList()
+            Assert.Equal({"Lee, Ann|True", "Berg, Ann|False"}, lst.Select(Function(r) CStr(grd(r, "GuestName")) & "|" & CStr(grd(r, "CheckInValue"))))
+            grd(lst.First(Function(r) CStr(grd(r, "GuestName")) = "Lee, Ann"), 0) = True
+            ' The group's own check-in dialog that follows is closed.
+            mDialogs("frmFroResCheckIn") = Sub(d) d.Close()
+            Invoke(chk, "pbOKBox_Click", chk, EventArgs.Empty)
+            Assert.Empty(mMessages)
+        End Using
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT G.LastName, R.ResStatusID, ISNULL(R.RoomID, 0) FROM Reservation R JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID ORDER BY R.ResID")
+        Assert.Equal({"Lee|1|1", "Berg|3|0"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & CInt(r(1)) & "|" & CInt(r(2))))
+    End Sub
+
     ''' <summary>The report screen's viewer's Print button pressed (the print dialog answered Print).</summary>
     Private Shared Sub PrintViewer(ByVal frm As Form)
         For Each v In AllControls(frm).OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)()
