@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Net
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports BelroVan.Business.Globals
@@ -406,25 +407,32 @@ Public Class FrontOfficeGroupsTests
         End Using
     End Sub
 
+    ''' <summary>Answers the text provider's address (App.config Twilio.ServiceUrl) once, as the provider does (201, the
+    ''' message queued), and keeps the path and form of the text.</summary>
+    Private Shared Function ListenForTexts(ByVal lstTexts As List(Of String)) As HttpListener
+        Dim oListener As New HttpListener
+        oListener.Prefixes.Add("http://127.0.0.1:47812/")
+        oListener.Start()
+        oListener.BeginGetContext(Sub(ar)
+                                      Dim c = oListener.EndGetContext(ar)
+                                      lstTexts.Add(c.Request.Url.AbsolutePath & " " & New StreamReader(c.Request.InputStream).ReadToEnd())
+                                      Dim aAnswer() As Byte = Text.Encoding.UTF8.GetBytes("<TwilioResponse><Message><Sid>SM1</Sid><Status>queued</Status></Message></TwilioResponse>")
+                                      c.Response.StatusCode = 201
+                                      c.Response.OutputStream.Write(aAnswer, 0, aAnswer.Length)
+                                      c.Response.Close()
+                                  End Sub, Nothing)
+        Return oListener
+    End Function
+
     <Fact>
     Public Sub RoomGivenToAnArrivalBySupervisorIsTextedRoomReady()
         ' The text provider (Twilio) as its set-up screen saves it, its room-ready text switched on; the guest's number;
-        ' room 101 clean. The provider's address (App.config Twilio.ServiceUrl) is answered here like the provider does.
+        ' room 101 clean.
         SQLServer.ExecSQL("INSERT INTO SmsConfiguration (Format, Active, Sid, AuthToken, PhoneNumber) VALUES ('Twilio', 1, 'AC1', 'tok', '+15550100')")
         SQLServer.ExecSQL("INSERT INTO SmsTemplateSettings (SmsTemplateSettingsID, IsSendRoomReadyTextEnabled, RoomReadyTextTemplate) VALUES (1, 1, 'Room @@RoomNum@@ is ready, @@FName@@')")
         SQLServer.ExecSQL("UPDATE Room SET HskpStatus = 1 WHERE RoomID = 1")
         Dim lstTexts As New List(Of String)
-        Using oListener As New Net.HttpListener
-            oListener.Prefixes.Add("http://127.0.0.1:47812/")
-            oListener.Start()
-            oListener.BeginGetContext(Sub(ar)
-                                          Dim c = oListener.EndGetContext(ar)
-                                          lstTexts.Add(c.Request.Url.AbsolutePath & " " & New StreamReader(c.Request.InputStream).ReadToEnd())
-                                          Dim aAnswer() As Byte = Text.Encoding.UTF8.GetBytes("<TwilioResponse><Message><Sid>SM1</Sid><Status>queued</Status></Message></TwilioResponse>")
-                                          c.Response.StatusCode = 201
-                                          c.Response.OutputStream.Write(aAnswer, 0, aAnswer.Length)
-                                          c.Response.Close()
-                                      End Sub, Nothing)
+        Using oListener As HttpListener = ListenForTexts(lstTexts)
             Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date
             Using fo As frmFrontOffice = OpenFrontOffice()
                 Dim gro As frmFroGro = NewGroup(fo, dArr)
@@ -448,6 +456,34 @@ Public Class FrontOfficeGroupsTests
             End Using
             Assert.Equal(1, CInt(SQLServer.ExecSQLReturnDT("SELECT RoomID FROM Reservation").Rows(0)(0)))
             Assert.Equal({"/2010-04-01/Accounts/AC1/Messages To=5550123456&From=%2B15550100&Body=Room%20101%20is%20ready%2C%20Ann"}, lstTexts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GuestRequestFilledBySupervisorIsTextedToTheGuest()
+        ' A guest's texted request (SpecialRequest, a guest request) for Lee; text requests allowed with their filled text.
+        SQLServer.ExecSQL("INSERT INTO SmsConfiguration (Format, Active, Sid, AuthToken, PhoneNumber) VALUES ('Twilio', 1, 'AC1', 'tok', '+15550100')")
+        SQLServer.ExecSQL("INSERT INTO SmsTemplateSettings (SmsTemplateSettingsID, AllowGuestTextRequests, GuestTextRequestFilledTextTemplate) VALUES (1, 1, 'Done: your request, @@FName@@')")
+        Dim lstTexts As New List(Of String)
+        Using oListener As HttpListener = ListenForTexts(lstTexts)
+            Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date
+            Using fo As frmFrontOffice = OpenFrontOffice()
+                Dim gro As frmFroGro = NewGroup(fo, dArr)
+                Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+                NewGroupReservation(fo, "Lee", dArr)
+                SQLServer.ExecSQL("UPDATE GuestHistory SET AreaCode = '555', Telephone = '0123456' WHERE LastName = 'Lee'")
+                SQLServer.ExecSQL("INSERT INTO SpecialRequest (ResID, GuestRequest, RequestStatus, Request, RequestDate) VALUES (1, 1, 1, 'Towels', '" & dArr.ToString("yyyy-MM-dd") & "')")
+                mMessages.Clear()
+
+                OpenEntry(fo, "ResSup_Click", "SupGueReq")
+                Dim srq As Form = fo.ActiveMdiChild
+                mAnswers.Enqueue("Yes")
+                mAnswers.Enqueue("Yes")
+                Invoke(srq, "grdRequests_DoubleClick", srq, EventArgs.Empty)
+                Assert.Equal(2, mMessages.Count)
+            End Using
+            Assert.Equal(2, CInt(SQLServer.ExecSQLReturnDT("SELECT RequestStatus FROM SpecialRequest").Rows(0)(0)))
+            Assert.Equal({"/2010-04-01/Accounts/AC1/Messages To=5550123456&From=%2B15550100&Body=Done%3A%20your%20request%2C%20Ann"}, lstTexts)
         End Using
     End Sub
 
