@@ -792,6 +792,7 @@ CREATE TABLE GuestHistory (
     LastDate datetime NULL,
     NumberOfNights int NOT NULL DEFAULT 0,
     TotalRoomRevenue decimal(19,4) NOT NULL DEFAULT 0,
+    -- The guest's loyalty (frequent member) number.
     FMNum nvarchar(30) NULL,
     -- The views the program's screens read (vw_...), written as SQL Server reads them (the stand-in translates them when it makes
     -- the database), with the tables and columns they need that the schema above lacks.
@@ -1478,7 +1479,11 @@ CREATE TABLE ResWaitList (
     RoomTypeID int NULL,
     Comment nvarchar(255) NULL,
     FilledDate datetime NULL,
-    FilledByID int NULL
+    FilledByID int NULL,
+    -- The wait list's columns the reservation screen reads and writes when it makes a reservation of a wait-list request (its fax; the status it marks filled).
+    Fax nvarchar(30) NULL,
+    StatusID int NULL,
+    StatusFilled bit NULL
 );
 CREATE TABLE ResMessages (
     ResMsgID INTEGER PRIMARY KEY,
@@ -3575,6 +3580,7 @@ CREATE TABLE RegretReason (
     RegretReasonID INTEGER PRIMARY KEY,
     RegretReason nvarchar(50) NOT NULL
 );
+-- Allocation overrides of the central reservation channels: rooms offered for a code, room type and night.
 CREATE TABLE TW_PCOverrideAlloc (
     TW_PCOverrideAllocID INTEGER PRIMARY KEY,
     TW_PlanCodeID int NOT NULL,
@@ -3997,6 +4003,7 @@ CREATE TABLE LORDATIX_PromotionCode (
     PromotionCode nvarchar(20) NOT NULL DEFAULT '',
     PromotionDescription nvarchar(100) NULL
 );
+-- Housekeeping's lost and found lots, and the reservation's folio link (arrivals detail).
 CREATE TABLE HSKPLostFound (
     LotNumberID INTEGER PRIMARY KEY,
     RoomID int NULL,
@@ -4028,6 +4035,8 @@ CREATE TABLE HSKPLostFound (
     ClaimedByID int NULL,
     ClaimedDate datetime NULL
 );
+-- Yield management: the occupancy at which each of nine tiers starts, for a season and room type
+-- (none: every one), and for each tier the rate tier levels by days booked in advance.
 CREATE TABLE YieldMgtTier (
     YieldMgtTierID INTEGER PRIMARY KEY,
     SeasonID int NULL,
@@ -4282,6 +4291,7 @@ INSERT INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE
 INSERT INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
     (12, 'Cash', 2), (16, 'Credit Card', 2), (17, 'City Ledger', 2), (18, 'EMV', 2), (19, 'Credit Card Fax', 2);
 
+-- Who made a reservation (Reservation.CentralResTypeID): the hotel's web booking and the central reservation channels.
 CREATE TABLE CentralResType (
     CentralResTypeID INTEGER PRIMARY KEY,
     CentralResType nvarchar(5) NOT NULL,
@@ -4742,6 +4752,8 @@ INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES
 UPDATE SystemParam SET AllocDropCode = '0' WHERE AllocDropCode IS NULL;
 
 UPDATE SystemParam SET MCI_Cutoff = '10:00 am' WHERE MCI_Cutoff IS NULL;
+-- A central reservation channel's room allocations and its room type codes mapped to the property's (the channel set-up
+-- screen's two grids; AcntType is the channel's DEVID), and the defaults its reservations are booked with.
 CREATE TABLE DeviceInterface_CR_LUTa (
     LUTaID INTEGER PRIMARY KEY,
     AcntType int NOT NULL,
@@ -4781,10 +4793,6 @@ INSERT INTO AcctCreditCardType (CreditCardTypeID, Description) VALUES (1, 'Visa'
 -- their own (its defaults, 66 and 80); the reports and the high occupancy days read them.
 INSERT INTO tblRevMgmtSetupGeneralSettings (Description, ParamValue) VALUES ('OccLevelMed', '66'), ('OccLevelHi', '80');
 
--- The wait list's columns the reservation screen reads and writes when it makes a reservation of a wait-list request (its fax; the status it marks filled).
-ALTER TABLE ResWaitList ADD COLUMN Fax nvarchar(30) NULL;
-ALTER TABLE ResWaitList ADD COLUMN StatusID int NULL;
-ALTER TABLE ResWaitList ADD COLUMN StatusFilled bit NULL;
 -- The wait list's statuses as the wait list screen tells them apart (Constants.ResWaitStatus): a room became available
 -- (the entry may be made a reservation), filled, canceled, expired.
 UPDATE ResWaitListStatus SET WaitStatus = 'Available' WHERE ResWaitStatusID = 2;
