@@ -1079,6 +1079,39 @@ Public Class MgmtScreensTests
         grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
         Assert.Equal("DBL|USER|180", CStr(grdRT(1, 2)) & "|" & CStr(grdRT(1, 4)) & "|" & CDec(grdRT(1, 8)).ToString("0"))
     End Sub
+
+    ''' <summary>
+    ''' Packages: a package of the season picked, its code and account as on a new row and its description
+    ''' typed, is refused without its number of nights; with two nights and its price it is kept on leaving.
+    ''' </summary>
+    <Fact>
+    Public Sub PackageNeedsItsNightsAndIsKept()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (101, 'RM', 'Room', 1, 2, 1, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '" & Date.Today.AddYears(-1).ToString("yyyy-MM-dd") & "', '" & Date.Today.AddYears(1).ToString("yyyy-MM-dd") & "')")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetRatPac = OpenScreen(Of frmSetRatPac)(frmModule, "Management.RatePackage")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdPackage")
+        ' Mono's grid fails on its own new row: the row is added to the season's packages and typed into.
+        Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
+        dgv.AllowUserToAddRows = False
+        Dim dt As DataTable = CType(Field(frm, "mdsPackage"), DataSet).Tables(0)
+        Dim dr As DataRow = dt.NewRow()
+        dr("SeasonID") = 1 : dr("PackageCode") = "GOLF" : dr("AcctCodeID") = 101
+        dt.Rows.Add(dr)
+        Application.DoEvents()
+        dgv.Focus()
+        dgv.CurrentCell = dgv.Rows(0).Cells(dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "Description").Index)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = "Golf weekend"
+        dgv.NotifyCurrentCellDirty(True)
+        dgv.EndEdit()
+        grd.Row = 0
+        Assert.Equal({"# of nights is required."}, Answering(Sub() grd.UpdateData()))
+        dr("NumNights") = 2 : dr("Price") = 299
+        Assert.Empty(Answering(Sub() grd.UpdateData()))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("1|GOLF|Golf weekend|101|2|299", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT SeasonID, PackageCode, Description, AcctCodeID, NumNights, Price FROM Package").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o)))))
+    End Sub
 #End Region
 
 #Region "Rules"
