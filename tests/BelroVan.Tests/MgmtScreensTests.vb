@@ -1112,6 +1112,41 @@ Public Class MgmtScreensTests
         Assert.Empty(Answering(Sub() frm.Close()))
         Assert.Equal("1|GOLF|Golf weekend|101|2|299", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT SeasonID, PackageCode, Description, AcctCodeID, NumNights, Price FROM Package").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o)))))
     End Sub
+
+    ''' <summary>
+    ''' Tourist taxes: switched on with a default of 2.5, the room account and a rate range R1 (0 to 100, 5 %),
+    ''' all kept on leaving; opened again, a default tax "abc" is refused on leaving (the screen throws its
+    ''' message to the program's error handler) and the 2.5 stays.
+    ''' </summary>
+    <Fact>
+    Public Sub TouristTaxIsKeptAndANonNumericDefaultRefused()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (101, 'TT', 'Tourist tax', 1, 2, 1, 1, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProTax_Tourist = OpenScreen(Of frmSetProTax_Tourist)(frmModule, "Management.PropertyTouristTaxes")
+        Find(Of CheckBox)(frm, "chkActive_General").Checked = True
+        Find(Of TextBox)(frm, "txtDefaultTaxAmt").Text = "2.5"
+        Find(Of ComboBox)(frm, "cboAcctCodes").SelectedValue = 101
+        ' Mono's grid fails on its own new row: the range is added to the grid's list as a typed row is.
+        Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRateRanges").Controls.OfType(Of DataGridView)().Single().AllowUserToAddRows = False
+        CType(Field(frm, "_listRateRanges"), System.ComponentModel.BindingList(Of [Shared].Contracts.RateRange)).Add(New [Shared].Contracts.RateRange With {.Code = "R1", .From = 0, .Thru = 100, .Percent = 5})
+        Find(Of CheckBox)(frm, "chkActive_Rate").Checked = True
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("True|2.5|101|True", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Active, DefaultTax, AcctCodeID, RateActive FROM TouristTaxGeneralInfo").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0.0#"), CStr(o)))))
+        Assert.Equal("R1|0|100|5", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Code, [From], Thru, [Percent] FROM TouristTaxRateRange").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0.##"), CStr(o)))))
+
+        frm = OpenScreen(Of frmSetProTax_Tourist)(frmModule, "Management.PropertyTouristTaxes")
+        Find(Of TextBox)(frm, "txtDefaultTaxAmt").Text = "abc"
+        Dim errors As New List(Of String)
+        Dim handler As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, handler
+        Try
+            Answering(Sub() frm.Close())
+        Finally
+            RemoveHandler Application.ThreadException, handler
+        End Try
+        Assert.Equal({"Invalid Default Tax Amount!"}, errors)
+        Assert.Equal(2.5D, CDec(Scalar("SELECT DefaultTax FROM TouristTaxGeneralInfo")))
+    End Sub
 #End Region
 
 #Region "Rules"
