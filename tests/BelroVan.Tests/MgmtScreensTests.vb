@@ -1147,6 +1147,22 @@ Public Class MgmtScreensTests
         Assert.Equal({"Invalid Default Tax Amount!"}, errors)
         Assert.Equal(2.5D, CDec(Scalar("SELECT DefaultTax FROM TouristTaxGeneralInfo")))
     End Sub
+
+    ''' <summary>
+    ''' Minimum night stay with rate levels on: the menu opens the rate level availability in its place, which
+    ''' lists the night statuses after its own blank (open) entry without a message (the shipped statuses held an
+    ''' open row 0 too, and the screen's status map refused the key twice).
+    ''' </summary>
+    <Fact>
+    Public Sub MinimumNightStayWithRateLevelsOpensTheirAvailability()
+        SQLServer.ExecSQL("UPDATE SystemParam SET RateLevelEnabled = 1")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim seen As List(Of String) = Answering(Sub() OpenScreen(Of frmFroRLAva)(frmModule, "Management.RateMinNightStay"))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Dim frm As frmFroRLAva = frmModule.MdiChildren.OfType(Of frmFroRLAva)().Single()
+        Assert.False(Find(Of Control)(frm, "pbOK").Visible)
+        Assert.Equal(",SOFT CLOSE,CLOSE,HARD CLOSE,MLOS,CTA", String.Join(",", CType(Field(frm, "marrStatus"), ArrayList).Cast(Of Object)().Select(Function(o) CStr(CObj(o).Description))))
+    End Sub
 #End Region
 
 #Region "Rules"

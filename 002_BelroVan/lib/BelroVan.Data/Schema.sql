@@ -4271,12 +4271,13 @@ CREATE TABLE TW_GroupType (TW_GroupTypeID INTEGER PRIMARY KEY, GroupTypeDesc nva
 CREATE TABLE TW_GroupCxlPolicy (TW_GroupCxlPolicyID INTEGER PRIMARY KEY, GroupCxlPolicy nvarchar(50) NOT NULL DEFAULT '');
 CREATE TABLE TW_GroupGtyMethod (TW_GroupGtyMethodID INTEGER PRIMARY KEY, GroupGtyMethod nvarchar(50) NOT NULL DEFAULT '');
 INSERT INTO LanguagePreference (LanguagePrefID, LanguageDescription) VALUES (1, 'English'), (2, 'Spanish'), (3, 'Italian');
--- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 0 to 5), as the availability screens show them.
-INSERT INTO TW_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
-INSERT INTO EY_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
-INSERT INTO IL_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
-INSERT INTO IP_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
-INSERT INTO WI_Status (StatusID, StatusDesc) VALUES (0, 'OPEN'), (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+-- The sale statuses of a night as CRS_AvailStatus keeps them (TwoWay.eTW_STATUS 1 to 5), as the availability screens show them (the EY, IL, IP and WI statuses the same);
+-- open (0) is no row: each screen that lists them puts its own open or blank entry 0 first.
+INSERT INTO TW_Status (StatusID, StatusDesc) VALUES (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO EY_Status (StatusID, StatusDesc) VALUES (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO IL_Status (StatusID, StatusDesc) VALUES (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO IP_Status (StatusID, StatusDesc) VALUES (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
+INSERT INTO WI_Status (StatusID, StatusDesc) VALUES (1, 'SOFT CLOSE'), (2, 'CLOSE'), (3, 'HARD CLOSE'), (4, 'MLOS'), (5, 'CTA');
 -- The posting types the code names (AccountingCode.AcctPostingTypeID), charges (AcctTypeID 1) and payments (2): 1 room,
 -- 2 tax, 5 movies and 8 mini bar (the interfaces' revenue codes), and the payment methods of Business.PaymentMethod.
 INSERT INTO AcctPostingType (AcctPostingTypeID, Description, AcctTypeID) VALUES (1, 'Room', 1), (2, 'Tax', 1), (5, 'Movies', 1), (8, 'Mini Bar', 1),
