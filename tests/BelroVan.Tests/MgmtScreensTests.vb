@@ -1049,12 +1049,14 @@ Public Class MgmtScreensTests
 
     ''' <summary>
     ''' Override rates: a day typed with its description, then the double room's rate: 0 is refused (the rate
-    ''' typed before comes back), 180 kept as the user's override of that day on leaving; opened again, the day
-    ''' is listed and the room type shows USER and 180.
+    ''' typed before comes back), 180 kept as the user's override of that day, and the discount code AAA ticked
+    ''' takes its 10 % for that day, on leaving; opened again, the day is listed, the room type shows USER and
+    ''' 180 and AAA is ticked with its 10 %.
     ''' </summary>
     <Fact>
     Public Sub OverrideRateOfADayIsCheckedAndKept()
         SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, DiscountPercentage, Active) VALUES (1, 'AAA', 'Auto club', 1, 10, 1)")
         Dim dDay As Date = Date.Today.AddDays(3)
         Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
         Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
@@ -1069,7 +1071,11 @@ Public Class MgmtScreensTests
             Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdRoomTypeConfig_AfterEdit", grdRT, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8)), Nothing, "Cancel")
             Assert.Equal(If(decRate = 0D, {"Invalid Peak Override Rate!"}, New String() {}), seen)
         Next
+        Dim grdDis = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        grdDis(1, 0) = True
+        Assert.Empty(Answering(Sub() Run(frm, "grdDiscounts_AfterEdit", grdDis, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))))
         Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal(10D, CDec(Scalar("SELECT DiscountPercentage FROM TWRateChange WHERE RoomTypeID = 1 AND DiscountCodeID = 1")))
         Assert.Equal("Festival|180|180|True", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Description, RatePerOne_WD, RatePerOne_WE, UserOverride FROM TWRateChange WHERE RoomTypeID = 1 AND DiscountCodeID IS NULL").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o)))))
 
         frm = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
@@ -1078,6 +1084,8 @@ Public Class MgmtScreensTests
         Run(frm, "grdDay_AfterRowColChange", grdDay, New C1.Win.C1FlexGrid.RangeEventArgs(New C1.Win.C1FlexGrid.CellRange(), grdDay.GetCellRange(1, 0)))
         grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
         Assert.Equal("DBL|USER|180", CStr(grdRT(1, 2)) & "|" & CStr(grdRT(1, 4)) & "|" & CDec(grdRT(1, 8)).ToString("0"))
+        grdDis = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        Assert.Equal("True|10.00", CStr(grdDis(1, 0)) & "|" & CStr(grdDis(1, 5)))
     End Sub
 
     ''' <summary>

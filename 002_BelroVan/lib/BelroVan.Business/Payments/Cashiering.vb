@@ -31,8 +31,9 @@ Public Class Cashiering
         Return Utility.IsWeekEnd(dDate)
     End Function
 
+    ''' <summary>The discount code's row, with its kind (DiscountType) also as DiscountTypeID, the name the rate screens read it by.</summary>
     Public Shared Function GetDiscountCode(ByVal iDiscountCodeID As Integer) As DataTable
-        Return QueryDT("SELECT * FROM DiscountCode WHERE DiscountCodeID = @ID", "DiscountCode", P("@ID", iDiscountCodeID))
+        Return QueryDT("SELECT *, DiscountType AS DiscountTypeID FROM DiscountCode WHERE DiscountCodeID = @ID", "DiscountCode", P("@ID", iDiscountCodeID))
     End Function
 
     ''' <summary>The yield (seasonal) discount of a plan code for a night and room type.</summary>
