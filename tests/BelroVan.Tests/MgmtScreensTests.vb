@@ -1171,6 +1171,36 @@ Public Class MgmtScreensTests
         Assert.False(Find(Of Control)(frm, "pbOK").Visible)
         Assert.Equal(",SOFT CLOSE,CLOSE,HARD CLOSE,MLOS,CTA", String.Join(",", CType(Field(frm, "marrStatus"), ArrayList).Cast(Of Object)().Select(Function(o) CStr(CObj(o).Description))))
     End Sub
+
+    ''' <summary>
+    ''' A fixed rate discount code ticked on an override day takes the rates its season keeps for the room type
+    ''' (the discount rates screen's, weekday or weekend as the night is), and keeps them for that day.
+    ''' </summary>
+    <Fact>
+    Public Sub FixedRateDiscountTakesItsSeasonsRatesOnAnOverrideDay()
+        Dim dDay As Date = Date.Today.AddDays(3)
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '" & dDay.AddDays(-30).ToString("yyyy-MM-dd") & "', '" & dDay.AddDays(30).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, Active) VALUES (2, 'CORP', 'Corporate', 3, 1)")
+        SQLServer.ExecSQL("INSERT INTO VM_YieldSeasonDisc (SeasonID, RoomTypeID, DiscountCodeID, RatePerOne_WD, RatePerTwo_WD, RatePerOne_WE, RatePerTwo_WE) VALUES (1, 1, 2, 95, 105, 125, 135)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        Dim grdDay = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDay")
+        grdDay(1, 0) = dDay
+        grdDay(1, 1) = "Congress"
+        Run(frm, "grdDay_AfterEdit", grdDay, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
+        Dim grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        grdRT.Select(1, 8)
+        grdRT(1, 8) = 180D
+        Run(frm, "grdRoomTypeConfig_AfterEdit", grdRT, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8))
+        Dim grdDis = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        grdDis(1, 0) = True
+        Assert.Empty(Answering(Sub() Run(frm, "grdDiscounts_AfterEdit", grdDis, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))))
+        Dim sRates As String = If(Business.Cashiering.IsWeekEnd(dDay), "125|135", "95|105")
+        Assert.Equal(sRates, CDec(grdDis(1, 7)).ToString("0") & "|" & CDec(grdDis(1, 8)).ToString("0"))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal(sRates, String.Join("|", SQLServer.ExecSQLReturnDT("SELECT RatePerOne_WD, RatePerTwo_WD FROM TWRateChange WHERE DiscountCodeID = 2").Rows(0).ItemArray.Select(Function(o) CDec(o).ToString("0"))))
+    End Sub
 #End Region
 
 #Region "Rules"

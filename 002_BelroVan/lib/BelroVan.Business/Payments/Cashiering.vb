@@ -36,9 +36,18 @@ Public Class Cashiering
         Return QueryDT("SELECT *, DiscountType AS DiscountTypeID FROM DiscountCode WHERE DiscountCodeID = @ID", "DiscountCode", P("@ID", iDiscountCodeID))
     End Function
 
-    ''' <summary>The yield (seasonal) discount of a plan code for a night and room type.</summary>
+    ''' <summary>
+    ''' The yield (seasonal) discount of a plan code for a night and room type: the discount and rates the
+    ''' discount rates screen keeps for the season of the night (VM_YieldSeasonDisc), RatePerOne to RatePerSix
+    ''' being the night's weekday or weekend rates (0 where none is set).
+    ''' </summary>
     Public Shared Function GetYieldSeasonalDiscount(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal iDiscountCodeID As Integer) As DataTable
-        Return QueryDT("SELECT * FROM YieldSeasonalDiscount WHERE DiscountCodeID = @DC AND RoomTypeID = @RT AND @D BETWEEN StartDate AND EndDate", "YieldSeasonalDiscount",
+        Dim sRates As String = ""
+        For Each sN As String In {"One", "Two", "Three", "Four", "Five", "Six"}
+            sRates &= ", ISNULL(y.RatePer" & sN & If(IsWeekEnd(dDate), "_WE", "_WD") & ", 0) AS RatePer" & sN
+        Next
+        Return QueryDT("SELECT y.SeasonID, y.RoomTypeID, y.DiscountCodeID, y.DiscountPercentage, y.DiscountAmount" & sRates & " FROM VM_YieldSeasonDisc y JOIN Season s ON s.SeasonID = y.SeasonID " &
+                       "WHERE y.DiscountCodeID = @DC AND y.RoomTypeID = @RT AND CONVERT(date, @D) BETWEEN CONVERT(date, s.StartDate) AND CONVERT(date, s.EndDate)", "VM_YieldSeasonDisc",
                        P("@DC", iDiscountCodeID), P("@RT", iRoomTypeID), P("@D", dDate.Date))
     End Function
 
