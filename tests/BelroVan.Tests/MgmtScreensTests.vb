@@ -1201,6 +1201,35 @@ Public Class MgmtScreensTests
         Assert.Empty(Answering(Sub() frm.Close()))
         Assert.Equal(sRates, String.Join("|", SQLServer.ExecSQLReturnDT("SELECT RatePerOne_WD, RatePerTwo_WD FROM TWRateChange WHERE DiscountCodeID = 2").Rows(0).ItemArray.Select(Function(o) CDec(o).ToString("0"))))
     End Sub
+
+    ''' <summary>
+    ''' Discount rates of a season by room type: for the double, AAA ticked takes its 10 % and a minimum stay of
+    ''' 2, and a rate typed for it is refused (it is no fixed rate code); for the king, picked next, CORP ticked
+    ''' takes a rate of 150 on leaving. Both are kept.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountRatesOfASeasonAreCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0), (2, 'KNG', 'King', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '" & Date.Today.AddYears(-1).ToString("yyyy-MM-dd") & "', '" & Date.Today.AddYears(1).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, DiscountPercentage, Active) VALUES (1, 'AAA', 'Auto club', 1, 10, 1), (2, 'CORP', 'Corporate', 3, NULL, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetPCRate = OpenScreen(Of frmSetPCRate)(frmModule, "Management.RateDiscounts")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        Dim Edit As Func(Of Integer, Integer, Object, List(Of String)) = Function(iRow, iCol, oValue)
+                                                                            grd(iRow, iCol) = oValue
+                                                                            Return Answering(Sub() Run(frm, "grdDiscounts_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(iRow, iCol)))
+                                                                        End Function
+        Assert.Empty(Edit(1, 1, True))
+        Assert.Equal("10.00", CStr(grd(1, 5)))
+        Assert.Equal({"Can only enter Override Rates for Discount of Exception/Fixed type!"}, Edit(1, 7, "150"))
+        Assert.Empty(Edit(1, 19, "2"))
+        Dim grdTypes = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        Run(frm, "grdRoomTypeConfig_AfterRowColChange", grdTypes, New C1.Win.C1FlexGrid.RangeEventArgs(grdTypes.GetCellRange(1, 1), grdTypes.GetCellRange(Enumerable.Range(1, grdTypes.Rows.Count - 1).First(Function(r) CInt(grdTypes(r, 0)) = 2), 1)))
+        Assert.Empty(Edit(2, 1, True))
+        Assert.Empty(Edit(2, 7, "150"))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("1:1:10::2,2:2::150:0", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RoomTypeID, DiscountCodeID, DiscountPercentage, RatePerOne_WD, MinNightStay FROM VM_YieldSeasonDisc WHERE SeasonID = 1 ORDER BY RoomTypeID").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o & "")))))))
+    End Sub
 #End Region
 
 #Region "Rules"
