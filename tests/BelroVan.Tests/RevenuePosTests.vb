@@ -72,7 +72,10 @@ Public Class RevenuePosTests
         Return Answering(Sub()
                              dgv.CurrentCell = dgv.Rows(iRow).Cells(oCol.Index)
                              dgv.BeginEdit(True)
-                             dgv.EditingControl.Text = sText
+                             ' A column with a list is edited in the list box the grid puts over the cell.
+                             Application.DoEvents()
+                             Dim oEditor As Control = If(dgv.EditingControl, dgv.Controls.OfType(Of ComboBox)().LastOrDefault())
+                             oEditor.Text = sText
                              grd.UpdateData()
                          End Sub)
     End Function
@@ -180,8 +183,8 @@ Public Class RevenuePosTests
 
     ''' <summary>
     ''' The set-up definition: a medium occupancy level above the high one is refused and put back;
-    ''' the days to forecast, the comp set ID and the levels typed are kept when another screen is
-    ''' picked and shown again when the definition is.
+    ''' its Optimize button opens the optimization list; the days to forecast, the comp set ID and the
+    ''' levels typed are kept when another screen is picked and shown again when the definition is.
     ''' </summary>
     <Fact>
     Public Sub DefinitionKeepsItsSettingsAndRefusesAMediumLevelAboveTheHigh()
@@ -196,11 +199,12 @@ Public Class RevenuePosTests
                         shown.Add(Find(Of TextBox)(f, "txtOccLevelMed").Text)
                         Find(Of TextBox)(f, "txtOccLevelMed").Text = "70"
                         shown.AddRange(Answering(Sub() Click(f, "txtOccLevelMed_Leave")))
+                        shown.AddRange(Answering(Sub() Click(f, "btnOptimize_Click"), Sub(o) Click(o, "pbRefresh_Click")))
                         Pick(frm, "Setup", "Budget")
                         f = Pick(frm, "Setup", "Definition")
                         shown.AddRange({"txtForecast", "txtCompSet", "txtOccLevelMed", "txtOccLevelHi"}.Select(Function(s) Find(Of TextBox)(f, s).Text))
                     End Sub)
-        Assert.Equal("High Occupancy Level should be greater than Medium|66|21|4711|70|85", String.Join("|", shown))
+        Assert.Equal("High Occupancy Level should be greater than Medium|66|frmRevMngOptimize|21|4711|70|85", String.Join("|", shown))
         Assert.Equal("21", RevMan.GetRevMgmtParam("Forecastdays"))
         Assert.Equal("85", RevMan.GetRevMgmtParam("OccLevelHi"))
     End Sub
@@ -262,7 +266,8 @@ Public Class RevenuePosTests
     End Sub
 
     ''' <summary>
-    ''' The reports after two days of the revenue service's data and a tier applied in the details:
+    ''' The reports after two days of the revenue service's data and a tier picked in the details (4,
+    ''' not the 3 recommended) and applied:
     ''' the analysis lists both days (and warns of a start before the audit date), the analysis by
     ''' occupancy only the day at 50% or more, the projected occupancy the booked night (one room of
     ''' two), the rate history and the change log the tier applied.
@@ -278,7 +283,10 @@ Public Class RevenuePosTests
         Dim shown As New List(Of String)
         OpenRevenue(Sub(frm)
                         Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
-                        grd.Row = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dToday.AddDays(1))
+                        Dim iRow As Integer = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dToday.AddDays(1))
+                        ' The new tier picked from its list (which offers only the tiers) in place of the 3 recommended.
+                        shown.AddRange(TypeCell(grd, iRow, 1, "4"))
+                        grd.Row = iRow
                         grd.Columns(2).Value = True
                         Click(frm, "pbProcess_C_Click")
                         For Each t In {Tuple.Create("Analysis", "m_dtAnalysis", "ProjectedDate|ProjectedOcc"), Tuple.Create("Analysis by Occupancy", "m_dtAnalysis", "ProjectedDate|ProjectedOcc"),
@@ -296,7 +304,7 @@ Public Class RevenuePosTests
                             End If
                         Next
                     End Sub)
-        Assert.Equal({d1 & "|85;" & d2 & "|40", "True", d1 & "|85", d1 & "|50", d1 & "|3", d1 & "|3"}, shown)
+        Assert.Equal({d1 & "|85;" & d2 & "|40", "True", d1 & "|85", d1 & "|50", d1 & "|4", d1 & "|4"}, shown)
     End Sub
 #End Region
 
@@ -466,6 +474,35 @@ Public Class RevenuePosTests
         Assert.Equal(0D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE HouseAcctID = 1")))
         Assert.Equal("BURG-Burger:12.5,SODA-Soda:3,SODA-Soda:3,RC-Room Charge:-18.5", String.Join(",", SQLServer.ExecSQLReturnDT(
                      "SELECT Description, PostingAmount FROM CashieringTransLog WHERE HouseAcctID = 1 ORDER BY CashTransLogID").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDec(r(1)).ToString("0.##"))))
+    End Sub
+
+    ''' <summary>
+    ''' The ticket search refuses a number that is no number and one of no ticket; an item with a
+    ''' posting hanging on it (its tax) opens its detail (frmGenSearch); the info button opens the
+    ''' information window.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketSearchRefusesWrongNumbersAndAnItemShowsItsDetail()
+        SeedRestaurant()
+        Dim shown As New List(Of String)
+        OpenPos(Sub(frm)
+                    Click(frm, "btnNewTicket_Click")
+                    AddItem(frm, "BURG", 1)
+                    AddItem(frm, "SODA", 1)
+                    Dim iBurger As Integer = CInt(Scalar("SELECT MIN(CashTransLogID) FROM CashieringTransLog"))
+                    SQLServer.ExecSQL("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, ParentTransLogID, HouseAcctID, Void) VALUES (102, 'Tax', 1.25, " & iBurger & ", 1, 0)")
+                    For Each sNumber As String In {"abc", "999"}
+                        Find(Of TextBox)(frm, "txtTicketNumber").Text = sNumber
+                        shown.AddRange(Answering(Sub() Click(frm, "btnTicketSearch_Click")))
+                    Next
+                    Dim grd As DataGridView = Find(Of DataGridView)(frm, "grdItems")
+                    grd.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("CashTransLogID").Value) = iBurger).Selected = True
+                    shown.Add(Find(Of Button)(frm, "btnDetail").Enabled.ToString())
+                    shown.AddRange(Answering(Sub() Click(frm, "btnDetail_Click")))
+                    shown.AddRange(Answering(Sub() Click(frm, "btnInfo_Click")))
+                    Click(frm, "btnExit_Click")
+                End Sub)
+        Assert.Equal({"Enter valid Ticket #!", "Ticket number not found in this Revenue Center", "True", "frmGenSearch", "frmInfo"}, shown)
     End Sub
 #End Region
 
