@@ -1171,6 +1171,65 @@ Public Class MgmtScreensTests
         Assert.False(Find(Of Control)(frm, "pbOK").Visible)
         Assert.Equal(",SOFT CLOSE,CLOSE,HARD CLOSE,MLOS,CTA", String.Join(",", CType(Field(frm, "marrStatus"), ArrayList).Cast(Of Object)().Select(Function(o) CStr(CObj(o).Description))))
     End Sub
+
+    ''' <summary>
+    ''' A fixed rate discount code ticked on an override day takes the rates its season keeps for the room type
+    ''' (the discount rates screen's, weekday or weekend as the night is), and keeps them for that day.
+    ''' </summary>
+    <Fact>
+    Public Sub FixedRateDiscountTakesItsSeasonsRatesOnAnOverrideDay()
+        Dim dDay As Date = Date.Today.AddDays(3)
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '" & dDay.AddDays(-30).ToString("yyyy-MM-dd") & "', '" & dDay.AddDays(30).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, Active) VALUES (2, 'CORP', 'Corporate', 3, 1)")
+        SQLServer.ExecSQL("INSERT INTO VM_YieldSeasonDisc (SeasonID, RoomTypeID, DiscountCodeID, RatePerOne_WD, RatePerTwo_WD, RatePerOne_WE, RatePerTwo_WE) VALUES (1, 1, 2, 95, 105, 125, 135)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        Dim grdDay = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDay")
+        grdDay(1, 0) = dDay
+        grdDay(1, 1) = "Congress"
+        Run(frm, "grdDay_AfterEdit", grdDay, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
+        Dim grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        grdRT.Select(1, 8)
+        grdRT(1, 8) = 180D
+        Run(frm, "grdRoomTypeConfig_AfterEdit", grdRT, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8))
+        Dim grdDis = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        grdDis(1, 0) = True
+        Assert.Empty(Answering(Sub() Run(frm, "grdDiscounts_AfterEdit", grdDis, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))))
+        Dim sRates As String = If(Business.Cashiering.IsWeekEnd(dDay), "125|135", "95|105")
+        Assert.Equal(sRates, CDec(grdDis(1, 7)).ToString("0") & "|" & CDec(grdDis(1, 8)).ToString("0"))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal(sRates, String.Join("|", SQLServer.ExecSQLReturnDT("SELECT RatePerOne_WD, RatePerTwo_WD FROM TWRateChange WHERE DiscountCodeID = 2").Rows(0).ItemArray.Select(Function(o) CDec(o).ToString("0"))))
+    End Sub
+
+    ''' <summary>
+    ''' Discount rates of a season by room type: for the double, AAA ticked takes its 10 % and a minimum stay of
+    ''' 2, and a rate typed for it is refused (it is no fixed rate code); for the king, picked next, CORP ticked
+    ''' takes a rate of 150 on leaving. Both are kept.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountRatesOfASeasonAreCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0), (2, 'KNG', 'King', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '" & Date.Today.AddYears(-1).ToString("yyyy-MM-dd") & "', '" & Date.Today.AddYears(1).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, DiscountPercentage, Active) VALUES (1, 'AAA', 'Auto club', 1, 10, 1), (2, 'CORP', 'Corporate', 3, NULL, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetPCRate = OpenScreen(Of frmSetPCRate)(frmModule, "Management.RateDiscounts")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        Dim Edit As Func(Of Integer, Integer, Object, List(Of String)) = Function(iRow, iCol, oValue)
+                                                                            grd(iRow, iCol) = oValue
+                                                                            Return Answering(Sub() Run(frm, "grdDiscounts_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(iRow, iCol)))
+                                                                        End Function
+        Assert.Empty(Edit(1, 1, True))
+        Assert.Equal("10.00", CStr(grd(1, 5)))
+        Assert.Equal({"Can only enter Override Rates for Discount of Exception/Fixed type!"}, Edit(1, 7, "150"))
+        Assert.Empty(Edit(1, 19, "2"))
+        Dim grdTypes = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        Run(frm, "grdRoomTypeConfig_AfterRowColChange", grdTypes, New C1.Win.C1FlexGrid.RangeEventArgs(grdTypes.GetCellRange(1, 1), grdTypes.GetCellRange(Enumerable.Range(1, grdTypes.Rows.Count - 1).First(Function(r) CInt(grdTypes(r, 0)) = 2), 1)))
+        Assert.Empty(Edit(2, 1, True))
+        Assert.Empty(Edit(2, 7, "150"))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("1:1:10::2,2:2::150:0", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RoomTypeID, DiscountCodeID, DiscountPercentage, RatePerOne_WD, MinNightStay FROM VM_YieldSeasonDisc WHERE SeasonID = 1 ORDER BY RoomTypeID").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o & "")))))))
+    End Sub
 #End Region
 
 #Region "Rules"
