@@ -488,6 +488,38 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub NonGuaranteedReservationIsListedAndCanceledBySupervisor()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(1)
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            ' A reservation held without a deposit (no group).
+            Invoke(fo, "ResRes_Click", fo, EventArgs.Empty)
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Find(Of TextBox)(res, "txtFName").Text = "Ann"
+            Find(Of TextBox)(res, "txtLName").Text = "Moe"
+            Find(Of TextBox)(res, "txtArrival").Text = dArr.ToShortDateString()
+            Find(Of TextBox)(res, "txtDeparture").Text = dArr.AddDays(1).ToShortDateString()
+            For Each n In {"cboRoomType", "cboDCodeWk", "cboRateType", "cboMarket", "cboReferral", "cboReason"}
+                Find(Of ComboBox)(res, n).SelectedValue = 1
+            Next
+            res.pbSave_Click(res, EventArgs.Empty)
+            mMessages.Clear()
+
+            OpenEntry(fo, "ResSup_Click", "SupResNon")
+            Dim ngt As Form = fo.ActiveMdiChild
+            Find(Of TextBox)(ngt, "txtStartDate").Text = dArr.ToShortDateString()
+            Find(Of TextBox)(ngt, "txtEndDate").Text = dArr.AddDays(5).ToShortDateString()
+            Invoke(ngt, "pbRefresh_Click", ngt, EventArgs.Empty)
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(ngt, "grdNonGTD")
+            Assert.Equal({"Moe, Ann"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) CStr(grd(r, 3))))
+            grd(1, 8) = True
+            Invoke(ngt, "cmdCancel_Click", ngt, EventArgs.Empty)
+            Assert.Equal(1, grd.Rows.Count)
+            Assert.Empty(mMessages)
+        End Using
+        Assert.Equal(5, CInt(SQLServer.ExecSQLReturnDT("SELECT ResStatusID FROM Reservation").Rows(0)(0)))
+    End Sub
+
+    <Fact>
     Public Sub EachEntryOfGroupsSupervisorAndReportsOpensItsScreen()
         ' Each entry: its tab's button, the entry, the screen it opens.
         Dim entries As String() = ("ResGro_Click Group frmFroGro; ResGro_Click GroSearch frmFroGroSea; ResGro_Click GroHotList frmFroGroGroHot;" &
