@@ -520,6 +520,24 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub LossOfBusinessAddsATypedRegretReason()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupResLos")
+            Dim los As Form = fo.ActiveMdiChild
+            ' A blank reason adds nothing.
+            Find(Of TextBox)(los, "txtReason").Text = "  "
+            Invoke(los, "pbAddNew_Click", los, EventArgs.Empty)
+            Find(Of TextBox)(los, "txtReason").Text = "Sold out"
+            Invoke(los, "pbAddNew_Click", los, EventArgs.Empty)
+            Assert.Equal("", Find(Of TextBox)(los, "txtReason").Text)
+            Dim cbo As ComboBox = Find(Of ComboBox)(los, "cboReason")
+            Assert.Contains("Sold out", cbo.Items.Cast(Of Object).Select(Function(x) cbo.GetItemText(x)))
+            Assert.Empty(mMessages)
+        End Using
+        Assert.Equal({"Sold out"}, SQLServer.ExecSQLReturnDT("SELECT RegretReason FROM RegretReason").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Sub
+
+    <Fact>
     Public Sub EachEntryOfGroupsSupervisorAndReportsOpensItsScreen()
         ' Each entry: its tab's button, the entry, the screen it opens.
         Dim entries As String() = ("ResGro_Click Group frmFroGro; ResGro_Click GroSearch frmFroGroSea; ResGro_Click GroHotList frmFroGroGroHot;" &
