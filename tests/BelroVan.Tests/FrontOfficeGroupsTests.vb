@@ -340,6 +340,14 @@ Public Class FrontOfficeGroupsTests
             mDialogs("frmFroResCheckIn") = Sub(d) d.Close()
             Invoke(chk, "pbOKBox_Click", chk, EventArgs.Empty)
             Assert.Empty(mMessages)
+
+            ' The in-house guests report lists Lee in room 101.
+            OpenEntry(fo, "ResRep_Click", "Report4")
+            Invoke(fo.ActiveMdiChild, "pbRefresh_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            PrintViewer(fo.ActiveMdiChild)
+            Dim sText As String = Printed("FroRepInHouse")
+            Assert.Contains("Lee", sText)
+            Assert.DoesNotContain("Berg", sText)
         End Using
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT G.LastName, R.ResStatusID, ISNULL(R.RoomID, 0) FROM Reservation R JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID ORDER BY R.ResID")
         Assert.Equal({"Lee|1|1", "Berg|3|0"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & CInt(r(1)) & "|" & CInt(r(2))))
