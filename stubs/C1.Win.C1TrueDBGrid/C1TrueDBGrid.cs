@@ -794,17 +794,22 @@ namespace C1.Win.C1TrueDBGrid
             if (!CommitRow(e.RowIndex)) e.Cancel = true;
         }
 
-        /// <summary>Writes a changed row to the data source once BeforeUpdate lets it; false when refused.</summary>
+        /// <summary>
+        /// Writes a changed row to the data source once BeforeUpdate lets it (a new row: BeforeInsert, then
+        /// BeforeUpdate); false when refused.
+        /// </summary>
         bool CommitRow(int row)
         {
             if (!_rowDirty) return true;
             bool insert = row == _newRow;
             var ce = new CancelEventArgs();
-            if (insert) BeforeInsert?.Invoke(this, ce); else OnBeforeUpdate(ce);
+            if (insert) BeforeInsert?.Invoke(this, ce);
+            if (!ce.Cancel) OnBeforeUpdate(ce);
             if (ce.Cancel) return false;
             _rowDirty = false; _newRow = -1;
             (Item(row) as IEditableObject)?.EndEdit();
-            if (insert) AfterInsert?.Invoke(this, EventArgs.Empty); else OnAfterUpdate(EventArgs.Empty);
+            OnAfterUpdate(EventArgs.Empty);
+            if (insert) AfterInsert?.Invoke(this, EventArgs.Empty);
             return true;
         }
         int _newRow = -1;
