@@ -541,6 +541,36 @@ Public Class BackOfficeTests
         Assert.Equal({"1|Smith, John|40"}, Enumerable.Range(1, his.Rows.Count - 1).Select(Function(r) his(r, 0) & "|" & his(r, 6) & "|" & CDec(his(r, 8)).ToString("0")).ToArray())
     End Sub
 
+    ''' <summary>Types a new row into a set-up grid's row for new entries and commits it, as leaving the row does.</summary>
+    Private Shared Sub AddGridRow(ByVal grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid, ByVal ParamArray aCells() As String)
+        grd.Focus()
+        grd.Row = grd.RowCount
+        For i As Integer = 0 To aCells.Length - 1
+            grd.Columns(i + 1).Text = aCells(i)
+        Next
+        grd.UpdateData()
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' The agents' set-up keeps a new source code; an incentive that ends before it starts is
+    ''' refused and not kept.
+    ''' </summary>
+    <Fact>
+    Public Sub AgentSetupKeepsASourceAndRefusesAnIncentiveEndingBeforeItStarts()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_setup_Click")
+        Dim frm As frmAccTra_Setup = Screen(Of frmAccTra_Setup)(home)
+        AddGridRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdTASource"), "WEB", "Web agents")
+        AddGridRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdTAIncentive"), "12/31/2026", "12/01/2026", "10")
+        Click(home, "mnuTa_TraLog_Click")
+
+        Assert.Contains("End Date must be greater than Start Date", mMessages)
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM TravelAgentSourceCode WHERE SourceCode = 'WEB' AND Description = 'Web agents'")))
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM TravelAgentIncentive WHERE RegTAComm = 10")))
+    End Sub
+
     ''' <summary>A check ticked on the reconcile screen is kept as reconciled and leaves the unreconciled list.</summary>
     <Fact>
     Public Sub ReconciledCheckIsKeptAndLeavesTheUnreconciledChecks()
