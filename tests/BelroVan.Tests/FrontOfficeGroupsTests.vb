@@ -340,6 +340,14 @@ Public Class FrontOfficeGroupsTests
             mDialogs("frmFroResCheckIn") = Sub(d) d.Close()
             Invoke(chk, "pbOKBox_Click", chk, EventArgs.Empty)
             Assert.Empty(mMessages)
+
+            ' The in-house guests report lists Lee in room 101.
+            OpenEntry(fo, "ResRep_Click", "Report4")
+            Invoke(fo.ActiveMdiChild, "pbRefresh_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            PrintViewer(fo.ActiveMdiChild)
+            Dim sText As String = Printed("FroRepInHouse")
+            Assert.Contains("Lee", sText)
+            Assert.DoesNotContain("Berg", sText)
         End Using
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT G.LastName, R.ResStatusID, ISNULL(R.RoomID, 0) FROM Reservation R JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID ORDER BY R.ResID")
         Assert.Equal({"Lee|1|1", "Berg|3|0"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & CInt(r(1)) & "|" & CInt(r(2))))
@@ -485,6 +493,56 @@ Public Class FrontOfficeGroupsTests
             Assert.Equal(2, CInt(SQLServer.ExecSQLReturnDT("SELECT RequestStatus FROM SpecialRequest").Rows(0)(0)))
             Assert.Equal({"/2010-04-01/Accounts/AC1/Messages To=5550123456&From=%2B15550100&Body=Done%3A%20your%20request%2C%20Ann"}, lstTexts)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub NonGuaranteedReservationIsListedAndCanceledBySupervisor()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(1)
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            ' A reservation held without a deposit (no group).
+            Invoke(fo, "ResRes_Click", fo, EventArgs.Empty)
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Find(Of TextBox)(res, "txtFName").Text = "Ann"
+            Find(Of TextBox)(res, "txtLName").Text = "Moe"
+            Find(Of TextBox)(res, "txtArrival").Text = dArr.ToShortDateString()
+            Find(Of TextBox)(res, "txtDeparture").Text = dArr.AddDays(1).ToShortDateString()
+            For Each n In {"cboRoomType", "cboDCodeWk", "cboRateType", "cboMarket", "cboReferral", "cboReason"}
+                Find(Of ComboBox)(res, n).SelectedValue = 1
+            Next
+            res.pbSave_Click(res, EventArgs.Empty)
+            mMessages.Clear()
+
+            OpenEntry(fo, "ResSup_Click", "SupResNon")
+            Dim ngt As Form = fo.ActiveMdiChild
+            Find(Of TextBox)(ngt, "txtStartDate").Text = dArr.ToShortDateString()
+            Find(Of TextBox)(ngt, "txtEndDate").Text = dArr.AddDays(5).ToShortDateString()
+            Invoke(ngt, "pbRefresh_Click", ngt, EventArgs.Empty)
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(ngt, "grdNonGTD")
+            Assert.Equal({"Moe, Ann"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) CStr(grd(r, 3))))
+            grd(1, 8) = True
+            Invoke(ngt, "cmdCancel_Click", ngt, EventArgs.Empty)
+            Assert.Equal(1, grd.Rows.Count)
+            Assert.Empty(mMessages)
+        End Using
+        Assert.Equal(5, CInt(SQLServer.ExecSQLReturnDT("SELECT ResStatusID FROM Reservation").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub LossOfBusinessAddsATypedRegretReason()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupResLos")
+            Dim los As Form = fo.ActiveMdiChild
+            ' A blank reason adds nothing.
+            Find(Of TextBox)(los, "txtReason").Text = "  "
+            Invoke(los, "pbAddNew_Click", los, EventArgs.Empty)
+            Find(Of TextBox)(los, "txtReason").Text = "Sold out"
+            Invoke(los, "pbAddNew_Click", los, EventArgs.Empty)
+            Assert.Equal("", Find(Of TextBox)(los, "txtReason").Text)
+            Dim cbo As ComboBox = Find(Of ComboBox)(los, "cboReason")
+            Assert.Contains("Sold out", cbo.Items.Cast(Of Object).Select(Function(x) cbo.GetItemText(x)))
+            Assert.Empty(mMessages)
+        End Using
+        Assert.Equal({"Sold out"}, SQLServer.ExecSQLReturnDT("SELECT RegretReason FROM RegretReason").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 
     <Fact>
