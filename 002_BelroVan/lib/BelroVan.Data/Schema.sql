@@ -4799,3 +4799,35 @@ INSERT INTO tblRevMgmtSetupGeneralSettings (Description, ParamValue) VALUES ('Oc
 UPDATE ResWaitListStatus SET WaitStatus = 'Available' WHERE ResWaitStatusID = 2;
 UPDATE ResWaitListStatus SET WaitStatus = 'Filled' WHERE ResWaitStatusID = 3;
 INSERT INTO ResWaitListStatus (ResWaitStatusID, WaitStatus) VALUES (4, 'Canceled'), (5, 'Expired');
+
+-- Interface settings the interface screens read and keep (the POS interface's revenue centers and their folio, sales and tax maps; the call accounting's set-up, rate tables and wake-up log).
+CREATE TABLE DeviceInterface_R_RC (
+    ID INTEGER PRIMARY KEY, RevCenterNum int NOT NULL DEFAULT 0, RevCenterDesc nvarchar(50) NULL,
+    FolioG01 int NOT NULL DEFAULT 0, FolioG02 int NOT NULL DEFAULT 0, FolioG03 int NOT NULL DEFAULT 0, FolioG04 int NOT NULL DEFAULT 0, FolioG05 int NOT NULL DEFAULT 0,
+    FolioD01 nvarchar(30) NULL, FolioD02 nvarchar(30) NULL, FolioD03 nvarchar(30) NULL, FolioD04 nvarchar(30) NULL, FolioD05 nvarchar(30) NULL,
+    SalesG01 int NOT NULL DEFAULT 0, SalesG02 int NOT NULL DEFAULT 0, SalesG03 int NOT NULL DEFAULT 0, SalesG04 int NOT NULL DEFAULT 0, SalesG05 int NOT NULL DEFAULT 0, SalesG06 int NOT NULL DEFAULT 0, SalesG07 int NOT NULL DEFAULT 0, SalesG08 int NOT NULL DEFAULT 0, SalesG09 int NOT NULL DEFAULT 0, SalesG10 int NOT NULL DEFAULT 0, SalesG11 int NOT NULL DEFAULT 0, SalesG12 int NOT NULL DEFAULT 0, SalesG13 int NOT NULL DEFAULT 0, SalesG14 int NOT NULL DEFAULT 0, SalesG15 int NOT NULL DEFAULT 0, SalesG16 int NOT NULL DEFAULT 0,
+    SalesF01 int NOT NULL DEFAULT 0, SalesF02 int NOT NULL DEFAULT 0, SalesF03 int NOT NULL DEFAULT 0, SalesF04 int NOT NULL DEFAULT 0, SalesF05 int NOT NULL DEFAULT 0, SalesF06 int NOT NULL DEFAULT 0, SalesF07 int NOT NULL DEFAULT 0, SalesF08 int NOT NULL DEFAULT 0, SalesF09 int NOT NULL DEFAULT 0, SalesF10 int NOT NULL DEFAULT 0, SalesF11 int NOT NULL DEFAULT 0, SalesF12 int NOT NULL DEFAULT 0, SalesF13 int NOT NULL DEFAULT 0, SalesF14 int NOT NULL DEFAULT 0, SalesF15 int NOT NULL DEFAULT 0, SalesF16 int NOT NULL DEFAULT 0,
+    TaxG01 int NOT NULL DEFAULT 0, TaxG02 int NOT NULL DEFAULT 0, TaxG03 int NOT NULL DEFAULT 0, TaxG04 int NOT NULL DEFAULT 0, TaxG05 int NOT NULL DEFAULT 0, TaxG06 int NOT NULL DEFAULT 0, TaxG07 int NOT NULL DEFAULT 0, TaxG08 int NOT NULL DEFAULT 0,
+    TaxF01 int NOT NULL DEFAULT 0, TaxF02 int NOT NULL DEFAULT 0, TaxF03 int NOT NULL DEFAULT 0, TaxF04 int NOT NULL DEFAULT 0, TaxF05 int NOT NULL DEFAULT 0, TaxF06 int NOT NULL DEFAULT 0, TaxF07 int NOT NULL DEFAULT 0, TaxF08 int NOT NULL DEFAULT 0,
+    DiscountG int NOT NULL DEFAULT 0, DiscountF int NOT NULL DEFAULT 0, GratuityG int NOT NULL DEFAULT 0, GratuityF int NOT NULL DEFAULT 0, AutoGraG int NOT NULL DEFAULT 0, AutoGraF int NOT NULL DEFAULT 0, PaymentG int NOT NULL DEFAULT 0, PaymentF int NOT NULL DEFAULT 0
+);
+CREATE TABLE DeviceInterface_ICA_Setup (ID INTEGER PRIMARY KEY, AdminCalls bit NOT NULL DEFAULT 1, HomeAC int NOT NULL DEFAULT 0, UseGuestType bit NOT NULL DEFAULT 0, GuestType int NOT NULL DEFAULT 0);
+CREATE TABLE DeviceInterface_ICA_Setup_Items (
+    GuestType int NOT NULL PRIMARY KEY,
+    info_411_grace int NOT NULL DEFAULT 0, info_411_charge bit NOT NULL DEFAULT 0, info_411_flat decimal(10,2) NOT NULL DEFAULT 0, info_411_first decimal(10,2) NOT NULL DEFAULT 0, info_411_each decimal(10,2) NOT NULL DEFAULT 0, info_411_cost decimal(10,2) NOT NULL DEFAULT 0,
+    info_1212_grace int NOT NULL DEFAULT 0, info_1212_charge bit NOT NULL DEFAULT 0, info_1212_flat decimal(10,2) NOT NULL DEFAULT 0, info_1212_first decimal(10,2) NOT NULL DEFAULT 0, info_1212_each decimal(10,2) NOT NULL DEFAULT 0, info_1212_cost decimal(10,2) NOT NULL DEFAULT 0,
+    local1_grace int NOT NULL DEFAULT 0, local1_charge bit NOT NULL DEFAULT 0, local1_flat decimal(10,2) NOT NULL DEFAULT 0, local1_first decimal(10,2) NOT NULL DEFAULT 0, local1_each decimal(10,2) NOT NULL DEFAULT 0, local1_cost decimal(10,2) NOT NULL DEFAULT 0,
+    local2_grace int NOT NULL DEFAULT 0, local2_charge bit NOT NULL DEFAULT 0, local2_flat decimal(10,2) NOT NULL DEFAULT 0, local2_first decimal(10,2) NOT NULL DEFAULT 0, local2_each decimal(10,2) NOT NULL DEFAULT 0, local2_cost decimal(10,2) NOT NULL DEFAULT 0,
+    local3_grace int NOT NULL DEFAULT 0, local3_charge bit NOT NULL DEFAULT 0, local3_flat decimal(10,2) NOT NULL DEFAULT 0, local3_first decimal(10,2) NOT NULL DEFAULT 0, local3_each decimal(10,2) NOT NULL DEFAULT 0, local3_cost decimal(10,2) NOT NULL DEFAULT 0,
+    ld1_grace int NOT NULL DEFAULT 0, ld1_charge bit NOT NULL DEFAULT 0, ld1_flat decimal(10,2) NOT NULL DEFAULT 0, ld1_first decimal(10,2) NOT NULL DEFAULT 0, ld1_each decimal(10,2) NOT NULL DEFAULT 0, ld1_cost decimal(10,2) NOT NULL DEFAULT 0,
+    ld2_grace int NOT NULL DEFAULT 0, ld2_charge bit NOT NULL DEFAULT 0, ld2_flat decimal(10,2) NOT NULL DEFAULT 0, ld2_first decimal(10,2) NOT NULL DEFAULT 0, ld2_each decimal(10,2) NOT NULL DEFAULT 0, ld2_cost decimal(10,2) NOT NULL DEFAULT 0,
+    ld3_grace int NOT NULL DEFAULT 0, ld3_charge bit NOT NULL DEFAULT 0, ld3_flat decimal(10,2) NOT NULL DEFAULT 0, ld3_first decimal(10,2) NOT NULL DEFAULT 0, ld3_each decimal(10,2) NOT NULL DEFAULT 0, ld3_cost decimal(10,2) NOT NULL DEFAULT 0,
+    inter_grace int NOT NULL DEFAULT 0, inter_charge bit NOT NULL DEFAULT 0, inter_flat decimal(10,2) NOT NULL DEFAULT 0, inter_first decimal(10,2) NOT NULL DEFAULT 0, inter_each decimal(10,2) NOT NULL DEFAULT 0, inter_cost decimal(10,2) NOT NULL DEFAULT 0,
+    tollfree_grace int NOT NULL DEFAULT 0, tollfree_charge bit NOT NULL DEFAULT 0, tollfree_flat decimal(10,2) NOT NULL DEFAULT 0, tollfree_first decimal(10,2) NOT NULL DEFAULT 0, tollfree_each decimal(10,2) NOT NULL DEFAULT 0, tollfree_cost decimal(10,2) NOT NULL DEFAULT 0,
+    cc_calls_grace int NOT NULL DEFAULT 0, cc_calls_charge bit NOT NULL DEFAULT 0, cc_calls_flat decimal(10,2) NOT NULL DEFAULT 0, cc_calls_first decimal(10,2) NOT NULL DEFAULT 0, cc_calls_each decimal(10,2) NOT NULL DEFAULT 0, cc_calls_cost decimal(10,2) NOT NULL DEFAULT 0,
+    calls_900_grace int NOT NULL DEFAULT 0, calls_900_charge bit NOT NULL DEFAULT 0, calls_900_flat decimal(10,2) NOT NULL DEFAULT 0, calls_900_first decimal(10,2) NOT NULL DEFAULT 0, calls_900_each decimal(10,2) NOT NULL DEFAULT 0, calls_900_cost decimal(10,2) NOT NULL DEFAULT 0
+);
+CREATE TABLE DeviceInterface_ICA_LP (ID INTEGER PRIMARY KEY, Prefix nvarchar(10) NOT NULL DEFAULT '', Area nvarchar(50) NULL, Rate decimal(10,2) NOT NULL DEFAULT 0);
+CREATE TABLE DeviceInterface_ICA_LDAC (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Area nvarchar(50) NULL, Rate decimal(10,2) NOT NULL DEFAULT 0);
+CREATE TABLE DeviceInterface_ICA_INT (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Area nvarchar(50) NULL, Flat decimal(10,2) NOT NULL DEFAULT 0, First decimal(10,2) NOT NULL DEFAULT 0, Each decimal(10,2) NOT NULL DEFAULT 0, Cost decimal(10,2) NOT NULL DEFAULT 0);
+CREATE TABLE DeviceInterface_ICA_WU_Log (ID INTEGER PRIMARY KEY, RoomID int NOT NULL DEFAULT 0, Wakeup nvarchar(10) NULL, TimeCallWU_Occurred datetime NULL, TimeCallWU_Was datetime NULL, DateLog datetime NULL);
