@@ -40,7 +40,8 @@ Public Class frmFroSupOpeUdp
         ' The designer leaves the start date empty: it starts at the accounting date, as the other
         ' supervisor screens' dates do.
         If txtStartDate.Text = "" Then txtStartDate.Text = Business.Utility.AccountingTimeStamp.ToShortDateString
-        mdtDeposits = Business.Supervisor.Get_HS_CashOnHand(CDate(txtStartDate.Text))
+        ' The cash on hand of the day, a row a clerk, in the grid's columns: its date, then its four amounts.
+        mdtDeposits = Business.Supervisor.Get_HS_CashOnHand(CDate(txtStartDate.Text)).DefaultView.ToTable("CashOnHand", False, "CashDate", "Cash", "Checks", "Cards", "Total")
         Me.grdDeposits.DataSource = mdtDeposits
 
         ' Column settings come after binding because assigning DataSource rebuilds the columns.
