@@ -502,4 +502,17 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnverifiedDepositsShowTheDayAndItsCashChecksCardsAndTotal()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            SQLServer.ExecSQL("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID) VALUES (201, 'Cash', -20, '" & VM_Date.ToSql(Business.Utility.AccountingTimeStamp()) & "', 1, 1)")
+            Dim dep As Form = Open(fo, "ResSup_Click", "SupOpeDepUnv")
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(dep, "grdDeposits")
+            ' The screen's grid: the day, then four amounts.
+            Assert.Equal(Business.Utility.AccountingTimeStamp().Date, CDate(grd(1, 0)))
+            Assert.Equal({20D, 0D, 0D, 20D}.Select(Function(d) d.ToString("C")), {grd.GetDataDisplay(1, 1), grd.GetDataDisplay(1, 2), grd.GetDataDisplay(1, 3), grd.GetDataDisplay(1, 4)})
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
 End Class
