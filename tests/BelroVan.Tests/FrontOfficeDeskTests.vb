@@ -515,4 +515,25 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RoomRacksSetCleanPutsTheRoomClean()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            SQLServer.ExecSQL("UPDATE Room SET HskpStatus = 2 WHERE RoomID = 1")
+            Dim rack As Form = Open(fo, "ResRoo_Click", "RoomRack")
+            ' Room 101 as a right-click on it picks it, then its menu's Set Clean: the dialog's Clean, Update.
+            rack.GetType().GetField("miRoomID", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(rack, 1)
+            rack.GetType().GetField("msRoomNo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(rack, "101")
+            Dim sShown As String = Nothing
+            mDialogs("frmFroRooHSKP") = Sub(f)
+                                            Invoke(f, "lblClean_Click", f, EventArgs.Empty)
+                                            sShown = Member(Of TextBox)(f, "txtRoomStatus").Text
+                                            Invoke(f, "pbUpdate_Click", f, EventArgs.Empty)
+                                        End Sub
+            Invoke(rack, "m_MenuItemRmSetClean_Click", rack, EventArgs.Empty)
+            Assert.Equal("Room #101 - Set to Clean", sShown)
+            Assert.Equal(1, CInt(Scalar("SELECT HskpStatus FROM Room WHERE RoomID = 1")))
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
 End Class
