@@ -4827,6 +4827,9 @@ CREATE TABLE DeviceInterface_ICA_Setup_Items (
     cc_calls_grace int NOT NULL DEFAULT 0, cc_calls_charge bit NOT NULL DEFAULT 0, cc_calls_flat decimal(10,2) NOT NULL DEFAULT 0, cc_calls_first decimal(10,2) NOT NULL DEFAULT 0, cc_calls_each decimal(10,2) NOT NULL DEFAULT 0, cc_calls_cost decimal(10,2) NOT NULL DEFAULT 0,
     calls_900_grace int NOT NULL DEFAULT 0, calls_900_charge bit NOT NULL DEFAULT 0, calls_900_flat decimal(10,2) NOT NULL DEFAULT 0, calls_900_first decimal(10,2) NOT NULL DEFAULT 0, calls_900_each decimal(10,2) NOT NULL DEFAULT 0, calls_900_cost decimal(10,2) NOT NULL DEFAULT 0
 );
+-- The call accounting's one settings row and its default items (guest type 0), which its set-up screen reads first.
+INSERT INTO DeviceInterface_ICA_Setup (ID, AdminCalls, HomeAC, UseGuestType, GuestType) VALUES (1, 1, 0, 0, 0);
+INSERT INTO DeviceInterface_ICA_Setup_Items (GuestType) VALUES (0);
 CREATE TABLE DeviceInterface_ICA_LP (ID INTEGER PRIMARY KEY, Prefix nvarchar(10) NOT NULL DEFAULT '', Area nvarchar(50) NULL, Rate decimal(10,2) NOT NULL DEFAULT 0);
 CREATE TABLE DeviceInterface_ICA_LDAC (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Area nvarchar(50) NULL, Rate decimal(10,2) NOT NULL DEFAULT 0);
 CREATE TABLE DeviceInterface_ICA_INT (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Area nvarchar(50) NULL, Flat decimal(10,2) NOT NULL DEFAULT 0, First decimal(10,2) NOT NULL DEFAULT 0, Each decimal(10,2) NOT NULL DEFAULT 0, Cost decimal(10,2) NOT NULL DEFAULT 0);
