@@ -698,6 +698,17 @@ Partial Public Class frmFrontOffice
   End Sub
 
   Private Sub cmdRate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRate.Click
-
+    ' The rates of the menu's dates and room type, as the availability and room chart buttons open their screens;
+    ' closing it returns to the reservation screen.
+    Try
+      If bNewRes AndAlso gResID Then
+        NewMDIRes.pbSave.Focus()
+        Throw New Exception(m_sMsg_Please_Save_or_Cancel_this_reservation)
+      End If
+      mPrevRateScreen = FrontOffice.Reservation
+      ScreenSettings(FrontOffice.Rate)
+    Catch ex As Exception
+      MsgBox(ex.Message, MsgBoxStyle.Information, m_sMsg_Currently_Processing_New_Reservation)
+    End Try
   End Sub
 End Class
