@@ -401,7 +401,11 @@ Public Class FrontOfficeDeskTests
     Public Sub RatesScreenShowsTheRoomTypesRateForEachNight()
         Using fo As frmFrontOffice = OpenFrontOffice()
             SQLServer.ExecSQL("UPDATE RoomRate SET Rate = 120 WHERE CONVERT(date, RateDate) = CONVERT(date, '" & Business.Utility.AccountingTimeStamp().Date.AddDays(1).ToString("yyyy-MM-dd") & "')")
-            Dim rat As Form = Open(fo, "ResRes_Click", "Rate")
+            ' The menu's RATES button.
+            Click(fo, "ResRes_Click")
+            Click(fo, "cmdRate_Click")
+            Dim rat As Form = fo.ActiveMdiChild
+            Assert.IsType(Of frmFroResRat)(rat)
             Dim cbo As ComboBox = Find(Of ComboBox)(rat, "cboRoomType")
             cbo.SelectedValue = 1
             Invoke(rat, "cboRoomType_SelectionChangeCommitted", cbo, EventArgs.Empty)
