@@ -1049,12 +1049,14 @@ Public Class MgmtScreensTests
 
     ''' <summary>
     ''' Override rates: a day typed with its description, then the double room's rate: 0 is refused (the rate
-    ''' typed before comes back), 180 kept as the user's override of that day on leaving; opened again, the day
-    ''' is listed and the room type shows USER and 180.
+    ''' typed before comes back), 180 kept as the user's override of that day, and the discount code AAA ticked
+    ''' takes its 10 % for that day, on leaving; opened again, the day is listed, the room type shows USER and
+    ''' 180 and AAA is ticked with its 10 %.
     ''' </summary>
     <Fact>
     Public Sub OverrideRateOfADayIsCheckedAndKept()
         SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, DiscountPercentage, Active) VALUES (1, 'AAA', 'Auto club', 1, 10, 1)")
         Dim dDay As Date = Date.Today.AddDays(3)
         Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
         Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
@@ -1069,7 +1071,11 @@ Public Class MgmtScreensTests
             Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdRoomTypeConfig_AfterEdit", grdRT, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8)), Nothing, "Cancel")
             Assert.Equal(If(decRate = 0D, {"Invalid Peak Override Rate!"}, New String() {}), seen)
         Next
+        Dim grdDis = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        grdDis(1, 0) = True
+        Assert.Empty(Answering(Sub() Run(frm, "grdDiscounts_AfterEdit", grdDis, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))))
         Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal(10D, CDec(Scalar("SELECT DiscountPercentage FROM TWRateChange WHERE RoomTypeID = 1 AND DiscountCodeID = 1")))
         Assert.Equal("Festival|180|180|True", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Description, RatePerOne_WD, RatePerOne_WE, UserOverride FROM TWRateChange WHERE RoomTypeID = 1 AND DiscountCodeID IS NULL").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o)))))
 
         frm = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
@@ -1078,6 +1084,151 @@ Public Class MgmtScreensTests
         Run(frm, "grdDay_AfterRowColChange", grdDay, New C1.Win.C1FlexGrid.RangeEventArgs(New C1.Win.C1FlexGrid.CellRange(), grdDay.GetCellRange(1, 0)))
         grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
         Assert.Equal("DBL|USER|180", CStr(grdRT(1, 2)) & "|" & CStr(grdRT(1, 4)) & "|" & CDec(grdRT(1, 8)).ToString("0"))
+        grdDis = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        Assert.Equal("True|10.00", CStr(grdDis(1, 0)) & "|" & CStr(grdDis(1, 5)))
+    End Sub
+
+    ''' <summary>
+    ''' Packages: a package of the season picked, its code and account as on a new row and its description
+    ''' typed, is refused without its number of nights; with two nights and its price it is kept on leaving.
+    ''' </summary>
+    <Fact>
+    Public Sub PackageNeedsItsNightsAndIsKept()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (101, 'RM', 'Room', 1, 2, 1, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '" & Date.Today.AddYears(-1).ToString("yyyy-MM-dd") & "', '" & Date.Today.AddYears(1).ToString("yyyy-MM-dd") & "')")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetRatPac = OpenScreen(Of frmSetRatPac)(frmModule, "Management.RatePackage")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdPackage")
+        ' Mono's grid fails on its own new row: the row is added to the season's packages and typed into.
+        Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
+        dgv.AllowUserToAddRows = False
+        Dim dt As DataTable = CType(Field(frm, "mdsPackage"), DataSet).Tables(0)
+        Dim dr As DataRow = dt.NewRow()
+        dr("SeasonID") = 1 : dr("PackageCode") = "GOLF" : dr("AcctCodeID") = 101
+        dt.Rows.Add(dr)
+        Application.DoEvents()
+        dgv.Focus()
+        dgv.CurrentCell = dgv.Rows(0).Cells(dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "Description").Index)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = "Golf weekend"
+        dgv.NotifyCurrentCellDirty(True)
+        dgv.EndEdit()
+        grd.Row = 0
+        Assert.Equal({"# of nights is required."}, Answering(Sub() grd.UpdateData()))
+        dr("NumNights") = 2 : dr("Price") = 299
+        Assert.Empty(Answering(Sub() grd.UpdateData()))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("1|GOLF|Golf weekend|101|2|299", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT SeasonID, PackageCode, Description, AcctCodeID, NumNights, Price FROM Package").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o)))))
+    End Sub
+
+    ''' <summary>
+    ''' Tourist taxes: switched on with a default of 2.5, the room account and a rate range R1 (0 to 100, 5 %),
+    ''' all kept on leaving; opened again, a default tax "abc" is refused on leaving (the screen throws its
+    ''' message to the program's error handler) and the 2.5 stays.
+    ''' </summary>
+    <Fact>
+    Public Sub TouristTaxIsKeptAndANonNumericDefaultRefused()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (101, 'TT', 'Tourist tax', 1, 2, 1, 1, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProTax_Tourist = OpenScreen(Of frmSetProTax_Tourist)(frmModule, "Management.PropertyTouristTaxes")
+        Find(Of CheckBox)(frm, "chkActive_General").Checked = True
+        Find(Of TextBox)(frm, "txtDefaultTaxAmt").Text = "2.5"
+        Find(Of ComboBox)(frm, "cboAcctCodes").SelectedValue = 101
+        ' Mono's grid fails on its own new row: the range is added to the grid's list as a typed row is.
+        Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRateRanges").Controls.OfType(Of DataGridView)().Single().AllowUserToAddRows = False
+        CType(Field(frm, "_listRateRanges"), System.ComponentModel.BindingList(Of [Shared].Contracts.RateRange)).Add(New [Shared].Contracts.RateRange With {.Code = "R1", .From = 0, .Thru = 100, .Percent = 5})
+        Find(Of CheckBox)(frm, "chkActive_Rate").Checked = True
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("True|2.5|101|True", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Active, DefaultTax, AcctCodeID, RateActive FROM TouristTaxGeneralInfo").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0.0#"), CStr(o)))))
+        Assert.Equal("R1|0|100|5", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Code, [From], Thru, [Percent] FROM TouristTaxRateRange").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0.##"), CStr(o)))))
+
+        frm = OpenScreen(Of frmSetProTax_Tourist)(frmModule, "Management.PropertyTouristTaxes")
+        Find(Of TextBox)(frm, "txtDefaultTaxAmt").Text = "abc"
+        Dim errors As New List(Of String)
+        Dim handler As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, handler
+        Try
+            Answering(Sub() frm.Close())
+        Finally
+            RemoveHandler Application.ThreadException, handler
+        End Try
+        Assert.Equal({"Invalid Default Tax Amount!"}, errors)
+        Assert.Equal(2.5D, CDec(Scalar("SELECT DefaultTax FROM TouristTaxGeneralInfo")))
+    End Sub
+
+    ''' <summary>
+    ''' Minimum night stay with rate levels on: the menu opens the rate level availability in its place, which
+    ''' lists the night statuses after its own blank (open) entry without a message (the shipped statuses held an
+    ''' open row 0 too, and the screen's status map refused the key twice).
+    ''' </summary>
+    <Fact>
+    Public Sub MinimumNightStayWithRateLevelsOpensTheirAvailability()
+        SQLServer.ExecSQL("UPDATE SystemParam SET RateLevelEnabled = 1")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim seen As List(Of String) = Answering(Sub() OpenScreen(Of frmFroRLAva)(frmModule, "Management.RateMinNightStay"))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Dim frm As frmFroRLAva = frmModule.MdiChildren.OfType(Of frmFroRLAva)().Single()
+        Assert.False(Find(Of Control)(frm, "pbOK").Visible)
+        Assert.Equal(",SOFT CLOSE,CLOSE,HARD CLOSE,MLOS,CTA", String.Join(",", CType(Field(frm, "marrStatus"), ArrayList).Cast(Of Object)().Select(Function(o) CStr(CObj(o).Description))))
+    End Sub
+
+    ''' <summary>
+    ''' A fixed rate discount code ticked on an override day takes the rates its season keeps for the room type
+    ''' (the discount rates screen's, weekday or weekend as the night is), and keeps them for that day.
+    ''' </summary>
+    <Fact>
+    Public Sub FixedRateDiscountTakesItsSeasonsRatesOnAnOverrideDay()
+        Dim dDay As Date = Date.Today.AddDays(3)
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '" & dDay.AddDays(-30).ToString("yyyy-MM-dd") & "', '" & dDay.AddDays(30).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, Active) VALUES (2, 'CORP', 'Corporate', 3, 1)")
+        SQLServer.ExecSQL("INSERT INTO VM_YieldSeasonDisc (SeasonID, RoomTypeID, DiscountCodeID, RatePerOne_WD, RatePerTwo_WD, RatePerOne_WE, RatePerTwo_WE) VALUES (1, 1, 2, 95, 105, 125, 135)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(frmModule, "Management.TWOverrideRates")
+        Dim grdDay = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDay")
+        grdDay(1, 0) = dDay
+        grdDay(1, 1) = "Congress"
+        Run(frm, "grdDay_AfterEdit", grdDay, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
+        Dim grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        grdRT.Select(1, 8)
+        grdRT(1, 8) = 180D
+        Run(frm, "grdRoomTypeConfig_AfterEdit", grdRT, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8))
+        Dim grdDis = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        grdDis(1, 0) = True
+        Assert.Empty(Answering(Sub() Run(frm, "grdDiscounts_AfterEdit", grdDis, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))))
+        Dim sRates As String = If(Business.Cashiering.IsWeekEnd(dDay), "125|135", "95|105")
+        Assert.Equal(sRates, CDec(grdDis(1, 7)).ToString("0") & "|" & CDec(grdDis(1, 8)).ToString("0"))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal(sRates, String.Join("|", SQLServer.ExecSQLReturnDT("SELECT RatePerOne_WD, RatePerTwo_WD FROM TWRateChange WHERE DiscountCodeID = 2").Rows(0).ItemArray.Select(Function(o) CDec(o).ToString("0"))))
+    End Sub
+
+    ''' <summary>
+    ''' Discount rates of a season by room type: for the double, AAA ticked takes its 10 % and a minimum stay of
+    ''' 2, and a rate typed for it is refused (it is no fixed rate code); for the king, picked next, CORP ticked
+    ''' takes a rate of 150 on leaving. Both are kept.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountRatesOfASeasonAreCheckedAndKept()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0), (2, 'KNG', 'King', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '" & Date.Today.AddYears(-1).ToString("yyyy-MM-dd") & "', '" & Date.Today.AddYears(1).ToString("yyyy-MM-dd") & "')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description, DiscountType, DiscountPercentage, Active) VALUES (1, 'AAA', 'Auto club', 1, 10, 1), (2, 'CORP', 'Corporate', 3, NULL, 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetPCRate = OpenScreen(Of frmSetPCRate)(frmModule, "Management.RateDiscounts")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDiscounts")
+        Dim Edit As Func(Of Integer, Integer, Object, List(Of String)) = Function(iRow, iCol, oValue)
+                                                                            grd(iRow, iCol) = oValue
+                                                                            Return Answering(Sub() Run(frm, "grdDiscounts_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(iRow, iCol)))
+                                                                        End Function
+        Assert.Empty(Edit(1, 1, True))
+        Assert.Equal("10.00", CStr(grd(1, 5)))
+        Assert.Equal({"Can only enter Override Rates for Discount of Exception/Fixed type!"}, Edit(1, 7, "150"))
+        Assert.Empty(Edit(1, 19, "2"))
+        Dim grdTypes = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomTypeConfig")
+        Run(frm, "grdRoomTypeConfig_AfterRowColChange", grdTypes, New C1.Win.C1FlexGrid.RangeEventArgs(grdTypes.GetCellRange(1, 1), grdTypes.GetCellRange(Enumerable.Range(1, grdTypes.Rows.Count - 1).First(Function(r) CInt(grdTypes(r, 0)) = 2), 1)))
+        Assert.Empty(Edit(2, 1, True))
+        Assert.Empty(Edit(2, 7, "150"))
+        Assert.Empty(Answering(Sub() frm.Close()))
+        Assert.Equal("1:1:10::2,2:2::150:0", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RoomTypeID, DiscountCodeID, DiscountPercentage, RatePerOne_WD, MinNightStay FROM VM_YieldSeasonDisc WHERE SeasonID = 1 ORDER BY RoomTypeID").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o & "")))))))
     End Sub
 #End Region
 
