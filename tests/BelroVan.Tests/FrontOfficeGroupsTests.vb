@@ -283,6 +283,30 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub GroupDepositIsPostedOnTheGroupFolio()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctPostingTypeID, PaymentMethodID, IsDebit, GuestLedger, Active) VALUES (10, '900', 'Cash', 2, 12, 12, 0, 1, 1)")
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, Business.Utility.AccountingTimeStamp().Date.AddDays(3))
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            Dim sList As String = Nothing
+            mDialogs("frmFroResCheckIn") = Sub(d)
+                                               ' The dialog's controls have no names: they are reached by their fields.
+                                               Dim ctl = Function(n As String) CType(d.GetType().GetProperty(n, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(d), Control)
+                                               Dim cbo As ComboBox = CType(ctl("cboPayType"), ComboBox)
+                                               sList = String.Join(",", cbo.Items.Cast(Of Object)().Select(Function(o) cbo.GetItemText(o)))
+                                               cbo.SelectedIndex = 0
+                                               ctl("txtAmount").Text = "50"
+                                               CType(ctl("cmdOK"), Button).PerformClick()
+                                           End Sub
+            Invoke(fo, "btnGroupDeposit_Click", fo, EventArgs.Empty)
+            Assert.Equal("Cash", sList)
+            Invoke(fo, "picGroupAcct_Click", fo, EventArgs.Empty)
+            Dim folio As Control = Find(Of Control)(fo.ActiveMdiChild, "ResSubFolio1")
+            Assert.Equal({"FOLIO A", "BALANCE " & (-50D).ToString("C")}, folio.Controls.OfType(Of Label)().Select(Function(l) l.Text))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GroupCancelCancelsTheMarkedReservations()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
         Using fo As frmFrontOffice = OpenFrontOffice()

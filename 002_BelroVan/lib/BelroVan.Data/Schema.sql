@@ -4799,3 +4799,7 @@ INSERT INTO tblRevMgmtSetupGeneralSettings (Description, ParamValue) VALUES ('Oc
 UPDATE ResWaitListStatus SET WaitStatus = 'Available' WHERE ResWaitStatusID = 2;
 UPDATE ResWaitListStatus SET WaitStatus = 'Filled' WHERE ResWaitStatusID = 3;
 INSERT INTO ResWaitListStatus (ResWaitStatusID, WaitStatus) VALUES (4, 'Canceled'), (5, 'Expired');
+
+-- The credit card interface's row (DevID 3, [Type] 'CC' as its set-up screen frmSetIntAccCC names it), which the card interface screen frmFroSysIntCC reads on load.
+ALTER TABLE DeviceInterfaces ADD [Type] nvarchar(10) NULL;
+INSERT INTO DeviceInterfaces (DevID, Description, Is_Used, [Type]) VALUES (3, 'Credit Card', 0, 'CC');
