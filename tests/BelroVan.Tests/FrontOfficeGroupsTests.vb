@@ -570,6 +570,24 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub CardInterfaceScreenLoadsItsInterfaceRowAndRefreshes()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupSysIntCC")
+            Dim cc As Form = fo.ActiveMdiChild
+            Assert.Equal("frmFroSysIntCC", cc.GetType().Name)
+            ' Load read the interface row (DevID 3) and set the batch list and the last 30 days up to the day before.
+            Assert.Equal(6, Find(Of ListView)(cc, "lvBatch").Columns.Count)
+            Assert.Equal(CDate(SQLServer.ExecSQLReturnDT("SELECT SystemDate FROM SystemParam").Rows(0)(0)).AddDays(-1).ToShortDateString(), Find(Of TextBox)(cc, "txtDateEnd").Text)
+            Invoke(cc, "pbRefresh_Click", cc, EventArgs.Empty)
+            ' No card was settled: each of the 30 days is listed with batch number 0 (no batch), newest first.
+            Dim items = Find(Of ListView)(cc, "lvBatch").Items.Cast(Of ListViewItem)().ToList()
+            Assert.Equal(Enumerable.Repeat("0", 30), items.Select(Function(x) x.Text))
+            Assert.Equal(CDate(Find(Of TextBox)(cc, "txtDateEnd").Text), CDate(items(0).SubItems(1).Text))
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EachEntryOfGroupsSupervisorAndReportsOpensItsScreen()
         ' Each entry: its tab's button, the entry, the screen it opens.
         Dim entries As String() = ("ResGro_Click Group frmFroGro; ResGro_Click GroSearch frmFroGroSea; ResGro_Click GroHotList frmFroGroGroHot;" &

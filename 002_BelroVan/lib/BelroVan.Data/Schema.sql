@@ -4803,3 +4803,9 @@ INSERT INTO ResWaitListStatus (ResWaitStatusID, WaitStatus) VALUES (4, 'Canceled
 -- The credit card interface's row (DevID 3, [Type] 'CC' as its set-up screen frmSetIntAccCC names it), which the card interface screen frmFroSysIntCC reads on load.
 ALTER TABLE DeviceInterfaces ADD [Type] nvarchar(10) NULL;
 INSERT INTO DeviceInterfaces (DevID, Description, Is_Used, [Type]) VALUES (3, 'Credit Card', 0, 'CC');
+-- The settlement batch columns the card interface screen frmFroSysIntCC lists (batch number, audit and settled dates, sales and credits totals).
+ALTER TABLE CCBatch ADD BatchNum int NULL;
+ALTER TABLE CCBatch ADD AuditDate datetime NULL;
+ALTER TABLE CCBatch ADD DateSettled datetime NULL;
+ALTER TABLE CCBatch ADD SalesTotal decimal(19,4) NULL;
+ALTER TABLE CCBatch ADD CreditsTotal decimal(19,4) NULL;

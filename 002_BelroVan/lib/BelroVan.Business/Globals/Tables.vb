@@ -273,8 +273,9 @@ Partial Public Module Globals
             Return SelectFrom("CLMemberCode", sWhere)
         End Function
 
+        ''' <summary>The card batches (CCBatch) that match sWhere, given without its WHERE keyword.</summary>
         Public Shared Function CCBatchB(Optional ByVal sWhere As String = "") As DataTable
-            Return SelectFrom("CCBatchB", sWhere)
+            Return SelectFrom("CCBatch", If(sWhere = "", "", "WHERE " & sWhere))
         End Function
 
         Public Shared Function CCBatch(Optional ByVal sWhere As String = "") As DataTable
