@@ -377,6 +377,51 @@ Public Class FrontOfficeGroupsTests
         Assert.Equal({"Lee|1|1", "Berg|3|0"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & CInt(r(1)) & "|" & CInt(r(2))))
     End Sub
 
+    <Fact>
+    Public Sub MessageLeftOnThePBXScreenIsListedPendingForTheInHouseGuest()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            ' Lee checked in to room 101 as the group check-in does it.
+            Invoke(NewGroup(fo, dArr), "pbSave_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            NewGroupReservation(fo, "Lee", dArr)
+            OpenEntry(fo, "ResSup_Click", "SupResPre")
+            Dim sup As Form = fo.ActiveMdiChild
+            Dim grdArr = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sup, "grdArrivals")
+            grdArr.Row = Rows(grdArr).FindIndex(Function(r) r.Contains(";Lee, Ann;"))
+            Invoke(sup, "grdArrivals_AfterSelChange", grdArr, Nothing)
+            Find(Of ComboBox)(sup, "cboRoom").SelectedValue = 1
+            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Find(Of ComboBox)(sup, "cboRoom"), New Object() {EventArgs.Empty})
+            SearchGroup(fo, "Cho")
+            Invoke(fo, "btnGroupCheckIn_Click", fo, EventArgs.Empty)
+            Dim chk As Form = fo.ActiveMdiChild
+            Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(chk, "grdRoomList")(1, 0) = True
+            mDialogs("frmFroResCheckIn") = Sub(d) d.Close()
+            Invoke(chk, "pbOKBox_Click", chk, EventArgs.Empty)
+            mMessages.Clear()
+
+            ' The PBX tab's guest screen: room 101 picked, its guest selected, NEW message typed.
+            Invoke(fo, "ResPBX_Click", fo, EventArgs.Empty)
+            Invoke(fo, "picPBXGue_Click", fo, EventArgs.Empty)
+            Dim pbx As Form = fo.ActiveMdiChild
+            Dim cbo As ComboBox = Find(Of ComboBox)(pbx, "cboRoom")
+            cbo.SelectedIndex = cbo.FindStringExact("101")
+            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbo, New Object() {EventArgs.Empty})
+            Dim grdGuest = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pbx, "grdGuestInfo")
+            Assert.Equal("Lee, Ann", CStr(grdGuest(1, 0)))
+            grdGuest.Row = 1
+            Invoke(pbx, "grdGuestInfo_RowColChange", grdGuest, EventArgs.Empty)
+            mDialogs("frmFroPBXGueMsg") = Sub(d)
+                                              d.Controls.Find("txtMessage", True)(0).Text = "Call Kari at 5"
+                                              CType(d.Controls.Find("pbOK", True)(0), Control).GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.Controls.Find("pbOK", True)(0), New Object() {EventArgs.Empty})
+                                          End Sub
+            Invoke(pbx, "btnNew_Click", pbx, EventArgs.Empty)
+            Assert.Contains("Call Kari at 5", Rows(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pbx, "grdRmAllocation")).Skip(1).FirstOrDefault())
+            Assert.Empty(mMessages)
+        End Using
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT Message, EnteredByID FROM ResMessages WHERE ReadDate IS NULL")
+        Assert.Equal({"Call Kari at 5|1"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
+    End Sub
+
     ''' <summary>The report screen's viewer's Print button pressed (the print dialog answered Print).</summary>
     Private Shared Sub PrintViewer(ByVal frm As Form)
         For Each v In AllControls(frm).OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)()

@@ -13,12 +13,12 @@ Public NotInheritable Class PBX
 
     ''' <summary>
     ''' The messages of a reservation folio, filtered by sWhere ("WHERE ReadDate IS NULL …"):
-    ''' ResMsgID, ResFolioID, Message, MsgDate, Time, Clerk, MarkAsRead, ReadDate, ReadBy, then
+    ''' ResMsgID, ResFolioID, Message, MsgDate, Time, EnteredBy (the clerk), MarkAsRead, ReadDate, ReadBy, then
     ''' ResID, EnteredByID, ReadByID. Named ResMessages, so new rows are written with Tables.Update.
     ''' </summary>
     Public Shared Function PBXMessages(ByVal sResFolioID As Object, ByVal sWhere As String) As DataTable
         Dim sSQL As String =
-            "SELECT * FROM (SELECT M.ResMsgID, M.ResFolioID, M.Message, M.MsgDate, CONVERT(varchar(5), M.MsgDate, 108) AS [Time], E.EmpLogIn AS Clerk, " &
+            "SELECT * FROM (SELECT M.ResMsgID, M.ResFolioID, M.Message, M.MsgDate, CONVERT(varchar(5), M.MsgDate, 108) AS [Time], E.EmpLogIn AS EnteredBy, " &
             "CAST(0 AS bit) AS MarkAsRead, M.ReadDate, R.EmpLogIn AS ReadBy, M.ResID, M.EnteredByID, M.ReadByID FROM ResMessages M " &
             "LEFT JOIN SecEmployee E ON E.EmployeeID = M.EnteredByID LEFT JOIN SecEmployee R ON R.EmployeeID = M.ReadByID) " &
             If(Trim(sWhere & "") = "", "WHERE", Trim(sWhere) & " AND") & " ResFolioID = @RSF ORDER BY MsgDate"
