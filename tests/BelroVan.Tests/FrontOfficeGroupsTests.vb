@@ -422,6 +422,42 @@ Public Class FrontOfficeGroupsTests
         Assert.Equal({"Call Kari at 5|1"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
     End Sub
 
+    <Fact>
+    Public Sub ShiftAddedIsKeptAndScheduledByDraggingItOntoAnEmployeesDay()
+        SQLServer.ExecSQL("INSERT INTO Department (DeptID, DeptCode, Description) VALUES (1, 'FD', 'Front Desk')")
+        SQLServer.ExecSQL("UPDATE SecEmployee SET DeptID = 1 WHERE EmployeeID = 1")
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            ' The shifts screen: a row typed into its grid (AM, Front Desk, 7:00AM-3:00PM) is saved when the grid commits it.
+            OpenEntry(fo, "ResSup_Click", "SupStaShf")
+            Dim shf As Form = fo.ActiveMdiChild
+            Dim dtShifts As DataTable = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(shf, "grdShifts").DataSource, DataTable)
+            dtShifts.Rows.Add(DBNull.Value, "AM", "1", "7:00AM", "3:00PM")
+            Invoke(shf, "grdShifts_AfterUpdate", shf, EventArgs.Empty)
+            OpenEntry(fo, "ResSup_Click", "SupStaShf")
+            dtShifts = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(fo.ActiveMdiChild, "grdShifts").DataSource, DataTable)
+            Assert.Equal({"AM|1|7:00AM|3:00PM"}, dtShifts.Rows.Cast(Of DataRow).Select(Function(r) r("ShiftCode") & "|" & r("DeptID") & "|" & r("StartTime1") & "|" & r("EndTime1")))
+
+            ' The schedule: Front Desk picked, the AM shift's label dragged onto ADMIN's first day of the week.
+            OpenEntry(fo, "ResSup_Click", "SupStaSch")
+            Dim sch As Form = fo.ActiveMdiChild
+            Find(Of ComboBox)(sch, "cboDepartment").SelectedValue = 1
+            Invoke(sch, "cboDepartment_SelectionChangeCommitted", sch, EventArgs.Empty)
+            Dim lbl As Label = Find(Of Label)(sch, "lblSched1")
+            Assert.Equal("7:00AM-3:00PM", lbl.Text)
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sch, "grdEmpSchedule")
+            Dim pt As Drawing.Point = (From x In Enumerable.Range(0, grd.Width \ 4) From y In Enumerable.Range(0, grd.Height \ 4)
+                               Let h = grd.HitTest(x * 4, y * 4) Where h.Row = 1 AndAlso h.Column = 4 Select New Drawing.Point(x * 4, y * 4)).First()
+            GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grd, New Object() {New MouseEventArgs(MouseButtons.None, 0, pt.X, pt.Y, 0)})
+            Dim data As New DataObject()
+            data.SetData(New frmFroSupStfSch.SchedDnDArgs With {.ShiftID = CInt(lbl.Tag)})
+            Invoke(sch, "grdEmpSchedule_DragDrop", grd, New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+            Assert.Contains("7:00AM", Rows(grd)(1))
+            Assert.Empty(mMessages)
+        End Using
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT EmployeeID, ShiftID FROM StaffSchedule")
+        Assert.Equal({"1|1"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
+    End Sub
+
     ''' <summary>The report screen's viewer's Print button pressed (the print dialog answered Print).</summary>
     Private Shared Sub PrintViewer(ByVal frm As Form)
         For Each v In AllControls(frm).OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)()
