@@ -417,6 +417,10 @@ Public Class FrontOfficeGroupsTests
             Invoke(pbx, "btnNew_Click", pbx, EventArgs.Empty)
             Assert.Contains("Call Kari at 5", Rows(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pbx, "grdRmAllocation")).Skip(1).FirstOrDefault())
             Assert.Empty(mMessages)
+            ' The supervisor's guest services counts the guest's unread message.
+            OpenEntry(fo, "ResSup_Click", "SupGuestServices")
+            Dim dtGue As DataTable = CType(Find(Of DataGridView)(fo.ActiveMdiChild, "grdMain").DataSource, DataTable)
+            Assert.Equal(1, CInt(dtGue.Rows.Cast(Of DataRow).Single()("MESSAGES")))
         End Using
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT Message, EnteredByID FROM ResMessages WHERE ReadDate IS NULL")
         Assert.Equal({"Call Kari at 5|1"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
