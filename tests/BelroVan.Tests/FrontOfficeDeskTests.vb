@@ -401,7 +401,11 @@ Public Class FrontOfficeDeskTests
     Public Sub RatesScreenShowsTheRoomTypesRateForEachNight()
         Using fo As frmFrontOffice = OpenFrontOffice()
             SQLServer.ExecSQL("UPDATE RoomRate SET Rate = 120 WHERE CONVERT(date, RateDate) = CONVERT(date, '" & Business.Utility.AccountingTimeStamp().Date.AddDays(1).ToString("yyyy-MM-dd") & "')")
-            Dim rat As Form = Open(fo, "ResRes_Click", "Rate")
+            ' The menu's RATES button.
+            Click(fo, "ResRes_Click")
+            Click(fo, "cmdRate_Click")
+            Dim rat As Form = fo.ActiveMdiChild
+            Assert.IsType(Of frmFroResRat)(rat)
             Dim cbo As ComboBox = Find(Of ComboBox)(rat, "cboRoomType")
             cbo.SelectedValue = 1
             Invoke(rat, "cboRoomType_SelectionChangeCommitted", cbo, EventArgs.Empty)
@@ -498,6 +502,40 @@ Public Class FrontOfficeDeskTests
 
             mem = Open(fo, "ResRes_Click", "ResRoomMember")
             Assert.Equal("Bob", Member(Of TextBox)(mem.Controls.Find("ResRoomMember2", True).First(), "txtFirstName").Text)
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnverifiedDepositsShowTheDayAndItsCashChecksCardsAndTotal()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            SQLServer.ExecSQL("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID) VALUES (201, 'Cash', -20, '" & VM_Date.ToSql(Business.Utility.AccountingTimeStamp()) & "', 1, 1)")
+            Dim dep As Form = Open(fo, "ResSup_Click", "SupOpeDepUnv")
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(dep, "grdDeposits")
+            ' The screen's grid: the day, then four amounts.
+            Assert.Equal(Business.Utility.AccountingTimeStamp().Date, CDate(grd(1, 0)))
+            Assert.Equal({20D, 0D, 0D, 20D}.Select(Function(d) d.ToString("C")), {grd.GetDataDisplay(1, 1), grd.GetDataDisplay(1, 2), grd.GetDataDisplay(1, 3), grd.GetDataDisplay(1, 4)})
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RoomRacksSetCleanPutsTheRoomClean()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            SQLServer.ExecSQL("UPDATE Room SET HskpStatus = 2 WHERE RoomID = 1")
+            Dim rack As Form = Open(fo, "ResRoo_Click", "RoomRack")
+            ' Room 101 as a right-click on it picks it, then its menu's Set Clean: the dialog's Clean, Update.
+            rack.GetType().GetField("miRoomID", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(rack, 1)
+            rack.GetType().GetField("msRoomNo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(rack, "101")
+            Dim sShown As String = Nothing
+            mDialogs("frmFroRooHSKP") = Sub(f)
+                                            Invoke(f, "lblClean_Click", f, EventArgs.Empty)
+                                            sShown = Member(Of TextBox)(f, "txtRoomStatus").Text
+                                            Invoke(f, "pbUpdate_Click", f, EventArgs.Empty)
+                                        End Sub
+            Invoke(rack, "m_MenuItemRmSetClean_Click", rack, EventArgs.Empty)
+            Assert.Equal("Room #101 - Set to Clean", sShown)
+            Assert.Equal(1, CInt(Scalar("SELECT HskpStatus FROM Room WHERE RoomID = 1")))
             Assert.Empty(mMessages)
         End Using
     End Sub
