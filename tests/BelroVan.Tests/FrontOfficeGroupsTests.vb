@@ -283,6 +283,30 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub GroupDepositIsPostedOnTheGroupFolio()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctPostingTypeID, PaymentMethodID, IsDebit, GuestLedger, Active) VALUES (10, '900', 'Cash', 2, 12, 12, 0, 1, 1)")
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, Business.Utility.AccountingTimeStamp().Date.AddDays(3))
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            Dim sList As String = Nothing
+            mDialogs("frmFroResCheckIn") = Sub(d)
+                                               ' The dialog's controls have no names: they are reached by their fields.
+                                               Dim ctl = Function(n As String) CType(d.GetType().GetProperty(n, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(d), Control)
+                                               Dim cbo As ComboBox = CType(ctl("cboPayType"), ComboBox)
+                                               sList = String.Join(",", cbo.Items.Cast(Of Object)().Select(Function(o) cbo.GetItemText(o)))
+                                               cbo.SelectedIndex = 0
+                                               ctl("txtAmount").Text = "50"
+                                               CType(ctl("cmdOK"), Button).PerformClick()
+                                           End Sub
+            Invoke(fo, "btnGroupDeposit_Click", fo, EventArgs.Empty)
+            Assert.Equal("Cash", sList)
+            Invoke(fo, "picGroupAcct_Click", fo, EventArgs.Empty)
+            Dim folio As Control = Find(Of Control)(fo.ActiveMdiChild, "ResSubFolio1")
+            Assert.Equal({"FOLIO A", "BALANCE " & (-50D).ToString("C")}, folio.Controls.OfType(Of Label)().Select(Function(l) l.Text))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GroupCancelCancelsTheMarkedReservations()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
         Using fo As frmFrontOffice = OpenFrontOffice()
@@ -351,6 +375,91 @@ Public Class FrontOfficeGroupsTests
         End Using
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT G.LastName, R.ResStatusID, ISNULL(R.RoomID, 0) FROM Reservation R JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID ORDER BY R.ResID")
         Assert.Equal({"Lee|1|1", "Berg|3|0"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & CInt(r(1)) & "|" & CInt(r(2))))
+    End Sub
+
+    <Fact>
+    Public Sub MessageLeftOnThePBXScreenIsListedPendingForTheInHouseGuest()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            ' Lee checked in to room 101 as the group check-in does it.
+            Invoke(NewGroup(fo, dArr), "pbSave_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            NewGroupReservation(fo, "Lee", dArr)
+            OpenEntry(fo, "ResSup_Click", "SupResPre")
+            Dim sup As Form = fo.ActiveMdiChild
+            Dim grdArr = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sup, "grdArrivals")
+            grdArr.Row = Rows(grdArr).FindIndex(Function(r) r.Contains(";Lee, Ann;"))
+            Invoke(sup, "grdArrivals_AfterSelChange", grdArr, Nothing)
+            Find(Of ComboBox)(sup, "cboRoom").SelectedValue = 1
+            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Find(Of ComboBox)(sup, "cboRoom"), New Object() {EventArgs.Empty})
+            SearchGroup(fo, "Cho")
+            Invoke(fo, "btnGroupCheckIn_Click", fo, EventArgs.Empty)
+            Dim chk As Form = fo.ActiveMdiChild
+            Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(chk, "grdRoomList")(1, 0) = True
+            mDialogs("frmFroResCheckIn") = Sub(d) d.Close()
+            Invoke(chk, "pbOKBox_Click", chk, EventArgs.Empty)
+            mMessages.Clear()
+
+            ' The PBX tab's guest screen: room 101 picked, its guest selected, NEW message typed.
+            Invoke(fo, "ResPBX_Click", fo, EventArgs.Empty)
+            Invoke(fo, "picPBXGue_Click", fo, EventArgs.Empty)
+            Dim pbx As Form = fo.ActiveMdiChild
+            Dim cbo As ComboBox = Find(Of ComboBox)(pbx, "cboRoom")
+            cbo.SelectedIndex = cbo.FindStringExact("101")
+            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbo, New Object() {EventArgs.Empty})
+            Dim grdGuest = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pbx, "grdGuestInfo")
+            Assert.Equal("Lee, Ann", CStr(grdGuest(1, 0)))
+            grdGuest.Row = 1
+            Invoke(pbx, "grdGuestInfo_RowColChange", grdGuest, EventArgs.Empty)
+            mDialogs("frmFroPBXGueMsg") = Sub(d)
+                                              d.Controls.Find("txtMessage", True)(0).Text = "Call Kari at 5"
+                                              CType(d.Controls.Find("pbOK", True)(0), Control).GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.Controls.Find("pbOK", True)(0), New Object() {EventArgs.Empty})
+                                          End Sub
+            Invoke(pbx, "btnNew_Click", pbx, EventArgs.Empty)
+            Assert.Contains("Call Kari at 5", Rows(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pbx, "grdRmAllocation")).Skip(1).FirstOrDefault())
+            Assert.Empty(mMessages)
+            ' The supervisor's guest services counts the guest's unread message.
+            OpenEntry(fo, "ResSup_Click", "SupGuestServices")
+            Dim dtGue As DataTable = CType(Find(Of DataGridView)(fo.ActiveMdiChild, "grdMain").DataSource, DataTable)
+            Assert.Equal(1, CInt(dtGue.Rows.Cast(Of DataRow).Single()("MESSAGES")))
+        End Using
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT Message, EnteredByID FROM ResMessages WHERE ReadDate IS NULL")
+        Assert.Equal({"Call Kari at 5|1"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
+    End Sub
+
+    <Fact>
+    Public Sub ShiftAddedIsKeptAndScheduledByDraggingItOntoAnEmployeesDay()
+        SQLServer.ExecSQL("INSERT INTO Department (DeptID, DeptCode, Description) VALUES (1, 'FD', 'Front Desk')")
+        SQLServer.ExecSQL("UPDATE SecEmployee SET DeptID = 1 WHERE EmployeeID = 1")
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            ' The shifts screen: a row typed into its grid (AM, Front Desk, 7:00AM-3:00PM) is saved when the grid commits it.
+            OpenEntry(fo, "ResSup_Click", "SupStaShf")
+            Dim shf As Form = fo.ActiveMdiChild
+            Dim dtShifts As DataTable = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(shf, "grdShifts").DataSource, DataTable)
+            dtShifts.Rows.Add(DBNull.Value, "AM", "1", "7:00AM", "3:00PM")
+            Invoke(shf, "grdShifts_AfterUpdate", shf, EventArgs.Empty)
+            OpenEntry(fo, "ResSup_Click", "SupStaShf")
+            dtShifts = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(fo.ActiveMdiChild, "grdShifts").DataSource, DataTable)
+            Assert.Equal({"AM|1|7:00AM|3:00PM"}, dtShifts.Rows.Cast(Of DataRow).Select(Function(r) r("ShiftCode") & "|" & r("DeptID") & "|" & r("StartTime1") & "|" & r("EndTime1")))
+
+            ' The schedule: Front Desk picked, the AM shift's label dragged onto ADMIN's first day of the week.
+            OpenEntry(fo, "ResSup_Click", "SupStaSch")
+            Dim sch As Form = fo.ActiveMdiChild
+            Find(Of ComboBox)(sch, "cboDepartment").SelectedValue = 1
+            Invoke(sch, "cboDepartment_SelectionChangeCommitted", sch, EventArgs.Empty)
+            Dim lbl As Label = Find(Of Label)(sch, "lblSched1")
+            Assert.Equal("7:00AM-3:00PM", lbl.Text)
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sch, "grdEmpSchedule")
+            Dim pt As Drawing.Point = (From x In Enumerable.Range(0, grd.Width \ 4) From y In Enumerable.Range(0, grd.Height \ 4)
+                               Let h = grd.HitTest(x * 4, y * 4) Where h.Row = 1 AndAlso h.Column = 4 Select New Drawing.Point(x * 4, y * 4)).First()
+            GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grd, New Object() {New MouseEventArgs(MouseButtons.None, 0, pt.X, pt.Y, 0)})
+            Dim data As New DataObject()
+            data.SetData(New frmFroSupStfSch.SchedDnDArgs With {.ShiftID = CInt(lbl.Tag)})
+            Invoke(sch, "grdEmpSchedule_DragDrop", grd, New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+            Assert.Contains("7:00AM", Rows(grd)(1))
+            Assert.Empty(mMessages)
+        End Using
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT EmployeeID, ShiftID FROM StaffSchedule")
+        Assert.Equal({"1|1"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
     End Sub
 
     ''' <summary>The report screen's viewer's Print button pressed (the print dialog answered Print).</summary>
@@ -543,6 +652,24 @@ Public Class FrontOfficeGroupsTests
             Assert.Empty(mMessages)
         End Using
         Assert.Equal({"Sold out"}, SQLServer.ExecSQLReturnDT("SELECT RegretReason FROM RegretReason").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Sub
+
+    <Fact>
+    Public Sub CardInterfaceScreenLoadsItsInterfaceRowAndRefreshes()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupSysIntCC")
+            Dim cc As Form = fo.ActiveMdiChild
+            Assert.Equal("frmFroSysIntCC", cc.GetType().Name)
+            ' Load read the interface row (DevID 3) and set the batch list and the last 30 days up to the day before.
+            Assert.Equal(6, Find(Of ListView)(cc, "lvBatch").Columns.Count)
+            Assert.Equal(CDate(SQLServer.ExecSQLReturnDT("SELECT SystemDate FROM SystemParam").Rows(0)(0)).AddDays(-1).ToShortDateString(), Find(Of TextBox)(cc, "txtDateEnd").Text)
+            Invoke(cc, "pbRefresh_Click", cc, EventArgs.Empty)
+            ' No card was settled: each of the 30 days is listed with batch number 0 (no batch), newest first.
+            Dim items = Find(Of ListView)(cc, "lvBatch").Items.Cast(Of ListViewItem)().ToList()
+            Assert.Equal(Enumerable.Repeat("0", 30), items.Select(Function(x) x.Text))
+            Assert.Equal(CDate(Find(Of TextBox)(cc, "txtDateEnd").Text), CDate(items(0).SubItems(1).Text))
+            Assert.Empty(mMessages)
+        End Using
     End Sub
 
     <Fact>

@@ -1845,7 +1845,8 @@ CREATE TABLE RateDistribution (
 CREATE TABLE DeviceInterfaces (
     DevID INTEGER PRIMARY KEY,
     Description nvarchar(50) NOT NULL DEFAULT '',
-    Is_Used bit NOT NULL DEFAULT 0
+    Is_Used bit NOT NULL DEFAULT 0,
+    [Type] nvarchar(10) NULL
 );
 CREATE TABLE DeviceInterfacePostingCodes (
     INTID INTEGER PRIMARY KEY,
@@ -3253,7 +3254,13 @@ CREATE TABLE CCBatch (
     BatchDate datetime NOT NULL,
     Settled bit NOT NULL DEFAULT 0,
     ItemCount int NOT NULL DEFAULT 0,
-    TotalAmount decimal(19,4) NOT NULL DEFAULT 0
+    TotalAmount decimal(19,4) NOT NULL DEFAULT 0,
+    -- The settlement batch columns the card interface screen frmFroSysIntCC lists (batch number, audit and settled dates, sales and credits totals).
+    BatchNum int NULL,
+    AuditDate datetime NULL,
+    DateSettled datetime NULL,
+    SalesTotal decimal(19,4) NULL,
+    CreditsTotal decimal(19,4) NULL
 );
 CREATE TABLE CCSigCapture (
     CCSigCaptureID INTEGER PRIMARY KEY,
@@ -4800,6 +4807,9 @@ UPDATE ResWaitListStatus SET WaitStatus = 'Available' WHERE ResWaitStatusID = 2;
 UPDATE ResWaitListStatus SET WaitStatus = 'Filled' WHERE ResWaitStatusID = 3;
 INSERT INTO ResWaitListStatus (ResWaitStatusID, WaitStatus) VALUES (4, 'Canceled'), (5, 'Expired');
 
+-- The credit card interface's row (DevID 3, [Type] 'CC' as its set-up screen frmSetIntAccCC names it), which the card interface screen frmFroSysIntCC reads on load.
+INSERT INTO DeviceInterfaces (DevID, Description, Is_Used, [Type]) VALUES (3, 'Credit Card', 0, 'CC');
+
 -- Interface settings the interface screens read and keep (the POS interface's revenue centers and their folio, sales and tax maps; the call accounting's set-up, rate tables and wake-up log).
 CREATE TABLE DeviceInterface_R_RC (
     ID INTEGER PRIMARY KEY, RevCenterNum int NOT NULL DEFAULT 0, RevCenterDesc nvarchar(50) NULL,
@@ -4834,3 +4844,4 @@ CREATE TABLE DeviceInterface_ICA_LP (ID INTEGER PRIMARY KEY, Prefix nvarchar(10)
 CREATE TABLE DeviceInterface_ICA_LDAC (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Area nvarchar(50) NULL, Rate decimal(10,2) NOT NULL DEFAULT 0);
 CREATE TABLE DeviceInterface_ICA_INT (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Area nvarchar(50) NULL, Flat decimal(10,2) NOT NULL DEFAULT 0, First decimal(10,2) NOT NULL DEFAULT 0, Each decimal(10,2) NOT NULL DEFAULT 0, Cost decimal(10,2) NOT NULL DEFAULT 0);
 CREATE TABLE DeviceInterface_ICA_WU_Log (ID INTEGER PRIMARY KEY, RoomID int NOT NULL DEFAULT 0, Wakeup nvarchar(10) NULL, TimeCallWU_Occurred datetime NULL, TimeCallWU_Was datetime NULL, DateLog datetime NULL);
+
