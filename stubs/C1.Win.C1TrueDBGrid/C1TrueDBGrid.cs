@@ -243,6 +243,16 @@ namespace C1.Win.C1TrueDBGrid
         public IEnumerator GetEnumerator() { foreach (DataGridViewRow r in _grid._dgv.SelectedRows) yield return r.Index; }
     }
 
+    /// <summary>
+    /// The hosted DataGridView. Bound to a list, it adds no item of its own when the cursor enters its new row: Mono's adds one
+    /// there, takes it for the new row again when its first cell is committed and moves on, so what is typed scatters over rows.
+    /// The grid adds the item itself when typing begins there (C1TrueDBGrid.BeginNewRow).
+    /// </summary>
+    internal class GridView : DataGridView
+    {
+        protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (DataSource == null) base.OnUserAddedRow(e); }
+    }
+
     /// <summary>What the grid and the drop-down share: the hosted DataGridView, the columns, the binding and the look.</summary>
     public class BaseGrid : Control, ISupportInitialize
     {
@@ -254,7 +264,7 @@ namespace C1.Win.C1TrueDBGrid
 
         public BaseGrid()
         {
-            _dgv = new DataGridView
+            _dgv = new GridView
             {
                 Dock = DockStyle.Fill, AutoGenerateColumns = false, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
                 RowHeadersWidth = 20, BackgroundColor = SystemColors.AppWorkspace, EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2,
@@ -607,7 +617,8 @@ namespace C1.Win.C1TrueDBGrid
         }
 
         // ----- settings -----
-        public bool AllowAddNew { get { return _dgv.AllowUserToAddRows; } set { _dgv.AllowUserToAddRows = value; } }
+        public bool AllowAddNew { get { return _allowAddNew; } set { _allowAddNew = value; _dgv.AllowUserToAddRows = value; } }
+        bool _allowAddNew;
         public bool AllowDelete { get { return _dgv.AllowUserToDeleteRows; } set { _dgv.AllowUserToDeleteRows = value; } }
         public bool AllowUpdate { get { return !_dgv.ReadOnly; } set { _dgv.ReadOnly = !value; } }
         public bool AllowFilter { get; set; }
@@ -670,7 +681,7 @@ namespace C1.Win.C1TrueDBGrid
         public bool DataChanged
         {
             get { return _rowDirty || _dgv.IsCurrentCellDirty; }
-            set { if (!value) { _dgv.CancelEdit(); (Item(CurrentRow) as IEditableObject)?.CancelEdit(); _rowDirty = false; } }
+            set { if (!value) { _dgv.CancelEdit(); (Item(CurrentRow) as IEditableObject)?.CancelEdit(); _rowDirty = false; if (_newRow >= 0) EndNewRow(); } }
         }
         bool _rowDirty;
 
@@ -707,7 +718,28 @@ namespace C1.Win.C1TrueDBGrid
             if (row == CurrentRow) _rowDirty = true;
         }
 
-        internal override void OnBound() { _lastRow = CurrentRow; _lastCol = Col; _rowDirty = false; }
+        internal override void OnBound() { _lastRow = CurrentRow; _lastCol = Col; _rowDirty = false; EndNewRow(); }
+
+        /// <summary>
+        /// Typing begins in the new row of a bound grid: the row becomes a new item of the list (written to it when the row is
+        /// committed) and the new row is hidden until then.
+        /// </summary>
+        void BeginNewRow(int dgvCol)
+        {
+            _dgv.AllowUserToAddRows = false;
+            ((CurrencyManager)_dgv.BindingContext[_list]).AddNew();
+            int row = _dgv.Rows.Count - 1;
+            _dgv.CurrentCell = _dgv.Rows[row].Cells[dgvCol];
+            _lastRow = row; _newRow = row; _rowDirty = true;
+            OnAddNew?.Invoke(this, EventArgs.Empty);
+        }
+
+        /// <summary>The new row shows again once the row typed there is committed or cancelled.</summary>
+        void EndNewRow()
+        {
+            _newRow = -1;
+            if (_dgv.AllowUserToAddRows != _allowAddNew) _dgv.AllowUserToAddRows = _allowAddNew;
+        }
 
         internal override bool Pending(C1DataColumn c, out object value)
         {
@@ -734,6 +766,14 @@ namespace C1.Win.C1TrueDBGrid
         {
             var c = ColumnOf(e.ColumnIndex);
             if (c == null) return;
+            if (_list != null && _dgv.Rows[e.RowIndex].IsNewRow)
+            {
+                // The edit starts again on the list's new item; the key typed goes on to its editor.
+                e.Cancel = true;
+                BeginNewRow(e.ColumnIndex);
+                _dgv.BeginEdit(false);
+                return;
+            }
             var be = new BeforeColEditEventArgs(Columns.IndexOf(c), Display(c), _keyChar);
             _keyChar = (char)0;
             OnBeforeColEdit(be);
@@ -794,17 +834,23 @@ namespace C1.Win.C1TrueDBGrid
             if (!CommitRow(e.RowIndex)) e.Cancel = true;
         }
 
-        /// <summary>Writes a changed row to the data source once BeforeUpdate lets it; false when refused.</summary>
+        /// <summary>
+        /// Writes a changed row to the data source once BeforeUpdate (and for the new row BeforeInsert first) lets it; false when
+        /// refused. A new row is then followed by AfterUpdate and AfterInsert.
+        /// </summary>
         bool CommitRow(int row)
         {
             if (!_rowDirty) return true;
             bool insert = row == _newRow;
             var ce = new CancelEventArgs();
-            if (insert) BeforeInsert?.Invoke(this, ce); else OnBeforeUpdate(ce);
+            if (insert) BeforeInsert?.Invoke(this, ce);
+            if (!ce.Cancel) OnBeforeUpdate(ce);
             if (ce.Cancel) return false;
-            _rowDirty = false; _newRow = -1;
+            _rowDirty = false;
             (Item(row) as IEditableObject)?.EndEdit();
-            if (insert) AfterInsert?.Invoke(this, EventArgs.Empty); else OnAfterUpdate(EventArgs.Empty);
+            if (insert) EndNewRow();
+            OnAfterUpdate(EventArgs.Empty);
+            if (insert) AfterInsert?.Invoke(this, EventArgs.Empty);
             return true;
         }
         int _newRow = -1;
