@@ -417,6 +417,7 @@ Partial Public Class frmFrontOffice
         If VM_EmpLogIn.AccessACCOUNTING = True Then
             frmAcct = New frmAccounting
 
+            RaiseScreenFocus(frmAcct)
             With frmAcct
                 .lblUser.Text = VM_EmpLogIn.EmpLogIn
                 .lblCS.Text = NewMain.lblCLISRV.Text
@@ -444,6 +445,7 @@ Partial Public Class frmFrontOffice
         If VM_EmpLogIn.AccessMGT = True Then
             frmMgmt = New frmManagement
 
+            RaiseScreenFocus(frmMgmt)
             With frmMgmt
                 .lblUser.Text = VM_EmpLogIn.EmpLogIn
                 .lblCS.Text = NewMain.lblCLISRV.Text
@@ -466,6 +468,7 @@ Partial Public Class frmFrontOffice
         If VM_EmpLogIn.AccessSAM = True Then
             frmSalesAndMarket = New frmSalesMarket
 
+            RaiseScreenFocus(frmSalesAndMarket)
             With frmSalesAndMarket
                 .lblUser.Text = VM_EmpLogIn.EmpLogIn
                 .lblCS.Text = NewMain.lblCLISRV.Text

@@ -153,6 +153,7 @@ Public Class frmMain
         If eModule <> eMode.FrontOffice AndAlso eModule < eMode.RevManagement Then CObj(frmModule).LastOption = -1
         NewParent = frmModule
         LastParent = eModule
+        RaiseScreenFocus(frmModule)
         Try
             frmModule.ShowDialog()
         Finally

@@ -174,4 +174,38 @@ Public Class GridEntryTests
         Assert.Equal({"All fields are required."}, mMessages)
     End Sub
 
+    ''' <summary>
+    ''' The warranty screen fills its list of warranty items when it is entered: the maintenance
+    ''' window, opened from the main window's button, shows it from its Warranty button with the
+    ''' items stored.
+    ''' </summary>
+    <Fact>
+    Public Sub WarrantyScreenListsItsItemsWhenOpenedFromTheMaintenanceWindow()
+        SQLServer.ExecSQL("INSERT INTO MaintWarrantyItem (WarrantyItemID, Description, CompanyName, PurchaseDate, WarrantyExpires) VALUES (4, 'Ice machine', 'Cold Co', '2026-01-05', '2028-01-05'), (5, 'Boiler', 'Heat Inc', '2025-03-01', '2030-03-01')")
+        Dim sShown As String = Nothing
+        Dim tmr As New Timer With {.Interval = 50}
+        ' Run once the maintenance window is open (it is a dialog of the main window).
+        AddHandler tmr.Tick,
+            Sub()
+                tmr.Stop()
+                Dim home As Form = CType(NewParent.GetValue(Nothing), Form)
+                Try
+                    Click(home, "pbWarranty_Click")
+                    Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(Screen(Of frmManWarranNew)(home), "grdWarrantyItem")
+                    sShown = String.Join(";", Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) grd(r, 1) & "|" & grd(r, 2)))
+                Catch ex As Exception
+                    sShown = ex.ToString()
+                Finally
+                    home.Close()
+                End Try
+            End Sub
+        Using main As New frmMain
+            tmr.Start()
+            Click(main, "pbBtn4_Click")
+        End Using
+        tmr.Dispose()
+
+        Assert.Equal("Boiler|Heat Inc;Ice machine|Cold Co", sShown)
+    End Sub
+
 End Class
