@@ -251,6 +251,37 @@ namespace C1.Win.C1TrueDBGrid
     internal class GridView : DataGridView
     {
         protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (DataSource == null) base.OnUserAddedRow(e); }
+
+        /// <summary>
+        /// When its list deletes or resets rows (a screen saves and accepts its table's changes), Mono's keeps as current a cell of a
+        /// row it removed: leaving that cell raises no CellLeave or RowLeave (Mono fails on the removed row), and when the focus
+        /// leaves, the cell at the same place becomes current (Mono fails repainting the removed one).
+        /// </summary>
+        protected override void OnCellLeave(DataGridViewCellEventArgs e) { if (!RemovedCell) base.OnCellLeave(e); }
+        protected override void OnRowLeave(DataGridViewCellEventArgs e) { if (!RemovedCell) base.OnRowLeave(e); }
+        bool RemovedCell { get { return CurrentCell != null && CurrentCell.DataGridView != this; } }
+        protected override void OnLostFocus(EventArgs e)
+        {
+            if (RemovedCell) ToCellAddress();
+            base.OnLostFocus(e);
+        }
+
+        /// <summary>
+        /// Enter or Tab commits the cell before the cursor moves on; where the screen saves its table then, Mono's moves on to a
+        /// row it has just removed and fails: the cursor goes to the cell at the place it was moving to.
+        /// </summary>
+        protected override bool ProcessDataGridViewKey(KeyEventArgs e)
+        {
+            try { return base.ProcessDataGridViewKey(e); }
+            catch (ArgumentException) when (RemovedCell) { ToCellAddress(); return true; }
+        }
+
+        void ToCellAddress()
+        {
+            var a = CurrentCellAddress;
+            try { CurrentCell = a.Y >= 0 && a.Y < Rows.Count && a.X >= 0 && a.X < ColumnCount ? Rows[a.Y].Cells[a.X] : null; }
+            catch (InvalidOperationException) { CurrentCell = null; }
+        }
     }
 
     /// <summary>What the grid and the drop-down share: the hosted DataGridView, the columns, the binding and the look.</summary>
@@ -285,6 +316,14 @@ namespace C1.Win.C1TrueDBGrid
             _dgv.KeyPress += (s, e) => OnKeyPress(e);
             foreach (var st in new[] { Style, EvenRowStyle, OddRowStyle, HeadingStyle, HighLightRowStyle, SelectedStyle })
                 st.Changed += (s, e) => ApplyLook();
+        }
+
+        /// <summary>The grid's focus is its DataGridView's (its editor's while a cell is edited), where the keys typed are handled.</summary>
+        protected override void OnGotFocus(EventArgs e)
+        {
+            base.OnGotFocus(e);
+            var ec = _dgv.EditingControl;
+            if (ec != null && ec.Visible) ec.Focus(); else _dgv.Focus();
         }
 
         // ----- columns and binding -----
@@ -766,6 +805,7 @@ namespace C1.Win.C1TrueDBGrid
         {
             var c = ColumnOf(e.ColumnIndex);
             if (c == null) return;
+            if (e.RowIndex < 0) { e.Cancel = true; return; }
             if (_list != null && _dgv.Rows[e.RowIndex].IsNewRow)
             {
                 // The edit starts again on the list's new item; the key typed goes on to its editor.
