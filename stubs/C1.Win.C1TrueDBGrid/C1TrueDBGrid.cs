@@ -272,9 +272,15 @@ namespace C1.Win.C1TrueDBGrid
         /// </summary>
         protected override bool ProcessDataGridViewKey(KeyEventArgs e)
         {
-            try { return base.ProcessDataGridViewKey(e); }
-            catch (ArgumentException) when (RemovedCell) { ToCellAddress(); return true; }
+            bool last = e.KeyData == Keys.Enter && CurrentCellAddress.Y == Rows.Count - 1;
+            bool done = true;
+            try { done = base.ProcessDataGridViewKey(e); }
+            catch (ArgumentException) when (RemovedCell) { ToCellAddress(); }
+            if (last) EnterOnLastRow?.Invoke();
+            return done;
         }
+        /// <summary>Enter on the last row, which stays current (the grid commits the row typed into its new row then).</summary>
+        internal Action EnterOnLastRow;
 
         void ToCellAddress()
         {
@@ -641,6 +647,7 @@ namespace C1.Win.C1TrueDBGrid
             _dgv.UserDeletedRow += (s, e) => OnAfterDelete(EventArgs.Empty);
             _dgv.UserAddedRow += (s, e) => { _newRow = e.Row.Index - 1; _rowDirty = true; OnAddNew?.Invoke(this, EventArgs.Empty); };
             _dgv.CurrentCellChanged += Dgv_CurrentCellChanged;
+            ((GridView)_dgv).EnterOnLastRow = () => { if (_newRow >= 0 && CurrentRow == _newRow) UpdateData(); };
             _dgv.SelectionChanged += (s, e) => OnSelChange(new CancelEventArgs());
             _dgv.Scroll += (s, e) => EndCombo(true);
             _dgv.CellMouseDown += (s, e) => { _destRow = e.RowIndex; };
