@@ -243,6 +243,53 @@ namespace C1.Win.C1TrueDBGrid
         public IEnumerator GetEnumerator() { foreach (DataGridViewRow r in _grid._dgv.SelectedRows) yield return r.Index; }
     }
 
+    /// <summary>
+    /// The hosted DataGridView. Bound to a list, it adds no item of its own when the cursor enters its new row: Mono's adds one
+    /// there, takes it for the new row again when its first cell is committed and moves on, so what is typed scatters over rows.
+    /// The grid adds the item itself when typing begins there (C1TrueDBGrid.BeginNewRow).
+    /// </summary>
+    internal class GridView : DataGridView
+    {
+        protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (DataSource == null) base.OnUserAddedRow(e); }
+
+        /// <summary>
+        /// When its list deletes or resets rows (a screen saves and accepts its table's changes), Mono's keeps as current a cell of a
+        /// row it removed: leaving that cell raises no CellLeave or RowLeave (Mono fails on the removed row), and when the focus
+        /// leaves, the cell at the same place becomes current (Mono fails repainting the removed one).
+        /// </summary>
+        protected override void OnCellLeave(DataGridViewCellEventArgs e) { if (!RemovedCell) base.OnCellLeave(e); }
+        protected override void OnRowLeave(DataGridViewCellEventArgs e) { if (!RemovedCell) base.OnRowLeave(e); }
+        bool RemovedCell { get { return CurrentCell != null && CurrentCell.DataGridView != this; } }
+        protected override void OnLostFocus(EventArgs e)
+        {
+            if (RemovedCell) ToCellAddress();
+            base.OnLostFocus(e);
+        }
+
+        /// <summary>
+        /// Enter or Tab commits the cell before the cursor moves on; where the screen saves its table then, Mono's moves on to a
+        /// row it has just removed and fails: the cursor goes to the cell at the place it was moving to.
+        /// </summary>
+        protected override bool ProcessDataGridViewKey(KeyEventArgs e)
+        {
+            bool last = e.KeyData == Keys.Enter && CurrentCellAddress.Y == Rows.Count - 1;
+            bool done = true;
+            try { done = base.ProcessDataGridViewKey(e); }
+            catch (ArgumentException) when (RemovedCell) { ToCellAddress(); }
+            if (last) EnterOnLastRow?.Invoke();
+            return done;
+        }
+        /// <summary>Enter on the last row, which stays current (the grid commits the row typed into its new row then).</summary>
+        internal Action EnterOnLastRow;
+
+        void ToCellAddress()
+        {
+            var a = CurrentCellAddress;
+            try { CurrentCell = a.Y >= 0 && a.Y < Rows.Count && a.X >= 0 && a.X < ColumnCount ? Rows[a.Y].Cells[a.X] : null; }
+            catch (InvalidOperationException) { CurrentCell = null; }
+        }
+    }
+
     /// <summary>What the grid and the drop-down share: the hosted DataGridView, the columns, the binding and the look.</summary>
     public class BaseGrid : Control, ISupportInitialize
     {
@@ -254,7 +301,7 @@ namespace C1.Win.C1TrueDBGrid
 
         public BaseGrid()
         {
-            _dgv = new DataGridView
+            _dgv = new GridView
             {
                 Dock = DockStyle.Fill, AutoGenerateColumns = false, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
                 RowHeadersWidth = 20, BackgroundColor = SystemColors.AppWorkspace, EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2,
@@ -275,6 +322,14 @@ namespace C1.Win.C1TrueDBGrid
             _dgv.KeyPress += (s, e) => OnKeyPress(e);
             foreach (var st in new[] { Style, EvenRowStyle, OddRowStyle, HeadingStyle, HighLightRowStyle, SelectedStyle })
                 st.Changed += (s, e) => ApplyLook();
+        }
+
+        /// <summary>The grid's focus is its DataGridView's (its editor's while a cell is edited), where the keys typed are handled.</summary>
+        protected override void OnGotFocus(EventArgs e)
+        {
+            base.OnGotFocus(e);
+            var ec = _dgv.EditingControl;
+            if (ec != null && ec.Visible) ec.Focus(); else _dgv.Focus();
         }
 
         // ----- columns and binding -----
@@ -592,6 +647,7 @@ namespace C1.Win.C1TrueDBGrid
             _dgv.UserDeletedRow += (s, e) => OnAfterDelete(EventArgs.Empty);
             _dgv.UserAddedRow += (s, e) => { _newRow = e.Row.Index - 1; _rowDirty = true; OnAddNew?.Invoke(this, EventArgs.Empty); };
             _dgv.CurrentCellChanged += Dgv_CurrentCellChanged;
+            ((GridView)_dgv).EnterOnLastRow = () => { if (_newRow >= 0 && CurrentRow == _newRow) UpdateData(); };
             _dgv.SelectionChanged += (s, e) => OnSelChange(new CancelEventArgs());
             _dgv.Scroll += (s, e) => EndCombo(true);
             _dgv.CellMouseDown += (s, e) => { _destRow = e.RowIndex; };
@@ -607,7 +663,8 @@ namespace C1.Win.C1TrueDBGrid
         }
 
         // ----- settings -----
-        public bool AllowAddNew { get { return _dgv.AllowUserToAddRows; } set { _dgv.AllowUserToAddRows = value; } }
+        public bool AllowAddNew { get { return _allowAddNew; } set { _allowAddNew = value; _dgv.AllowUserToAddRows = value; } }
+        bool _allowAddNew;
         public bool AllowDelete { get { return _dgv.AllowUserToDeleteRows; } set { _dgv.AllowUserToDeleteRows = value; } }
         public bool AllowUpdate { get { return !_dgv.ReadOnly; } set { _dgv.ReadOnly = !value; } }
         public bool AllowFilter { get; set; }
@@ -670,7 +727,7 @@ namespace C1.Win.C1TrueDBGrid
         public bool DataChanged
         {
             get { return _rowDirty || _dgv.IsCurrentCellDirty; }
-            set { if (!value) { _dgv.CancelEdit(); (Item(CurrentRow) as IEditableObject)?.CancelEdit(); _rowDirty = false; } }
+            set { if (!value) { _dgv.CancelEdit(); (Item(CurrentRow) as IEditableObject)?.CancelEdit(); _rowDirty = false; if (_newRow >= 0) EndNewRow(); } }
         }
         bool _rowDirty;
 
@@ -707,7 +764,28 @@ namespace C1.Win.C1TrueDBGrid
             if (row == CurrentRow) _rowDirty = true;
         }
 
-        internal override void OnBound() { _lastRow = CurrentRow; _lastCol = Col; _rowDirty = false; }
+        internal override void OnBound() { _lastRow = CurrentRow; _lastCol = Col; _rowDirty = false; EndNewRow(); }
+
+        /// <summary>
+        /// Typing begins in the new row of a bound grid: the row becomes a new item of the list (written to it when the row is
+        /// committed) and the new row is hidden until then.
+        /// </summary>
+        void BeginNewRow(int dgvCol)
+        {
+            _dgv.AllowUserToAddRows = false;
+            ((CurrencyManager)_dgv.BindingContext[_list]).AddNew();
+            int row = _dgv.Rows.Count - 1;
+            _dgv.CurrentCell = _dgv.Rows[row].Cells[dgvCol];
+            _lastRow = row; _newRow = row; _rowDirty = true;
+            OnAddNew?.Invoke(this, EventArgs.Empty);
+        }
+
+        /// <summary>The new row shows again once the row typed there is committed or cancelled.</summary>
+        void EndNewRow()
+        {
+            _newRow = -1;
+            if (_dgv.AllowUserToAddRows != _allowAddNew) _dgv.AllowUserToAddRows = _allowAddNew;
+        }
 
         internal override bool Pending(C1DataColumn c, out object value)
         {
@@ -734,6 +812,15 @@ namespace C1.Win.C1TrueDBGrid
         {
             var c = ColumnOf(e.ColumnIndex);
             if (c == null) return;
+            if (e.RowIndex < 0) { e.Cancel = true; return; }
+            if (_list != null && _dgv.Rows[e.RowIndex].IsNewRow)
+            {
+                // The edit starts again on the list's new item; the key typed goes on to its editor.
+                e.Cancel = true;
+                BeginNewRow(e.ColumnIndex);
+                _dgv.BeginEdit(false);
+                return;
+            }
             var be = new BeforeColEditEventArgs(Columns.IndexOf(c), Display(c), _keyChar);
             _keyChar = (char)0;
             OnBeforeColEdit(be);
@@ -795,8 +882,8 @@ namespace C1.Win.C1TrueDBGrid
         }
 
         /// <summary>
-        /// Writes a changed row to the data source once BeforeUpdate lets it (a new row: BeforeInsert, then
-        /// BeforeUpdate); false when refused.
+        /// Writes a changed row to the data source once BeforeUpdate (and for the new row BeforeInsert first) lets it; false when
+        /// refused. A new row is then followed by AfterUpdate and AfterInsert.
         /// </summary>
         bool CommitRow(int row)
         {
@@ -806,8 +893,9 @@ namespace C1.Win.C1TrueDBGrid
             if (insert) BeforeInsert?.Invoke(this, ce);
             if (!ce.Cancel) OnBeforeUpdate(ce);
             if (ce.Cancel) return false;
-            _rowDirty = false; _newRow = -1;
+            _rowDirty = false;
             (Item(row) as IEditableObject)?.EndEdit();
+            if (insert) EndNewRow();
             OnAfterUpdate(EventArgs.Empty);
             if (insert) AfterInsert?.Invoke(this, EventArgs.Empty);
             return true;
