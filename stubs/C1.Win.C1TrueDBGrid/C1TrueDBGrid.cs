@@ -760,6 +760,12 @@ namespace C1.Win.C1TrueDBGrid
 
         internal override void SetValue(int row, C1DataColumn c, object value)
         {
+            // A value set on the new row (as typing there does) makes it a new item of the list first.
+            if (_list != null && row >= 0 && row < _dgv.Rows.Count && _dgv.Rows[row].IsNewRow && c._dgvCol != null)
+            {
+                BeginNewRow(c._dgvCol.Index);
+                row = CurrentRow;
+            }
             base.SetValue(row, c, value);
             if (row == CurrentRow) _rowDirty = true;
         }
