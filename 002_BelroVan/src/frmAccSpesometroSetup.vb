@@ -158,18 +158,23 @@ Public Class frmAccSpesometroSetup
         End With
     End Sub
 
+    ''' <summary>A threshold box's amount; an empty box (no threshold stored) is 0, which PrepData stores as none.</summary>
+    Private Shared Function Amount(ByVal txt As TextBox) As Decimal
+        Return If(txt.Text.Trim() = "", 0D, CDec(txt.Text))
+    End Function
+
     Private Sub UpdateObjects()
         With _spesometroModel
-            .InvoiceMax = _spesometroService.PrepData(CDec(txtInvoiceMinAmount.Text), False)
+            .InvoiceMax = _spesometroService.PrepData(Amount(txtInvoiceMinAmount), False)
             .InvoiceNet = cboxInvoiceNet.Checked
-            .ReceiptMax = _spesometroService.PrepData(CDec(txtReceiptMinValue.Text), False)
+            .ReceiptMax = _spesometroService.PrepData(Amount(txtReceiptMinValue), False)
             .ReceiptNet = cboxReceiptNet.Checked
             .ReceiptExcludeCC = cboxReceiptExcludeCC.Checked
-            .CashMax = _spesometroService.PrepData(CDec(txtCashMinValue.Text), False)
+            .CashMax = _spesometroService.PrepData(Amount(txtCashMinValue), False)
             .CashNotEU = cboxCashOutside.Checked
-            .BlackListMax = _spesometroService.PrepData(CDec(txtBlackListMinValue.Text), False)
+            .BlackListMax = _spesometroService.PrepData(Amount(txtBlackListMinValue), False)
             .BlackListNet = cboxBlackListNet.Checked
-            .InvComMax = _spesometroService.PrepData(CDec(txtInvComMinValue.Text), False)
+            .InvComMax = _spesometroService.PrepData(Amount(txtInvComMinValue), False)
             .InvComNet = chkInvComNet.Checked
             ' Picking the blank entry stores -1 here. PopulateSpesometro reads that back as "no
             ' code".
@@ -204,10 +209,10 @@ Public Class frmAccSpesometroSetup
     End Sub
 
     ''' <summary>
-    ''' Spesometro settings and the split-payment config are written when focus leaves this form
-    ''' or it closes (Mono raises no Leave for a screen inside the management window). UpdateObjects must run first so the model holds the current control values.
+    ''' Spesometro settings and the split-payment config are written only when focus leaves this
+    ''' form. UpdateObjects must run first so the model holds the current control values.
     ''' </summary>
-    Private Sub frmAccSpesometroSetup_Leave(sender As Object, e As EventArgs) Handles MyBase.Leave, MyBase.FormClosed
+    Private Sub frmAccSpesometroSetup_Leave(sender As Object, e As EventArgs) Handles MyBase.Leave
         UpdateObjects()
         _spesometroService.SaveSpesometro(_spesometroModel)
 

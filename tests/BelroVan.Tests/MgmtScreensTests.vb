@@ -961,6 +961,23 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' The Spesometro set-up, left for another screen of the management window (as the main window
+    ''' opens it), keeps the thresholds typed; one left empty is stored as none.
+    ''' </summary>
+    <Fact>
+    Public Sub SpesometroThresholdsAreKeptWhenTheScreenIsLeft()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        GetType(frmMain).Assembly.GetType("BelroVan.modMdiFocus").GetMethod("RaiseScreenFocus").Invoke(Nothing, New Object() {frmModule})
+        Dim frm As frmAccSpesometroSetup = OpenScreen(Of frmAccSpesometroSetup)(frmModule, "Management.Spesometro")
+        Find(Of TextBox)(frm, "txtInvoiceMinAmount").Text = "500"
+        Find(Of TextBox)(frm, "txtReceiptMinValue").Text = "999"
+        Assert.Empty(Answering(Sub() OpenScreen(Of frmSetProCur)(frmModule, "Management.PropertyCurrency")))
+        Assert.Equal(500D, CDec(Scalar("SELECT InvoiceMax FROM Spesometro")))
+        Assert.Equal(999D, CDec(Scalar("SELECT ReceiptMax FROM Spesometro")))
+        Assert.True(IsDBNull(Scalar("SELECT CashMax FROM Spesometro")))
+    End Sub
+
+    ''' <summary>
     ''' Forms: the registration card's text, typed in its dialog from the forms set-up, is kept for the
     ''' card (the shipped row had no text, and the dialog failed to open on it).
     ''' </summary>

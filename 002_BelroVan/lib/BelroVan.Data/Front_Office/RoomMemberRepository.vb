@@ -168,7 +168,8 @@ Namespace Front_Office.RoomMember
             Dim dt As DataTable = DataAccess.Current.Query(
                 "SELECT r.ArrivalDate, r.DepartureDate, r.Adults AS NumAdults, r.Kids AS NumKids, r.ResStatusID, rm.RoomNumber, g.LastName " &
                 "FROM Reservation r LEFT JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID WHERE r.ResID = @p0", resId)
-            If dt.Rows.Count = 0 Then Return Nothing
+            ' No reservation open (ResID 0): a room of no guests, which the room members screen shows empty.
+            If dt.Rows.Count = 0 Then Return New Contracts.ResRoomMemberInfo With {.NumKids = 0, .RoomNumber = "", .LastName = ""}
             Dim dr As DataRow = dt.Rows(0)
             Dim info As New Contracts.ResRoomMemberInfo With {
                 .ArrivalDate = DataAccess.Field(Of Date)(dr, "ArrivalDate"),
