@@ -428,10 +428,9 @@ Public Class FrontOfficeGroupsTests
 
     <Fact>
     Public Sub ShiftAddedIsKeptAndScheduledByDraggingItOntoAnEmployeesDay()
-        SQLServer.ExecSQL("INSERT INTO Department (DeptID, DeptCode, Description) VALUES (1, 'FD', 'Front Desk')")
         SQLServer.ExecSQL("UPDATE SecEmployee SET DeptID = 1 WHERE EmployeeID = 1")
         Using fo As frmFrontOffice = OpenFrontOffice()
-            ' The shifts screen: a row typed into its grid (AM, Front Desk, 7:00AM-3:00PM) is saved when the grid commits it.
+            ' The shifts screen: a row typed into its grid (AM, Front Office, 7:00AM-3:00PM) is saved when the grid commits it.
             OpenEntry(fo, "ResSup_Click", "SupStaShf")
             Dim shf As Form = fo.ActiveMdiChild
             Dim dtShifts As DataTable = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(shf, "grdShifts").DataSource, DataTable)
@@ -441,7 +440,7 @@ Public Class FrontOfficeGroupsTests
             dtShifts = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(fo.ActiveMdiChild, "grdShifts").DataSource, DataTable)
             Assert.Equal({"AM|1|7:00AM|3:00PM"}, dtShifts.Rows.Cast(Of DataRow).Select(Function(r) r("ShiftCode") & "|" & r("DeptID") & "|" & r("StartTime1") & "|" & r("EndTime1")))
 
-            ' The schedule: Front Desk picked, the AM shift's label dragged onto ADMIN's first day of the week.
+            ' The schedule: Front Office picked, the AM shift's label dragged onto ADMIN's first day of the week.
             OpenEntry(fo, "ResSup_Click", "SupStaSch")
             Dim sch As Form = fo.ActiveMdiChild
             Find(Of ComboBox)(sch, "cboDepartment").SelectedValue = 1

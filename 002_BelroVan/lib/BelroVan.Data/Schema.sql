@@ -3673,6 +3673,10 @@ CREATE TABLE Department (
     DeptCode nvarchar(5) NULL,
     Description nvarchar(50) NOT NULL DEFAULT ''
 );
+-- The departments the program reads by code (a guest request's and the supervisor's requests: FO, RS, SP, MG, HK, EN)
+-- and by id (1 a request's default, 5 the maintenance staff a work order is assigned to).
+INSERT INTO Department (DeptID, DeptCode, Description) VALUES (1, 'FO', 'Front Office'), (2, 'RS', 'Reservations'), (3, 'SP', 'Spa'),
+    (4, 'MG', 'Management'), (5, 'EN', 'Engineering'), (6, 'HK', 'Housekeeping');
 CREATE TABLE SupervisorInternalMail (
     SupervisorInternalMailID INTEGER PRIMARY KEY,
     DateSent datetime NOT NULL,
@@ -4354,8 +4358,10 @@ CREATE VIEW vw_VM_CLPaymentMethods AS
 SELECT AcctCodeID, AcctCode, Description, AcctPostingTypeID, PaymentMethodID FROM AccountingCode WHERE AcctTypeID = 2 AND Active = 1;
 CREATE VIEW vw_VM_genExtras AS
 SELECT AcctCodeID, AcctCode, Description, ExtraQty FROM AccountingCode WHERE Active = 1 AND ExtraQty > 0;
+-- The room type screen's codes: a room revenue code (posting sub-category 1, Room) ends in "(*)".
 CREATE VIEW vw_VM_GetAcctCode AS
-SELECT AcctCodeID, AcctCode, AcctCode + ' - ' + ISNULL(Description, '') AS AcctCodeDesc FROM AccountingCode WHERE AcctTypeID = 1 AND Active = 1;
+SELECT AcctCodeID, AcctCode, AcctCode + ' - ' + ISNULL(Description, '') + CASE WHEN AcctPostingTypeID = 1 THEN ' (*)' ELSE '' END AS AcctCodeDesc
+FROM AccountingCode WHERE AcctTypeID = 1 AND Active = 1;
 CREATE VIEW vw_VM_SetPostingCategories AS
 SELECT AcctPostingTypeID, Description, AcctTypeID FROM AcctPostingType;
 CREATE VIEW vw_VM_SetAccAccDisplay AS
