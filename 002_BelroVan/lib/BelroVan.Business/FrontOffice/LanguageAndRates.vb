@@ -19,13 +19,19 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>
     ''' The rack rate of a room type on a night at a tier (RoomRate) for iPersons people: the rate,
-    ''' plus the extra person charge for each person above two. 0 when the night has no rate.
+    ''' plus the extra person charge for each person above two; without a RoomRate night, the rate
+    ''' for iPersons of the season holding the night (SeasonRate) at the highest of its tiers up to
+    ''' the one given. 0 when the night has no rate.
     ''' </summary>
     Public Shared Function GetRateByTier(ByVal dDate As Object, ByVal iRoomTypeID As Integer, ByVal iPersons As Integer, ByVal iTierLevel As Object) As Decimal
         Dim dt As DataTable = QueryDT("SELECT Rate, ISNULL(ExtraPerson, 0) AS ExtraPerson FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D) AND TierLevel = @Tier",
                                       "RoomRate", P("@RT", iRoomTypeID), P("@D", SqlDate(CDate(dDate))), P("@Tier", CInt(iTierLevel)))
-        If dt.Rows.Count = 0 Then Return 0
-        Return CDec(dt.Rows(0)("Rate")) + CDec(dt.Rows(0)("ExtraPerson")) * Math.Max(0, iPersons - 2)
+        If dt.Rows.Count > 0 Then Return CDec(dt.Rows(0)("Rate")) + CDec(dt.Rows(0)("ExtraPerson")) * Math.Max(0, iPersons - 2)
+        Dim sCol As String = "R.RatePer" & {"One", "Two", "Three", "Four", "Five", "Six"}(Math.Min(6, Math.Max(1, iPersons)) - 1)
+        dt = QueryDT("SELECT TOP 1 " & sCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) " &
+                     "AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R.TierLevel <= @Tier AND " & sCol & " IS NOT NULL ORDER BY R.TierLevel DESC",
+                     "SeasonRate", P("@RT", iRoomTypeID), P("@D", SqlDate(CDate(dDate))), P("@Tier", CInt(iTierLevel)))
+        Return If(dt.Rows.Count = 0, 0D, CDec(dt.Rows(0)("Rate")))
     End Function
 
 End Class

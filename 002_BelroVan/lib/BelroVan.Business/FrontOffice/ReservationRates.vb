@@ -97,10 +97,15 @@ Partial Public NotInheritable Class Reservation
                          P("@RT", iRoomTypeID), P("@From", SqlDate(dFrom)), P("@To", SqlDate(If(dTo.Date > dFrom.Date, dTo, dFrom.AddDays(1))))) > 0
     End Function
 
-    ''' <summary>0 when the room type has a rate on every night of the stay, -1 when a night has none.</summary>
+    ''' <summary>
+    ''' 0 when the room type has a rate on every night of the stay (RoomRate, else the rates of the
+    ''' season holding the night, SeasonRate), -1 when a night has none.
+    ''' </summary>
     Public Shared Function GetRateAvailabilityStatus(ByVal dFrom As Date, ByVal dTo As Date, ByVal iRoomTypeID As Integer) As Integer
         For Each d As Date In Nights(dFrom, dTo)
-            If ScalarInt("SELECT COUNT(*) FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D)", P("@RT", iRoomTypeID), P("@D", SqlDate(d))) = 0 Then Return -1
+            If ScalarInt("SELECT (SELECT COUNT(*) FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D)) + " &
+                         "(SELECT COUNT(*) FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID WHERE R.RoomTypeID = @RT " &
+                         "AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D))", P("@RT", iRoomTypeID), P("@D", SqlDate(d))) = 0 Then Return -1
         Next
         Return 0
     End Function
@@ -305,8 +310,8 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>
     ''' Gives the reservation a rate night for each night of its stay that has none: the room
-    ''' type's rate of the lowest tier that night (RoomRate), else its season's rate for the
-    ''' stay's persons (SeasonRate), with the plan code of a week day or weekend night; the nights
+    ''' type's rate of the lowest tier that night (RoomRate), else its season's rate of the
+    ''' lowest tier for the stay's persons (SeasonRate), with the plan code of a week day or weekend night; the nights
     ''' outside the stay, and those that found no rate, are taken off. Nights already there keep
     ''' their rate and override.
     ''' </summary>
@@ -326,8 +331,8 @@ Partial Public NotInheritable Class Reservation
                 ' No rate of the night: the season's rate of the room type for the stay's persons.
                 Dim iPersons As Integer = Math.Min(6, Math.Max(1, CInt(If(IsDBNull(r("Adults")), 1, r("Adults"))) + CInt(If(IsDBNull(r("Kids")), 0, r("Kids")))))
                 Dim sRateCol As String = New String() {"RatePerOne", "RatePerTwo", "RatePerThree", "RatePerFour", "RatePerFive", "RatePerSix"}(iPersons - 1)
-                dtRate = QueryDT("SELECT TOP 1 NULL AS RoomRateID, NULL AS TierLevel, R." & sRateCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
-                                 "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sRateCol & " IS NOT NULL",
+                dtRate = QueryDT("SELECT TOP 1 NULL AS RoomRateID, R.TierLevel, R." & sRateCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
+                                 "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sRateCol & " IS NOT NULL ORDER BY R.TierLevel",
                                  "RoomRate", P("@RT", r("RoomTypeID")), P("@D", SqlDate(d)))
             End If
             Dim oCode As Object = If(Utility.IsWeekEnd(d), r("DiscountCodeWkndID"), r("DiscountCodeDayID"))

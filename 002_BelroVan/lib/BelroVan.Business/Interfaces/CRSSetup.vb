@@ -174,7 +174,7 @@ Friend Module CRSSetup
     ''' The rack rate of a night for the room type and iPersons persons, as a reservation's nights
     ''' take it: the night's rate of the lowest tier (RoomRate, with its extra person charge for
     ''' each person above two), else the rate of the season holding the night for that many persons
-    ''' (SeasonRate); 0 when neither has one.
+    ''' at its lowest tier (SeasonRate); 0 when neither has one.
     ''' </summary>
     Friend Function RackRate(ByVal dNight As Date, ByVal iRoomTypeID As Integer, ByVal iPersons As Integer) As Decimal
         Dim iP As Integer = Math.Min(6, Math.Max(1, iPersons))
@@ -183,7 +183,7 @@ Friend Module CRSSetup
         If dt.Rows.Count > 0 Then Return CDec(dt.Rows(0)(0)) + CDec(dt.Rows(0)(1)) * Math.Max(0, iP - 2)
         Dim sCol As String = "RatePer" & PersonWords(iP - 1)
         dt = Db.ExecSQLReturnDT("SELECT TOP 1 R." & sCol & " FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
-                                "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sCol & " IS NOT NULL",
+                                "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sCol & " IS NOT NULL ORDER BY R.TierLevel",
                                 {Param("@RT", iRoomTypeID), Param("@D", dNight.Date)}, "SeasonRate")
         If dt.Rows.Count = 0 Then Return 0D
         Return CDec(dt.Rows(0)(0))

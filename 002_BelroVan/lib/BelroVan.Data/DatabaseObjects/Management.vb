@@ -64,14 +64,20 @@ Partial Friend NotInheritable Class DatabaseObjects
     ''' <summary>
     ''' The rack rate of a room type on a night at a tier (RoomRate) for the persons: the rate,
     ''' plus the extra person charge for each person above two; iTier -1 takes the highest tier
-    ''' that has a rate that night. 0 when the night has none.
+    ''' that has a rate that night. Without a RoomRate night, the rate for the persons of the
+    ''' season holding the night (SeasonRate, the room rates screen's) at the highest of its tiers
+    ''' up to iTier (its base rate is tier 0). 0 when the night has none.
     ''' </summary>
     Private Shared Function RateAt(ByVal db As SQLServerDatabase, ByVal d As Date, ByVal iRoomTypeID As Integer, ByVal iPersons As Integer, ByVal iTier As Integer) As Decimal
         Dim dt As DataTable = Query(db, "SELECT TierLevel, Rate, ExtraPerson FROM RoomRate WHERE RoomTypeID = @RT AND RateDate >= @Day AND RateDate < @Next " &
                                     "AND (@Tier < 0 OR TierLevel = @Tier) ORDER BY TierLevel DESC", "RoomRate",
                                     P("@RT", iRoomTypeID), P("@Day", DayKey(d)), P("@Next", DayKey(d.Date.AddDays(1))), P("@Tier", iTier))
-        If dt.Rows.Count = 0 Then Return 0D
-        Return Dec(dt.Rows(0)("Rate")) + Math.Max(0, iPersons - 2) * Dec(dt.Rows(0)("ExtraPerson"))
+        If dt.Rows.Count > 0 Then Return Dec(dt.Rows(0)("Rate")) + Math.Max(0, iPersons - 2) * Dec(dt.Rows(0)("ExtraPerson"))
+        Dim sCol As String = "R.RatePer" & {"One", "Two", "Three", "Four", "Five", "Six"}(Math.Min(6, Math.Max(1, iPersons)) - 1)
+        dt = Query(db, "SELECT " & sCol & " FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID WHERE R.RoomTypeID = @RT AND S.StartDate < @Next AND S.EndDate >= @Day " &
+                   "AND (@Tier < 0 OR R.TierLevel <= @Tier) AND " & sCol & " IS NOT NULL ORDER BY R.TierLevel DESC", "SeasonRate",
+                   P("@RT", iRoomTypeID), P("@Day", DayKey(d)), P("@Next", DayKey(d.Date.AddDays(1))), P("@Tier", iTier))
+        Return If(dt.Rows.Count = 0, 0D, Dec(dt.Rows(0)(0)))
     End Function
 
     ''' <summary>
