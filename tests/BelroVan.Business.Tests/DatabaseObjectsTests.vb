@@ -193,11 +193,15 @@ Public Class DatabaseObjectsTests
 #End Region
 
 #Region "Accounting"
-    ''' <summary>Accounting codes: 1 room revenue, 2 its 10% tax, 3 a card payment (VISA), 4 food with a 22% tax included.</summary>
+    ''' <summary>
+    ''' Accounting codes: 1 room revenue (the room type's) with its 10% revenue tax 2, 3 a card
+    ''' payment (VISA), 4 food with its 22% sales tax 5 included.
+    ''' </summary>
     Private Shared Sub AccountingCodes()
-        Exec("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, CreditCardTypeID) VALUES (1, 'RM', 'Room', 1, NULL), (2, 'TAX', 'Tax 10%', 1, NULL), " &
-             "(3, 'VI', 'VISA', 2, 4), (4, 'FB', 'Food', 1, NULL), (5, 'IVA', 'IVA 22%', 1, NULL)",
-             "INSERT INTO RevTax (RevAcctCodeID, AcctCodeID, TaxPercent) VALUES (1, 2, 10), (4, 5, 22)")
+        Exec("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, CreditCardTypeID, TaxableTypeID, AcctRevTypeID, SalesTaxID, TaxPercent) VALUES " &
+             "(1, 'RM', 'Room', 1, NULL, 1, 6, NULL, NULL), (2, 'TAX', 'Tax 10%', 1, NULL, 0, 1, NULL, 10), " &
+             "(3, 'VI', 'VISA', 2, 4, 0, NULL, NULL, NULL), (4, 'FB', 'Food', 1, NULL, 2, 6, 5, NULL), (5, 'IVA', 'IVA 22%', 1, NULL, 0, 3, NULL, 22)",
+             "UPDATE RoomTypeConfig SET AcctCodeID = 1")
     End Sub
 
     <Fact>
@@ -344,8 +348,7 @@ Public Class DatabaseObjectsTests
     Private Shared Sub Stays()
         CheckedInGuest()
         AccountingCodes()
-        Exec("INSERT INTO PostFlags (PostFlagsID, RoomAcctCodeID) VALUES (1, 1)",
-             "INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment, Description) VALUES (4, 'CORP', 'Corporate')",
+        Exec("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment, Description) VALUES (4, 'CORP', 'Corporate')",
              "UPDATE Reservation SET MarketSegmentID = 4 WHERE ResID = 10",
              "INSERT INTO ResRateTier (ResID, TierDate, RoomRate) VALUES (10, '2026-12-14', 100), (10, '2026-12-15', 100)",
              "INSERT INTO CityLedger (CLID, Company) VALUES (1, 'ACME')",

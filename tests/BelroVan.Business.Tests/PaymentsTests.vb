@@ -29,9 +29,9 @@ Public Class PaymentsTests
 
     <Fact>
     Public Sub RoomAndTaxPostOnceForTheAuditNight()
-        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description) VALUES (1, 'RM', 'Room'), (2, 'TX', 'Tax')")
-        SQLServer.ExecSQL("INSERT INTO PostFlags (RoomAcctCodeID) VALUES (1)")
-        SQLServer.ExecSQL("INSERT INTO RevTax (RevAcctCodeID, AcctCodeID, TaxPercent) VALUES (1, 2, 10)")
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, TaxableTypeID, AcctRevTypeID, TaxPercent) VALUES (1, 'RM', 'Room', 1, NULL, NULL), (2, 'TX', 'Tax', 0, 1, 10)")
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, AcctCodeID) VALUES (1, 'KING', 1)")
+        SQLServer.ExecSQL("UPDATE Reservation SET RoomTypeID = 1 WHERE ResID = 3")
         ' The night posted is the accounting date's (the day after the last audit).
         BelroVan.Data.DataGlobals.SQLServer.ExecSQL("INSERT INTO ResRateTier (ResID, TierDate, RoomRate) VALUES (3, @Night, 120)",
                                                     {New SqlClient.SqlParameter("@Night", Utility.AccountingTimeStamp().Date)})

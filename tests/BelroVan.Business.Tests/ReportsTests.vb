@@ -24,7 +24,7 @@ Public Class ReportsTests
         SQLServer.Init(0, "")
         For Each sSQL As String In {
             "UPDATE SystemParam SET AuditDate = '2026-03-09'",
-            "INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description) VALUES (1, 'KING', 'King'), (2, 'SUITE', 'Suite')",
+            "INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, AcctCodeID) VALUES (1, 'KING', 'King', 1), (2, 'SUITE', 'Suite', 1)",
             "INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus) VALUES (1, '101', 1, 1), (2, '102', 1, 2), (3, '103', 1, 1), (4, '201', 2, 1)",
             "INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'Ann'), (2, 'Jones', 'Bob'), (3, 'Brown', 'Cy'), (4, 'Green', 'Di'), (5, 'White', 'Ed'), (6, 'Acme', 'Tour')",
             "INSERT INTO GroupAllocation (GroupAllocationID, GroupName, GuestHistoryID, ArrivalDate, DepartureDate, ResStatusID) VALUES (7, 'Acme Tour', 6, '2026-03-10', '2026-03-12', 4)",
@@ -39,7 +39,6 @@ Public Class ReportsTests
             "INSERT INTO CityLedger (CLID, CLAcct, Company, Addr1, City) VALUES (5, 'ACME', 'Acme Corp', '1 Main St', 'Springfield')",
             "INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID) VALUES " &
                 "(1, 'RM', 'Room', 1, NULL, 1), (2, 'TX', 'Room tax', 1, 1, 1), (3, 'CA', 'Cash', 2, NULL, 12)",
-            "INSERT INTO PostFlags (RoomAcctCodeID) VALUES (1)",
             "INSERT INTO CashieringTransLog (CashTransLogID, AcctCodeID, PostingAmount, PostedDate, ResSubFolioID, ParentTransLogID, Void) VALUES " &
                 "(21, 1, 100, '2026-03-08', 12, NULL, 0), (22, 2, 10, '2026-03-08', 12, 21, 0), (23, 1, 100, '2026-03-09', 12, NULL, 0), (24, 2, 10, '2026-03-09', 12, 23, 0), " &
                 "(25, 3, -60, '2026-03-09', 12, NULL, 0), (26, 1, 999, '2026-03-09', 12, NULL, 1), (27, 3, -50, '2026-03-01', 11, NULL, 0)"}

@@ -627,10 +627,8 @@ Public Class BackOfficeTests
         Dim dDay As Date = Utility.AccountingTimeStamp().Date
         Dim q As Func(Of Integer, String) = Function(n) "'" & VM_Date.ToSql(dDay.AddDays(n)) & "'"
         For Each sSQL As String In {
-            "INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, PaymentMethodID, Active) VALUES (1, 'RM', 'Room', 1, NULL, NULL, 1), (2, 'TX', 'Room tax', 1, 1, NULL, 1), (3, 'CA', 'Cash', 2, NULL, 12, 1)",
-            "INSERT INTO PostFlags (RoomAcctCodeID) VALUES (1)",
-            "INSERT INTO RevTax (RevAcctCodeID, AcctCodeID, TaxPercent) VALUES (1, 2, 10)",
-            "INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, Active, IncludeInOcc) VALUES (1, 'KING', 'King', 1, 1)",
+            "INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, PaymentMethodID, Active, TaxableTypeID, TaxPercent) VALUES (1, 'RM', 'Room', 1, NULL, NULL, 1, 1, NULL), (2, 'TX', 'Room tax', 1, 1, NULL, 1, 0, 10), (3, 'CA', 'Cash', 2, NULL, 12, 1, 0, NULL)",
+            "INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, Active, IncludeInOcc, AcctCodeID) VALUES (1, 'KING', 'King', 1, 1, 1)",
             "INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1), (3, '103', 1)",
             "INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Rossi', 'Anna'), (2, 'Berg', 'Ola'), (3, 'Kim', 'Lee')",
             "INSERT INTO Reservation (ResID, GuestHistoryID, RoomID, RoomTypeID, ArrivalDate, DepartureDate, ResStatusID, Adults, TaxStatus) VALUES " &

@@ -3277,7 +3277,6 @@ CREATE TABLE CashTransLogDtl (
 );
 CREATE TABLE PostFlags (
     PostFlagsID INTEGER PRIMARY KEY,
-    RoomAcctCodeID int NULL,
     TaxExemptDays int NULL,
     RevTaxInclusive bit NOT NULL DEFAULT 0,
     SalesTaxInclusive bit NOT NULL DEFAULT 0,
@@ -3285,12 +3284,14 @@ CREATE TABLE PostFlags (
     IncentiveRoomAcctCodeID int NULL,
     IncentiveResAcctCodeID int NULL
 );
-CREATE TABLE RevTax (
-    RevTaxID INTEGER PRIMARY KEY,
-    RevAcctCodeID int NULL,
-    AcctCodeID int NOT NULL,
-    TaxPercent decimal(19,4) NOT NULL DEFAULT 0
-);
+-- The taxes of a revenue code (RevAcctCodeID) as the accounting code and tax screens set them: a code taxable as
+-- REVENUE bears every revenue tax (AcctRevTypeID 1, the tax screen's revenue grid, with its TaxPercent), one taxable as
+-- SALES its sales tax (SalesTaxID).
+CREATE VIEW RevTax AS
+SELECT C.AcctCodeID AS RevAcctCodeID, T.AcctCodeID, ISNULL(T.TaxPercent, 0) AS TaxPercent
+FROM AccountingCode C JOIN AccountingCode T ON T.AcctRevTypeID = 1 AND T.Active = 1 WHERE C.TaxableTypeID = 1
+UNION ALL
+SELECT C.AcctCodeID, S.AcctCodeID, ISNULL(S.TaxPercent, 0) FROM AccountingCode C JOIN AccountingCode S ON S.AcctCodeID = C.SalesTaxID WHERE C.TaxableTypeID = 2;
 CREATE TABLE YieldSeasonalDiscount (
     YieldSeasonalDiscountID INTEGER PRIMARY KEY,
     DiscountCodeID int NOT NULL,

@@ -20,12 +20,12 @@ Partial Public NotInheritable Class HSKP
     ''' The maids' rooms of each day from dBegin to dEnd (HSKPMaidAssignment) that a reservation in
     ''' the house or checked out stayed in that night, for the discrepancy screen's history: the day
     ''' (rmTaxDate), RoomID, ResID, Adults, Kids, the FolioNumber of its folio A and how the night was
-    ''' charged (AutoPostType: Room and Tax when a room charge of PostFlags was posted to that folio on
+    ''' charged (AutoPostType: Room and Tax when a room charge (a room type's room code) was posted to that folio on
     ''' the day, else No Room Charge), and the guest's LastName and FirstName.
     ''' </summary>
     Public Shared Function HSKP_Maid_NARTList(ByVal dBegin As Date, ByVal dEnd As Date) As DataTable
         Return QueryDT("SELECT M.AssignDate AS rmTaxDate, M.RoomID, R.ResID, COALESCE(R.Adults, 0) AS Adults, COALESCE(R.Kids, 0) AS Kids, COALESCE(F.FolioNumber, 'A') AS FolioNumber, " &
-                       "CASE WHEN EXISTS (SELECT 1 FROM CashieringTransLog T WHERE T.ResSubFolioID = F.ResSubFolioID AND T.Void = 0 AND T.AcctCodeID = (SELECT MAX(RoomAcctCodeID) FROM PostFlags) " &
+                       "CASE WHEN EXISTS (SELECT 1 FROM CashieringTransLog T WHERE T.ResSubFolioID = F.ResSubFolioID AND T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RoomTypeConfig) " &
                        "AND T.PostedDate >= M.AssignDate AND T.PostedDate < DATEADD(day, 1, M.AssignDate)) THEN 'Room and Tax' ELSE 'No Room Charge' END AS AutoPostType, " &
                        "COALESCE(GH.LastName, '') AS LastName, COALESCE(GH.FirstName, '') AS FirstName FROM HSKPMaidAssignment M " &
                        "JOIN Reservation R ON R.RoomID = M.RoomID AND R.ResStatusID IN (1, 2) AND R.ArrivalDate < DATEADD(day, 1, M.AssignDate) AND R.DepartureDate > M.AssignDate " &

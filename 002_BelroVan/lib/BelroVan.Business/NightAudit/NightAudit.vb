@@ -142,10 +142,11 @@ Partial Public Class NightAudit
         Return "CONVERT(date, " & sColumn & ") = CONVERT(date, @Day)"
     End Function
 
-    ''' <summary>The room revenue code (PostFlags.RoomAcctCodeID); 0 when none is set.</summary>
-    Private Shared Function RoomAcctCode() As Integer
-        Return CInt(ScalarDec("SELECT MAX(RoomAcctCodeID) FROM PostFlags"))
-    End Function
+    ''' <summary>The room revenue codes (each room type's ACCT CODE), which room charges are posted with.</summary>
+    Private Const ROOM_CODES As String = "(SELECT AcctCodeID FROM RoomTypeConfig WHERE AcctCodeID IS NOT NULL)"
+
+    ''' <summary>The room revenue code of the room type of the reservation r.</summary>
+    Private Const RES_ROOM_CODE As String = "(SELECT AcctCodeID FROM RoomTypeConfig WHERE RoomTypeID = r.RoomTypeID)"
 
     ''' <summary>The day the steps after the rollover close: the last audited day (SystemParam.AuditDate).</summary>
     Private Shared Function ClosedDay() As Date
@@ -282,9 +283,9 @@ Partial Public Class NightAudit
                      "CASE WHEN ISNULL(r.ExemptFixedFee, 0) <> 0 THEN 0 ELSE ISNULL((SELECT SUM(c.ChargeAmount * CASE WHEN c.PerAdult = 1 THEN r.Adults ELSE 1 END) " &
                      "FROM AccountingCode c WHERE c.AcctRevTypeID = 4 AND c.Active = 1), 0) END AS FixedFees, " &
                      "ISNULL((SELECT SUM(t.PostingAmount) FROM CashieringTransLog t JOIN ReservationSubFolio f ON f.ResSubFolioID = t.ResSubFolioID JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID " &
-                     "WHERE f.ResID = r.ResID AND t.Void = 0 AND c.AcctTypeID = 1 AND t.AcctCodeID <> @Room AND t.ParentTransLogID IS NULL AND " & OnDay("t.PostedDate") & "), 0) AS Incidentals, " &
+                     "WHERE f.ResID = r.ResID AND t.Void = 0 AND c.AcctTypeID = 1 AND t.AcctCodeID NOT IN " & ROOM_CODES & " AND t.ParentTransLogID IS NULL AND " & OnDay("t.PostedDate") & "), 0) AS Incidentals, " &
                      "CASE WHEN ISNULL(r.TaxStatus, 0) <> 0 THEN 0 ELSE ISNULL(rt.OverrideRate, ISNULL(rt.RoomRate, 0)) * " &
-                     "ISNULL((SELECT SUM(x.TaxPercent) FROM RevTax x WHERE x.RevAcctCodeID = @Room), 0) / 100 END AS Tax, " &
+                     "ISNULL((SELECT SUM(x.TaxPercent) FROM RevTax x WHERE x.RevAcctCodeID = " & RES_ROOM_CODE & "), 0) / 100 END AS Tax, " &
                      "(SELECT ISNULL(SUM(t.PostingAmount), 0) FROM CashieringTransLog t WHERE t.ResSubFolioID = sf.ResSubFolioID AND t.Void = 0) AS Balance, " &
                      "ISNULL(pm.PaymentMethod, '') AS PaymentType " &
                      "FROM Reservation r LEFT JOIN Room rm ON rm.RoomID = r.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = r.GuestHistoryID " &
@@ -292,7 +293,7 @@ Partial Public Class NightAudit
                      "LEFT JOIN ResRateTier rt ON rt.ResID = r.ResID AND " & OnDay("rt.TierDate") & " " &
                      "WHERE r.ResStatusID = @CheckedIn AND CONVERT(date, r.ArrivalDate) <= CONVERT(date, @Day) AND CONVERT(date, r.DepartureDate) > CONVERT(date, @Day) " &
                      "ORDER BY rm.RoomNumber", "PreAudit",
-                     Param("@CheckedIn", RES_CHECKED_IN), Param("@Day", GetAuditDate()), Param("@Room", RoomAcctCode()))
+                     Param("@CheckedIn", RES_CHECKED_IN), Param("@Day", GetAuditDate()))
     End Function
 #End Region
 
@@ -342,13 +343,13 @@ Partial Public Class NightAudit
              "MarketSegmentID, SourceCodeID, ReasonForStayID, ReferralMethodID, TravelAgentID, CLID, DiscountCodeID) " &
              "SELECT @Day, r.ResID, t.ResSubFolioID, t.CashTransLogID, r.RoomID, r.RoomTypeID, r.GroupID, r.GuestHistoryID, r.Adults, r.Kids, t.PostingAmount, ISNULL(rt.RoomRate, t.PostingAmount), " &
              "ISNULL((SELECT SUM(x.PostingAmount) FROM CashieringTransLog x WHERE x.ParentTransLogID = t.CashTransLogID AND x.Void = 0 " &
-             "AND x.AcctCodeID IN (SELECT AcctCodeID FROM RevTax WHERE RevAcctCodeID = @Room)), 0) + " &
+             "AND x.AcctCodeID IN (SELECT AcctCodeID FROM RevTax WHERE RevAcctCodeID = " & RES_ROOM_CODE & ")), 0) + " &
              "ISNULL((SELECT SUM(d.Amount) FROM CashTransLogDtl d WHERE d.CashTransLogID = t.CashTransLogID), 0), " &
              "r.MarketSegmentID, r.SourceCodeID, r.ReasonForStayID, r.ReferralMethodID, r.TravelAgentID, f.CLID, ISNULL(rt.DiscountCodeID, r.DiscountCodeDayID) " &
              "FROM CashieringTransLog t JOIN ReservationSubFolio f ON f.ResSubFolioID = t.ResSubFolioID JOIN Reservation r ON r.ResID = f.ResID " &
              "LEFT JOIN ResRateTier rt ON rt.ResID = r.ResID AND " & OnDay("rt.TierDate") & " " &
-             "WHERE t.AcctCodeID = @Room AND t.Void = 0 AND t.ParentTransLogID IS NULL AND " & OnDay("t.PostedDate"),
-             Param("@Day", dDay), Param("@Room", RoomAcctCode()))
+             "WHERE t.AcctCodeID IN " & ROOM_CODES & " AND t.Void = 0 AND t.ParentTransLogID IS NULL AND " & OnDay("t.PostedDate"),
+             Param("@Day", dDay))
     End Sub
 #End Region
 
@@ -571,12 +572,12 @@ Partial Public Class NightAudit
              "(SELECT 1 FROM ResModLog m WHERE m.ResID = Reservation.ResID AND m.FieldName = 'CXL' AND CONVERT(date, m.ModDate) >= CONVERT(date, Reservation.ArrivalDate))))), " &
              "(SELECT ISNULL(SUM(RoomRevenue), 0) FROM NightAuditRoomTax WHERE " & OnDay("AuditDate") & "), (SELECT ISNULL(SUM(TaxAmount), 0) FROM NightAuditRoomTax WHERE " & OnDay("AuditDate") & "), " &
              "(SELECT ISNULL(SUM(t.PostingAmount), 0) FROM CashieringTransLog t JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID WHERE t.Void = 0 AND c.AcctTypeID = 1 " &
-             "AND ISNULL(c.AcctRevTypeID, 0) <> 1 AND t.AcctCodeID <> @Room AND " & OnDay("t.PostedDate") & "), " &
+             "AND ISNULL(c.AcctRevTypeID, 0) <> 1 AND t.AcctCodeID NOT IN " & ROOM_CODES & " AND " & OnDay("t.PostedDate") & "), " &
              "(SELECT ISNULL(SUM(t.PostingAmount), 0) FROM CashieringTransLog t JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID WHERE t.Void = 0 AND c.AcctRevTypeID = 1 AND " & OnDay("t.PostedDate") & ") + " &
              "(SELECT ISNULL(SUM(d.Amount), 0) FROM CashTransLogDtl d JOIN CashieringTransLog t ON t.CashTransLogID = d.CashTransLogID WHERE t.Void = 0 AND " & OnDay("t.PostedDate") & "), " &
              "(SELECT -ISNULL(SUM(t.PostingAmount), 0) FROM CashieringTransLog t JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID WHERE t.Void = 0 AND c.AcctTypeID = 2 AND " & OnDay("t.PostedDate") & ")",
              Param("@Day", dDay), Param("@In", RES_CHECKED_IN), Param("@Out", RES_CHECKED_OUT), Param("@Gtd", RES_GUARANTEED), Param("@Hold", RES_HOLD),
-             Param("@Cxl", RES_CANCELED), Param("@Room", RoomAcctCode()))
+             Param("@Cxl", RES_CANCELED))
     End Sub
 
     ''' <summary>

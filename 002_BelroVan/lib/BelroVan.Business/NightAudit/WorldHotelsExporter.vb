@@ -15,7 +15,7 @@ Public Class WorldHotelsExporter
     Public Function GetFigures(ByVal dDate As Date) As DataTable
         Return QueryDT("SELECT (SELECT COUNT(*) FROM Room) AS Rooms, " &
                        "(SELECT COUNT(*) FROM Reservation R WHERE R.ResStatusID IN (1, 2) AND R.ArrivalDate < @Next AND R.DepartureDate >= @Next) AS RoomsOccupied, " &
-                       "(SELECT COALESCE(SUM(T.PostingAmount), 0) FROM CashieringTransLog T WHERE T.Void = 0 AND T.AcctCodeID = (SELECT MAX(RoomAcctCodeID) FROM PostFlags) " &
+                       "(SELECT COALESCE(SUM(T.PostingAmount), 0) FROM CashieringTransLog T WHERE T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RoomTypeConfig) " &
                        "AND T.PostedDate >= @D AND T.PostedDate < @Next) AS RoomRevenue",
                        "WorldHotels", P("@D", dDate.Date), P("@Next", dDate.Date.AddDays(1)))
     End Function

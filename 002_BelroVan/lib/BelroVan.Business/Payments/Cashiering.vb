@@ -5,8 +5,8 @@ Imports BelroVan.Business.Globals
 ''' The postings of the folios (CashieringTransLog rows: a charge is above 0, a payment below)
 ''' and what the cashiering screens read about folios, taxes and discounts. A folio is a guest
 ''' folio (ReservationSubFolio, type 1), a group folio (GroupSubFolio, 2) or a house account
-''' (HouseAccount, 3/4). Taxes are the RevTax rows of a revenue accounting code; PostFlags holds
-''' the room revenue code and the tax exemption days.
+''' (HouseAccount, 3/4). Taxes are the RevTax rows of a revenue accounting code; a room charge
+''' is posted with its room type's room revenue code; PostFlags holds the tax exemption days.
 ''' </summary>
 Public Class Cashiering
 
@@ -79,7 +79,7 @@ Public Class Cashiering
         Return QueryDT("SELECT EmployeeID, EmpLogIn, FirstName, LastName FROM SecEmployee WHERE StatusActive = 1 ORDER BY EmpLogIn", "SecEmployee")
     End Function
 
-    ''' <summary>The posting settings (PostFlags: room revenue code, tax exemption days).</summary>
+    ''' <summary>The posting settings (PostFlags: tax exemption days).</summary>
     Public Shared Function GetPostFlags() As DataTable
         Return QueryDT("SELECT * FROM PostFlags", "PostFlags")
     End Function
@@ -541,12 +541,16 @@ Public Class Cashiering
     ''' </summary>
     Public Shared Function RoomAndTaxPosted(ByVal iResID As Integer, ByVal dDate As Date, Optional ByVal bWithTax As Boolean = False) As Boolean
         Dim iTrans As Integer = ScalarInt("SELECT TOP 1 T.CashTransLogID FROM CashieringTransLog T JOIN ReservationSubFolio S ON S.ResSubFolioID = T.ResSubFolioID " &
-                                          "WHERE S.ResID = @R AND T.Void = 0 AND T.AcctCodeID = (SELECT TOP 1 RoomAcctCodeID FROM PostFlags) AND CONVERT(date, T.PostedDate) = CONVERT(date, @D)",
-                                          P("@R", iResID), P("@D", dDate))
+                                          "WHERE S.ResID = @R AND T.Void = 0 AND T.AcctCodeID = @C AND CONVERT(date, T.PostedDate) = CONVERT(date, @D)",
+                                          P("@R", iResID), P("@C", RoomCode(iResID)), P("@D", dDate))
         If iTrans = 0 Then Return False
         If Not bWithTax OrElse IsRevTaxInclusive() Then Return True
-        Dim iRoomCode As Integer = ScalarInt("SELECT TOP 1 ISNULL(RoomAcctCodeID, 0) FROM PostFlags")
-        Return GetRevTaxCode(iRoomCode).Rows.Count = 0 OrElse GetChildTaxes(iTrans).Rows.Count > 0
+        Return GetRevTaxCode(RoomCode(iResID)).Rows.Count = 0 OrElse GetChildTaxes(iTrans).Rows.Count > 0
+    End Function
+
+    ''' <summary>The room charge's code of a reservation: its room type's room revenue code (the room type screen's ACCT CODE); 0 when none.</summary>
+    Private Shared Function RoomCode(ByVal iResID As Integer) As Integer
+        Return ScalarInt("SELECT ISNULL(T.AcctCodeID, 0) FROM Reservation R JOIN RoomTypeConfig T ON T.RoomTypeID = R.RoomTypeID WHERE R.ResID = @R", P("@R", iResID))
     End Function
 
     ''' <summary>True when the room charges of all nights from arrival up to dDate are posted.</summary>
@@ -563,7 +567,7 @@ Public Class Cashiering
 
     ''' <summary>
     ''' Posts the room charge of the reservation's night (the accounting date) and its taxes to its
-    ''' folio A. Returns bit flags: 1 no posting settings, 2 no rate for the night, 8 already
+    ''' folio A. Returns bit flags: 1 no room revenue code, 2 no rate for the night, 8 already
     ''' posted, 16 an error. oTouristTax (the night audit's tourist tax calculator) is not used
     ''' by the room charge itself.
     ''' </summary>
@@ -571,7 +575,7 @@ Public Class Cashiering
                                           Optional ByVal bPostTaxes As Boolean = True, Optional ByVal oTouristTax As Object = Nothing) As Long
         Try
             Dim dDate As Date = Utility.AccountingTimeStamp().Date
-            Dim iRoomCode As Integer = ScalarInt("SELECT TOP 1 ISNULL(RoomAcctCodeID, 0) FROM PostFlags")
+            Dim iRoomCode As Integer = RoomCode(iResID)
             If iRoomCode = 0 Then Return POST_NO_FLAGS
             If RoomAndTaxPosted(iResID, dDate) Then Return POST_ALREADY
             Dim oRate As Object = Scalar("SELECT COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @R AND CONVERT(date, TierDate) = CONVERT(date, @D)", P("@R", iResID), P("@D", dDate))

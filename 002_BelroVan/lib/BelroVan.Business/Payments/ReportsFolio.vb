@@ -269,13 +269,13 @@ Partial Public Module Reports
 
     ''' <summary>
     ''' Whether the amounts of the accounting code sAcctCode are hidden on a private-rate folio:
-    ''' the room charge code (PostFlags.RoomAcctCodeID) and the taxes posted on it.
+    ''' the room charge codes (the room types' room revenue codes) and the taxes posted on them.
     ''' </summary>
     Public Function MaskRevAmt(ByVal sAcctCode As Object) As Boolean
         If sAcctCode Is Nothing OrElse IsDBNull(sAcctCode) Then Return False
         Dim dt As DataTable = Db.ExecSQLReturnDT(
-            "SELECT COUNT(*) FROM AccountingCode a, PostFlags f WHERE a.AcctCode = @Code AND " &
-            "(a.AcctCodeID = f.RoomAcctCodeID OR a.AcctCodeID IN (SELECT c.AcctCodeID FROM CashieringTransLog c INNER JOIN CashieringTransLog p ON p.CashTransLogID = c.ParentTransLogID WHERE p.AcctCodeID = f.RoomAcctCodeID))",
+            "SELECT COUNT(*) FROM AccountingCode a WHERE a.AcctCode = @Code AND " &
+            "(a.AcctCodeID IN (SELECT AcctCodeID FROM RoomTypeConfig) OR a.AcctCodeID IN (SELECT c.AcctCodeID FROM CashieringTransLog c INNER JOIN CashieringTransLog p ON p.CashTransLogID = c.ParentTransLogID WHERE p.AcctCodeID IN (SELECT AcctCodeID FROM RoomTypeConfig)))",
             {Param("@Code", Convert.ToString(sAcctCode))}, "AccountingCode")
         Return dt.Rows.Count > 0 AndAlso CInt(dt.Rows(0)(0)) > 0
     End Function

@@ -68,10 +68,10 @@ End Module
 
 Partial Public NotInheritable Class TwoWay
 
-    ''' <summary>The room revenue posted on dDate (RevenueDate, RevenueTotal): the room charge code's postings (PostFlags.RoomAcctCodeID) that are not void.</summary>
+    ''' <summary>The room revenue posted on dDate (RevenueDate, RevenueTotal): the room charge codes' postings (the room types' room revenue codes) that are not void.</summary>
     Public Shared Function GetSmithTravelInfo(ByVal dDate As Date) As DataTable
         Return QueryDT("SELECT CAST(@D AS date) AS RevenueDate, ISNULL(SUM(T.PostingAmount), 0) AS RevenueTotal FROM CashieringTransLog T " &
-                       "WHERE T.Void = 0 AND T.AcctCodeID = (SELECT TOP 1 RoomAcctCodeID FROM PostFlags) AND CAST(T.PostedDate AS date) = CAST(@D AS date)",
+                       "WHERE T.Void = 0 AND T.AcctCodeID IN (SELECT AcctCodeID FROM RoomTypeConfig) AND CAST(T.PostedDate AS date) = CAST(@D AS date)",
                        "SmithTravelInfo", P("@D", SqlDate(dDate)))
     End Function
 

@@ -47,7 +47,7 @@ Partial Public Module Utility
         Dim nPercentOfBase As Decimal = If(nBase = 0, 0D, Math.Round(nRevenue / nBase * 100D, 2))
         Dim nPercentOfTier As Decimal = If(nTier = 0, 0D, Math.Round(nRevenue / nTier * 100D, 2))
         If iExcludeTax = 1 AndAlso Cashiering.IsRevTaxInclusive() Then
-            Dim oPercent As Object = Scalar("SELECT SUM(TaxPercent) FROM RevTax WHERE RevAcctCodeID = (SELECT TOP 1 RoomAcctCodeID FROM PostFlags)")
+            Dim oPercent As Object = Scalar("SELECT SUM(TaxPercent) FROM RevTax WHERE RevAcctCodeID = (SELECT TOP 1 AcctCodeID FROM RoomTypeConfig WHERE AcctCodeID IS NOT NULL ORDER BY RoomTypeID)")
             If oPercent IsNot Nothing Then nRevenue = nRevenue / (1D + CDec(oPercent) / 100D)
         End If
 

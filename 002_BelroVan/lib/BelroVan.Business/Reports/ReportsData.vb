@@ -252,12 +252,12 @@ Partial Public Module Reports
 
     ''' <summary>
     ''' The guests in the house on dAsOf that the screen's WHERE clause (on GroupName) keeps, with
-    ''' the night's rate, the room charge posted for that day (PostedRoom: the room charge code of
-    ''' PostFlags) and the Difference, in the order sSortBy.
+    ''' the night's rate, the room charge posted for that day (PostedRoom: the room revenue code of
+    ''' the reservation's room type) and the Difference, in the order sSortBy.
     ''' </summary>
     Public Function ChargeVerification(ByVal dAsOf As Date, ByVal sWhere As String, ByVal sSortBy As String) As DataTable
         Dim sPosted As String = "(SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C JOIN ReservationSubFolio F ON F.ResSubFolioID = C.ResSubFolioID " &
-            "WHERE F.ResID = R.ResID AND C.Void = 0 AND C.AcctCodeID = (SELECT TOP 1 PF.RoomAcctCodeID FROM PostFlags PF) AND CAST(C.PostedDate AS date) = CAST(@AsOf AS date))"
+            "WHERE F.ResID = R.ResID AND C.Void = 0 AND C.AcctCodeID = (SELECT RT.AcctCodeID FROM RoomTypeConfig RT WHERE RT.RoomTypeID = R.RoomTypeID) AND CAST(C.PostedDate AS date) = CAST(@AsOf AS date))"
         Dim sSQL As String = "SELECT " & RES_COLUMNS & ", " & AsOfRate() & " AS Rate, " & sPosted & " AS PostedRoom, " & AsOfRate() & " - " & sPosted & " AS Difference" &
             RES_FROM & " WHERE " & InHouse(False)
         Return Query("usp_VM_ChargeVerification", Filtered(sSQL, sWhere, SortOrder(sSortBy)), Param("@AsOf", dAsOf.Date))
@@ -904,8 +904,8 @@ Partial Public Module Reports
     ''' <summary>Reservation R stayed (checked in or out, not a no-show) a night from @A to @B.</summary>
     Private Const STAYED As String = "R.ResStatusID IN (1, 2) AND R.NoShow = 0 AND CAST(R.ArrivalDate AS date) < CAST(@B1 AS date) AND CAST(R.DepartureDate AS date) > CAST(@A AS date)"
 
-    ''' <summary>The postings C of the room charge code (PostFlags.RoomAcctCodeID) that are not void.</summary>
-    Private Const ROOM_CHARGE As String = "C.Void = 0 AND C.AcctCodeID = (SELECT TOP 1 PF.RoomAcctCodeID FROM PostFlags PF)"
+    ''' <summary>The postings C of the room charge codes (the room types' room revenue codes) that are not void.</summary>
+    Private Const ROOM_CHARGE As String = "C.Void = 0 AND C.AcctCodeID IN (SELECT AcctCodeID FROM RoomTypeConfig)"
 
     ''' <summary>
     ''' The figures of the nights from dFrom to dTo as the reservations and postings give them:
@@ -1438,11 +1438,11 @@ Partial Public Module Reports
 #Region "Management, sales and revenue"
     ''' <summary>
     ''' What room revenue is divided by to take its taxes out: with iExcludeTax 1 and taxes
-    ''' included in the rates (PostFlags.RevTaxInclusive), 1 plus the room code's tax rates (RevTax); else 1.
+    ''' included in the rates (PostFlags.RevTaxInclusive), 1 plus the tax rates (RevTax) of the first room type's room code; else 1.
     ''' </summary>
     Private Function RoomTaxDivisor(ByVal iExcludeTax As Integer) As Decimal
         If iExcludeTax <> 1 OrElse Not Cashiering.IsRevTaxInclusive() Then Return 1D
-        Return 1D + QueryDecimal("SELECT ISNULL(SUM(TaxPercent), 0) FROM RevTax WHERE RevAcctCodeID = (SELECT TOP 1 RoomAcctCodeID FROM PostFlags)") / 100D
+        Return 1D + QueryDecimal("SELECT ISNULL(SUM(TaxPercent), 0) FROM RevTax WHERE RevAcctCodeID = (SELECT TOP 1 AcctCodeID FROM RoomTypeConfig WHERE AcctCodeID IS NOT NULL ORDER BY RoomTypeID)") / 100D
     End Function
 
     ''' <summary>The rows of a nightly table (ForecastDate) whose Day ('Sun' … 'Sat') sDayFilter keeps: a day's name, a condition on Day, or ALL/"" for every night.</summary>

@@ -58,9 +58,9 @@ Partial Friend NotInheritable Class DatabaseObjects
         Return String.Join("'" & dtf.DateSeparator & "'", sOrder)
     End Function
 
-    ''' <summary>The room charge's tax rate in percent (RevTax of PostFlags.RoomAcctCodeID).</summary>
+    ''' <summary>The room charge's tax rate in percent (RevTax of the room revenue code of the first room type that has one).</summary>
     Private Shared Function RoomTaxPercent(ByVal db As SQLServerDatabase) As Decimal
-        Return Dec(Scalar(db, "SELECT SUM(R.TaxPercent) FROM RevTax R INNER JOIN PostFlags F ON R.RevAcctCodeID = F.RoomAcctCodeID"))
+        Return Dec(Scalar(db, "SELECT SUM(R.TaxPercent) FROM RevTax R WHERE R.RevAcctCodeID = (SELECT TOP 1 AcctCodeID FROM RoomTypeConfig WHERE AcctCodeID IS NOT NULL ORDER BY RoomTypeID)"))
     End Function
 
     ''' <summary>
