@@ -56,9 +56,21 @@ Public Class Cashiering
         Return GetYieldSeasonalDiscount(dDate, iRoomTypeID, iDiscountCodeID).Rows.Count > 0
     End Function
 
-    ''' <summary>The posting (accounting) codes that can be posted by hand, by code (PostingCodes; ComboDesc is "code - description").</summary>
+    ''' <summary>
+    ''' The posting (accounting) codes that can be posted by hand, by code (PostingCodes; ComboDesc
+    ''' is "code - description", RevTaxOrder a revenue tax's place in the tax screen's report order,
+    ''' 0 for none). SalesTaxID is 0 where the code has no sales tax (the accounting code screen
+    ''' stores none as NULL; the folio's posting reads it as a number).
+    ''' </summary>
     Public Shared Function GetPostingCodes() As DataTable
-        Return QueryDT("SELECT *, AcctCode + ' - ' + ISNULL(Description, '') AS ComboDesc FROM AccountingCode WHERE Active = 1 ORDER BY AcctCode", "PostingCodes")
+        Dim dt As DataTable = QueryDT("SELECT C.*, C.AcctCode + ' - ' + ISNULL(C.Description, '') AS ComboDesc, " &
+                                      "ISNULL((SELECT MIN(O.RTOrderID) FROM RevTaxReportOrder O WHERE O.AcctCodeID = C.AcctCodeID), 0) AS RevTaxOrder " &
+                                      "FROM AccountingCode C WHERE C.Active = 1 ORDER BY C.AcctCode", "PostingCodes")
+        For Each dr As DataRow In dt.Select("SalesTaxID IS NULL")
+            dr("SalesTaxID") = 0
+        Next
+        dt.AcceptChanges()
+        Return dt
     End Function
 
     Public Shared Function GetDetailCategoryIDByAcctCode(ByVal sAcctCode As String) As Integer
