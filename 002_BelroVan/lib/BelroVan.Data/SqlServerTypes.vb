@@ -230,6 +230,10 @@ Friend NotInheritable Class SqlServerTypes
             Case TypeCode.Decimal, TypeCode.Double, TypeCode.Single
                 If s IsNot Nothing Then Return Convert.ChangeType(Double.Parse(s.Trim(), NumberStyles.Float, inv), t, inv)
                 If TypeOf v Is Date Then Throw New InvalidCastException()
+                ' SQL Server's decimals are exact; SQLite adds and multiplies them as doubles, whose error lies far past the
+                ' 8th decimal place of the amounts kept here (scale 6 at most): a decimal is rounded there (a folio of 45.50,
+                ' 4.55, -20 and -30.05 sums to 0, not 7.1E-15).
+                If t Is GetType(Decimal) AndAlso TypeOf v Is Double Then Return Math.Round(Convert.ToDecimal(v, inv), 8)
                 Return Convert.ChangeType(v, t, inv)
             Case TypeCode.Boolean
                 If s IsNot Nothing Then
