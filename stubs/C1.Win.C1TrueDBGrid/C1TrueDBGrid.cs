@@ -282,11 +282,37 @@ namespace C1.Win.C1TrueDBGrid
         /// <summary>Enter on the last row, which stays current (the grid commits the row typed into its new row then).</summary>
         internal Action EnterOnLastRow;
 
-        void ToCellAddress()
+        /// <summary>
+        /// Every move of the cursor asks the grid first (the row left is committed before Mono's DataGridView moves on, so
+        /// that BeforeUpdate can keep the cursor on it); false keeps the cursor where it is.
+        /// </summary>
+        protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
+        {
+            if (Moving != null && !Moving(columnIndex, rowIndex)) return false;
+            return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+        }
+        internal Func<int, int, bool> Moving;
+
+        /// <summary>Turns the text typed into a cell (of the column at the index) into the cell's value.</summary>
+        internal Func<int, object, object> ParseCell;
+
+        internal void TabKey(bool back) { ProcessTabKey(back ? Keys.Shift | Keys.Tab : Keys.Tab); }
+
+        internal void ToCellAddress()
         {
             var a = CurrentCellAddress;
             try { CurrentCell = a.Y >= 0 && a.Y < Rows.Count && a.X >= 0 && a.X < ColumnCount ? Rows[a.Y].Cells[a.X] : null; }
             catch (InvalidOperationException) { CurrentCell = null; }
+        }
+    }
+
+    /// <summary>A cell whose typed text the grid turns into its value (Mono's cell converts it itself and raises no CellParsing).</summary>
+    internal class GridCell : DataGridViewTextBoxCell
+    {
+        public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, TypeConverter formattedValueTypeConverter, TypeConverter valueTypeConverter)
+        {
+            var parse = (DataGridView as GridView)?.ParseCell;
+            return parse != null ? parse(ColumnIndex, formattedValue) : base.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter);
         }
     }
 
@@ -298,6 +324,10 @@ namespace C1.Win.C1TrueDBGrid
         internal readonly List<C1DataColumn> _order = new List<C1DataColumn>();
         object _dataSource; string _dataMember = "";
         internal IList _list;
+        /// <summary>The list the DataGridView is bound to: the data source's list as the grid hands it on (see GridList).</summary>
+        internal GridList _view;
+        /// <summary>How many times the grid was bound; true while it is.</summary>
+        internal int _binds; internal bool _inBind;
 
         public BaseGrid()
         {
@@ -311,6 +341,7 @@ namespace C1.Win.C1TrueDBGrid
             Columns = new C1DataColumnCollection(this);
             Splits = new SplitCollection(this);
             _dgv.CellFormatting += Dgv_CellFormatting;
+            _dgv.CellPainting += Dgv_CellPainting;
             _dgv.DataError += (s, e) => { e.ThrowException = false; };
             _dgv.Click += (s, e) => OnClick(e);
             _dgv.DoubleClick += (s, e) => OnDoubleClick(e);
@@ -353,6 +384,16 @@ namespace C1.Win.C1TrueDBGrid
         /// by a column of that DataField, else by a new column; designed columns left over follow, unbound.</summary>
         void Bind(bool holdFields)
         {
+            _inBind = true;
+            try { BindList(holdFields); } finally { _inBind = false; }
+            _binds++;
+            OnBound();
+        }
+
+        void BindList(bool holdFields)
+        {
+            // A row typed into the new row and not yet committed is dropped with the list it was typed into.
+            if (_view != null) { _view.EndNew(false); _view.Detach(); _view = null; }
             _list = _dataSource == null ? null : Binding.List(_dataSource, _dataMember);
             var props = Binding.Properties(_list);
             _dgv.DataSource = null;
@@ -386,9 +427,8 @@ namespace C1.Win.C1TrueDBGrid
             }
             _order.Clear();
             foreach (C1DataColumn c in Columns) { MakeDgvColumn(c); _order.Add(c); }
-            if (_list != null) _dgv.DataSource = _list;
+            if (_list != null) _dgv.DataSource = _view = new GridList(_list);
             ApplyLook();
-            OnBound();
         }
         internal virtual void OnBound() { }
 
@@ -415,7 +455,7 @@ namespace C1.Win.C1TrueDBGrid
             var cell = _dgv.CurrentCell;
             int row = cell?.RowIndex ?? -1, col = cell?.ColumnIndex ?? -1;
             _dgv.DataSource = null;
-            _dgv.DataSource = _list;
+            _dgv.DataSource = _view;
             if (row >= 0 && row < _dgv.Rows.Count && _dgv.Columns[col].Visible)
                 try { _dgv.CurrentCell = _dgv.Rows[row].Cells[col]; } catch (InvalidOperationException) { }
         }
@@ -452,7 +492,7 @@ namespace C1.Win.C1TrueDBGrid
             var d = Display(c);
             var dc = new DataGridViewTextBoxColumn
             {
-                MinimumWidth = 2, HeaderText = c.Caption, Name = c.DataField ?? c.Caption, DataPropertyName = c._pd?.Name ?? "",
+                CellTemplate = new GridCell(), MinimumWidth = 2, HeaderText = c.Caption, Name = c.DataField ?? c.Caption, DataPropertyName = c._pd?.Name ?? "",
                 Width = Math.Max(2, d.Width), Visible = d.Visible, ReadOnly = d.Locked || (c._pd != null && c._pd.IsReadOnly),
                 SortMode = AllowSort ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.NotSortable,
             };
@@ -467,9 +507,7 @@ namespace C1.Win.C1TrueDBGrid
             return null;
         }
 
-        internal int CurrentRow { get { return _rowOverride >= 0 ? _rowOverride : _dgv.CurrentCell?.RowIndex ?? -1; } }
-        /// <summary>The row being left while its BeforeUpdate runs.</summary>
-        internal int _rowOverride = -1;
+        internal int CurrentRow { get { return _dgv.CurrentCell?.RowIndex ?? -1; } }
 
         internal object GetValue(int row, C1DataColumn c)
         {
@@ -491,7 +529,7 @@ namespace C1.Win.C1TrueDBGrid
         internal object Item(int row)
         {
             if (row < 0 || row >= _dgv.Rows.Count || _dgv.Rows[row].IsNewRow) return null;
-            return _dgv.Rows[row].DataBoundItem;
+            return GridList.Unwrap(_dgv.Rows[row].DataBoundItem);
         }
 
         internal virtual bool Pending(C1DataColumn c, out object value) { value = null; return false; }
@@ -626,6 +664,24 @@ namespace C1.Win.C1TrueDBGrid
             }
         }
 
+        /// <summary>A column presented as check boxes shows a box, ticked for a true value.</summary>
+        void Dgv_CellPainting(object sender, DataGridViewCellPaintingEventArgs e)
+        {
+            var c = e.RowIndex < 0 ? null : ColumnOf(e.ColumnIndex);
+            if (c == null || c.ValueItems.Presentation != PresentationEnum.CheckBox) return;
+            e.PaintBackground(e.ClipBounds, (e.State & DataGridViewElementStates.Selected) != 0);
+            int size = Math.Min(13, Math.Min(e.CellBounds.Width, e.CellBounds.Height) - 2);
+            if (size > 2) ControlPaint.DrawCheckBox(e.Graphics, e.CellBounds.X + (e.CellBounds.Width - size) / 2, e.CellBounds.Y + (e.CellBounds.Height - size) / 2, size, size, IsChecked(e.Value) ? ButtonState.Checked : ButtonState.Normal);
+            e.Handled = true;
+        }
+
+        internal static bool IsChecked(object v)
+        {
+            if (v is bool) return (bool)v;
+            var t = Convert.ToString(v, CultureInfo.InvariantCulture);
+            return string.Equals(t, "True", StringComparison.OrdinalIgnoreCase) || t == "1" || t == "-1";
+        }
+
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -641,8 +697,8 @@ namespace C1.Win.C1TrueDBGrid
             _dgv.CellBeginEdit += Dgv_CellBeginEdit;
             _dgv.CellValidating += Dgv_CellValidating;
             _dgv.CellEndEdit += Dgv_CellEndEdit;
-            _dgv.CellParsing += Dgv_CellParsing;
-            _dgv.RowValidating += Dgv_RowValidating;
+            ((GridView)_dgv).ParseCell = ParseCell;
+            ((GridView)_dgv).Moving = Dgv_Moving;
             _dgv.UserDeletingRow += (s, e) => { var ce = new CancelEventArgs(); OnBeforeDelete(ce); e.Cancel = ce.Cancel; };
             _dgv.UserDeletedRow += (s, e) => OnAfterDelete(EventArgs.Empty);
             _dgv.UserAddedRow += (s, e) => { _newRow = e.Row.Index - 1; _rowDirty = true; OnAddNew?.Invoke(this, EventArgs.Empty); };
@@ -650,7 +706,9 @@ namespace C1.Win.C1TrueDBGrid
             ((GridView)_dgv).EnterOnLastRow = () => { if (_newRow >= 0 && CurrentRow == _newRow) UpdateData(); };
             _dgv.SelectionChanged += (s, e) => OnSelChange(new CancelEventArgs());
             _dgv.Scroll += (s, e) => EndCombo(true);
-            _dgv.CellMouseDown += (s, e) => { _destRow = e.RowIndex; };
+            _dgv.CellMouseDown += (s, e) => { _destRow = e.RowIndex; _keyChar = (char)0; };
+            // A click on a check box ticks or clears it.
+            _dgv.CellClick += (s, e) => { var c = e.RowIndex < 0 ? null : ColumnOf(e.ColumnIndex); if (c != null && c.ValueItems.Presentation == PresentationEnum.CheckBox && CurrentRow == e.RowIndex) _dgv.BeginEdit(false); };
             _dgv.KeyDown += (s, e) => { _destRow = e.KeyCode == Keys.Up ? CurrentRow - 1 : e.KeyCode == Keys.Down ? CurrentRow + 1 : CurrentRow; };
             _dgv.CellFormatting += (s, e) =>
             {
@@ -676,7 +734,19 @@ namespace C1.Win.C1TrueDBGrid
         public TabActionEnum TabAction { get { return _tabAction; } set { _tabAction = value; _dgv.StandardTab = value == TabActionEnum.ControlNavigation; } }
         TabActionEnum _tabAction;
         public DirectionAfterEnterEnum DirectionAfterEnter { get; set; } = DirectionAfterEnterEnum.MoveRight;
-        public AddNewModeEnum AddNewMode { get; set; }
+        /// <summary>
+        /// AddNewCurrent while the cursor is on the new row, AddNewPending while a row typed there (or given a value by the
+        /// code) is not yet committed, else NoAddNew.
+        /// </summary>
+        public AddNewModeEnum AddNewMode
+        {
+            get
+            {
+                int r = CurrentRow;
+                if (r >= 0 && r == _newRow) return AddNewModeEnum.AddNewPending;
+                return r >= 0 && r < _dgv.Rows.Count && _dgv.Rows[r].IsNewRow ? AddNewModeEnum.AddNewCurrent : AddNewModeEnum.NoAddNew;
+            }
+        }
         public CellTipEnum CellTips { get; set; }
         public string GroupByCaption { get; set; } = "";
         public Color ExpandColor { get; set; } = Color.Black;
@@ -727,7 +797,13 @@ namespace C1.Win.C1TrueDBGrid
         public bool DataChanged
         {
             get { return _rowDirty || _dgv.IsCurrentCellDirty; }
-            set { if (!value) { _dgv.CancelEdit(); (Item(CurrentRow) as IEditableObject)?.CancelEdit(); _rowDirty = false; if (_newRow >= 0) EndNewRow(); } }
+            set
+            {
+                if (value) return;
+                _dgv.CancelEdit();
+                if (CurrentRow >= 0 && CurrentRow == _newRow) DropNewRow(); else (Item(CurrentRow) as IEditableObject)?.CancelEdit();
+                _rowDirty = false;
+            }
         }
         bool _rowDirty;
 
@@ -735,21 +811,32 @@ namespace C1.Win.C1TrueDBGrid
         public void UpdateData()
         {
             EndCombo(false);
-            if (_dgv.IsCurrentCellInEditMode && !_dgv.EndEdit()) return;
+            if (_combo != null || _dgv.IsCurrentCellInEditMode && !_dgv.EndEdit()) return;
+            if (CurrentRow >= 0 && CurrentRow == _newRow && !_newRowTyped) return;
             if (!CommitRow(CurrentRow)) return;
-            (Item(CurrentRow) as IEditableObject)?.EndEdit();
+            if (CurrentRow != _newRow) (Item(CurrentRow) as IEditableObject)?.EndEdit();
         }
 
-        /// <summary>Deletes the current row (BeforeDelete may refuse it).</summary>
+        /// <summary>
+        /// Deletes the current row (BeforeDelete may refuse it) from the data source. The row typed into the new row and not
+        /// yet committed is no row of the data source: it is dropped, with no BeforeDelete (as a screen's BeforeUpdate drops an
+        /// empty new row).
+        /// </summary>
         public void Delete()
         {
             int r = CurrentRow;
             if (r < 0 || _dgv.Rows[r].IsNewRow) return;
+            if (r == _newRow)
+            {
+                EndCombo(true); _dgv.CancelEdit(); DropNewRow();
+                return;
+            }
             var e = new CancelEventArgs(); OnBeforeDelete(e);
             if (e.Cancel) return;
             EndCombo(true);
             _dgv.CancelEdit();
-            _dgv.Rows.RemoveAt(r);
+            _rowDirty = false;
+            if (_view != null) _view.RemoveAt(r); else _dgv.Rows.RemoveAt(r);
             OnAfterDelete(EventArgs.Empty);
         }
 
@@ -760,49 +847,97 @@ namespace C1.Win.C1TrueDBGrid
 
         internal override void SetValue(int row, C1DataColumn c, object value)
         {
-            // A value set on the new row (as typing there does) makes it a new item of the list first.
+            // A value set on the new row (as typing there does) makes it a new item of the list first; the cursor stays in its column.
             if (_list != null && row >= 0 && row < _dgv.Rows.Count && _dgv.Rows[row].IsNewRow && c._dgvCol != null)
             {
-                BeginNewRow(c._dgvCol.Index);
+                if (!BeginNewRow(_dgv.CurrentCell?.RowIndex == row ? _dgv.CurrentCell.ColumnIndex : c._dgvCol.Index)) return;
                 row = CurrentRow;
             }
+            // While BeforeColUpdate runs, a value given to the cell being updated is what the cell is updated to (and the
+            // editor shows it, should the update be refused).
+            if (row == CurrentRow && _combo != null && c == _comboCol)
+            {
+                var t = c.Format(value);
+                if (_combo.DropDownStyle == ComboBoxStyle.DropDownList) _combo.SelectedItem = t; else _combo.Text = t;
+                return;
+            }
+            if (row == CurrentRow && _inValidate && c == _editCol)
+            {
+                _editText = c.Format(value);
+                if (_dgv.EditingControl != null) _dgv.EditingControl.Text = _editText;
+                _replaceCol = c; _replaceValue = value;
+                return;
+            }
             base.SetValue(row, c, value);
-            if (row == CurrentRow) _rowDirty = true;
+            if (row == CurrentRow)
+            {
+                _rowDirty = true;
+                if (!_inRowColChange) _newRowTyped = true;
+            }
         }
+        C1DataColumn _replaceCol; object _replaceValue;
 
         internal override void OnBound() { _lastRow = CurrentRow; _lastCol = Col; _rowDirty = false; EndNewRow(); }
 
         /// <summary>
-        /// Typing begins in the new row of a bound grid: the row becomes a new item of the list (written to it when the row is
-        /// committed) and the new row is hidden until then.
+        /// A row begins in the new row of a bound grid (typing there, or the code giving it a value): BeforeInsert may refuse
+        /// it; else the row becomes a new item of the list, which is written to the list only when the row is committed, and
+        /// takes the columns' default values. The new row is hidden until the row is committed or dropped.
         /// </summary>
-        void BeginNewRow(int dgvCol)
+        bool BeginNewRow(int dgvCol)
         {
+            var ce = new CancelEventArgs();
+            BeforeInsert?.Invoke(this, ce);
+            if (ce.Cancel || _view == null || !_view.AllowNew) return false;
             _dgv.AllowUserToAddRows = false;
-            ((CurrencyManager)_dgv.BindingContext[_list]).AddNew();
+            var item = _view.BeginNew();
             int row = _dgv.Rows.Count - 1;
-            _dgv.CurrentCell = _dgv.Rows[row].Cells[dgvCol];
-            _lastRow = row; _newRow = row; _rowDirty = true;
+            _lastRow = row; _newRow = row; _rowDirty = true; _newRowTyped = false;
+            foreach (C1DataColumn c in Columns)
+            {
+                if (c._pd == null || c._pd.IsReadOnly) continue;
+                object d = c.DefaultValue;
+                // A check box column's new cell is an unticked box.
+                if (d == null && c.ValueItems.Presentation == PresentationEnum.CheckBox && Convert.IsDBNull(c._pd.GetValue(item))) d = false;
+                if (d != null) c._pd.SetValue(item, d);
+            }
+            _moving = true;
+            try { _dgv.CurrentCell = _dgv.Rows[row].Cells[dgvCol]; } finally { _moving = false; }
             OnAddNew?.Invoke(this, EventArgs.Empty);
+            return true;
         }
 
-        /// <summary>The new row shows again once the row typed there is committed or cancelled.</summary>
+        /// <summary>The new row shows again once the row typed there is committed or dropped.</summary>
         void EndNewRow()
         {
             _newRow = -1;
             if (_dgv.AllowUserToAddRows != _allowAddNew) _dgv.AllowUserToAddRows = _allowAddNew;
         }
 
+        /// <summary>Drops the row typed into the new row (its item is taken out of the list) and shows the new row again.</summary>
+        void DropNewRow()
+        {
+            if (_newRow < 0) return;
+            _view?.EndNew(false);
+            _rowDirty = false;
+            EndNewRow();
+            if (!_moving) ((GridView)_dgv).ToCellAddress();
+        }
+
         internal override bool Pending(C1DataColumn c, out object value)
         {
             string t; value = null;
+            if (c == _checkCol) { value = _checkValue; return true; }
             if (!PendingText(c, out t)) return false;
-            try { value = c.Parse(t); } catch (FormatException) { value = t; }
+            // The cell's value while it is edited is the text typed (a drop-down's or value item's translated value).
+            value = t;
+            if (c.ValueItems.Translate || c.DropDown != null) try { value = c.Parse(t); } catch (FormatException) { }
             return true;
         }
         internal override bool PendingText(C1DataColumn c, out string text)
         {
             text = null;
+            if (c == _checkCol) { text = c.Format(_checkValue); return true; }
             if (_combo != null && c == _comboCol) { text = _combo.Text; return true; }
             if (c != _editCol) return false;
             if (_inValidate) { text = _editText; return true; }
@@ -823,8 +958,7 @@ namespace C1.Win.C1TrueDBGrid
             {
                 // The edit starts again on the list's new item; the key typed goes on to its editor.
                 e.Cancel = true;
-                BeginNewRow(e.ColumnIndex);
-                _dgv.BeginEdit(false);
+                if (BeginNewRow(e.ColumnIndex)) _dgv.BeginEdit(false);
                 return;
             }
             var be = new BeforeColEditEventArgs(Columns.IndexOf(c), Display(c), _keyChar);
@@ -837,39 +971,65 @@ namespace C1.Win.C1TrueDBGrid
                 BeginInvoke((Action)(() => StartCombo(e.RowIndex, c)));
                 return;
             }
+            if (c.ValueItems.Presentation == PresentationEnum.CheckBox)
+            {
+                e.Cancel = true;
+                ToggleCheck(e.RowIndex, c);
+                return;
+            }
             _editCol = c;
             _beginText = Convert.ToString(_dgv.Rows[e.RowIndex].Cells[e.ColumnIndex].FormattedValue);
         }
         string _beginText;
 
+        /// <summary>
+        /// The cell's edit ends: BeforeColUpdate sees the text typed as the cell's Text and Value; refused, the cell stays in
+        /// its edit (Mono's DataGridView keeps it so) until the text is corrected or the edit is undone (Escape).
+        /// </summary>
         void Dgv_CellValidating(object sender, DataGridViewCellValidatingEventArgs e)
         {
-            if (_dgv.Focused || _dgv.ContainsFocus)
-            {
-                var rc = new CancelEventArgs(); OnBeforeRowColChange(rc);
-                if (rc.Cancel) { e.Cancel = true; _destRow = -1; return; }
-            }
             var c = ColumnOf(e.ColumnIndex);
             if (c == null || c != _editCol || !_dgv.IsCurrentCellInEditMode) return;
-            if (!_dgv.IsCurrentCellDirty && Convert.ToString(e.FormattedValue) == _beginText) return;
-            _inValidate = true; _editCol = c; _editText = Convert.ToString(e.FormattedValue);
+            var text = _dgv.EditingControl?.Text ?? Convert.ToString(e.FormattedValue);
+            if (!_dgv.IsCurrentCellDirty && text == _beginText) return;
+            _inValidate = true; _editText = text; _replaceCol = null;
             try
             {
                 var bu = new BeforeColUpdateEventArgs(Columns.IndexOf(c), Display(c), c.CellValue(e.RowIndex));
                 OnBeforeColUpdate(bu);
-                if (bu.Cancel) { e.Cancel = true; return; }
-                _updatedCol = c; _rowDirty = true;
+                if (bu.Cancel) { e.Cancel = true; _replaceCol = null; return; }
+                _updatedCol = c; _rowDirty = true; _newRowTyped = true;
             }
             finally { _inValidate = false; }
         }
         C1DataColumn _updatedCol;
 
-        void Dgv_CellParsing(object sender, DataGridViewCellParsingEventArgs e)
+        /// <summary>A check box cell edited (clicked, or a key typed on it) is ticked or cleared: BeforeColUpdate sees the new value.</summary>
+        void ToggleCheck(int row, C1DataColumn c)
         {
-            var c = ColumnOf(e.ColumnIndex);
-            if (c == null || e.Value == null) return;
-            try { e.Value = c.Parse(Convert.ToString(e.Value)); e.ParsingApplied = true; }
-            catch (FormatException) { }
+            int idx = Columns.IndexOf(c);
+            _checkCol = c; _checkValue = !IsChecked(c.CellValue(row));
+            try
+            {
+                var bu = new BeforeColUpdateEventArgs(idx, Display(c), c.CellValue(row));
+                OnBeforeColUpdate(bu);
+                if (bu.Cancel) return;
+            }
+            finally { _checkCol = null; }
+            SetValue(row, c, _checkValue);
+            OnAfterColUpdate(new ColEventArgs(idx, Display(c)));
+            OnAfterColEdit(new ColEventArgs(idx, Display(c)));
+        }
+        C1DataColumn _checkCol; bool _checkValue;
+
+        /// <summary>The text typed is stored as the column's type; text that does not fit it goes on as typed to BeforeColUpdate.</summary>
+        object ParseCell(int dgvCol, object typed)
+        {
+            var c = ColumnOf(dgvCol);
+            var text = Convert.ToString(typed);
+            if (c == null) return text;
+            try { return c.Parse(text); }
+            catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is OverflowException) { return text; }
         }
 
         void Dgv_CellEndEdit(object sender, DataGridViewCellEventArgs e)
@@ -877,60 +1037,79 @@ namespace C1.Win.C1TrueDBGrid
             var c = ColumnOf(e.ColumnIndex);
             _editCol = null;
             if (c == null) return;
+            if (_replaceCol == c) { _replaceCol = null; base.SetValue(e.RowIndex, c, _replaceValue); }
             int idx = Columns.IndexOf(c);
             if (_updatedCol == c) { _updatedCol = null; OnAfterColUpdate(new ColEventArgs(idx, Display(c))); }
             OnAfterColEdit(new ColEventArgs(idx, Display(c)));
         }
 
-        void Dgv_RowValidating(object sender, DataGridViewCellCancelEventArgs e)
+        /// <summary>
+        /// The cursor is to move (by the user or the code): BeforeRowColChange may keep it where it is; leaving a row ends the
+        /// cell's edit and commits the row first (BeforeUpdate may refuse it, and the cursor stays). A row typed into the new row
+        /// that the user left untouched (only the screen's defaults in it) is dropped, not added.
+        /// </summary>
+        bool Dgv_Moving(int col, int row)
         {
-            if (!CommitRow(e.RowIndex)) e.Cancel = true;
+            var cur = _dgv.CurrentCell;
+            if (_moving || _inBind || row < 0 || col < 0 || cur == null || cur.DataGridView != _dgv || cur.RowIndex < 0) return true;
+            if (row == cur.RowIndex && col == cur.ColumnIndex) return true;
+            if (_dgv.ContainsFocus && !_committing)
+            {
+                var rc = new CancelEventArgs(); OnBeforeRowColChange(rc);
+                if (rc.Cancel) { _destRow = -1; return false; }
+            }
+            if (row == cur.RowIndex) return true;
+            EndCombo(false);
+            if (_combo != null || _dgv.IsCurrentCellInEditMode && !_dgv.EndEdit()) return false;
+            int from = cur.RowIndex, binds = _binds, rows = RowCount;
+            if (from == _newRow && !_newRowTyped) { _moving = true; try { DropNewRow(); } finally { _moving = false; } }
+            else if (!CommitRow(from)) return false;
+            // The screen bound the grid again while the row was committed: the cursor stays where that put it.
+            if (binds != _binds) return false;
+            // A row above the one moved to went (BeforeUpdate deleted it): the cursor stays at its place.
+            if (RowCount < rows && row > from) { ((GridView)_dgv).ToCellAddress(); return false; }
+            return true;
         }
+        bool _moving, _committing, _inRowColChange, _newRowTyped;
 
         /// <summary>
-        /// Writes a changed row to the data source once BeforeUpdate (and for the new row BeforeInsert first) lets it; false when
-        /// refused. A new row is then followed by AfterUpdate and AfterInsert.
+        /// Writes a changed row to the data source once BeforeUpdate lets it; false when refused. A row typed into the new row is
+        /// then added to the list, and AfterUpdate is followed by AfterInsert.
         /// </summary>
         bool CommitRow(int row)
         {
             if (!_rowDirty) return true;
             bool insert = row == _newRow;
             var ce = new CancelEventArgs();
-            if (insert) BeforeInsert?.Invoke(this, ce);
-            if (!ce.Cancel) OnBeforeUpdate(ce);
-            if (ce.Cancel) return false;
-            _rowDirty = false;
-            (Item(row) as IEditableObject)?.EndEdit();
-            if (insert) EndNewRow();
+            _committing = true;
+            try
+            {
+                OnBeforeUpdate(ce);
+                if (ce.Cancel) return false;
+                // BeforeUpdate deleted the row (or dropped the new one): nothing is left to write.
+                if (!_rowDirty) return true;
+                _rowDirty = false;
+                if (insert) { _view?.EndNew(true); EndNewRow(); }
+                else (Item(row) as IEditableObject)?.EndEdit();
+            }
+            finally { _committing = false; }
             OnAfterUpdate(EventArgs.Empty);
             if (insert) AfterInsert?.Invoke(this, EventArgs.Empty);
             return true;
         }
         int _newRow = -1;
-        bool _movingBack;
 
         void Dgv_CurrentCellChanged(object sender, EventArgs e)
         {
             EndCombo(false);
-            if (_dgv.CurrentCell == null || _movingBack) return;
+            var cur = _dgv.CurrentCell;
+            if (cur == null || cur.DataGridView != _dgv) return;
             int row = CurrentRow, col = Col;
             if (row == _lastRow && col == _lastCol) return;
-            bool committed = true;
-            if (row != _lastRow && _lastRow >= 0 && _lastRow < _dgv.Rows.Count)
-            {
-                _rowOverride = _lastRow;
-                try { committed = CommitRow(_lastRow); } finally { _rowOverride = -1; }
-            }
-            if (!committed)
-            {
-                _movingBack = true;
-                try { BeginInvoke((Action)(() => { try { MoveTo(_lastRow, Columns[Math.Max(0, _lastCol)]._dgvCol.Index); } finally { _movingBack = false; } })); }
-                catch (InvalidOperationException) { _movingBack = false; }
-                return;
-            }
             var args = new RowColChangeEventArgs(_lastRow);
             _lastRow = row; _lastCol = col;
-            OnRowColChange(args);
+            _inRowColChange = true;
+            try { OnRowColChange(args); } finally { _inRowColChange = false; }
             _destRow = -1;
         }
 
@@ -952,10 +1131,20 @@ namespace C1.Win.C1TrueDBGrid
             var rc = _dgv.GetCellDisplayRectangle(c._dgvCol.Index, row, false);
             cb.Bounds = new Rectangle(rc.X, rc.Y, Math.Max(40, rc.Width), rc.Height);
             var text = c.CellText(row);
+            // A letter typed to open the list picks its first entry of that letter.
+            char key = _keyChar; _keyChar = (char)0;
+            if (key > ' ') foreach (string t in cb.Items) if (t.StartsWith(key.ToString(), StringComparison.CurrentCultureIgnoreCase)) { text = t; break; }
             if (cb.DropDownStyle == ComboBoxStyle.DropDownList) cb.SelectedItem = text; else cb.Text = text;
             _combo = cb; _comboRow = row; _comboCol = c;
             cb.SelectedIndexChanged += (s, e) => { if (_combo == s && cb.Focused) OnComboSelect(new ColEventArgs(Columns.IndexOf(_comboCol), Display(_comboCol))); };
-            cb.KeyDown += (s, e) => { if (e.KeyCode == Keys.Escape) { e.Handled = true; EndCombo(true); _dgv.Focus(); } else if (e.KeyCode == Keys.Enter) { e.Handled = true; EndCombo(false); _dgv.Focus(); } };
+            // Tab (as Enter) ends the list's edit and, as in a cell, moves on to the next one.
+            cb.PreviewKeyDown += (s, e) => { if (e.KeyCode == Keys.Tab) e.IsInputKey = true; };
+            cb.KeyDown += (s, e) =>
+            {
+                if (e.KeyCode == Keys.Escape) { e.Handled = true; EndCombo(true); }
+                else if (e.KeyCode == Keys.Enter) { e.Handled = true; EndCombo(false); }
+                else if (e.KeyCode == Keys.Tab) { e.Handled = true; EndCombo(false); if (_combo == null) ((GridView)_dgv).TabKey(e.Shift); }
+            };
             cb.Leave += (s, e) => { if (_combo == s) EndCombo(false); };
             _dgv.Controls.Add(cb);
             cb.BringToFront(); cb.Focus();
@@ -978,6 +1167,8 @@ namespace C1.Win.C1TrueDBGrid
                 OnAfterColUpdate(new ColEventArgs(Columns.IndexOf(c), Display(c)));
             }
             _combo = null;
+            // The focus goes back to the grid before the list goes (Mono keeps the keys for a focused control removed).
+            if (cb.ContainsFocus) _dgv.Focus();
             _dgv.Controls.Remove(cb); cb.Dispose();
             OnAfterColEdit(new ColEventArgs(Columns.IndexOf(c), Display(c)));
         }

@@ -208,4 +208,159 @@ Public Class GridEntryTests
         Assert.Equal("Boiler|Heat Inc;Ice machine|Cold Co", sShown)
     End Sub
 
+    ''' <summary>A screen of the management window, opened as its menu picture opens it (ScreenSettings).</summary>
+    Private Function OpenManagement(Of T As Form)(ByVal sValue As String) As T
+        Dim home As frmManagement = If(TryCast(mHome, frmManagement), OpenHome(Of frmManagement)())
+        Dim eValue As Object = [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+Management"), sValue)
+        home.GetType().GetMethod("ScreenSettings", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(home, New Object() {eValue})
+        Pump()
+        Return Screen(Of T)(home)
+    End Function
+
+    ''' <summary>A key typed at a cell that edits in a list: the list opens on the entry of that letter; Tab picks it and moves on.</summary>
+    Private Shared Function Pick(ByVal dgv As DataGridView, ByVal k As Keys, ByVal ch As Char) As String
+        Key(dgv, k, ch)
+        Dim cb As ComboBox = dgv.Controls.OfType(Of ComboBox)().Single()
+        Dim sText As String = cb.Text
+        Dim m As Message = Message.Create(cb.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
+        If Not cb.PreProcessMessage(m) Then WndProc.Invoke(cb, New Object() {m})
+        Pump()
+        Return sText
+    End Function
+
+    ''' <summary>
+    ''' Market segments typed into the new row of the sales and marketing set-up: each new row is
+    ''' active (the screen's default for the new row the cursor enters), the second is added after
+    ''' the first and leaves it as typed, and both are kept when the screen is closed.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketSegmentsTypedIntoTheNewRowAreAddedActive()
+        Dim home As frmSalesMarket = OpenHome(Of frmSalesMarket)()
+        Click(home, "pbSetup_Click")
+        Dim frm As frmSAMSetup = Screen(Of frmSAMSetup)(home)
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdMarketSegments")
+        For Each a() As String In {New String() {"LEIS", "Leisure"}, New String() {"GOV", "Government"}}
+            Dim dgv As DataGridView = NewRow(grd, 1)
+            Type(dgv, a(0), Keys.Tab)
+            Type(dgv, a(1), Keys.Enter)
+        Next
+        For Each sBox As String In {"chkReqMarquet", "chkRequiredReason", "chkRequiredReferral"}
+            Find(Of CheckBox)(frm, sBox).Checked = True
+        Next
+        frm.Close()
+        Pump()
+
+        Assert.Equal("GOV|Government|1;LEIS|Leisure|1", Rows("SELECT MarketSegment, Description, CAST(SegmentActive AS int) FROM SalesMarketSegment ORDER BY MarketSegment"))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' A season typed into the new row (start date, Tab, end date, Tab, description, Enter): the
+    ''' dates pass the screen's check as typed and the season is kept when the screen is left.
+    ''' </summary>
+    <Fact>
+    Public Sub SeasonTypedIntoTheNewRowIsKept()
+        Dim frm As frmSetRatSea = OpenManagement(Of frmSetRatSea)("RateSeasons")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdSeason")
+        Dim dgv As DataGridView = NewRow(grd, 1)
+        Type(dgv, "12/01/2026", Keys.Tab)
+        Type(dgv, "12/31/2026", Keys.Tab)
+        Type(dgv, "Winter", Keys.Enter)
+        frm.Close()
+        Pump()
+
+        Assert.Equal("2026-12-01|2026-12-31|Winter", Rows("SELECT CONVERT(varchar(10), StartDate, 120), CONVERT(varchar(10), EndDate, 120), Description FROM Season"))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' A discount code's type picked in the new row asks nothing (the screen asks before changing
+    ''' the type of a saved code, and knows a new row from its BeforeInsert, which comes as the row
+    ''' begins); the type and the percentage typed stay in the row.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountTypePickedInTheNewRowAsksNothing()
+        Dim frm As frmSetRatDis = OpenManagement(Of frmSetRatDis)("RateDiscountSetup")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdDiscountCode")
+        Dim dgv As DataGridView = NewRow(grd, 1)
+        Type(dgv, "AAA", Keys.Tab)
+        Type(dgv, "Triple A", Keys.Tab)
+        Assert.Equal("% Disc", Pick(dgv, Keys.D5, "%"c))
+        Type(dgv, "10", Keys.Tab)
+
+        Assert.Equal("AAA|Triple A|1|10", String.Join("|", grd.Columns(1).Text, grd.Columns(2).Text, grd.Columns(3).Value, CInt(grd.Columns(4).Value)))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' A code already used, typed into the new row of the housekeeping sections, is refused and
+    ''' stays in its cell; leaving the grid and the screen adds no section (no blank one either).
+    ''' </summary>
+    <Fact>
+    Public Sub DuplicateSectionIsRefusedAndNotSaved()
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_Setup_B_Click")
+        Dim frm As frmHSKP_SetHouSec = Screen(Of frmHSKP_SetHouSec)(home)
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdSections")
+        Dim dgv As DataGridView = NewRow(grd, 1)
+        Type(dgv, "NW", Keys.Tab)
+        Type(dgv, "North wing", Keys.Enter)
+        dgv = NewRow(grd, 1)
+        Type(dgv, "NW", Keys.Tab)
+
+        Assert.Equal({"No duplicates allowed."}, mMessages)
+        Assert.True(dgv.IsCurrentCellInEditMode)
+        Click(frm, "grdSections_Leave")
+        frm.Close()
+        Pump()
+        Assert.Equal("NW|North wing", Rows("SELECT Code, Description FROM HSKPSection"))
+    End Sub
+
+    ''' <summary>
+    ''' A value that does not fit its column reaches the screen's own check as typed: "abc" as a
+    ''' preventive maintenance cost and 02/30/2026 as a warranty purchase date are refused with
+    ''' the screens' messages, and the cells stay in their edits.
+    ''' </summary>
+    <Fact>
+    Public Sub ValueNotOfTheColumnsTypeGetsTheScreensMessage()
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Click(home, "pbSetupMaintenance_Click")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmManSetMai)(home), "grdPreventative")
+        Dim dgv As DataGridView = NewRow(grd, 1)
+        Type(dgv, "Filters", Keys.Tab)
+        Type(dgv, "abc", Keys.Tab)
+        Assert.True(dgv.IsCurrentCellInEditMode)
+
+        Click(home, "pbSetupWarrantyItems_Click")
+        grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmManSetWar)(home), "grdWarrantyItems")
+        dgv = NewRow(grd, 10)
+        Type(dgv, "02/30/2026", Keys.Tab)
+        Assert.True(dgv.IsCurrentCellInEditMode)
+        Assert.Equal({"Only numbers allowed", "Only dates allowed"}, mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' Two warranty items typed into the new row, each ended with Enter on its last cell, are saved
+    ''' when the screen is left.
+    ''' </summary>
+    <Fact>
+    Public Sub WarrantyItemsTypedWithEnterOnTheLastCellAreSavedWhenLeft()
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Click(home, "pbSetupWarrantyItems_Click")
+        Dim frm As frmManSetWar = Screen(Of frmManSetWar)(home)
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdWarrantyItems")
+        For Each a() As String In {New String() {"Ice machine", "Cold Co", "Ann", "5551234", "C1", "INV1", "01/05/2026", "01/05/2028"},
+                                   New String() {"Boiler", "Heat Inc", "Bob", "5559876", "C2", "INV2", "03/01/2025", "03/01/2030"}}
+            Dim dgv As DataGridView = NewRow(grd, 1)
+            For i As Integer = 0 To a.Length - 1
+                Type(dgv, a(i), If(i = a.Length - 1, Keys.Enter, Keys.Tab))
+            Next
+        Next
+        frm.Close()
+        Pump()
+
+        Assert.Equal("Boiler|Heat Inc|2025-03-01;Ice machine|Cold Co|2026-01-05", Rows("SELECT Description, CompanyName, CONVERT(varchar(10), PurchaseDate, 120) FROM MaintWarrantyItem ORDER BY Description"))
+        Assert.Empty(mMessages)
+    End Sub
+
 End Class
