@@ -668,7 +668,6 @@ Partial Class frmAccOwn_Home
         'cboCountry
         '
         Me.cboCountry.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboCountry.ItemHeight = 14
         Me.cboCountry.Location = New System.Drawing.Point(144, 193)
         Me.cboCountry.Name = "cboCountry"
         Me.cboCountry.Size = New System.Drawing.Size(176, 22)

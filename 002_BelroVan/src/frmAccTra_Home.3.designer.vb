@@ -806,7 +806,6 @@ Partial Class frmAccTra_Home
         'cboCountry
         '
         Me.cboCountry.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboCountry.ItemHeight = 14
         Me.cboCountry.Location = New System.Drawing.Point(144, 180)
         Me.cboCountry.Name = "cboCountry"
         Me.cboCountry.Size = New System.Drawing.Size(146, 22)

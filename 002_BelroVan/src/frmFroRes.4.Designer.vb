@@ -411,7 +411,6 @@ Partial Class frmFroRes
         'cboRoomCheckedIn
         '
         Me.cboRoomCheckedIn.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboRoomCheckedIn.ItemHeight = 14
         Me.cboRoomCheckedIn.Location = New System.Drawing.Point(137, 219)
         Me.cboRoomCheckedIn.Name = "cboRoomCheckedIn"
         Me.cboRoomCheckedIn.Size = New System.Drawing.Size(104, 22)
@@ -555,7 +554,6 @@ Partial Class frmFroRes
         'cboRoomType
         '
         Me.cboRoomType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboRoomType.ItemHeight = 14
         Me.cboRoomType.Location = New System.Drawing.Point(137, 196)
         Me.cboRoomType.Name = "cboRoomType"
         Me.cboRoomType.Size = New System.Drawing.Size(104, 22)
@@ -696,7 +694,6 @@ Partial Class frmFroRes
         'cboRateType
         '
         Me.cboRateType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboRateType.ItemHeight = 14
         Me.cboRateType.Location = New System.Drawing.Point(137, 242)
         Me.cboRateType.Name = "cboRateType"
         Me.cboRateType.Size = New System.Drawing.Size(104, 22)
@@ -706,7 +703,6 @@ Partial Class frmFroRes
         'cboCustomConfLetter
         '
         Me.cboCustomConfLetter.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboCustomConfLetter.ItemHeight = 14
         Me.cboCustomConfLetter.Location = New System.Drawing.Point(736, 40)
         Me.cboCustomConfLetter.Name = "cboCustomConfLetter"
         Me.cboCustomConfLetter.Size = New System.Drawing.Size(152, 22)
@@ -1001,7 +997,6 @@ Partial Class frmFroRes
         '
         Me.cboSource.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboSource.DropDownWidth = 260
-        Me.cboSource.ItemHeight = 14
         Me.cboSource.Location = New System.Drawing.Point(137, 63)
         Me.cboSource.Name = "cboSource"
         Me.cboSource.Size = New System.Drawing.Size(101, 22)
@@ -1023,7 +1018,6 @@ Partial Class frmFroRes
         'cboReferral
         '
         Me.cboReferral.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboReferral.ItemHeight = 14
         Me.cboReferral.Location = New System.Drawing.Point(137, 87)
         Me.cboReferral.Name = "cboReferral"
         Me.cboReferral.Size = New System.Drawing.Size(162, 22)
@@ -1033,7 +1027,6 @@ Partial Class frmFroRes
         'cboMarket
         '
         Me.cboMarket.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboMarket.ItemHeight = 14
         Me.cboMarket.Location = New System.Drawing.Point(137, 39)
         Me.cboMarket.Name = "cboMarket"
         Me.cboMarket.Size = New System.Drawing.Size(162, 22)
@@ -1055,7 +1048,6 @@ Partial Class frmFroRes
         '
         Me.cboGuaranteeType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboGuaranteeType.Enabled = False
-        Me.cboGuaranteeType.ItemHeight = 14
         Me.cboGuaranteeType.Items.AddRange(New Object() {"RM & TAX", "ALL CHARGES", "NONE"})
         Me.cboGuaranteeType.Location = New System.Drawing.Point(736, 136)
         Me.cboGuaranteeType.Name = "cboGuaranteeType"
@@ -1142,7 +1134,6 @@ Partial Class frmFroRes
         'cboRatePrivate
         '
         Me.cboRatePrivate.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboRatePrivate.ItemHeight = 14
         Me.cboRatePrivate.Location = New System.Drawing.Point(736, 112)
         Me.cboRatePrivate.Name = "cboRatePrivate"
         Me.cboRatePrivate.Size = New System.Drawing.Size(152, 22)
@@ -1161,7 +1152,6 @@ Partial Class frmFroRes
         'cboProfile
         '
         Me.cboProfile.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboProfile.ItemHeight = 14
         Me.cboProfile.Location = New System.Drawing.Point(736, 88)
         Me.cboProfile.Name = "cboProfile"
         Me.cboProfile.Size = New System.Drawing.Size(152, 22)
@@ -1171,7 +1161,6 @@ Partial Class frmFroRes
         'cboConf
         '
         Me.cboConf.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboConf.ItemHeight = 14
         Me.cboConf.Location = New System.Drawing.Point(736, 64)
         Me.cboConf.Name = "cboConf"
         Me.cboConf.Size = New System.Drawing.Size(152, 22)
@@ -1371,7 +1360,6 @@ Partial Class frmFroRes
         'cboReason
         '
         Me.cboReason.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboReason.ItemHeight = 14
         Me.cboReason.Location = New System.Drawing.Point(137, 111)
         Me.cboReason.Name = "cboReason"
         Me.cboReason.Size = New System.Drawing.Size(162, 22)
@@ -1382,7 +1370,6 @@ Partial Class frmFroRes
         '
         Me.cboIATA.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboIATA.DropDownWidth = 260
-        Me.cboIATA.ItemHeight = 14
         Me.cboIATA.Location = New System.Drawing.Point(137, 15)
         Me.cboIATA.Name = "cboIATA"
         Me.cboIATA.Size = New System.Drawing.Size(162, 22)
@@ -1465,7 +1452,6 @@ Partial Class frmFroRes
         'cboLanguage
         '
         Me.cboLanguage.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboLanguage.ItemHeight = 14
         Me.cboLanguage.Location = New System.Drawing.Point(736, 16)
         Me.cboLanguage.Name = "cboLanguage"
         Me.cboLanguage.Size = New System.Drawing.Size(152, 22)
@@ -1679,7 +1665,6 @@ Partial Class frmFroRes
         Me.cboTax.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboTax.Enabled = False
         Me.cboTax.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.cboTax.ItemHeight = 14
         Me.cboTax.Items.AddRange(New Object() {"Taxable", "Exempt", "Partial"})
         Me.cboTax.Location = New System.Drawing.Point(112, 174)
         Me.cboTax.Name = "cboTax"
@@ -1690,7 +1675,6 @@ Partial Class frmFroRes
         '
         Me.cboExtra2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboExtra2.DropDownWidth = 160
-        Me.cboExtra2.ItemHeight = 14
         Me.cboExtra2.Location = New System.Drawing.Point(208, 152)
         Me.cboExtra2.Name = "cboExtra2"
         Me.cboExtra2.Size = New System.Drawing.Size(92, 22)
@@ -1701,7 +1685,6 @@ Partial Class frmFroRes
         '
         Me.cboExtra1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboExtra1.DropDownWidth = 160
-        Me.cboExtra1.ItemHeight = 14
         Me.cboExtra1.Location = New System.Drawing.Point(112, 152)
         Me.cboExtra1.Name = "cboExtra1"
         Me.cboExtra1.Size = New System.Drawing.Size(92, 22)
@@ -1771,7 +1754,6 @@ Partial Class frmFroRes
         'cboDCodeWk
         '
         Me.cboDCodeWk.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboDCodeWk.ItemHeight = 14
         Me.cboDCodeWk.Location = New System.Drawing.Point(112, 63)
         Me.cboDCodeWk.Name = "cboDCodeWk"
         Me.cboDCodeWk.Size = New System.Drawing.Size(92, 22)
@@ -1821,7 +1803,6 @@ Partial Class frmFroRes
         '
         Me.cboPkg.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboPkg.Enabled = False
-        Me.cboPkg.ItemHeight = 14
         Me.cboPkg.Location = New System.Drawing.Point(112, 130)
         Me.cboPkg.Name = "cboPkg"
         Me.cboPkg.Size = New System.Drawing.Size(92, 22)
@@ -1921,7 +1902,6 @@ Partial Class frmFroRes
         'cboDCodeWknd
         '
         Me.cboDCodeWknd.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboDCodeWknd.ItemHeight = 14
         Me.cboDCodeWknd.Location = New System.Drawing.Point(208, 64)
         Me.cboDCodeWknd.Name = "cboDCodeWknd"
         Me.cboDCodeWknd.Size = New System.Drawing.Size(92, 22)
@@ -2120,7 +2100,6 @@ Partial Class frmFroRes
         'cboCountry
         '
         Me.cboCountry.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboCountry.ItemHeight = 14
         Me.cboCountry.Location = New System.Drawing.Point(104, 174)
         Me.cboCountry.Name = "cboCountry"
         Me.cboCountry.Size = New System.Drawing.Size(176, 22)
@@ -2242,7 +2221,6 @@ Partial Class frmFroRes
         'cboPmtMethod
         '
         Me.cboPmtMethod.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboPmtMethod.ItemHeight = 14
         Me.cboPmtMethod.Location = New System.Drawing.Point(144, 40)
         Me.cboPmtMethod.Name = "cboPmtMethod"
         Me.cboPmtMethod.Size = New System.Drawing.Size(136, 22)

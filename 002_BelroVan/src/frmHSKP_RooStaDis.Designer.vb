@@ -137,7 +137,6 @@ Partial Class frmHSKP_RooStaDis
         '
         'cboRoom
         '
-        Me.cboRoom.ItemHeight = 13
         Me.cboRoom.Location = New System.Drawing.Point(24, 88)
         Me.cboRoom.Name = "cboRoom"
         Me.cboRoom.Size = New System.Drawing.Size(88, 21)

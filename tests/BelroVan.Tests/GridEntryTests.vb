@@ -363,4 +363,19 @@ Public Class GridEntryTests
         Assert.Empty(mMessages)
     End Sub
 
+    ''' <summary>
+    ''' The travel agent screen's country list, opened from the accounting window, draws its
+    ''' entries: Mono draws a list entry only where its text's line fits the entry's height.
+    ''' </summary>
+    <Fact>
+    Public Sub TravelAgentCountryListEntriesFitTheirText()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Dim cbo As ComboBox = Find(Of ComboBox)(Screen(Of frmAccTra_Home)(home), "cboCountry")
+
+        Assert.Equal("United States", cbo.GetItemText(cbo.Items(1)))
+        Dim iLine As Integer = TextRenderer.MeasureText(cbo.GetItemText(cbo.Items(1)), cbo.Font).Height
+        Assert.True(cbo.ItemHeight >= iLine, cbo.ItemHeight & " < " & iLine)
+    End Sub
+
 End Class
