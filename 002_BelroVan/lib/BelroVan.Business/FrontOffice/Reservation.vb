@@ -138,7 +138,7 @@ Partial Public NotInheritable Class Reservation
 
         Dim dtSub As DataTable = ds.Tables("ReservationSubFolio")
         For Each r As DataRow In lstNew
-            ' A new reservation's own folio A.
+            ' A new reservation's own folio A, paid in cash (the screens' default) until the screen saves its method of payment on it.
             Dim iResID As Integer = CInt(r("ResID"))
             If ScalarInt("SELECT COUNT(*) FROM ReservationSubFolio WHERE ResID = @ResID", P("@ResID", iResID)) = 0 Then
                 Dim drSub As DataRow = Nothing
@@ -151,7 +151,7 @@ Partial Public NotInheritable Class Reservation
                     Exec("INSERT INTO ReservationSubFolio (ResID, FolioNumber, GuestHistoryID, ResStatusID, SubFolioTypeID, PaymentMethodID, FolioAddID) " &
                          "VALUES (@ResID, 'A', @Guest, @Status, @Type, @Pmt, 1)",
                          P("@ResID", iResID), P("@Guest", r("GuestHistoryID")), P("@Status", r("ResStatusID")),
-                         P("@Type", FolioTypes.REGULAR_FOLIO), P("@Pmt", If(dtSub IsNot Nothing AndAlso dtSub.Rows.Count > 0, dtSub.Rows(0)("PaymentMethodID"), DBNull.Value)))
+                         P("@Type", FolioTypes.REGULAR_FOLIO), P("@Pmt", If(dtSub IsNot Nothing AndAlso dtSub.Rows.Count > 0, dtSub.Rows(0)("PaymentMethodID"), CInt(PaymentMethod.Cash))))
                 Else
                     drSub("ResID") = iResID
                     If IsDBNull(drSub("FolioNumber")) Then drSub("FolioNumber") = "A"
@@ -159,6 +159,10 @@ Partial Public NotInheritable Class Reservation
             End If
         Next
         If dtSub IsNot Nothing Then
+            ' Folio A is the reservation's guest's, also when the guest is saved after the reservation (as the room type's save leaves it).
+            For Each s As DataRow In dtSub.Rows
+                If s.RowState <> DataRowState.Deleted AndAlso iGuest > 0 AndAlso s("FolioNumber") & "" = "A" AndAlso (IsDBNull(s("GuestHistoryID")) OrElse CInt(s("GuestHistoryID")) = 0) Then s("GuestHistoryID") = iGuest
+            Next
             SaveTable(dtSub, "ReservationSubFolio", "ResSubFolioID")
             ' A new reservation's screen goes on with its folio A.
             If dtSub.Rows.Count = 0 AndAlso lstNew.Count > 0 Then
