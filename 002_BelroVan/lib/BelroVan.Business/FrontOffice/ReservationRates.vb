@@ -257,7 +257,7 @@ Partial Public NotInheritable Class Reservation
     End Function
 
     ''' <summary>The night's rate after its override or plan-code discount.</summary>
-    Private Shared Function ActualRate(ByVal r As DataRow) As Decimal
+    Friend Shared Function ActualRate(ByVal r As DataRow) As Decimal
         If Not IsDBNull(r("OverrideRate")) AndAlso CDec(r("OverrideRate")) <> 0 Then Return CDec(r("OverrideRate"))
         Dim nRate As Decimal = If(IsDBNull(r("RoomRate")), 0D, CDec(r("RoomRate")))
         If Not IsDBNull(r("DiscountPercentage")) AndAlso CDec(r("DiscountPercentage")) <> 0 Then Return Math.Round(nRate - nRate * CDec(r("DiscountPercentage")) / 100D, 2)

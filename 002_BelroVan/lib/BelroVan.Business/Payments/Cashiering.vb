@@ -419,10 +419,15 @@ Public Class Cashiering
              P("@F", iFolioID), P("@R", sReason & ""), P("@E", iEmployeeID), P("@D", Utility.ServerTimeStamp()))
     End Sub
 
-    ''' <summary>The in-house guests leaving today that can check out early (express check-out list).</summary>
+    ''' <summary>
+    ''' The in-house guests leaving today that can check out early (express check-out list), in the columns its screen lays out: the
+    ''' check-out tick, RoomID, room, guest, confirmation number, method of payment, comments, ResID, ResSubFolioID, folio, folio type.
+    ''' </summary>
     Public Shared Function GetECO() As DataTable
-        Return QueryDT("SELECT S.ResSubFolioID, M.RoomNumber, LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, R.ArrivalDate, R.DepartureDate, S.FolioNumber " &
+        Return QueryDT("SELECT CAST(0 AS bit) AS CheckOut, R.RoomID, M.RoomNumber, LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, " &
+                       "ISNULL(R.CentralConfNumber, CONVERT(varchar(20), R.ResID)) AS ConfNumber, PT.Description AS MOP, R.Comments, R.ResID, S.ResSubFolioID, S.FolioNumber, S.SubFolioTypeID " &
                        "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room M ON M.RoomID = R.RoomID LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
+                       "LEFT JOIN vw_VM_genPaymentTypes PT ON PT.AcctPostingTypeID = S.PaymentMethodID " &
                        "WHERE R.ResStatusID = 1 AND ISNULL(S.ResStatusID, 1) = 1 AND CONVERT(date, R.DepartureDate) <= CONVERT(date, @D) ORDER BY M.RoomNumber", "ECO", P("@D", Utility.AccountingTimeStamp().Date))
     End Function
 
@@ -574,8 +579,10 @@ Public Class Cashiering
             Dim iRoomCode As Integer = ScalarInt("SELECT TOP 1 ISNULL(RoomAcctCodeID, 0) FROM PostFlags")
             If iRoomCode = 0 Then Return POST_NO_FLAGS
             If RoomAndTaxPosted(iResID, dDate) Then Return POST_ALREADY
-            Dim oRate As Object = Scalar("SELECT COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @R AND CONVERT(date, TierDate) = CONVERT(date, @D)", P("@R", iResID), P("@D", dDate))
-            If oRate Is Nothing Then Return POST_NO_RATE
+            ' The night's rate: its override (0 is none, as the reservation screens store it), else its rate less the plan code's discount.
+            Dim dtNight As DataTable = QueryDT("SELECT * FROM ResRateTier WHERE ResID = @R AND CONVERT(date, TierDate) = CONVERT(date, @D)", "ResRateTier", P("@R", iResID), P("@D", dDate))
+            If dtNight.Rows.Count = 0 Then Return POST_NO_RATE
+            Dim oRate As Object = Reservation.ActualRate(dtNight.Rows(0))
             Dim iFolio As Integer = GetSubFolioID(iResID, "A", 1)
             Dim iTrans As Integer = InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID) " &
                                               "SELECT AcctCodeID, Description, @Amt, @D, @E, @F FROM AccountingCode WHERE AcctCodeID = @C",
