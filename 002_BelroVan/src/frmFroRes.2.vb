@@ -104,6 +104,10 @@ Public Property Mode() As Integer
         grpGuest.BringToFront()
 
         mbNewRes = False
+        ' Shown again, its reservation is read again when its status changed elsewhere (a check-out
+        ' in cashiering), so that the screen shows it as it is and saves that when it is left.
+        If mdsFroRes IsNot Nothing AndAlso mdsFroRes.Tables("Reservation").Rows.Count > 0 AndAlso mdsFroRes.Tables("Reservation").Rows(0)("ResID") & "" = CStr(gResID) AndAlso
+           CInt(BelroVan.Business.Reservation.GetReservationByID(gResID).Rows(0)("ResStatusID")) <> CInt(mdsFroRes.Tables("Reservation").Rows(0)("ResStatusID")) Then LoadReservationByID()
       Case 3
         ' Without a reservation ID the deposit panel is shown with whatever dataset was loaded
         ' before.
