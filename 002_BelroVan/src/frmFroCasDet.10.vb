@@ -53,8 +53,9 @@ Partial Public Class frmFroCasDet
             Dim dvData As DataView = dtAcctCodes.DefaultView
 
             ' Only the first four characters are matched, so typing "1000 Room" finds AcctCode
-            ' "1000".
-            dvData.RowFilter = "AcctCode = '" & RTrim(VB.Left(cboAcctCode.Text, 4)) & "'"
+            ' "1000". Leading blanks are dropped: under Mono a click in the box does not select
+            ' the blank entry's " ", so what is typed follows it.
+            dvData.RowFilter = "AcctCode = '" & RTrim(VB.Left(LTrim(cboAcctCode.Text), 4)) & "'"
             If dvData.Count > 0 Then
                 cboAcctCode.SelectedValue = CInt(dvData(0)("AcctCodeID"))
                 If cboAcctCode.SelectedValue Is Nothing OrElse cboAcctCode.SelectedValue = 0 Then
