@@ -66,6 +66,7 @@ Public Class CasSubFolio
         AddHandler txtKey.KeyDown, AddressOf Key_KeyDown
         AddHandler txtFolio.KeyDown, AddressOf Key_KeyDown
         AddHandler lvPostings.DoubleClick, AddressOf Postings_DoubleClick
+        AddHandler lvPostings.MouseDown, AddressOf Postings_MouseDown
         ' A posting dragged onto another folio of the screen moves there (the forms set AllowDrop).
         lvPostings.AllowDrop = True
         AddHandler lvPostings.ItemDrag, AddressOf Postings_ItemDrag
@@ -232,6 +233,11 @@ Public Class CasSubFolio
         End If
         Cashiering.TransferToFolio(a(0), CInt(Kind), miSubFolioID, If(miEmpID > 0, miEmpID, Globals.VM_EmpLogIn.EmployeeID))
         ShowFolio()
+    End Sub
+
+    ''' <summary>Mono's ListView raises DoubleClick only on an item: a double-click on the list's empty part (a folio without postings) opens the folio too.</summary>
+    Private Sub Postings_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If e.Clicks = 2 AndAlso lvPostings.GetItemAt(e.X, e.Y) Is Nothing AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then Postings_DoubleClick(sender, e)
     End Sub
 
     Private Sub Postings_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
