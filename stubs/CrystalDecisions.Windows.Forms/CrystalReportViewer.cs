@@ -1,7 +1,8 @@
 // Stand-in for the Crystal Reports viewer control (CrystalDecisions.Windows.Forms.CrystalReportViewer).
 // There is no page renderer: the viewer shows the report it is given as its parameter values (the report's own and
-// those of ParameterFieldInfo) above a grid with its data. Its children are, in this order, a toolbar, a PageView
-// holding a TabControl with one tab per report part, and a status bar, as the forms that walk them expect.
+// those of ParameterFieldInfo) above a grid with its data. Its children are, in this order, a PageView holding a
+// TabControl with one tab per report part, the toolbar (Export, then Print) and a status bar, as the forms that walk
+// them expect: they hide the children ahead of the PageView and take the second child as the toolbar.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -39,14 +40,14 @@ namespace CrystalDecisions.Windows.Forms
         public CrystalReportViewer()
         {
             _toolbar.Dock = DockStyle.None;
-            _toolbar.Items.Add(_printButton);
             _toolbar.Items.Add(_exportButton);
+            _toolbar.Items.Add(_printButton);
             _printButton.Click += (s, e) => PrintReport();
             _exportButton.Click += (s, e) => ExportReport();
             _tabs.Dock = DockStyle.Fill;
             _pageView.Controls.Add(_tabs);
-            Controls.Add(_toolbar);
             Controls.Add(_pageView);
+            Controls.Add(_toolbar);
             Controls.Add(_statusBar);
             ShowReport();
         }
