@@ -540,4 +540,171 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>The newest file the printer folder holds of a report.</summary>
+    Private Shared Function LastPrinted(ByVal sReport As String) As String
+        Return File.ReadAllText(Printed(sReport).Max())
+    End Function
+
+    ''' <summary>
+    ''' A stay worked from the reservation screen to check-out in the front office as the main window opens it (its screens
+    ''' entered and left as the module window raises it): the room type picked from its list, the guest found by SEARCH,
+    ''' the registration card and folio printed with the guest's name and the night's rate, a code typed on the folio
+    ''' detail, the express check-out list, and the check-out kept once the reservation screen is shown and left again.
+    ''' </summary>
+    <Fact>
+    Public Sub StayFromTheReservationScreenToCheckOutShowsTheGuestAndTheNightsRateAndStaysCheckedOut()
+        ' The room charge's code.
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, TaxableTypeID, Active, SalesTaxID) VALUES (103, 'RM', 'Room', 1, 1, 1, 1, 0, 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO PostFlags (RoomAcctCodeID) VALUES (103)")
+        SQLServer.ExecSQL("UPDATE RoomTypeConfig SET AcctCodeID = 103")
+        Dim fo As New frmFrontOffice
+        Find(Of Label)(fo, "lblUser").Text = VM_EmpLogIn.EmpLogIn
+        GetType(frmFrontOffice).Assembly.GetType("BelroVan.modMdiFocus").GetMethod("RaiseScreenFocus").Invoke(Nothing, New Object() {fo})
+        fo.Show()
+        Using fo
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date
+            Find(Of TextBox)(res, "txtLName").Text = "Hughes"
+            Find(Of TextBox)(res, "txtFName").Text = "Ann"
+            Find(Of TextBox)(res, "txtArrival").Text = dArrival.ToShortDateString()
+            Find(Of TextBox)(res, "txtDeparture").Text = dArrival.AddDays(2).ToShortDateString()
+            ' The room type picked from its list saves the new reservation; its method of payment stays.
+            Dim cbo As ComboBox = Find(Of ComboBox)(res, "cboRoomType")
+            cbo.SelectedValue = 1
+            Invoke(res, "cboRoomType_SelectionChangeCommitted", cbo, EventArgs.Empty)
+            Assert.Empty(mMessages)
+            Assert.Equal("Cash", Find(Of ComboBox)(res, "cboPmtMethod").Text)
+            ' The rate plan picked and left (the nights' overrides are cleared to 0).
+            Dim plan As ComboBox = Find(Of ComboBox)(res, "cboDCodeWk")
+            plan.SelectedValue = 1
+            Invoke(res, "cboDCodeWk_Validated", plan, EventArgs.Empty)
+            For Each sList As String In {"cboMarket", "cboReferral", "cboReason"}
+                Find(Of ComboBox)(res, sList).SelectedValue = 1
+            Next
+            res.pbSave_Click(res, EventArgs.Empty)
+            Dim iResID As Integer = CInt(Scalar("SELECT ResID FROM Reservation"))
+
+            ' SEARCH finds it by the guest's last name and by its confirmation number, and opens it.
+            Dim sea As Form = Nothing
+            For Each oBy As Object() In {New Object() {0, "Hughes"}, New Object() {1, CStr(iResID)}}
+                Click(fo, "btnResSea_Click")
+                sea = fo.ActiveMdiChild
+                Find(Of ComboBox)(sea, "cboSearch").SelectedIndex = CInt(oBy(0))
+                Find(Of TextBox)(sea, "txtSearch").Text = CStr(oBy(1))
+                Invoke(sea, "btnSearch_Click", sea, EventArgs.Empty)
+                Assert.Equal({"Hughes"}, Find(Of DataGridView)(sea, "grdSearch").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("LastName").Value)))
+            Next
+            Invoke(sea, "grdSearch_CellDoubleClick", sea, New DataGridViewCellEventArgs(0, 0))
+            Assert.Same(res, fo.ActiveMdiChild)
+
+            ' Checked in to room 101: the registration card names the guest and each night's rate.
+            Dim room As ComboBox = Find(Of ComboBox)(res, "cboRoomCheckedIn")
+            room.SelectedValue = 1
+            Invoke(res, "cboRoomCheckedIn_SelectionChangeCommitted", room, EventArgs.Empty)
+            mDialogs("frmFroResCheckIn") = Sub(f) Member(Of Button)(f, "cmdOK").PerformClick()
+            Click(fo, "btnResCheckIn_Click")
+            Dim sText As String = LastPrinted("FroRegCard")
+            Assert.Contains(vbTab & "Hughes" & vbTab & "Ann" & vbTab & "Hughes, Ann" & vbTab, sText)
+            Assert.Contains(dArrival.AddDays(1).ToString() & vbTab & "KING" & vbTab & "1" & vbTab & "100" & vbTab, sText)
+
+            ' Cashiering: EXPRESS lists the guests due out under its columns.
+            Dim cas As Form = CashieringOf(fo, "101")
+            Dim sHeads As String = Nothing
+            mDialogs("frmGenSearchECO") = Sub(f)
+                                              Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdExpressCO")
+                                              sHeads = String.Join("|", Enumerable.Range(0, grd.Cols.Count).Where(Function(c) grd.Cols(c).Visible).Select(Function(c) CStr(grd(0, c))))
+                                              Invoke(f, "cmdClose_Click", f, EventArgs.Empty)
+                                          End Sub
+            Click(fo, "btnCasExpress_Click")
+            Assert.Equal("Check Out|Room #|Guest Name|Conf #|MOP|Comments", sHeads)
+            Assert.Empty(mMessages)
+
+            ' A double-click on the folio's empty postings list opens it (as Mono's ListView raises it there).
+            Dim lv As ListView = Member(Of ListView)(cas.Controls.Find("SubFolio1", True).First(), "lvPostings")
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lv, New Object() {New MouseEventArgs(MouseButtons.Left, 2, 20, 20, 0)})
+            Dim det As Form = fo.ActiveMdiChild
+            Assert.Equal("frmFroCasDet", det.Name)
+            Assert.Equal("Ann Hughes", Member(Of TextBox)(det, "txtFolioName").Text)
+
+            ' POST: the night's room charge at its rate.
+            mAnswers.Enqueue("Yes")
+            Click(fo, "btnCasDetPost_Click")
+            Assert.Equal(100D, CDec(Scalar("SELECT PostingAmount FROM CashieringTransLog WHERE AcctCodeID = 103")))
+            mMessages.Clear()
+
+            ' "FB" typed into the code box (after the blank entry's space, where Mono leaves the caret) and Tab.
+            Invoke(det, "btnCancel_Click", det, EventArgs.Empty)
+            Dim acct As ComboBox = Find(Of ComboBox)(det, "cboAcctCode")
+            acct.Focus()
+            acct.Text &= "FB"
+            Dim txtAmount As Control = Find(Of Control)(det, "txtAmount")
+            txtAmount.Focus()
+            Assert.Empty(mMessages)
+            txtAmount.Text = "25.50"
+            Invoke(det, "btnSave_Click", det, EventArgs.Empty)
+            Assert.Equal(125.5D, Balance())
+
+            ' The folio prints with the guest's name and the room charge.
+            mDialogs("frmFroEmailFolio") = Sub(f) Invoke(f, "pbOK_Click", f, EventArgs.Empty)
+            Click(fo, "btnCasDetPreview_Click")
+            sText = LastPrinted("FroCashieringFolio")
+            Assert.Contains(vbTab & "Hughes" & vbTab & "Ann" & vbTab & "Hughes, Ann" & vbTab, sText)
+            Assert.Contains(vbTab & "RM" & vbTab & "Room" & vbTab & vbTab & "100" & vbTab, sText)
+
+            ' Paid and checked out; the room rack, the reservation screen shown again (checked out) and left again keep it so.
+            mDialogs("frmFroChange") = Sub(f) Member(Of Button)(f, "btnOK").PerformClick()
+            Post(det, 201, 125.5D)
+            mAnswers.Enqueue("Yes")
+            Click(fo, "btnCasDetCheckOut_Click")
+            Open(fo, "ResRoo_Click", "RoomRack")
+            Click(fo, "ResRes_Click")
+            Assert.Same(res, fo.ActiveMdiChild)
+            Assert.EndsWith("OUT", Find(Of TextBox)(res, "txtResStatus").Text)
+            Open(fo, "ResRoo_Click", "RoomRack")
+            Assert.Equal({2, 2}, {CInt(Scalar("SELECT ResStatusID FROM Reservation")), CInt(Scalar("SELECT ResStatusID FROM ReservationSubFolio WHERE FolioNumber = 'A'"))})
+            Assert.Equal({"Reservation is not due out until " & dArrival.AddDays(2).ToString("MM/dd/yy") & ". Do you wish to continue?"}, mMessages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ArrivalsAndInHouseReportsPrintFromTheirViewersToolbar()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walk", 1)
+            For Each sReport As String() In {New String() {"Reports", "FroRepArrivals"}, New String() {"Report4", "FroRepInHouse"}}
+                Dim rep As Form = Open(fo, "ResRep_Click", sReport(0))
+                Invoke(rep, "pbRefresh_Click", rep, EventArgs.Empty)
+                ' The screen hides the viewer's parts ahead of its page view; its toolbar stays on screen.
+                Dim tool As ToolStrip = AllControls(rep).OfType(Of ToolStrip)().Single()
+                Assert.True(tool.Visible)
+                Dim iPrinted As Integer = Printed(sReport(1)).Length
+                tool.Items.OfType(Of ToolStripButton)().Single(Function(b) b.Text = "Print").PerformClick()
+                Assert.Equal(iPrinted + 1, Printed(sReport(1)).Length)
+                Assert.Contains("Walk, Wendy", LastPrinted(sReport(1)))
+            Next
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExpressCheckOutListsTheGuestsDueOutAndChecksOutThoseTicked()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walk", 1)
+            ' Two night audits later the guest is due out.
+            SQLServer.ExecSQL("UPDATE SystemParam SET AuditDate = DATEADD(day, 2, AuditDate)")
+            CashieringOf(fo, "101")
+            Dim sRow As String = Nothing
+            mDialogs("frmGenSearchECO") = Sub(f)
+                                              Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdExpressCO")
+                                              sRow = String.Join("|", Enumerable.Range(0, grd.Cols.Count).Where(Function(c) grd.Cols(c).Visible).Select(Function(c) grd.GetDataDisplay(1, c)))
+                                              grd(1, 0) = True
+                                              mAnswers.Enqueue("Yes")
+                                              Invoke(f, "cmdOK_ECO_Click", f, EventArgs.Empty)
+                                              Invoke(f, "cmdClose_Click", f, EventArgs.Empty)
+                                          End Sub
+            Click(fo, "btnCasExpress_Click")
+            Assert.Equal("False|101|Wendy Walk|1|Cash|", sRow)
+            Assert.Equal(2, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
+        End Using
+    End Sub
+
 End Class
