@@ -321,7 +321,8 @@ Public Module HotelSetup
     ''' <summary>
     ''' Management, Security: a new employee typed into the grid's new row (login, Tab to the
     ''' password, whose cell's double-click opens the password dialog: the password twice, OK;
-    ''' first and last name, department), Enter; then the areas ticked for him.
+    ''' first and last name, department), the row left (a click on another row); then the areas
+    ''' ticked for him.
     ''' </summary>
     Public Function AddEmployee(ByVal frmModule As Form, ByVal sLogin As String, ByVal sPassword As String, ByVal sFirst As String, ByVal sLast As String,
                                 ByVal sDepartment As String, ByVal ParamArray aAreas() As String) As List(Of String)
@@ -341,7 +342,10 @@ Public Module HotelSetup
                                     Key(GridView(grd), Keys.Tab)
                                     TypeCell(grd, sFirst, Keys.Tab)
                                     TypeCell(grd, sLast, Keys.Tab)
-                                    TypeCell(grd, sDepartment, Keys.Enter)
+                                    TypeCell(grd, sDepartment, Keys.None)
+                                    ' Leaving the row (a click on the first employee's row) saves it.
+                                    GridView(grd).CurrentCell = GridView(grd).Rows(0).Cells(grd.Columns(1).DataField)
+                                    Pump()
                                     For Each sArea As String In aAreas
                                         Find(Of CheckBox)(frm, sArea).Checked = True
                                     Next
