@@ -32,17 +32,10 @@ Public Class ElectronicLockScreensTests
         Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
         GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", Flags).Invoke(Nothing, Nothing)
         BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = False
+        ' A small hotel set up on the program's screens (HotelSetup.SmallHotel): KING at 100 a night, rooms 101 and 102, RACK, LEIS, WEB, VAC.
+        HotelSetup.CopyTo(Path.Combine(mFolder, "BelroVan.db"), "LEIS", True)
         SQLServer.Init(0, "")
         VM_Date.VM_InitDates()
-        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, SortOrder) VALUES (1, 'KING', 1)")
-        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
-        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, DiscountType, DiscountPercentage) VALUES (1, 'RACK', 1, 0)")
-        SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment) VALUES (1, 'LEIS')")
-        SQLServer.ExecSQL("INSERT INTO SalesReferralCode (ReferralCodeID, ReferralCode) VALUES (1, 'WEB')")
-        SQLServer.ExecSQL("INSERT INTO SalesReasonForStay (ReasonCodeID, ReasonCode) VALUES (1, 'VAC')")
-        For i As Integer = -2 To 10
-            SQLServer.ExecSQL("INSERT INTO RoomRate (RoomTypeID, RateDate, TierLevel, Rate) VALUES (1, '" & Today.AddDays(i).ToString("yyyy-MM-dd") & "', 1, 100)")
-        Next
         Dim frm As New frmMain
         GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetField("NewMain", Flags).SetValue(Nothing, frm)
         frm.GetType().GetMethod("SignIn", Flags).Invoke(frm, New Object() {1})

@@ -26,16 +26,12 @@ Public Class FrontOfficeGroupsTests
         Directory.CreateDirectory(mFolder)
         Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
         GetType(frmFrontOffice).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        ' A small hotel set up on the program's screens (HotelSetup.SmallHotel): KING, rooms 101 and 102, RACK, GRP, WEB, VAC.
+        HotelSetup.CopyTo(Path.Combine(mFolder, "BelroVan.db"), "GRP")
         SQLServer.Init(0, "")
         ' As Main does first: the controls read the database when they are built.
         BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = False
         VM_Date.VM_InitDates()
-        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, SortOrder) VALUES (1, 'KING', 1)")
-        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
-        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, DiscountType, DiscountPercentage) VALUES (1, 'RACK', 1, 0)")
-        SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment) VALUES (1, 'GRP')")
-        SQLServer.ExecSQL("INSERT INTO SalesReferralCode (ReferralCodeID, ReferralCode) VALUES (1, 'WEB')")
-        SQLServer.ExecSQL("INSERT INTO SalesReasonForStay (ReasonCodeID, ReasonCode) VALUES (1, 'VAC')")
         Using frm As New frmMain
             frm.GetType().GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
         End Using

@@ -21,14 +21,10 @@ Public Class FrontOfficeScreensTests
         Directory.CreateDirectory(mFolder)
         Environment.SetEnvironmentVariable("BELROVAN_DB", Path.Combine(mFolder, "BelroVan.db"))
         GetType(frmFrontOffice).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        ' A small hotel set up on the program's screens (HotelSetup.SmallHotel): KING, rooms 101 and 102, RACK, LEIS, WEB, VAC.
+        HotelSetup.CopyTo(Path.Combine(mFolder, "BelroVan.db"), "LEIS")
         SQLServer.Init(0, "")
         VM_Date.VM_InitDates()
-        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, SortOrder) VALUES (1, 'KING', 1)")
-        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
-        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, DiscountType, DiscountPercentage) VALUES (1, 'RACK', 1, 0)")
-        SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment) VALUES (1, 'LEIS')")
-        SQLServer.ExecSQL("INSERT INTO SalesReferralCode (ReferralCodeID, ReferralCode) VALUES (1, 'WEB')")
-        SQLServer.ExecSQL("INSERT INTO SalesReasonForStay (ReasonCodeID, ReasonCode) VALUES (1, 'VAC')")
         ' The main window signs ADMIN in (employee 1 has every right in a new database).
         Using frm As New frmMain
             frm.GetType().GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})

@@ -19,9 +19,10 @@ Public Class GridScreensTests
         IO.Directory.CreateDirectory(mFolder)
         Environment.SetEnvironmentVariable("BELROVAN_DB", IO.Path.Combine(mFolder, "BelroVan.db"))
         GetType(frmFroPBXGue).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        ' A small hotel set up on the program's screens (HotelSetup.SmallHotel): room type KING, rooms 101 and 102.
+        HotelSetup.CopyTo(IO.Path.Combine(mFolder, "BelroVan.db"), "LEIS")
         SQLServer.Init(0, "")
         SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, City) VALUES (7, 'Lee', 'Ann', 'Austin'), (8, 'Berg', 'Ola', 'Oslo')")
-        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -21,6 +21,8 @@ Public Class GroupRoomingListTests
         IO.Directory.CreateDirectory(mFolder)
         Environment.SetEnvironmentVariable("BELROVAN_DB", IO.Path.Combine(mFolder, "BelroVan.db"))
         GetType(frmFroGro).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        ' A small hotel set up on the program's screens (HotelSetup.SmallHotel): room type KING, rooms 101 and 102.
+        HotelSetup.CopyTo(IO.Path.Combine(mFolder, "BelroVan.db"), "GRP")
         SQLServer.Init(0, "")
         ' The group as the group screen saves a new one: its own guest history row, the allocation and its folio A.
         SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, GroupName, LastName, FirstName, GroupHistory, AllowNotification, TaxStatus, PaymentMethodID, ConPrefID, LORDATIX_PromotionID) " &
@@ -30,7 +32,6 @@ Public Class GroupRoomingListTests
                           "ReferralCodeID, SourceCodeID, DiscountCodeID, TravelAgentID, MarketSegmentID) " &
                           "VALUES (4, 'Choir', 10, '2026-12-14', '2026-12-17', 1, 0, 0, '2026-12-14', 1, 1, 1, 1, '', '', 0, 0, 0, '', 0, 0, 0, 0, 0, 0)")
         SQLServer.ExecSQL("INSERT INTO GroupSubFolio (GroupSubFolioID, GroupID, FolioNumber, GuestHistoryID, ResStatusID, PaymentMethodID) VALUES (1, 4, 'A', 10, 1, 1)")
-        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1)")
         SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, RoomID, RoomTypeID, ArrivalDate, DepartureDate, ResStatusID, GroupID, DoNotMove) VALUES " &
                           "(5, 7, 1, 1, '2026-12-14', '2026-12-17', 1, 4, 1), (6, 8, 2, 1, '2026-12-14', '2026-12-16', 1, 4, 0)")
         SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber, GuestHistoryID, RoomID, ResStatusID, SubFolioTypeID) VALUES " &

@@ -1,5 +1,7 @@
+Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports BelroVan.Business
 Imports BelroVan.Business.Globals
 
 ''' <summary>
@@ -413,6 +415,99 @@ Public Module HotelSetup
                              frm.Close()
                          End Sub)
     End Function
+
+    ''' <summary>
+    ''' Management, Rates, Discount Setup: a plan code typed into the discount grid's new row: its
+    ''' code, description, type (picked from its list), percentage, flat amount, weekdays and
+    ''' weekends (YES/NO), tier level, accounting code (a credit room revenue code) and whether it
+    ''' posts separately; Enter.
+    ''' </summary>
+    Public Function AddDiscountCode(ByVal frmModule As Form, ByVal sCode As String, ByVal sDescription As String, ByVal sType As String, ByVal sPercent As String,
+                                    ByVal sFlat As String, ByVal sWeekdays As String, ByVal sWeekends As String, ByVal sTier As String, ByVal sAcctCode As String,
+                                    ByVal sPostSeparately As String) As List(Of String)
+        Dim frm As frmSetRatDis = OpenScreen(Of frmSetRatDis)(frmModule, "Management.RateDiscountSetup")
+        Return Answering(Sub()
+                             TypeRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdDiscountCode"), 1, sCode, sDescription, sType, sPercent, sFlat, sWeekdays, sWeekends,
+                                     sTier, sAcctCode, sPostSeparately)
+                             frm.Close()
+                         End Sub)
+    End Function
+#End Region
+
+#Region "A small hotel for the desk's tests"
+    Private ReadOnly mHotels As New Dictionary(Of String, String)
+
+    ''' <summary>
+    ''' The database file of a small hotel set up on the screens above from a new database, as the
+    ''' desk's tests need it: the Daily Detail category REV, the room revenue code RM and its credit
+    ''' RD, room type KING (RoomTypeID 1, RM) with rooms 101 and 102 (RoomIDs 1 and 2), the plan code
+    ''' RACK (DiscountCodeID 1: 0 %, weekdays and weekends, tier 0, RD), the market segment sSegment,
+    ''' the referral method WEB and the reason for stay VAC (IDs 1), each list required (a new
+    ''' database has no defaults for them); with bRates, a season from 30 days before today to a
+    ''' year on with KING at 100 a night. Made once a test run for each kind (the screens take some
+    ''' seconds); each test copies it to its own folder (CopyTo) before it opens its database there.
+    ''' </summary>
+    Public Function SmallHotel(ByVal sSegment As String, Optional ByVal bRates As Boolean = False) As String
+        Dim sKey As String = sSegment & If(bRates, "+rates", "")
+        Dim sFile As String = Nothing
+        If mHotels.TryGetValue(sKey, sFile) AndAlso File.Exists(sFile) Then Return sFile
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), "bvsmallhotel" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(sFolder)
+        sFile = Path.Combine(sFolder, "BelroVan.db")
+        Dim sBefore As String = Environment.GetEnvironmentVariable("BELROVAN_DB")
+        Dim tMain As Type = GetType(frmMain).Assembly.GetType("BelroVan.modMain")
+        Dim oNewMain As Object = tMain.GetField("NewMain", Flags).GetValue(Nothing)
+        Dim bExit As Boolean = BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor
+        Dim seen As New List(Of String)
+        Try
+            Environment.SetEnvironmentVariable("BELROVAN_DB", sFile)
+            tMain.GetMethod("SetUpDi", Flags).Invoke(Nothing, Nothing)
+            BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = False
+            SQLServer.Init(0, "")
+            VM_Date.VM_InitDates()
+            Using frm As New frmMain
+                tMain.GetField("NewMain", Flags).SetValue(Nothing, frm)
+                Run(frm, "SignIn", 1)
+                Dim mgmt As frmManagement = OpenModule(Of frmManagement)()
+                seen.AddRange(AddDailyDetailCategory(mgmt, "REV", "Revenue"))
+                seen.AddRange(AddAccountingCode(mgmt, "RM", "Room", True, "Revenue", "Room", "NO", "Revenue"))
+                seen.AddRange(AddAccountingCode(mgmt, "RD", "Room discount", False, "Revenue", "Room", "NO", "Revenue"))
+                seen.AddRange(AddRoomType(mgmt, "KING", "King", "RM"))
+                seen.AddRange(AddRooms(mgmt, "KING", "101", "102"))
+                seen.AddRange(AddDiscountCode(mgmt, "RACK", "Rack", "%", "0", "", "YES", "YES", "0", "RD", "NO"))
+                If bRates Then
+                    Dim dToday As Date = Utility.AccountingTimeStamp().Date
+                    seen.AddRange(AddSeason(mgmt, dToday.AddDays(-30), dToday.AddYears(1), "All year"))
+                    seen.AddRange(SetRoomRates(mgmt, "All year", "KING", "100", "100").Where(Function(x) x <> "Rates saved."))
+                End If
+                mgmt.Close()
+                Dim sam As frmSalesMarket = OpenModule(Of frmSalesMarket)()
+                seen.AddRange(AddSalesCodes(sam, {sSegment, sSegment}, {"WEB", "Web"}, {"VAC", "Vacation"}))
+                sam.Close()
+            End Using
+            Dim sRows As String = String.Join(",", SQLServer.ExecSQLReturnDT("SELECT (SELECT COUNT(*) FROM RoomTypeConfig WHERE RoomTypeID = 1 AND RoomType = 'KING'), " &
+                                                                            "(SELECT COUNT(*) FROM Room WHERE RoomTypeID = 1 AND ((RoomID = 1 AND RoomNumber = '101') OR (RoomID = 2 AND RoomNumber = '102'))), " &
+                                                                            "(SELECT COUNT(*) FROM DiscountCode WHERE DiscountCodeID = 1 AND DiscountCode = 'RACK' AND DiscountType = 1 AND DiscountPercentage = 0 AND RateTierID = 0 AND AllowWeekDay = 1 AND AllowWeekEnd = 1 AND AcctCodeID = 2 AND Active = 1), " &
+                                                                            "(SELECT COUNT(*) FROM SalesMarketSegment WHERE MarketSegID = 1), (SELECT COUNT(*) FROM SalesReferralCode WHERE ReferralCodeID = 1), " &
+                                                                            "(SELECT COUNT(*) FROM SalesReasonForStay WHERE ReasonCodeID = 1)", "Rows").Rows(0).ItemArray)
+            If sRows <> "1,2,1,1,1,1" OrElse seen.Count > 0 Then Throw New InvalidOperationException("The small hotel's set-up (" & sRows & "): " & String.Join(" / ", seen))
+        Finally
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                f.Dispose()
+            Next
+            SQLServer.Dispose()
+            tMain.GetField("NewMain", Flags).SetValue(Nothing, oNewMain)
+            BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = bExit
+            Environment.SetEnvironmentVariable("BELROVAN_DB", sBefore)
+        End Try
+        mHotels(sKey) = sFile
+        Return sFile
+    End Function
+
+    ''' <summary>A copy of the small hotel (SmallHotel) as the database file sDatabase, which the test then opens.</summary>
+    Public Sub CopyTo(ByVal sDatabase As String, ByVal sSegment As String, Optional ByVal bRates As Boolean = False)
+        File.Copy(SmallHotel(sSegment, bRates), sDatabase, True)
+    End Sub
 #End Region
 
 End Module

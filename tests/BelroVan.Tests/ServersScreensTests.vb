@@ -29,10 +29,11 @@ Public Class ServersScreensTests
         ' The card key store of this database (the user's local application data).
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", mFolder)
         GetType(frmFroCC).Assembly.GetType("BelroVan.modMain").GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        ' A small hotel set up on the program's screens (HotelSetup.SmallHotel): room type KING, rooms 101 and 102.
+        HotelSetup.CopyTo(Path.Combine(mFolder, "BelroVan.db"), "LEIS")
         SQLServer.Init(0, "")
         SQLServer.ExecSQL("UPDATE DeviceSRV SET ServerIP = '127.0.0.1'")
         SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (7, 'Lee', 'Ann')")
-        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1)")
         SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, RoomID, ArrivalDate, DepartureDate, ResStatusID, Comments, InternalComment) VALUES (3, 7, 1, '2026-12-10', '2026-12-16', 1, '', '')")
         SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID, FolioNumber, GuestHistoryID, RoomID, ResStatusID) VALUES (11, 3, 'A', 7, 1, 1)")
     End Sub
