@@ -184,11 +184,15 @@ Public Class frmPOS_Setup
     End Sub
 
     Private Sub grdRevenueCenters_CellValueChanged(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdRevenueCenters.CellValueChanged, grdPayCodes.CellValueChanged, grdLocations.CellValueChanged, grdAccountingCodes.CellValueChanged
+        ' A row typed into the new row stays its list's pending new item until its edit is ended,
+        ' and Mono's grid cancels that item (the row and what was typed go) when it moves on to its
+        ' next new row: the row is committed to its list as soon as a value reaches it.
+        If e.RowIndex >= 0 Then DirectCast(sender.DataSource, BindingSource).EndEdit()
         If e.RowIndex >= 0 AndAlso Not sender.Rows(e.RowIndex).IsNewRow Then
             ' One handler serves all four grids, so every bound type must expose an IsDirty
             ' column. A row already marked is left alone: setting the flag raises this event
-            ' again under Mono. The grid's empty new row holds no item to mark (under Mono a
-            ' value typed there is not kept, and marking it raised this event without end).
+            ' again under Mono. The grid's new row is not marked: its item is saved as a new one
+            ' anyway, and marking it raised this event without end under Mono.
             If Not True.Equals(sender.Rows(e.RowIndex).Cells("IsDirty").Value) Then sender.Rows(e.RowIndex).Cells("IsDirty").Value = True
         End If
     End Sub
@@ -297,7 +301,25 @@ Public Class frmPOS_Setup
                 .DropDownStyle = ComboBoxStyle.DropDownList
                 .AutoCompleteMode = AutoCompleteMode.SuggestAppend
                 .AutoCompleteSource = AutoCompleteSource.ListItems
+                ' Mono's grid reads no value back from the list's text, so the cell's edit would not
+                ' end and its row would not get the pick: the pick is taken into the row at once.
+                RemoveHandler .SelectionChangeCommitted, AddressOf cboCell_SelectionChangeCommitted
+                AddHandler .SelectionChangeCommitted, AddressOf cboCell_SelectionChangeCommitted
             End With
+        End If
+    End Sub
+
+    Private Sub cboCell_SelectionChangeCommitted(sender As Object, e As EventArgs)
+        Dim grid As DataGridView = DirectCast(sender, DataGridViewComboBoxEditingControl).EditingControlDataGridView
+        grid.CurrentCell.Value = DirectCast(sender, ComboBox).SelectedValue
+        grid.CancelEdit()
+    End Sub
+
+    Private Sub grdRevenueCenters_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles grdRevenueCenters.CellFormatting, grdAccountingCodes.CellFormatting
+        ' A list column shows its entry's text for the cell's value (Mono's grid shows the value).
+        If TypeOf sender.Columns(e.ColumnIndex) Is DataGridViewComboBoxColumn AndAlso e.Value IsNot Nothing Then
+            e.Value = CType(sender.Columns(e.ColumnIndex).DataSource, ArrayList).Cast(Of ComboArray)().Where(Function(c) CStr(c.ID) = CStr(e.Value)).Select(Function(c) c.Description).FirstOrDefault()
+            e.FormattingApplied = True
         End If
     End Sub
 
