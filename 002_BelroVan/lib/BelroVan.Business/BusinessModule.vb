@@ -12,6 +12,9 @@ Public Class BusinessModule
             .Where(Function(t) t IsNot GetType(BusinessModule)) _
             .AsSelf() _
             .AsImplementedInterfaces()
+        ' The point of sale (BelroVan.Shared, below this library) opens its cash drawer through the
+        ' device server's link.
+        [Shared].Services.POS.POS_Service.DeviceServerSend = AddressOf DeviceServer.sbSend
     End Sub
 
 End Class

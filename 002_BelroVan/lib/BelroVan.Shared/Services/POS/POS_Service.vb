@@ -380,11 +380,18 @@ Namespace Services.POS
         End Sub
 
         ''' <summary>
-        ''' Stand-in for the cash drawer device: the drawer hangs on the receipt printer, and this
-        ''' program has no device driver for it, so opening it is refused.
+        ''' The link to the device server (a function code and a message; False when the server cannot
+        ''' be reached), which BelroVan.Business's BusinessModule hands on when the container is built.
+        ''' </summary>
+        Public Shared Property DeviceServerSend As Func(Of Integer, String, Boolean)
+
+        ''' <summary>
+        ''' Opens the workstation's cash drawer, a device of the device server as the front desk's is:
+        ''' its message to the server (function 5, MsgToMiniPMS_Service) with the drawer's action, no room
+        ''' and no guest. With no device server nothing is sent, as at the front desk.
         ''' </summary>
         Public Sub OpenCashDrawer() Implements IPOSService.OpenCashDrawer
-            Throw New NotSupportedException("No cash drawer device is connected to this workstation.")
+            DeviceServerSend?.Invoke(5, "PBX~CreditChangeCashDrawer~~0~")
         End Sub
 #End Region
 
