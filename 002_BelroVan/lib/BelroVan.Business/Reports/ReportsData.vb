@@ -1828,17 +1828,21 @@ Partial Public Module Reports
         " FROM POS_Item I JOIN POS_Ticket K ON K.TicketID = I.TicketID JOIN CashieringTransLog C ON C.CashTransLogID = I.CashTransLogID LEFT JOIN POS_RevenueCenter RC ON RC.RevenueCenterID = K.RevenueCenterID " &
         "LEFT JOIN POS_AcctCode PA ON PA.POS_AcctCodeID = I.POS_AcctCodeID WHERE C.Void = 0 AND CAST(C.PostedDate AS date) BETWEEN CAST(@A AS date) AND CAST(@B AS date) AND (@RC <= 0 OR K.RevenueCenterID = @RC)"
 
-    ''' <summary>The point-of-sale sales from dFrom to dTo by day and revenue center: Tickets, Items and Amount (tips aside).</summary>
+    ''' <summary>
+    ''' The point-of-sale sales from dFrom to dTo by day and revenue center: Tickets, Items and Amount
+    ''' of the items sold (those of an item code, as the close-ticket screen counts them; a ticket's
+    ''' tips, taxes and payments are postings of it too, but no items).
+    ''' </summary>
     Public Function GetPOS_SalesReport(ByVal dFrom As Date, ByVal dTo As Date, ByVal iRevenueCenterID As Integer) As DataTable
         Return Query("usp_VM_GetPOS_SalesReport", "SELECT CAST(C.PostedDate AS date) AS SaleDate, RC.RevenueCenterDescription AS RevenueCenter, COUNT(DISTINCT I.TicketID) AS Tickets, COUNT(*) AS Items, " &
-            "SUM(C.PostingAmount) AS Amount" & POS_ITEMS & " AND ISNULL(C.AcctCodeID, 0) <> ISNULL(RC.TipAcctCodeID, -1) GROUP BY CAST(C.PostedDate AS date), RC.RevenueCenterDescription " &
+            "SUM(C.PostingAmount) AS Amount" & POS_ITEMS & " AND I.POS_AcctCodeID IS NOT NULL GROUP BY CAST(C.PostedDate AS date), RC.RevenueCenterDescription " &
             "ORDER BY SaleDate, RevenueCenter", Param("@A", dFrom.Date), Param("@B", dTo.Date), Param("@RC", iRevenueCenterID))
     End Function
 
-    ''' <summary>The point-of-sale items sold from dFrom to dTo by item code: Quantity and Amount.</summary>
+    ''' <summary>The point-of-sale items sold (those of an item code) from dFrom to dTo by item code: Quantity and Amount.</summary>
     Public Function GetPOS_ItemsReport(ByVal dFrom As Date, ByVal dTo As Date, ByVal iRevenueCenterID As Integer) As DataTable
         Return Query("usp_VM_GetPOS_ItemsReport", "SELECT RC.RevenueCenterDescription AS RevenueCenter, PA.POS_AcctCode, ISNULL(PA.POS_AcctCodeDescription, C.Description) AS Description, " &
-            "COUNT(*) AS Quantity, SUM(C.PostingAmount) AS Amount" & POS_ITEMS & " GROUP BY RC.RevenueCenterDescription, PA.POS_AcctCode, ISNULL(PA.POS_AcctCodeDescription, C.Description) " &
+            "COUNT(*) AS Quantity, SUM(C.PostingAmount) AS Amount" & POS_ITEMS & " AND I.POS_AcctCodeID IS NOT NULL GROUP BY RC.RevenueCenterDescription, PA.POS_AcctCode, ISNULL(PA.POS_AcctCodeDescription, C.Description) " &
             "ORDER BY RevenueCenter, POS_AcctCode", Param("@A", dFrom.Date), Param("@B", dTo.Date), Param("@RC", iRevenueCenterID))
     End Function
 
