@@ -650,6 +650,15 @@ Public Class frmPOS_Home
 
     End Sub
 
+    Private Sub grdItems_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles grdItems.CellFormatting, grdTickets.CellFormatting
+        ' A list column (status, operator, location) shows its entry's text for the cell's value;
+        ' Mono's grid shows the value itself.
+        If TypeOf sender.Columns(e.ColumnIndex) Is DataGridViewComboBoxColumn AndAlso e.Value IsNot Nothing Then
+            e.Value = CType(sender.Columns(e.ColumnIndex).DataSource, ArrayList).Cast(Of ComboArray)().Where(Function(c) CStr(c.ID) = CStr(e.Value)).Select(Function(c) c.Description).FirstOrDefault()
+            e.FormattingApplied = True
+        End If
+    End Sub
+
     Private Sub grdItems_DataError(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles grdItems.DataError, grdTickets.DataError
         ' Cancelling hides the default error dialog, e.g. for IDs absent from a combo list.
         e.Cancel = True
