@@ -414,10 +414,88 @@ Public Class RevenuePosTests
     End Sub
 
     ''' <summary>
+    ''' What a user keys into a set-up grid's current cell, as Mono's grid takes it: text typed into
+    ''' the cell, an entry of a list cell picked with the mouse, or a tick (Space); then Tab.
+    ''' </summary>
+    Private Shared Function KeyIn(ByVal dgv As DataGridView, ByVal oValue As Object) As List(Of String)
+        Return Answering(Sub()
+                             If TypeOf oValue Is Boolean Then
+                                 Run(dgv, "ProcessSpaceKey", Keys.Space)
+                             Else
+                                 dgv.BeginEdit(True)
+                                 If TypeOf dgv.EditingControl Is ComboBox Then
+                                     CType(dgv.EditingControl, ComboBox).SelectedValue = oValue
+                                     Run(dgv.EditingControl, "OnSelectionChangeCommitted", EventArgs.Empty)
+                                 Else
+                                     dgv.EditingControl.Text = CStr(oValue)
+                                 End If
+                             End If
+                             Run(dgv, "ProcessTabKey", Keys.Tab)
+                         End Sub)
+    End Function
+
+    ''' <summary>
+    ''' The set-up typed into its grids as a user does: a bar in the centers' new row, its house account
+    ''' picked from the list and ticked active; reopened, a burger and a soda in the items' new row;
+    ''' reopened, both shown with their lists' texts, and the soda's code changed to the burger's is
+    ''' refused. What was typed is kept, the grids' empty rows are not.
+    ''' </summary>
+    <Fact>
+    Public Sub SetupTypedIntoItsGridsKeepsACenterWithItsHouseAccountAndTwoItems()
+        SeedRestaurant()
+        SQLServer.ExecSQL("DELETE FROM POS_PayCode; DELETE FROM POS_AcctCode; DELETE FROM POS_Location; DELETE FROM POS_RevenueCenter")
+        Dim shown As New List(Of String)
+        OpenPos(Sub(frm)
+                    shown.AddRange(Answering(Sub() Click(frm, "btnSetup_Click"),
+                        Sub(f)
+                            Dim dgv As DataGridView = Find(Of DataGridView)(f, "grdRevenueCenters")
+                            dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells("RevenueCenterDescription")
+                            shown.AddRange(KeyIn(dgv, "Pool Bar"))
+                            shown.AddRange(KeyIn(dgv, 1))
+                            dgv.CurrentCell = dgv.CurrentRow.Cells("Active")
+                            shown.AddRange(KeyIn(dgv, True))
+                            Click(f, "btnExit_Click")
+                        End Sub))
+                    shown.AddRange(Answering(Sub() Click(frm, "btnSetup_Click"),
+                        Sub(f)
+                            Dim dgv As DataGridView = Find(Of DataGridView)(f, "grdAccountingCodes")
+                            For Each t In {Tuple.Create("BURG", "Burger", 102, "12.50"), Tuple.Create("SODA", "Soda", 103, "3.00")}
+                                dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells("POS_AcctCode")
+                                shown.AddRange(KeyIn(dgv, t.Item1))
+                                shown.AddRange(KeyIn(dgv, t.Item2))
+                                shown.AddRange(KeyIn(dgv, t.Item3))
+                                dgv.CurrentCell = dgv.CurrentRow.Cells("Price")
+                                shown.AddRange(KeyIn(dgv, t.Item4))
+                                dgv.CurrentCell = dgv.CurrentRow.Cells("Active")
+                                shown.AddRange(KeyIn(dgv, True))
+                            Next
+                            Click(f, "btnExit_Click")
+                        End Sub))
+                    shown.AddRange(Answering(Sub() Click(frm, "btnSetup_Click"),
+                        Sub(f)
+                            Dim grd As DataGridView = Find(Of DataGridView)(f, "grdRevenueCenters")
+                            shown.Add(String.Join("|", grd.Rows(0).Cells("RevenueCenterDescription").FormattedValue, grd.Rows(0).Cells("HouseAcctID").FormattedValue))
+                            Dim dgv As DataGridView = Find(Of DataGridView)(f, "grdAccountingCodes")
+                            shown.Add(String.Join(";", dgv.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("POS_AcctCode").FormattedValue & "|" & r.Cells("AcctCodeID").FormattedValue)))
+                            dgv.CurrentCell = dgv.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("POS_AcctCode").Value) = "SODA").Cells("POS_AcctCode")
+                            shown.AddRange(KeyIn(dgv, "BURG"))
+                            Click(f, "btnExit_Click")
+                        End Sub))
+                    frm.Close()
+                End Sub)
+        Assert.Equal({"frmPOS_Setup", "frmPOS_Setup", "Pool Bar|REST - Restaurant", "BURG|FB - Food;SODA|BV - Beverage", "Item Code already exists for this Revenue Center!", "frmPOS_Setup"}, shown)
+        Assert.Equal("Pool Bar:1:True", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RevenueCenterDescription, HouseAcctID, Active FROM POS_RevenueCenter").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & CBool(r(2)))))
+        Assert.Equal("BURG:Burger:102:12.5:True,SODA:Soda:103:3:True", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT POS_AcctCode, POS_AcctCodeDescription, AcctCodeID, Price, Active FROM POS_AcctCode ORDER BY POS_AcctCode").Rows.Cast(Of DataRow)().Select(
+                     Function(r) r(0) & ":" & r(1) & ":" & r(2) & ":" & CDec(r(3)).ToString("0.##") & ":" & CBool(r(4)))))
+    End Sub
+
+    ''' <summary>
     ''' A ticket from the main window's point of sale: a code that is no item is refused, a burger
     ''' and two sodas make 18.50; charged to a room, one with no guest in house is refused, room 101
     ''' is picked and its folio takes the 18.50; the ticket closes with nothing owed and the house
-    ''' account's charges and payment even out.
+    ''' account's charges and payment even out. The grids show the ticket's operator and status and
+    ''' each item's status and operator by name; the point of sale's sales and items reports count the
+    ''' three items sold, not the payment's two postings.
     ''' </summary>
     <Fact>
     Public Sub TicketOfTwoItemsIsChargedToTheRoomOfAnInHouseGuest()
@@ -428,6 +506,8 @@ Public Class RevenuePosTests
                           Utility.AccountingTimeStamp().Date.AddDays(-1).ToString("yyyy-MM-dd") & "', '" & Utility.AccountingTimeStamp().Date.AddDays(3).ToString("yyyy-MM-dd") & "')")
         SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID) VALUES (55, 10)")
         Dim shown As New List(Of String)
+        Dim grids As New List(Of String)
+        Dim reports As New List(Of String)
         Dim iTicket As Integer
         Dim seen As List(Of String) = OpenPos(
             Sub(frm)
@@ -438,6 +518,9 @@ Public Class RevenuePosTests
                 shown.AddRange(AddItem(frm, "BURG", 1))
                 shown.AddRange(AddItem(frm, "SODA", 2))
                 shown.Add(Find(Of TextBox)(frm, "txtTicketBalance").Text)
+                For Each t In {Tuple.Create("grdTickets", "TicketBy", "TicketStatus"), Tuple.Create("grdItems", "MonitorStatus", "PostedByID")}
+                    grids.Add(String.Join(";", Find(Of DataGridView)(frm, t.Item1).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(t.Item2).FormattedValue & "|" & r.Cells(t.Item3).FormattedValue)))
+                Next
                 Dim inner As New List(Of String)
                 shown.AddRange(Answering(Sub() Click(frm, "btnCloseTicket_Click"),
                     Sub(f)
@@ -463,9 +546,19 @@ Public Class RevenuePosTests
                         inner.AddRange(Answering(Sub() Click(f, "btnOK_Click"), sButtons:="Yes,No"))
                     End Sub))
                 shown.AddRange(inner)
+                Answering(Sub() Click(frm, "btnReports_Click"),
+                          Sub(f)
+                              For Each i As Integer In {0, 1}
+                                  Find(Of ComboBox)(f, "cboReportName").SelectedIndex = i
+                                  Click(f, "pbRefresh_Click")
+                                  reports.Add(Rows(CType(Field(f, "m_dt"), DataTable), If(i = 0, {"RevenueCenter", "Tickets", "Items", "Amount"}, {"POS_AcctCode", "Quantity", "Amount"})))
+                              Next
+                          End Sub)
                 Click(frm, "btnExit_Click")
             End Sub)
         Assert.Equal({"frmPOS_Home"}, seen)
+        Assert.Equal({"ADMIN|OPEN", "ENTERED|ADMIN;ENTERED|ADMIN;ENTERED|ADMIN"}, grids)
+        Assert.Equal({"Restaurant|1|3|18.5", "BURG|1|12.5;SODA|2|6"}, reports)
         Assert.Equal({"Item not found!", "18.50", "frmPOS_CloseTicket", "Room not available for billing!", "True", "frmPOS_PickFolio"}, shown.Take(6))
         Assert.Contains("Smith", shown(6))
         Assert.Equal({"Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, shown.Skip(7))
