@@ -53,7 +53,7 @@ Public Class PaymentsTests
         Assert.True(CBool(dr("Offline")))
         Assert.Equal("", dr("AuthCode") & "")
         ' An approved charge (as a processor's answer records it) is settled only through the
-        ' processor: with no licence and no processor settling fails and nothing is settled.
+        ' processor: with no processor settling fails and nothing is settled.
         CreditCard.PostCCAuthDtl(iAuth, CreditCard.CCTransReq.Charge, 50D, 50D, "AA", "123456")
         Assert.False(CreditCard.IsCCActive())
         Assert.Throws(Of InvalidOperationException)(Sub() CreditCard.SettleCreditCards(Date.Today, Nothing))

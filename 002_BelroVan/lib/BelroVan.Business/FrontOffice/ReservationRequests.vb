@@ -53,12 +53,11 @@ Partial Public NotInheritable Class Reservation
     End Function
 
     ''' <summary>
-    ''' Whether reservations are sent to WindSurfer: the interface is licensed and its settings
-    ''' (DeviceInterface_CR of type CRF) send reservations to the CRS.
+    ''' Whether reservations are sent to WindSurfer: its settings (DeviceInterface_CR of type CRF)
+    ''' send reservations to the CRS.
     ''' </summary>
     Public Shared ReadOnly Property SendResToWindSurfer As Boolean
         Get
-            If Not LicenseKey.CRWindSurfer Then Return False
             Return ScalarInt("SELECT COUNT(*) FROM DeviceInterface_CR WHERE [TYPE] = 'CRF' AND SendResToCRS = 1") > 0
         End Get
     End Property

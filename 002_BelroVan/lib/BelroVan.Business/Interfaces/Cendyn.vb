@@ -2,8 +2,8 @@ Imports System.IO
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The Cendyn guest marketing interface (settings in DeviceInterface_CD). Licensed
-''' (LicenseKey.Cendyn); reservations go to it through the device server's CD adapter.
+''' The Cendyn guest marketing interface (settings in DeviceInterface_CD); reservations go
+''' to it through the device server's CD adapter.
 ''' </summary>
 Public NotInheritable Class Cendyn
     Private Sub New()
@@ -17,11 +17,9 @@ Public NotInheritable Class Cendyn
 
     ''' <summary>
     ''' Sends every reservation arriving from dStart to dEnd to Cendyn, one message a reservation,
-    ''' stepping oProgBar for each. Throws without the Cendyn licence, or when the device server
-    ''' does not take a message.
+    ''' stepping oProgBar for each. Throws when the device server does not take a message.
     ''' </summary>
     Public Shared Sub SyncReservations(ByVal dStart As Date, ByVal dEnd As Date, ByVal oProgBar As BelroVan.Shared.Contracts.IProgressBar)
-        If Not LicenseKey.Cendyn Then Throw New InvalidOperationException("The Cendyn interface is not licensed.")
         Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT ResID FROM Reservation WHERE CONVERT(date, ArrivalDate) >= CONVERT(date, @Start) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @End) ORDER BY ArrivalDate, ResID",
             {New SqlClient.SqlParameter("@Start", dStart.Date), New SqlClient.SqlParameter("@End", dEnd.Date)}, "Reservation")
         If oProgBar IsNot Nothing Then

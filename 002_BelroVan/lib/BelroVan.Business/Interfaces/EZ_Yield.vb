@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The EZ Yield interface (type CRZ of DeviceInterface_CR; plan codes in EY_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRZ adapter, and a send fails
+''' The EZ Yield interface (type CRZ of DeviceInterface_CR; plan codes in EY_PlanCode);
+''' its messages go through the device server's CRZ adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class EZ_Yield
@@ -102,9 +102,8 @@ Public NotInheritable Class EZ_Yield
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CREZ_Yield) Then Return False
         Return DeviceServer.sbSendEY(StatusMessageCode, sMessage)
     End Function
 

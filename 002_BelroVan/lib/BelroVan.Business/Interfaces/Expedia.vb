@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The Expedia interface (type CRE of DeviceInterface_CR; plan codes in EX_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRE adapter, and a send fails
+''' The Expedia interface (type CRE of DeviceInterface_CR; plan codes in EX_PlanCode);
+''' its messages go through the device server's CRE adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Partial Public NotInheritable Class Expedia
@@ -114,9 +114,8 @@ Partial Public NotInheritable Class Expedia
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRExpedia) Then Return False
         Return DeviceServer.sbSendEX(StatusMessageCode, sMessage)
     End Function
 

@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The GenaRes interface (type CRG of DeviceInterface_CR; plan codes in GR_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRG adapter, and a send fails
+''' The GenaRes interface (type CRG of DeviceInterface_CR; plan codes in GR_PlanCode);
+''' its messages go through the device server's CRG adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class GenaRes
@@ -102,9 +102,8 @@ Public NotInheritable Class GenaRes
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRGenaRes) Then Return False
         Return DeviceServer.sbSendGR(StatusMessageCode, sMessage)
     End Function
 

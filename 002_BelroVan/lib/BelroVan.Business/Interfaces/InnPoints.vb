@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The ReservIT (InnPoints) interface (type CRN of DeviceInterface_CR; plan codes in IP_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRN adapter, and a send fails
+''' The ReservIT (InnPoints) interface (type CRN of DeviceInterface_CR; plan codes in IP_PlanCode);
+''' its messages go through the device server's CRN adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class InnPoints
@@ -96,9 +96,8 @@ Public NotInheritable Class InnPoints
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRReservIT) Then Return False
         Return DeviceServer.sbSendIP(StatusMessageCode, sMessage)
     End Function
 

@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The MakeRes interface (type CRM of DeviceInterface_CR; plan codes in MR_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRM adapter, and a send fails
+''' The MakeRes interface (type CRM of DeviceInterface_CR; plan codes in MR_PlanCode);
+''' its messages go through the device server's CRM adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class MakeRes
@@ -96,9 +96,8 @@ Public NotInheritable Class MakeRes
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRMakeRes) Then Return False
         Return DeviceServer.sbSendMR(StatusMessageCode, sMessage)
     End Function
 

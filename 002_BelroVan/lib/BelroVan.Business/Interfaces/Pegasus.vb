@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The Pegasus interface (type CRP of DeviceInterface_CR; plan codes in PG_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRP adapter, and a send fails
+''' The Pegasus interface (type CRP of DeviceInterface_CR; plan codes in PG_PlanCode);
+''' its messages go through the device server's CRP adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Partial Public NotInheritable Class Pegasus
@@ -128,9 +128,8 @@ Partial Public NotInheritable Class Pegasus
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRPegasus) Then Return False
         Return DeviceServer.sbSendPG(StatusMessageCode, sMessage)
     End Function
 

@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The RateTiger channel (the BelroVan licence) interface (type CRV of DeviceInterface_CR; plan codes in VM_RT_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRV adapter, and a send fails
+''' The RateTiger channel (the BelroVan licence) interface (type CRV of DeviceInterface_CR; plan codes in VM_RT_PlanCode);
+''' its messages go through the device server's CRV adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class RateTiger
@@ -101,9 +101,8 @@ Public NotInheritable Class RateTiger
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRBelroVan) Then Return False
         Return DeviceServer.sbSendVM(StatusMessageCode, sMessage)
     End Function
 

@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The SiteMinder interface (type CRS of DeviceInterface_CR; plan codes in SM_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRS adapter, and a send fails
+''' The SiteMinder interface (type CRS of DeviceInterface_CR; plan codes in SM_PlanCode);
+''' its messages go through the device server's CRS adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class SiteMinder
@@ -99,9 +99,8 @@ Public NotInheritable Class SiteMinder
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRSiteMinder OrElse LicenseKey.CRSiteMinder2) Then Return False
         Return DeviceServer.sbSendSM(StatusMessageCode, sMessage)
     End Function
 

@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The SynXis interface (type CRY of DeviceInterface_CR; plan codes in SY_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRY adapter, and a send fails
+''' The SynXis interface (type CRY of DeviceInterface_CR; plan codes in SY_PlanCode);
+''' its messages go through the device server's CRY adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class SynXis
@@ -102,9 +102,8 @@ Public NotInheritable Class SynXis
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRSynXis) Then Return False
         Return DeviceServer.sbSendSY(StatusMessageCode, sMessage)
     End Function
 

@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The Travel Click interface (type CRT of DeviceInterface_CR; plan codes in TC_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRT adapter, and a send fails
+''' The Travel Click interface (type CRT of DeviceInterface_CR; plan codes in TC_PlanCode);
+''' its messages go through the device server's CRT adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class TravelClick
@@ -138,9 +138,8 @@ Public NotInheritable Class TravelClick
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRTravelClick) Then Return False
         Return DeviceServer.sbSendTC(StatusMessageCode, sMessage)
     End Function
 

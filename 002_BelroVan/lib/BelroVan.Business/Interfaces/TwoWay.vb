@@ -3,8 +3,8 @@ Imports BelroVan.Business.Globals
 ''' <summary>
 ''' The Best Western TwoWay interface (type CR2 of DeviceInterface_CR; plan codes in TW_PlanCode)
 ''' and the settings every central reservation interface shares (the hotel's currency and its
-''' conversion). Licensed (LicenseKey.CRBestWestern2); its messages go through the device
-''' server's CR2 adapter, and a send fails (False) when that adapter cannot be reached.
+''' conversion); its messages go through the device server's CR2 adapter, and a send fails
+''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class TwoWay
     Private Const AdapterType As String = "CR2"
@@ -87,7 +87,7 @@ Public NotInheritable Class TwoWay
 
     ''' <summary>Whether groups carry the Fall 2013 information: the adapter speaks CRXML_VERSION_20 or later.</summary>
     Public Shared Function IsFall2013Groups() As Boolean
-        Return LicenseKey.CRBestWestern2 AndAlso GetXMLVersion() >= eTW_XMLVERSION.CRXML_VERSION_20
+        Return GetXMLVersion() >= eTW_XMLVERSION.CRXML_VERSION_20
     End Function
 
     ''' <summary>Whether CRS amounts are converted into the local currency (SystemParam.ConvertCurrency).</summary>
@@ -362,9 +362,8 @@ Public NotInheritable Class TwoWay
         Return SendStatus(AdapterType, dStart, dEnd, iRoomTypeID, bOpenOnly, AddressOf SendStatusMessage)
     End Function
 
-    ''' <summary>Sends one status message; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one status message; False when the device server does not take it.</summary>
     Private Shared Function SendStatusMessage(ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRBestWestern2 OrElse LicenseKey.CRZalriTro2) Then Return False
         Return DeviceServer.sbSend(StatusMessageCode, sMessage)
     End Function
 
@@ -651,9 +650,8 @@ Public NotInheritable Class TwoWay
         Return CRSSetup.GuaranteeTable(TablePrefix, dStart, dEnd)
     End Function
 
-    ''' <summary>Sends one command to the CR2 adapter; nothing goes out (False) without the interface's licence.</summary>
+    ''' <summary>Sends one command to the CR2 adapter; False when the device server does not take it.</summary>
     Private Shared Function SendCommand(ByVal iCommand As Integer, ByVal sMessage As String) As Boolean
-        If Not (LicenseKey.CRBestWestern2 OrElse LicenseKey.CRZalriTro2) Then Return False
         Return DeviceServer.sbSendBW(enFNCodesToSRV.FN_TWCMD, iCommand, sMessage)
     End Function
 #End Region
@@ -678,11 +676,11 @@ Public NotInheritable Class TwoWay
     ''' Tells the CRS's mobile check-in that the room iRoomID is ready for the reservation iResID
     ''' (0: the guaranteed or held reservation assigned to the room with the earliest arrival on or
     ''' before the audit date): "ResID~central confirmation~room number", sent only with the mobile
-    ''' check-in on (licence and MCI interval) when the room is vacant and clean. False when nothing
+    ''' check-in on (an MCI interval) when the room is vacant and clean. False when nothing
     ''' was sent.
     ''' </summary>
     Public Shared Function MCI_SendRoomAssignment(ByVal iRoomID As Integer, ByVal iResID As Integer) As Boolean
-        If Not (LicenseKey.CRBestWestern2 OrElse LicenseKey.CRZalriTro2) OrElse Not IsMCIEnabled() Then Return False
+        If Not IsMCIEnabled() Then Return False
         Dim iClean As Integer
         If Not MCI_IsRoomVacant(iRoomID, iResID, iClean) OrElse Not (iClean = HSKP.eCleanStatus.Clean OrElse iClean = HSKP.eCleanStatus.CleanAndInspected) Then Return False
         Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
@@ -928,15 +926,14 @@ Public NotInheritable Class TwoWay
     End Function
 
     ''' <summary>
-    ''' What is missing in the TwoWay set-up, one line a finding: the hotel's ID, the hotel room types
-    ''' not mapped to a TwoWay room type, the active plan codes without a discount code and the
-    ''' hotel's seasons (from the audit date on) without a TwoWay season. "" when nothing is missing
-    ''' or the interface is not licensed.
+    ''' What is missing in the TwoWay set-up, one line a finding: the hotel room types not mapped to
+    ''' a TwoWay room type, the active plan codes without a discount code and the hotel's seasons
+    ''' (from the audit date on) without a TwoWay season. "" when nothing is missing or TwoWay is not
+    ''' set up (no hotel ID).
     ''' </summary>
     Public Shared Function TwoWayChecks() As String
-        If Not (LicenseKey.CRBestWestern2 OrElse LicenseKey.CRZalriTro2) Then Return ""
+        If GetHotelID(AdapterType) = "" Then Return ""
         Dim lFindings As New List(Of String)
-        If GetHotelID(AdapterType) = "" Then lFindings.Add("The Two Way hotel ID is not set.")
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT RoomType FROM RoomTypeConfig WHERE RoomTypeID NOT IN (SELECT VM_RoomTypeID FROM TW_RoomType WHERE VM_RoomTypeID IS NOT NULL) ORDER BY RoomType", "RoomTypeConfig")
         For Each dr As DataRow In dt.Rows
             lFindings.Add("Room type " & Trim(dr(0) & "") & " is not mapped to a Two Way room type.")

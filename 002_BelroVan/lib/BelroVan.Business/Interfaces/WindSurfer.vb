@@ -1,8 +1,8 @@
 Imports BelroVan.Business.Globals
 
 ''' <summary>
-''' The WindSurfer interface (type CRF of DeviceInterface_CR; plan codes in WI_PlanCode). Licensed
-''' (LicenseKey); its messages go through the device server's CRF adapter, and a send fails
+''' The WindSurfer interface (type CRF of DeviceInterface_CR; plan codes in WI_PlanCode);
+''' its messages go through the device server's CRF adapter, and a send fails
 ''' (False) when that adapter cannot be reached.
 ''' </summary>
 Public NotInheritable Class WindSurfer

@@ -2,13 +2,13 @@ Imports BelroVan.Business.Globals
 
 ''' <summary>
 ''' The WindSurfer interface's groups and the reservations still to be sent. Group messages go to
-''' the device server's CRF adapter and fail (False) without the licence (LicenseKey.CRWindSurfer)
-''' or when the adapter cannot be reached.
+''' the device server's CRF adapter and fail (False) without the hotel's WindSurfer ID or when
+''' the adapter cannot be reached.
 ''' </summary>
 Partial Public NotInheritable Class WindSurfer
 
     Private Shared Function SendGroupMessage(ByVal iFunction As enFNCodesToWI, ByVal sMessage As String) As Boolean
-        If Not LicenseKey.CRWindSurfer OrElse GetHotelID() = "" Then Return False
+        If GetHotelID() = "" Then Return False
         Return DeviceServer.sbSendWI(iFunction, sMessage)
     End Function
 

@@ -685,29 +685,9 @@ Partial Public Class NightAudit
 #End Region
 
 #Region "Rate interfaces"
-    ''' <summary>Whether the licence grants the central reservation interface of type sType (DeviceInterface_CR.TYPE).</summary>
-    Private Shared Function IsInterfaceLicensed(ByVal sType As String) As Boolean
-        Select Case sType
-            Case "CR2" : Return LicenseKey.CRBestWestern2
-            Case "CRE" : Return LicenseKey.CRExpedia
-            Case "CRY" : Return LicenseKey.CRSynXis
-            Case "CRT" : Return LicenseKey.CRTravelClick
-            Case "CRG" : Return LicenseKey.CRGenaRes
-            Case "CRI" : Return LicenseKey.CRInnLink
-            Case "CRS" : Return LicenseKey.CRSiteMinder OrElse LicenseKey.CRSiteMinder2
-            Case "CRZ" : Return LicenseKey.CREZ_Yield
-            Case "CRP" : Return LicenseKey.CRPegasus
-            Case "CRM" : Return LicenseKey.CRMakeRes
-            Case "CRN" : Return LicenseKey.CRReservIT
-            Case "CRV" : Return LicenseKey.CRBelroVan
-            Case "CRF" : Return LicenseKey.CRWindSurfer
-            Case Else : Return False
-        End Select
-    End Function
-
     ''' <summary>
     ''' Fills the status tables of the rate interfaces (CRS_AvailStatus) from the property's rates,
-    ''' for every licensed interface that is set up, from the accounting date to the last day it
+    ''' for every interface that is set up, from the accounting date to the last day it
     ''' takes rates for (MaxRateDays): the minimum lengths of stay (status 4 with the nights) and
     ''' the closed-to-arrival days (status 5) of MinNightStay, and the nights whose rack rate is
     ''' closed (status 2 for the room type).
@@ -716,7 +696,6 @@ Partial Public Class NightAudit
         Dim dDay As Date = GetAuditDate()
         For Each drCR As DataRow In Query("SELECT [TYPE], MaxRateDays FROM DeviceInterface_CR", "DeviceInterface_CR").Rows
             Dim sType As String = Trim(CStr(drCR("TYPE")))
-            If Not IsInterfaceLicensed(sType) Then Continue For
             Dim dLast As Date = dDay.AddDays(If(IsDBNull(drCR("MaxRateDays")), 365, CInt(drCR("MaxRateDays"))))
             For Each dr As DataRow In Query("SELECT MinNightStayDate, ISNULL(RoomTypeID, -1) AS RoomTypeID, ISNULL(DiscountCodeID, -1) AS DiscountCodeID, RestrictionType, ISNULL(MinNumberNights, 0) AS Nights " &
                                             "FROM MinNightStay WHERE RestrictionType IN (4, 5) AND CONVERT(date, MinNightStayDate) >= CONVERT(date, @Day) AND CONVERT(date, MinNightStayDate) <= CONVERT(date, @Last)",

@@ -569,8 +569,8 @@ Partial Public Module CreditCard
     ''' <summary>
     ''' Settles the approved card charges of a business day (and earlier ones left over) with the
     ''' processor: the batch totals go through the card interface, and only an approved answer
-    ''' ("AA") marks the charges settled. Fails when the card interface is not active or the
-    ''' processor does not approve.
+    ''' ("AA") marks the charges settled. Fails when no processor is set up or the processor does
+    ''' not approve.
     ''' </summary>
     Public Sub SettleCreditCards(ByVal dDate As Date, ByVal oProgress As IProgressBar)
         Dim dt As DataTable = QueryDT("SELECT CCAuthDtlID, ChargeAmount, AuthAmount, CCTransReqID FROM CCAuthDtl WHERE CCBatchID IS NULL AND ISNULL(Offline, 0) = 0 " &
@@ -604,7 +604,7 @@ Partial Public Module CreditCard
     ''' answered with an approval ("AA").
     ''' </summary>
     Private Sub SendToProcessor(ByVal eFunction As enFNCodesToCLI, ByVal sAmount As String, ByVal dDate As Date)
-        If Not IsCCActive() Then Throw New InvalidOperationException("The credit card interface is not licensed or no processor is set up.")
+        If CInt(CCProcessorType()) = 0 Then Throw New InvalidOperationException("No card processor is set up.")
         CC_Interface.CC_Amount = sAmount
         CC_Interface.CCD_TransDate = VB2TLDate(dDate)
         CC_Interface.CCD_WorkStation = Environment.MachineName

@@ -186,7 +186,7 @@ Partial Public NotInheritable Class TwoWay
     ''' plan code. False when nothing was sent.
     ''' </summary>
     Public Shared Function UpdateGroupGtyCxlPolicy(ByVal ds As DataSet, ByVal dtGroupInfoOrg As DataTable, ByVal sGroupCode As String) As Boolean
-        If Not LicenseKey.CRBestWestern2 OrElse Trim(sGroupCode & "") = "" Then Return False
+        If Trim(sGroupCode & "") = "" Then Return False
         If ds.Tables("TW_GroupInfo").Rows.Count = 0 OrElse ds.Tables("GroupAllocation").Rows.Count = 0 Then Return False
         Dim rNew As DataRow = ds.Tables("TW_GroupInfo").Rows(0)
         If dtGroupInfoOrg IsNot Nothing AndAlso dtGroupInfoOrg.Rows.Count > 0 AndAlso

@@ -36,14 +36,13 @@ Public Class Sy_SyncErrorLogRep
     Inherits TW_SyncErrorLogRep
 End Class
 
-''' <summary>Prints the recap of the SynXis set-up: its plan (rate) codes; nothing when SynXis is not licensed.</summary>
+''' <summary>Prints the recap of the SynXis set-up: its plan (rate) codes.</summary>
 Public Class PrintBWSyRecap
 
     ''' <summary>Ask for the printer (True) or print on the default printer.</summary>
     Public Property ShowPrintDialog As Boolean
 
     Public Sub PrintRecap()
-        If Not LicenseKey.CRSynXis Then Exit Sub
         Dim dtRecap As DataTable = SQLServer.ExecSQLReturnDT("SELECT 'SynXis' AS Channel, * FROM SY_PlanCode ORDER BY PlanCode", "BWTWRecap")
         If dtRecap.Rows.Count = 0 Then Exit Sub
         Dim oSettings As New PrinterSettings
@@ -155,8 +154,8 @@ Public Module CCSeparators
 End Module
 
 ''' <summary>
-''' The Digital Alchemy guest marketing interface. Licensed (LicenseKey.DigitalAlchemy);
-''' reservations go to it through the device server's DA adapter.
+''' The Digital Alchemy guest marketing interface; reservations go to it through the device
+''' server's DA adapter.
 ''' </summary>
 Public NotInheritable Class DigitalAlchemy
     Private Sub New()
@@ -164,11 +163,10 @@ Public NotInheritable Class DigitalAlchemy
 
     ''' <summary>
     ''' Sends every reservation arriving from dStart to dEnd to Digital Alchemy, one message a
-    ''' reservation, stepping oProgBar for each. Throws without the licence, or when the device
-    ''' server does not take a message.
+    ''' reservation, stepping oProgBar for each. Throws when the device server does not take a
+    ''' message.
     ''' </summary>
     Public Shared Sub SyncReservations(ByVal dStart As Date, ByVal dEnd As Date, ByVal oProgBar As BelroVan.Shared.Contracts.IProgressBar)
-        If Not LicenseKey.DigitalAlchemy Then Throw New InvalidOperationException("The Digital Alchemy interface is not licensed.")
         Dim dt As DataTable = QueryDT("SELECT ResID FROM Reservation WHERE CONVERT(date, ArrivalDate) >= CONVERT(date, @Start) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @End) ORDER BY ArrivalDate, ResID", "Reservation",
                                       P("@Start", dStart.Date), P("@End", dEnd.Date))
         If oProgBar IsNot Nothing Then

@@ -35,34 +35,34 @@ Public Class TW_SyncErrorLogRep
 End Class
 
 ''' <summary>
-''' Prints the recap of the central reservation interfaces' set-up: for each channel the licence
-''' has on, its plan (rate) codes, the discount codes they map to and what is sent to the channel.
+''' Prints the recap of the central reservation interfaces' set-up: for each channel its plan
+''' (rate) codes, the discount codes they map to and what is sent to the channel.
 ''' </summary>
 Public Class PrintBWTWRecap
 
     ''' <summary>Ask for the printer (True) or print on the default printer.</summary>
     Public Property ShowPrintDialog As Boolean
 
-    ''' <summary>The licensed channels and the tables of their plan codes.</summary>
+    ''' <summary>The channels and the tables of their plan codes.</summary>
     Private Shared Function Channels() As List(Of KeyValuePair(Of String, String))
         Dim l As New List(Of KeyValuePair(Of String, String))
-        If LicenseKey.CRBestWestern2 Then l.Add(New KeyValuePair(Of String, String)("TwoWay", "TW_PlanCode"))
-        If LicenseKey.CRExpedia Then l.Add(New KeyValuePair(Of String, String)("Expedia", "EX_PlanCode"))
-        If LicenseKey.CRSynXis Then l.Add(New KeyValuePair(Of String, String)("SynXis", "SY_PlanCode"))
-        If LicenseKey.CRTravelClick Then l.Add(New KeyValuePair(Of String, String)("TravelClick", "TC_PlanCode"))
-        If LicenseKey.CRGenaRes Then l.Add(New KeyValuePair(Of String, String)("GenaRes", "GR_PlanCode"))
-        If LicenseKey.CRInnLink Then l.Add(New KeyValuePair(Of String, String)("InnLink", "IL_PlanCode"))
-        If LicenseKey.CRWindSurfer Then l.Add(New KeyValuePair(Of String, String)("WindSurfer", "WI_PlanCode"))
-        If LicenseKey.CRSiteMinder OrElse LicenseKey.CRSiteMinder2 Then l.Add(New KeyValuePair(Of String, String)("SiteMinder", "SM_PlanCode"))
-        If LicenseKey.CREZ_Yield Then l.Add(New KeyValuePair(Of String, String)("EZ Yield", "EY_PlanCode"))
-        If LicenseKey.CRPegasus Then l.Add(New KeyValuePair(Of String, String)("Pegasus", "PG_PlanCode"))
-        If LicenseKey.CRMakeRes Then l.Add(New KeyValuePair(Of String, String)("MakeRes", "MR_PlanCode"))
-        If LicenseKey.CRReservIT Then l.Add(New KeyValuePair(Of String, String)("ReservIT", "IP_PlanCode"))
-        If LicenseKey.CRBelroVan Then l.Add(New KeyValuePair(Of String, String)("RateTiger", "VM_RT_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("TwoWay", "TW_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("Expedia", "EX_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("SynXis", "SY_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("TravelClick", "TC_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("GenaRes", "GR_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("InnLink", "IL_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("WindSurfer", "WI_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("SiteMinder", "SM_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("EZ Yield", "EY_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("Pegasus", "PG_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("MakeRes", "MR_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("ReservIT", "IP_PlanCode"))
+        l.Add(New KeyValuePair(Of String, String)("RateTiger", "VM_RT_PlanCode"))
         Return l
     End Function
 
-    ''' <summary>The recap rows: one a plan code of each licensed channel.</summary>
+    ''' <summary>The recap rows: one a plan code of each channel.</summary>
     Public Function RecapData() As DataTable
         Dim dtRecap As New DataTable("BWTWRecap")
         For Each oChannel As KeyValuePair(Of String, String) In Channels()
