@@ -98,7 +98,7 @@ Public Class CorpReporting
                       "Name", sName, "Email", sEmail, "Phone", sPhone, "Message", sMessage, "Priority", iPriority).InnerText
     End Function
 
-    ''' <summary>Whether the service lets the property run (False when it is on hold for the date).</summary>
+    ''' <summary>Whether the service has put the property on hold for the date (then it may not run its audit).</summary>
     Public Function IsPropertyOnHold(ByVal sSerialNum As String, ByVal dDate As Date) As Boolean
         Return XmlConvert.ToBoolean(Invoke("IsPropertyOnHold", "SerialNum", sSerialNum, "AuditDate", dDate).InnerText)
     End Function
