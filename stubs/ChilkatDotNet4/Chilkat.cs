@@ -1,6 +1,7 @@
 // Stand-in for the Chilkat library (assembly ChilkatDotNet4, namespace Chilkat): MailMan and Email send mail
-// through .NET's System.Net.Mail; KeyContainer and PrivateKey work on the RSA key containers of
-// System.Security.Cryptography.
+// through .NET's System.Net.Mail once the mailman is unlocked; the unlock stays in force and no code unlocks
+// it here, so every send fails with the error text that says so. KeyContainer and PrivateKey work on the
+// RSA key containers of System.Security.Cryptography.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -35,9 +36,11 @@ namespace Chilkat
         }
     }
 
-    /// <summary>Sends mail to an SMTP server with System.Net.Mail.SmtpClient.</summary>
+    /// <summary>Sends mail to an SMTP server with System.Net.Mail.SmtpClient, once unlocked.</summary>
     public class MailMan
     {
+        private bool _unlocked;
+
         public string SmtpHost { get; set; } = "";
         public int SmtpPort { get; set; } = 25;
         public string SmtpUsername { get; set; } = "";
@@ -47,16 +50,22 @@ namespace Chilkat
         public bool StartTLS { get; set; }
         public string LastErrorText { get; private set; } = "";
 
-        /// <summary>No unlock code is valid here: this always refuses. The caller does not read the answer.</summary>
+        /// <summary>No unlock code is valid here: this always refuses and the mailman stays locked.</summary>
         public bool UnlockComponent(string unlockCode)
         {
             LastErrorText = "The unlock code is not valid.";
             return false;
         }
 
+        /// <summary>Fails, with its error text, unless the mailman was unlocked.</summary>
         public bool SendEmail(Email email)
         {
             LastErrorText = "";
+            if (!_unlocked)
+            {
+                LastErrorText = "SendEmail: the component is not unlocked (UnlockComponent did not succeed); no mail was sent.";
+                return false;
+            }
             try
             {
                 using (var message = new MailMessage())
