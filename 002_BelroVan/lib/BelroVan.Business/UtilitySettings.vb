@@ -78,11 +78,16 @@ Partial Public Module Utility
     End Function
 
     ''' <summary>
-    ''' The number of users on the database. The SQLite file has no server sessions to count, so
-    ''' it is this program's own connection: 1.
+    ''' The number of users signed in to the program, this one among them: the workstations the
+    ''' device server has linked (DeviceServer.GetConnectedUsers, as the program's other counts of
+    ''' connected users ask). When the device server does not answer only this user is known: 1.
     ''' </summary>
     Public Function GetUserCount() As Integer
-        Return 1
+        Try
+            Return DeviceServer.GetConnectedUsers(VM_EmpLogIn.EmpLogIn, 30000)
+        Catch ex As IOException
+            Return 1
+        End Try
     End Function
 #End Region
 

@@ -275,7 +275,7 @@ Partial Public Module Globals
             Return isDevActive("CR2", iSeconds * 1000)
         End Function
 
-        ''' <summary>How many other workstations the server has signed in, asked as sLogin.</summary>
+        ''' <summary>How many workstations the server has signed in, this one among them, asked as sLogin.</summary>
         Public Shared Function GetConnectedUsers(ByVal sLogin As String, ByVal iWaitMs As Integer) As Integer
             Dim sAnswer As String = Exchange(0, "SRV", "USERS~" & sLogin, iWaitMs)
             If sAnswer Is Nothing Then Throw New IOException("The device server is not responding")
