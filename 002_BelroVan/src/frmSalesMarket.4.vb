@@ -48,14 +48,14 @@ Partial Public Class frmSalesMarket
 		' This restores the last Source screen. It applies when the last parent was Source and
 		' either the menu item's tag matches the saved option, or LastOption is -1 (set by
 		' pbClose_Click), which matches any tag.
-		Dim mMenuItem As ToolStripMenuItem = Nothing
+		Dim mMenuItem As ToolStripMenuItem = New ToolStripMenuItem() With {.Tag = CStr(miLastOption)}
 		If Not mMenuItem Is Nothing Then
 			If (LastParent = eMode.Source) And ((mMenuItem.Tag = CStr(LastOption)) Or (LastOption = -1)) Then
 				subClose.BringToFront()
                 ' DirectCast requires LastActiveMDI to be a frmSAMSource here. The minimum size is
                 ' set before maximizing so the window keeps at least 976x690 when it is restored.
-                DirectCast(Me.ActiveMdiChild, BelroVan.frmSAMSource).MinimumSize = New System.Drawing.Size(976, 690)
-                DirectCast(Me.ActiveMdiChild, BelroVan.frmSAMSource).WindowState = FormWindowState.Maximized
+                DirectCast(Me.LastActiveMDI, BelroVan.frmSAMSource).MinimumSize = New System.Drawing.Size(976, 690)
+                DirectCast(Me.LastActiveMDI, BelroVan.frmSAMSource).WindowState = FormWindowState.Maximized
             End If
 		End If
 
@@ -63,6 +63,13 @@ Partial Public Class frmSalesMarket
         Call Globals.DeviceServer.sbSend(enFNCodesToSRV.m_iTrackCustomerLogin, CStr(1).ToString & "~")
 
     End Sub
+
+    ''' <summary>The module's screen last made active: its active MDI child.</summary>
+    Private ReadOnly Property LastActiveMDI As Form
+        Get
+            Return Me.ActiveMdiChild
+        End Get
+    End Property
 
     ''' <summary>
     ''' This may be called from a non-UI thread. In that case it re-invokes itself on the label's UI
