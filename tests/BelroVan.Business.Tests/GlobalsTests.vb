@@ -3,14 +3,14 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Threading
 Imports System.Windows.Forms
-Imports Autofac
 Imports BelroVan.Business
 Imports BelroVan.Business.Globals
 Imports Xunit
 
 ''' <summary>
-''' The Globals that the start and the screens use (dates, sign-in, licence, language), run the
-''' way modMain.Main and AutoLogOff run them, each on a new database file.
+''' The Globals that the screens use (dates, language images, card number keys), each on a new
+''' database file. The start and the sign-in are run through the program's own modMain.Main and
+''' AutoLogOff in BelroVan.Tests (StartTests, MgmtScreensTests).
 ''' </summary>
 <Collection("Database")>
 Public Class GlobalsTests
@@ -37,40 +37,6 @@ Public Class GlobalsTests
         Directory.Delete(mFolder, True)
     End Sub
 
-    ''' <summary>modMain.Main up to the licence: settings read, dates set, no key, so every interface is off.</summary>
-    <Fact>
-    Public Sub StartReadsSettingsAndLeavesEveryLicensedInterfaceOff()
-        Dim gdatExpireDate As Date = VM_Date.ParseUS("8/11/2009")
-        VM_Date.VM_InitDates()
-        Dim tblMain As DataTable = SQLServer.ExecSQLReturnDT("SELECT [CurrencySymbol], [TimeFormat], [DateFormat], [HomeCurrencyID], [LangID], [ReportsCurrencySymbol], [PaperSizeID] FROM SystemParam", "NewTable")
-        VM_EmpLogIn.LangID = tblMain.Rows(0).Item("LangID")
-        Translate.LanguageID = tblMain.Rows(0).Item("LangID")
-        Culture.CurrencySymbol = tblMain.Rows(0).Item("CurrencySymbol")
-        Culture.ReportsCurrencySymbol = IIf(IsDBNull(tblMain.Rows(0).Item("ReportsCurrencySymbol")), "", tblMain.Rows(0).Item("ReportsCurrencySymbol").ToString())
-        ReportFactory.PaperSize = tblMain.Rows(0).Item("PaperSizeID")
-
-        ' A flag left on from before is cleared: only the settings decide.
-        LicenseKey.CRBestWestern2 = True
-        SQLServer.ExecSQL("UPDATE SystemParam SET SerialNum = '1001', ProductKey = NULL")
-        LicenseKey.sbParseLicKey()
-
-        ' SetUpDi registers this library's module with the others.
-        Dim builder As New Autofac.ContainerBuilder()
-        builder.RegisterModule(New BusinessModule())
-        Using container As Autofac.IContainer = builder.Build()
-            Assert.True(container.IsRegistered(Of TranslationModel)())
-        End Using
-
-        Assert.Equal(#8/11/2009#, gdatExpireDate)
-        Assert.Equal("$", VM_Format.CurrSymb(True))
-        Assert.Equal(1001, LicenseKey.SN)
-        Assert.False(LicenseKey.VM_Lite)
-        Assert.False(LicenseKey.CRBestWestern2)
-        Assert.False(LicenseKey.CRExpedia OrElse LicenseKey.CRSynXis OrElse LicenseKey.PBX OrElse LicenseKey.ElectricLocks OrElse LicenseKey.TokenizeOnly)
-        Assert.False(LicenseKey.IsAnyCRActive())
-        Assert.False(LicenseKey.IsPBXConfigured())
-    End Sub
-
     ''' <summary>The property set to day/month/year: the screens read, show and query dates that way.</summary>
     <Fact>
     Public Sub DatesFollowTheDateFormatOfTheSettings()
@@ -86,41 +52,6 @@ Public Class GlobalsTests
         Culture.Init(Translate.LanguageID)
         Assert.Equal(#3/4/2026#, CDate("04/03/2026"))
         Assert.Equal("€", Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencySymbol)
-    End Sub
-
-    ''' <summary>
-    ''' AutoLogOff's sign-in: an active employee with another preferred language switches the
-    ''' language, and the screens are translated from the Translation table; an inactive one is refused.
-    ''' </summary>
-    <Fact>
-    Public Sub SignInSwitchesToTheEmployeesLanguage()
-        Dim sPw As String = Crypto2011.EncryptPassword("pw")
-        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, Password, StatusActive, LanguagePrefID) VALUES (7, 'maria', '" & sPw & "', 1, 2), (8, 'old', '" & sPw & "', 0, 1)")
-        SQLServer.ExecSQL("INSERT INTO Translation (LanguageID, Phrase, TranslatedText) VALUES (2, 'Cancel', 'Cancelar'), (2, 'Password invalid, Please Re-Enter!', 'Contraseña inválida'), (2, 'sRep_MANAGEMENT', 'GERENCIA')")
-        Using frm As New SignInForm
-            Translate.TranslateForm(frm)
-            Assert.Equal("Cancel", frm.cmdCancel.Text)
-
-            Assert.False(CBool(Utility.GetEmpByLogin("old", "pw").Rows(0)("StatusActive")))
-            Dim dt As DataTable = Utility.GetEmpByLogin("maria", "pw")
-            Assert.True(CBool(dt.Rows(0)("StatusActive")))
-            VM_EmpLogIn.LangID = dt.Rows(0).Item("LanguagePrefID")
-            If VM_EmpLogIn.LangID <> Translate.LanguageID Then
-                Translate.LanguageID = VM_EmpLogIn.LangID
-                Culture.Init(Translate.LanguageID)
-                Translate.SetSystemLangCode(Translate.LanguageID)
-                TranslationModel.reset()
-                Translate.TranslateForm(frm)
-            End If
-
-            Assert.Equal(2, Translate.LanguageID)
-            Assert.Equal("Cancelar", frm.cmdCancel.Text)
-            Assert.Equal("Contraseña inválida", frm.m_sMsg_Invalid_Password)
-            Assert.Equal("User", frm.lblUser.Text)
-            Assert.Equal("GERENCIA", Translate.TranslatePhrase(Nothing, "sRep_MANAGEMENT"))
-            Assert.Equal("", Translate.TranslatePhrase(Nothing, "sRep_ACCOUNTING"))
-            Assert.Equal("Auto Log Off", Translate.Translate_sStr("Auto Log Off"))
-        End Using
     End Sub
 
     ''' <summary>Issue 10: the button images of language 1 and 2 come from the Lang1 library.</summary>
@@ -172,17 +103,4 @@ Public Class GlobalsTests
         End Try
     End Sub
 
-    ''' <summary>A form shaped like AutoLogOff: captions and a message field.</summary>
-    Private Class SignInForm
-        Inherits Form
-        Public m_sMsg_Invalid_Password As String = "Password invalid, Please Re-Enter!"
-        Public ReadOnly cmdCancel As New Button With {.Text = "Cancel"}
-        Public ReadOnly lblUser As New Label With {.Text = "User"}
-        Public Sub New()
-            Dim pnl As New Panel
-            pnl.Controls.Add(cmdCancel)
-            Controls.Add(pnl)
-            Controls.Add(lblUser)
-        End Sub
-    End Class
 End Class

@@ -694,6 +694,118 @@ Public Class BackOfficeTests
         Assert.Equal({"Old"}, NightAudit.GetDLNumToPurge().Rows.Cast(Of DataRow)().Select(Function(r) CStr(Value("SELECT LastName FROM GuestHistory WHERE GuestHistoryID = " & r("GuestHistoryID")))).ToArray())
     End Sub
 
+    ''' <summary>An employee added on the security screen with the night audit's right, signed in (employee 1 is ADMIN).</summary>
+    Private Sub SignInNightAuditor()
+        Dim mgmt As frmManagement = OpenHome(Of frmManagement)()
+        Dim eSecurity As Object = [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+Management"), "Security")
+        mgmt.GetType().GetMethod("ScreenSettings", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mgmt, {eSecurity})
+        Dim sec As frmAdmSec = Screen(Of frmAdmSec)(mgmt)
+        Dim dtEmployees As DataTable = CType(sec.GetType().GetField("m_dtEmployees", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(sec), DataTable)
+        Dim dr As DataRow = dtEmployees.NewRow()
+        dr("EmpLogIn") = "NIGHT" : dr("FirstName") = "Nina" : dr("LastName") = "Night"
+        dtEmployees.Rows.Add(dr)
+        sec.GetType().GetMethod("grdEmployee_AfterInsert", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sec, {sec, EventArgs.Empty})
+        Find(Of CheckBox)(sec, "cbAccounting").Checked = True
+        Find(Of CheckBox)(sec, "cbAcct_NA").Checked = True
+        ' Its rights are kept when the screen closes.
+        sec.Close()
+        mgmt.Dispose()
+        Using frm As New frmMain
+            GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {CInt(Value("SELECT EmployeeID FROM SecEmployee WHERE EmpLogIn = 'NIGHT'"))})
+        End Using
+    End Sub
+
+    ''' <summary>The one-button audit's checks (its button on the night audit screen): the messages they end in.</summary>
+    Private Function OneButtonChecks() As String
+        mMessages.Clear()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnNigAud_B_Click")
+        Click(Screen(Of frmAccNig_Home)(home), "btnOneBut_Click")
+        home.Dispose()
+        Return String.Join(vbLf, mMessages)
+    End Function
+
+    ''' <summary>
+    ''' With the corporate reporting stand-in running and its address set on the parameters screen,
+    ''' the one-button audit of an employee other than 1 is refused by the service's licence answer
+    ''' (the property is on hold); employee 1's audit does not ask the service.
+    ''' </summary>
+    <Fact>
+    Public Sub OneButtonAuditOfAnEmployeeOtherThanOneIsRefusedByTheCorporateLicenceCheck()
+        Dim sExe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/CorpReporting/bin/Debug/net48/CorpReporting.exe"))
+        Dim oStart As New System.Diagnostics.ProcessStartInfo("mono", """" & sExe & """ --port 47810 --data """ & Path.Combine(mFolder, "corp") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using corp As System.Diagnostics.Process = System.Diagnostics.Process.Start(oStart)
+            Try
+                ' It is listening once it says so.
+                corp.StandardOutput.ReadLine()
+                ' The property's serial number (no screen stores it without a verified key).
+                SQLServer.ExecSQL("UPDATE SystemParam SET SerialNum = 4711")
+                Dim mgmt As frmManagement = OpenHome(Of frmManagement)()
+                Dim eParameters As Object = [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+Management"), "PropertyParameters")
+                mgmt.GetType().GetMethod("ScreenSettings", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mgmt, {eParameters})
+                Dim par As frmSetProPar = Screen(Of frmSetProPar)(mgmt)
+                Dim txtURL As Control = Find(Of Control)(par, "txtCorpRepURL")
+                par.GetType().GetMethod("AddedKeyDownHandler", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(par, {txtURL, New KeyEventArgs(Keys.H)})
+                Find(Of CheckBox)(par, "chkCorpRepActive").Checked = True
+                txtURL.Text = "http://127.0.0.1:47810/wsCorpReporting.asmx"
+                par.Close()
+                mgmt.Dispose()
+                Assert.Equal("http://127.0.0.1:47810/wsCorpReporting.asmx", Value("SELECT wsURL FROM SystemParam"))
+
+                Dim sAdmin As String = OneButtonChecks()
+                SignInNightAuditor()
+                Dim sOther As String = OneButtonChecks()
+
+                Assert.DoesNotContain("Unable to Authenticate Software License", sAdmin)
+                Assert.Contains("Unable to Authenticate Software License. Please call Technical Support!", sOther)
+            Finally
+                corp.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' While the device server reports another workstation signed in to the program, the
+    ''' one-button audit is stopped: "There are still 1 other Users still logged on."
+    ''' </summary>
+    <Fact>
+    Public Sub OneButtonAuditStopsWhileAnotherUserIsSignedIn()
+        ' The device server of the settings (App.config): two workstations linked, this one and another.
+        Dim listener As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 47365)
+        listener.Start()
+        Dim server As New System.Threading.Thread(
+            Sub()
+                Try
+                    Using client As System.Net.Sockets.TcpClient = listener.AcceptTcpClient()
+                        Dim s As System.Net.Sockets.NetworkStream = client.GetStream()
+                        Dim ms As New MemoryStream
+                        Dim b As Integer = s.ReadByte()
+                        While b >= 0
+                            If b <> 1 Then
+                                ms.WriteByte(CByte(b))
+                            Else
+                                If System.Text.Encoding.UTF8.GetString(ms.ToArray()).StartsWith("0|SRV|USERS~") Then
+                                    Dim buf() As Byte = System.Text.Encoding.UTF8.GetBytes("0|SRV|2" & ChrW(1))
+                                    s.Write(buf, 0, buf.Length)
+                                End If
+                                ms.SetLength(0)
+                            End If
+                            b = s.ReadByte()
+                        End While
+                    End Using
+                Catch
+                End Try
+            End Sub) With {.IsBackground = True}
+        server.Start()
+        Try
+            SQLServer.ExecSQL("UPDATE DeviceSRV SET ServerIP = '127.0.0.1'")
+            Assert.Contains("There are still 1 other Users still logged on.", OneButtonChecks())
+        Finally
+            DeviceServer.StopSCK(True)
+            listener.Stop()
+        End Try
+    End Sub
+
 #End Region
 
 #Region "Housekeeping and maintenance"

@@ -686,9 +686,10 @@ Public Class MgmtScreensTests
 
 #Region "Management"
     ''' <summary>
-    ''' Security: a new employee is added, given the sales and marketing area and a password (the
-    ''' screen first refuses one without a digit), and signs in with it through the sign-in dialog,
-    ''' getting that area and not management.
+    ''' Security: a new employee is added, given the sales and marketing area, Spanish as his language
+    ''' and a password (the screen first refuses one without a digit), and signs in with it through
+    ''' the sign-in dialog, which switches to his language and translates itself from the Translation
+    ''' table; he gets that area and not management.
     ''' </summary>
     <Fact>
     Public Sub SecurityAddsAnEmployeeWithRightsAndAPasswordHeSignsInWith()
@@ -705,6 +706,9 @@ Public Class MgmtScreensTests
 
         Find(Of CheckBox)(frm, "cbSAM").Checked = True
         Find(Of CheckBox)(frm, "cbSAM_GP").Checked = True
+        Dim cboLanguage As ComboBox = Find(Of ComboBox)(frm, "cboLanguagePreference")
+        cboLanguage.SelectedValue = 2
+        Run(frm, "cboLanguagePreference_SelectionChangeCommitted", cboLanguage, EventArgs.Empty)
         ' The password: double-click on its column opens the password dialog.
         Dim sPasswords As New Queue(Of String)({"abcdefg", "abc1234"})
         grd.Col = 2
@@ -720,17 +724,65 @@ Public Class MgmtScreensTests
         frmModule.Dispose()
 
         Assert.Equal(Crypto2011.EncryptPassword("abc1234"), Scalar("SELECT Password FROM SecEmployee WHERE EmpLogIn = 'JDOE'"))
-        Using frmLogIn As New AutoLogOff
-            frmLogIn.Show()
-            Find(Of TextBox)(frmLogIn, "txtUserName").Text = "JDOE"
-            Find(Of TextBox)(frmLogIn, "txtPassword").Text = "abc1234"
-            Run(frmLogIn, "cmdOK_Click", Nothing, EventArgs.Empty)
-            Assert.Equal(iEmployeeID, frmLogIn.EmpID)
-        End Using
+        ' The translations are the product's own rows (no screen writes them).
+        SQLServer.ExecSQL("INSERT INTO Translation (LanguageID, Phrase, TranslatedText) VALUES (2, 'USER NAME', 'USUARIO'), (2, 'Password invalid, Please Re-Enter!', 'Contraseña inválida')")
+        Dim oCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Using frmLogIn As New AutoLogOff
+                frmLogIn.Show()
+                Dim lblUserName As Label = Find(Of Label)(frmLogIn, "LblUserName")
+                Assert.Equal("USER NAME", lblUserName.Text)
+                Find(Of TextBox)(frmLogIn, "txtUserName").Text = "JDOE"
+                Find(Of TextBox)(frmLogIn, "txtPassword").Text = "abc1234"
+                Run(frmLogIn, "cmdOK_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(iEmployeeID, frmLogIn.EmpID)
+                Assert.Equal(2, Translate.LanguageID)
+                Assert.Equal("USUARIO", lblUserName.Text)
+                Assert.Equal("Contraseña inválida", frmLogIn.m_sMsg_Invalid_Password)
+            End Using
+        Finally
+            ' The process's other tests run in language 1, as the program started.
+            Culture.Init(1)
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+            Translate.LanguageID = 1
+            Translate.SetSystemLangCode(0)
+            VM_EmpLogIn.LangID = 1
+            TranslationModel.reset()
+        End Try
         SignIn(iEmployeeID)
         Assert.True(VM_EmpLogIn.AccessSAM)
         Assert.True(VM_EmpLogIn.AccessSAM_GUESTPROFILER)
         Assert.False(VM_EmpLogIn.AccessMGT)
+    End Sub
+
+    ''' <summary>
+    ''' The e-mail set-up's test mail: the mail component stays locked (no unlock code is valid),
+    ''' so its send fails before the SMTP server named is reached, the screen says the test
+    ''' failed and the server is not kept.
+    ''' </summary>
+    <Fact>
+    Public Sub EmailSetupsTestMailFailsWhileTheMailComponentIsLocked()
+        ' An SMTP server on this machine, which counts who reaches it.
+        Dim listener As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim iPort As Integer = CType(listener.LocalEndpoint, System.Net.IPEndPoint).Port
+        Dim iReached As Integer = 0
+        listener.BeginAcceptTcpClient(Sub(ar) Threading.Interlocked.Increment(iReached), Nothing)
+        Try
+            Dim frm As frmSetProEma = OpenScreen(Of frmSetProEma)(OpenModule(Of frmManagement)(), "Management.PropertyEmail")
+            Dim seen As List(Of String) = Answering(Sub() Run(frm, "cmdEmailSetup_Click", frm, EventArgs.Empty),
+                                                   Sub(f)
+                                                       Find(Of TextBox)(f, "txtSMTPServer").Text = "127.0.0.1"
+                                                       Find(Of TextBox)(f, "txtSMTPPort").Text = CStr(iPort)
+                                                       Run(f, "pbSave_G_Click", f, EventArgs.Empty)
+                                                       Run(f, "pbCancel_G_Click", f, EventArgs.Empty)
+                                                   End Sub)
+            Assert.Equal({"frmSetProEma_SMTPEmailSetUp", "Email test failed. Please verify your settings."}, seen)
+            Assert.Equal(0, iReached)
+            Assert.Equal("", Scalar("SELECT ISNULL(SMTP_Server, '') FROM SystemParam"))
+        Finally
+            listener.Stop()
+        End Try
     End Sub
 
     ''' <summary>
