@@ -373,8 +373,8 @@ Public Class frmAccCLAcc_AgiRep
     Private Function GetReportTable() As DataTable
         Dim strFilterExpr As String = ""
         Dim dt As New DataTable("CLAgiRep")
-        ' Copy then Clear keeps the schema of mdtAgiRep with no rows. Only the eight columns
-        ' assigned below are filled; any others stay null.
+        ' Copy then Clear keeps the schema of mdtAgiRep with no rows; the columns assigned below
+        ' are filled, the account's ID (CLID) among them.
         dt = mdtAgiRep.Copy()
 
         dt.Clear()
@@ -405,6 +405,7 @@ Public Class frmAccCLAcc_AgiRep
             dr("60 DAYS") = drv("60 DAYS")
             dr("90+ DAYS") = drv("90+ DAYS")
             dr("BALANCE") = drv("BALANCE")
+            dr("CLID") = drv("CLID")
             dt.Rows.Add(dr)
         Next
         ' AcceptChanges marks the added rows as Unchanged.

@@ -164,7 +164,7 @@ Public Class BackOfficeTests
 #Region "City ledger"
 
     ''' <summary>Adds a city ledger account on the account screen, filling what it requires.</summary>
-    Private Sub AddAccount(ByVal home As Form, ByVal sAcct As String, ByVal sCompany As String, ByVal sAddress As String)
+    Private Sub AddAccount(ByVal home As Form, ByVal sAcct As String, ByVal sCompany As String, ByVal sAddress As String, ByVal ParamArray aBookers() As String)
         Dim frm As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
         Click(frm, "btnAddNew_Click")
         Type(frm, "txtAccNum", sAcct)
@@ -181,18 +181,34 @@ Public Class BackOfficeTests
         Pick(frm, "cboAcc_RatOve", "No")
         Pick(frm, "cboAcc_RatPri", "No")
         Pick(frm, "cboAcc_Status", "Active")
+        For i As Integer = 0 To aBookers.Length - 1
+            Type(frm, {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}(i), aBookers(i))
+        Next
         Click(frm, "btnSave_Click")
     End Sub
 
+    ''' <summary>
+    ''' Two accounts are added with two authorised bookers each, which the accounts show again
+    ''' when reopened; a third with a number already used is refused.
+    ''' </summary>
     <Fact>
     Public Sub CityLedgerAccountsAreAddedOnTheAccountScreenAndADuplicateNumberIsRefused()
         Dim home As frmAccounting = OpenHome(Of frmAccounting)()
 
-        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
-        AddAccount(home, "BETA", "Beta LLC", "2 Oak St")
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St", "Ann Lee", "Bob Ray")
+        AddAccount(home, "BETA", "Beta LLC", "2 Oak St", "Cy Fox", "Di Ng")
         AddAccount(home, "ACME", "Another Acme", "3 Elm St")
+        ' Each account reopened shows its authorised bookers as typed.
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Dim bookers As New List(Of String)
+        For Each sAcct As String In {"ACME", "BETA"}
+            Pick(acct, "cboAccNum", sAcct)
+            acct.GetType().GetMethod("cboAccNum_SelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(acct, New Object() {acct, EventArgs.Empty})
+            bookers.Add(sAcct & ": " & String.Join(", ", {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}.Select(Function(n) Find(Of Control)(acct, n).Text)))
+        Next
 
         Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
+        Assert.Equal({"ACME: Ann Lee, Bob Ray, ", "BETA: Cy Fox, Di Ng, "}, bookers)
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT CLAcct, Company, Addr1, TermTypeID, CreditLimit, StatusActive FROM CityLedger ORDER BY CLAcct", "CityLedger")
         Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|2 Oak St|2|500|True"},
                      dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o))))).ToArray())
@@ -454,8 +470,8 @@ Public Class BackOfficeTests
 
     ''' <summary>
     ''' The aging report opens with no account (totals 0); with the two accounts it ages each
-    ''' balance (ACME 385, BETA's payment -100, 285 in all), and the over credit list holds the
-    ''' account above its limit only.
+    ''' balance (ACME 385, BETA's payment -100, 285 in all), its printed rows carry each account's
+    ''' ID (CLID), and the over credit list holds the account above its limit only.
     ''' </summary>
     <Fact>
     Public Sub AgingAndOverCreditReportsShowEachAccountsBalance()
@@ -472,6 +488,12 @@ Public Class BackOfficeTests
         Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(aging, "grdAcc_AgiRep")
         Assert.Equal({"ACME|385|385", "BETA|-100|-100"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 0) & "|" & CDec(grd(r, 3)).ToString("0") & "|" & CDec(grd(r, 7)).ToString("0")).ToArray())
         Assert.Equal(Format(285D, "C"), CStr(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(aging, "grdTotals")(1, 5)))
+        Click(aging, "bntPrint_Click")
+        Dim aPrinted() As String = File.ReadAllLines(Directory.GetFiles(Path.Combine(Path.GetTempPath(), "printer"), "*-CLRepAging.txt", SearchOption.AllDirectories).OrderBy(Function(f) File.GetLastWriteTime(f)).Last())
+        Dim aHeads() As String = aPrinted.SkipWhile(Function(l) Not l.StartsWith("Data ")).ElementAt(1).TrimStart(" "c).Split(vbTab(0))
+        Dim sRows() As String = aPrinted.SkipWhile(Function(l) Not l.StartsWith("Data ")).Skip(2).Select(Function(l) l.TrimStart(" "c).Split(vbTab(0))).
+            Select(Function(c) c(Array.IndexOf(aHeads, "CLID")) & "|" & c(Array.IndexOf(aHeads, "CLAcct")) & "|" & c(Array.IndexOf(aHeads, "Company")) & "|" & CDec(c(Array.IndexOf(aHeads, "BALANCE"))).ToString("0")).ToArray()
+        Assert.Equal({"1|ACME|Acme Corp|385", "2|BETA|Beta LLC|-100"}, sRows)
         Click(home, "mnuSubAcc_OveCre_Click")
         grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_OveCre)(home), "grdAcc_OveCre")
         Assert.Equal({"ACME|200|385"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 0) & "|" & CDec(grd(r, 5)).ToString("0") & "|" & CDec(grd(r, 6)).ToString("0")).ToArray())
