@@ -3277,7 +3277,6 @@ CREATE TABLE CashTransLogDtl (
 );
 CREATE TABLE PostFlags (
     PostFlagsID INTEGER PRIMARY KEY,
-    RoomAcctCodeID int NULL,
     TaxExemptDays int NULL,
     RevTaxInclusive bit NOT NULL DEFAULT 0,
     SalesTaxInclusive bit NOT NULL DEFAULT 0,
@@ -3285,12 +3284,14 @@ CREATE TABLE PostFlags (
     IncentiveRoomAcctCodeID int NULL,
     IncentiveResAcctCodeID int NULL
 );
-CREATE TABLE RevTax (
-    RevTaxID INTEGER PRIMARY KEY,
-    RevAcctCodeID int NULL,
-    AcctCodeID int NOT NULL,
-    TaxPercent decimal(19,4) NOT NULL DEFAULT 0
-);
+-- The taxes of a revenue code (RevAcctCodeID) as the accounting code and tax screens set them: a code taxable as
+-- REVENUE bears every revenue tax (AcctRevTypeID 1, the tax screen's revenue grid, with its TaxPercent), one taxable as
+-- SALES its sales tax (SalesTaxID).
+CREATE VIEW RevTax AS
+SELECT C.AcctCodeID AS RevAcctCodeID, T.AcctCodeID, ISNULL(T.TaxPercent, 0) AS TaxPercent
+FROM AccountingCode C JOIN AccountingCode T ON T.AcctRevTypeID = 1 AND T.Active = 1 WHERE C.TaxableTypeID = 1
+UNION ALL
+SELECT C.AcctCodeID, S.AcctCodeID, ISNULL(S.TaxPercent, 0) FROM AccountingCode C JOIN AccountingCode S ON S.AcctCodeID = C.SalesTaxID WHERE C.TaxableTypeID = 2;
 CREATE TABLE YieldSeasonalDiscount (
     YieldSeasonalDiscountID INTEGER PRIMARY KEY,
     DiscountCodeID int NOT NULL,
@@ -3673,6 +3674,10 @@ CREATE TABLE Department (
     DeptCode nvarchar(5) NULL,
     Description nvarchar(50) NOT NULL DEFAULT ''
 );
+-- The departments the program reads by code (a guest request's and the supervisor's requests: FO, RS, SP, MG, HK, EN)
+-- and by id (1 a request's default, 5 the maintenance staff a work order is assigned to).
+INSERT INTO Department (DeptID, DeptCode, Description) VALUES (1, 'FO', 'Front Office'), (2, 'RS', 'Reservations'), (3, 'SP', 'Spa'),
+    (4, 'MG', 'Management'), (5, 'EN', 'Engineering'), (6, 'HK', 'Housekeeping');
 CREATE TABLE SupervisorInternalMail (
     SupervisorInternalMailID INTEGER PRIMARY KEY,
     DateSent datetime NOT NULL,
@@ -4354,8 +4359,10 @@ CREATE VIEW vw_VM_CLPaymentMethods AS
 SELECT AcctCodeID, AcctCode, Description, AcctPostingTypeID, PaymentMethodID FROM AccountingCode WHERE AcctTypeID = 2 AND Active = 1;
 CREATE VIEW vw_VM_genExtras AS
 SELECT AcctCodeID, AcctCode, Description, ExtraQty FROM AccountingCode WHERE Active = 1 AND ExtraQty > 0;
+-- The room type screen's codes: a room revenue code (posting sub-category 1, Room) ends in "(*)".
 CREATE VIEW vw_VM_GetAcctCode AS
-SELECT AcctCodeID, AcctCode, AcctCode + ' - ' + ISNULL(Description, '') AS AcctCodeDesc FROM AccountingCode WHERE AcctTypeID = 1 AND Active = 1;
+SELECT AcctCodeID, AcctCode, AcctCode + ' - ' + ISNULL(Description, '') + CASE WHEN AcctPostingTypeID = 1 THEN ' (*)' ELSE '' END AS AcctCodeDesc
+FROM AccountingCode WHERE AcctTypeID = 1 AND Active = 1;
 CREATE VIEW vw_VM_SetPostingCategories AS
 SELECT AcctPostingTypeID, Description, AcctTypeID FROM AcctPostingType;
 CREATE VIEW vw_VM_SetAccAccDisplay AS
