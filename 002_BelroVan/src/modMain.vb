@@ -39,6 +39,12 @@ Module modMain
 #Region "Forms Pic Viewing"
 
     ''' <summary>
+    ''' The start's first step, before its first window (the forms below, which the module makes
+    ''' when it initialises, before Main's first line): Xlib is made safe for threads.
+    ''' </summary>
+    Private ReadOnly mbXlibThreads As Boolean = InitXlibThreads()
+
+    ''' <summary>
     ''' These forms are created when the module initialises, which happens before Main runs. Their
     ''' constructors therefore run before the TLS setting, the DI container and the database exist.
     ''' </summary>
@@ -78,6 +84,18 @@ Module modMain
 #Region "filter key"
     Public oWinMsgFilter As New clsWinMsgFilter
 #End Region
+
+    Private Declare Function XInitThreads Lib "libX11.so.6" () As Integer
+
+    ''' <summary>
+    ''' Makes Xlib safe for threads where the windows are X11's (Mono on Unix): Mono's X11 driver
+    ''' leaves a Graphics of its hidden window to the finalizer thread for each new form, and that
+    ''' thread's Xlib calls then run beside the program's own; without XInitThreads the program dies
+    ''' some seconds after a dialog closes. True when Xlib is safe for threads.
+    ''' </summary>
+    Friend Function InitXlibThreads() As Boolean
+        Return Environment.OSVersion.Platform <> PlatformID.Unix OrElse XInitThreads() <> 0
+    End Function
 
     <STAThread>
     Sub Main()
