@@ -598,6 +598,7 @@ Partial Public Class frmManagement
                 pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
                 pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
                 pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+                pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
                 fraSetupProperty.Visible = True
                 SubBlank.BringToFront()
 
@@ -657,6 +658,7 @@ Partial Public Class frmManagement
                 pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
                 pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
                 pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+                pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
                 fraSetupProperty.Visible = True
 
                 ' Restores the utility buttons if the utilities panel was left open.
@@ -776,6 +778,7 @@ Partial Public Class frmManagement
                 pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_B")
                 pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_B")
                 pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_B")
+                pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
                 fraSetupRate.Visible = True
 
                 If pbSubClose.Visible = True Then

@@ -222,7 +222,7 @@ Partial Public Class frmManagement
             ScreenSettings(Management.PropertyGeneral)
             If m_bSeasonErrorExists = True Then Exit Sub
 
-            ' Each property handler sets all seven property buttons, with _G for the chosen one
+            ' Each property handler sets all eight property buttons, with _G for the chosen one
             ' and _B for the rest. A new property button has to be added to every one of these
             ' handlers.
             pbPropGeneral.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropGeneral_G")
@@ -232,6 +232,7 @@ Partial Public Class frmManagement
             pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
             pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
             pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+            pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
 
         Catch ex As Exception
             ' The message is shown only while frmNewMDI exists, and that form is brought forward
@@ -259,6 +260,7 @@ Partial Public Class frmManagement
             pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
             pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
             pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+            pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
 
         Catch ex As Exception
             If frmNewMDI Is Nothing = False Then
@@ -304,6 +306,7 @@ Partial Public Class frmManagement
             pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
             pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
             pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+            pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
 
         Catch ex As Exception
             If frmNewMDI Is Nothing = False Then
@@ -329,6 +332,7 @@ Partial Public Class frmManagement
             pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
             pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
             pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+            pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
 
         Catch ex As Exception
             If frmNewMDI Is Nothing = False Then
@@ -353,6 +357,7 @@ Partial Public Class frmManagement
             pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_G")
             pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
             pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+            pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
 
         Catch ex As Exception
             If frmNewMDI Is Nothing = False Then
@@ -377,6 +382,32 @@ Partial Public Class frmManagement
             pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
             pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_G")
             pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+            pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
+
+        Catch ex As Exception
+            If frmNewMDI Is Nothing = False Then
+                frmNewMDI.BringToFront()
+                frmNewMDI.Show()
+                MsgBox(ex.Message)
+                Exit Sub
+            End If
+        End Try
+    End Sub
+
+    Private Sub pbPropCurrency_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbPropCurrency.Click
+
+        Try
+            ScreenSettings(Management.PropertyCurrency)
+            If m_bSeasonErrorExists = True Then Exit Sub
+
+            pbPropGeneral.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropGeneral_B")
+            pbPropFixedFees.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropFixedFees_B")
+            pbPropLetters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropLetters_B")
+            pbPropForms.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropForms_B")
+            pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
+            pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
+            pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_B")
+            pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_G")
 
         Catch ex As Exception
             If frmNewMDI Is Nothing = False Then

@@ -37,6 +37,7 @@ Partial Public Class frmManagement
         pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_B")
         pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_B")
         pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_B")
+        pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
     End Sub
     Private Sub pbRateRoom_Click(sender As System.Object, e As System.EventArgs) Handles pbRateRoom.Click
         ScreenSettings(Management.RateRoomRates) : If m_bSeasonErrorExists Then Exit Sub
@@ -47,6 +48,7 @@ Partial Public Class frmManagement
         pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_B")
         pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_B")
         pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_B")
+        pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
     End Sub
     Private Sub pbRatePackage_Click(sender As System.Object, e As System.EventArgs) Handles pbRatePackage.Click
         ScreenSettings(Management.RatePackage) : If m_bSeasonErrorExists Then Exit Sub
@@ -57,6 +59,7 @@ Partial Public Class frmManagement
         pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_B")
         pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_B")
         pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_B")
+        pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
     End Sub
     Private Sub pbRateRev_Click(sender As System.Object, e As System.EventArgs) Handles pbRateRev.Click
         ScreenSettings(Management.RateRevDistribution)
@@ -67,6 +70,7 @@ Partial Public Class frmManagement
         pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_B")
         pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_B")
         pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_B")
+        pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
     End Sub
     Private Sub pbRateDiscount_Click(sender As System.Object, e As System.EventArgs) Handles pbRateDiscount.Click
         ScreenSettings(Management.RateDiscounts) : If m_bSeasonErrorExists Then Exit Sub
@@ -77,6 +81,7 @@ Partial Public Class frmManagement
         pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_G")
         pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_B")
         pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_B")
+        pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
     End Sub
     Private Sub pbPeakDates_Click(sender As System.Object, e As System.EventArgs) Handles pbPeakDates.Click
         ScreenSettings(Management.TWOverrideRates) : If m_bSeasonErrorExists Then Exit Sub
@@ -87,6 +92,7 @@ Partial Public Class frmManagement
         pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_B")
         pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_G")
         pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_B")
+        pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
     End Sub
     Private Sub pbRateMin_Click(sender As System.Object, e As System.EventArgs) Handles pbRateMin.Click
         ScreenSettings(Management.RateMinNightStay) : If m_bSeasonErrorExists Then Exit Sub
@@ -97,6 +103,18 @@ Partial Public Class frmManagement
         pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_B")
         pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_B")
         pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_G")
+        pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
+    End Sub
+    Private Sub pbRateYield_Click(sender As System.Object, e As System.EventArgs) Handles pbRateYield.Click
+        ScreenSettings(Management.RateYieldMgmt) : If m_bSeasonErrorExists Then Exit Sub
+        pbRateSeasons.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateSeasons_B")
+        pbRateRoom.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateRoom_B")
+        pbRatePackage.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRatePackage_B")
+        pbRateRev.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateRev_B")
+        pbRateDiscount.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateDiscount_B")
+        pbPeakDates.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPeakDates_B")
+        pbRateMin.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateMin_B")
+        pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_G")
     End Sub
 #End Region
 
@@ -351,6 +369,7 @@ Partial Public Class frmManagement
             pbPropParameters.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropParameters_B")
             pbPropTaxes.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropTaxes_B")
             pbActivities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbActivities_G")
+            pbPropCurrency.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropCurrency_B")
         Catch ex As Exception
             ' The error message is shown only when frmNewMDI is set, and that window is brought
             ' forward first. When frmNewMDI is Nothing, the exception is dropped without any

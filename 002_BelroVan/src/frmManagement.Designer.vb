@@ -9,6 +9,7 @@ Partial Class frmManagement
     Friend WithEvents pbPropLetters As System.Windows.Forms.PictureBox
     Friend WithEvents pbPropForms As System.Windows.Forms.PictureBox
     Friend WithEvents pbPropParameters As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPropCurrency As System.Windows.Forms.PictureBox
     Friend WithEvents pbRateSeasons As System.Windows.Forms.PictureBox
     Friend WithEvents pbRateRoom As System.Windows.Forms.PictureBox
     Friend WithEvents pbRatePackage As System.Windows.Forms.PictureBox
@@ -16,6 +17,7 @@ Partial Class frmManagement
     Friend WithEvents pbRateDiscount As System.Windows.Forms.PictureBox
     Friend WithEvents pbPeakDates As System.Windows.Forms.PictureBox
     Friend WithEvents pbRateMin As System.Windows.Forms.PictureBox
+    Friend WithEvents pbRateYield As System.Windows.Forms.PictureBox
     Friend WithEvents pbAccReport As System.Windows.Forms.PictureBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents pAdmin_tabs As System.Windows.Forms.Panel

@@ -44,6 +44,7 @@ Partial Class frmManagement
         Me.pbPropParameters = New System.Windows.Forms.PictureBox()
         Me.pbPropTaxes = New System.Windows.Forms.PictureBox()
         Me.pbActivities = New System.Windows.Forms.PictureBox()
+        Me.pbPropCurrency = New System.Windows.Forms.PictureBox()
         Me.pbAccCodes = New System.Windows.Forms.PictureBox()
         Me.pbAccSetup = New System.Windows.Forms.PictureBox()
         Me.pbAccGL = New System.Windows.Forms.PictureBox()
@@ -60,6 +61,7 @@ Partial Class frmManagement
         Me.pbRateDiscount = New System.Windows.Forms.PictureBox()
         Me.pbPeakDates = New System.Windows.Forms.PictureBox()
         Me.pbRateMin = New System.Windows.Forms.PictureBox()
+        Me.pbRateYield = New System.Windows.Forms.PictureBox()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.lblCS = New System.Windows.Forms.Label()
         Me.lblUser = New System.Windows.Forms.Label()
@@ -127,6 +129,7 @@ Partial Class frmManagement
         CType(Me.pbPropParameters, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pbPropTaxes, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pbActivities, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbPropCurrency, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pbAccCodes, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pbAccSetup, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pbAccGL, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -143,6 +146,7 @@ Partial Class frmManagement
         CType(Me.pbRateDiscount, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pbPeakDates, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pbRateMin, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbRateYield, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel1.SuspendLayout()
         CType(Me.PbVMOnline, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pbOnCall, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -210,6 +214,7 @@ Partial Class frmManagement
         Me.fraSetupProperty.Controls.Add(Me.pbPropParameters)
         Me.fraSetupProperty.Controls.Add(Me.pbPropTaxes)
         Me.fraSetupProperty.Controls.Add(Me.pbActivities)
+        Me.fraSetupProperty.Controls.Add(Me.pbPropCurrency)
         Me.fraSetupProperty.Dock = System.Windows.Forms.DockStyle.Fill
         Me.fraSetupProperty.Location = New System.Drawing.Point(0, 0)
         Me.fraSetupProperty.Name = "fraSetupProperty"
@@ -253,6 +258,7 @@ Partial Class frmManagement
         Me.fraSetupRate.Controls.Add(Me.pbRateDiscount)
         Me.fraSetupRate.Controls.Add(Me.pbPeakDates)
         Me.fraSetupRate.Controls.Add(Me.pbRateMin)
+        Me.fraSetupRate.Controls.Add(Me.pbRateYield)
         Me.fraSetupRate.Dock = System.Windows.Forms.DockStyle.Fill
         Me.fraSetupRate.Location = New System.Drawing.Point(0, 0)
         Me.fraSetupRate.Name = "fraSetupRate"
@@ -575,6 +581,16 @@ Partial Class frmManagement
         Me.pbActivities.TabIndex = 6
         Me.pbActivities.TabStop = False
         '
+        'pbPropCurrency
+        '
+        Me.pbPropCurrency.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbPropCurrency.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbPropCurrency.Location = New System.Drawing.Point(4, 256)
+        Me.pbPropCurrency.Name = "pbPropCurrency"
+        Me.pbPropCurrency.Size = New System.Drawing.Size(140, 32)
+        Me.pbPropCurrency.TabIndex = 7
+        Me.pbPropCurrency.TabStop = False
+        '
         'pbAccCodes
         '
         Me.pbAccCodes.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
@@ -734,6 +750,16 @@ Partial Class frmManagement
         Me.pbRateMin.Size = New System.Drawing.Size(140, 32)
         Me.pbRateMin.TabIndex = 6
         Me.pbRateMin.TabStop = False
+        '
+        'pbRateYield
+        '
+        Me.pbRateYield.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbRateYield.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbRateYield.Location = New System.Drawing.Point(4, 256)
+        Me.pbRateYield.Name = "pbRateYield"
+        Me.pbRateYield.Size = New System.Drawing.Size(140, 32)
+        Me.pbRateYield.TabIndex = 7
+        Me.pbRateYield.TabStop = False
         '
         'Panel1
         '
@@ -1093,6 +1119,7 @@ Partial Class frmManagement
         CType(Me.pbLogo, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbOnCall, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PbVMOnline, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbRateYield, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbRateMin, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbPeakDates, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbRateDiscount, System.ComponentModel.ISupportInitialize).EndInit()
@@ -1109,6 +1136,7 @@ Partial Class frmManagement
         CType(Me.pbAccGL, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbAccSetup, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbAccCodes, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbPropCurrency, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbActivities, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbPropTaxes, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pbPropParameters, System.ComponentModel.ISupportInitialize).EndInit()
