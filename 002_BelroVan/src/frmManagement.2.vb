@@ -366,6 +366,8 @@ Partial Public Class frmManagement
                 .StartPosition = FormStartPosition.Manual
                 .Left = 1000
                 .Top = 1000
+                ' Drawn at its designed size: Mono's wider font would scale a screen past the window.
+                .AutoScaleMode = AutoScaleMode.None
                 .Visible = True
                 .Dock = DockStyle.Fill
                 .BringToFront()

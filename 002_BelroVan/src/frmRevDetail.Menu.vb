@@ -83,6 +83,8 @@ Partial Public Class frmRevDetail
         frm.TopLevel = False
         frm.FormBorderStyle = FormBorderStyle.None
         frm.Dock = DockStyle.Fill
+        ' Drawn at its designed size: Mono's wider font would scale a screen past the window.
+        frm.AutoScaleMode = AutoScaleMode.None
         pnlScreen.Controls.Add(frm)
         pnlScreen.Visible = True
         pnlScreen.BringToFront()
