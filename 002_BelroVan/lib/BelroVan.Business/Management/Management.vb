@@ -170,9 +170,9 @@ Public NotInheritable Class Management
         Return ReadDS("SELECT * FROM [AccountingCode] ORDER BY AcctCode", "AccountingCode")
     End Function
 
-    ''' <summary>The accounts receivable posting codes (guest ledger codes of account type 1).</summary>
+    ''' <summary>The accounts receivable posting codes (guest ledger codes of account type 1); ComboDesc is "code - description".</summary>
     Public Shared Function GetAcctPostCodes() As DataTable
-        Return ReadDT("SELECT * FROM [AccountingCode] WHERE GuestLedger = 1 AND AcctTypeID = 1 ORDER BY AcctCode", "AccountingCode")
+        Return ReadDT("SELECT *, AcctCode + ' - ' + ISNULL(Description, '') AS ComboDesc FROM [AccountingCode] WHERE GuestLedger = 1 AND AcctTypeID = 1 ORDER BY AcctCode", "AccountingCode")
     End Function
 
     Public Shared Function GetAccountingPeriod() As DataSet
