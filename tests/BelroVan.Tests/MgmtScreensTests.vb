@@ -169,6 +169,39 @@ Public Class MgmtScreensTests
     Private Shared Function Scalar(ByVal sSQL As String) As Object
         Return SQLServer.ExecSQLReturnDT(sSQL).Rows(0)(0)
     End Function
+
+    Private Shared ReadOnly WndProc As MethodInfo = GetType(Control).GetMethod("WndProc", Flags)
+
+    Private Shared ReadOnly OnClick As MethodInfo = GetType(Control).GetMethod("OnClick", Flags)
+
+    ''' <summary>A click of the mouse in the middle of a window's control: the control on top at that point gets it.</summary>
+    Private Shared Sub ClickAsUser(ByVal frm As Form, ByVal sName As String)
+        Dim c As Control = Find(Of Control)(frm, sName)
+        Dim pt As Drawing.Point = frm.PointToClient(c.PointToScreen(New Drawing.Point(c.Width \ 2, c.Height \ 2)))
+        Dim hit As Control = frm
+        Dim child As Control = hit.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        While child IsNot Nothing
+            hit = child
+            pt.Offset(-child.Left, -child.Top)
+            child = hit.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        End While
+        OnClick.Invoke(hit, New Object() {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Keys typed into a True DBGrid's current cell as the message loop hands them to it, then the key that ends it.</summary>
+    Private Shared Sub TypeInto(ByVal dgv As DataGridView, ByVal sText As String, ByVal kEnd As Keys)
+        For Each ch As Char In sText & ChrW(0)
+            Dim k As Keys = If(ch = ChrW(0), kEnd, CType(AscW(Char.ToUpperInvariant(ch)), Keys))
+            Dim m As Message = Message.Create(dgv.Handle, &H100, New IntPtr(k), IntPtr.Zero)
+            If Not dgv.PreProcessMessage(m) Then
+                WndProc.Invoke(dgv, New Object() {m})
+                m = Message.Create(dgv.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)
+                If ch <> ChrW(0) AndAlso Not dgv.PreProcessMessage(m) Then WndProc.Invoke(dgv, New Object() {m})
+            End If
+            Application.DoEvents()
+        Next
+    End Sub
 #End Region
 
 #Region "Sales and marketing"
@@ -759,6 +792,59 @@ Public Class MgmtScreensTests
         Dim sClosed As List(Of String) = Answering(Sub() frmPar.Close())
         Assert.True(sClosed.Count = 0, String.Join(vbLf, sClosed))
         Assert.Equal(45, CInt(Scalar("SELECT DaysToPurgeDL FROM SystemParam")))
+    End Sub
+
+    ''' <summary>The Property menu's currency button opens the currency screen.</summary>
+    <Fact>
+    Public Sub PropertyMenusCurrencyButtonOpensItsScreen()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        ClickAsUser(frmModule, "pbSetup")
+        ClickAsUser(frmModule, "pbPropCurrency")
+        Assert.True(frmModule.MdiChildren.OfType(Of frmSetProCur)().Single().Visible)
+    End Sub
+
+    ''' <summary>The rates menu's yield management button opens the yield management screen.</summary>
+    <Fact>
+    Public Sub RatesMenusYieldButtonOpensYieldManagement()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        ClickAsUser(frmModule, "pbSetup")
+        ClickAsUser(frmModule, "pbRates")
+        ClickAsUser(frmModule, "pbRateYield")
+        Assert.True(frmModule.MdiChildren.OfType(Of frmSetRatYie)().Single().Visible)
+    End Sub
+
+    ''' <summary>
+    ''' Fixed fees: a guest ledger posting code made in the accounting set-up (its daily detail
+    ''' heading typed first) shows in the fixed fee list as its code and description.
+    ''' </summary>
+    <Fact>
+    Public Sub FixedFeeListShowsThePostingCodesCodeAndDescription()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frmRep As frmSetAccRep = OpenScreen(Of frmSetAccRep)(frmModule, "Management.AccountingReportHeadings")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmRep, "grdDailyDetail")
+        Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells(grd.Columns(1).DataField)
+        TypeInto(dgv, "F", Keys.Tab)
+        TypeInto(dgv, "Food", Keys.Enter)
+        Dim frm As frmSetAccSet = OpenScreen(Of frmSetAccSet)(frmModule, "Management.AccountingCodeSetup")
+        Run(frm, "btnAddNew_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtAccountingCode").Text = "FB"
+        Find(Of TextBox)(frm, "txtDescription").Text = "Food"
+        For Each t In {Tuple.Create("cboLedgerType", 1), Tuple.Create("cboDebit", 1), Tuple.Create("cboOverrideDesc", 0), Tuple.Create("cboAllowVoid", 1),
+                       Tuple.Create("cboAllowVoidSup", 1), Tuple.Create("cboSupervisorCodeOnly", 0), Tuple.Create("cbocodeActive", 1)}
+            Find(Of ComboBox)(frm, t.Item1).SelectedIndex = t.Item2
+        Next
+        Find(Of ComboBox)(frm, "cboPostingCat").SelectedValue = 1
+        Find(Of ComboBox)(frm, "cboDetailReport").Text = "Food"
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+
+        Dim frmFix As frmSetProFix = OpenScreen(Of frmSetProFix)(frmModule, "Management.PropertyFixedFees")
+        Dim grdFix = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmFix, "grdFixedFees")
+        dgv = grdFix.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells(grdFix.Columns(1).DataField)
+        grdFix.Columns(1).Value = CInt(Scalar("SELECT AcctCodeID FROM AccountingCode WHERE AcctCode = 'FB'"))
+        Assert.Equal("FB - Food", grdFix.Columns(1).Text)
     End Sub
 
     ''' <summary>

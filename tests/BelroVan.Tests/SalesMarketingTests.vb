@@ -160,6 +160,23 @@ Public Class SalesMarketingTests
         frm.BeginInvoke(New Action(Sub() Click(frm, sHandler)))
     End Sub
 
+    Private Shared ReadOnly OnClick As MethodInfo = GetType(Control).GetMethod("OnClick", Flags)
+
+    ''' <summary>A click of the mouse in the middle of a window's control: the control on top at that point gets it.</summary>
+    Private Shared Sub ClickAsUser(ByVal frm As Form, ByVal sName As String)
+        Dim c As Control = Find(Of Control)(frm, sName)
+        Dim pt As Drawing.Point = frm.PointToClient(c.PointToScreen(New Drawing.Point(c.Width \ 2, c.Height \ 2)))
+        Dim hit As Control = frm
+        Dim child As Control = hit.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        While child IsNot Nothing
+            hit = child
+            pt.Offset(-child.Left, -child.Top)
+            child = hit.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        End While
+        OnClick.Invoke(hit, New Object() {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Each menu value of the window: its picture's click handler and the screen it shows (none for help and close).</summary>
     Private Shared ReadOnly Entries As String() = {
         "ReportsMarketing:pbStatusMarketing_Click:frmSAMRepMarArr", "Source:pbSource_Click:frmSAMSource",
@@ -376,6 +393,14 @@ Public Class SalesMarketingTests
         seen = Answering(Sub() Click(frm, "pbSave_Click"))
         Assert.True(seen.Count = 0, String.Join(vbLf, seen))
         Assert.Equal("ACME,GLOBEX,INITECH", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT SourceCode FROM SalesSourceCode ORDER BY SourceCode").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
+    End Sub
+
+    ''' <summary>The source listing opens from its picture in the sources' menu, clicked as the user clicks it.</summary>
+    <Fact>
+    Public Sub SourceListingOpensFromItsPicture()
+        Dim frmModule As frmSalesMarket = OpenModule()
+        ClickAsUser(frmModule, "pbSourceListing")
+        Assert.True(frmModule.ActiveMdiChild IsNot Nothing AndAlso TypeOf frmModule.ActiveMdiChild Is frmSAMSouLis AndAlso frmModule.ActiveMdiChild.Visible)
     End Sub
 
     ''' <summary>
