@@ -164,7 +164,7 @@ Public Class BackOfficeTests
 #Region "City ledger"
 
     ''' <summary>Adds a city ledger account on the account screen, filling what it requires.</summary>
-    Private Sub AddAccount(ByVal home As Form, ByVal sAcct As String, ByVal sCompany As String, ByVal sAddress As String)
+    Private Sub AddAccount(ByVal home As Form, ByVal sAcct As String, ByVal sCompany As String, ByVal sAddress As String, ByVal ParamArray aBookers() As String)
         Dim frm As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
         Click(frm, "btnAddNew_Click")
         Type(frm, "txtAccNum", sAcct)
@@ -181,18 +181,34 @@ Public Class BackOfficeTests
         Pick(frm, "cboAcc_RatOve", "No")
         Pick(frm, "cboAcc_RatPri", "No")
         Pick(frm, "cboAcc_Status", "Active")
+        For i As Integer = 0 To aBookers.Length - 1
+            Type(frm, {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}(i), aBookers(i))
+        Next
         Click(frm, "btnSave_Click")
     End Sub
 
+    ''' <summary>
+    ''' Two accounts are added with two authorised bookers each, which the accounts show again
+    ''' when reopened; a third with a number already used is refused.
+    ''' </summary>
     <Fact>
     Public Sub CityLedgerAccountsAreAddedOnTheAccountScreenAndADuplicateNumberIsRefused()
         Dim home As frmAccounting = OpenHome(Of frmAccounting)()
 
-        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
-        AddAccount(home, "BETA", "Beta LLC", "2 Oak St")
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St", "Ann Lee", "Bob Ray")
+        AddAccount(home, "BETA", "Beta LLC", "2 Oak St", "Cy Fox", "Di Ng")
         AddAccount(home, "ACME", "Another Acme", "3 Elm St")
+        ' Each account reopened shows its authorised bookers as typed.
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Dim bookers As New List(Of String)
+        For Each sAcct As String In {"ACME", "BETA"}
+            Pick(acct, "cboAccNum", sAcct)
+            acct.GetType().GetMethod("cboAccNum_SelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(acct, New Object() {acct, EventArgs.Empty})
+            bookers.Add(sAcct & ": " & String.Join(", ", {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}.Select(Function(n) Find(Of Control)(acct, n).Text)))
+        Next
 
         Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
+        Assert.Equal({"ACME: Ann Lee, Bob Ray, ", "BETA: Cy Fox, Di Ng, "}, bookers)
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT CLAcct, Company, Addr1, TermTypeID, CreditLimit, StatusActive FROM CityLedger ORDER BY CLAcct", "CityLedger")
         Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|2 Oak St|2|500|True"},
                      dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o))))).ToArray())
@@ -454,8 +470,8 @@ Public Class BackOfficeTests
 
     ''' <summary>
     ''' The aging report opens with no account (totals 0); with the two accounts it ages each
-    ''' balance (ACME 385, BETA's payment -100, 285 in all), and the over credit list holds the
-    ''' account above its limit only.
+    ''' balance (ACME 385, BETA's payment -100, 285 in all), its printed rows carry each account's
+    ''' ID (CLID), and the over credit list holds the account above its limit only.
     ''' </summary>
     <Fact>
     Public Sub AgingAndOverCreditReportsShowEachAccountsBalance()
@@ -472,6 +488,12 @@ Public Class BackOfficeTests
         Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(aging, "grdAcc_AgiRep")
         Assert.Equal({"ACME|385|385", "BETA|-100|-100"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 0) & "|" & CDec(grd(r, 3)).ToString("0") & "|" & CDec(grd(r, 7)).ToString("0")).ToArray())
         Assert.Equal(Format(285D, "C"), CStr(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(aging, "grdTotals")(1, 5)))
+        Click(aging, "bntPrint_Click")
+        Dim aPrinted() As String = File.ReadAllLines(Directory.GetFiles(Path.Combine(Path.GetTempPath(), "printer"), "*-CLRepAging.txt", SearchOption.AllDirectories).OrderBy(Function(f) File.GetLastWriteTime(f)).Last())
+        Dim aHeads() As String = aPrinted.SkipWhile(Function(l) Not l.StartsWith("Data ")).ElementAt(1).TrimStart(" "c).Split(vbTab(0))
+        Dim sRows() As String = aPrinted.SkipWhile(Function(l) Not l.StartsWith("Data ")).Skip(2).Select(Function(l) l.TrimStart(" "c).Split(vbTab(0))).
+            Select(Function(c) c(Array.IndexOf(aHeads, "CLID")) & "|" & c(Array.IndexOf(aHeads, "CLAcct")) & "|" & c(Array.IndexOf(aHeads, "Company")) & "|" & CDec(c(Array.IndexOf(aHeads, "BALANCE"))).ToString("0")).ToArray()
+        Assert.Equal({"1|ACME|Acme Corp|385", "2|BETA|Beta LLC|-100"}, sRows)
         Click(home, "mnuSubAcc_OveCre_Click")
         grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_OveCre)(home), "grdAcc_OveCre")
         Assert.Equal({"ACME|200|385"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 0) & "|" & CDec(grd(r, 5)).ToString("0") & "|" & CDec(grd(r, 6)).ToString("0")).ToArray())
@@ -690,6 +712,118 @@ Public Class BackOfficeTests
         Assert.Equal(0, iLicences)
         Assert.Equal(2, NightAudit.GetCCNumToPurge().Rows.Count)
         Assert.Equal({"Old"}, NightAudit.GetDLNumToPurge().Rows.Cast(Of DataRow)().Select(Function(r) CStr(Value("SELECT LastName FROM GuestHistory WHERE GuestHistoryID = " & r("GuestHistoryID")))).ToArray())
+    End Sub
+
+    ''' <summary>An employee added on the security screen with the night audit's right, signed in (employee 1 is ADMIN).</summary>
+    Private Sub SignInNightAuditor()
+        Dim mgmt As frmManagement = OpenHome(Of frmManagement)()
+        Dim eSecurity As Object = [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+Management"), "Security")
+        mgmt.GetType().GetMethod("ScreenSettings", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mgmt, {eSecurity})
+        Dim sec As frmAdmSec = Screen(Of frmAdmSec)(mgmt)
+        Dim dtEmployees As DataTable = CType(sec.GetType().GetField("m_dtEmployees", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(sec), DataTable)
+        Dim dr As DataRow = dtEmployees.NewRow()
+        dr("EmpLogIn") = "NIGHT" : dr("FirstName") = "Nina" : dr("LastName") = "Night"
+        dtEmployees.Rows.Add(dr)
+        sec.GetType().GetMethod("grdEmployee_AfterInsert", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sec, {sec, EventArgs.Empty})
+        Find(Of CheckBox)(sec, "cbAccounting").Checked = True
+        Find(Of CheckBox)(sec, "cbAcct_NA").Checked = True
+        ' Its rights are kept when the screen closes.
+        sec.Close()
+        mgmt.Dispose()
+        Using frm As New frmMain
+            GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {CInt(Value("SELECT EmployeeID FROM SecEmployee WHERE EmpLogIn = 'NIGHT'"))})
+        End Using
+    End Sub
+
+    ''' <summary>The one-button audit's checks (its button on the night audit screen): the messages they end in.</summary>
+    Private Function OneButtonChecks() As String
+        mMessages.Clear()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnNigAud_B_Click")
+        Click(Screen(Of frmAccNig_Home)(home), "btnOneBut_Click")
+        home.Dispose()
+        Return String.Join(vbLf, mMessages)
+    End Function
+
+    ''' <summary>
+    ''' With the corporate reporting stand-in running and its address set on the parameters screen,
+    ''' the one-button audit of an employee other than 1 is refused by the service's licence answer
+    ''' (the property is on hold); employee 1's audit does not ask the service.
+    ''' </summary>
+    <Fact>
+    Public Sub OneButtonAuditOfAnEmployeeOtherThanOneIsRefusedByTheCorporateLicenceCheck()
+        Dim sExe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/CorpReporting/bin/Debug/net48/CorpReporting.exe"))
+        Dim oStart As New System.Diagnostics.ProcessStartInfo("mono", """" & sExe & """ --port 47810 --data """ & Path.Combine(mFolder, "corp") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using corp As System.Diagnostics.Process = System.Diagnostics.Process.Start(oStart)
+            Try
+                ' It is listening once it says so.
+                corp.StandardOutput.ReadLine()
+                ' The property's serial number (no screen stores it without a verified key).
+                SQLServer.ExecSQL("UPDATE SystemParam SET SerialNum = 4711")
+                Dim mgmt As frmManagement = OpenHome(Of frmManagement)()
+                Dim eParameters As Object = [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+Management"), "PropertyParameters")
+                mgmt.GetType().GetMethod("ScreenSettings", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mgmt, {eParameters})
+                Dim par As frmSetProPar = Screen(Of frmSetProPar)(mgmt)
+                Dim txtURL As Control = Find(Of Control)(par, "txtCorpRepURL")
+                par.GetType().GetMethod("AddedKeyDownHandler", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(par, {txtURL, New KeyEventArgs(Keys.H)})
+                Find(Of CheckBox)(par, "chkCorpRepActive").Checked = True
+                txtURL.Text = "http://127.0.0.1:47810/wsCorpReporting.asmx"
+                par.Close()
+                mgmt.Dispose()
+                Assert.Equal("http://127.0.0.1:47810/wsCorpReporting.asmx", Value("SELECT wsURL FROM SystemParam"))
+
+                Dim sAdmin As String = OneButtonChecks()
+                SignInNightAuditor()
+                Dim sOther As String = OneButtonChecks()
+
+                Assert.DoesNotContain("Unable to Authenticate Software License", sAdmin)
+                Assert.Contains("Unable to Authenticate Software License. Please call Technical Support!", sOther)
+            Finally
+                corp.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' While the device server reports another workstation signed in to the program, the
+    ''' one-button audit is stopped: "There are still 1 other Users still logged on."
+    ''' </summary>
+    <Fact>
+    Public Sub OneButtonAuditStopsWhileAnotherUserIsSignedIn()
+        ' The device server of the settings (App.config): two workstations linked, this one and another.
+        Dim listener As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 47365)
+        listener.Start()
+        Dim server As New System.Threading.Thread(
+            Sub()
+                Try
+                    Using client As System.Net.Sockets.TcpClient = listener.AcceptTcpClient()
+                        Dim s As System.Net.Sockets.NetworkStream = client.GetStream()
+                        Dim ms As New MemoryStream
+                        Dim b As Integer = s.ReadByte()
+                        While b >= 0
+                            If b <> 1 Then
+                                ms.WriteByte(CByte(b))
+                            Else
+                                If System.Text.Encoding.UTF8.GetString(ms.ToArray()).StartsWith("0|SRV|USERS~") Then
+                                    Dim buf() As Byte = System.Text.Encoding.UTF8.GetBytes("0|SRV|2" & ChrW(1))
+                                    s.Write(buf, 0, buf.Length)
+                                End If
+                                ms.SetLength(0)
+                            End If
+                            b = s.ReadByte()
+                        End While
+                    End Using
+                Catch
+                End Try
+            End Sub) With {.IsBackground = True}
+        server.Start()
+        Try
+            SQLServer.ExecSQL("UPDATE DeviceSRV SET ServerIP = '127.0.0.1'")
+            Assert.Contains("There are still 1 other Users still logged on.", OneButtonChecks())
+        Finally
+            DeviceServer.StopSCK(True)
+            listener.Stop()
+        End Try
     End Sub
 
 #End Region

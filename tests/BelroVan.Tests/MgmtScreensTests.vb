@@ -169,6 +169,39 @@ Public Class MgmtScreensTests
     Private Shared Function Scalar(ByVal sSQL As String) As Object
         Return SQLServer.ExecSQLReturnDT(sSQL).Rows(0)(0)
     End Function
+
+    Private Shared ReadOnly WndProc As MethodInfo = GetType(Control).GetMethod("WndProc", Flags)
+
+    Private Shared ReadOnly OnClick As MethodInfo = GetType(Control).GetMethod("OnClick", Flags)
+
+    ''' <summary>A click of the mouse in the middle of a window's control: the control on top at that point gets it.</summary>
+    Private Shared Sub ClickAsUser(ByVal frm As Form, ByVal sName As String)
+        Dim c As Control = Find(Of Control)(frm, sName)
+        Dim pt As Drawing.Point = frm.PointToClient(c.PointToScreen(New Drawing.Point(c.Width \ 2, c.Height \ 2)))
+        Dim hit As Control = frm
+        Dim child As Control = hit.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        While child IsNot Nothing
+            hit = child
+            pt.Offset(-child.Left, -child.Top)
+            child = hit.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        End While
+        OnClick.Invoke(hit, New Object() {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Keys typed into a True DBGrid's current cell as the message loop hands them to it, then the key that ends it.</summary>
+    Private Shared Sub TypeInto(ByVal dgv As DataGridView, ByVal sText As String, ByVal kEnd As Keys)
+        For Each ch As Char In sText & ChrW(0)
+            Dim k As Keys = If(ch = ChrW(0), kEnd, CType(AscW(Char.ToUpperInvariant(ch)), Keys))
+            Dim m As Message = Message.Create(dgv.Handle, &H100, New IntPtr(k), IntPtr.Zero)
+            If Not dgv.PreProcessMessage(m) Then
+                WndProc.Invoke(dgv, New Object() {m})
+                m = Message.Create(dgv.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)
+                If ch <> ChrW(0) AndAlso Not dgv.PreProcessMessage(m) Then WndProc.Invoke(dgv, New Object() {m})
+            End If
+            Application.DoEvents()
+        Next
+    End Sub
 #End Region
 
 #Region "Sales and marketing"
@@ -686,9 +719,10 @@ Public Class MgmtScreensTests
 
 #Region "Management"
     ''' <summary>
-    ''' Security: a new employee is added, given the sales and marketing area and a password (the
-    ''' screen first refuses one without a digit), and signs in with it through the sign-in dialog,
-    ''' getting that area and not management.
+    ''' Security: a new employee is added, given the sales and marketing area, Spanish as his language
+    ''' and a password (the screen first refuses one without a digit), and signs in with it through
+    ''' the sign-in dialog, which switches to his language and translates itself from the Translation
+    ''' table; he gets that area and not management.
     ''' </summary>
     <Fact>
     Public Sub SecurityAddsAnEmployeeWithRightsAndAPasswordHeSignsInWith()
@@ -705,6 +739,9 @@ Public Class MgmtScreensTests
 
         Find(Of CheckBox)(frm, "cbSAM").Checked = True
         Find(Of CheckBox)(frm, "cbSAM_GP").Checked = True
+        Dim cboLanguage As ComboBox = Find(Of ComboBox)(frm, "cboLanguagePreference")
+        cboLanguage.SelectedValue = 2
+        Run(frm, "cboLanguagePreference_SelectionChangeCommitted", cboLanguage, EventArgs.Empty)
         ' The password: double-click on its column opens the password dialog.
         Dim sPasswords As New Queue(Of String)({"abcdefg", "abc1234"})
         grd.Col = 2
@@ -720,17 +757,65 @@ Public Class MgmtScreensTests
         frmModule.Dispose()
 
         Assert.Equal(Crypto2011.EncryptPassword("abc1234"), Scalar("SELECT Password FROM SecEmployee WHERE EmpLogIn = 'JDOE'"))
-        Using frmLogIn As New AutoLogOff
-            frmLogIn.Show()
-            Find(Of TextBox)(frmLogIn, "txtUserName").Text = "JDOE"
-            Find(Of TextBox)(frmLogIn, "txtPassword").Text = "abc1234"
-            Run(frmLogIn, "cmdOK_Click", Nothing, EventArgs.Empty)
-            Assert.Equal(iEmployeeID, frmLogIn.EmpID)
-        End Using
+        ' The translations are the product's own rows (no screen writes them).
+        SQLServer.ExecSQL("INSERT INTO Translation (LanguageID, Phrase, TranslatedText) VALUES (2, 'USER NAME', 'USUARIO'), (2, 'Password invalid, Please Re-Enter!', 'Contraseña inválida')")
+        Dim oCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Using frmLogIn As New AutoLogOff
+                frmLogIn.Show()
+                Dim lblUserName As Label = Find(Of Label)(frmLogIn, "LblUserName")
+                Assert.Equal("USER NAME", lblUserName.Text)
+                Find(Of TextBox)(frmLogIn, "txtUserName").Text = "JDOE"
+                Find(Of TextBox)(frmLogIn, "txtPassword").Text = "abc1234"
+                Run(frmLogIn, "cmdOK_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(iEmployeeID, frmLogIn.EmpID)
+                Assert.Equal(2, Translate.LanguageID)
+                Assert.Equal("USUARIO", lblUserName.Text)
+                Assert.Equal("Contraseña inválida", frmLogIn.m_sMsg_Invalid_Password)
+            End Using
+        Finally
+            ' The process's other tests run in language 1, as the program started.
+            Culture.Init(1)
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+            Translate.LanguageID = 1
+            Translate.SetSystemLangCode(0)
+            VM_EmpLogIn.LangID = 1
+            TranslationModel.reset()
+        End Try
         SignIn(iEmployeeID)
         Assert.True(VM_EmpLogIn.AccessSAM)
         Assert.True(VM_EmpLogIn.AccessSAM_GUESTPROFILER)
         Assert.False(VM_EmpLogIn.AccessMGT)
+    End Sub
+
+    ''' <summary>
+    ''' The e-mail set-up's test mail: the mail component stays locked (no unlock code is valid),
+    ''' so its send fails before the SMTP server named is reached, the screen says the test
+    ''' failed and the server is not kept.
+    ''' </summary>
+    <Fact>
+    Public Sub EmailSetupsTestMailFailsWhileTheMailComponentIsLocked()
+        ' An SMTP server on this machine, which counts who reaches it.
+        Dim listener As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim iPort As Integer = CType(listener.LocalEndpoint, System.Net.IPEndPoint).Port
+        Dim iReached As Integer = 0
+        listener.BeginAcceptTcpClient(Sub(ar) Threading.Interlocked.Increment(iReached), Nothing)
+        Try
+            Dim frm As frmSetProEma = OpenScreen(Of frmSetProEma)(OpenModule(Of frmManagement)(), "Management.PropertyEmail")
+            Dim seen As List(Of String) = Answering(Sub() Run(frm, "cmdEmailSetup_Click", frm, EventArgs.Empty),
+                                                   Sub(f)
+                                                       Find(Of TextBox)(f, "txtSMTPServer").Text = "127.0.0.1"
+                                                       Find(Of TextBox)(f, "txtSMTPPort").Text = CStr(iPort)
+                                                       Run(f, "pbSave_G_Click", f, EventArgs.Empty)
+                                                       Run(f, "pbCancel_G_Click", f, EventArgs.Empty)
+                                                   End Sub)
+            Assert.Equal({"frmSetProEma_SMTPEmailSetUp", "Email test failed. Please verify your settings."}, seen)
+            Assert.Equal(0, iReached)
+            Assert.Equal("", Scalar("SELECT ISNULL(SMTP_Server, '') FROM SystemParam"))
+        Finally
+            listener.Stop()
+        End Try
     End Sub
 
     ''' <summary>
@@ -759,6 +844,59 @@ Public Class MgmtScreensTests
         Dim sClosed As List(Of String) = Answering(Sub() frmPar.Close())
         Assert.True(sClosed.Count = 0, String.Join(vbLf, sClosed))
         Assert.Equal(45, CInt(Scalar("SELECT DaysToPurgeDL FROM SystemParam")))
+    End Sub
+
+    ''' <summary>The Property menu's currency button opens the currency screen.</summary>
+    <Fact>
+    Public Sub PropertyMenusCurrencyButtonOpensItsScreen()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        ClickAsUser(frmModule, "pbSetup")
+        ClickAsUser(frmModule, "pbPropCurrency")
+        Assert.True(frmModule.MdiChildren.OfType(Of frmSetProCur)().Single().Visible)
+    End Sub
+
+    ''' <summary>The rates menu's yield management button opens the yield management screen.</summary>
+    <Fact>
+    Public Sub RatesMenusYieldButtonOpensYieldManagement()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        ClickAsUser(frmModule, "pbSetup")
+        ClickAsUser(frmModule, "pbRates")
+        ClickAsUser(frmModule, "pbRateYield")
+        Assert.True(frmModule.MdiChildren.OfType(Of frmSetRatYie)().Single().Visible)
+    End Sub
+
+    ''' <summary>
+    ''' Fixed fees: a guest ledger posting code made in the accounting set-up (its daily detail
+    ''' heading typed first) shows in the fixed fee list as its code and description.
+    ''' </summary>
+    <Fact>
+    Public Sub FixedFeeListShowsThePostingCodesCodeAndDescription()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frmRep As frmSetAccRep = OpenScreen(Of frmSetAccRep)(frmModule, "Management.AccountingReportHeadings")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmRep, "grdDailyDetail")
+        Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells(grd.Columns(1).DataField)
+        TypeInto(dgv, "F", Keys.Tab)
+        TypeInto(dgv, "Food", Keys.Enter)
+        Dim frm As frmSetAccSet = OpenScreen(Of frmSetAccSet)(frmModule, "Management.AccountingCodeSetup")
+        Run(frm, "btnAddNew_Click", frm, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtAccountingCode").Text = "FB"
+        Find(Of TextBox)(frm, "txtDescription").Text = "Food"
+        For Each t In {Tuple.Create("cboLedgerType", 1), Tuple.Create("cboDebit", 1), Tuple.Create("cboOverrideDesc", 0), Tuple.Create("cboAllowVoid", 1),
+                       Tuple.Create("cboAllowVoidSup", 1), Tuple.Create("cboSupervisorCodeOnly", 0), Tuple.Create("cbocodeActive", 1)}
+            Find(Of ComboBox)(frm, t.Item1).SelectedIndex = t.Item2
+        Next
+        Find(Of ComboBox)(frm, "cboPostingCat").SelectedValue = 1
+        Find(Of ComboBox)(frm, "cboDetailReport").Text = "Food"
+        Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+
+        Dim frmFix As frmSetProFix = OpenScreen(Of frmSetProFix)(frmModule, "Management.PropertyFixedFees")
+        Dim grdFix = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmFix, "grdFixedFees")
+        dgv = grdFix.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells(grdFix.Columns(1).DataField)
+        grdFix.Columns(1).Value = CInt(Scalar("SELECT AcctCodeID FROM AccountingCode WHERE AcctCode = 'FB'"))
+        Assert.Equal("FB - Food", grdFix.Columns(1).Text)
     End Sub
 
     ''' <summary>
