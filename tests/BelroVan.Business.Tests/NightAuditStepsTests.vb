@@ -150,6 +150,17 @@ Public Class NightAuditStepsTests
     End Sub
 
     ''' <summary>
+    ''' The pre-audit listing takes a night as the reservation screens store it (override 0) with
+    ''' the plan code's 10% discount at its rate less the discount, and the room tax on that.
+    ''' </summary>
+    <Fact>
+    Public Sub PreAuditTakesTheRateOfANightWithoutOverride()
+        Run("UPDATE ResRateTier SET OverrideRate = 0, DiscountPercentage = 10 WHERE ResID = 1")
+        Dim dr As DataRow = NightAudit.GetPreAudit().Rows(0)
+        Assert.Equal({108D, 10.8D}, {CDec(dr("RoomRate")), CDec(dr("Tax"))})
+    End Sub
+
+    ''' <summary>
     ''' An audit run again for a day it has done: no room is charged twice, and the totals,
     ''' statistics, commissions, balances and guest history of the day are the same as after
     ''' one run.

@@ -277,14 +277,14 @@ Partial Public Class NightAudit
     ''' </summary>
     Public Shared Function GetPreAudit() As DataTable
         Return Query("SELECT r.ResID, r.GuestHistoryID, rm.RoomNumber AS Room, sf.FolioNumber AS Folio, " & GUEST_NAME_SQL & " AS GuestName, r.ArrivalDate, r.DepartureDate, " &
-                     "ISNULL(rt.OverrideRate, ISNULL(rt.RoomRate, 0)) AS RoomRate, " &
+                     Reports.NightRate("rt") & " AS RoomRate, " &
                      "ISNULL((SELECT SUM(pd.Amount) FROM ReservationPackage rp JOIN PackageDetail pd ON pd.PackageID = rp.PackageID WHERE rp.ResID = r.ResID), 0) AS PkgAddOn, " &
                      "ISNULL((SELECT SUM(a.Amount) FROM ResActivity a WHERE a.ResID = r.ResID AND a.Posted = 0 AND " & OnDay("a.ActivityDate") & "), 0) AS Extras, " &
                      "CASE WHEN ISNULL(r.ExemptFixedFee, 0) <> 0 THEN 0 ELSE ISNULL((SELECT SUM(c.ChargeAmount * CASE WHEN c.PerAdult = 1 THEN r.Adults ELSE 1 END) " &
                      "FROM AccountingCode c WHERE c.AcctRevTypeID = 4 AND c.Active = 1), 0) END AS FixedFees, " &
                      "ISNULL((SELECT SUM(t.PostingAmount) FROM CashieringTransLog t JOIN ReservationSubFolio f ON f.ResSubFolioID = t.ResSubFolioID JOIN AccountingCode c ON c.AcctCodeID = t.AcctCodeID " &
                      "WHERE f.ResID = r.ResID AND t.Void = 0 AND c.AcctTypeID = 1 AND t.AcctCodeID NOT IN " & ROOM_CODES & " AND t.ParentTransLogID IS NULL AND " & OnDay("t.PostedDate") & "), 0) AS Incidentals, " &
-                     "CASE WHEN ISNULL(r.TaxStatus, 0) <> 0 THEN 0 ELSE ISNULL(rt.OverrideRate, ISNULL(rt.RoomRate, 0)) * " &
+                     "CASE WHEN ISNULL(r.TaxStatus, 0) <> 0 THEN 0 ELSE (" & Reports.NightRate("rt") & ") * " &
                      "ISNULL((SELECT SUM(x.TaxPercent) FROM RevTax x WHERE x.RevAcctCodeID = " & RES_ROOM_CODE & "), 0) / 100 END AS Tax, " &
                      "(SELECT ISNULL(SUM(t.PostingAmount), 0) FROM CashieringTransLog t WHERE t.ResSubFolioID = sf.ResSubFolioID AND t.Void = 0) AS Balance, " &
                      "ISNULL(pm.PaymentMethod, '') AS PaymentType " &

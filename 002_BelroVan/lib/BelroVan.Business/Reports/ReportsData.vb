@@ -57,7 +57,7 @@ Partial Public Module Reports
     End Function
 
     ''' <summary>The rate of the night of ResRateTier row t.</summary>
-    Private Function NightRate(ByVal t As String) As String
+    Friend Function NightRate(ByVal t As String) As String
         Return String.Format("CASE WHEN ISNULL({0}.OverrideRate, 0) <> 0 THEN {0}.OverrideRate " &
                              "WHEN ISNULL({0}.DiscountPercentage, 0) <> 0 THEN ROUND(ISNULL({0}.RoomRate, 0) * (100 - {0}.DiscountPercentage) / 100.0, 2) " &
                              "WHEN ISNULL({0}.DiscountAmount, 0) <> 0 THEN ISNULL({0}.RoomRate, 0) - {0}.DiscountAmount ELSE ISNULL({0}.RoomRate, 0) END", t)
