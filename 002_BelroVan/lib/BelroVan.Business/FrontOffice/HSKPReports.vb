@@ -49,7 +49,7 @@ Partial Public NotInheritable Class HSKP
         Return QueryDT("SELECT A.MaidAssignmentID, A.MaidAssignmentID AS HSKPMaidAssignmentID, A.SpecialInst, Room.RoomNumber AS Room, " & STATUS_LETTER & " AS Status, " &
                        "LTRIM(RTRIM(ISNULL(E.FirstName, '') + ' ' + ISNULL(E.LastName, ''))) AS Maid, " &
                        "CASE WHEN R.ResID IS NULL THEN '' WHEN CONVERT(date, R.DepartureDate) <= CONVERT(date, @D) THEN 'Check Out' ELSE 'Stay Over' END AS Service, " &
-                       "(SELECT ISNULL(T.OverrideRate, T.RoomRate) FROM ResRateTier T WHERE T.ResID = R.ResID AND CONVERT(date, T.TierDate) = CONVERT(date, @D)) AS Rate, " &
+                       "(SELECT " & Reports.NightRate("T") & " FROM ResRateTier T WHERE T.ResID = R.ResID AND CONVERT(date, T.TierDate) = CONVERT(date, @D)) AS Rate, " &
                        "CASE WHEN R.ResID IS NULL THEN '' ELSE CONVERT(varchar(5), ISNULL(R.Adults, 0)) + '/' + CONVERT(varchar(5), ISNULL(R.Kids, 0)) END AS AC, " &
                        "R.ArrivalDate, R.DepartureDate, X1.Description AS ExtraOne, X2.Description AS ExtraTwo " &
                        "FROM HSKPMaidAssignment A JOIN Room ON Room.RoomID = A.RoomID LEFT JOIN SecEmployee E ON E.EmployeeID = A.MaidID " &
