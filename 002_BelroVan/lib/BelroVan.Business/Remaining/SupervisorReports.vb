@@ -58,7 +58,7 @@ Partial Public NotInheritable Class Supervisor
     Public Shared Function GetArrivals(ByVal dArrival As Date, ByVal iRoomTypeID As Integer, ByVal iListOption As Integer, ByVal sSearch As String) As DataTable
         Dim sSQL As String = "SELECT R.ResID, LTRIM(RTRIM(ISNULL(G.LastName, '') + ', ' + ISNULL(G.FirstName, ''))) AS GuestName, Room.RoomNumber, C.RoomType, " &
             "R.MultiRoomResID, R.GroupID, ISNULL(T.ResStatus, '') AS Status, R.ArrivalDate, R.DepartureDate, R.RoomTypeID, R.ResStatusID, R.GuestHistoryID, R.DoNotMove, " &
-            "(SELECT TOP 1 ISNULL(X.OverrideRate, X.RoomRate) FROM ResRateTier X WHERE X.ResID = R.ResID ORDER BY X.TierDate) AS Rate, " &
+            "(SELECT TOP 1 " & Reports.NightRate("X") & " FROM ResRateTier X WHERE X.ResID = R.ResID ORDER BY X.TierDate) AS Rate, " &
             "(SELECT TOP 1 D.DiscountCode FROM ResRateTier X JOIN DiscountCode D ON D.DiscountCodeID = X.DiscountCodeID WHERE X.ResID = R.ResID ORDER BY X.TierDate) AS Discount " &
             "FROM Reservation R LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room ON Room.RoomID = R.RoomID " &
             "LEFT JOIN RoomTypeConfig C ON C.RoomTypeID = R.RoomTypeID LEFT JOIN ResStatus T ON T.ResStatusID = R.ResStatusID " &
@@ -91,7 +91,7 @@ Partial Public NotInheritable Class Supervisor
                               "R.DepartureDate, ISNULL(R.CentralConfNumber, '') AS CentralConfNumber, ISNULL(R.Comments, '') AS Comments, ISNULL(R.DateMade, R.ArrivalDate) AS DateMade, " &
                               "R.PreRegistered, ISNULL(R.FolioUUID, '') AS FolioUUID FROM Reservation R LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
                               "LEFT JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID WHERE R.ResID = @ID", "ArrivalDetail", P("@ID", iResID)))
-        ds.Tables.Add(QueryDT("SELECT ISNULL((SELECT TOP 1 ISNULL(X.OverrideRate, X.RoomRate) FROM ResRateTier X WHERE X.ResID = @ID ORDER BY X.TierDate), 0) AS ActualRoomRate",
+        ds.Tables.Add(QueryDT("SELECT ISNULL((SELECT TOP 1 " & Reports.NightRate("X") & " FROM ResRateTier X WHERE X.ResID = @ID ORDER BY X.TierDate), 0) AS ActualRoomRate",
                               "ArrivalRate", P("@ID", iResID)))
         ds.Tables.Add(QueryDT("SELECT RequestDate, Request FROM SpecialRequest WHERE ResID = @ID ORDER BY RequestDate", "ArrivalRequests", P("@ID", iResID)))
         Return ds
