@@ -391,7 +391,7 @@ Partial Public Module CreditCard
 
     ''' <summary>The room rate of a reservation's first night (its ResRateTier); 0 when none.</summary>
     Public Function GetRoomRate(ByVal iResID As Integer) As Decimal
-        Return ScalarDec("SELECT TOP 1 COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @ID ORDER BY TierDate", P("@ID", iResID))
+        Return ScalarDec("SELECT TOP 1 " & Reports.NightRate("ResRateTier") & " FROM ResRateTier WHERE ResID = @ID ORDER BY TierDate", P("@ID", iResID))
     End Function
 
     ''' <summary>The room number of a guest folio, a group folio's first room, or a cash posting's folio.</summary>
