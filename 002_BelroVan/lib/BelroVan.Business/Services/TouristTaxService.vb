@@ -153,7 +153,7 @@ Public Class TouristTaxService
 
     ''' <summary>The room charge of the reservation's night (its rate tier), 0 without one.</summary>
     Private Function RoomCharge(ByVal iResID As Integer, ByVal dNight As Date) As Decimal
-        Return CDec(If(DataAccess.Current.Scalar("SELECT COALESCE(OverrideRate, RoomRate) FROM ResRateTier WHERE ResID = @p0 AND CONVERT(date, TierDate) = CONVERT(date, @p1)", iResID, dNight.Date), 0D))
+        Return CDec(If(DataAccess.Current.Scalar("SELECT " & Reports.NightRate("ResRateTier") & " FROM ResRateTier WHERE ResID = @p0 AND CONVERT(date, TierDate) = CONVERT(date, @p1)", iResID, dNight.Date), 0D))
     End Function
 
     Private Function ResIDOf(ByVal iResRoomMemberID As Integer) As Integer
