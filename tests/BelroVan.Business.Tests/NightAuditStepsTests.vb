@@ -150,14 +150,17 @@ Public Class NightAuditStepsTests
     End Sub
 
     ''' <summary>
-    ''' The pre-audit listing takes a night as the reservation screens store it (override 0) with
-    ''' the plan code's 10% discount at its rate less the discount, and the room tax on that.
+    ''' The pre-audit listing and the rooms on the books take a night as the reservation screens
+    ''' store it (override 0) with the plan code's 10% discount at its rate less the discount (the
+    ''' listing with the room tax on that).
     ''' </summary>
     <Fact>
-    Public Sub PreAuditTakesTheRateOfANightWithoutOverride()
+    Public Sub AuditTakesTheRateOfANightWithoutOverride()
         Run("UPDATE ResRateTier SET OverrideRate = 0, DiscountPercentage = 10 WHERE ResID = 1")
         Dim dr As DataRow = NightAudit.GetPreAudit().Rows(0)
         Assert.Equal({108D, 10.8D}, {CDec(dr("RoomRate")), CDec(dr("Tax"))})
+        NightAudit.UpdateOccupancySnapshot()
+        Assert.Equal(108D, Value("SELECT RoomRevenue FROM OccupancySnapshot WHERE CONVERT(date, StayDate) = CONVERT(date, @D)", New SqlParameter("@D", Day1.AddDays(1))))
     End Sub
 
     ''' <summary>

@@ -590,7 +590,7 @@ Partial Public Class NightAudit
         Dim dDay As Date = GetAuditDate()
         Exec("DELETE FROM OccupancySnapshot WHERE " & OnDay("SnapshotDate"), Param("@Day", dDay))
         Exec("INSERT INTO OccupancySnapshot (SnapshotDate, StayDate, RoomsSold, GroupRoomsSold, RoomRevenue) " &
-             "SELECT @Day, CONVERT(date, rt.TierDate), COUNT(*), SUM(CASE WHEN r.GroupID IS NULL OR r.GroupID = 0 THEN 0 ELSE 1 END), SUM(ISNULL(rt.OverrideRate, ISNULL(rt.RoomRate, 0))) " &
+             "SELECT @Day, CONVERT(date, rt.TierDate), COUNT(*), SUM(CASE WHEN r.GroupID IS NULL OR r.GroupID = 0 THEN 0 ELSE 1 END), SUM(" & Reports.NightRate("rt") & ") " &
              "FROM ResRateTier rt JOIN Reservation r ON r.ResID = rt.ResID WHERE r.ResStatusID IN (@In, @Gtd, @Hold) AND CONVERT(date, rt.TierDate) >= CONVERT(date, @Day) " &
              "AND CONVERT(date, rt.TierDate) >= CONVERT(date, r.ArrivalDate) AND CONVERT(date, rt.TierDate) < CONVERT(date, r.DepartureDate) GROUP BY CONVERT(date, rt.TierDate)",
              Param("@Day", dDay), Param("@In", RES_CHECKED_IN), Param("@Gtd", RES_GUARANTEED), Param("@Hold", RES_HOLD))
