@@ -344,13 +344,13 @@ Public Class DatabaseObjectsTests
         Assert.Equal(#2/28/2025#, CDate(Mid(sText, 14, 10)))
     End Sub
 
-    ''' <summary>Two stays over 14-15 December 2026 at 100 a night, room tax 10%, market segment CORP, a company on folio A's city ledger account.</summary>
+    ''' <summary>Two stays over 14-15 December 2026 at 100 a night (no override: 0, as the reservation screens store it), room tax 10%, market segment CORP, a company on folio A's city ledger account.</summary>
     Private Shared Sub Stays()
         CheckedInGuest()
         AccountingCodes()
         Exec("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment, Description) VALUES (4, 'CORP', 'Corporate')",
              "UPDATE Reservation SET MarketSegmentID = 4 WHERE ResID = 10",
-             "INSERT INTO ResRateTier (ResID, TierDate, RoomRate) VALUES (10, '2026-12-14', 100), (10, '2026-12-15', 100)",
+             "INSERT INTO ResRateTier (ResID, TierDate, RoomRate, OverrideRate) VALUES (10, '2026-12-14', 100, 0), (10, '2026-12-15', 100, 0)",
              "INSERT INTO CityLedger (CLID, Company) VALUES (1, 'ACME')",
              "UPDATE ReservationSubFolio SET CLID = 1 WHERE ResSubFolioID = 100",
              "INSERT INTO Reservation (ResID, ArrivalDate, DepartureDate, ResStatusID) VALUES (11, '2026-12-14', '2026-12-15', 5)")

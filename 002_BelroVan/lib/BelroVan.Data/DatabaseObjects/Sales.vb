@@ -71,7 +71,8 @@ Partial Friend NotInheritable Class DatabaseObjects
         Dim dFrom As Date = a.Day("@StartDate").Date, dTo As Date = a.Day("@EndDate").Date.AddDays(1)
         Dim dt As DataTable = Query(db, "SELECT R.ResID, R.ArrivalDate, R.DepartureDate, R.Adults AS NumAdults, R.Kids AS NumKids, R.MarketSegmentID, R.ReasonForStayID, R.SourceCodeID, " &
                                     "RS.ResStatus, H.LastName, H.FirstName, H.Company, H.City, H.State, CN.CountryName, S.CompanyName AS SourceCompany, L.Company AS CLCompany, " &
-                                    "(SELECT SUM(COALESCE(T.OverrideRate, T.RoomRate)) FROM ResRateTier T WHERE T.ResID = R.ResID AND T.TierDate >= @From AND T.TierDate < @To) AS Revenue " &
+                                    "(SELECT SUM(CASE WHEN ISNULL(T.OverrideRate, 0) <> 0 THEN T.OverrideRate WHEN ISNULL(T.DiscountPercentage, 0) <> 0 THEN ROUND(ISNULL(T.RoomRate, 0) * (100 - T.DiscountPercentage) / 100.0, 2) " &
+                                    "WHEN ISNULL(T.DiscountAmount, 0) <> 0 THEN ISNULL(T.RoomRate, 0) - T.DiscountAmount ELSE ISNULL(T.RoomRate, 0) END) FROM ResRateTier T WHERE T.ResID = R.ResID AND T.TierDate >= @From AND T.TierDate < @To) AS Revenue " &
                                     "FROM Reservation R LEFT JOIN ResStatus RS ON RS.ResStatusID = R.ResStatusID LEFT JOIN GuestHistory H ON H.GuestHistoryID = R.GuestHistoryID " &
                                     "LEFT JOIN Country CN ON CN.CountryID = H.CountryID LEFT JOIN SalesSourceCode S ON S.SourceCodeID = R.SourceCodeID " &
                                     "LEFT JOIN ReservationSubFolio F ON F.ResID = R.ResID AND F.FolioNumber = 'A' LEFT JOIN CityLedger L ON L.CLID = F.CLID " &
