@@ -707,4 +707,28 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>EXPRESS's in-room movie list shows the guest due out whose folio holds a card by room, folio and name, and opens that folio.</summary>
+    <Fact>
+    Public Sub ExpressInRoomMovieListShowsTheCardGuestsRoomFolioAndName()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walk", 1)
+            SQLServer.ExecSQL("UPDATE SystemParam SET AuditDate = DATEADD(day, 2, AuditDate)")
+            ' The card the card screen authorised for folio A (as frmFroRes keeps it: PostCCAuth, then the folio's current card).
+            Dim iFolio As Integer = CInt(Scalar("SELECT ResSubFolioID FROM ReservationSubFolio WHERE FolioNumber = 'A'"))
+            Business.CreditCard.UpdateCurrentCCAuth(iFolio, 1, Business.CreditCard.PostCCAuth(Business.Utility.AccountingTimeStamp(), 1, "4111111111111111", "1228", iResSubFolioID:=iFolio))
+            Dim cas As Form = CashieringOf(fo, "101")
+            Dim sItem As String = Nothing
+            mDialogs("frmGenSearchECO") = Sub(f)
+                                              Find(Of RadioButton)(f, "radInRoomMovie").Checked = True
+                                              Dim lst As ListBox = Find(Of ListBox)(f, "lstSearch")
+                                              sItem = lst.GetItemText(lst.Items(0))
+                                              Invoke(f, "lstSearch_DoubleClick", lst, EventArgs.Empty)
+                                          End Sub
+            Click(fo, "btnCasExpress_Click")
+            Assert.Equal("101 - A - Wendy Walk", sItem)
+            Assert.Equal("frmFroCasDet", fo.ActiveMdiChild.Name)
+            Assert.Equal("Wendy Walk", Member(Of TextBox)(fo.ActiveMdiChild, "txtFolioName").Text)
+        End Using
+    End Sub
+
 End Class

@@ -431,9 +431,10 @@ Public Class Cashiering
                        "WHERE R.ResStatusID = 1 AND ISNULL(S.ResStatusID, 1) = 1 AND CONVERT(date, R.DepartureDate) <= CONVERT(date, @D) ORDER BY M.RoomNumber", "ECO", P("@D", Utility.AccountingTimeStamp().Date))
     End Function
 
-    ''' <summary>The in-house rooms leaving today whose folios are paid by card (express check-out).</summary>
+    ''' <summary>The in-house rooms leaving today whose folios are paid by card (express check-out), each listed as its RoomDescription: room - folio - guest.</summary>
     Public Shared Function GetExpressRooms() As DataTable
-        Return QueryDT("SELECT S.ResSubFolioID, M.RoomNumber, LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, R.ArrivalDate, R.DepartureDate, S.FolioNumber, S.CurrentCCAuthID " &
+        Return QueryDT("SELECT S.ResSubFolioID, M.RoomNumber, LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS GuestName, R.ArrivalDate, R.DepartureDate, S.FolioNumber, S.CurrentCCAuthID, " &
+                       "ISNULL(M.RoomNumber, '') + ' - ' + S.FolioNumber + ' - ' + LTRIM(RTRIM(ISNULL(G.FirstName, '') + ' ' + ISNULL(G.LastName, ''))) AS RoomDescription " &
                        "FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID LEFT JOIN Room M ON M.RoomID = R.RoomID LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID " &
                        "WHERE R.ResStatusID = 1 AND S.CurrentCCAuthID IS NOT NULL AND CONVERT(date, R.DepartureDate) <= CONVERT(date, @D) ORDER BY M.RoomNumber", "Express", P("@D", Utility.AccountingTimeStamp().Date))
     End Function
