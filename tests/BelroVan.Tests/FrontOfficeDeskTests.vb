@@ -555,7 +555,6 @@ Public Class FrontOfficeDeskTests
     Public Sub StayFromTheReservationScreenToCheckOutShowsTheGuestAndTheNightsRateAndStaysCheckedOut()
         ' The room charge's code.
         SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, TaxableTypeID, Active, SalesTaxID) VALUES (103, 'RM', 'Room', 1, 1, 1, 1, 0, 1, 0)")
-        SQLServer.ExecSQL("INSERT INTO PostFlags (RoomAcctCodeID) VALUES (103)")
         SQLServer.ExecSQL("UPDATE RoomTypeConfig SET AcctCodeID = 103")
         Dim fo As New frmFrontOffice
         Find(Of Label)(fo, "lblUser").Text = VM_EmpLogIn.EmpLogIn
