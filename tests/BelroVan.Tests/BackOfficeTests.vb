@@ -779,7 +779,7 @@ Public Class BackOfficeTests
                 Assert.DoesNotContain("Unable to Authenticate Software License", sAdmin)
                 Assert.Contains("Unable to Authenticate Software License. Please call Technical Support!", sOther)
             Finally
-                corp.Kill()
+                If Not corp.HasExited Then corp.Kill()
             End Try
         End Using
     End Sub
