@@ -898,6 +898,8 @@ namespace C1.Win.C1FlexGrid
             OnSetupEditor(new RowColEventArgs(row, col));
             if (_editor == null) return false;
             ed.KeyPress += Editor_KeyPress;
+            // Tab is a dialog key: the editor takes it (to end the edit and move on) where the grid's Tab moves across.
+            ed.PreviewKeyDown += (s, e) => { if (e.KeyCode == Keys.Tab && KeyActionTab != KeyActionEnum.None) e.IsInputKey = true; };
             ed.KeyDown += Editor_KeyDown;
             ed.Leave += (s, e) => { if (_editor == s) FinishEditing(false); };
             Controls.Add(ed);

@@ -91,9 +91,9 @@ Public Class GridEntryTests
     ''' A key as the message loop hands it to the grid (no window of the test has the keyboard's
     ''' focus): its key-down, offered to the key handling first, then the character it types.
     ''' </summary>
-    Private Shared Sub Key(ByVal dgv As DataGridView, ByVal k As Keys, ByVal ch As Char)
+    Private Shared Sub Key(ByVal dgv As Control, ByVal k As Keys, ByVal ch As Char)
         Dim m As Message = Message.Create(dgv.Handle, &H100, New IntPtr(k), IntPtr.Zero)
-        If dgv.PreProcessMessage(m) Then
+        If dgv.PreProcessControlMessage(m) = PreProcessControlState.MessageProcessed Then
             Pump()
             Return
         End If
@@ -376,6 +376,28 @@ Public Class GridEntryTests
         Assert.Equal("United States", cbo.GetItemText(cbo.Items(1)))
         Dim iLine As Integer = TextRenderer.MeasureText(cbo.GetItemText(cbo.Items(1)), cbo.Font).Height
         Assert.True(cbo.ItemHeight >= iLine, cbo.ItemHeight & " < " & iLine)
+    End Sub
+
+    ''' <summary>
+    ''' A minimum stay typed into the minimum night stay screen's grid (date, Tab, nights, Tab,
+    ''' description, Tab): Tab ends each cell's edit and moves on, so each value is in its cell.
+    ''' </summary>
+    <Fact>
+    Public Sub MinimumStayTypedWithTabsFillsItsCells()
+        Dim frm As frmSetRatMin = OpenManagement(Of frmSetRatMin)("RateMinNightStay")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMNS")
+        grd.Select(1, 0)
+        For Each s As String In {"12/24/2026", "3", "Xmas"}
+            Key(grd, Keys.F2, Nothing)
+            Dim ed As Control = grd.Editor
+            For Each ch As Char In s
+                Key(ed, CType(AscW(Char.ToUpperInvariant(ch)), Keys), ch)
+            Next
+            Key(ed, Keys.Tab, Nothing)
+        Next
+
+        Assert.Equal("12/24/2026|3|Xmas", CDate(grd(1, 0)).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "|" & CStr(grd(1, 1)) & "|" & CStr(grd(1, 2)))
+        Assert.Equal(3, grd.Col)
     End Sub
 
 End Class
