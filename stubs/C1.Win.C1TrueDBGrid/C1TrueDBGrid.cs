@@ -293,6 +293,17 @@ namespace C1.Win.C1TrueDBGrid
         }
         internal Func<int, int, bool> Moving;
 
+        /// <summary>
+        /// Leaving the grid ends the cell's edit (Mono's DataGridView does so on Leave); a cell the grid refuses stays in its
+        /// edit and the focus goes on (Mono would take it back, and a screen's own Leave handler would then ask again, in a loop).
+        /// </summary>
+        protected override void OnLeave(EventArgs e)
+        {
+            if (Leaving != null && !Leaving()) return;
+            base.OnLeave(e);
+        }
+        internal Func<bool> Leaving;
+
         /// <summary>Turns the text typed into a cell (of the column at the index) into the cell's value.</summary>
         internal Func<int, object, object> ParseCell;
 
@@ -699,6 +710,8 @@ namespace C1.Win.C1TrueDBGrid
             _dgv.CellEndEdit += Dgv_CellEndEdit;
             ((GridView)_dgv).ParseCell = ParseCell;
             ((GridView)_dgv).Moving = Dgv_Moving;
+            ((GridView)_dgv).Leaving = Dgv_Leaving;
+            _dgv.Enter += (s, e) => _refusedText = null;
             _dgv.UserDeletingRow += (s, e) => { var ce = new CancelEventArgs(); OnBeforeDelete(ce); e.Cancel = ce.Cancel; };
             _dgv.UserDeletedRow += (s, e) => OnAfterDelete(EventArgs.Empty);
             _dgv.UserAddedRow += (s, e) => { _newRow = e.Row.Index - 1; _rowDirty = true; OnAddNew?.Invoke(this, EventArgs.Empty); };
@@ -811,7 +824,16 @@ namespace C1.Win.C1TrueDBGrid
         public void UpdateData()
         {
             EndCombo(false);
-            if (_combo != null || _dgv.IsCurrentCellInEditMode && !_dgv.EndEdit()) return;
+            if (_combo != null) return;
+            if (_dgv.IsCurrentCellInEditMode && _editCol != null)
+            {
+                // A refused cell stays in its edit; the focus stays where it is going (a screen updates its grid as it is left).
+                var text = _dgv.EditingControl?.Text;
+                if (!CheckEdit(CurrentRow, _editCol, text)) return;
+                _checkedText = _dgv.EditingControl?.Text;
+                try { if (!_dgv.EndEdit()) return; } finally { _checkedText = null; }
+            }
+            else if (_dgv.IsCurrentCellInEditMode && !_dgv.EndEdit()) return;
             if (CurrentRow >= 0 && CurrentRow == _newRow && !_newRowTyped) return;
             if (!CommitRow(CurrentRow)) return;
             if (CurrentRow != _newRow) (Item(CurrentRow) as IEditableObject)?.EndEdit();
@@ -991,18 +1013,39 @@ namespace C1.Win.C1TrueDBGrid
             var c = ColumnOf(e.ColumnIndex);
             if (c == null || c != _editCol || !_dgv.IsCurrentCellInEditMode) return;
             var text = _dgv.EditingControl?.Text ?? Convert.ToString(e.FormattedValue);
-            if (!_dgv.IsCurrentCellDirty && text == _beginText) return;
+            if (_checkedText != null && text == _checkedText) { _checkedText = null; return; }
+            if (!CheckEdit(e.RowIndex, c, text)) e.Cancel = true;
+        }
+
+        bool Dgv_Leaving()
+        {
+            if (!_dgv.IsCurrentCellInEditMode || _editCol == null) return true;
+            var text = _dgv.EditingControl?.Text;
+            if (!CheckEdit(CurrentRow, _editCol, text)) { _refusedText = text; return false; }
+            _checkedText = _dgv.EditingControl?.Text;
+            return true;
+        }
+        /// <summary>The text refused as the grid was left: until the grid is entered again it is refused without asking again.</summary>
+        string _refusedText;
+        C1DataColumn _updatedCol;
+        /// <summary>The text of the cell being edited that UpdateData has had checked already.</summary>
+        string _checkedText;
+
+        bool CheckEdit(int row, C1DataColumn c, string text)
+        {
+            if (!_dgv.IsCurrentCellDirty && text == _beginText) return true;
+            if (_refusedText != null && text == _refusedText) return false;
             _inValidate = true; _editText = text; _replaceCol = null;
             try
             {
-                var bu = new BeforeColUpdateEventArgs(Columns.IndexOf(c), Display(c), c.CellValue(e.RowIndex));
+                var bu = new BeforeColUpdateEventArgs(Columns.IndexOf(c), Display(c), c.CellValue(row));
                 OnBeforeColUpdate(bu);
-                if (bu.Cancel) { e.Cancel = true; _replaceCol = null; return; }
+                if (bu.Cancel) { _replaceCol = null; return false; }
                 _updatedCol = c; _rowDirty = true; _newRowTyped = true;
+                return true;
             }
             finally { _inValidate = false; }
         }
-        C1DataColumn _updatedCol;
 
         /// <summary>A check box cell edited (clicked, or a key typed on it) is ticked or cleared: BeforeColUpdate sees the new value.</summary>
         void ToggleCheck(int row, C1DataColumn c)

@@ -294,7 +294,8 @@ Public Class GridEntryTests
 
     ''' <summary>
     ''' A code already used, typed into the new row of the housekeeping sections, is refused and
-    ''' stays in its cell; leaving the grid and the screen adds no section (no blank one either).
+    ''' stays in its cell; leaving the grid asks once more and leaving the screen adds no section (no
+    ''' blank one either).
     ''' </summary>
     <Fact>
     Public Sub DuplicateSectionIsRefusedAndNotSaved()
@@ -310,9 +311,13 @@ Public Class GridEntryTests
 
         Assert.Equal({"No duplicates allowed."}, mMessages)
         Assert.True(dgv.IsCurrentCellInEditMode)
+        ' The grid left (for the rooms grid): it asks once more, the screen's Leave handler does not ask again.
+        GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, New Object() {EventArgs.Empty})
         Click(frm, "grdSections_Leave")
+        Assert.True(dgv.IsCurrentCellInEditMode)
         frm.Close()
         Pump()
+        Assert.Equal({"No duplicates allowed.", "No duplicates allowed."}, mMessages)
         Assert.Equal("NW|North wing", Rows("SELECT Code, Description FROM HSKPSection"))
     End Sub
 
