@@ -405,4 +405,134 @@ Public Class GridEntryTests
         Assert.Equal(3, grd.Col)
     End Sub
 
+    ''' <summary>
+    ''' The set-up the rate screens need, made on its screens as a user does: a daily detail report
+    ''' heading, then a guest ledger revenue code of it (a debit for packages, a credit for discounts).
+    ''' </summary>
+    Private Sub MakeAccountingCodes()
+        Dim frmRep As frmSetAccRep = OpenManagement(Of frmSetAccRep)("AccountingReportHeadings")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmRep, "grdDailyDetail"), 1)
+        Type(dgv, "MI", Keys.Tab)
+        Type(dgv, "Miscellaneous", Keys.Enter)
+        Dim frm As frmSetAccSet = OpenManagement(Of frmSetAccSet)("AccountingCodeSetup")
+        For Each a() As String In {New String() {"PKG", "Golf package", "1"}, New String() {"DISC", "Discounts", "0"}}
+            frm.GetType().GetMethod("btnAddNew_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+            Find(Of TextBox)(frm, "txtAccountingCode").Text = a(0)
+            Find(Of TextBox)(frm, "txtDescription").Text = a(1)
+            For Each t In {Tuple.Create("cboLedgerType", 1), Tuple.Create("cboDebit", CInt(a(2))), Tuple.Create("cboOverrideDesc", 0), Tuple.Create("cboAllowVoid", 1),
+                           Tuple.Create("cboAllowVoidSup", 1), Tuple.Create("cboSupervisorCodeOnly", 0), Tuple.Create("cbocodeActive", 1), Tuple.Create("cboDetailReport", 1)}
+                Find(Of ComboBox)(frm, t.Item1).SelectedIndex = t.Item2
+            Next
+            Find(Of ComboBox)(frm, "cboPostingCat").SelectedValue = 1
+            Click(frm, "cboPostingCat_SelectionChangeCommitted")
+            Find(Of ComboBox)(frm, "cboPostingSubCat").SelectedValue = 1
+            Click(frm, "pbSave_Click")
+        Next
+        Assert.Equal("DISC|0|1;PKG|1|1", Rows("SELECT AcctCode, CAST(IsDebit AS int), AcctPostingTypeID FROM AccountingCode ORDER BY AcctCode"))
+    End Sub
+
+    ''' <summary>
+    ''' Discount codes typed into the discount code set-up: AAA, 10 % off, and CORP, a fixed rate
+    ''' (its rates come from the discount rates screen), each saved as its row is ended and shown
+    ''' again when the screen is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountCodesTypedIntoTheirGridAreKept()
+        MakeAccountingCodes()
+        Dim frm As frmSetRatDis = OpenManagement(Of frmSetRatDis)("RateDiscountSetup")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdDiscountCode")
+        For Each a() As Object In {New Object() {"AAA", "Triple A", Keys.D5, "%"c, "10"}, New Object() {"CORP", "Corporate", Keys.E, "e"c, ""}}
+            Dim dgv As DataGridView = NewRow(grd, 1)
+            Type(dgv, CStr(a(0)), Keys.Tab)
+            Type(dgv, CStr(a(1)), Keys.Tab)
+            Pick(dgv, CType(a(2), Keys), CChar(a(3)))
+            Type(dgv, CStr(a(4)), Keys.Tab)
+            Type(dgv, "", Keys.Tab)
+            For Each k As Keys In {Keys.Y, Keys.Y, Keys.D0, Keys.D, Keys.N}
+                Pick(dgv, k, ChrW(k))
+            Next
+            Key(dgv, Keys.Enter, Nothing)
+        Next
+        frm.Close()
+        Pump()
+        frm = OpenManagement(Of frmSetRatDis)("RateDiscountSetup")
+        grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdDiscountCode")
+
+        Assert.Equal("AAA|% Disc|10|DISC;CORP|Excp/Fixed||DISC", String.Join(";", Enumerable.Range(0, grd.RowCount).Select(Function(r) String.Join("|", grd.Columns(1).CellText(r), grd.Columns(3).CellText(r), grd.Columns(4).CellText(r), grd.Columns(9).CellText(r)))))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' A package typed into the packages of a season typed before it: ended without its number of
+    ''' nights it is refused with the screen's message; with two nights it is saved and kept.
+    ''' </summary>
+    <Fact>
+    Public Sub PackageTypedIntoItsGridNeedsItsNightsAndIsKept()
+        MakeAccountingCodes()
+        Dim frmSea As frmSetRatSea = OpenManagement(Of frmSetRatSea)("RateSeasons")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmSea, "grdSeason"), 1)
+        Type(dgv, "12/01/2026", Keys.Tab)
+        Type(dgv, "12/31/2027", Keys.Tab)
+        Type(dgv, "Winter", Keys.Enter)
+        Dim frm As frmSetRatPac = OpenManagement(Of frmSetRatPac)("RatePackage")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdPackage")
+        dgv = NewRow(grd, 2)
+        Type(dgv, "GOLF", Keys.Tab)
+        Type(dgv, "Golf weekend", Keys.Tab)
+        Pick(dgv, Keys.P, "p"c)
+        Key(dgv, Keys.Enter, Nothing)
+        Assert.Equal({"# of nights is required."}, mMessages)
+        Type(dgv, "2", Keys.Enter)
+        frm.Close()
+        Pump()
+
+        Assert.Equal("1|GOLF|Golf weekend|PKG|2", Rows("SELECT p.SeasonID, p.PackageCode, p.Description, a.AcctCode, p.NumNights FROM Package p JOIN AccountingCode a ON a.AcctCodeID = p.AcctCodeID"))
+        Assert.Single(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' A minimum stay typed into the minimum night stay screen (12/24/2026, 3 nights, Xmas, MLOS)
+    ''' and ticked for a discount code is stored as the cursor leaves its row, and is shown again,
+    ''' ticked, when the screen is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub MinimumStayTickedForADiscountCodeIsKept()
+        MakeAccountingCodes()
+        Dim frmDis As frmSetRatDis = OpenManagement(Of frmSetRatDis)("RateDiscountSetup")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmDis, "grdDiscountCode"), 1)
+        Type(dgv, "AAA", Keys.Tab)
+        Type(dgv, "Triple A", Keys.Tab)
+        Pick(dgv, Keys.D5, "%"c)
+        Type(dgv, "10", Keys.Tab)
+        Type(dgv, "", Keys.Tab)
+        For Each k As Keys In {Keys.Y, Keys.Y, Keys.D0, Keys.D, Keys.N}
+            Pick(dgv, k, ChrW(k))
+        Next
+        Key(dgv, Keys.Enter, Nothing)
+        Dim frm As frmSetRatMin = OpenManagement(Of frmSetRatMin)("RateMinNightStay")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMNS")
+        grd.Select(1, 0)
+        For Each s As String In {"12/24/2026", "3", "Xmas", "M"}
+            Key(grd, Keys.F2, Nothing)
+            For Each ch As Char In s
+                Key(grd.Editor, CType(AscW(Char.ToUpperInvariant(ch)), Keys), ch)
+            Next
+            If s <> "M" Then Key(grd.Editor, Keys.Tab, Nothing)
+        Next
+        grd.Select(1, 2)
+        Dim grdDC = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDC")
+        grdDC.Select(1, 0)
+        Key(grdDC, Keys.Space, " "c)
+        grd.Select(2, 0)
+        Assert.Equal("2026-12-24|3|Xmas|4|AAA", Rows("SELECT CONVERT(varchar(10), m.MinNightStayDate, 120), m.MinNumberNights, m.MinNightStayDesc, m.StatusID, d.DiscountCode FROM MinNightStay m JOIN DiscountCode d ON d.DiscountCodeID = m.DiscountCodeID"))
+
+        frm.Close()
+        Pump()
+        frm = OpenManagement(Of frmSetRatMin)("RateMinNightStay")
+        grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMNS")
+        Assert.Equal("12/24/2026|3|Xmas|MLOS", CDate(grd(1, 0)).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "|" & CStr(grd(1, 1)) & "|" & CStr(grd(1, 2)) & "|" & grd.GetDataDisplay(1, 3))
+        Assert.Equal(C1.Win.C1FlexGrid.CheckEnum.TSChecked, Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDC").GetCellCheck(1, 0))
+        Assert.Empty(mMessages)
+    End Sub
+
 End Class

@@ -28,11 +28,11 @@ Partial Public NotInheritable Class TwoWay
 
     ''' <summary>
     ''' The hotel's room types, each ticked (Selected) when the rule of the night, status and number
-    ''' of nights has rows for it.
+    ''' of nights has rows for it; the screen marks the ones it changes (Modified).
     ''' </summary>
     Public Shared Function MinNightStayRoomTypeList(ByVal dDate As Date, ByVal iStatusID As Integer, ByVal iNights As Integer) As DataTable
         Return MnsDT("SELECT t.RoomTypeID, t.RoomType, ISNULL(t.Description, '') AS Description, " &
-                     "CASE WHEN EXISTS (SELECT 1 FROM MinNightStay m WHERE " & RuleWhere & " AND m.RoomTypeID = t.RoomTypeID) THEN 1 ELSE 0 END AS Selected " &
+                     "CASE WHEN EXISTS (SELECT 1 FROM MinNightStay m WHERE " & RuleWhere & " AND m.RoomTypeID = t.RoomTypeID) THEN 1 ELSE 0 END AS Selected, 0 AS Modified " &
                      "FROM RoomTypeConfig t ORDER BY t.SortOrder, t.RoomType",
                      {P("@D", dDate.Date), P("@S", iStatusID), P("@N", iNights)}, "RoomTypeConfig")
     End Function
@@ -40,12 +40,13 @@ Partial Public NotInheritable Class TwoWay
     ''' <summary>
     ''' The active discount codes for the rule of the night, status and number of nights and the room
     ''' type (-1: the rows kept for every room type): the rule's row (MinNightStayID, -1 when none),
-    ''' ticked when there is one, with its policy codes (0 when none).
+    ''' ticked when there is one, with its policy codes (0 when none); the screen marks the ones it
+    ''' changes (Modified).
     ''' </summary>
     Public Shared Function MinNightStayDCList(ByVal dDate As Date, ByVal iStatusID As Integer, ByVal iRoomTypeID As Integer, ByVal iNights As Integer) As DataTable
         Return MnsDT("SELECT ISNULL(m.MinNightStayID, -1) AS MinNightStayID, dc.DiscountCodeID, dc.DiscountCode, ISNULL(dc.Description, '') AS Description, " &
                      "CASE WHEN m.MinNightStayID IS NULL THEN 0 ELSE 1 END AS Selected, ISNULL(m.WD_ConfirmCodeID, 0) AS WD_ConfirmCodeID, ISNULL(m.WE_ConfirmCodeID, 0) AS WE_ConfirmCodeID, " &
-                     "ISNULL(m.WD_CXLCodeID, 0) AS WD_CXLCodeID, ISNULL(m.WE_CXLCodeID, 0) AS WE_CXLCodeID " &
+                     "ISNULL(m.WD_CXLCodeID, 0) AS WD_CXLCodeID, ISNULL(m.WE_CXLCodeID, 0) AS WE_CXLCodeID, 0 AS Modified " &
                      "FROM DiscountCode dc LEFT JOIN MinNightStay m ON m.DiscountCodeID = dc.DiscountCodeID AND " & RuleWhere & " AND ISNULL(m.RoomTypeID, -1) = @RT " &
                      "WHERE dc.Active = 1 ORDER BY dc.DiscountCode",
                      {P("@D", dDate.Date), P("@S", iStatusID), P("@N", iNights), P("@RT", iRoomTypeID)}, "DiscountCode")
