@@ -272,6 +272,13 @@ namespace C1.Win.C1TrueDBGrid
         /// </summary>
         protected override bool ProcessDataGridViewKey(KeyEventArgs e)
         {
+            // The Delete key on a row picked by its selector deletes it as the grid's Delete does (Mono's removes it from the list
+            // with no BeforeDelete or AfterDelete).
+            if ((e.KeyData & Keys.KeyCode) == Keys.Delete && DeleteKey != null && AllowUserToDeleteRows && SelectedRows.Count > 0 && !IsCurrentCellInEditMode)
+            {
+                DeleteKey(SelectedRows[0].Index);
+                return true;
+            }
             bool last = e.KeyData == Keys.Enter && CurrentCellAddress.Y == Rows.Count - 1;
             bool done = true;
             try { done = base.ProcessDataGridViewKey(e); }
@@ -281,6 +288,7 @@ namespace C1.Win.C1TrueDBGrid
         }
         /// <summary>Enter on the last row, which stays current (the grid commits the row typed into its new row then).</summary>
         internal Action EnterOnLastRow;
+        internal Action<int> DeleteKey;
 
         /// <summary>
         /// Every move of the cursor asks the grid first (the row left is committed before Mono's DataGridView moves on, so
@@ -712,8 +720,7 @@ namespace C1.Win.C1TrueDBGrid
             ((GridView)_dgv).Moving = Dgv_Moving;
             ((GridView)_dgv).Leaving = Dgv_Leaving;
             _dgv.Enter += (s, e) => _refusedText = null;
-            _dgv.UserDeletingRow += (s, e) => { var ce = new CancelEventArgs(); OnBeforeDelete(ce); e.Cancel = ce.Cancel; };
-            _dgv.UserDeletedRow += (s, e) => OnAfterDelete(EventArgs.Empty);
+            ((GridView)_dgv).DeleteKey = r => { if (r != CurrentRow) Row = r; if (r == CurrentRow) Delete(); };
             _dgv.UserAddedRow += (s, e) => { _newRow = e.Row.Index - 1; _rowDirty = true; OnAddNew?.Invoke(this, EventArgs.Empty); };
             _dgv.CurrentCellChanged += Dgv_CurrentCellChanged;
             ((GridView)_dgv).EnterOnLastRow = () => { if (_newRow >= 0 && CurrentRow == _newRow) UpdateData(); };

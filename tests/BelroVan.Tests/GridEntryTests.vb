@@ -274,6 +274,27 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' The Delete key on a season's highlighted row asks the screen's question first (its
+    ''' BeforeDelete) and, answered yes, the season is gone when the screen is left.
+    ''' </summary>
+    <Fact>
+    Public Sub SeasonDeletedWithTheDeleteKeyIsAskedAndGone()
+        Dim frm As frmSetRatSea = OpenManagement(Of frmSetRatSea)("RateSeasons")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdSeason"), 1)
+        Type(dgv, "12/01/2026", Keys.Tab)
+        Type(dgv, "12/31/2026", Keys.Tab)
+        Type(dgv, "Winter", Keys.Enter)
+        dgv.CurrentCell = dgv.Rows(0).Cells(1)
+        Pump()
+        Key(dgv, Keys.Delete, Nothing)
+        frm.Close()
+        Pump()
+
+        Assert.Equal({"Delete Row?"}, mMessages)
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM Season")))
+    End Sub
+
+    ''' <summary>
     ''' A discount code's type picked in the new row asks nothing (the screen asks before changing
     ''' the type of a saved code, and knows a new row from its BeforeInsert, which comes as the row
     ''' begins); the type and the percentage typed stay in the row.
