@@ -253,6 +253,14 @@ namespace C1.Win.C1TrueDBGrid
         protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (DataSource == null) base.OnUserAddedRow(e); }
 
         /// <summary>
+        /// Mono's begins the cell's edit as the current cell is clicked (setting it current again), and on a key's down,
+        /// character and up alike: a check box is toggled once, by the click (CellClick) or the key's down.
+        /// </summary>
+        protected override bool ProcessKeyEventArgs(ref Message m) { int k = _msg; _msg = m.Msg; try { return base.ProcessKeyEventArgs(ref m); } finally { _msg = k; } }
+        int _msg;
+        internal bool Toggles { get { return _msg == 0 || _msg == 0x100; } }
+
+        /// <summary>
         /// When its list deletes or resets rows (a screen saves and accepts its table's changes), Mono's keeps as current a cell of a
         /// row it removed: leaving that cell raises no CellLeave or RowLeave (Mono fails on the removed row), and when the focus
         /// leaves, the cell at the same place becomes current (Mono fails repainting the removed one).
@@ -297,7 +305,9 @@ namespace C1.Win.C1TrueDBGrid
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
             if (Moving != null && !Moving(columnIndex, rowIndex)) return false;
-            return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            int k = _msg; _msg = -1;
+            try { return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick); }
+            finally { _msg = k; }
         }
         internal Func<int, int, bool> Moving;
 
@@ -1003,7 +1013,7 @@ namespace C1.Win.C1TrueDBGrid
             if (c.ValueItems.Presentation == PresentationEnum.CheckBox)
             {
                 e.Cancel = true;
-                ToggleCheck(e.RowIndex, c);
+                if (((GridView)_dgv).Toggles) ToggleCheck(e.RowIndex, c);
                 return;
             }
             _editCol = c;
@@ -1182,11 +1192,13 @@ namespace C1.Win.C1TrueDBGrid
             cb.Bounds = new Rectangle(rc.X, rc.Y, Math.Max(40, rc.Width), rc.Height);
             var text = c.CellText(row);
             // A letter typed to open the list picks its first entry of that letter.
-            char key = _keyChar; _keyChar = (char)0;
-            if (key > ' ') foreach (string t in cb.Items) if (t.StartsWith(key.ToString(), StringComparison.CurrentCultureIgnoreCase)) { text = t; break; }
+            char key = _keyChar; _keyChar = (char)0; string letter = null;
+            if (key > ' ') foreach (string t in cb.Items) if (t.StartsWith(key.ToString(), StringComparison.CurrentCultureIgnoreCase)) { text = letter = t; break; }
             if (cb.DropDownStyle == ComboBoxStyle.DropDownList) cb.SelectedItem = text; else cb.Text = text;
             _combo = cb; _comboRow = row; _comboCol = c;
-            cb.SelectedIndexChanged += (s, e) => { if (_combo == s && cb.Focused) OnComboSelect(new ColEventArgs(Columns.IndexOf(_comboCol), Display(_comboCol))); };
+            // An entry picked (by the letter too) is the drop-down's current row as ComboSelect runs.
+            Action<int> picked = i => { if (c.DropDown != null && i >= 0) c.DropDown.Row = i; OnComboSelect(new ColEventArgs(Columns.IndexOf(c), Display(c))); };
+            cb.SelectedIndexChanged += (s, e) => { if (_combo == s && cb.Focused) picked(cb.SelectedIndex); };
             // Tab (as Enter) ends the list's edit and, as in a cell, moves on to the next one.
             cb.PreviewKeyDown += (s, e) => { if (e.KeyCode == Keys.Tab) e.IsInputKey = true; };
             cb.KeyDown += (s, e) =>
@@ -1198,6 +1210,7 @@ namespace C1.Win.C1TrueDBGrid
             cb.Leave += (s, e) => { if (_combo == s) EndCombo(false); };
             _dgv.Controls.Add(cb);
             cb.BringToFront(); cb.Focus();
+            if (letter != null) picked(cb.Items.IndexOf(letter));
         }
 
         void EndCombo(bool cancel)

@@ -453,6 +453,56 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' A room type typed in full into the new row, INCLUDE IN OCC answered before ACTIVE is ticked
+    ''' (the screen makes it NO while the room type is not active), its account code picked by its
+    ''' letter and ACTIVE ticked with the space bar: no error, and the row is saved as typed.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomTypeTypedInFullIsSaved()
+        MakeAccountingCodes()
+        Dim frm As frmSetRooRooT = OpenManagement(Of frmSetRooRooT)("RoomTypeConfig")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRoomTypeConfig"), 1)
+        Type(dgv, "KING", Keys.Tab)
+        Type(dgv, "King room", Keys.Tab)
+        Assert.Equal("YES", Pick(dgv, Keys.Y, "y"c))
+        Type(dgv, "5", Keys.Tab)
+        Assert.Equal("PKG - Golf package", Pick(dgv, Keys.P, "p"c))
+        Assert.Equal(CInt(Value("SELECT AcctCodeID FROM AccountingCode WHERE AcctCode = 'PKG'")), CInt(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBDropdown)(frm, "cboAcctCode").Columns("ID").Value))
+        For Each s As String In {"0", "1", "1", "0", "1", "2", "1"}
+            Type(dgv, s, Keys.Tab)
+        Next
+        Type(dgv, " ", Keys.Enter)
+        frm.Close()
+        Pump()
+
+        Assert.Equal("KING|King room|0|5|PKG|0|1|1|0|1|2|1|1", Rows("SELECT t.RoomType, t.Description, CAST(t.IncludeInOcc AS int), t.OverbookCount, a.AcctCode, t.SofaBeds, t.SingleBeds, " &
+            "t.DoubleBeds, t.QueenBeds, t.KingBeds, t.DefaultGuests, t.SortOrder, CAST(t.Active AS int) FROM RoomTypeConfig t JOIN AccountingCode a ON a.AcctCodeID = t.AcctCodeID"))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' An active room type counted in the occupancy takes a room revenue code only: a code picked
+    ''' by its letter is refused with the screen's message and the cell is cleared.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomTypeInOccupancyRefusesACodeNotOfRoomRevenue()
+        MakeAccountingCodes()
+        Dim frm As frmSetRooRooT = OpenManagement(Of frmSetRooRooT)("RoomTypeConfig")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRoomTypeConfig")
+        Dim dgv As DataGridView = NewRow(grd, 1)
+        Type(dgv, "KING", Keys.Tab)
+        dgv.CurrentCell = dgv.CurrentRow.Cells(grd.Columns(14).DataField)
+        Key(dgv, Keys.Space, " "c)
+        dgv.CurrentCell = dgv.CurrentRow.Cells(grd.Columns(3).DataField)
+        Assert.Equal("YES", Pick(dgv, Keys.Y, "y"c))
+        Type(dgv, "5", Keys.Tab)
+        Pick(dgv, Keys.D, "d"c)
+
+        Assert.Equal("YES||True", String.Join("|", grd.Columns(3).Text, grd.Columns(5).Text, grd.Columns(14).Value))
+        Assert.Equal({"Must select a room revenue code."}, mMessages)
+    End Sub
+
+    ''' <summary>
     ''' Discount codes typed into the discount code set-up: AAA, 10 % off, and CORP, a fixed rate
     ''' (its rates come from the discount rates screen), each saved as its row is ended and shown
     ''' again when the screen is opened again.
