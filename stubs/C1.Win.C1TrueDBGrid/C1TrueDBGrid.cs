@@ -281,10 +281,11 @@ namespace C1.Win.C1TrueDBGrid
         protected override bool ProcessDataGridViewKey(KeyEventArgs e)
         {
             // The Delete key on a row picked by its selector deletes it as the grid's Delete does (Mono's removes it from the list
-            // with no BeforeDelete or AfterDelete).
+            // with no BeforeDelete or AfterDelete); the focus comes back after the screen's questions (Mono's leaves it with them).
             if ((e.KeyData & Keys.KeyCode) == Keys.Delete && DeleteKey != null && AllowUserToDeleteRows && SelectedRows.Count > 0 && !IsCurrentCellInEditMode)
             {
                 DeleteKey(SelectedRows[0].Index);
+                Focus();
                 return true;
             }
             bool last = e.KeyData == Keys.Enter && CurrentCellAddress.Y == Rows.Count - 1;
