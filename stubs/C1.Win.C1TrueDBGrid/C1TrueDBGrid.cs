@@ -253,6 +253,14 @@ namespace C1.Win.C1TrueDBGrid
         protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (DataSource == null) base.OnUserAddedRow(e); }
 
         /// <summary>
+        /// Mono's begins the cell's edit as the current cell is clicked (setting it current again), and on a key's down,
+        /// character and up alike: a check box is toggled once, by the click (CellClick) or the key's down.
+        /// </summary>
+        protected override bool ProcessKeyEventArgs(ref Message m) { int k = _msg; _msg = m.Msg; try { return base.ProcessKeyEventArgs(ref m); } finally { _msg = k; } }
+        int _msg;
+        internal bool Toggles { get { return _msg == 0 || _msg == 0x100; } }
+
+        /// <summary>
         /// When its list deletes or resets rows (a screen saves and accepts its table's changes), Mono's keeps as current a cell of a
         /// row it removed: leaving that cell raises no CellLeave or RowLeave (Mono fails on the removed row), and when the focus
         /// leaves, the cell at the same place becomes current (Mono fails repainting the removed one).
@@ -272,6 +280,14 @@ namespace C1.Win.C1TrueDBGrid
         /// </summary>
         protected override bool ProcessDataGridViewKey(KeyEventArgs e)
         {
+            // The Delete key on a row picked by its selector deletes it as the grid's Delete does (Mono's removes it from the list
+            // with no BeforeDelete or AfterDelete); the focus comes back after the screen's questions (Mono's leaves it with them).
+            if ((e.KeyData & Keys.KeyCode) == Keys.Delete && DeleteKey != null && AllowUserToDeleteRows && SelectedRows.Count > 0 && !IsCurrentCellInEditMode)
+            {
+                DeleteKey(SelectedRows[0].Index);
+                Focus();
+                return true;
+            }
             bool last = e.KeyData == Keys.Enter && CurrentCellAddress.Y == Rows.Count - 1;
             bool done = true;
             try { done = base.ProcessDataGridViewKey(e); }
@@ -281,6 +297,7 @@ namespace C1.Win.C1TrueDBGrid
         }
         /// <summary>Enter on the last row, which stays current (the grid commits the row typed into its new row then).</summary>
         internal Action EnterOnLastRow;
+        internal Action<int> DeleteKey;
 
         /// <summary>
         /// Every move of the cursor asks the grid first (the row left is committed before Mono's DataGridView moves on, so
@@ -289,9 +306,22 @@ namespace C1.Win.C1TrueDBGrid
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
             if (Moving != null && !Moving(columnIndex, rowIndex)) return false;
-            return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            int k = _msg; _msg = -1;
+            try { return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick); }
+            finally { _msg = k; }
         }
         internal Func<int, int, bool> Moving;
+
+        /// <summary>
+        /// Leaving the grid ends the cell's edit (Mono's DataGridView does so on Leave); a cell the grid refuses stays in its
+        /// edit and the focus goes on (Mono would take it back, and a screen's own Leave handler would then ask again, in a loop).
+        /// </summary>
+        protected override void OnLeave(EventArgs e)
+        {
+            if (Leaving != null && !Leaving()) return;
+            base.OnLeave(e);
+        }
+        internal Func<bool> Leaving;
 
         /// <summary>Turns the text typed into a cell (of the column at the index) into the cell's value.</summary>
         internal Func<int, object, object> ParseCell;
@@ -699,8 +729,9 @@ namespace C1.Win.C1TrueDBGrid
             _dgv.CellEndEdit += Dgv_CellEndEdit;
             ((GridView)_dgv).ParseCell = ParseCell;
             ((GridView)_dgv).Moving = Dgv_Moving;
-            _dgv.UserDeletingRow += (s, e) => { var ce = new CancelEventArgs(); OnBeforeDelete(ce); e.Cancel = ce.Cancel; };
-            _dgv.UserDeletedRow += (s, e) => OnAfterDelete(EventArgs.Empty);
+            ((GridView)_dgv).Leaving = Dgv_Leaving;
+            _dgv.Enter += (s, e) => _refusedText = null;
+            ((GridView)_dgv).DeleteKey = r => { if (r != CurrentRow) Row = r; if (r == CurrentRow) Delete(); };
             _dgv.UserAddedRow += (s, e) => { _newRow = e.Row.Index - 1; _rowDirty = true; OnAddNew?.Invoke(this, EventArgs.Empty); };
             _dgv.CurrentCellChanged += Dgv_CurrentCellChanged;
             ((GridView)_dgv).EnterOnLastRow = () => { if (_newRow >= 0 && CurrentRow == _newRow) UpdateData(); };
@@ -811,7 +842,16 @@ namespace C1.Win.C1TrueDBGrid
         public void UpdateData()
         {
             EndCombo(false);
-            if (_combo != null || _dgv.IsCurrentCellInEditMode && !_dgv.EndEdit()) return;
+            if (_combo != null) return;
+            if (_dgv.IsCurrentCellInEditMode && _editCol != null)
+            {
+                // A refused cell stays in its edit; the focus stays where it is going (a screen updates its grid as it is left).
+                var text = _dgv.EditingControl?.Text;
+                if (!CheckEdit(CurrentRow, _editCol, text)) return;
+                _checkedText = _dgv.EditingControl?.Text;
+                try { if (!_dgv.EndEdit()) return; } finally { _checkedText = null; }
+            }
+            else if (_dgv.IsCurrentCellInEditMode && !_dgv.EndEdit()) return;
             if (CurrentRow >= 0 && CurrentRow == _newRow && !_newRowTyped) return;
             if (!CommitRow(CurrentRow)) return;
             if (CurrentRow != _newRow) (Item(CurrentRow) as IEditableObject)?.EndEdit();
@@ -974,7 +1014,7 @@ namespace C1.Win.C1TrueDBGrid
             if (c.ValueItems.Presentation == PresentationEnum.CheckBox)
             {
                 e.Cancel = true;
-                ToggleCheck(e.RowIndex, c);
+                if (((GridView)_dgv).Toggles) ToggleCheck(e.RowIndex, c);
                 return;
             }
             _editCol = c;
@@ -991,18 +1031,39 @@ namespace C1.Win.C1TrueDBGrid
             var c = ColumnOf(e.ColumnIndex);
             if (c == null || c != _editCol || !_dgv.IsCurrentCellInEditMode) return;
             var text = _dgv.EditingControl?.Text ?? Convert.ToString(e.FormattedValue);
-            if (!_dgv.IsCurrentCellDirty && text == _beginText) return;
+            if (_checkedText != null && text == _checkedText) { _checkedText = null; return; }
+            if (!CheckEdit(e.RowIndex, c, text)) e.Cancel = true;
+        }
+
+        bool Dgv_Leaving()
+        {
+            if (!_dgv.IsCurrentCellInEditMode || _editCol == null) return true;
+            var text = _dgv.EditingControl?.Text;
+            if (!CheckEdit(CurrentRow, _editCol, text)) { _refusedText = text; return false; }
+            _checkedText = _dgv.EditingControl?.Text;
+            return true;
+        }
+        /// <summary>The text refused as the grid was left: until the grid is entered again it is refused without asking again.</summary>
+        string _refusedText;
+        C1DataColumn _updatedCol;
+        /// <summary>The text of the cell being edited that UpdateData has had checked already.</summary>
+        string _checkedText;
+
+        bool CheckEdit(int row, C1DataColumn c, string text)
+        {
+            if (!_dgv.IsCurrentCellDirty && text == _beginText) return true;
+            if (_refusedText != null && text == _refusedText) return false;
             _inValidate = true; _editText = text; _replaceCol = null;
             try
             {
-                var bu = new BeforeColUpdateEventArgs(Columns.IndexOf(c), Display(c), c.CellValue(e.RowIndex));
+                var bu = new BeforeColUpdateEventArgs(Columns.IndexOf(c), Display(c), c.CellValue(row));
                 OnBeforeColUpdate(bu);
-                if (bu.Cancel) { e.Cancel = true; _replaceCol = null; return; }
+                if (bu.Cancel) { _replaceCol = null; return false; }
                 _updatedCol = c; _rowDirty = true; _newRowTyped = true;
+                return true;
             }
             finally { _inValidate = false; }
         }
-        C1DataColumn _updatedCol;
 
         /// <summary>A check box cell edited (clicked, or a key typed on it) is ticked or cleared: BeforeColUpdate sees the new value.</summary>
         void ToggleCheck(int row, C1DataColumn c)
@@ -1132,11 +1193,13 @@ namespace C1.Win.C1TrueDBGrid
             cb.Bounds = new Rectangle(rc.X, rc.Y, Math.Max(40, rc.Width), rc.Height);
             var text = c.CellText(row);
             // A letter typed to open the list picks its first entry of that letter.
-            char key = _keyChar; _keyChar = (char)0;
-            if (key > ' ') foreach (string t in cb.Items) if (t.StartsWith(key.ToString(), StringComparison.CurrentCultureIgnoreCase)) { text = t; break; }
+            char key = _keyChar; _keyChar = (char)0; string letter = null;
+            if (key > ' ') foreach (string t in cb.Items) if (t.StartsWith(key.ToString(), StringComparison.CurrentCultureIgnoreCase)) { text = letter = t; break; }
             if (cb.DropDownStyle == ComboBoxStyle.DropDownList) cb.SelectedItem = text; else cb.Text = text;
             _combo = cb; _comboRow = row; _comboCol = c;
-            cb.SelectedIndexChanged += (s, e) => { if (_combo == s && cb.Focused) OnComboSelect(new ColEventArgs(Columns.IndexOf(_comboCol), Display(_comboCol))); };
+            // An entry picked (by the letter too) is the drop-down's current row as ComboSelect runs.
+            Action<int> picked = i => { if (c.DropDown != null && i >= 0) c.DropDown.Row = i; OnComboSelect(new ColEventArgs(Columns.IndexOf(c), Display(c))); };
+            cb.SelectedIndexChanged += (s, e) => { if (_combo == s && cb.Focused) picked(cb.SelectedIndex); };
             // Tab (as Enter) ends the list's edit and, as in a cell, moves on to the next one.
             cb.PreviewKeyDown += (s, e) => { if (e.KeyCode == Keys.Tab) e.IsInputKey = true; };
             cb.KeyDown += (s, e) =>
@@ -1148,6 +1211,7 @@ namespace C1.Win.C1TrueDBGrid
             cb.Leave += (s, e) => { if (_combo == s) EndCombo(false); };
             _dgv.Controls.Add(cb);
             cb.BringToFront(); cb.Focus();
+            if (letter != null) picked(cb.Items.IndexOf(letter));
         }
 
         void EndCombo(bool cancel)

@@ -91,9 +91,9 @@ Public Class GridEntryTests
     ''' A key as the message loop hands it to the grid (no window of the test has the keyboard's
     ''' focus): its key-down, offered to the key handling first, then the character it types.
     ''' </summary>
-    Private Shared Sub Key(ByVal dgv As DataGridView, ByVal k As Keys, ByVal ch As Char)
+    Private Shared Sub Key(ByVal dgv As Control, ByVal k As Keys, ByVal ch As Char)
         Dim m As Message = Message.Create(dgv.Handle, &H100, New IntPtr(k), IntPtr.Zero)
-        If dgv.PreProcessMessage(m) Then
+        If dgv.PreProcessControlMessage(m) = PreProcessControlState.MessageProcessed Then
             Pump()
             Return
         End If
@@ -274,6 +274,27 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' The Delete key on a season's highlighted row asks the screen's question first (its
+    ''' BeforeDelete) and, answered yes, the season is gone when the screen is left.
+    ''' </summary>
+    <Fact>
+    Public Sub SeasonDeletedWithTheDeleteKeyIsAskedAndGone()
+        Dim frm As frmSetRatSea = OpenManagement(Of frmSetRatSea)("RateSeasons")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdSeason"), 1)
+        Type(dgv, "12/01/2026", Keys.Tab)
+        Type(dgv, "12/31/2026", Keys.Tab)
+        Type(dgv, "Winter", Keys.Enter)
+        dgv.CurrentCell = dgv.Rows(0).Cells(1)
+        Pump()
+        Key(dgv, Keys.Delete, Nothing)
+        frm.Close()
+        Pump()
+
+        Assert.Equal({"Delete Row?"}, mMessages)
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM Season")))
+    End Sub
+
+    ''' <summary>
     ''' A discount code's type picked in the new row asks nothing (the screen asks before changing
     ''' the type of a saved code, and knows a new row from its BeforeInsert, which comes as the row
     ''' begins); the type and the percentage typed stay in the row.
@@ -294,7 +315,8 @@ Public Class GridEntryTests
 
     ''' <summary>
     ''' A code already used, typed into the new row of the housekeeping sections, is refused and
-    ''' stays in its cell; leaving the grid and the screen adds no section (no blank one either).
+    ''' stays in its cell; leaving the grid asks once more and leaving the screen adds no section (no
+    ''' blank one either).
     ''' </summary>
     <Fact>
     Public Sub DuplicateSectionIsRefusedAndNotSaved()
@@ -310,9 +332,13 @@ Public Class GridEntryTests
 
         Assert.Equal({"No duplicates allowed."}, mMessages)
         Assert.True(dgv.IsCurrentCellInEditMode)
+        ' The grid left (for the rooms grid): it asks once more, the screen's Leave handler does not ask again.
+        GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, New Object() {EventArgs.Empty})
         Click(frm, "grdSections_Leave")
+        Assert.True(dgv.IsCurrentCellInEditMode)
         frm.Close()
         Pump()
+        Assert.Equal({"No duplicates allowed.", "No duplicates allowed."}, mMessages)
         Assert.Equal("NW|North wing", Rows("SELECT Code, Description FROM HSKPSection"))
     End Sub
 
@@ -376,6 +402,208 @@ Public Class GridEntryTests
         Assert.Equal("United States", cbo.GetItemText(cbo.Items(1)))
         Dim iLine As Integer = TextRenderer.MeasureText(cbo.GetItemText(cbo.Items(1)), cbo.Font).Height
         Assert.True(cbo.ItemHeight >= iLine, cbo.ItemHeight & " < " & iLine)
+    End Sub
+
+    ''' <summary>
+    ''' A minimum stay typed into the minimum night stay screen's grid (date, Tab, nights, Tab,
+    ''' description, Tab): Tab ends each cell's edit and moves on, so each value is in its cell.
+    ''' </summary>
+    <Fact>
+    Public Sub MinimumStayTypedWithTabsFillsItsCells()
+        Dim frm As frmSetRatMin = OpenManagement(Of frmSetRatMin)("RateMinNightStay")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMNS")
+        grd.Select(1, 0)
+        For Each s As String In {"12/24/2026", "3", "Xmas"}
+            Key(grd, Keys.F2, Nothing)
+            Dim ed As Control = grd.Editor
+            For Each ch As Char In s
+                Key(ed, CType(AscW(Char.ToUpperInvariant(ch)), Keys), ch)
+            Next
+            Key(ed, Keys.Tab, Nothing)
+        Next
+
+        Assert.Equal("12/24/2026|3|Xmas", CDate(grd(1, 0)).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "|" & CStr(grd(1, 1)) & "|" & CStr(grd(1, 2)))
+        Assert.Equal(3, grd.Col)
+    End Sub
+
+    ''' <summary>
+    ''' The set-up the rate screens need, made on its screens as a user does: a daily detail report
+    ''' heading, then a guest ledger revenue code of it (a debit for packages, a credit for discounts).
+    ''' </summary>
+    Private Sub MakeAccountingCodes()
+        Dim frmRep As frmSetAccRep = OpenManagement(Of frmSetAccRep)("AccountingReportHeadings")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmRep, "grdDailyDetail"), 1)
+        Type(dgv, "MI", Keys.Tab)
+        Type(dgv, "Miscellaneous", Keys.Enter)
+        Dim frm As frmSetAccSet = OpenManagement(Of frmSetAccSet)("AccountingCodeSetup")
+        For Each a() As String In {New String() {"PKG", "Golf package", "1"}, New String() {"DISC", "Discounts", "0"}}
+            frm.GetType().GetMethod("btnAddNew_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+            Find(Of TextBox)(frm, "txtAccountingCode").Text = a(0)
+            Find(Of TextBox)(frm, "txtDescription").Text = a(1)
+            For Each t In {Tuple.Create("cboLedgerType", 1), Tuple.Create("cboDebit", CInt(a(2))), Tuple.Create("cboOverrideDesc", 0), Tuple.Create("cboAllowVoid", 1),
+                           Tuple.Create("cboAllowVoidSup", 1), Tuple.Create("cboSupervisorCodeOnly", 0), Tuple.Create("cbocodeActive", 1), Tuple.Create("cboDetailReport", 1)}
+                Find(Of ComboBox)(frm, t.Item1).SelectedIndex = t.Item2
+            Next
+            Find(Of ComboBox)(frm, "cboPostingCat").SelectedValue = 1
+            Click(frm, "cboPostingCat_SelectionChangeCommitted")
+            Find(Of ComboBox)(frm, "cboPostingSubCat").SelectedValue = 1
+            Click(frm, "pbSave_Click")
+        Next
+        Assert.Equal("DISC|0|1;PKG|1|1", Rows("SELECT AcctCode, CAST(IsDebit AS int), AcctPostingTypeID FROM AccountingCode ORDER BY AcctCode"))
+    End Sub
+
+    ''' <summary>
+    ''' A room type typed in full into the new row, INCLUDE IN OCC answered before ACTIVE is ticked
+    ''' (the screen makes it NO while the room type is not active), its account code picked by its
+    ''' letter and ACTIVE ticked with the space bar: no error, and the row is saved as typed.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomTypeTypedInFullIsSaved()
+        MakeAccountingCodes()
+        Dim frm As frmSetRooRooT = OpenManagement(Of frmSetRooRooT)("RoomTypeConfig")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRoomTypeConfig"), 1)
+        Type(dgv, "KING", Keys.Tab)
+        Type(dgv, "King room", Keys.Tab)
+        Assert.Equal("YES", Pick(dgv, Keys.Y, "y"c))
+        Type(dgv, "5", Keys.Tab)
+        Assert.Equal("PKG - Golf package", Pick(dgv, Keys.P, "p"c))
+        Assert.Equal(CInt(Value("SELECT AcctCodeID FROM AccountingCode WHERE AcctCode = 'PKG'")), CInt(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBDropdown)(frm, "cboAcctCode").Columns("ID").Value))
+        For Each s As String In {"0", "1", "1", "0", "1", "2", "1"}
+            Type(dgv, s, Keys.Tab)
+        Next
+        Type(dgv, " ", Keys.Enter)
+        frm.Close()
+        Pump()
+
+        Assert.Equal("KING|King room|0|5|PKG|0|1|1|0|1|2|1|1", Rows("SELECT t.RoomType, t.Description, CAST(t.IncludeInOcc AS int), t.OverbookCount, a.AcctCode, t.SofaBeds, t.SingleBeds, " &
+            "t.DoubleBeds, t.QueenBeds, t.KingBeds, t.DefaultGuests, t.SortOrder, CAST(t.Active AS int) FROM RoomTypeConfig t JOIN AccountingCode a ON a.AcctCodeID = t.AcctCodeID"))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' An active room type counted in the occupancy takes a room revenue code only: a code picked
+    ''' by its letter is refused with the screen's message and the cell is cleared.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomTypeInOccupancyRefusesACodeNotOfRoomRevenue()
+        MakeAccountingCodes()
+        Dim frm As frmSetRooRooT = OpenManagement(Of frmSetRooRooT)("RoomTypeConfig")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRoomTypeConfig")
+        Dim dgv As DataGridView = NewRow(grd, 1)
+        Type(dgv, "KING", Keys.Tab)
+        dgv.CurrentCell = dgv.CurrentRow.Cells(grd.Columns(14).DataField)
+        Key(dgv, Keys.Space, " "c)
+        dgv.CurrentCell = dgv.CurrentRow.Cells(grd.Columns(3).DataField)
+        Assert.Equal("YES", Pick(dgv, Keys.Y, "y"c))
+        Type(dgv, "5", Keys.Tab)
+        Pick(dgv, Keys.D, "d"c)
+
+        Assert.Equal("YES||True", String.Join("|", grd.Columns(3).Text, grd.Columns(5).Text, grd.Columns(14).Value))
+        Assert.Equal({"Must select a room revenue code."}, mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' Discount codes typed into the discount code set-up: AAA, 10 % off, and CORP, a fixed rate
+    ''' (its rates come from the discount rates screen), each saved as its row is ended and shown
+    ''' again when the screen is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountCodesTypedIntoTheirGridAreKept()
+        MakeAccountingCodes()
+        Dim frm As frmSetRatDis = OpenManagement(Of frmSetRatDis)("RateDiscountSetup")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdDiscountCode")
+        For Each a() As Object In {New Object() {"AAA", "Triple A", Keys.D5, "%"c, "10"}, New Object() {"CORP", "Corporate", Keys.E, "e"c, ""}}
+            Dim dgv As DataGridView = NewRow(grd, 1)
+            Type(dgv, CStr(a(0)), Keys.Tab)
+            Type(dgv, CStr(a(1)), Keys.Tab)
+            Pick(dgv, CType(a(2), Keys), CChar(a(3)))
+            Type(dgv, CStr(a(4)), Keys.Tab)
+            Type(dgv, "", Keys.Tab)
+            For Each k As Keys In {Keys.Y, Keys.Y, Keys.D0, Keys.D, Keys.N}
+                Pick(dgv, k, ChrW(k))
+            Next
+            Key(dgv, Keys.Enter, Nothing)
+        Next
+        frm.Close()
+        Pump()
+        frm = OpenManagement(Of frmSetRatDis)("RateDiscountSetup")
+        grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdDiscountCode")
+
+        Assert.Equal("AAA|% Disc|10|DISC;CORP|Excp/Fixed||DISC", String.Join(";", Enumerable.Range(0, grd.RowCount).Select(Function(r) String.Join("|", grd.Columns(1).CellText(r), grd.Columns(3).CellText(r), grd.Columns(4).CellText(r), grd.Columns(9).CellText(r)))))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' A package typed into the packages of a season typed before it: ended without its number of
+    ''' nights it is refused with the screen's message; with two nights it is saved and kept.
+    ''' </summary>
+    <Fact>
+    Public Sub PackageTypedIntoItsGridNeedsItsNightsAndIsKept()
+        MakeAccountingCodes()
+        Dim frmSea As frmSetRatSea = OpenManagement(Of frmSetRatSea)("RateSeasons")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmSea, "grdSeason"), 1)
+        Type(dgv, "12/01/2026", Keys.Tab)
+        Type(dgv, "12/31/2027", Keys.Tab)
+        Type(dgv, "Winter", Keys.Enter)
+        Dim frm As frmSetRatPac = OpenManagement(Of frmSetRatPac)("RatePackage")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdPackage")
+        dgv = NewRow(grd, 2)
+        Type(dgv, "GOLF", Keys.Tab)
+        Type(dgv, "Golf weekend", Keys.Tab)
+        Pick(dgv, Keys.P, "p"c)
+        Key(dgv, Keys.Enter, Nothing)
+        Assert.Equal({"# of nights is required."}, mMessages)
+        Type(dgv, "2", Keys.Enter)
+        frm.Close()
+        Pump()
+
+        Assert.Equal("1|GOLF|Golf weekend|PKG|2", Rows("SELECT p.SeasonID, p.PackageCode, p.Description, a.AcctCode, p.NumNights FROM Package p JOIN AccountingCode a ON a.AcctCodeID = p.AcctCodeID"))
+        Assert.Single(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' A minimum stay typed into the minimum night stay screen (12/24/2026, 3 nights, Xmas, MLOS)
+    ''' and ticked for a discount code is stored as the cursor leaves its row, and is shown again,
+    ''' ticked, when the screen is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub MinimumStayTickedForADiscountCodeIsKept()
+        MakeAccountingCodes()
+        Dim frmDis As frmSetRatDis = OpenManagement(Of frmSetRatDis)("RateDiscountSetup")
+        Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmDis, "grdDiscountCode"), 1)
+        Type(dgv, "AAA", Keys.Tab)
+        Type(dgv, "Triple A", Keys.Tab)
+        Pick(dgv, Keys.D5, "%"c)
+        Type(dgv, "10", Keys.Tab)
+        Type(dgv, "", Keys.Tab)
+        For Each k As Keys In {Keys.Y, Keys.Y, Keys.D0, Keys.D, Keys.N}
+            Pick(dgv, k, ChrW(k))
+        Next
+        Key(dgv, Keys.Enter, Nothing)
+        Dim frm As frmSetRatMin = OpenManagement(Of frmSetRatMin)("RateMinNightStay")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMNS")
+        grd.Select(1, 0)
+        For Each s As String In {"12/24/2026", "3", "Xmas", "M"}
+            Key(grd, Keys.F2, Nothing)
+            For Each ch As Char In s
+                Key(grd.Editor, CType(AscW(Char.ToUpperInvariant(ch)), Keys), ch)
+            Next
+            If s <> "M" Then Key(grd.Editor, Keys.Tab, Nothing)
+        Next
+        grd.Select(1, 2)
+        Dim grdDC = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDC")
+        grdDC.Select(1, 0)
+        Key(grdDC, Keys.Space, " "c)
+        grd.Select(2, 0)
+        Assert.Equal("2026-12-24|3|Xmas|4|AAA", Rows("SELECT CONVERT(varchar(10), m.MinNightStayDate, 120), m.MinNumberNights, m.MinNightStayDesc, m.StatusID, d.DiscountCode FROM MinNightStay m JOIN DiscountCode d ON d.DiscountCodeID = m.DiscountCodeID"))
+
+        frm.Close()
+        Pump()
+        frm = OpenManagement(Of frmSetRatMin)("RateMinNightStay")
+        grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMNS")
+        Assert.Equal("12/24/2026|3|Xmas|MLOS", CDate(grd(1, 0)).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "|" & CStr(grd(1, 1)) & "|" & CStr(grd(1, 2)) & "|" & grd.GetDataDisplay(1, 3))
+        Assert.Equal(C1.Win.C1FlexGrid.CheckEnum.TSChecked, Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDC").GetCellCheck(1, 0))
+        Assert.Empty(mMessages)
     End Sub
 
 End Class
