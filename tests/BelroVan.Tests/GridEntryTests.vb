@@ -466,7 +466,7 @@ Public Class GridEntryTests
         Type(dgv, "King room", Keys.Tab)
         Assert.Equal("YES", Pick(dgv, Keys.Y, "y"c))
         Type(dgv, "5", Keys.Tab)
-        Assert.Equal("PKG - Golf package", Pick(dgv, Keys.P, "p"c))
+        Assert.Equal("PKG - Golf package (*)", Pick(dgv, Keys.P, "p"c))
         Assert.Equal(CInt(Value("SELECT AcctCodeID FROM AccountingCode WHERE AcctCode = 'PKG'")), CInt(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBDropdown)(frm, "cboAcctCode").Columns("ID").Value))
         For Each s As String In {"0", "1", "1", "0", "1", "2", "1"}
             Type(dgv, s, Keys.Tab)

@@ -4361,7 +4361,7 @@ CREATE VIEW vw_VM_genExtras AS
 SELECT AcctCodeID, AcctCode, Description, ExtraQty FROM AccountingCode WHERE Active = 1 AND ExtraQty > 0;
 -- The room type screen's codes: a room revenue code (posting sub-category 1, Room) ends in "(*)".
 CREATE VIEW vw_VM_GetAcctCode AS
-SELECT AcctCodeID, AcctCode, AcctCode + ' - ' + ISNULL(Description, '') + CASE WHEN AcctPostingTypeID = 1 THEN ' (*)' ELSE '' END AS AcctCodeDesc
+SELECT AcctCodeID, AcctCode, AcctCode + ' - ' + ISNULL(Description, '') + CASE WHEN AcctPostingTypeID = 1 AND IsDebit = 1 THEN ' (*)' ELSE '' END AS AcctCodeDesc
 FROM AccountingCode WHERE AcctTypeID = 1 AND Active = 1;
 CREATE VIEW vw_VM_SetPostingCategories AS
 SELECT AcctPostingTypeID, Description, AcctTypeID FROM AcctPostingType;
