@@ -301,16 +301,20 @@ namespace C1.Win.C1TrueDBGrid
 
         /// <summary>
         /// Every move of the cursor asks the grid first (the row left is committed before Mono's DataGridView moves on, so
-        /// that BeforeUpdate can keep the cursor on it); false keeps the cursor where it is.
+        /// that BeforeUpdate can keep the cursor on it); false keeps the cursor where it is. Moving to the new row, Mono's sets
+        /// its list's position past the last item, which the list takes as the last one and moves the cursor back there: the
+        /// cursor stays on the new row.
         /// </summary>
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
+            if (_toNewRow >= 0 && rowIndex != _toNewRow) return false;
             if (Moving != null && !Moving(columnIndex, rowIndex)) return false;
-            int k = _msg; _msg = -1;
+            int k = _msg; _msg = -1; int n = _toNewRow; _toNewRow = rowIndex >= 0 && rowIndex == NewRowIndex ? rowIndex : -1;
             try { return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick); }
-            finally { _msg = k; }
+            finally { _msg = k; _toNewRow = n; }
         }
         internal Func<int, int, bool> Moving;
+        int _toNewRow = -1;
 
         /// <summary>
         /// Leaving the grid ends the cell's edit (Mono's DataGridView does so on Leave); a cell the grid refuses stays in its

@@ -606,4 +606,29 @@ Public Class GridEntryTests
         Assert.Empty(mMessages)
     End Sub
 
+    ''' <summary>
+    ''' House accounts typed into the guest ledger grid's new row, clicked with the mouse: reopened
+    ''' with the accounts it keeps, the screen takes the next one below them.
+    ''' </summary>
+    <Fact>
+    Public Sub HouseAccountClickedIntoTheNewRowBelowOthersIsSaved()
+        For Each a() As String In {New String() {"BAR", "Pool Bar"}, New String() {"REST", "Restaurant"}, New String() {"SPA", "Spa"}}
+            Dim frm As frmSetRooHou = OpenManagement(Of frmSetRooHou)("RoomHouseAccount")
+            Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdGuest")
+            Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
+            Dim r As Drawing.Rectangle = dgv.GetCellDisplayRectangle(dgv.Columns(grd.Columns(1).DataField).Index, dgv.NewRowIndex, False)
+            Dim lp As New IntPtr((r.Y + 5) << 16 Or (r.X + 5))
+            WndProc.Invoke(dgv, New Object() {Message.Create(dgv.Handle, &H201, New IntPtr(1), lp)})
+            WndProc.Invoke(dgv, New Object() {Message.Create(dgv.Handle, &H202, IntPtr.Zero, lp)})
+            Pump()
+            Type(dgv, a(0), Keys.Tab)
+            Type(dgv, a(1), Keys.Enter)
+            frm.Close()
+            Pump()
+        Next
+
+        Assert.Equal("BAR|Pool Bar|1;REST|Restaurant|1;SPA|Spa|1", Rows("SELECT HouseAcctCode, Description, CAST(GuestLedger AS int) FROM HouseAccount ORDER BY HouseAcctCode"))
+        Assert.Empty(mMessages)
+    End Sub
+
 End Class
