@@ -305,12 +305,17 @@ namespace C1.Win.C1TrueDBGrid
         /// </summary>
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
+            // Entering the new row of a list, Mono's sets the list's position there, which the list (no item added) takes as its
+            // last item, and moves the cursor back to that item's row: the new row stays where it is entered.
+            if (_toNewRow >= 0 && rowIndex >= 0 && rowIndex != _toNewRow) return false;
             if (Moving != null && !Moving(columnIndex, rowIndex)) return false;
-            int k = _msg; _msg = -1;
+            int k = _msg, n = _toNewRow; _msg = -1;
+            if (DataSource != null && rowIndex >= 0 && rowIndex == NewRowIndex) _toNewRow = rowIndex;
             try { return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick); }
-            finally { _msg = k; }
+            finally { _msg = k; _toNewRow = n; }
         }
         internal Func<int, int, bool> Moving;
+        int _toNewRow = -1;
 
         /// <summary>
         /// Leaving the grid ends the cell's edit (Mono's DataGridView does so on Leave); a cell the grid refuses stays in its
