@@ -223,4 +223,63 @@ Public Class HotelSetupStayTests
         Assert.Equal(dToday.AddDays(1), Utility.AccountingTimeStamp().Date)
     End Sub
 
+    ''' <summary>
+    ''' Plan codes made on the discount set-up (AAA 10 % off, CORP Excp/Fixed with its rate of 80 on the
+    ''' rate discounts screen) are offered by the reservation screen, which prices a night at the
+    ''' room's 100 with each as the code is picked and the reservation saved: 90, then 80.
+    ''' </summary>
+    <Fact>
+    Public Sub PlanCodesMadeOnTheirScreensArePricedByTheReservation()
+        Dim dToday As Date = Utility.AccountingTimeStamp().Date
+        Dim mgmt As frmManagement = OpenModule(Of frmManagement)()
+        Dim seen As New List(Of String)
+        seen.AddRange(AddDailyDetailCategory(mgmt, "REV", "Revenue"))
+        seen.AddRange(AddAccountingCode(mgmt, "RM", "Room", True, "Revenue", "Room", "NO", "Revenue"))
+        seen.AddRange(AddAccountingCode(mgmt, "RD", "Room discount", False, "Revenue", "Room", "NO", "Revenue"))
+        seen.AddRange(AddRoomType(mgmt, "KING", "King", "RM"))
+        seen.AddRange(AddRooms(mgmt, "KING", "101"))
+        seen.AddRange(AddSeason(mgmt, dToday.AddDays(-10), dToday.AddDays(60), "All year"))
+        seen.AddRange(SetRoomRates(mgmt, "All year", "KING", "100", "100"))
+        seen.AddRange(AddDiscountCode(mgmt, "AAA", "Triple A", "%", "10", "", "YES", "YES", "0", "RD", "NO"))
+        seen.AddRange(AddDiscountCode(mgmt, "CORP", "Corporate", "E", "", "", "YES", "YES", "0", "RD", "NO"))
+        Assert.Equal("AAA|1|10|True|True;CORP|0||True|True", Rows("SELECT DiscountCode, DiscountType, DiscountPercentage, AllowWeekDay, AllowWeekEnd FROM DiscountCode ORDER BY DiscountCodeID"))
+        ' Rate discounts: CORP's row (its id in column 2) ticked for the season and KING, 80 in each of its rates.
+        Dim pc As frmSetPCRate = OpenScreen(Of frmSetPCRate)(mgmt, "Management.RateDiscounts")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pc, "grdDiscounts")
+        Dim iRow As Integer = Enumerable.Range(1, grd.Rows.Count - 1).First(Function(x) CInt(grd(x, 2)) = 2)
+        seen.AddRange(Answering(Sub()
+                                    For Each c As Integer In {1}.Concat(Enumerable.Range(7, 12))
+                                        grd(iRow, c) = If(c = 1, CObj(True), "80")
+                                        Run(pc, "grdDiscounts_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(iRow, c))
+                                    Next
+                                    pc.Close()
+                                End Sub))
+        Dim sam As frmSalesMarket = OpenModule(Of frmSalesMarket)()
+        seen.AddRange(AddSalesCodes(sam, {"LEIS", "Leisure"}, {"WEB", "Web site"}, {"VAC", "Vacation"}))
+        sam.Close()
+        mgmt.Close()
+        Assert.Equal({"Rates saved."}, seen)
+
+        Dim dArrival As Date = dToday.AddDays(2)
+        While Cashiering.IsWeekEnd(dArrival)
+            dArrival = dArrival.AddDays(1)
+        End While
+        Dim fo As frmFrontOffice = OpenModule(Of frmFrontOffice)()
+        Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+        For Each sList As String In {"cboDCodeWk", "cboDCodeWknd"}
+            Dim cbo As ComboBox = Find(Of ComboBox)(res, sList)
+            Assert.Equal({"", "AAA", "CORP"}, cbo.Items.Cast(Of Object)().Select(Function(o) cbo.GetItemText(o)))
+        Next
+        Assert.Empty(Answering(Sub() TypeReservation(res, "Lee", "Ann", dArrival, 1)))
+        For Each t In {Tuple.Create("AAA", "90.00"), Tuple.Create("CORP", "80.00")}
+            Assert.Empty(Answering(Sub()
+                                       Pick(Find(Of ComboBox)(res, "cboDCodeWk"), t.Item1)
+                                       Run(res, "cboDCodeWk_Validated", Find(Of ComboBox)(res, "cboDCodeWk"), EventArgs.Empty)
+                                       res.pbSave_Click(res, EventArgs.Empty)
+                                   End Sub))
+            Assert.EndsWith(t.Item2, Find(Of TextBox)(res, "txtActual").Text)
+        Next
+        Assert.Equal("100|80|2", Rows("SELECT RoomRate, OverrideRate, DiscountCodeID FROM ResRateTier"))
+    End Sub
+
 End Class

@@ -1410,7 +1410,7 @@ CREATE TABLE RoomRate (
     ExtraPerson decimal(19,4) NULL,
     Closed bit NOT NULL DEFAULT 0
 );
--- DiscountType: 1 percentage, 2 flat amount, 3 override rates (Reservation.enDiscountType).
+-- DiscountType: 1 percentage, 2 flat amount, 0 exception/fixed (override) rates (Reservation.enDiscountType).
 CREATE TABLE DiscountCode (
     DiscountCodeID INTEGER PRIMARY KEY,
     DiscountCode nvarchar(10) NOT NULL,
@@ -1418,7 +1418,6 @@ CREATE TABLE DiscountCode (
     DiscountType int NOT NULL DEFAULT 1,
     DiscountPercentage decimal(19,4) NULL,
     DiscountAmount decimal(19,4) NULL,
-    Weekend bit NOT NULL DEFAULT 0,
     Private bit NOT NULL DEFAULT 0,
     Active bit NOT NULL DEFAULT 1,
     RateLevelID int NULL,
@@ -4345,9 +4344,9 @@ SELECT ReferralCodeID, ReferralCode, Description, ReferralActive FROM SalesRefer
 CREATE VIEW vw_VM_GenSalesReason AS
 SELECT ReasonCodeID, ReasonCode, Description FROM SalesReasonForStay;
 CREATE VIEW vw_VM_genDiscountCodes AS
-SELECT DiscountCodeID, DiscountCode, Description, DiscountType, Private, RateLevelID FROM DiscountCode WHERE Active = 1 AND Weekend = 0;
+SELECT DiscountCodeID, DiscountCode, Description, DiscountType, Private, RateLevelID FROM DiscountCode WHERE Active = 1 AND AllowWeekDay = 1;
 CREATE VIEW vw_VM_genDiscountWkndCodes AS
-SELECT DiscountCodeID, DiscountCode, Description, DiscountType, Private, RateLevelID FROM DiscountCode WHERE Active = 1 AND Weekend = 1;
+SELECT DiscountCodeID, DiscountCode, Description, DiscountType, Private, RateLevelID FROM DiscountCode WHERE Active = 1 AND AllowWeekEnd = 1;
 CREATE VIEW vw_VM_UpdDiscountCode AS
 SELECT * FROM DiscountCode;
 

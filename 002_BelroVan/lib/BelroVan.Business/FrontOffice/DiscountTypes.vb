@@ -1,8 +1,8 @@
 ''' <summary>
 ''' The kind of a discount code (DiscountCode.DiscountType): 1 a percentage off the rate, 2 an
-''' amount off, 3 fixed (override, seasonal) rates per number of people, 4 a stay-period discount
-''' (a percentage, no rates), 5 a gift certificate (an amount, no rates). The rate screens name the kinds
-''' differently; the names of one kind share its value.
+''' amount off, 0 fixed (override, seasonal) rates per number of people (the discount set-up's
+''' Excp/Fixed), 4 a stay-period discount (a percentage, no rates), 5 a gift certificate (an amount,
+''' no rates). The rate screens name the kinds differently; the names of one kind share its value.
 ''' </summary>
 Public Enum enDiscountType As Integer
     Percentage = 1
@@ -10,9 +10,9 @@ Public Enum enDiscountType As Integer
     Amount = 2
     FlatAmount = 2
     Dollar = 2
-    Fixed_Rate = 3
-    Rate = 3
-    Seasonal = 3
+    Fixed_Rate = 0
+    Rate = 0
+    Seasonal = 0
     Stay_Period = 4
     Gift_Certificate = 5
 End Enum

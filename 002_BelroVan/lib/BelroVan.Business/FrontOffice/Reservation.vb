@@ -30,11 +30,11 @@ Partial Public NotInheritable Class Reservation
         Canceled = 5
     End Enum
 
-    ''' <summary>DiscountCode.DiscountType, as the rate-plan screen compares it.</summary>
+    ''' <summary>DiscountCode.DiscountType, as the rate-plan screen compares it (the discount set-up's Excp/Fixed is 0).</summary>
     Public Enum enDiscountType
         enPercentage = 1
         enFlatAmount = 2
-        enOverrideRates = 3
+        enOverrideRates = 0
     End Enum
 
     ''' <summary>Whose special rates CheckOverRide / UpdateResRateOverRide look at: a city ledger account's or a company's (sales source code).</summary>

@@ -223,7 +223,7 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>Whether the plan code is active and offered for weekend nights.</summary>
     Public Shared Function IsActiveDiscountCodeWeekend(ByVal iDiscountCodeID As Integer) As Boolean
-        Return ScalarInt("SELECT COUNT(*) FROM DiscountCode WHERE DiscountCodeID = @ID AND Active = 1 AND Weekend = 1", P("@ID", iDiscountCodeID)) > 0
+        Return ScalarInt("SELECT COUNT(*) FROM DiscountCode WHERE DiscountCodeID = @ID AND Active = 1 AND AllowWeekEnd = 1", P("@ID", iDiscountCodeID)) > 0
     End Function
 
 #End Region
@@ -279,13 +279,20 @@ Partial Public NotInheritable Class Reservation
         Dim ds As New DataSet
         Dim dt As DataTable = GetResRateTierLevels(iResID)
         ds.Tables.Add(dt)
+        Dim dtRes As DataTable = QueryDT("SELECT RoomTypeID, ISNULL(Adults, 1) + ISNULL(Kids, 0) AS Persons FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
         Dim dtDet As New DataTable("RateDetails")
         dtDet.Columns.Add("ResDate", GetType(Date))
         dtDet.Columns.Add("RoomRate", GetType(Decimal))
         dtDet.Columns.Add("OverRideRate", GetType(Decimal))
         dtDet.Columns.Add("Actual", GetType(Decimal))
         For Each r As DataRow In dt.Rows
-            dtDet.Rows.Add(CDate(r("TierDate")), If(IsDBNull(r("RoomRate")), 0D, CDec(r("RoomRate"))), If(IsDBNull(r("OverrideRate")), 0D, CDec(r("OverrideRate"))), ActualRate(r))
+            Dim nActual As Decimal = ActualRate(r)
+            ' A night of a fixed rate plan code without override is at the rate the code's season keeps for the stay's persons.
+            If (IsDBNull(r("OverrideRate")) OrElse CDec(r("OverrideRate")) = 0) AndAlso Not IsDBNull(r("DiscountCodeID")) AndAlso dtRes.Rows.Count > 0 AndAlso
+               GetDiscountTypeByID(r("DiscountCodeID")) = enDiscountType.enOverrideRates Then
+                nActual = CRSSetup.NightRate(CDate(r("TierDate")), CInt(dtRes.Rows(0)("RoomTypeID")), CInt(dtRes.Rows(0)("Persons")), CInt(r("DiscountCodeID")))
+            End If
+            dtDet.Rows.Add(CDate(r("TierDate")), If(IsDBNull(r("RoomRate")), 0D, CDec(r("RoomRate"))), If(IsDBNull(r("OverrideRate")), 0D, CDec(r("OverrideRate"))), nActual)
         Next
         ds.Tables.Add(dtDet)
         Return ds
@@ -313,7 +320,8 @@ Partial Public NotInheritable Class Reservation
     ''' type's rate of the lowest tier that night (RoomRate), else its season's rate of the
     ''' lowest tier for the stay's persons (SeasonRate), with the plan code of a week day or weekend night; the nights
     ''' outside the stay, and those that found no rate, are taken off. Nights already there keep
-    ''' their rate and override.
+    ''' their rate and override, and take the plan code (and its discount) the reservation was
+    ''' given for them since.
     ''' </summary>
     Friend Shared Sub BuildRateNights(ByVal iResID As Integer)
         Dim dtRes As DataTable = QueryDT("SELECT * FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
@@ -324,7 +332,14 @@ Partial Public NotInheritable Class Reservation
         Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND (CONVERT(date, TierDate) < CONVERT(date, @Arr) OR CONVERT(date, TierDate) >= CONVERT(date, @Dep) OR (RoomRate IS NULL AND OverrideRate IS NULL))",
              P("@ResID", iResID), P("@Arr", SqlDate(dArr)), P("@Dep", SqlDate(If(dDep > dArr, dDep, dArr.AddDays(1)))))
         For Each d As Date In Nights(dArr, dDep)
-            If ScalarInt("SELECT COUNT(*) FROM ResRateTier WHERE ResID = @ResID AND CONVERT(date, TierDate) = CONVERT(date, @D)", P("@ResID", iResID), P("@D", SqlDate(d))) > 0 Then Continue For
+            Dim oCode As Object = If(Utility.IsWeekEnd(d), r("DiscountCodeWkndID"), r("DiscountCodeDayID"))
+            Dim dtCode As DataTable = QueryDT("SELECT DiscountPercentage, DiscountAmount FROM DiscountCode WHERE DiscountCodeID = @ID", "DiscountCode", P("@ID", oCode))
+            If ScalarInt("SELECT COUNT(*) FROM ResRateTier WHERE ResID = @ResID AND CONVERT(date, TierDate) = CONVERT(date, @D)", P("@ResID", iResID), P("@D", SqlDate(d))) > 0 Then
+                Exec("UPDATE ResRateTier SET DiscountCodeID = @Code, DiscountPercentage = @Pct, DiscountAmount = @Amt WHERE ResID = @ResID AND CONVERT(date, TierDate) = CONVERT(date, @D) AND ISNULL(DiscountCodeID, 0) <> ISNULL(@Code, 0)",
+                     P("@ResID", iResID), P("@D", SqlDate(d)), P("@Code", If(dtCode.Rows.Count > 0, oCode, DBNull.Value)),
+                     P("@Pct", If(dtCode.Rows.Count > 0, dtCode.Rows(0)("DiscountPercentage"), DBNull.Value)), P("@Amt", If(dtCode.Rows.Count > 0, dtCode.Rows(0)("DiscountAmount"), DBNull.Value)))
+                Continue For
+            End If
             Dim dtRate As DataTable = QueryDT("SELECT TOP 1 RoomRateID, TierLevel, Rate FROM RoomRate WHERE RoomTypeID = @RT AND CONVERT(date, RateDate) = CONVERT(date, @D) ORDER BY TierLevel",
                                               "RoomRate", P("@RT", r("RoomTypeID")), P("@D", SqlDate(d)))
             If dtRate.Rows.Count = 0 Then
@@ -335,8 +350,6 @@ Partial Public NotInheritable Class Reservation
                                  "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sRateCol & " IS NOT NULL ORDER BY R.TierLevel",
                                  "RoomRate", P("@RT", r("RoomTypeID")), P("@D", SqlDate(d)))
             End If
-            Dim oCode As Object = If(Utility.IsWeekEnd(d), r("DiscountCodeWkndID"), r("DiscountCodeDayID"))
-            Dim dtCode As DataTable = QueryDT("SELECT DiscountPercentage, DiscountAmount FROM DiscountCode WHERE DiscountCodeID = @ID", "DiscountCode", P("@ID", oCode))
             Dim oOverride As Object = If(Utility.IsWeekEnd(d) AndAlso Not IsDBNull(r("OverrideWkendRate")), r("OverrideWkendRate"), r("OverrideWkdayRate"))
             Exec("INSERT INTO ResRateTier (ResID, TierDate, TierLevel, RoomRateID, RoomRate, OverrideRate, DiscountCodeID, DiscountPercentage, DiscountAmount) " &
                  "VALUES (@ResID, @D, @Tier, @RateID, @Rate, @Over, @Code, @Pct, @Amt)",

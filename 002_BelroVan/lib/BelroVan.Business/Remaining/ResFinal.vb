@@ -141,14 +141,14 @@ Partial Public NotInheritable Class Reservation
 
         Dim dtDisc As DataTable = DayTable("Discounts", {"DiscountCodeID", "Description"}, lstDays)
         dtDisc.Columns("DiscountCodeID").DataType = GetType(Integer)
-        Dim dtCodes As DataTable = QueryDT("SELECT DiscountCodeID, DiscountCode, Description, Weekend FROM DiscountCode WHERE Active = 1 AND (@DC = -1 OR DiscountCodeID = @DC) ORDER BY DiscountCode",
+        Dim dtCodes As DataTable = QueryDT("SELECT DiscountCodeID, DiscountCode, Description, AllowWeekEnd FROM DiscountCode WHERE Active = 1 AND (@DC = -1 OR DiscountCodeID = @DC) ORDER BY DiscountCode",
                                            "DiscountCode", P("@DC", iDiscountCodeID))
         For Each rCode As DataRow In dtCodes.Rows
             Dim r As DataRow = dtDisc.NewRow
             r("DiscountCodeID") = CInt(rCode("DiscountCodeID"))
             r("Description") = Trim(If(IsDBNull(rCode("Description")) OrElse Trim(CStr(rCode("Description"))) = "", rCode("DiscountCode"), rCode("Description")) & "")
             For i As Integer = 0 To lstDays.Count - 1
-                If lstRack(i) <= 0 OrElse (Utility.IsWeekEnd(lstDays(i)) AndAlso Not CBool(rCode("Weekend"))) Then
+                If lstRack(i) <= 0 OrElse (Utility.IsWeekEnd(lstDays(i)) AndAlso Not CBool(rCode("AllowWeekEnd"))) Then
                     r(i + 2) = "N/A"
                 ElseIf lstClosed(i) Then
                     r(i + 2) = "Blocked"

@@ -582,7 +582,7 @@ Partial Public Module Reports
         dtDisc.Columns.Add("Rate", GetType(Decimal))
         dtDisc.Columns.Add("Status", GetType(String))
         Dim sRoomType As String = QueryText("SELECT RoomType FROM RoomTypeConfig WHERE RoomTypeID = @RT", Param("@RT", iRoomTypeID))
-        Dim dtCodes As DataTable = Query("DiscountCode", "SELECT DiscountCodeID, DiscountCode, Description, Weekend FROM DiscountCode WHERE Active = 1 ORDER BY DiscountCode")
+        Dim dtCodes As DataTable = Query("DiscountCode", "SELECT DiscountCodeID, DiscountCode, Description, AllowWeekEnd FROM DiscountCode WHERE Active = 1 ORDER BY DiscountCode")
         For i As Integer = 0 To 12
             Dim d As Date = dBegin.Date.AddDays(i)
             Dim dtTier As DataTable = Query("RoomRate", "SELECT TOP 1 TierLevel, Closed FROM RoomRate WHERE RoomTypeID = @RT AND CAST(RateDate AS date) = CAST(@D AS date) ORDER BY TierLevel",
@@ -593,7 +593,7 @@ Partial Public Module Reports
             For Each rCode As DataRow In dtCodes.Rows
                 Dim sStatus As String = ""
                 Dim decRate As Decimal = 0D
-                If decRack <= 0 OrElse (Utility.IsWeekEnd(d) AndAlso Not CBool(rCode("Weekend"))) Then
+                If decRack <= 0 OrElse (Utility.IsWeekEnd(d) AndAlso Not CBool(rCode("AllowWeekEnd"))) Then
                     sStatus = "N/A"
                 ElseIf bClosed Then
                     sStatus = "Blocked"
