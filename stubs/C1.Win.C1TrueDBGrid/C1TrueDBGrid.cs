@@ -307,9 +307,10 @@ namespace C1.Win.C1TrueDBGrid
         /// </summary>
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
-            if (_toNewRow >= 0 && rowIndex != _toNewRow) return false;
+            if (_toNewRow >= 0 && rowIndex >= 0 && rowIndex != _toNewRow) return false;
             if (Moving != null && !Moving(columnIndex, rowIndex)) return false;
-            int k = _msg; _msg = -1; int n = _toNewRow; _toNewRow = rowIndex >= 0 && rowIndex == NewRowIndex ? rowIndex : -1;
+            int k = _msg, n = _toNewRow; _msg = -1;
+            if (DataSource != null && rowIndex >= 0 && rowIndex == NewRowIndex) _toNewRow = rowIndex;
             try { return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick); }
             finally { _msg = k; _toNewRow = n; }
         }
