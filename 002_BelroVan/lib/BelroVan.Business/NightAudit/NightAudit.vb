@@ -803,12 +803,12 @@ Partial Public Class NightAudit
 #End Region
 
 #Region "Operator cash-out"
-    ''' <summary>The payments an operator cashes out: cash, checks and cards (the code's payment method or card type).</summary>
-    Private Shared ReadOnly CASH_OUT_SQL As String = "c.AcctTypeID = 2 AND (c.PaymentMethodID IN (" & CInt(PaymentMethod.Cash) & ", " & PAY_CHECK & ", " & CInt(PaymentMethod.CreditCard) & ", " &
+    ''' <summary>The payments an operator cashes out: cash, checks and cards (the code's posting type, which the accounting code screen sets, or its card type).</summary>
+    Private Shared ReadOnly CASH_OUT_SQL As String = "c.AcctTypeID = 2 AND (c.AcctPostingTypeID IN (" & CInt(PaymentMethod.Cash) & ", " & PAY_CHECK & ", " & CInt(PaymentMethod.CreditCard) & ", " &
         CInt(PaymentMethod.eEMV) & ", " & CInt(PaymentMethod.CC_Fax) & ") OR c.CreditCardTypeID IS NOT NULL)"
 
     ''' <summary>The condition "the code's payment is by card".</summary>
-    Private Shared ReadOnly CARD_SQL As String = "(c.CreditCardTypeID IS NOT NULL OR c.PaymentMethodID IN (" & CInt(PaymentMethod.CreditCard) & ", " & CInt(PaymentMethod.eEMV) & ", " & CInt(PaymentMethod.CC_Fax) & "))"
+    Private Shared ReadOnly CARD_SQL As String = "(c.CreditCardTypeID IS NOT NULL OR c.AcctPostingTypeID IN (" & CInt(PaymentMethod.CreditCard) & ", " & CInt(PaymentMethod.eEMV) & ", " & CInt(PaymentMethod.CC_Fax) & "))"
 
     ''' <summary>
     ''' The operators' cash-out of the day: for each operator (PostedByID) who took payments that
@@ -822,8 +822,8 @@ Partial Public Class NightAudit
         Return Query("SELECT @Day AS AuditDate, o.PostedByID, ISNULL(e.EmpLogIn, '') AS Clerk, o.Type, o.Cash, o.Checks, o.Cards, o.Cash + o.Checks + o.Cards AS SubTotal FROM (" &
                      "SELECT x.EmployeeID AS PostedByID, 'REPORTED' AS Type, x.RepCash AS Cash, x.RepChecks AS Checks, x.RepCards AS Cards FROM OperatorCashOut x WHERE " & OnDay("x.AuditDate") & " " &
                      "UNION ALL SELECT DISTINCT t.PostedByID, 'REPORTED', 0, 0, 0 " & sPayments & " AND t.PostedByID NOT IN (SELECT x.EmployeeID FROM OperatorCashOut x WHERE " & OnDay("x.AuditDate") & ") " &
-                     "UNION ALL SELECT t.PostedByID, 'SYSTEM', -ISNULL(SUM(CASE WHEN c.PaymentMethodID = @Cash THEN t.PostingAmount ELSE 0 END), 0), " &
-                     "-ISNULL(SUM(CASE WHEN c.PaymentMethodID = @Check THEN t.PostingAmount ELSE 0 END), 0), -ISNULL(SUM(CASE WHEN " & CARD_SQL & " THEN t.PostingAmount ELSE 0 END), 0) " &
+                     "UNION ALL SELECT t.PostedByID, 'SYSTEM', -ISNULL(SUM(CASE WHEN c.AcctPostingTypeID = @Cash THEN t.PostingAmount ELSE 0 END), 0), " &
+                     "-ISNULL(SUM(CASE WHEN c.AcctPostingTypeID = @Check THEN t.PostingAmount ELSE 0 END), 0), -ISNULL(SUM(CASE WHEN " & CARD_SQL & " THEN t.PostingAmount ELSE 0 END), 0) " &
                      sPayments & " GROUP BY t.PostedByID " &
                      "UNION ALL SELECT x.EmployeeID, 'SYSTEM', 0, 0, 0 FROM OperatorCashOut x WHERE " & OnDay("x.AuditDate") & " AND x.EmployeeID NOT IN (SELECT t.PostedByID " & sPayments & ")" &
                      ") o LEFT JOIN SecEmployee e ON e.EmployeeID = o.PostedByID ORDER BY Clerk, o.PostedByID, o.Type", "CashOut",
