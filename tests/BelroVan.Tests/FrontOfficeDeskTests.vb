@@ -341,6 +341,7 @@ Public Class FrontOfficeDeskTests
             Invoke(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
             Post(fo.ActiveMdiChild, 201, 20.5D)
             Assert.Equal(0D, Balance())
+            mDialogs("frmFroCasDetECO") = Sub(f) f.Close()
             Click(fo, "btnCasDetCheckOut_Click")
             Assert.Equal(2, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
         End Using
@@ -650,6 +651,7 @@ Public Class FrontOfficeDeskTests
             mDialogs("frmFroChange") = Sub(f) Member(Of Button)(f, "btnOK").PerformClick()
             Post(det, 201, 125.5D)
             mAnswers.Enqueue("Yes")
+            mDialogs("frmFroCasDetECO") = Sub(f) f.Close()
             Click(fo, "btnCasDetCheckOut_Click")
             Open(fo, "ResRoo_Click", "RoomRack")
             Click(fo, "ResRes_Click")

@@ -184,14 +184,16 @@ Public Class HotelSetupStayTests
         Assert.Equal({"frmFroEmailFolio"}, Answering(Sub() Press(fo, "btnCasDetPreview_Click"), Sub(f) Press(f, "pbOK_Click")))
         Assert.Equal(iFolios + 1, Printed("FroCashieringFolio"))
 
-        ' Check-out is refused while the folio owes 30.05, and done once it is paid.
+        ' Check-out is refused while the folio owes 30.05, and done once it is paid: a day early, so
+        ' the early check-out's reason screen opens and the reservation is marked as one.
         seen = Answering(Sub() Press(fo, "btnCasDetCheckOut_Click"), sButtons:="Yes")
         Assert.True(seen.Count = 2 AndAlso seen(0).StartsWith("Reservation is not due out until ") AndAlso seen(1).Trim() = "Folio Balance must be 0 before Checking Out", String.Join(vbLf, seen))
         Assert.Equal(1, CInt(SQLServer.ExecSQLReturnDT("SELECT ResStatusID FROM Reservation").Rows(0)(0)))
         det = FolioOf(fo, "101")
         Assert.Equal({"frmFroChange"}, Post(det, "CA", 30.05D))
         seen = Answering(Sub() Press(fo, "btnCasDetCheckOut_Click"), sButtons:="Yes")
-        Assert.True(seen.Count = 1 AndAlso seen(0).StartsWith("Reservation is not due out until "), String.Join(vbLf, seen))
+        Assert.True(seen.Count = 2 AndAlso seen(0).StartsWith("Reservation is not due out until ") AndAlso seen(1) = "frmFroCasDetECO", String.Join(vbLf, seen))
+        Assert.True(CBool(SQLServer.ExecSQLReturnDT("SELECT EarlyCheckOut FROM Reservation WHERE ResStatusID = 2").Rows(0)(0)))
 
         ' Kim's reservation, checked in to 102: in the house for the night audit.
         Press(fo, "btnRes_Click")

@@ -399,8 +399,10 @@ Public Class Cashiering
     ''' <summary>
     ''' Checks a folio out: a guest folio's (or a group folio's) status becomes checked out (2),
     ''' and the reservation too when all its folios are out. Fails when the balance is not 0.
+    ''' bEarlyCheckOut becomes True when the reservation so leaves before its departure date (its
+    ''' caller then records the early check-out).
     ''' </summary>
-    Public Shared Sub CheckOutFolio(ByVal iFolioID As Integer, ByVal iFolioType As Integer, ByVal iEmployeeID As Integer, ByVal bPrintFolio As Boolean)
+    Public Shared Sub CheckOutFolio(ByVal iFolioID As Integer, ByVal iFolioType As Integer, ByVal iEmployeeID As Integer, ByRef bEarlyCheckOut As Boolean)
         Dim decBal As Decimal = CreditCard.GetFolioBalance(iFolioID, iFolioType, False)
         If decBal <> 0 Then Throw New InvalidOperationException("The folio cannot be checked out: its balance is " & decBal.ToString("0.00") & ".")
         If iFolioType = 2 Then
@@ -411,6 +413,8 @@ Public Class Cashiering
         Dim iResID As Integer = ScalarInt("SELECT ResID FROM ReservationSubFolio WHERE ResSubFolioID = @ID", P("@ID", iFolioID))
         If ScalarInt("SELECT COUNT(*) FROM ReservationSubFolio WHERE ResID = @R AND ISNULL(ResStatusID, 0) <> 2", P("@R", iResID)) = 0 Then
             FrontOfficeDb.Exec("UPDATE Reservation SET ResStatusID = 2 WHERE ResID = @R", P("@R", iResID))
+            bEarlyCheckOut = ScalarInt("SELECT COUNT(*) FROM Reservation WHERE ResID = @R AND CONVERT(date, DepartureDate) > CONVERT(date, @D)",
+                                       P("@R", iResID), P("@D", Utility.AccountingTimeStamp().Date)) > 0
         End If
         Utility.SetSecurityLog("Check out folio " & iFolioID, iEmployeeID, iEmployeeID, iFolioID, True, Utility.eSecLog.SecChange)
     End Sub

@@ -92,11 +92,11 @@ Partial Public Module Reports
 
     ''' <summary>
     ''' Reservation R is in the house on the night @AsOf: checked in and arrived, or checked out
-    ''' after that night (bWithCheckOuts: or on that day).
+    ''' after that night (its early check-out date where it left early; bWithCheckOuts: or on that day).
     ''' </summary>
     Private Function InHouse(ByVal bWithCheckOuts As Boolean) As String
         Return "((R.ResStatusID = 1 AND CAST(R.ArrivalDate AS date) <= CAST(@AsOf AS date)) OR (R.ResStatusID = 2 AND CAST(R.ArrivalDate AS date) <= CAST(@AsOf AS date) AND " &
-               "CAST(R.DepartureDate AS date) " & If(bWithCheckOuts, ">=", ">") & " CAST(@AsOf AS date)))"
+               "CAST(ISNULL(R.EarlyCheckOutDate, R.DepartureDate) AS date) " & If(bWithCheckOuts, ">=", ">") & " CAST(@AsOf AS date)))"
     End Function
 
     ''' <summary>Reservation R stays the night @D (arrived on or before it, departs after it).</summary>
