@@ -24,8 +24,8 @@ Public Class NightAuditStepsTests
         Run("UPDATE SystemParam SET AuditDate = '2026-03-31'",
             "DELETE FROM AccountingPeriod",
             "INSERT INTO AccountingPeriod (AcctPeriodID, StartDate, EndDate) VALUES (3, '2026-03-01', '2026-03-31'), (4, '2026-04-01', '2026-04-30'), (16, '2025-04-01', '2025-04-30')",
-            "INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, PaymentMethodID, CreditCardTypeID, TaxableTypeID, TaxPercent) VALUES " &
-            "(1, 'RM', 'Room', 1, NULL, NULL, NULL, 1, NULL), (2, 'TX', 'Room tax', 1, 1, NULL, NULL, 0, 10), (3, 'CA', 'Cash', 2, NULL, 12, NULL, 0, NULL), (4, 'VI', 'Visa', 2, NULL, 16, 1, 0, NULL), (5, 'CL', 'Direct bill', 2, NULL, 17, NULL, 0, NULL)",
+            "INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, PaymentMethodID, AcctPostingTypeID, CreditCardTypeID, TaxableTypeID, TaxPercent) VALUES " &
+            "(1, 'RM', 'Room', 1, NULL, NULL, 1, NULL, 1, NULL), (2, 'TX', 'Room tax', 1, 1, NULL, 2, NULL, 0, 10), (3, 'CA', 'Cash', 2, NULL, 12, 12, NULL, 0, NULL), (4, 'VI', 'Visa', 2, NULL, 16, 16, 1, 0, NULL), (5, 'CL', 'Direct bill', 2, NULL, 17, 17, NULL, 0, NULL)",
             "INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, AcctCodeID) VALUES (1, 'KING', 1), (2, 'SUITE', 1)",
             "INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1), (3, '103', 2)",
             "INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, Email) VALUES (1, 'Rossi', 'Anna', 'anna@example.com'), (2, 'Berg', 'Ola', NULL), (3, 'Kim', 'Lee', NULL)",
