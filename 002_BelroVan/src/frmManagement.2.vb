@@ -366,8 +366,10 @@ Partial Public Class frmManagement
                 .StartPosition = FormStartPosition.Manual
                 .Left = 1000
                 .Top = 1000
-                ' Drawn at its designed size: Mono's wider font would scale a screen past the window.
+                ' Drawn at its designed size: Mono's wider font would scale a screen past the window; a
+                ' screen wider than its place scrolls to its right edge.
                 .AutoScaleMode = AutoScaleMode.None
+                .AutoScroll = True
                 .Visible = True
                 .Dock = DockStyle.Fill
                 .BringToFront()
