@@ -1160,7 +1160,6 @@ Public Class MgmtScreensTests
     ''' </summary>
     <Fact>
     Public Sub YieldTiersAndTheirRateLevelsAreKept()
-        SQLServer.ExecSQL("INSERT INTO RateLevel (RateLevelID, RateLevel, Description) VALUES (1, 'RACK', 'Rack'), (2, 'CORP', 'Corporate')")
         Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
         Dim frm As frmSetRatYie = OpenScreen(Of frmSetRatYie)(frmModule, "Management.RateYieldMgmt")
         Assert.Single(Answering(Sub() Find(Of CheckBox)(frm, "cbYieldMgt").Checked = True, Nothing, "Yes"))
@@ -1192,12 +1191,14 @@ Public Class MgmtScreensTests
                                                    Sub(f)
                                                        Find(Of RadioButton)(f, "rbOpen1").Checked = True
                                                        inDialog.AddRange(Answering(Sub() Run(f, "pbSave_Click", f, EventArgs.Empty)))
-                                                       Find(Of RadioButton)(f, "rbClose2").Checked = True
+                                                       For iLevel As Integer = 2 To 8
+                                                           Find(Of RadioButton)(f, "rbClose" & iLevel).Checked = True
+                                                       Next
                                                        inDialog.AddRange(Answering(Sub() Run(f, "pbSave_Click", f, EventArgs.Empty)))
                                                    End Sub)
             Assert.Equal({"frmRevSelectRateLevels"}, seen)
             Assert.Equal({"Every Rate Level must be configured before saving!"}, inDialog)
-            Assert.Equal("1:True:False,2:False:True", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RateLevelID, IsOpen, IsClose FROM YieldRateLevelOpenClose WHERE ColumnIndex = 1 ORDER BY RateLevelID").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray))))
+            Assert.Equal("1:True:False,2:False:True", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RateLevelID, IsOpen, IsClose FROM YieldRateLevelOpenClose WHERE ColumnIndex = 1 AND RateLevelID <= 2 ORDER BY RateLevelID").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray))))
             Assert.Empty(Answering(Sub() frm.Close()))
         Next
     End Sub

@@ -2239,17 +2239,24 @@ CREATE TABLE RevMgmtRateLevelTiering (
     OOSFromDays int NULL,
     OOSToDays int NULL
 );
+-- The program's eight rate levels (the yield screen's rate level dialog holds eight), LVLA (the hotel's own, "for PMS only")
+-- to LVLH; the discount set-up's Rate Level grid shows them by position (CODE VM, CODE, DESCRIPTION, ACTIVE) and edits all
+-- but the program's code.
 CREATE TABLE RateLevel (
     RateLevelID INTEGER PRIMARY KEY,
-    RateLevel nvarchar(10) NOT NULL DEFAULT '',
-    Description nvarchar(50) NULL,
-    -- The rate levels' code at the two-way channel and whether a level is in use (the rate level allocation screens read both).
-    CodeTW nvarchar(10) NULL,
-    Active bit NOT NULL DEFAULT 1,
     -- The TwoWay set-up comparison with the CRS (TwoWay.GetTWRateHeaderData): a rate level's code in the program (LVL and
     -- the level) and the rate level of a discount code.
-    CodeVM nvarchar(10) NULL
+    CodeVM nvarchar(10) NULL,
+    -- The rate levels' code at the two-way channel and whether a level is in use (the rate level allocation screens read both).
+    CodeTW nvarchar(10) NULL,
+    Description nvarchar(50) NULL,
+    Active bit NOT NULL DEFAULT 1,
+    RateLevel nvarchar(10) NOT NULL DEFAULT ''
 );
+INSERT INTO RateLevel (RateLevelID, CodeVM, CodeTW, Description, Active, RateLevel) VALUES (1, 'LVLA', 'LVLA', 'Level A', 1, 'A'),
+    (2, 'LVLB', 'LVLB', 'Level B', 1, 'B'), (3, 'LVLC', 'LVLC', 'Level C', 1, 'C'), (4, 'LVLD', 'LVLD', 'Level D', 1, 'D'),
+    (5, 'LVLE', 'LVLE', 'Level E', 1, 'E'), (6, 'LVLF', 'LVLF', 'Level F', 1, 'F'), (7, 'LVLG', 'LVLG', 'Level G', 1, 'G'),
+    (8, 'LVLH', 'LVLH', 'Level H', 1, 'H');
 CREATE TABLE RevMgmtHighOcc (
     HighOccID INTEGER PRIMARY KEY,
     HighOccDate datetime NOT NULL,
