@@ -4369,8 +4369,11 @@ SELECT AcctCodeID, AcctCode, Description, ExtraQty FROM AccountingCode WHERE Act
 CREATE VIEW vw_VM_GetAcctCode AS
 SELECT AcctCodeID, AcctCode, AcctCode + ' - ' + ISNULL(Description, '') + CASE WHEN AcctPostingTypeID = 1 AND IsDebit = 1 THEN ' (*)' ELSE '' END AS AcctCodeDesc
 FROM AccountingCode WHERE AcctTypeID = 1 AND Active = 1;
+-- The accounting code screen's sub-categories: a card payment (16) under the name of each card type, which the screen
+-- takes as the code's CreditCardTypeID (GetCreditCardID).
 CREATE VIEW vw_VM_SetPostingCategories AS
-SELECT AcctPostingTypeID, Description, AcctTypeID FROM AcctPostingType;
+SELECT AcctPostingTypeID, Description, AcctTypeID FROM AcctPostingType WHERE AcctPostingTypeID <> 16
+UNION ALL SELECT 16, Description, 2 FROM AcctCreditCardType;
 CREATE VIEW vw_VM_SetAccAccDisplay AS
 SELECT C.AcctCodeID, C.AcctCode, C.GuestLedger, C.IsDebit, C.Description, C.AllowDesc, T.Description AS PostingCategory,
        P.Description AS PostingSubCategory, C.ChargeAmount, C.TaxableTypeID, C.SalesTaxID, C.BudgetPercentage, C.AllowVoid,
