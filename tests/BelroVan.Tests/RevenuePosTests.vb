@@ -570,6 +570,86 @@ Public Class RevenuePosTests
     End Sub
 
     ''' <summary>
+    ''' On the small hotel set up on the screens: a Visa payment code (sub-category Visa), a food code
+    ''' and a house account made in Management; on the POS set-up a center with a burger and a soda and
+    ''' the Visa code ticked. Pay / Close with the Visa code opens the card screen offline, which refuses
+    ''' a MasterCard and takes a Visa with its voice code; the ticket closes, the payment is posted, and
+    ''' Yes to the receipt prints its items and balance to the printer.
+    ''' </summary>
+    <Fact>
+    Public Sub VisaCodeMadeOnTheCodeScreenPaysATicketOfflineAndItsReceiptIsPrinted()
+        SQLServer.Dispose()
+        HotelSetup.CopyTo(Path.Combine(mFolder, "BelroVan.db"), "LEIS")
+        SQLServer.Init(0, "")
+        Dim mgmt As frmManagement = HotelSetup.OpenModule(Of frmManagement)()
+        Dim shown As List(Of String) = HotelSetup.AddAccountingCode(mgmt, "VI", "Visa", False, "Payment", "Visa", "NO", "Revenue")
+        shown.AddRange(HotelSetup.AddAccountingCode(mgmt, "FB", "Food", True, "Revenue", "", "NO", "Revenue"))
+        Dim frmHouse As frmSetRooHou = HotelSetup.OpenScreen(Of frmSetRooHou)(mgmt, "Management.RoomHouseAccount")
+        HotelSetup.TypeRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmHouse, "grdGuest"), 1, "REST", "Restaurant")
+        frmHouse.Close()
+        mgmt.Close()
+        Dim iVisa As Integer = CInt(Scalar("SELECT AcctCodeID FROM AccountingCode WHERE AcctCode = 'VI'"))
+        Dim Key As Action(Of DataGridView, Object) = Sub(dgv, oValue) shown.AddRange(KeyIn(dgv, oValue))
+        OpenPos(Sub(frm)
+                    shown.AddRange(Answering(Sub() Click(frm, "btnSetup_Click"),
+                        Sub(f)
+                            Dim dgv As DataGridView = Find(Of DataGridView)(f, "grdRevenueCenters")
+                            dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells("RevenueCenterDescription")
+                            Key(dgv, "Restaurant") : Key(dgv, 1)
+                            dgv.CurrentCell = dgv.CurrentRow.Cells("Active") : Key(dgv, True)
+                            Click(f, "btnExit_Click")
+                        End Sub))
+                    shown.AddRange(Answering(Sub() Click(frm, "btnSetup_Click"),
+                        Sub(f)
+                            Dim dgv As DataGridView = Find(Of DataGridView)(f, "grdAccountingCodes")
+                            For Each t In {Tuple.Create("BURG", "Burger", "12.50"), Tuple.Create("SODA", "Soda", "3.00")}
+                                dgv.CurrentCell = dgv.Rows(dgv.NewRowIndex).Cells("POS_AcctCode")
+                                Key(dgv, t.Item1) : Key(dgv, t.Item2) : Key(dgv, Scalar("SELECT AcctCodeID FROM AccountingCode WHERE AcctCode = 'FB'"))
+                                dgv.CurrentCell = dgv.CurrentRow.Cells("Price") : Key(dgv, t.Item3)
+                                dgv.CurrentCell = dgv.CurrentRow.Cells("Active") : Key(dgv, True)
+                            Next
+                            Dim grdPay As DataGridView = Find(Of DataGridView)(f, "grdPayCodes")
+                            grdPay.CurrentCell = grdPay.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("AcctCodeID").Value) = iVisa).Cells("Selected")
+                            Key(grdPay, True)
+                            Click(f, "btnExit_Click")
+                        End Sub))
+                    frm.Close()
+                End Sub)
+        Dim card As New List(Of String)
+        OpenPos(Sub(frm)
+                    Click(frm, "btnNewTicket_Click")
+                    AddItem(frm, "BURG", 1)
+                    AddItem(frm, "SODA", 1)
+                    shown.AddRange(Answering(Sub() Click(frm, "btnCloseTicket_Click"),
+                        Sub(f)
+                            Find(Of TextBox)(f, "txtPayment").Text = "15.50"
+                            Find(Of ComboBox)(f, "cboPaymentMethod").SelectedValue = iVisa
+                            card = Answering(Sub() Click(f, "cboPaymentMethod_SelectionChangeCommitted"),
+                                Sub(c)
+                                    Find(Of Control)(c, "txtExpDate").Text = "1229"
+                                    Click(c, "txtExpDate_Validated")
+                                    Find(Of Control)(c, "txtNameOnCard").Text = "John Smith"
+                                    Find(Of Control)(c, "txtAuthCode").Text = "AB1234"
+                                    For Each sNumber As String In {"5500000000000004", "4111111111111111"}
+                                        Find(Of Control)(c, "txtCCNum").Text = sNumber
+                                        Click(c, "btnAuthorize_Click")
+                                    Next
+                                    Click(c, "cmdOK_Click")
+                                End Sub)
+                            Click(f, "btnOK_Click")
+                        End Sub, "Yes"))
+                    Click(frm, "btnExit_Click")
+                End Sub)
+        Assert.Equal({"frmFroCC", "Invalid Credit Card Type!"}, card)
+        Assert.Equal({"frmPOS_Setup", "frmPOS_Setup", "frmPOS_CloseTicket", "Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, shown)
+        Assert.Equal(1, CInt(Scalar("SELECT TicketStatus FROM POS_Ticket")))
+        Assert.Equal("1111 - AB1234:#1:-15.5", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT Reference, PostingAmount FROM CashieringTransLog WHERE AcctCodeID = " & iVisa).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDec(r(1)).ToString("0.##"))))
+        Dim sReceipt As String = File.ReadAllText(Directory.GetFiles(Path.Combine(Path.GetTempPath(), "printer", "default"), "*-POS_TicketReceipt.txt").Max()).Replace(vbCr, "")
+        Assert.Contains("TicketID = 1" & vbLf & "  Balance = 0" & vbLf, sReceipt)
+        Assert.EndsWith("BURG-Burger" & vbTab & "12.5" & vbLf & "  SODA-Soda" & vbTab & "3" & vbLf & "  VI-Visa" & vbTab & "-15.5" & vbLf, sReceipt)
+    End Sub
+
+    ''' <summary>
     ''' The ticket search refuses a number that is no number and one of no ticket; an item with a
     ''' posting hanging on it (its tax) opens its detail (frmGenSearch); the info button opens the
     ''' information window.

@@ -1,7 +1,6 @@
-Imports System.Drawing
-Imports System.Drawing.Printing
 Imports System.Globalization
-Imports System.Text
+Imports System.IO
+Imports CrystalDecisions.CrystalReports.Engine
 Imports BelroVan.Shared.Contracts
 Imports BelroVan.Shared.Contracts.Interfaces
 Imports BelroVan.Shared.Contracts.Models.POS
@@ -346,36 +345,21 @@ Namespace Services.POS
 #End Region
 
 #Region "Receipt"
-        ''' <summary>The receipt of a ticket as text: its items, the balance and the revenue center's footer.</summary>
-        Public Function TicketReceipt(revenueCenterID As Integer, ticketID As Integer) As String
-            Dim rc As POS_RevenueCenter = GetRevenueCenters(revenueCenterID).FirstOrDefault()
-            Dim sb As New StringBuilder()
-            If rc IsNot Nothing Then sb.AppendLine(rc.RevenueCenterDescription)
-            sb.AppendLine("Ticket #" & ticketID.ToString(CultureInfo.InvariantCulture))
-            For Each item As POS_Item In GetItems(ticketID, 0).Where(Function(i) Not i.Void)
-                sb.AppendLine(String.Format(CultureInfo.CurrentCulture, "{0,-28}{1,12:#,##0.00}", Left(If(item.Description, ""), 28), If(item.OverrideAmt, item.PostingAmount).GetValueOrDefault()))
-            Next
-            sb.AppendLine(String.Format(CultureInfo.CurrentCulture, "{0,-28}{1,12:#,##0.00}", "Balance", GetTicketBalance(ticketID)))
-            If rc IsNot Nothing AndAlso Not String.IsNullOrEmpty(rc.ReceiptFooter) Then sb.AppendLine(rc.ReceiptFooter)
-            Return sb.ToString()
-        End Function
-
-        ''' <summary>Prints the ticket's receipt on the default printer.</summary>
+        ''' <summary>
+        ''' Prints the ticket's receipt on the default printer as the program prints its reports: the report
+        ''' POS_TicketReceipt with the ticket's items, its revenue center, number and balance and the center's footer.
+        ''' </summary>
         Public Sub PrintTicket(revenueCenterID As Integer, ticketID As Integer) Implements IPOSService.PrintTicket
-            Dim lines As String() = TicketReceipt(revenueCenterID, ticketID).Split({Environment.NewLine}, StringSplitOptions.None)
-            Using doc As New PrintDocument()
-                doc.DocumentName = "Ticket " & ticketID.ToString(CultureInfo.InvariantCulture)
-                AddHandler doc.PrintPage,
-                    Sub(sender As Object, e As PrintPageEventArgs)
-                        Using font As New Font(FontFamily.GenericMonospace, 9)
-                            Dim y As Single = e.MarginBounds.Top
-                            For Each line As String In lines
-                                e.Graphics.DrawString(line, font, Brushes.Black, e.MarginBounds.Left, y)
-                                y += font.GetHeight(e.Graphics)
-                            Next
-                        End Using
-                    End Sub
-                doc.Print()
+            Dim rc As POS_RevenueCenter = GetRevenueCenters(revenueCenterID).FirstOrDefault()
+            Using rpt As New ReportDocument()
+                rpt.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reports", "POS_TicketReceipt.rpt"))
+                rpt.SetDataSource(Db.Query("SELECT c.Description, ISNULL(c.OverrideAmt, c.PostingAmount) AS Amount FROM POS_Item i INNER JOIN CashieringTransLog c ON c.CashTransLogID = i.CashTransLogID " &
+                                           "WHERE i.TicketID = @p0 AND ISNULL(c.Void, 0) = 0 ORDER BY c.CashTransLogID", ticketID))
+                rpt.SetParameterValue("RevenueCenter", rc?.RevenueCenterDescription)
+                rpt.SetParameterValue("TicketID", ticketID)
+                rpt.SetParameterValue("Balance", GetTicketBalance(ticketID))
+                rpt.SetParameterValue("ReceiptFooter", rc?.ReceiptFooter)
+                rpt.PrintToPrinter(1, True, 1, 999)
             End Using
         End Sub
 
