@@ -314,7 +314,7 @@ Public Class ServersTests
         Dim dt As DataTable = Concierge.GetRecommendations(Nothing, Nothing, Nothing, Nothing, 0, 0, 0, -1, 0)
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal(4, CInt(dt.Rows(0)("TierLevel")))
-        Assert.Equal("NO", dt.Rows(0)("Applied"))
+        Assert.Equal("YES", dt.Rows(0)("Applied"))
     End Sub
 #End Region
 

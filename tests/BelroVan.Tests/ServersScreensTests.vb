@@ -120,6 +120,40 @@ Public Class ServersScreensTests
     End Sub
 
     ''' <summary>
+    ''' A site's revenue management interface (its installation row, README) and the EasyRMS
+    ''' stand-in: the recommendations screen's Process tells the password the service refuses; with
+    ''' the one typed on the set-up screen it takes the recommendations, listed applied, the BAR
+    ''' one as KING's tier 4 of its three nights.
+    ''' </summary>
+    <Fact>
+    Public Sub RevenueManagementRecommendationsAreTakenAndAppliedWithThePasswordOfTheSetUp()
+        SQLServer.ExecSQL("INSERT INTO DeviceInterface_RM (INTID, acnt_type, url, UserID, Password, PollingInterval, is_used) VALUES (1, 'EasyRMS', 'http://127.0.0.1:47815/recommendations', 'hotel1', 'secret', 10, 1)")
+        Dim sExe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/EasyRMS/bin/Debug/net48/EasyRMS.exe"))
+        Using rms As Process = Process.Start(New ProcessStartInfo("mono", """" & sExe & """ --port 47815 --user hotel1 --password pw") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Try
+                rms.StandardOutput.ReadLine()
+                VM_Date.VM_InitDates()
+                HotelSetup.Run(New frmMain, "SignIn", 1)
+                Dim frm As New frmFroSysIntRM
+                frm.Show()
+                Dim seen As List(Of String) = Answering(Sub() Press(frm, "pbProcess_Click"), sButtons:="Yes,OK")
+                Using setup As New frmSetIntRM
+                    setup.Show()
+                    Find(Of TextBox)(setup, "txtPwd").Text = "pw"
+                    Press(setup, "pbSave_Click")
+                End Using
+                seen.AddRange(Answering(Sub() Press(frm, "pbProcess_Click"), sButtons:="Yes"))
+                Assert.Equal({frm.m_sMsg_Are_you_sure_you_want_to, "The revenue management service refused the request: The user name or password is not valid.", frm.m_sMsg_Are_you_sure_you_want_to}, seen)
+                Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRecommends")
+                Assert.Equal({"YES", "YES"}, {grd(1, 10), grd(2, 10)})
+                Assert.Equal(3, SQLServer.ExecSQLReturnDT("SELECT COUNT(*) FROM RateTierByDate WHERE RoomTypeID = 1 AND TierLevel = 4").Rows(0)(0))
+            Finally
+                If Not rms.HasExited Then rms.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A device server on the port of the settings for one test: it takes the program's link,
     ''' keeps each message and sends what fAnswer gives for it (Nothing: no answer).
     ''' </summary>

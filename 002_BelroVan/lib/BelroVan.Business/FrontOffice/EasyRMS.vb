@@ -16,11 +16,15 @@ Public NotInheritable Class EasyRMS
 
     ''' <summary>
     ''' Asks the revenue-management service (DeviceInterface_RM: its url, signed in with UserID
-    ''' and Password) for the recommendations it has posted and keeps the new ones
-    ''' (RMSRecommendation, by the service's id), not applied yet. The answer is
+    ''' and Password) for the recommendations it has posted, keeps the new ones
+    ''' (RMSRecommendation, by the service's id) and applies those not applied yet: a BAR one sets
+    ''' the room type's rate tier of each night from its From to its Thru (RevMan.SetNewTierLevel),
+    ''' a STAY one the minimum stay of those nights (MinNightStay: its nights and status for the
+    ''' room type and discount code). The answer is
     ''' &lt;Recommendations&gt;&lt;Recommendation id type posted from thru discount roomtype tier
     ''' status nights/&gt;...&lt;/Recommendations&gt; (type 1 BAR, 2 STAY; discount -1 the rack
-    ''' rate; dates yyyy-MM-dd). Nothing to do when the service is not in use.
+    ''' rate; dates yyyy-MM-dd). Nothing to do when the service is not in use; a sign-in the
+    ''' service refuses is told with its reason, and nothing is taken.
     ''' </summary>
     Public Shared Sub CheckForUpload()
         Dim dt As DataTable = QueryDT("SELECT url, UserID, Password FROM DeviceInterface_RM WHERE is_used = 1 ORDER BY INTID", "DeviceInterface_RM")
@@ -31,9 +35,14 @@ Public NotInheritable Class EasyRMS
         oRequest.Timeout = 30000
         oRequest.Headers(Net.HttpRequestHeader.Authorization) = "Basic " & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(dt.Rows(0)("UserID") & ":" & dt.Rows(0)("Password")))
         Dim oAnswer As XElement
-        Using oResponse As Net.WebResponse = oRequest.GetResponse()
-            oAnswer = XElement.Load(oResponse.GetResponseStream())
-        End Using
+        Try
+            Using oResponse As Net.WebResponse = oRequest.GetResponse()
+                oAnswer = XElement.Load(oResponse.GetResponseStream())
+            End Using
+        Catch ex As Net.WebException When ex.Response IsNot Nothing
+            MsgBox("The revenue management service refused the request: " & XElement.Load(ex.Response.GetResponseStream()).Value, MsgBoxStyle.Exclamation)
+            Exit Sub
+        End Try
         For Each x As XElement In oAnswer.Elements("Recommendation")
             Dim iID As Integer = CInt(x.Attribute("id"))
             If ScalarInt("SELECT COUNT(*) FROM RMSRecommendation WHERE RecommendationID = @ID", P("@ID", iID)) > 0 Then Continue For
@@ -42,6 +51,18 @@ Public NotInheritable Class EasyRMS
                                P("@ID", iID), P("@Type", CInt(x.Attribute("type"))), P("@Posted", Day(x, "posted")), P("@From", Day(x, "from")), P("@Thru", Day(x, "thru")),
                                P("@Disc", CInt(x.Attribute("discount"))), P("@RT", CInt(x.Attribute("roomtype"))), P("@Tier", CInt(x.Attribute("tier"))),
                                P("@Status", CInt(x.Attribute("status"))), P("@Nights", CInt(x.Attribute("nights"))))
+        Next
+        For Each dr As DataRow In QueryDT("SELECT * FROM RMSRecommendation WHERE Applied = 0 ORDER BY RecommendationID", "RMSRecommendation").Rows
+            For iNight As Integer = 0 To CInt((CDate(dr("EffectiveThru")).Date - CDate(dr("EffectiveFrom")).Date).TotalDays)
+                Dim d As Date = CDate(dr("EffectiveFrom")).Date.AddDays(iNight)
+                If CInt(dr("RecommendationTypeID")) = 1 Then
+                    RevMan.SetNewTierLevel(d, CInt(dr("RoomTypeID")), CInt(dr("TierLevel")))
+                Else
+                    FrontOfficeDb.Exec("INSERT INTO MinNightStay (MinNightStayDate, RoomTypeID, DiscountCodeID, MinNumberNights, StatusID) VALUES (@D, @RT, @DC, @N, @S)",
+                                       P("@D", d), P("@RT", dr("RoomTypeID")), P("@DC", dr("DiscountCodeID")), P("@N", dr("Nights")), P("@S", dr("StatusID")))
+                End If
+            Next
+            FrontOfficeDb.Exec("UPDATE RMSRecommendation SET Applied = 1 WHERE RecommendationID = @ID", P("@ID", dr("RecommendationID")))
         Next
     End Sub
 
