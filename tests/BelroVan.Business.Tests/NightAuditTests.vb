@@ -54,14 +54,14 @@ Public Class NightAuditTests
     ''' <summary>Cancelled gets the cancellation letter, a deposit the deposit letter, guaranteed and hold their own; a missing letter is 0.</summary>
     <Fact>
     Public Sub ConfirmationLetterFollowsStatusAndDeposit()
-        For Each sForm As String In New String() {"GTD", "NONGTD", "CXL", "ADVDEP"}
+        For Each sForm As String In New String() {"GTD", "Non-GTD", "CXL", "ADV"}
             SQLServer.ExecSQL("INSERT INTO FormText (Form, LanguageID, Text) VALUES ('" & sForm & "', 1, 'Letter " & sForm & "')")
         Next
         Dim letter = Function(iStatus As Integer, dDeposit As Decimal) CStr(Reports.FormText("WHERE FormTextID = " & Reports.GetConfLetterID(iStatus, 1, dDeposit)).Rows(0)("Form"))
         Assert.Equal("CXL", letter(5, 100D))
-        Assert.Equal("ADVDEP", letter(3, 100D))
+        Assert.Equal("ADV", letter(3, 100D))
         Assert.Equal("GTD", letter(3, 0D))
-        Assert.Equal("NONGTD", letter(4, 0D))
+        Assert.Equal("Non-GTD", letter(4, 0D))
         Assert.Equal(0, Reports.GetConfLetterID(3, 2, 0D))
     End Sub
 

@@ -160,7 +160,7 @@ Public Class ReportsTests
         Assert.Equal(95D, Reports.RegCardAvgRate(11))
         Assert.Equal(50D, Reports.RegCard_AmtPaidOnCI(11))
         ' Guaranteed with a deposit: the advance deposit letter.
-        SQLServer.ExecSQL("INSERT INTO FormText (FormTextID, Form, LanguageID, Text) VALUES (101, 'GTD', 1, 'Guaranteed'), (102, 'ADVDEP', 1, 'Deposit received')")
+        SQLServer.ExecSQL("INSERT INTO FormText (FormTextID, Form, LanguageID, Text) VALUES (101, 'GTD', 1, 'Guaranteed'), (102, 'ADV', 1, 'Deposit received')")
         Dim dtHdr As DataTable = Reports.RegConfirmHeader(11, 1)
         Assert.Equal(50D, CDec(dtHdr.Rows(0)("AdvDeposit")))
         Assert.Equal("Deposit received", CStr(dtHdr.Rows(0)("Text")))

@@ -1099,6 +1099,31 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' Letters: the non-guaranteed and advance deposit texts typed are shown again when the screen
+    ''' is reopened (one row each), and are the texts the confirmation letter takes for a
+    ''' reservation on hold and for one with a deposit.
+    ''' </summary>
+    <Fact>
+    Public Sub ConfirmationLetterTextsAreKeptAndTakenByTheLetter()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProLet = OpenScreen(Of frmSetProLet)(frmModule, "Management.PropertyLetters")
+        Find(Of Control)(frm, "txtBody").Text = "We hold your room."
+        Run(frm, "pbAdvancedDeposit_Click", frm, EventArgs.Empty)
+        Find(Of Control)(frm, "txtBody").Text = "Thank you for your deposit."
+        frm.Close()
+        frm = OpenScreen(Of frmSetProLet)(frmModule, "Management.PropertyLetters")
+        Dim shown As String = Find(Of Control)(frm, "txtBody").Text
+        Run(frm, "pbAdvancedDeposit_Click", frm, EventArgs.Empty)
+        shown &= "|" & Find(Of Control)(frm, "txtBody").Text
+        frm.Close()
+        Assert.Equal("We hold your room.|Thank you for your deposit.", shown)
+        Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM FormText WHERE Form IN ('Non-GTD', 'ADV')")))
+        Dim letter = Function(iStatus As Integer, decDeposit As Decimal) Scalar("SELECT Text FROM FormText WHERE FormTextID = " & Reports.GetConfLetterID(iStatus, 1, decDeposit))
+        Assert.Equal("We hold your room.", letter(4, 0D))
+        Assert.Equal("Thank you for your deposit.", letter(3, 50D))
+    End Sub
+
+    ''' <summary>
     ''' The Spesometro set-up, left for another screen of the management window (as the main window
     ''' opens it), keeps the thresholds typed; one left empty is stored as none.
     ''' </summary>

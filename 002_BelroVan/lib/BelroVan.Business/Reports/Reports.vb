@@ -122,7 +122,7 @@ Partial Public Module Reports
     End Function
 
     Public Function FormTextLetterNONGTD(ByVal iLanguageID As Integer) As DataTable
-        Return FormTextLetter("NONGTD", iLanguageID)
+        Return FormTextLetter("Non-GTD", iLanguageID)
     End Function
 
     Public Function FormTextLetterCXL(ByVal iLanguageID As Integer) As DataTable
@@ -130,7 +130,7 @@ Partial Public Module Reports
     End Function
 
     Public Function FormTextLetterADVDEP(ByVal iLanguageID As Integer) As DataTable
-        Return FormTextLetter("ADVDEP", iLanguageID)
+        Return FormTextLetter("ADV", iLanguageID)
     End Function
 
     Public Function FormTextLetterNOSHOW(ByVal iLanguageID As Integer) As DataTable
@@ -147,11 +147,11 @@ Partial Public Module Reports
         If iResStatusID = 5 Then
             sForm = "CXL"
         ElseIf dAdvDeposit > 0 Then
-            sForm = "ADVDEP"
+            sForm = "ADV"
         ElseIf iResStatusID = 3 Then
             sForm = "GTD"
         Else
-            sForm = "NONGTD"
+            sForm = "Non-GTD"
         End If
         Dim dt As DataTable = FormTextLetter(sForm, iLanguageID)
         If dt.Rows.Count = 0 Then Return 0

@@ -710,9 +710,9 @@ Partial Public Module Reports
             "ISNULL(R.TACommission, TA.CommissionPercent) AS TACommission", " LEFT JOIN TravelAgent TA ON TA.TravelAgentID = R.TravelAgentID"), iLanguageID)
     End Function
 
-    ''' <summary>The advance deposit letter's header: the folio's header (AdvDeposit) with the deposit letter's text (FormText ADVDEP).</summary>
+    ''' <summary>The advance deposit letter's header: the folio's header (AdvDeposit) with the deposit letter's text (FormText ADV).</summary>
     Public Function RegConfirmDeposit(ByVal iResSubFolioID As Integer) As DataTable
-        Return WithLetterText(ReservationHeader("usp_VM_RegConfirmDeposit", iResSubFolioID, "", ""), 1, "ADVDEP")
+        Return WithLetterText(ReservationHeader("usp_VM_RegConfirmDeposit", iResSubFolioID, "", ""), 1, "ADV")
     End Function
     ''' <summary>
     ''' The credit card authorisation of a folio (reservation sub-folio, group sub-folio or house
