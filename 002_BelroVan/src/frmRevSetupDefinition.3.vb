@@ -34,9 +34,9 @@ Partial Public Class frmRevSetupDefinition
                     txtRatelevel5.Text = dtGeneralSettings.Rows(nRow).Item("ParamValue").ToString().Trim()
 
                 Case "RoomType"
-                    ' The stored value is a RoomTypeID, matching the ValueMember bound in
-                    ' LoadRoomTypes.
-                    cboRoomType.SelectedValue = dtGeneralSettings.Rows(nRow).Item("ParamValue")
+                    ' The stored value is a RoomTypeID, read back as text; as an Integer it
+                    ' matches the ValueMember bound in LoadRoomTypes (none stored is 0).
+                    cboRoomType.SelectedValue = CInt(Val(dtGeneralSettings.Rows(nRow).Item("ParamValue").ToString()))
                 Case "Forecastdays"
                     txtForecast.Text = dtGeneralSettings.Rows(nRow).Item("ParamValue").ToString().Trim()
                 Case "Historical"

@@ -210,6 +210,30 @@ Public Class RevenuePosTests
     End Sub
 
     ''' <summary>
+    ''' The definition's room type KING, picked on the small hotel set up on the screens, is shown
+    ''' and kept each time the definition is reopened, and the revenue window opens again after it.
+    ''' </summary>
+    <Fact>
+    Public Sub DefinitionKeepsItsRoomTypeAndTheRevenueWindowOpensAfterIt()
+        SQLServer.Dispose()
+        HotelSetup.CopyTo(Path.Combine(mFolder, "BelroVan.db"), "LEIS")
+        SQLServer.Init(0, "")
+        Run(mMain, "SignIn", 1)
+        Dim shown As New List(Of String)
+        Dim seen As List(Of String) = OpenRevenue(Sub(frm)
+                                                      HotelSetup.Pick(Find(Of ComboBox)(Pick(frm, "Setup", "Definition"), "cboRoomType"), "KING")
+                                                      For i As Integer = 1 To 3
+                                                          Pick(frm, "Setup", "Budget")
+                                                          shown.Add(Find(Of ComboBox)(Pick(frm, "Setup", "Definition"), "cboRoomType").Text)
+                                                      Next
+                                                  End Sub)
+        seen.AddRange(OpenRevenue(Sub(frm) shown.Add(frm.Name)))
+        Assert.Equal({"frmRevDetail", "frmRevDetail"}, seen.Where(Function(s) Not s.StartsWith("Cannot obtain weather")))
+        Assert.Equal("KING|KING|KING|frmRevDetail", String.Join("|", shown))
+        Assert.Equal("1", RevMan.GetRevMgmtParam("RoomType"))
+    End Sub
+
+    ''' <summary>
     ''' The daily budget: an occupancy target above 100 is refused; the targets typed for two days
     ''' are kept and shown again.
     ''' </summary>
