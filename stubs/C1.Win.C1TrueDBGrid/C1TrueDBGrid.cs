@@ -203,10 +203,14 @@ namespace C1.Win.C1TrueDBGrid
         public IEnumerator GetEnumerator() { foreach (C1DataColumn c in _grid._order) yield return _grid.Display(c); }
     }
 
-    /// <summary>The row indexes of the split, the add-new row included.</summary>
+    /// <summary>The row indexes of the split, the add-new row included (hidden while a row is typed into it, it follows that row).</summary>
     public class SplitRowCollection : CollectionBase
     {
-        internal SplitRowCollection(DataGridView dgv) { foreach (DataGridViewRow r in dgv.Rows) InnerList.Add(r.Index); }
+        internal SplitRowCollection(BaseGrid grid)
+        {
+            foreach (DataGridViewRow r in grid._dgv.Rows) InnerList.Add(r.Index);
+            if ((grid as C1TrueDBGrid)?._newRow >= 0) InnerList.Add(grid._dgv.Rows.Count);
+        }
         public int this[int index] { get { return (int)InnerList[index]; } }
     }
 
@@ -214,7 +218,7 @@ namespace C1.Win.C1TrueDBGrid
     {
         readonly BaseGrid _grid;
         internal Split(BaseGrid grid) { _grid = grid; DisplayColumns = new C1DisplayColumnCollection(grid); }
-        public SplitRowCollection Rows { get { return new SplitRowCollection(_grid._dgv); } }
+        public SplitRowCollection Rows { get { return new SplitRowCollection(_grid); } }
         public void AddCellStyle(CellStyleFlag condition, Style style) { C1DisplayColumn.Merge(_grid.Style, style); }
         public C1DisplayColumnCollection DisplayColumns { get; }
         public int ColumnCaptionHeight { get; set; } = 17;
@@ -1163,7 +1167,7 @@ namespace C1.Win.C1TrueDBGrid
             if (insert) AfterInsert?.Invoke(this, EventArgs.Empty);
             return true;
         }
-        int _newRow = -1;
+        internal int _newRow = -1;
 
         void Dgv_CurrentCellChanged(object sender, EventArgs e)
         {

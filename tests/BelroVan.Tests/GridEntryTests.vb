@@ -274,6 +274,26 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' A season typed into the new row whose start falls in a season kept before it is refused with
+    ''' the screen's message and not kept.
+    ''' </summary>
+    <Fact>
+    Public Sub SeasonOverlappingAnotherIsRefused()
+        For Each a() As String In {New String() {"12/01/2026", "12/31/2027", "Winter"}, New String() {"12/15/2027", "12/31/2028", "Next winter"}}
+            Dim frm As frmSetRatSea = OpenManagement(Of frmSetRatSea)("RateSeasons")
+            Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdSeason"), 1)
+            Type(dgv, a(0), Keys.Tab)
+            Type(dgv, a(1), Keys.Tab)
+            Type(dgv, a(2), Keys.Enter)
+            frm.Close()
+            Pump()
+        Next
+
+        Assert.StartsWith("Date range must not overlap: 12/15/2027", mMessages.First())
+        Assert.Equal("Winter", Rows("SELECT Description FROM Season"))
+    End Sub
+
+    ''' <summary>
     ''' The Delete key on a season's highlighted row asks the screen's question first (its
     ''' BeforeDelete) and, answered yes, the season is gone when the screen is left.
     ''' </summary>
