@@ -1209,6 +1209,13 @@ namespace C1.Win.C1TrueDBGrid
             // An entry picked (by the letter too) is the drop-down's current row as ComboSelect runs.
             Action<int> picked = i => { if (c.DropDown != null && i >= 0) c.DropDown.Row = i; OnComboSelect(new ColEventArgs(Columns.IndexOf(c), Display(c))); };
             cb.SelectedIndexChanged += (s, e) => { if (_combo == s && cb.Focused) picked(cb.SelectedIndex); };
+            // A letter typed next goes on with the code (the letters before the selected rest of the entry): its entry is picked.
+            cb.KeyPress += (s, e) =>
+            {
+                var typed = cb.Text.Substring(0, cb.SelectionStart) + e.KeyChar;
+                if (e.KeyChar > ' ' && cb.DropDownStyle == ComboBoxStyle.DropDown)
+                    foreach (string t in cb.Items) if (t.StartsWith(typed, StringComparison.CurrentCultureIgnoreCase)) { e.Handled = true; cb.Text = t; cb.Select(typed.Length, t.Length - typed.Length); return; }
+            };
             // Tab (as Enter) ends the list's edit and, as in a cell, moves on to the next one.
             cb.PreviewKeyDown += (s, e) => { if (e.KeyCode == Keys.Tab) e.IsInputKey = true; };
             cb.KeyDown += (s, e) =>
@@ -1220,6 +1227,7 @@ namespace C1.Win.C1TrueDBGrid
             cb.Leave += (s, e) => { if (_combo == s) EndCombo(false); };
             _dgv.Controls.Add(cb);
             cb.BringToFront(); cb.Focus();
+            if (letter != null && cb.DropDownStyle == ComboBoxStyle.DropDown) cb.Select(1, letter.Length - 1);
             if (letter != null) picked(cb.Items.IndexOf(letter));
         }
 

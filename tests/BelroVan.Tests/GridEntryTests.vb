@@ -217,10 +217,13 @@ Public Class GridEntryTests
         Return Screen(Of T)(home)
     End Function
 
-    ''' <summary>A key typed at a cell that edits in a list: the list opens on the entry of that letter; Tab picks it and moves on.</summary>
-    Private Shared Function Pick(ByVal dgv As DataGridView, ByVal k As Keys, ByVal ch As Char) As String
+    ''' <summary>A key typed at a cell that edits in a list: the list opens on the entry of that letter (the letters sMore typed on go on with its code); Tab picks it and moves on.</summary>
+    Private Shared Function Pick(ByVal dgv As DataGridView, ByVal k As Keys, ByVal ch As Char, Optional ByVal sMore As String = "") As String
         Key(dgv, k, ch)
         Dim cb As ComboBox = dgv.Controls.OfType(Of ComboBox)().Single()
+        For Each c As Char In sMore
+            Key(cb, CType(AscW(Char.ToUpperInvariant(c)), Keys), c)
+        Next
         Dim sText As String = cb.Text
         Dim m As Message = Message.Create(cb.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
         If Not cb.PreProcessMessage(m) Then WndProc.Invoke(cb, New Object() {m})
@@ -554,8 +557,9 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
-    ''' A package typed into the packages of a season typed before it: ended without its number of
-    ''' nights it is refused with the screen's message; with two nights it is saved and kept.
+    ''' A package typed into the packages of a season typed before it, its account code typed whole
+    ''' (PKG): ended without its number of nights it is refused with the screen's message; with two
+    ''' nights it is saved and kept.
     ''' </summary>
     <Fact>
     Public Sub PackageTypedIntoItsGridNeedsItsNightsAndIsKept()
@@ -570,7 +574,7 @@ Public Class GridEntryTests
         dgv = NewRow(grd, 2)
         Type(dgv, "GOLF", Keys.Tab)
         Type(dgv, "Golf weekend", Keys.Tab)
-        Pick(dgv, Keys.P, "p"c)
+        Assert.Equal("PKG - Golf package", Pick(dgv, Keys.P, "p"c, "KG"))
         Key(dgv, Keys.Enter, Nothing)
         Assert.Equal({"# of nights is required."}, mMessages)
         Type(dgv, "2", Keys.Enter)
