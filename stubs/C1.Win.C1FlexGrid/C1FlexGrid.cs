@@ -249,7 +249,11 @@ namespace C1.Win.C1FlexGrid
             if (type == null || value == null || value is DBNull || type.IsInstanceOfType(value)) return value;
             var s = value as string;
             if (s != null && s.Length == 0 && type != typeof(string)) return null;
-            try { return Convert.ChangeType(value, Nullable.GetUnderlyingType(type) ?? type, CultureInfo.CurrentCulture); }
+            type = Nullable.GetUnderlyingType(type) ?? type;
+            // A number as its column's Format shows it (a currency's symbol and separators) is that number.
+            object v = value; decimal d; var code = Type.GetTypeCode(type);
+            if (s != null && code >= TypeCode.SByte && code <= TypeCode.Decimal && decimal.TryParse(s, NumberStyles.Any, CultureInfo.CurrentCulture, out d)) v = d;
+            try { return Convert.ChangeType(v, type, CultureInfo.CurrentCulture); }
             catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is OverflowException) { return value; }
         }
 
@@ -956,6 +960,9 @@ namespace C1.Win.C1FlexGrid
                     object value = _editor.Text;
                     var map = _cols[col].DataMap;
                     if (map != null) foreach (DictionaryEntry de in map) if (Convert.ToString(de.Value) == _editor.Text) { value = de.Key; break; }
+                    // A text that does not convert to the column's type stays in its edit (the cell keeps its value).
+                    var type = _cols[col].DataType;
+                    if (type != null && !type.IsInstanceOfType(value) && Coerce(value, type) == value) { _editor.Focus(); return false; }
                     SetData(row, col, value);
                 }
                 var ed = _editor; _editor = null;

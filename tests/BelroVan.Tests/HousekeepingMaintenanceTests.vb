@@ -521,8 +521,8 @@ Public Class HousekeepingMaintenanceTests
     ''' boiler check to the pool on the items screen; the preventive maintenance screen lists the
     ''' two rooms of the filter change as due, refuses to assign them without an employee, then
     ''' gives them to the maintenance employee, and the pool's boiler check too; the search lists
-    ''' the three jobs and completes them, and the preventive maintenance analysis reports them (an
-    ''' end date that is no date refused).
+    ''' the three jobs (a material cost that is no number kept in its edit, 12.50 kept) and completes
+    ''' them, and the preventive maintenance analysis reports them (an end date that is no date refused).
     ''' </summary>
     <Fact>
     Public Sub PreventiveItemsAreGivenToRoomsAndAreasAndTheirJobsAssigned()
@@ -571,6 +571,15 @@ Public Class HousekeepingMaintenanceTests
         Dim grdAreas As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sea, "grdAreas")
         Assert.Equal({"101", "102", "Swimming pool"}, Enumerable.Range(1, grdRooms.Rows.Count - 1).Select(Function(r) CStr(grdRooms(r, 1))).Concat(
                      Enumerable.Range(1, grdAreas.Rows.Count - 1).Select(Function(r) CStr(grdAreas(r, 2)))).ToArray())
+        ' A material cost that is no number stays in its edit; 12.50 is kept.
+        grdRooms.Select(1, 5)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grdRooms, New Object() {New KeyPressEventArgs("a"c)})
+        grdRooms.Editor.Text = "abc"
+        Assert.False(grdRooms.FinishEditing())
+        Assert.Equal("abc", grdRooms.Editor.Text)
+        grdRooms.Editor.Text = "12.50"
+        Assert.True(grdRooms.FinishEditing())
+        Assert.Equal({"12.5"}, Rows("SELECT W.MaterialCost FROM MaintPreventativeWorkOrder W JOIN Room R ON R.RoomID = W.RoomID WHERE R.RoomNumber = '101'"))
         Click(sea, "pbComplete_Click")
         sea.Close()
         Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM MaintPreventativeWorkOrder WHERE CompletedDate IS NULL")))
