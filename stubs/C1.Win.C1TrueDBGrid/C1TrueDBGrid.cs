@@ -1189,6 +1189,8 @@ namespace C1.Win.C1TrueDBGrid
         void StartCombo(int row, C1DataColumn c)
         {
             if (row < 0 || row >= _dgv.Rows.Count) return;
+            // Mono's begins the edit again as the key that opened the list is released: the list open on the cell stays.
+            if (_combo != null && _comboRow == row && _comboCol == c) return;
             EndCombo(false);
             var cb = new ComboBox { DropDownStyle = c.DropDown != null && !EditDropDown ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList, IntegralHeight = false };
             if (c.DropDown != null) foreach (var t in c.DropDown.Texts()) cb.Items.Add(t);

@@ -217,9 +217,14 @@ Public Class GridEntryTests
         Return Screen(Of T)(home)
     End Function
 
-    ''' <summary>A key typed at a cell that edits in a list: the list opens on the entry of that letter (the letters sMore typed on go on with its code); Tab picks it and moves on.</summary>
+    ''' <summary>
+    ''' A key typed at a cell that edits in a list (and released on the grid, as the list opens after the key): the list opens
+    ''' on the entry of that letter (the letters sMore typed on go on with its code); Tab picks it and moves on.
+    ''' </summary>
     Private Shared Function Pick(ByVal dgv As DataGridView, ByVal k As Keys, ByVal ch As Char, Optional ByVal sMore As String = "") As String
         Key(dgv, k, ch)
+        WndProc.Invoke(dgv, New Object() {Message.Create(dgv.Handle, &H101, New IntPtr(k), IntPtr.Zero)})
+        Pump()
         Dim cb As ComboBox = dgv.Controls.OfType(Of ComboBox)().Single()
         For Each c As Char In sMore
             Key(cb, CType(AscW(Char.ToUpperInvariant(c)), Keys), c)
