@@ -203,10 +203,14 @@ namespace C1.Win.C1TrueDBGrid
         public IEnumerator GetEnumerator() { foreach (C1DataColumn c in _grid._order) yield return _grid.Display(c); }
     }
 
-    /// <summary>The row indexes of the split, the add-new row included.</summary>
+    /// <summary>The row indexes of the split, the add-new row included (hidden while a row is typed into it, it follows that row).</summary>
     public class SplitRowCollection : CollectionBase
     {
-        internal SplitRowCollection(DataGridView dgv) { foreach (DataGridViewRow r in dgv.Rows) InnerList.Add(r.Index); }
+        internal SplitRowCollection(BaseGrid grid)
+        {
+            foreach (DataGridViewRow r in grid._dgv.Rows) InnerList.Add(r.Index);
+            if ((grid as C1TrueDBGrid)?._newRow >= 0) InnerList.Add(grid._dgv.Rows.Count);
+        }
         public int this[int index] { get { return (int)InnerList[index]; } }
     }
 
@@ -214,7 +218,7 @@ namespace C1.Win.C1TrueDBGrid
     {
         readonly BaseGrid _grid;
         internal Split(BaseGrid grid) { _grid = grid; DisplayColumns = new C1DisplayColumnCollection(grid); }
-        public SplitRowCollection Rows { get { return new SplitRowCollection(_grid._dgv); } }
+        public SplitRowCollection Rows { get { return new SplitRowCollection(_grid); } }
         public void AddCellStyle(CellStyleFlag condition, Style style) { C1DisplayColumn.Merge(_grid.Style, style); }
         public C1DisplayColumnCollection DisplayColumns { get; }
         public int ColumnCaptionHeight { get; set; } = 17;
@@ -1163,7 +1167,7 @@ namespace C1.Win.C1TrueDBGrid
             if (insert) AfterInsert?.Invoke(this, EventArgs.Empty);
             return true;
         }
-        int _newRow = -1;
+        internal int _newRow = -1;
 
         void Dgv_CurrentCellChanged(object sender, EventArgs e)
         {
@@ -1185,6 +1189,8 @@ namespace C1.Win.C1TrueDBGrid
         void StartCombo(int row, C1DataColumn c)
         {
             if (row < 0 || row >= _dgv.Rows.Count) return;
+            // Mono's begins the edit again as the key that opened the list is released: the list open on the cell stays.
+            if (_combo != null && _comboRow == row && _comboCol == c) return;
             EndCombo(false);
             var cb = new ComboBox { DropDownStyle = c.DropDown != null && !EditDropDown ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList, IntegralHeight = false };
             if (c.DropDown != null) foreach (var t in c.DropDown.Texts()) cb.Items.Add(t);
@@ -1205,6 +1211,13 @@ namespace C1.Win.C1TrueDBGrid
             // An entry picked (by the letter too) is the drop-down's current row as ComboSelect runs.
             Action<int> picked = i => { if (c.DropDown != null && i >= 0) c.DropDown.Row = i; OnComboSelect(new ColEventArgs(Columns.IndexOf(c), Display(c))); };
             cb.SelectedIndexChanged += (s, e) => { if (_combo == s && cb.Focused) picked(cb.SelectedIndex); };
+            // A letter typed next goes on with the code (the letters before the selected rest of the entry): its entry is picked.
+            cb.KeyPress += (s, e) =>
+            {
+                var typed = cb.Text.Substring(0, cb.SelectionStart) + e.KeyChar;
+                if (e.KeyChar > ' ' && cb.DropDownStyle == ComboBoxStyle.DropDown)
+                    foreach (string t in cb.Items) if (t.StartsWith(typed, StringComparison.CurrentCultureIgnoreCase)) { e.Handled = true; cb.Text = t; cb.Select(typed.Length, t.Length - typed.Length); return; }
+            };
             // Tab (as Enter) ends the list's edit and, as in a cell, moves on to the next one.
             cb.PreviewKeyDown += (s, e) => { if (e.KeyCode == Keys.Tab) e.IsInputKey = true; };
             cb.KeyDown += (s, e) =>
@@ -1216,6 +1229,7 @@ namespace C1.Win.C1TrueDBGrid
             cb.Leave += (s, e) => { if (_combo == s) EndCombo(false); };
             _dgv.Controls.Add(cb);
             cb.BringToFront(); cb.Focus();
+            if (letter != null && cb.DropDownStyle == ComboBoxStyle.DropDown) cb.Select(1, letter.Length - 1);
             if (letter != null) picked(cb.Items.IndexOf(letter));
         }
 

@@ -217,10 +217,18 @@ Public Class GridEntryTests
         Return Screen(Of T)(home)
     End Function
 
-    ''' <summary>A key typed at a cell that edits in a list: the list opens on the entry of that letter; Tab picks it and moves on.</summary>
-    Private Shared Function Pick(ByVal dgv As DataGridView, ByVal k As Keys, ByVal ch As Char) As String
+    ''' <summary>
+    ''' A key typed at a cell that edits in a list (and released on the grid, as the list opens after the key): the list opens
+    ''' on the entry of that letter (the letters sMore typed on go on with its code); Tab picks it and moves on.
+    ''' </summary>
+    Private Shared Function Pick(ByVal dgv As DataGridView, ByVal k As Keys, ByVal ch As Char, Optional ByVal sMore As String = "") As String
         Key(dgv, k, ch)
+        WndProc.Invoke(dgv, New Object() {Message.Create(dgv.Handle, &H101, New IntPtr(k), IntPtr.Zero)})
+        Pump()
         Dim cb As ComboBox = dgv.Controls.OfType(Of ComboBox)().Single()
+        For Each c As Char In sMore
+            Key(cb, CType(AscW(Char.ToUpperInvariant(c)), Keys), c)
+        Next
         Dim sText As String = cb.Text
         Dim m As Message = Message.Create(cb.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
         If Not cb.PreProcessMessage(m) Then WndProc.Invoke(cb, New Object() {m})
@@ -271,6 +279,26 @@ Public Class GridEntryTests
 
         Assert.Equal("2026-12-01|2026-12-31|Winter", Rows("SELECT CONVERT(varchar(10), StartDate, 120), CONVERT(varchar(10), EndDate, 120), Description FROM Season"))
         Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
+    ''' A season typed into the new row whose start falls in a season kept before it is refused with
+    ''' the screen's message and not kept.
+    ''' </summary>
+    <Fact>
+    Public Sub SeasonOverlappingAnotherIsRefused()
+        For Each a() As String In {New String() {"12/01/2026", "12/31/2027", "Winter"}, New String() {"12/15/2027", "12/31/2028", "Next winter"}}
+            Dim frm As frmSetRatSea = OpenManagement(Of frmSetRatSea)("RateSeasons")
+            Dim dgv As DataGridView = NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdSeason"), 1)
+            Type(dgv, a(0), Keys.Tab)
+            Type(dgv, a(1), Keys.Tab)
+            Type(dgv, a(2), Keys.Enter)
+            frm.Close()
+            Pump()
+        Next
+
+        Assert.StartsWith("Date range must not overlap: 12/15/2027", mMessages.First())
+        Assert.Equal("Winter", Rows("SELECT Description FROM Season"))
     End Sub
 
     ''' <summary>
@@ -534,8 +562,9 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
-    ''' A package typed into the packages of a season typed before it: ended without its number of
-    ''' nights it is refused with the screen's message; with two nights it is saved and kept.
+    ''' A package typed into the packages of a season typed before it, its account code typed whole
+    ''' (PKG): ended without its number of nights it is refused with the screen's message; with two
+    ''' nights it is saved and kept.
     ''' </summary>
     <Fact>
     Public Sub PackageTypedIntoItsGridNeedsItsNightsAndIsKept()
@@ -550,7 +579,7 @@ Public Class GridEntryTests
         dgv = NewRow(grd, 2)
         Type(dgv, "GOLF", Keys.Tab)
         Type(dgv, "Golf weekend", Keys.Tab)
-        Pick(dgv, Keys.P, "p"c)
+        Assert.Equal("PKG - Golf package", Pick(dgv, Keys.P, "p"c, "KG"))
         Key(dgv, Keys.Enter, Nothing)
         Assert.Equal({"# of nights is required."}, mMessages)
         Type(dgv, "2", Keys.Enter)
