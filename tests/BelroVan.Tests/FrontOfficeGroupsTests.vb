@@ -303,6 +303,21 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub TwoNightReservationJoinsAGroupThatDropsOnItsArrival()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, dArr)
+            ' The default drop setting: Days before Arrival, no days.
+            Choose(gro, "cboAllocDropCode", 0)
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            NewGroupReservation(fo, "Lee", dArr)
+        End Using
+        ' The group drops on its arrival; the reservation is in it.
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT A.AllocationDropDate FROM Reservation R JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID")
+        Assert.Equal(dArr, CDate(dt.Rows.Cast(Of DataRow).Single()(0)))
+    End Sub
+
+    <Fact>
     Public Sub GroupCancelCancelsTheMarkedReservations()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
         Using fo As frmFrontOffice = OpenFrontOffice()

@@ -26,9 +26,12 @@ Partial Public NotInheritable Class Reservation
         Return GetAllocationDropDate(iGroupAllocationID) <= dDate.Date
     End Function
 
-    ''' <summary>Whether dDate is after the group's allocation drop date, so its rooms can no longer be changed.</summary>
+    ''' <summary>
+    ''' Whether the group's allocation drop date has occurred for the night dDate, so its rooms can
+    ''' no longer be changed: the accounting date is on or after it, as the group screen marks it.
+    ''' </summary>
     Public Shared Function IsPastDropDate(ByVal iGroupAllocationID As Integer, ByVal dDate As Date) As Boolean
-        Return dDate.Date > GetAllocationDropDate(iGroupAllocationID)
+        Return Utility.AccountingTimeStamp().Date >= GetAllocationDropDate(iGroupAllocationID)
     End Function
 
     ''' <summary>The group of a group folio (0 when there is none).</summary>
