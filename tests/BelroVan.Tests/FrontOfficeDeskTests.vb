@@ -416,12 +416,19 @@ Public Class FrontOfficeDeskTests
     Public Sub WaitListRequestWithARoomAvailableBecomesAReservationAndIsFilled()
         Using fo As frmFrontOffice = OpenFrontOffice()
             Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(5)
-            ' A request whose room became available.
-            SQLServer.ExecSQL("INSERT INTO ResWaitList (RequestDate, ArrivalDate, DepartureDate, ResWaitStatusID, GuestLName, GuestFName, NumberAdults, NumberKids, NumberRooms, RoomTypeID) VALUES (GETDATE(), '" &
-                              dArrival.ToString("yyyy-MM-dd") & "', '" & dArrival.AddDays(2).ToString("yyyy-MM-dd") & "', 2, 'Wait', 'Pat', 2, 0, 1, 1)")
+            ' A request typed on the wait list's dialog (waiting) for a KING, free on its nights: it is listed available.
             Dim wai As Form = Open(fo, "ResRes_Click", "WaitList")
+            mDialogs("frmFroResResWaiList") = Sub(f)
+                                                  For Each a In {({"txtLName", "Wait"}), ({"txtFName", "Pat"}), ({"txtArrival", dArrival.ToShortDateString()}), ({"txtDeparture", dArrival.AddDays(2).ToShortDateString()})}
+                                                      Find(Of TextBox)(f, a(0)).Text = a(1)
+                                                  Next
+                                                  Find(Of ComboBox)(f, "cboRoomType").SelectedValue = 1
+                                                  Invoke(f, "cmdOK_Click", f, EventArgs.Empty)
+                                              End Sub
+            Click(fo, "cmdAddWai_Click")
             Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(wai, "grdWaitList")
             grd.Row = grd.Rows.Fixed
+            Assert.Equal(CInt(Constants.ResWaitStatus.Avail), CInt(grd(grd.Row, 3)))
             mDialogs("frmFroResResWaiList") = Sub(f) Invoke(f, "cmdOK_Click", f, EventArgs.Empty)
             Invoke(wai, "grdWaitList_DoubleClick", grd, EventArgs.Empty)
             Assert.Empty(mMessages)

@@ -551,8 +551,18 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>
     ''' The wait list of a status (0 all) whose last name starts with sLastName, arriving from
     ''' dFrom to dTo when given. The grid shows the first ten columns; ResWaitListID is the 11th.
+    ''' A waiting request is first marked available when the rooms it asks for of its type are
+    ''' free on each night of its stay (GetNumRoomsAvail), and an available one waits again when
+    ''' they are not (the screen lets no one set either status by hand).
     ''' </summary>
     Public Shared Function GetWaitList(ByVal iStatusID As Integer, ByVal sLastName As String, Optional ByVal dFrom As Date = Nothing, Optional ByVal dTo As Date = Nothing) As DataSet
+        For Each r As DataRow In QueryDT("SELECT * FROM ResWaitList WHERE ResWaitStatusID IN (@Pending, @Avail)", Constants.TblName.ResWaitList,
+                                         P("@Pending", CInt(Constants.ResWaitStatus.Pending)), P("@Avail", CInt(Constants.ResWaitStatus.Avail))).Rows
+            Dim bFree As Boolean = GetNumRoomsAvail(CDate(r("ArrivalDate")), CDate(r("DepartureDate")), CInt(If(IsDBNull(r("RoomTypeID")), 0, r("RoomTypeID"))), 0) >=
+                                   Math.Max(1, CInt(If(IsDBNull(r("NumberRooms")), 1, r("NumberRooms"))))
+            Exec("UPDATE ResWaitList SET ResWaitStatusID = @Status WHERE ResWaitListID = @ID",
+                 P("@Status", CInt(If(bFree, Constants.ResWaitStatus.Avail, Constants.ResWaitStatus.Pending))), P("@ID", r("ResWaitListID")))
+        Next
         Dim sSQL As String =
             "SELECT ArrivalDate AS Arrival, DATEDIFF(day, ArrivalDate, DepartureDate) AS Nts, RequestDate, ResWaitStatusID, " &
             "GuestLName + ', ' + ISNULL(GuestFName, '') AS Name, ISNULL(AreaCode, '') + ' ' + ISNULL(Telephone, '') AS Phone, " &
