@@ -318,6 +318,58 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub TwoNightReservationJoinsAGroupThatDropsOnItsArrival()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, dArr)
+            ' The default drop setting: Days before Arrival, no days.
+            Choose(gro, "cboAllocDropCode", 0)
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            NewGroupReservation(fo, "Lee", dArr)
+        End Using
+        ' The group drops on its arrival; the reservation is in it.
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT A.AllocationDropDate FROM Reservation R JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID")
+        Assert.Equal(dArr, CDate(dt.Rows.Cast(Of DataRow).Single()(0)))
+    End Sub
+
+    <Fact>
+    Public Sub RoomUnderAWorkOrderIsOutOfOrderAndNotOffered()
+        Dim dToday As Date = Business.Utility.AccountingTimeStamp().Date
+        ' An engineer (security screen), the item Broken lamp (maintenance set-up), a work order on 102 for two nights.
+        Dim mgmt As frmManagement = HotelSetup.OpenModule(Of frmManagement)()
+        HotelSetup.AddEmployee(mgmt, "ENG", "abc1234", "Ed", "Volt", "Engineering")
+        mgmt.Close()
+        Dim mnt As frmMaintenance = HotelSetup.OpenModule(Of frmMaintenance)()
+        Dim setup As frmManSetMai = HotelSetup.OpenScreen(Of frmManSetMai)(mnt, "Maintenance.SetupMaintenance")
+        HotelSetup.TypeRow(HotelSetup.Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(setup, "grdWorkOrderItems"), 1, "Broken lamp")
+        setup.Close()
+        Dim wo As frmManWorOrd = HotelSetup.OpenScreen(Of frmManWorOrd)(mnt, "Maintenance.WorkOrder")
+        For Each a In {({"cboRooms", "102"}), ({"cboMaintItem", "Broken lamp"}), ({"cboAssignedTo", "2 - Volt"})}
+            HotelSetup.Pick(Find(Of ComboBox)(wo, a(0)), a(1))
+        Next
+        Find(Of TextBox)(wo, "txtOutOfServiceDate").Text = dToday.ToShortDateString()
+        Find(Of TextBox)(wo, "txtBackInServiceDate").Text = dToday.AddDays(2).ToShortDateString()
+        HotelSetup.Press(wo, "pbSaveWO_Click")
+        mnt.Close()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            ' The rack shows 102 (its second room) out of order; tonight's KING reservation is offered 101 alone.
+            OpenEntry(fo, "ResRoo_Click", "RoomRack")
+            Dim rack As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(fo.ActiveMdiChild, "grdSummary")
+            Assert.Equal("102|OutOrder", rack(1, 3) & "|" & rack.GetCellStyle(1, 3).Name)
+            Invoke(fo, "ResRes_Click", fo, EventArgs.Empty)
+            Invoke(fo, "btnRes_Click", fo, EventArgs.Empty)
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Find(Of TextBox)(res, "txtArrival").Text = dToday.ToShortDateString()
+            Find(Of TextBox)(res, "txtDeparture").Text = dToday.AddDays(1).ToShortDateString()
+            Find(Of ComboBox)(res, "cboRoomType").SelectedValue = 1
+            Invoke(res, "FilterRoomByType")
+            Dim cbo As ComboBox = Find(Of ComboBox)(res, "cboRoomCheckedIn")
+            Assert.Equal({"101"}, cbo.Items.Cast(Of Object).Select(Function(x) cbo.GetItemText(x).Split("-"c)(0)).Where(Function(s) s <> ""))
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GroupCancelCancelsTheMarkedReservations()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
         Using fo As frmFrontOffice = OpenFrontOffice()

@@ -34,10 +34,25 @@ Partial Public NotInheritable Class Reservation
                          P("@RT", iRoomTypeID), P("@D", SqlDate(d)), P("@Except", iExceptResID))
     End Function
 
-    Private Shared Function MaxSold(ByVal iRoomTypeID As Integer, ByVal dFrom As Date, ByVal dTo As Date) As Integer
+    ''' <summary>
+    ''' The rooms of the type held on the night d though not sold: those blocked for maintenance
+    ''' (MaintRoomBlock) and those of a group's block that its reservations have not taken, until
+    ''' its allocation drops (as IsPastDropDate), the block of the group iGroupID left to its own.
+    ''' </summary>
+    Private Shared Function RoomsHeld(ByVal iRoomTypeID As Integer, ByVal d As Date, ByVal iGroupID As Integer) As Integer
+        Return ScalarInt("SELECT (SELECT COUNT(*) FROM MaintRoomBlock B JOIN Room Rm ON Rm.RoomID = B.RoomID WHERE Rm.RoomTypeID = @RT AND Rm.OutOfService = 0 " &
+                         "AND CONVERT(date, B.BlockDate) = CONVERT(date, @D)) + (SELECT ISNULL(SUM(CASE WHEN A.Allocated > A.PickedUp THEN A.Allocated - A.PickedUp ELSE 0 END), 0) FROM (SELECT " &
+                         "(SELECT ISNULL(SUM(D.NumberRoomsAllocated), 0) FROM GroupAllocationDetail D WHERE D.GroupID = G.GroupAllocationID AND D.RoomTypeID = @RT AND CONVERT(date, D.DateReserved) = CONVERT(date, @D)) AS Allocated, " &
+                         "(SELECT COUNT(*) FROM Reservation R WHERE R.GroupID = G.GroupAllocationID AND R.RoomTypeID = @RT AND R.ResStatusID IN " & ACTIVE_STATUS &
+                         " AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, R.DepartureDate) > CONVERT(date, @D)) AS PickedUp FROM GroupAllocation G " &
+                         "WHERE G.GroupAllocationID <> @Group AND ISNULL(G.ResStatusID, 0) <> 5 AND (G.AllocationDropDate IS NULL OR CONVERT(date, G.AllocationDropDate) > CONVERT(date, @Today))) AS A)",
+                         P("@RT", iRoomTypeID), P("@D", SqlDate(d)), P("@Group", iGroupID), P("@Today", SqlDate(Utility.AccountingTimeStamp().Date)))
+    End Function
+
+    Private Shared Function MaxSold(ByVal iRoomTypeID As Integer, ByVal dFrom As Date, ByVal dTo As Date, Optional ByVal iGroupID As Integer = 0) As Integer
         Dim iMax As Integer = 0
         For Each d As Date In Nights(dFrom, dTo)
-            iMax = Math.Max(iMax, RoomsSold(iRoomTypeID, d))
+            iMax = Math.Max(iMax, RoomsSold(iRoomTypeID, d) + RoomsHeld(iRoomTypeID, d, iGroupID))
         Next
         Return iMax
     End Function
@@ -66,9 +81,9 @@ Partial Public NotInheritable Class Reservation
         Return dt
     End Function
 
-    ''' <summary>The rooms of the type free on every night of the stay (the fewest free on one night, at least 0).</summary>
+    ''' <summary>The rooms of the type free on every night of the stay (the fewest free on one night, at least 0), those of iGroupID's block free to it.</summary>
     Public Shared Function GetNumRoomsAvail(ByVal dArrival As Date, ByVal dDeparture As Date, ByVal iRoomTypeID As Integer, ByVal iGroupID As Integer) As Integer
-        Return Math.Max(0, RoomsOfType(iRoomTypeID) - MaxSold(iRoomTypeID, dArrival, dDeparture))
+        Return Math.Max(0, RoomsOfType(iRoomTypeID) - MaxSold(iRoomTypeID, dArrival, dDeparture, iGroupID))
     End Function
 
     ''' <summary>
@@ -117,15 +132,16 @@ Partial Public NotInheritable Class Reservation
     End Function
 
     ''' <summary>
-    ''' The rooms of the type that no other reservation holds on a night of the stay ("Rooms":
-    ''' RoomID, RoomNumber, RoomStatus the housekeeping status), for the room combo.
+    ''' The rooms of the type that no other reservation holds and no maintenance blocks on a night
+    ''' of the stay ("Rooms": RoomID, RoomNumber, RoomStatus the housekeeping status), for the room combo.
     ''' </summary>
     Public Shared Function GetNonBlockedRooms(ByVal dArrival As Date, ByVal dDeparture As Date, ByVal iRoomTypeID As Integer, ByVal iResID As Integer) As DataSet
         Dim ds As New DataSet
         ds.Tables.Add(QueryDT(
             "SELECT R.RoomID, R.RoomNumber, CASE R.HskpStatus WHEN 1 THEN 'C' WHEN 2 THEN 'D' WHEN 3 THEN 'I' WHEN 4 THEN 'OOO' ELSE '' END AS RoomStatus " &
             "FROM Room R WHERE R.RoomTypeID = @RT AND R.OutOfService = 0 AND NOT EXISTS (SELECT 1 FROM Reservation X WHERE X.RoomID = R.RoomID AND X.ResID <> @ResID " &
-            "AND X.ResStatusID IN " & ACTIVE_STATUS & " AND CONVERT(date, X.ArrivalDate) < CONVERT(date, @To) AND CONVERT(date, X.DepartureDate) > CONVERT(date, @From)) ORDER BY R.RoomNumber",
+            "AND X.ResStatusID IN " & ACTIVE_STATUS & " AND CONVERT(date, X.ArrivalDate) < CONVERT(date, @To) AND CONVERT(date, X.DepartureDate) > CONVERT(date, @From)) " &
+            "AND NOT EXISTS (SELECT 1 FROM MaintRoomBlock B WHERE B.RoomID = R.RoomID AND CONVERT(date, B.BlockDate) >= CONVERT(date, @From) AND CONVERT(date, B.BlockDate) < CONVERT(date, @To)) ORDER BY R.RoomNumber",
             "Rooms", P("@RT", iRoomTypeID), P("@ResID", iResID), P("@From", SqlDate(dArrival)),
             P("@To", SqlDate(If(dDeparture.Date > dArrival.Date, dDeparture, dArrival.AddDays(1))))))
         Return ds

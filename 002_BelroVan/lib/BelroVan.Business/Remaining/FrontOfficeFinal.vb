@@ -149,12 +149,13 @@ End Class
 
 Partial Public NotInheritable Class RoomRack
 
-    ' The state of each room on the accounting date: OOS out of service (or out of order), DUE a
+    ' The state of each room on the accounting date: OOS out of service (or out of order, or blocked
+    ' for a maintenance work order that night), DUE a
     ' checked-in guest leaving that day (or late), IN a checked-in guest, OUT vacant; RoomBlock 3
     ' when no reservation arriving that day is blocked to the room, else 1; the day's maid
     ' assignment (MaidAssigned the maid's name, MaidTimeIn, MaidInRoom while timed in and not out).
     Private Const RACK_STATUS As String =
-        "CASE WHEN ISNULL(Room.OutOfService, 0) <> 0 OR Room.HskpStatus = 4 THEN 'OOS' " &
+        "CASE WHEN ISNULL(Room.OutOfService, 0) <> 0 OR Room.HskpStatus = 4 OR EXISTS (SELECT 1 FROM MaintRoomBlock B WHERE B.RoomID = Room.RoomID AND CAST(B.BlockDate AS date) = CAST(@D AS date)) THEN 'OOS' " &
         "WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1 AND CAST(R.DepartureDate AS date) <= CAST(@D AS date)) THEN 'DUE' " &
         "WHEN EXISTS (SELECT 1 FROM Reservation R WHERE R.RoomID = Room.RoomID AND R.ResStatusID = 1) THEN 'IN' ELSE 'OUT' END"
     Private Const RACK_BLOCK As String =

@@ -68,7 +68,8 @@ Partial Public NotInheritable Class Reservation
             "SELECT R.RoomID, R.RoomNumber, CASE R.HskpStatus WHEN 1 THEN 'C' WHEN 2 THEN 'D' WHEN 3 THEN 'I' WHEN 4 THEN 'OOO' ELSE '' END AS RoomStatus, " &
             "(SELECT ISNULL(SUM(DATEDIFF(day, U.ArrivalDate, U.DepartureDate)), 0) FROM Reservation U WHERE U.RoomID = R.RoomID AND U.ResStatusID IN (1, 2)) AS NightCount " &
             "FROM Room R WHERE R.RoomTypeID = @RT AND R.OutOfService = 0 AND NOT EXISTS (SELECT 1 FROM Reservation X WHERE X.RoomID = R.RoomID AND X.ResID <> @ResID " &
-            "AND X.ResStatusID IN (1, 3, 4) AND CONVERT(date, X.ArrivalDate) < CONVERT(date, @To) AND CONVERT(date, X.DepartureDate) > CONVERT(date, @From)) ORDER BY NightCount, R.RoomNumber",
+            "AND X.ResStatusID IN (1, 3, 4) AND CONVERT(date, X.ArrivalDate) < CONVERT(date, @To) AND CONVERT(date, X.DepartureDate) > CONVERT(date, @From)) " &
+            "AND NOT EXISTS (SELECT 1 FROM MaintRoomBlock B WHERE B.RoomID = R.RoomID AND CONVERT(date, B.BlockDate) >= CONVERT(date, @From) AND CONVERT(date, B.BlockDate) < CONVERT(date, @To)) ORDER BY NightCount, R.RoomNumber",
             "Rooms", P("@RT", iRoomTypeID), P("@ResID", iResID), P("@From", SqlDate(dArrival)),
             P("@To", SqlDate(If(dDeparture.Date > dArrival.Date, dDeparture, dArrival.AddDays(1))))))
         Return ds
