@@ -9,8 +9,9 @@ Partial Public Class frmFroResMulti
 
     ''' <summary>
     ''' Fills the form for its mode: the rate detail grid, the tax check boxes from the bit mask
-    ''' that cmdSave writes, or the profile that TravelAgentID, SourceCodeID or CityLedgerID
-    ''' selected through mstrSQL. With no profile chosen mstrSQL is empty and the form stays blank.
+    ''' that cmdSave writes, the profile that TravelAgentID, SourceCodeID or CityLedgerID
+    ''' selected through mstrSQL (with no profile chosen mstrSQL is empty and the form stays
+    ''' blank), or the reservation's special requests.
     ''' </summary>
     Private Sub SetUpGrid()
         Try
@@ -46,6 +47,11 @@ Partial Public Class frmFroResMulti
 
                 Case FormMode.CLProfile
                     If mstrSQL <> "" Then PopulateCLProfile(Reservation.ResSQLReturnDT(mstrSQL, "CityLedger"))
+
+                Case FormMode.SpecialReqRes
+                    ' The reservation's requests and the days of its stay, which the new request offers.
+                    mdsTemp = Reservation.GetSpecialRequest(If(mintResID > 0, mintResID, gResID), 0)
+                    grdSpecialRequests.DataSource = mdsTemp.Tables("SpecialRequest")
             End Select
         Catch ex As Exception
             MsgBox(ex.Message)

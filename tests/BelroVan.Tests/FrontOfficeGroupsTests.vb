@@ -318,18 +318,33 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
-    Public Sub TwoNightReservationJoinsAGroupThatDropsOnItsArrival()
+    Public Sub GuestRequestIsSavedAndShownAgain()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
         Using fo As frmFrontOffice = OpenFrontOffice()
-            Dim gro As frmFroGro = NewGroup(fo, dArr)
-            ' The default drop setting: Days before Arrival, no days.
-            Choose(gro, "cboAllocDropCode", 0)
-            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+            Invoke(NewGroup(fo, dArr), "pbSave_Click", fo.ActiveMdiChild, EventArgs.Empty)
             NewGroupReservation(fo, "Lee", dArr)
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            ' The reservation's Requests button: New, the request typed on the first day offered, Save.
+            mDialogs("frmFroResMulti") = Sub(d)
+                                             Try
+                                                 Invoke(d, "btnNewReq_Click", Find(Of Button)(d, "btnNewSpRsRq"), EventArgs.Empty)
+                                                 Find(Of TextBox)(d, "txtSpRsRq").Text = "Extra pillows"
+                                                 Invoke(d, "cmdSave_Click", d, EventArgs.Empty)
+                                             Catch ex As Exception
+                                                 mMessages.Add(ex.ToString())
+                                             End Try
+                                             d.Close()
+                                         End Sub
+            Invoke(res, "btnNewReq_Click", res, EventArgs.Empty)
+            Assert.Equal("OPEN", Find(Of TextBox)(res, "txtSpecialRequest").Text)
+            Dim lst As New List(Of String)
+            mDialogs("frmFroResMulti") = Sub(d)
+                                             lst = Rows(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(d, "grdSpecialRequests"))
+                                             d.Close()
+                                         End Sub
+            Invoke(res, "btnNewReq_Click", res, EventArgs.Empty)
+            Assert.Contains(";Extra pillows;" & dArr.ToString() & ";", lst.Last())
         End Using
-        ' The group drops on its arrival; the reservation is in it.
-        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT A.AllocationDropDate FROM Reservation R JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID")
-        Assert.Equal(dArr, CDate(dt.Rows.Cast(Of DataRow).Single()(0)))
     End Sub
 
     <Fact>

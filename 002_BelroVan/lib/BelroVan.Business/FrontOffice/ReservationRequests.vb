@@ -7,13 +7,19 @@ Imports BelroVan.Business.Globals
 ''' </summary>
 Partial Public NotInheritable Class Reservation
 
-    ''' <summary>The special requests of a reservation (iResID) or of a group (iGroupID when iResID is 0), as "SpecialRequest".</summary>
+    ''' <summary>
+    ''' The special requests of a reservation (iResID) or of a group (iGroupID when iResID is 0), as
+    ''' "SpecialRequest", and its stay ("SpecialRequestDates": ArrivalDate, DepartureDate), whose
+    ''' days the request dialog offers.
+    ''' </summary>
     Public Shared Function GetSpecialRequest(ByVal iResID As Integer, ByVal iGroupID As Integer) As DataSet
         Dim ds As New DataSet
         If iResID > 0 Then
             ds.Tables.Add(QueryDT("SELECT * FROM SpecialRequest WHERE ResID = @ID ORDER BY RequestDate", "SpecialRequest", P("@ID", iResID)))
+            ds.Tables.Add(QueryDT("SELECT ArrivalDate, DepartureDate FROM Reservation WHERE ResID = @ID", "SpecialRequestDates", P("@ID", iResID)))
         Else
             ds.Tables.Add(QueryDT("SELECT * FROM SpecialRequest WHERE GroupID = @ID ORDER BY RequestDate", "SpecialRequest", P("@ID", iGroupID)))
+            ds.Tables.Add(QueryDT("SELECT ArrivalDate, DepartureDate FROM GroupAllocation WHERE GroupAllocationID = @ID", "SpecialRequestDates", P("@ID", iGroupID)))
         End If
         Return ds
     End Function
