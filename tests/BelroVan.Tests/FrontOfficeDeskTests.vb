@@ -38,7 +38,7 @@ Public Class FrontOfficeDeskTests
             SQLServer.ExecSQL("INSERT INTO RoomRate (RoomTypeID, RateDate, TierLevel, Rate) VALUES (1, '" & dToday.AddDays(i).ToString("yyyy-MM-dd") & "', 1, 100)")
         Next
         SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID, IsDebit, GuestLedger, TaxableTypeID, Active) VALUES " &
-                          "(102, 'FB', 'Food', 1, 6, NULL, 1, 1, 0, 1), (201, 'CA', 'Cash', 2, NULL, 12, 0, 1, 0, 1)")
+                          "(102, 'FB', 'Food', 1, 6, NULL, 1, 1, 0, 1), (201, 'CA', 'Cash', 2, 6, 12, 0, 1, 0, 1)")
         SQLServer.ExecSQL("UPDATE AccountingCode SET SalesTaxID = 0")
         Using frm As New frmMain
             frm.GetType().GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
@@ -112,12 +112,12 @@ Public Class FrontOfficeDeskTests
     End Function
 
     ''' <summary>Types a new reservation's guest and stay into the reservation screen.</summary>
-    Private Shared Sub TypeReservation(ByVal res As frmFroRes, ByVal sLast As String, ByVal sFirst As String, ByVal dArrival As Date, ByVal iNights As Integer)
+    Private Shared Sub TypeReservation(ByVal res As frmFroRes, ByVal sLast As String, ByVal sFirst As String, ByVal dArrival As Date, ByVal iNights As Integer, Optional ByVal iRoomTypeID As Integer = 1)
         Find(Of TextBox)(res, "txtLName").Text = sLast
         Find(Of TextBox)(res, "txtFName").Text = sFirst
         Find(Of TextBox)(res, "txtArrival").Text = dArrival.ToShortDateString()
         Find(Of TextBox)(res, "txtDeparture").Text = dArrival.AddDays(iNights).ToShortDateString()
-        Find(Of ComboBox)(res, "cboRoomType").SelectedValue = 1
+        Find(Of ComboBox)(res, "cboRoomType").SelectedValue = iRoomTypeID
         Find(Of ComboBox)(res, "cboDCodeWk").SelectedValue = 1
         Find(Of ComboBox)(res, "cboRateType").SelectedValue = 1
         Find(Of ComboBox)(res, "cboMarket").SelectedValue = 1
@@ -143,10 +143,10 @@ Public Class FrontOfficeDeskTests
     End Function
 
     ''' <summary>A walk-in: a new reservation arriving today for two nights, saved, given room iRoomID and checked in.</summary>
-    Private Function WalkIn(ByVal fo As frmFrontOffice, ByVal sLast As String, ByVal iRoomID As Integer) As frmFroRes
+    Private Function WalkIn(ByVal fo As frmFrontOffice, ByVal sLast As String, ByVal iRoomID As Integer, Optional ByVal iRoomTypeID As Integer = 1) As frmFroRes
         Click(fo, "btnRes_Click")
         Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
-        TypeReservation(res, sLast, "Wendy", Business.Utility.AccountingTimeStamp().Date, 2)
+        TypeReservation(res, sLast, "Wendy", Business.Utility.AccountingTimeStamp().Date, 2, iRoomTypeID)
         res.pbSave_Click(res, EventArgs.Empty)
         Dim cbo As ComboBox = Find(Of ComboBox)(res, "cboRoomCheckedIn")
         cbo.Focus()
@@ -174,6 +174,27 @@ Public Class FrontOfficeDeskTests
         Invoke(det, "cboAcctCode_SelectionChangeCommitted", acct, EventArgs.Empty)
         Find(Of Control)(det, "txtAmount").Text = decAmount.ToString("0.00")
         Invoke(det, "btnSave_Click", det, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Management's screens: the room tax TX at 10 % of the room revenue code RQ, the room type QQ (RoomTypeID 2, RQ) with
+    ''' rooms 201 and 202 (RoomIDs 3 and 4), priced by a season around today at 90 a night.
+    ''' </summary>
+    Private Sub AddQueens()
+        mTimer.Stop()
+        Dim dToday As Date = Business.Utility.AccountingTimeStamp().Date
+        Dim mgmt As frmManagement = OpenModule(Of frmManagement)()
+        Dim seen As New List(Of String)
+        seen.AddRange(AddAccountingCode(mgmt, "RQ", "Room", True, "Revenue", "Room", "REVENUE", "Revenue"))
+        seen.AddRange(AddAccountingCode(mgmt, "TX", "Room tax", True, "Revenue", "Tax", "NO", "Revenue"))
+        seen.AddRange(SetRevenueTax(mgmt, "TX", "10"))
+        seen.AddRange(AddRoomType(mgmt, "QQ", "Two queens", "RQ"))
+        seen.AddRange(AddRooms(mgmt, "QQ", "201", "202"))
+        seen.AddRange(AddSeason(mgmt, dToday.AddDays(-10), dToday.AddDays(60), "All year"))
+        seen.AddRange(SetRoomRates(mgmt, "All year", "QQ", "90", "90"))
+        mgmt.Close()
+        mTimer.Start()
+        Assert.Equal({"Rates saved."}, seen)
     End Sub
 
     Private Shared Function Balance() As Decimal
@@ -660,6 +681,31 @@ Public Class FrontOfficeDeskTests
             Open(fo, "ResRoo_Click", "RoomRack")
             Assert.Equal({2, 2}, {CInt(Scalar("SELECT ResStatusID FROM Reservation")), CInt(Scalar("SELECT ResStatusID FROM ReservationSubFolio WHERE FolioNumber = 'A'"))})
             Assert.Equal({"Reservation is not due out until " & dArrival.AddDays(2).ToString("MM/dd/yy") & ". Do you wish to continue?"}, mMessages)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A walk-in to a season-priced room: cashiering's POST posts the night's room charge and its tax, and the guest, paid
+    ''' and checked out, stays out once the front office is closed (its reservation screen, loaded before, is saved then).
+    ''' </summary>
+    <Fact>
+    Public Sub PostedPaidAndCheckedOutGuestStaysOutWhenTheFrontOfficeCloses()
+        AddQueens()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walker", 3, 2)
+            Dim sub1 As Control = CashieringOf(fo, "201").Controls.Find("SubFolio1", True).First()
+            Invoke(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
+            mAnswers.Enqueue("Yes")
+            Click(fo, "btnCasDetPost_Click")
+            Assert.Equal("RQ|90.00;TX|9.00", String.Join(";", SQLServer.ExecSQLReturnDT("SELECT C.AcctCode, T.PostingAmount FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID ORDER BY T.CashTransLogID").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0.00"))))
+            mDialogs("frmFroChange") = Sub(f) Member(Of Button)(f, "btnOK").PerformClick()
+            Post(fo.ActiveMdiChild, 201, 99D)
+            mAnswers.Enqueue("Yes")
+            mDialogs("frmFroCasDetECO") = Sub(f) f.Close()
+            Click(fo, "btnCasDetCheckOut_Click")
+            Assert.Equal(2, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
+            Click(fo, "pbClose_B_Click")
+            Assert.Equal(2, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
         End Using
     End Sub
 

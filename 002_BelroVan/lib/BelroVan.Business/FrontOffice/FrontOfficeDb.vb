@@ -63,7 +63,8 @@ Friend Module FrontOfficeDb
 
     ''' <summary>
     ''' Writes the rows of dt that were added, changed or deleted to the table sTable, keyed by
-    ''' sKey: only the columns the table has are written (a joined column is left out). An added
+    ''' sKey: only the columns the table has are written (a joined column is left out), of a
+    ''' changed row only those whose value differs from the one read. An added
     ''' row with no key gets the new one, and its unset columns the table's defaults. Returns the number of rows written; the changes are then
     ''' accepted.
     ''' </summary>
@@ -122,6 +123,8 @@ Friend Module FrontOfficeDb
                     Dim oPars As New List(Of SqlParameter)
                     For Each sCol As String In lstWrite
                         If String.Equals(sCol, sKey, StringComparison.OrdinalIgnoreCase) Then Continue For
+                        ' Only the columns the screen changed: another screen's write since the row was read stays.
+                        If Object.Equals(r(sCol), r(sCol, DataRowVersion.Original)) Then Continue For
                         sSets.Add("[" & sCol & "] = @p" & oPars.Count)
                         oPars.Add(P("@p" & oPars.Count, r(sCol)))
                     Next

@@ -590,11 +590,13 @@ Public Class Cashiering
     ''' <summary>
     ''' Posts the room charge of the reservation's night (the accounting date) and its taxes to its
     ''' folio A. Returns bit flags: 1 no room revenue code, 2 no rate for the night, 8 already
-    ''' posted, 16 an error. oTouristTax (the night audit's tourist tax calculator) is not used
-    ''' by the room charge itself.
+    ''' posted, 16 an error. Room and tax are posted for each caller: bAutoPost is True where the
+    ''' program posts of its own (the night audit, the check-in's setting) and False for
+    ''' cashiering's POST ("Post Room and Tax to this Folio?"); neither it nor oTouristTax (the
+    ''' night audit's tourist tax calculator) changes what the room charge posts.
     ''' </summary>
     Public Shared Function PostRoomAndTax(ByVal iResID As Integer, ByVal iEmployeeID As Integer, Optional ByVal bNightAudit As Boolean = False,
-                                          Optional ByVal bPostTaxes As Boolean = True, Optional ByVal oTouristTax As Object = Nothing) As Long
+                                          Optional ByVal bAutoPost As Boolean = True, Optional ByVal oTouristTax As Object = Nothing) As Long
         Try
             Dim dDate As Date = Utility.AccountingTimeStamp().Date
             Dim iRoomCode As Integer = RoomCode(iResID)
@@ -608,7 +610,7 @@ Public Class Cashiering
             Dim iTrans As Integer = InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID) " &
                                               "SELECT AcctCodeID, Description, @Amt, @D, @E, @F FROM AccountingCode WHERE AcctCodeID = @C",
                                               P("@Amt", CDec(oRate)), P("@D", dDate), P("@E", iEmployeeID), P("@F", iFolio), P("@C", iRoomCode))
-            If bPostTaxes AndAlso ScalarInt("SELECT ISNULL(TaxStatus, 0) FROM Reservation WHERE ResID = @R", P("@R", iResID)) = 0 Then
+            If ScalarInt("SELECT ISNULL(TaxStatus, 0) FROM Reservation WHERE ResID = @R", P("@R", iResID)) = 0 Then
                 For Each drTax As DataRow In GetRevTaxCode(iRoomCode).Rows
                     Dim decTax As Decimal = VM_Round(CDec(oRate) * Dec(drTax("TaxPercent")) / 100D, 2)
                     If IsRevTaxInclusive() Then
