@@ -709,6 +709,28 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>A season-priced reservation duplicated (a full copy, its nights at 90), then given another room type, whose rate (100) its nights take.</summary>
+    <Fact>
+    Public Sub SeasonPricedReservationIsDuplicatedAndTakesAnotherRoomTypesRate()
+        AddQueens()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            TypeReservation(res, "Dupe", "Dee", Business.Utility.AccountingTimeStamp().Date.AddDays(3), 2, 2)
+            res.pbSave_Click(res, EventArgs.Empty)
+            mAnswers.Enqueue("Yes")
+            Click(fo, "btnResDupRes_Click")
+            Assert.Single(mMessages)
+            Dim sNights As String = "SELECT R.ResID, R.RoomTypeID, COUNT(*), SUM(T.RoomRate) FROM Reservation R JOIN ResRateTier T ON T.ResID = R.ResID GROUP BY R.ResID, R.RoomTypeID ORDER BY R.ResID"
+            Assert.Equal({"1|2|2|180", "2|2|2|180"}, SQLServer.ExecSQLReturnDT(sNights).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r(0), r(1), r(2), CDec(r(3)).ToString("0"))))
+            Dim cbo As ComboBox = Find(Of ComboBox)(res, "cboRoomType")
+            cbo.SelectedValue = 1
+            mAnswers.Enqueue("No")
+            Invoke(res, "cboRoomType_SelectionChangeCommitted", cbo, EventArgs.Empty)
+            Assert.Equal({"1|2|2|180", "2|1|2|200"}, SQLServer.ExecSQLReturnDT(sNights).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r(0), r(1), r(2), CDec(r(3)).ToString("0"))))
+            Assert.Equal(2, mMessages.Count)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ArrivalsAndInHouseReportsPrintFromTheirViewersToolbar()
         Using fo As frmFrontOffice = OpenFrontOffice()

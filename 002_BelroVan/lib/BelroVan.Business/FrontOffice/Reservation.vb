@@ -129,6 +129,10 @@ Partial Public NotInheritable Class Reservation
                 End If
                 If IsDBNull(r("DateMade")) Then r("DateMade") = Utility.ServerTimeStamp()
                 If IsDBNull(r("ResStatusID")) Then r("ResStatusID") = enResStatus.Hold
+            ElseIf r.RowState = DataRowState.Modified Then
+                ' Given another room type, its nights from the accounting date on are priced anew, at that type's rates.
+                Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND CONVERT(date, TierDate) >= CONVERT(date, @D) AND (SELECT RoomTypeID FROM Reservation WHERE ResID = @ResID) <> @RT",
+                     P("@ResID", r("ResID")), P("@D", SqlDate(Utility.AccountingTimeStamp().Date)), P("@RT", r("RoomTypeID")))
             End If
         Next
         SaveTable(dtRes, "Reservation", "ResID")

@@ -321,7 +321,8 @@ Partial Public NotInheritable Class Reservation
     ''' lowest tier for the stay's persons (SeasonRate), with the plan code of a week day or weekend night; the nights
     ''' outside the stay, and those that found no rate, are taken off. Nights already there keep
     ''' their rate and override, and take the plan code (and its discount) the reservation was
-    ''' given for them since.
+    ''' given for them since. A night of a season has no RoomRate row (RoomRateID 0), a night
+    ''' without override 0, as the reservation screen reads them.
     ''' </summary>
     Friend Shared Sub BuildRateNights(ByVal iResID As Integer)
         Dim dtRes As DataTable = QueryDT("SELECT * FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
@@ -329,7 +330,7 @@ Partial Public NotInheritable Class Reservation
         Dim r As DataRow = dtRes.Rows(0)
         Dim dArr As Date = CDate(r("ArrivalDate")).Date
         Dim dDep As Date = CDate(r("DepartureDate")).Date
-        Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND (CONVERT(date, TierDate) < CONVERT(date, @Arr) OR CONVERT(date, TierDate) >= CONVERT(date, @Dep) OR (RoomRate IS NULL AND OverrideRate IS NULL))",
+        Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND (CONVERT(date, TierDate) < CONVERT(date, @Arr) OR CONVERT(date, TierDate) >= CONVERT(date, @Dep) OR (RoomRate IS NULL AND ISNULL(OverrideRate, 0) = 0))",
              P("@ResID", iResID), P("@Arr", SqlDate(dArr)), P("@Dep", SqlDate(If(dDep > dArr, dDep, dArr.AddDays(1)))))
         For Each d As Date In Nights(dArr, dDep)
             Dim oCode As Object = If(Utility.IsWeekEnd(d), r("DiscountCodeWkndID"), r("DiscountCodeDayID"))
@@ -346,7 +347,7 @@ Partial Public NotInheritable Class Reservation
                 ' No rate of the night: the season's rate of the room type for the stay's persons.
                 Dim iPersons As Integer = Math.Min(6, Math.Max(1, CInt(If(IsDBNull(r("Adults")), 1, r("Adults"))) + CInt(If(IsDBNull(r("Kids")), 0, r("Kids")))))
                 Dim sRateCol As String = New String() {"RatePerOne", "RatePerTwo", "RatePerThree", "RatePerFour", "RatePerFive", "RatePerSix"}(iPersons - 1)
-                dtRate = QueryDT("SELECT TOP 1 NULL AS RoomRateID, R.TierLevel, R." & sRateCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
+                dtRate = QueryDT("SELECT TOP 1 0 AS RoomRateID, R.TierLevel, R." & sRateCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
                                  "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sRateCol & " IS NOT NULL ORDER BY R.TierLevel",
                                  "RoomRate", P("@RT", r("RoomTypeID")), P("@D", SqlDate(d)))
             End If
@@ -355,9 +356,9 @@ Partial Public NotInheritable Class Reservation
                  "VALUES (@ResID, @D, @Tier, @RateID, @Rate, @Over, @Code, @Pct, @Amt)",
                  P("@ResID", iResID), P("@D", SqlDate(d)),
                  P("@Tier", If(dtRate.Rows.Count > 0, dtRate.Rows(0)("TierLevel"), DBNull.Value)),
-                 P("@RateID", If(dtRate.Rows.Count > 0, dtRate.Rows(0)("RoomRateID"), DBNull.Value)),
+                 P("@RateID", If(dtRate.Rows.Count > 0, dtRate.Rows(0)("RoomRateID"), 0)),
                  P("@Rate", If(dtRate.Rows.Count > 0, dtRate.Rows(0)("Rate"), DBNull.Value)),
-                 P("@Over", oOverride), P("@Code", If(dtCode.Rows.Count > 0, oCode, DBNull.Value)),
+                 P("@Over", If(IsDBNull(oOverride), 0, oOverride)), P("@Code", If(dtCode.Rows.Count > 0, oCode, DBNull.Value)),
                  P("@Pct", If(dtCode.Rows.Count > 0, dtCode.Rows(0)("DiscountPercentage"), DBNull.Value)),
                  P("@Amt", If(dtCode.Rows.Count > 0, dtCode.Rows(0)("DiscountAmount"), DBNull.Value)))
         Next
