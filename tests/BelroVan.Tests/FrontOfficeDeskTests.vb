@@ -583,6 +583,7 @@ Public Class FrontOfficeDeskTests
             Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date
             Find(Of TextBox)(res, "txtLName").Text = "Hughes"
             Find(Of TextBox)(res, "txtFName").Text = "Ann"
+            Find(Of TextBox)(res, "txtBirthDate").Text = New Date(1980, 4, 12).ToShortDateString()
             Find(Of TextBox)(res, "txtArrival").Text = dArrival.ToShortDateString()
             Find(Of TextBox)(res, "txtDeparture").Text = dArrival.AddDays(2).ToShortDateString()
             ' The room type picked from its list saves the new reservation; its method of payment stays.
@@ -614,7 +615,7 @@ Public Class FrontOfficeDeskTests
             Invoke(sea, "grdSearch_CellDoubleClick", sea, New DataGridViewCellEventArgs(0, 0))
             Assert.Same(res, fo.ActiveMdiChild)
 
-            ' Checked in to room 101: the registration card names the guest and each night's rate.
+            ' Checked in to room 101: the registration card names the guest, her birth date and each night's rate.
             Dim room As ComboBox = Find(Of ComboBox)(res, "cboRoomCheckedIn")
             room.SelectedValue = 1
             Invoke(res, "cboRoomCheckedIn_SelectionChangeCommitted", room, EventArgs.Empty)
@@ -622,6 +623,7 @@ Public Class FrontOfficeDeskTests
             Click(fo, "btnResCheckIn_Click")
             Dim sText As String = LastPrinted("FroRegCard")
             Assert.Contains(vbTab & "Hughes" & vbTab & "Ann" & vbTab & "Hughes, Ann" & vbTab, sText)
+            Assert.Contains(vbTab & New Date(1980, 4, 12).ToString() & vbTab, sText)
             Assert.Contains(dArrival.AddDays(1).ToString() & vbTab & "KING" & vbTab & "1" & vbTab & "100" & vbTab, sText)
 
             ' Cashiering: EXPRESS lists the guests due out under its columns.
@@ -686,7 +688,8 @@ Public Class FrontOfficeDeskTests
 
     ''' <summary>
     ''' A walk-in to a season-priced room: cashiering's POST posts the night's room charge and its tax, and the guest, paid
-    ''' and checked out, stays out once the front office is closed (its reservation screen, loaded before, is saved then).
+    ''' and checked out (the final folio names who), stays out once the front office is closed (its reservation screen,
+    ''' loaded before, is saved then).
     ''' </summary>
     <Fact>
     Public Sub PostedPaidAndCheckedOutGuestStaysOutWhenTheFrontOfficeCloses()
@@ -704,6 +707,7 @@ Public Class FrontOfficeDeskTests
             mDialogs("frmFroCasDetECO") = Sub(f) f.Close()
             Click(fo, "btnCasDetCheckOut_Click")
             Assert.Equal(2, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
+            Assert.Contains("CheckOutBy = System Administrator", LastPrinted("FroCashieringFolio"))
             Click(fo, "pbClose_B_Click")
             Assert.Equal(2, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
         End Using

@@ -398,7 +398,8 @@ Public Class Cashiering
 
     ''' <summary>
     ''' Checks a folio out: a guest folio's (or a group folio's) status becomes checked out (2),
-    ''' and the reservation too when all its folios are out. Fails when the balance is not 0.
+    ''' and the reservation too when all its folios are out, logged as its check-out by the
+    ''' employee (the final folio's CheckOutBy). Fails when the balance is not 0.
     ''' bEarlyCheckOut becomes True when the reservation so leaves before its departure date (its
     ''' caller then records the early check-out).
     ''' </summary>
@@ -413,6 +414,7 @@ Public Class Cashiering
         Dim iResID As Integer = ScalarInt("SELECT ResID FROM ReservationSubFolio WHERE ResSubFolioID = @ID", P("@ID", iFolioID))
         If ScalarInt("SELECT COUNT(*) FROM ReservationSubFolio WHERE ResID = @R AND ISNULL(ResStatusID, 0) <> 2", P("@R", iResID)) = 0 Then
             FrontOfficeDb.Exec("UPDATE Reservation SET ResStatusID = 2 WHERE ResID = @R", P("@R", iResID))
+            Reservation.AddResModLog(iResID, "Check Out", "IN", "OUT", iEmployeeID)
             bEarlyCheckOut = ScalarInt("SELECT COUNT(*) FROM Reservation WHERE ResID = @R AND CONVERT(date, DepartureDate) > CONVERT(date, @D)",
                                        P("@R", iResID), P("@D", Utility.AccountingTimeStamp().Date)) > 0
         End If

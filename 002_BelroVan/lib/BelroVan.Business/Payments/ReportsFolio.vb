@@ -21,7 +21,8 @@ Partial Public Module Reports
     ''' The header columns every folio, card and letter has: the guest G (its name as sName), the
     ''' care-of address (CO…, the guest's), the billing address (Bill…) and BusinessPhone of the
     ''' city ledger account CL (CityLegerAcct its CLID, 0 without one), and the card of the
-    ''' authorisation A (CreditCardNum encrypted as stored, CCAuthID) or else the guest's.
+    ''' authorisation A (CreditCardNum encrypted as stored, CCAuthID) or else the guest's, and the
+    ''' guest's BirthDate (the BirthDay the reservation screen keeps).
     ''' </summary>
     Private Function HeaderColumns(ByVal sName As String) As String
         Dim sBill As String = ""
@@ -34,7 +35,7 @@ Partial Public Module Reports
                CountryName("ISNULL(CL.BillCountryID, CL.CountryID)", "''") & " AS BillCountry, G.Email AS GuestEmail, ISNULL(G.AreaCode, '') + ISNULL(G.Telephone, '') AS GuestPhone, " &
                "CASE WHEN CL.CLID IS NULL THEN NULL ELSE ISNULL(CL.AreaCode, '') + ISNULL(CL.Telephone, '') END AS BusinessPhone, ISNULL(CL.CLID, 0) AS CityLegerAcct, CL.CLAcct, " &
                "ISNULL(A.CCNum, G.AccountNumber) AS CreditCardNum, A.CCAuthID, ISNULL(A.ExpDate, G.ExpirationDate) AS ExpirationDate, A.NameOnCard, PM.PaymentMethod AS PaymentType, " &
-               "G.DriverLicense, G.DriverLicenseState, G.TaxNumber, G.BirthDate"
+               "G.DriverLicense, G.DriverLicenseState, G.TaxNumber, ISNULL(G.BirthDay, G.BirthDate) AS BirthDate"
     End Function
 
     ''' <summary>
