@@ -277,8 +277,9 @@ Public Class HotelSetupStayTests
             Assert.Empty(Answering(Sub()
                                        Pick(Find(Of ComboBox)(res, "cboDCodeWk"), t.Item1)
                                        Run(res, "cboDCodeWk_Validated", Find(Of ComboBox)(res, "cboDCodeWk"), EventArgs.Empty)
-                                       res.pbSave_Click(res, EventArgs.Empty)
                                    End Sub))
+            Assert.EndsWith(t.Item2, Find(Of TextBox)(res, "txtActual").Text)
+            Assert.Empty(Answering(Sub() res.pbSave_Click(res, EventArgs.Empty)))
             Assert.EndsWith(t.Item2, Find(Of TextBox)(res, "txtActual").Text)
         Next
         Assert.Equal("100|80|2", Rows("SELECT RoomRate, OverrideRate, DiscountCodeID FROM ResRateTier"))

@@ -271,6 +271,18 @@ Partial Public NotInheritable Class Reservation
     End Function
 
     ''' <summary>
+    ''' The night's rate (ActualRate); a night of a fixed rate plan code without override is at the
+    ''' rate the code's season keeps for the stay's persons (rRes: RoomTypeID, Persons).
+    ''' </summary>
+    Private Shared Function NightActual(ByVal r As DataRow, ByVal rRes As DataRow) As Decimal
+        If (IsDBNull(r("OverrideRate")) OrElse CDec(r("OverrideRate")) = 0) AndAlso Not IsDBNull(r("DiscountCodeID")) AndAlso
+           GetDiscountTypeByID(r("DiscountCodeID")) = enDiscountType.enOverrideRates Then
+            Return CRSSetup.NightRate(CDate(r("TierDate")), CInt(rRes("RoomTypeID")), CInt(rRes("Persons")), CInt(r("DiscountCodeID")))
+        End If
+        Return ActualRate(r)
+    End Function
+
+    ''' <summary>
     ''' The reservation's rate nights ("ResRateTier", to edit and save with UpdateResRateTier) and
     ''' each night's rate ("RateDetails": ResDate, RoomRate, OverRideRate, Actual). iMode is the
     ''' recalculation state of the caller and changes nothing here.
@@ -286,12 +298,7 @@ Partial Public NotInheritable Class Reservation
         dtDet.Columns.Add("OverRideRate", GetType(Decimal))
         dtDet.Columns.Add("Actual", GetType(Decimal))
         For Each r As DataRow In dt.Rows
-            Dim nActual As Decimal = ActualRate(r)
-            ' A night of a fixed rate plan code without override is at the rate the code's season keeps for the stay's persons.
-            If (IsDBNull(r("OverrideRate")) OrElse CDec(r("OverrideRate")) = 0) AndAlso Not IsDBNull(r("DiscountCodeID")) AndAlso dtRes.Rows.Count > 0 AndAlso
-               GetDiscountTypeByID(r("DiscountCodeID")) = enDiscountType.enOverrideRates Then
-                nActual = CRSSetup.NightRate(CDate(r("TierDate")), CInt(dtRes.Rows(0)("RoomTypeID")), CInt(dtRes.Rows(0)("Persons")), CInt(r("DiscountCodeID")))
-            End If
+            Dim nActual As Decimal = If(dtRes.Rows.Count > 0, NightActual(r, dtRes.Rows(0)), ActualRate(r))
             dtDet.Rows.Add(CDate(r("TierDate")), If(IsDBNull(r("RoomRate")), 0D, CDec(r("RoomRate"))), If(IsDBNull(r("OverrideRate")), 0D, CDec(r("OverrideRate"))), nActual)
         Next
         ds.Tables.Add(dtDet)
@@ -374,14 +381,14 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>
     ''' The reservation's rate as the reservation screen shows it, one row: the first week-day and
-    ''' weekend night's rate (DayRate, WeekendRate) and after discounts (ActualRate,
-    ''' ActualWkndRate), a week and a month at the day rate, the discount, the override, the stay's
+    ''' weekend night's rate (DayRate, WeekendRate) and after discounts or at a fixed rate code's
+    ''' rate (ActualRate, ActualWkndRate; NightActual), a week and a month at the day rate, the discount, the override, the stay's
     ''' Total, the activities booked, the payments on its folios as the credits they are posted as
     ''' (Deposit, negative once paid: the screen keeps a deposit-guaranteed reservation so), what its folios were
     ''' charged (CashierTotal) and the Balance still to pay.
     ''' </summary>
     Public Shared Function GetResRates(ByVal iResID As Integer) As DataTable
-        Dim dtRes As DataTable = QueryDT("SELECT * FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
+        Dim dtRes As DataTable = QueryDT("SELECT *, ISNULL(Adults, 1) + ISNULL(Kids, 0) AS Persons FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
         If dtRes.Rows.Count = 0 Then Return Nothing
         Dim dtTier As DataTable = GetResRateTierLevels(iResID)
         Dim dt As New DataTable("ResRates")
@@ -397,7 +404,7 @@ Partial Public NotInheritable Class Reservation
         Dim bDay As Boolean = False, bWknd As Boolean = False
         Dim nTotal As Decimal = 0
         For Each r As DataRow In dtTier.Rows
-            Dim nActual As Decimal = ActualRate(r)
+            Dim nActual As Decimal = NightActual(r, dtRes.Rows(0))
             nTotal += nActual
             If Utility.IsWeekEnd(CDate(r("TierDate"))) Then
                 If Not bWknd Then
