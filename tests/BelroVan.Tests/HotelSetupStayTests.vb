@@ -228,7 +228,8 @@ Public Class HotelSetupStayTests
     ''' <summary>
     ''' Plan codes made on the discount set-up (AAA 10 % off, CORP Excp/Fixed with its rate of 80 on the
     ''' rate discounts screen) are offered by the reservation screen, which prices a night at the
-    ''' room's 100 with each as the code is picked and the reservation saved: 90, then 80.
+    ''' room's 100 with each as the code is picked and the reservation saved: 90, then 80; the market
+    ''' segment, referral method and reason for stay picked are kept.
     ''' </summary>
     <Fact>
     Public Sub PlanCodesMadeOnTheirScreensArePricedByTheReservation()
@@ -283,6 +284,7 @@ Public Class HotelSetupStayTests
             Assert.EndsWith(t.Item2, Find(Of TextBox)(res, "txtActual").Text)
         Next
         Assert.Equal("100|80|2", Rows("SELECT RoomRate, OverrideRate, DiscountCodeID FROM ResRateTier"))
+        Assert.Equal("1|1|1", Rows("SELECT MarketSegmentID, ReferralMethodID, ReasonForStayID FROM Reservation"))
     End Sub
 
 End Class
