@@ -287,6 +287,18 @@ Partial Public NotInheritable Class Reservation
     End Function
 
     ''' <summary>
+    ''' The night's rate (ActualRate); a night of a fixed rate plan code without override is at the
+    ''' rate the code's season keeps for the stay's persons (rRes: RoomTypeID, Persons).
+    ''' </summary>
+    Private Shared Function NightActual(ByVal r As DataRow, ByVal rRes As DataRow) As Decimal
+        If (IsDBNull(r("OverrideRate")) OrElse CDec(r("OverrideRate")) = 0) AndAlso Not IsDBNull(r("DiscountCodeID")) AndAlso
+           GetDiscountTypeByID(r("DiscountCodeID")) = enDiscountType.enOverrideRates Then
+            Return CRSSetup.NightRate(CDate(r("TierDate")), CInt(rRes("RoomTypeID")), CInt(rRes("Persons")), CInt(r("DiscountCodeID")))
+        End If
+        Return ActualRate(r)
+    End Function
+
+    ''' <summary>
     ''' The reservation's rate nights ("ResRateTier", to edit and save with UpdateResRateTier) and
     ''' each night's rate ("RateDetails": ResDate, RoomRate, OverRideRate, Actual). iMode is the
     ''' recalculation state of the caller and changes nothing here.
@@ -302,12 +314,7 @@ Partial Public NotInheritable Class Reservation
         dtDet.Columns.Add("OverRideRate", GetType(Decimal))
         dtDet.Columns.Add("Actual", GetType(Decimal))
         For Each r As DataRow In dt.Rows
-            Dim nActual As Decimal = ActualRate(r)
-            ' A night of a fixed rate plan code without override is at the rate the code's season keeps for the stay's persons.
-            If (IsDBNull(r("OverrideRate")) OrElse CDec(r("OverrideRate")) = 0) AndAlso Not IsDBNull(r("DiscountCodeID")) AndAlso dtRes.Rows.Count > 0 AndAlso
-               GetDiscountTypeByID(r("DiscountCodeID")) = enDiscountType.enOverrideRates Then
-                nActual = CRSSetup.NightRate(CDate(r("TierDate")), CInt(dtRes.Rows(0)("RoomTypeID")), CInt(dtRes.Rows(0)("Persons")), CInt(r("DiscountCodeID")))
-            End If
+            Dim nActual As Decimal = If(dtRes.Rows.Count > 0, NightActual(r, dtRes.Rows(0)), ActualRate(r))
             dtDet.Rows.Add(CDate(r("TierDate")), If(IsDBNull(r("RoomRate")), 0D, CDec(r("RoomRate"))), If(IsDBNull(r("OverrideRate")), 0D, CDec(r("OverrideRate"))), nActual)
         Next
         ds.Tables.Add(dtDet)
@@ -337,7 +344,8 @@ Partial Public NotInheritable Class Reservation
     ''' lowest tier for the stay's persons (SeasonRate), with the plan code of a week day or weekend night; the nights
     ''' outside the stay, and those that found no rate, are taken off. Nights already there keep
     ''' their rate and override, and take the plan code (and its discount) the reservation was
-    ''' given for them since.
+    ''' given for them since. A night of a season has no RoomRate row (RoomRateID 0), a night
+    ''' without override 0, as the reservation screen reads them.
     ''' </summary>
     Friend Shared Sub BuildRateNights(ByVal iResID As Integer)
         Dim dtRes As DataTable = QueryDT("SELECT * FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
@@ -345,7 +353,7 @@ Partial Public NotInheritable Class Reservation
         Dim r As DataRow = dtRes.Rows(0)
         Dim dArr As Date = CDate(r("ArrivalDate")).Date
         Dim dDep As Date = CDate(r("DepartureDate")).Date
-        Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND (CONVERT(date, TierDate) < CONVERT(date, @Arr) OR CONVERT(date, TierDate) >= CONVERT(date, @Dep) OR (RoomRate IS NULL AND OverrideRate IS NULL))",
+        Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND (CONVERT(date, TierDate) < CONVERT(date, @Arr) OR CONVERT(date, TierDate) >= CONVERT(date, @Dep) OR (RoomRate IS NULL AND ISNULL(OverrideRate, 0) = 0))",
              P("@ResID", iResID), P("@Arr", SqlDate(dArr)), P("@Dep", SqlDate(If(dDep > dArr, dDep, dArr.AddDays(1)))))
         For Each d As Date In Nights(dArr, dDep)
             Dim oCode As Object = If(Utility.IsWeekEnd(d), r("DiscountCodeWkndID"), r("DiscountCodeDayID"))
@@ -362,7 +370,7 @@ Partial Public NotInheritable Class Reservation
                 ' No rate of the night: the season's rate of the room type for the stay's persons.
                 Dim iPersons As Integer = Math.Min(6, Math.Max(1, CInt(If(IsDBNull(r("Adults")), 1, r("Adults"))) + CInt(If(IsDBNull(r("Kids")), 0, r("Kids")))))
                 Dim sRateCol As String = New String() {"RatePerOne", "RatePerTwo", "RatePerThree", "RatePerFour", "RatePerFive", "RatePerSix"}(iPersons - 1)
-                dtRate = QueryDT("SELECT TOP 1 NULL AS RoomRateID, R.TierLevel, R." & sRateCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
+                dtRate = QueryDT("SELECT TOP 1 0 AS RoomRateID, R.TierLevel, R." & sRateCol & " AS Rate FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID " &
                                  "WHERE R.RoomTypeID = @RT AND CONVERT(date, S.StartDate) <= CONVERT(date, @D) AND CONVERT(date, S.EndDate) >= CONVERT(date, @D) AND R." & sRateCol & " IS NOT NULL ORDER BY R.TierLevel",
                                  "RoomRate", P("@RT", r("RoomTypeID")), P("@D", SqlDate(d)))
             End If
@@ -371,9 +379,9 @@ Partial Public NotInheritable Class Reservation
                  "VALUES (@ResID, @D, @Tier, @RateID, @Rate, @Over, @Code, @Pct, @Amt)",
                  P("@ResID", iResID), P("@D", SqlDate(d)),
                  P("@Tier", If(dtRate.Rows.Count > 0, dtRate.Rows(0)("TierLevel"), DBNull.Value)),
-                 P("@RateID", If(dtRate.Rows.Count > 0, dtRate.Rows(0)("RoomRateID"), DBNull.Value)),
+                 P("@RateID", If(dtRate.Rows.Count > 0, dtRate.Rows(0)("RoomRateID"), 0)),
                  P("@Rate", If(dtRate.Rows.Count > 0, dtRate.Rows(0)("Rate"), DBNull.Value)),
-                 P("@Over", oOverride), P("@Code", If(dtCode.Rows.Count > 0, oCode, DBNull.Value)),
+                 P("@Over", If(IsDBNull(oOverride), 0, oOverride)), P("@Code", If(dtCode.Rows.Count > 0, oCode, DBNull.Value)),
                  P("@Pct", If(dtCode.Rows.Count > 0, dtCode.Rows(0)("DiscountPercentage"), DBNull.Value)),
                  P("@Amt", If(dtCode.Rows.Count > 0, dtCode.Rows(0)("DiscountAmount"), DBNull.Value)))
         Next
@@ -389,14 +397,14 @@ Partial Public NotInheritable Class Reservation
 
     ''' <summary>
     ''' The reservation's rate as the reservation screen shows it, one row: the first week-day and
-    ''' weekend night's rate (DayRate, WeekendRate) and after discounts (ActualRate,
-    ''' ActualWkndRate), a week and a month at the day rate, the discount, the override, the stay's
+    ''' weekend night's rate (DayRate, WeekendRate) and after discounts or at a fixed rate code's
+    ''' rate (ActualRate, ActualWkndRate; NightActual), a week and a month at the day rate, the discount, the override, the stay's
     ''' Total, the activities booked, the payments on its folios as the credits they are posted as
     ''' (Deposit, negative once paid: the screen keeps a deposit-guaranteed reservation so), what its folios were
     ''' charged (CashierTotal) and the Balance still to pay.
     ''' </summary>
     Public Shared Function GetResRates(ByVal iResID As Integer) As DataTable
-        Dim dtRes As DataTable = QueryDT("SELECT * FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
+        Dim dtRes As DataTable = QueryDT("SELECT *, ISNULL(Adults, 1) + ISNULL(Kids, 0) AS Persons FROM Reservation WHERE ResID = @ResID", "Reservation", P("@ResID", iResID))
         If dtRes.Rows.Count = 0 Then Return Nothing
         Dim dtTier As DataTable = GetResRateTierLevels(iResID)
         Dim dt As New DataTable("ResRates")
@@ -412,7 +420,7 @@ Partial Public NotInheritable Class Reservation
         Dim bDay As Boolean = False, bWknd As Boolean = False
         Dim nTotal As Decimal = 0
         For Each r As DataRow In dtTier.Rows
-            Dim nActual As Decimal = ActualRate(r)
+            Dim nActual As Decimal = NightActual(r, dtRes.Rows(0))
             nTotal += nActual
             If Utility.IsWeekEnd(CDate(r("TierDate"))) Then
                 If Not bWknd Then
