@@ -230,7 +230,9 @@ Public Class NightAuditStepsTests
             "INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, CLID) VALUES (1, 'Old invoice', 30, '2026-03-15', 1, 22)")
         RunStepsToRollover()
         RunStepsFromRollover()
-        Cashiering.PostCLXfer(Day1.AddDays(1), 1, 21, 12, 0, 0, 0, 5, "Direct bill", 80D, False)
+        ' Berg's folio pays 80 by direct bill to ACME as the folio screen posts it: the folio's payment billed to the account, then the account's charge.
+        Run("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID, CLID) VALUES (5, 'Direct bill', -80, '2026-04-02 11:00:00', 1, 12, 21)")
+        Cashiering.PostCLXfer(Day1.AddDays(1), 1, 21, 12, 0, 0, CInt(Value("SELECT MAX(CashTransLogID) FROM CashieringTransLog")), 5, "Direct bill", 80D, False)
         RunStepsToRollover()
         RunStepsFromRollover()
 

@@ -159,6 +159,59 @@ Public Class BackOfficeTests
         Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
     End Function
 
+    ''' <summary>
+    ''' A copy of the small hotel set up on the screens (HotelSetup.SmallHotel: KING at 100 a night,
+    ''' rooms 101 and 102, RACK, LEIS, WEB, VAC) in place of the new database, ADMIN signed in.
+    ''' </summary>
+    Private Shared Sub OpenSmallHotel()
+        SQLServer.Dispose()
+        HotelSetup.CopyTo(Environment.GetEnvironmentVariable("BELROVAN_DB"), "LEIS", True)
+        BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = False
+        SQLServer.Init(0, "")
+        VM_Date.VM_InitDates()
+        Using frm As New frmMain
+            Run(frm, "SignIn", 1)
+        End Using
+    End Sub
+
+    ''' <summary>Smith's night from today booked on the reservation screen (through the agent of sIATA, if any) and checked in to 101.</summary>
+    Private Shared Function CheckInSmith(ByVal sIATA As String) As frmFrontOffice
+        Dim fo As frmFrontOffice = OpenModule(Of frmFrontOffice)()
+        Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+        Type(res, "txtLName", "Smith")
+        Type(res, "txtFName", "John")
+        Type(res, "txtArrival", Utility.AccountingTimeStamp().Date.ToShortDateString())
+        Type(res, "txtDeparture", Utility.AccountingTimeStamp().Date.AddDays(1).ToShortDateString())
+        For Each a() As String In {({"cboRoomType", "KING"}), ({"cboMarket", "LEIS"}), ({"cboReferral", "WEB"}), ({"cboReason", "VAC"}), ({"cboIATA", sIATA})}
+            If a(1) <> "" Then HotelSetup.Pick(Find(Of ComboBox)(res, a(0)), a(1))
+        Next
+        Answering(Sub() res.pbSave_Click(res, EventArgs.Empty))
+        Answering(Sub()
+                      HotelSetup.Pick(Find(Of ComboBox)(res, "cboRoomCheckedIn"), "101")
+                      Click(fo, "btnResCheckIn_Click")
+                  End Sub, Sub(f) CType(Field(f, "cmdOK"), Button).PerformClick())
+        Return fo
+    End Function
+
+    ''' <summary>Posts an amount with a code on the folio screen of room 101's guest (a city ledger code's account: the first its list offers).</summary>
+    Private Shared Function Post(ByVal fo As frmFrontOffice, ByVal sAcctCode As String, ByVal decAmount As Decimal) As List(Of String)
+        Click(fo, "ResCas_Click")
+        Run(fo, "ScreenSettings", [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+FrontOffice"), "Cashiering"))
+        Dim sub1 As Control = fo.ActiveMdiChild.Controls.Find("SubFolio1", True).First()
+        CType(Field(sub1, "txtKey"), TextBox).Text = "101"
+        Run(sub1, "Key_KeyDown", sub1, New KeyEventArgs(Keys.Enter))
+        Run(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
+        Dim det As Form = fo.ActiveMdiChild
+        Return Answering(Sub()
+                             Click(det, "btnCancel_Click")
+                             HotelSetup.Pick(Find(Of ComboBox)(det, "cboAcctCode"), sAcctCode)
+                             Find(Of Control)(det, "txtAmount").Focus()
+                             Pump()
+                             Type(det, "txtAmount", decAmount.ToString("0.00"))
+                             Click(det, "btnSave_Click")
+                         End Sub, Sub(f) CType(Field(f, "btnOK"), Button).PerformClick())
+    End Function
+
 #End Region
 
 #Region "City ledger"
@@ -305,6 +358,55 @@ Public Class BackOfficeTests
         Assert.Equal({"CK# 1001|-200|-200", "CASH|-100|-100"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0") & "|" & CDec(r(2)).ToString("0")).ToArray())
         Assert.Equal(0D, CDec(CityLedger.GetCLAccDetInvoice_sp(1).Tables(0).Rows(0)("Balance")))
         Assert.Equal(0D, CDec(CityLedger.dtAccLis("").Rows(0)("Balance")))
+    End Sub
+
+    ''' <summary>
+    ''' A direct bill on the small hotel (DB to the city ledger and CK made on the code screen, the
+    ''' house account CL, the account ACME): Smith's folio owing 110 is paid with DB to ACME and
+    ''' holds one credit, is at 0 and checks out; invoiced, and 60 by CK applied, ACME ages at 50.
+    ''' </summary>
+    <Fact>
+    Public Sub DirectBillLeavesTheFolioAtZeroAndTheAgingAtTheInvoiceLessThePayment()
+        OpenSmallHotel()
+        Dim mgmt As frmManagement = OpenModule(Of frmManagement)()
+        AddAccountingCode(mgmt, "DB", "Direct Bill", False, "Payment", "City Ledger", "NO", "Revenue")
+        AddAccountingCode(mgmt, "CK", "Check", False, "Payment", "Check", "NO", "Revenue")
+        Dim hou As frmSetRooHou = OpenScreen(Of frmSetRooHou)(mgmt, "Management.RoomHouseAccount")
+        Answering(Sub()
+                      TypeRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(hou, "grdGuest"), 1, "CL", "City Ledger")
+                      hou.Close()
+                  End Sub)
+        mgmt.Close()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        Dim fo As frmFrontOffice = CheckInSmith("")
+        Post(fo, "RM", 110D)
+        Post(fo, "DB", 110D)
+        Assert.Equal({"RM|110", "DB|-110"}, SQLServer.ExecSQLReturnDT("SELECT C.AcctCode, T.PostingAmount FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE T.ResSubFolioID IS NOT NULL ORDER BY T.CashTransLogID", "Folio").
+                     Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).ToArray())
+        Answering(Sub() Click(fo, "btnCasDetCheckOut_Click"), sButtons:="Yes")
+        Assert.Equal(2, CInt(Value("SELECT ResStatusID FROM Reservation")))
+        fo.Close()
+
+        home.Dispose()
+        home = OpenHome(Of frmAccounting)()
+        Click(home, "mnuSubAcc_PriInv_Click")
+        Click(Screen(Of frmAccCLAcc_PriInv)(home), "btnSelAll_Click")
+        Click(Screen(Of frmAccCLAcc_PriInv)(home), "btnPrint_Click")
+        Click(home, "btnCitLed_B_Click")
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Pick(acct, "cboAccNum", "ACME")
+        Run(acct, "cboAccNum_SelectionChangeCommitted", acct, EventArgs.Empty)
+        Click(home, "tabPay_Click")
+        Dim pay As frmAccCLAcc_Pay = Screen(Of frmAccCLAcc_Pay)(home)
+        Pick(pay, "cboPayment", "CK - Check")
+        Type(pay, "txtAmount", "60")
+        Type(pay, "txtAccountInfo", "1001")
+        Click(pay, "pbPost_Click")
+        Apply(pay, 1)
+        Click(home, "mnuSubAcc_AgiRep_Click")
+        Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_AgiRep)(home), "grdAcc_AgiRep")
+        Assert.Equal("ACME|50|50", grd(0, 0) & "|" & CDec(grd(0, 3)).ToString("0") & "|" & CDec(grd(0, 7)).ToString("0"))
     End Sub
 
 #End Region
@@ -635,7 +737,7 @@ Public Class BackOfficeTests
 
         Assert.Equal({"900|-100", "900|-50"}, cash.OrderBy(Function(s) s).ToArray())
         Assert.Equal("SYSTEM|150", sSystem)
-        Assert.Equal(8, grd.Rows.Count - 1)
+        Assert.Equal(5, grd.Rows.Count - 1)
     End Sub
 
     ''' <summary>

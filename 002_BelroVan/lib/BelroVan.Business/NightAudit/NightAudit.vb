@@ -634,8 +634,13 @@ Partial Public Class NightAudit
         TwoWay.ConvertCurrencies(True)
     End Sub
 
-    ''' <summary>The postings of the guest ledger: the guests' and groups' folios and the house accounts kept on it.</summary>
-    Private Const GUEST_LEDGER_SQL As String = "t.CLID IS NULL AND (t.ResSubFolioID IS NOT NULL OR t.GroupSubFolioID IS NOT NULL OR t.HouseAcctID IN (SELECT HouseAcctID FROM HouseAccount WHERE GuestLedger = 1))"
+    ''' <summary>
+    ''' The postings of the guest ledger: the guests' and groups' folios (a payment billed to a city
+    ''' ledger account too, which carries its CLID) and the house accounts kept on it.
+    ''' </summary>
+    Private Const GUEST_LEDGER_SQL As String = "(t.ResSubFolioID IS NOT NULL OR t.GroupSubFolioID IS NOT NULL OR (t.CLID IS NULL AND t.HouseAcctID IN (SELECT HouseAcctID FROM HouseAccount WHERE GuestLedger = 1)))"
+    ''' <summary>The postings of the city ledger: its accounts' own, not the folios' payments billed to them.</summary>
+    Private Const CITY_LEDGER_SQL As String = "t.CLID IS NOT NULL AND t.ResSubFolioID IS NULL AND t.GroupSubFolioID IS NULL"
 
     ''' <summary>
     ''' Records a ledger's balance of the closed day (NightAuditLedgerBalance: the opening balance,
@@ -662,12 +667,12 @@ Partial Public Class NightAudit
 
     ''' <summary>The city ledger's control balance of the closed day: all its accounts (NightAuditLedgerBalance, Ledger CITY, no CLID).</summary>
     Public Shared Sub UpdateCityLedgerControl()
-        RecordLedgerBalance("CITY", "t.CLID IS NOT NULL", False)
+        RecordLedgerBalance("CITY", CITY_LEDGER_SQL, False)
     End Sub
 
     ''' <summary>Each city ledger account's balance of the closed day (NightAuditLedgerBalance, Ledger CITY, by CLID).</summary>
     Public Shared Sub UpdateCityLedgerBalance()
-        RecordLedgerBalance("CITY", "t.CLID IS NOT NULL", True)
+        RecordLedgerBalance("CITY", CITY_LEDGER_SQL, True)
     End Sub
 
     ''' <summary>

@@ -685,9 +685,9 @@ Public Class Cashiering
 
     ''' <summary>
     ''' Transfers an amount (posted with code iAcctCodeID) from a folio to a city ledger account:
-    ''' a credit on the folio and a charge on the account (with its invoice line), both referring to posting iTransLogID.
-    ''' bReverse moves it back (the folio is charged and the account credited). Returns the
-    ''' account's posting.
+    ''' a charge on the account (with its invoice line) referring to the folio's posting iTransLogID,
+    ''' which the caller has written on the folio. bReverse moves it back (the account is
+    ''' credited). Returns the account's posting.
     ''' </summary>
     Public Shared Function PostCLXfer(ByVal dDate As Date, ByVal iEmployeeID As Integer, ByVal iCLID As Integer, ByVal iResSubFolioID As Integer, ByVal iGroupSubFolioID As Integer,
                                       ByVal iHouseAcctID As Integer, ByVal iTransLogID As Integer, ByVal iAcctCodeID As Integer, ByVal sDescription As String,
@@ -696,10 +696,6 @@ Public Class Cashiering
         Dim iCL As Integer = InsertRow("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, CLID, BillFromTransLogID) VALUES (@C, @Desc, @Amt, @D, @E, @CL, @T)",
                                        P("@C", NullOrInt(iAcctCodeID)), P("@Desc", sDescription & ""), P("@Amt", decCL), P("@D", dDate), P("@E", iEmployeeID),
                                        P("@CL", iCLID), P("@T", NullOrInt(iTransLogID)))
-        FrontOfficeDb.Exec("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID, ResSubFolioID, GroupSubFolioID, HouseAcctID, ParentTransLogID, TransferSubFolioID) " &
-             "VALUES (@C, @Desc, @Amt, @D, @E, @R, @G, @H, @T, @CL)",
-             P("@C", NullOrInt(iAcctCodeID)), P("@Desc", sDescription & ""), P("@Amt", -decCL), P("@D", dDate), P("@E", iEmployeeID),
-             P("@R", NullOrInt(iResSubFolioID)), P("@G", NullOrInt(iGroupSubFolioID)), P("@H", NullOrInt(iHouseAcctID)), P("@T", NullOrInt(iTransLogID)), P("@CL", iCL))
         ' The account's posting waits on an invoice line until Print Invoices puts it on an invoice.
         FrontOfficeDb.Exec("INSERT INTO CLInvoiceDetail (CLID, CashTransLogID, AcctCodeID, PostingDate, InvoiceAmt, Description, PostedByID) VALUES (@CL, @T, @C, @D, @Amt, @Desc, @E)",
              P("@CL", iCLID), P("@T", iCL), P("@C", NullOrInt(iAcctCodeID)), P("@D", dDate), P("@Amt", decCL), P("@Desc", sDescription & ""), P("@E", iEmployeeID))

@@ -188,7 +188,7 @@ Public Class CityLedger
     Public Shared Function GetVoidAjustTransLog(ByVal iCLID As Integer, ByVal dStart As Date, ByVal dEnd As Date) As DataTable
         Return QueryDT("SELECT T.CashTransLogID, T.CLID, S.ResID AS ConfNum, C.AcctCode, T.Description, T.PostedDate, T.PostingAmount AS Posted, T.OverrideAmt AS Adjusted, " &
                        "T.Void, E.EmpLogIn AS Clerk FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
-                       "LEFT JOIN CashieringTransLog F ON F.TransferSubFolioID = T.CashTransLogID AND F.CLID IS NULL LEFT JOIN ReservationSubFolio S ON S.ResSubFolioID = F.ResSubFolioID " &
+                       "LEFT JOIN CashieringTransLog F ON F.CashTransLogID = T.BillFromTransLogID LEFT JOIN ReservationSubFolio S ON S.ResSubFolioID = F.ResSubFolioID " &
                        "LEFT JOIN SecEmployee E ON E.EmployeeID = T.PostedByID " &
                        "WHERE T.CLID = @ID AND CONVERT(date, T.PostedDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY T.PostedDate DESC, T.CashTransLogID DESC", "CityLedger",
                        P("@ID", iCLID), P("@S", dStart), P("@E", dEnd))
@@ -250,7 +250,7 @@ Public Class CityLedger
     ''' (GA), house account (H) and the clerk (E).
     ''' </summary>
     Private Const LINE_FROM As String = " FROM CLInvoiceDetail D LEFT JOIN CashieringTransLog T ON T.CashTransLogID = D.CashTransLogID " &
-        "LEFT JOIN CashieringTransLog F ON F.TransferSubFolioID = D.CashTransLogID AND F.CLID IS NULL " &
+        "LEFT JOIN CashieringTransLog F ON F.CashTransLogID = T.BillFromTransLogID " &
         "LEFT JOIN ReservationSubFolio S ON S.ResSubFolioID = F.ResSubFolioID LEFT JOIN Reservation R ON R.ResID = S.ResID " &
         "LEFT JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID LEFT JOIN Room Rm ON Rm.RoomID = R.RoomID " &
         "LEFT JOIN GroupSubFolio GS ON GS.GroupSubFolioID = F.GroupSubFolioID LEFT JOIN GroupAllocation GA ON GA.GroupAllocationID = GS.GroupID " &
@@ -444,11 +444,14 @@ Public Class CityLedger
         If FrontOfficeDb.Exec("UPDATE CLSettings SET AgingBase = @A", P("@A", iAgingBase)) = 0 Then FrontOfficeDb.Exec("INSERT INTO CLSettings (AgingBase) VALUES (@A)", P("@A", iAgingBase))
     End Sub
 
-    ''' <summary>The aging text of one open amount's date against dEnd, as the columns of the aging tables.</summary>
+    ''' <summary>
+    ''' The aging text of one open amount's date against dEnd, as the columns of the aging tables: the
+    ''' account's own postings (a guest's or group's folio posting billed to it carries its CLID too).
+    ''' </summary>
     Private Const AGE_SQL As String = "SELECT L.CLID, L.CLAcct, L.Company, L.CreditLimit, T.PostingAmount AS Amt, " &
         "DATEDIFF(day, CASE WHEN @Base = 0 THEN ISNULL(I.InvoiceDate, T.PostedDate) ELSE T.PostedDate END, @End) AS Age " &
         "FROM CashieringTransLog T JOIN CityLedger L ON L.CLID = T.CLID LEFT JOIN CLInvoiceDetail D ON D.CashTransLogID = T.CashTransLogID " &
-        "LEFT JOIN CLInvoice I ON I.CLInvoiceID = D.CLInvoiceID WHERE T.Void = 0 AND CONVERT(date, T.PostedDate) <= CONVERT(date, @End)"
+        "LEFT JOIN CLInvoice I ON I.CLInvoiceID = D.CLInvoiceID WHERE T.Void = 0 AND T.ResSubFolioID IS NULL AND T.GroupSubFolioID IS NULL AND CONVERT(date, T.PostedDate) <= CONVERT(date, @End)"
 
     ''' <summary>The open amounts by age: up to 30 days, 31 to 60, 61 to 90 and over 90.</summary>
     Private Const AGE_COLUMNS As String = "SUM(Amt) AS BALANCE, SUM(CASE WHEN Age <= 30 THEN Amt ELSE 0 END) AS CurrentTo30, " &

@@ -214,7 +214,7 @@ Public Class CityLedgerInvoiceGenerator
     Public Sub InvoiceFolioTransaction(ByVal iFolioID As Integer, ByVal iFolioType As Integer)
         Dim sFolioColumn As String = If(iFolioType = SubFolioTypePreference.GroupSubFolio, "GroupSubFolioID", "ResSubFolioID")
         Dim dt As DataTable = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT(
-            "SELECT D.CLInvoiceDetailID, D.CLID FROM CLInvoiceDetail D JOIN CashieringTransLog T ON T.TransferSubFolioID = D.CashTransLogID " &
+            "SELECT D.CLInvoiceDetailID, D.CLID FROM CLInvoiceDetail D JOIN CashieringTransLog A ON A.CashTransLogID = D.CashTransLogID JOIN CashieringTransLog T ON T.CashTransLogID = A.BillFromTransLogID " &
             "WHERE D.CLInvoiceID IS NULL AND T.Void = 0 AND T." & sFolioColumn & " = @FolioID ORDER BY D.CLID, D.CLInvoiceDetailID",
             {New SqlClient.SqlParameter("@FolioID", iFolioID)}, "CLInvoiceDetail")
         Dim invoiceByCL As New Dictionary(Of Integer, Integer)

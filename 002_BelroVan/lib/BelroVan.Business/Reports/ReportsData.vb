@@ -759,15 +759,15 @@ Partial Public Module Reports
     End Function
 
     ''' <summary>
-    ''' One row: the account's Balance at dTo (its postings up to then), aged against dTo by the
-    ''' invoice date (iAgingBase 0) or the posting date: CurrentTo30, ThirtyToSixty, SixtyToNinety,
-    ''' NinetyPlus, and its UnappliedCredits (payments not distributed to invoices; a payment and its
-    ''' distributions are stored negative).
+    ''' One row: the account's Balance at dTo (its own postings up to then, not the folio postings
+    ''' billed to it), aged against dTo by the invoice date (iAgingBase 0) or the posting date:
+    ''' CurrentTo30, ThirtyToSixty, SixtyToNinety, NinetyPlus, and its UnappliedCredits (payments not
+    ''' distributed to invoices; a payment and its distributions are stored negative).
     ''' </summary>
     Public Function CityLedgerInvoiceSummary(ByVal iCLID As Integer, ByVal dFrom As Date, ByVal dTo As Date, ByVal iAgingBase As Integer) As DataTable
         Dim sAge As String = "SELECT T.PostingAmount AS Amt, DATEDIFF(day, CASE WHEN @Base = 0 THEN ISNULL(I.InvoiceDate, T.PostedDate) ELSE T.PostedDate END, @EndDate) AS Age " &
             "FROM CashieringTransLog T LEFT JOIN CLInvoiceDetail D ON D.CashTransLogID = T.CashTransLogID LEFT JOIN CLInvoice I ON I.CLInvoiceID = D.CLInvoiceID " &
-            "WHERE T.CLID = @CLID AND T.Void = 0 AND CAST(T.PostedDate AS date) <= CAST(@EndDate AS date)"
+            "WHERE T.CLID = @CLID AND T.Void = 0 AND T.ResSubFolioID IS NULL AND T.GroupSubFolioID IS NULL AND CAST(T.PostedDate AS date) <= CAST(@EndDate AS date)"
         Return Query("usp_VM_CityLedgerInvoiceSummary", "SELECT @CLID AS CLID, ISNULL(SUM(A.Amt), 0) AS Balance, ISNULL(SUM(CASE WHEN A.Age <= 30 THEN A.Amt ELSE 0 END), 0) AS CurrentTo30, " &
             "ISNULL(SUM(CASE WHEN A.Age > 30 AND A.Age <= 60 THEN A.Amt ELSE 0 END), 0) AS ThirtyToSixty, ISNULL(SUM(CASE WHEN A.Age > 60 AND A.Age <= 90 THEN A.Amt ELSE 0 END), 0) AS SixtyToNinety, " &
             "ISNULL(SUM(CASE WHEN A.Age > 90 THEN A.Amt ELSE 0 END), 0) AS NinetyPlus, " &
@@ -786,7 +786,7 @@ Partial Public Module Reports
             "ISNULL(D.Description, AC.Description) AS Description, AC.AcctCode, D.InvoiceAmt, F.ResID, F.FolioNumber, Rm.RoomNumber, " & GUEST_NAME & " AS GuestName, " &
             "R.ArrivalDate, R.DepartureDate FROM CLInvoice I JOIN CLInvoiceDetail D ON D.CLInvoiceID = I.CLInvoiceID LEFT JOIN CityLedger CL ON CL.CLID = I.CLID " &
             "LEFT JOIN AccountingCode AC ON AC.AcctCodeID = D.AcctCodeID LEFT JOIN CashieringTransLog C ON C.CashTransLogID = D.CashTransLogID " &
-            "LEFT JOIN CashieringTransLog X ON X.TransferSubFolioID = D.CashTransLogID AND X.CLID IS NULL " &
+            "LEFT JOIN CashieringTransLog X ON X.CashTransLogID = C.BillFromTransLogID " &
             "LEFT JOIN ReservationSubFolio F ON F.ResSubFolioID = ISNULL(C.ResSubFolioID, X.ResSubFolioID) LEFT JOIN Reservation R ON R.ResID = F.ResID " &
             "LEFT JOIN GuestHistory G ON G.GuestHistoryID = ISNULL(F.GuestHistoryID, R.GuestHistoryID) LEFT JOIN Room Rm ON Rm.RoomID = ISNULL(F.RoomID, R.RoomID)"
         Return Query("vw_VM_CLInvoicePrint", Filtered(sSQL, sWhere, "PostingDate, CLInvoiceDetailID"))
