@@ -477,6 +477,36 @@ Public Class BackOfficeTests
         Assert.Equal({"1", ""}, SQLServer.ExecSQLReturnDT("SELECT ISNULL(CheckNumber, '') AS C FROM TACurrentDetail ORDER BY TravelAgentID", "C").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
     End Sub
 
+    ''' <summary>
+    ''' On the small hotel, Go Travel kept with 10 % on the agent screen: Smith's night of 100 booked
+    ''' through it gives a commission of 10 at the one-button audit, paid with check 1.
+    ''' </summary>
+    <Fact>
+    Public Sub AgentsPercentageReachesTheCommissionOfTheAuditedNight()
+        OpenSmallHotel()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        AddAgent(home, "11111111", "Go Travel", "10")
+        CheckInSmith("11111111").Close()
+        home.Dispose()
+        home = OpenHome(Of frmAccounting)()
+        For Each sScreen As String In {"btnPreAud_Click", "btnOpeCsh_Click", "btnOpeTra_Click", "btnOneBut_Click"}
+            Click(home, "btnNigAud_B_Click")
+            Answering(Sub() Click(Screen(Of frmAccNig_Home)(home), sScreen))
+        Next
+        Answering(Sub() Click(Screen(Of frmAccNig_OneBut)(home), "btnProcess_Click"), Sub(f) Click(f, "pbOK_Click"))
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_ComPay_Click")
+        Dim pay As frmTraAge_ComPay = Screen(Of frmTraAge_ComPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdTravelAgent")
+        Assert.Equal("100|10|10", CDec(grd(1, 9)).ToString("0") & "|" & CDec(grd(1, 10)).ToString("0") & "|" & CDec(grd(1, 11)).ToString("0"))
+        Click(pay, "btnPayAll_Click")
+        PressOn("frmAccPrintChecks", "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+        Assert.Equal("1|10", SQLServer.ExecSQLReturnDT("SELECT CheckNumber, Commission FROM TACurrentDetail", "C").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).Single())
+    End Sub
+
 #End Region
 
 #Region "Owners"

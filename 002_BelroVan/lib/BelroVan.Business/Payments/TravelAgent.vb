@@ -111,9 +111,9 @@ Public Class TravelAgent
                        "TAAccountDetail", P("@TA", iTAID))
     End Function
 
-    ''' <summary>The agent's commission percentage (0 when none).</summary>
+    ''' <summary>The agent's commission percentage, as the agent screen keeps it (TravelAgent.Commission; 0 when none).</summary>
     Public Shared Function GetTACommissionPercent(ByVal iTAID As Integer) As Decimal
-        Return ScalarDec("SELECT ISNULL(CommissionPercent, 0) FROM TravelAgent WHERE TravelAgentID = @ID", P("@ID", iTAID))
+        Return ScalarDec("SELECT ISNULL(Commission, 0) FROM TravelAgent WHERE TravelAgentID = @ID", P("@ID", iTAID))
     End Function
 
     Public Shared Function GetTAIDFromIATA(ByVal sIATA As String) As Integer
