@@ -33,9 +33,9 @@ Public Class BackOfficeTests
         Using frm As New frmMain
             GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
         End Using
-        ' The property's country and the letterhead the printed forms read (the property's set-up
-        ' makes them).
-        SQLServer.ExecSQL("UPDATE PropertyInfo SET PropertyName = 'Hotel Belro', Country = 1")
+        ' The letterhead the printed forms read (the property's set-up makes it; a new database's
+        ' property carries its country).
+        SQLServer.ExecSQL("UPDATE PropertyInfo SET PropertyName = 'Hotel Belro'")
         SQLServer.ExecSQL("IF NOT EXISTS (SELECT 1 FROM PropertyLogo WHERE Logo = 'HEADER') INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1)")
         AddHandler mTimer.Tick, AddressOf AnswerMessageBoxes
         mTimer.Start()

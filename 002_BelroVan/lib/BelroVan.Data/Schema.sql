@@ -192,7 +192,7 @@ CREATE TABLE PropertyInfo (
     City nvarchar(50) NULL,
     State nvarchar(50) NULL,
     Zip nvarchar(20) NULL,
-    Country nvarchar(50) NULL,
+    Country int NULL,
     AreaCode nvarchar(10) NULL,
     Telephone nvarchar(30) NULL,
     Email nvarchar(100) NULL,
@@ -234,7 +234,10 @@ CREATE TABLE PropertyInfo (
     DealerWeb nvarchar(100) NULL
 );
 
-INSERT INTO PropertyInfo (PropertyInfoID, PropertyName) VALUES (1, '');
+-- The property's country: Country is its CountryID (an int, as the property screen stores it and the screens and
+-- printed forms read it), the United States, whose currency (USD, '$') and date format (MM/DD/YY) the start's other
+-- rows carry.
+INSERT INTO PropertyInfo (PropertyInfoID, PropertyName, Country) VALUES (1, '', 1);
 
 CREATE TABLE AccountingPeriod (
     AcctPeriodID INTEGER PRIMARY KEY,
