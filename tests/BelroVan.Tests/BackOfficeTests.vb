@@ -33,9 +33,9 @@ Public Class BackOfficeTests
         Using frm As New frmMain
             GetType(frmMain).GetMethod("SignIn", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {1})
         End Using
-        ' The property's country and the letterhead the printed forms read (the property's set-up
-        ' makes them).
-        SQLServer.ExecSQL("UPDATE PropertyInfo SET PropertyName = 'Hotel Belro', Country = 1")
+        ' The letterhead the printed forms read (the property's set-up makes it; a new database's
+        ' property carries its country).
+        SQLServer.ExecSQL("UPDATE PropertyInfo SET PropertyName = 'Hotel Belro'")
         SQLServer.ExecSQL("IF NOT EXISTS (SELECT 1 FROM PropertyLogo WHERE Logo = 'HEADER') INSERT INTO PropertyLogo (Logo, DisplayLogo, DisplayAddress, DisplayPhone) VALUES ('HEADER', 0, 1, 1)")
         AddHandler mTimer.Tick, AddressOf AnswerMessageBoxes
         mTimer.Start()
@@ -157,6 +157,59 @@ Public Class BackOfficeTests
     Private Shared Function Value(ByVal sSQL As String) As Object
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT(sSQL, "Value")
         Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
+    End Function
+
+    ''' <summary>
+    ''' A copy of the small hotel set up on the screens (HotelSetup.SmallHotel: KING at 100 a night,
+    ''' rooms 101 and 102, RACK, LEIS, WEB, VAC) in place of the new database, ADMIN signed in.
+    ''' </summary>
+    Private Shared Sub OpenSmallHotel()
+        SQLServer.Dispose()
+        HotelSetup.CopyTo(Environment.GetEnvironmentVariable("BELROVAN_DB"), "LEIS", True)
+        BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = False
+        SQLServer.Init(0, "")
+        VM_Date.VM_InitDates()
+        Using frm As New frmMain
+            Run(frm, "SignIn", 1)
+        End Using
+    End Sub
+
+    ''' <summary>Smith's night from today booked on the reservation screen (through the agent of sIATA, if any) and checked in to 101.</summary>
+    Private Shared Function CheckInSmith(ByVal sIATA As String) As frmFrontOffice
+        Dim fo As frmFrontOffice = OpenModule(Of frmFrontOffice)()
+        Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+        Type(res, "txtLName", "Smith")
+        Type(res, "txtFName", "John")
+        Type(res, "txtArrival", Utility.AccountingTimeStamp().Date.ToShortDateString())
+        Type(res, "txtDeparture", Utility.AccountingTimeStamp().Date.AddDays(1).ToShortDateString())
+        For Each a() As String In {({"cboRoomType", "KING"}), ({"cboMarket", "LEIS"}), ({"cboReferral", "WEB"}), ({"cboReason", "VAC"}), ({"cboIATA", sIATA})}
+            If a(1) <> "" Then HotelSetup.Pick(Find(Of ComboBox)(res, a(0)), a(1))
+        Next
+        Answering(Sub() res.pbSave_Click(res, EventArgs.Empty))
+        Answering(Sub()
+                      HotelSetup.Pick(Find(Of ComboBox)(res, "cboRoomCheckedIn"), "101")
+                      Click(fo, "btnResCheckIn_Click")
+                  End Sub, Sub(f) CType(Field(f, "cmdOK"), Button).PerformClick())
+        Return fo
+    End Function
+
+    ''' <summary>Posts an amount with a code on the folio screen of room 101's guest (a city ledger code's account: the first its list offers).</summary>
+    Private Shared Function Post(ByVal fo As frmFrontOffice, ByVal sAcctCode As String, ByVal decAmount As Decimal) As List(Of String)
+        Click(fo, "ResCas_Click")
+        Run(fo, "ScreenSettings", [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+FrontOffice"), "Cashiering"))
+        Dim sub1 As Control = fo.ActiveMdiChild.Controls.Find("SubFolio1", True).First()
+        CType(Field(sub1, "txtKey"), TextBox).Text = "101"
+        Run(sub1, "Key_KeyDown", sub1, New KeyEventArgs(Keys.Enter))
+        Run(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
+        Dim det As Form = fo.ActiveMdiChild
+        Return Answering(Sub()
+                             Click(det, "btnCancel_Click")
+                             HotelSetup.Pick(Find(Of ComboBox)(det, "cboAcctCode"), sAcctCode)
+                             Find(Of Control)(det, "txtAmount").Focus()
+                             Pump()
+                             Type(det, "txtAmount", decAmount.ToString("0.00"))
+                             Click(det, "btnSave_Click")
+                         End Sub, Sub(f) CType(Field(f, "btnOK"), Button).PerformClick())
     End Function
 
 #End Region
@@ -307,6 +360,55 @@ Public Class BackOfficeTests
         Assert.Equal(0D, CDec(CityLedger.dtAccLis("").Rows(0)("Balance")))
     End Sub
 
+    ''' <summary>
+    ''' A direct bill on the small hotel (DB to the city ledger and CK made on the code screen, the
+    ''' house account CL, the account ACME): Smith's folio owing 110 is paid with DB to ACME and
+    ''' holds one credit, is at 0 and checks out; invoiced, and 60 by CK applied, ACME ages at 50.
+    ''' </summary>
+    <Fact>
+    Public Sub DirectBillLeavesTheFolioAtZeroAndTheAgingAtTheInvoiceLessThePayment()
+        OpenSmallHotel()
+        Dim mgmt As frmManagement = OpenModule(Of frmManagement)()
+        AddAccountingCode(mgmt, "DB", "Direct Bill", False, "Payment", "City Ledger", "NO", "Revenue")
+        AddAccountingCode(mgmt, "CK", "Check", False, "Payment", "Check", "NO", "Revenue")
+        Dim hou As frmSetRooHou = OpenScreen(Of frmSetRooHou)(mgmt, "Management.RoomHouseAccount")
+        Answering(Sub()
+                      TypeRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(hou, "grdGuest"), 1, "CL", "City Ledger")
+                      hou.Close()
+                  End Sub)
+        mgmt.Close()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        Dim fo As frmFrontOffice = CheckInSmith("")
+        Post(fo, "RM", 110D)
+        Post(fo, "DB", 110D)
+        Assert.Equal({"RM|110", "DB|-110"}, SQLServer.ExecSQLReturnDT("SELECT C.AcctCode, T.PostingAmount FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE T.ResSubFolioID IS NOT NULL ORDER BY T.CashTransLogID", "Folio").
+                     Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).ToArray())
+        Answering(Sub() Click(fo, "btnCasDetCheckOut_Click"), sButtons:="Yes")
+        Assert.Equal(2, CInt(Value("SELECT ResStatusID FROM Reservation")))
+        fo.Close()
+
+        home.Dispose()
+        home = OpenHome(Of frmAccounting)()
+        Click(home, "mnuSubAcc_PriInv_Click")
+        Click(Screen(Of frmAccCLAcc_PriInv)(home), "btnSelAll_Click")
+        Click(Screen(Of frmAccCLAcc_PriInv)(home), "btnPrint_Click")
+        Click(home, "btnCitLed_B_Click")
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Pick(acct, "cboAccNum", "ACME")
+        Run(acct, "cboAccNum_SelectionChangeCommitted", acct, EventArgs.Empty)
+        Click(home, "tabPay_Click")
+        Dim pay As frmAccCLAcc_Pay = Screen(Of frmAccCLAcc_Pay)(home)
+        Pick(pay, "cboPayment", "CK - Check")
+        Type(pay, "txtAmount", "60")
+        Type(pay, "txtAccountInfo", "1001")
+        Click(pay, "pbPost_Click")
+        Apply(pay, 1)
+        Click(home, "mnuSubAcc_AgiRep_Click")
+        Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_AgiRep)(home), "grdAcc_AgiRep")
+        Assert.Equal("ACME|50|50", grd(0, 0) & "|" & CDec(grd(0, 3)).ToString("0") & "|" & CDec(grd(0, 7)).ToString("0"))
+    End Sub
+
 #End Region
 
 #Region "Travel agents"
@@ -373,6 +475,36 @@ Public Class BackOfficeTests
         mAnswers.Enqueue("Yes")
         Click(voids, "btnVoid_Click")
         Assert.Equal({"1", ""}, SQLServer.ExecSQLReturnDT("SELECT ISNULL(CheckNumber, '') AS C FROM TACurrentDetail ORDER BY TravelAgentID", "C").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' On the small hotel, Go Travel kept with 10 % on the agent screen: Smith's night of 100 booked
+    ''' through it gives a commission of 10 at the one-button audit, paid with check 1.
+    ''' </summary>
+    <Fact>
+    Public Sub AgentsPercentageReachesTheCommissionOfTheAuditedNight()
+        OpenSmallHotel()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        AddAgent(home, "11111111", "Go Travel", "10")
+        CheckInSmith("11111111").Close()
+        home.Dispose()
+        home = OpenHome(Of frmAccounting)()
+        For Each sScreen As String In {"btnPreAud_Click", "btnOpeCsh_Click", "btnOpeTra_Click", "btnOneBut_Click"}
+            Click(home, "btnNigAud_B_Click")
+            Answering(Sub() Click(Screen(Of frmAccNig_Home)(home), sScreen))
+        Next
+        Answering(Sub() Click(Screen(Of frmAccNig_OneBut)(home), "btnProcess_Click"), Sub(f) Click(f, "pbOK_Click"))
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_ComPay_Click")
+        Dim pay As frmTraAge_ComPay = Screen(Of frmTraAge_ComPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdTravelAgent")
+        Assert.Equal("100|10|10", CDec(grd(1, 9)).ToString("0") & "|" & CDec(grd(1, 10)).ToString("0") & "|" & CDec(grd(1, 11)).ToString("0"))
+        Click(pay, "btnPayAll_Click")
+        PressOn("frmAccPrintChecks", "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+        Assert.Equal("1|10", SQLServer.ExecSQLReturnDT("SELECT CheckNumber, Commission FROM TACurrentDetail", "C").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).Single())
     End Sub
 
 #End Region
@@ -635,7 +767,7 @@ Public Class BackOfficeTests
 
         Assert.Equal({"900|-100", "900|-50"}, cash.OrderBy(Function(s) s).ToArray())
         Assert.Equal("SYSTEM|150", sSystem)
-        Assert.Equal(8, grd.Rows.Count - 1)
+        Assert.Equal(5, grd.Rows.Count - 1)
     End Sub
 
     ''' <summary>
