@@ -97,6 +97,39 @@ Module modMain
         Return Environment.OSVersion.Platform <> PlatformID.Unix OrElse XInitThreads() <> 0
     End Function
 
+    ''' <summary>The forms open at the window thread's last idle, and the closed ones a screen still holds.</summary>
+    Private ReadOnly mFormsOpen As New HashSet(Of Form), mFormsClosed As New HashSet(Of Form)
+
+    ''' <summary>
+    ''' Application.Idle: the window thread holds every form it has seen open; at its first idle after
+    ''' one has closed it lets go of the closed ones and collects, so that what no screen holds any more
+    ''' is finalized while it waits. The dialogs that the screens show and never dispose were finalized
+    ''' by the finalizer thread at whatever collection came while the screens drew, and Mono's
+    ''' finalizers free GDI+ and X11 resources (their Graphics, back-buffer pixmaps, fonts, pictures)
+    ''' beside the window thread's own calls into libgdiplus, cairo and Xlib.
+    ''' </summary>
+    Friend Sub ReleaseClosedForms(sender As Object, e As EventArgs)
+        Dim open As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        mFormsOpen.ExceptWith(open)
+        If mFormsOpen.Count > 0 Then
+            Dim closed As List(Of WeakReference) = Nothing
+            ' Let go on a thread of its own: no reference to them stays on this thread's stack, which
+            ' Mono's collector scans, to keep them alive.
+            Dim t As New Threading.Thread(Sub()
+                                              closed = mFormsOpen.Concat(mFormsClosed).Select(Function(f) New WeakReference(f)).ToList()
+                                              mFormsOpen.Clear()
+                                              mFormsClosed.Clear()
+                                          End Sub)
+            t.Start()
+            t.Join()
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+            mFormsClosed.UnionWith(closed.Select(Function(w) CType(w.Target, Form)).Where(Function(f) f IsNot Nothing))
+        End If
+        mFormsClosed.ExceptWith(open)
+        mFormsOpen.UnionWith(open)
+    End Sub
+
     <STAThread>
     Sub Main()
         ' Support tls1.2 with weak default systems
@@ -118,6 +151,8 @@ Module modMain
         ' An exception a screen leaves unhandled on the window thread gets the same error window and the
         ' program goes on, as under .NET; Mono otherwise lets it end the open windows' message loops.
         AddHandler Application.ThreadException, Sub(sender, e) FatalErrorHandler(sender, New UnhandledExceptionEventArgs(e.Exception, False))
+        ' Forms are let go of, and finalized, on this thread (see ReleaseClosedForms).
+        AddHandler Application.Idle, AddressOf ReleaseClosedForms
 
         gdatExpireDate = VM_Date.ParseUS("8/11/2009")
         ' The text after the first "-" anywhere in the full command line is compared, including

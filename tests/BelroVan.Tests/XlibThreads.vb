@@ -1,4 +1,6 @@
 Imports System.Reflection
+Imports System.Windows.Forms
+Imports BelroVan.Business.Globals
 Imports Xunit
 
 ''' <summary>
@@ -18,6 +20,77 @@ Public Class XlibThreads
 
     Public Sub New()
         GetType(frmMain).Assembly.GetType("BelroVan.modMain").GetMethod("InitXlibThreads", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+    End Sub
+
+End Class
+
+''' <summary>
+''' The finalizer thread against the screens: a dialog that a screen shows and never disposes (the wait
+''' list's ADD) is finalized while the window thread waits for it (modMain.ReleaseClosedForms, at
+''' its idle once another form has closed), never by a collection run while a screen draws.
+''' </summary>
+<Collection("Database")>
+Public Class ClosedDialogTests
+
+    ''' <summary>Hung on the dialog: its finalizer notes whether a screen was drawing then.</summary>
+    Private Class Probe
+        Public Shared Drawing As Boolean, Finalized As Boolean, WhileDrawing As Boolean
+        Protected Overrides Sub Finalize()
+            Finalized = True
+            WhileDrawing = WhileDrawing OrElse Drawing
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub AClosedDialogIsNotFinalizedWhileAScreenDraws()
+        Dim sFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "bvdlg" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(sFolder)
+        Environment.SetEnvironmentVariable("BELROVAN_DB", IO.Path.Combine(sFolder, "BelroVan.db"))
+        Dim tMain As Type = GetType(frmMain).Assembly.GetType("BelroVan.modMain")
+        tMain.GetMethod("SetUpDi", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        BelroVan.Controls.DesignTimeWorkaround.shouldExitConstructor = False
+        HotelSetup.CopyTo(IO.Path.Combine(sFolder, "BelroVan.db"), "LEIS")
+        SQLServer.Init(0, "")
+        VM_Date.VM_InitDates()
+        ' The program's start: the window thread, idle, lets go of the forms it saw open.
+        Dim release As EventHandler = CType([Delegate].CreateDelegate(GetType(EventHandler), tMain.GetMethod("ReleaseClosedForms", BindingFlags.NonPublic Or BindingFlags.Static)), EventHandler)
+        AddHandler Application.Idle, release
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.OfType(Of frmFroResResWaiList)().ToList()
+                                     If f.Tag Is Nothing Then f.Tag = New Probe
+                                     f.Close()
+                                 Next
+                             End Sub
+        Try
+            Using frm As New frmMain
+                HotelSetup.Run(frm, "SignIn", 1)
+            End Using
+            Using fo As frmFrontOffice = HotelSetup.OpenModule(Of frmFrontOffice)()
+                HotelSetup.OpenScreen(Of Form)(fo, "FrontOffice.WaitList")
+                tmr.Start()
+                HotelSetup.Press(fo, "cmdAddWai_Click")
+                tmr.Stop()
+                ' A collection while the screen draws, the finalizer thread let run before the drawing ends.
+                AddHandler fo.Paint, Sub()
+                                         Probe.Drawing = True
+                                         GC.Collect()
+                                         GC.WaitForPendingFinalizers()
+                                         Probe.Drawing = False
+                                     End Sub
+                fo.Refresh()
+                ' The wait list closed (its screen collects too), then the window thread's next idle.
+                HotelSetup.Press(fo, "btnSubClose_Click")
+                release(Nothing, EventArgs.Empty)
+            End Using
+            Assert.True(Probe.Finalized, "the dialog was not finalized when the window thread was idle")
+            Assert.False(Probe.WhileDrawing, "the dialog was finalized while a screen was drawing")
+        Finally
+            RemoveHandler Application.Idle, release
+            SQLServer.Dispose()
+            Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
+            IO.Directory.Delete(sFolder, True)
+        End Try
     End Sub
 
 End Class
