@@ -87,6 +87,12 @@ Public Class FrontOfficeScreensTests
 
     <Fact>
     Public Sub NewReservationIsCheckedThenSavedWithItsRateNights()
+        ' Management, Setup, Property, Parameters: LOCALIZATION Italy.
+        Using mgmt As frmManagement = OpenModule(Of frmManagement)()
+            Dim par As frmSetProPar = OpenScreen(Of frmSetProPar)(mgmt, "Management.PropertyParameters")
+            Pick(Find(Of ComboBox)(par, "ComboBox1"), "Italy")
+            par.Close()
+        End Using
         Using fo As frmFrontOffice = OpenFrontOffice()
             Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
             Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(5)
@@ -111,6 +117,8 @@ Public Class FrontOfficeScreensTests
             Assert.Equal("Lee", dt.Rows(0)("LastName"))
             Assert.Equal(1, dt.Rows(0)("RoomTypeID"))
             Assert.Equal(2, Business.Reservation.GetResRateTierLevels(CInt(dt.Rows(0)("ResID"))).Rows.Count)
+            ' Under Italy's rules the folio A is saved with the document type R.
+            Assert.Equal("R", SQLServer.ExecSQLReturnDT("SELECT DocType FROM ReservationSubFolio WHERE FolioNumber = 'A'").Rows(0)(0))
             ' The screen shows the stored reservation: its room type is found by its key.
             Assert.Equal("KING", Find(Of ComboBox)(res, "cboRoomType").Text)
         End Using

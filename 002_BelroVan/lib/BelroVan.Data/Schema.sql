@@ -377,7 +377,7 @@ CREATE TABLE CityLedger (
     TaxStatus int NOT NULL DEFAULT 0,
     TaxNumber nvarchar(30) NULL,
     VATNumber nvarchar(30) NULL,
-    DocType int NULL,
+    DocType nvarchar(1) NULL,
     CLLanguage int NULL,
     Remarks nvarchar(500) NULL,
     EndOfMonth bit NOT NULL DEFAULT 0,
@@ -1306,7 +1306,7 @@ CREATE TABLE ReservationSubFolio (
     CLID int NULL,
     CurrentCCAuthID int NULL,
     FolioAddID int NULL,
-    DocType int NULL
+    DocType nvarchar(1) NULL
 );
 CREATE TABLE ResModLog (
     ResModLogID INTEGER PRIMARY KEY,
@@ -2144,7 +2144,7 @@ CREATE TABLE SalesSourceCode (
     PhoneTypeID2 int NULL,
     TaxNumber nvarchar(30) NULL,
     VATNumber nvarchar(30) NULL,
-    DocType int NULL,
+    DocType nvarchar(1) NULL,
     RevTaxExemptCodeID int NULL,
     SalesTaxExemptCodeID int NULL,
     TW_UpdateCRS bit NOT NULL DEFAULT 0
