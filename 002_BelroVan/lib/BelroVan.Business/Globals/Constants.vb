@@ -59,9 +59,9 @@ Partial Public Module Globals
             Return IsMexicoLocal() AndAlso New BelroVan.Data.Mexico.MexTaxConfigRepository().Retrieve().ProviderID = 1
         End Function
 
-        ''' <summary>The property's country (PropertyInfo.Country) is France, compared without case.</summary>
+        ''' <summary>The property's country (PropertyInfo.Country, a Country's ID) is France, its name compared without case.</summary>
         Public Shared Function IsFranceLocal() As Boolean
-            Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT [Country] FROM PropertyInfo", "PropertyInfo")
+            Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT C.CountryName AS [Country] FROM PropertyInfo P INNER JOIN Country C ON C.CountryID = P.Country", "PropertyInfo")
             Return dt.Rows.Count > 0 AndAlso String.Equals(Trim(dt.Rows(0)("Country") & ""), "France", StringComparison.OrdinalIgnoreCase)
         End Function
     End Class
