@@ -384,6 +384,9 @@ Public Class BackOfficeTests
         Post(fo, "DB", 110D)
         Assert.Equal({"RM|110", "DB|-110"}, SQLServer.ExecSQLReturnDT("SELECT C.AcctCode, T.PostingAmount FROM CashieringTransLog T JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID WHERE T.ResSubFolioID IS NOT NULL ORDER BY T.CashTransLogID", "Folio").
                      Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).ToArray())
+        ' ACME's limit of 500 less the 110 billed leaves 390: a further 400 exceeds it by 10.
+        Post(fo, "DB", 400D)
+        Assert.Contains(mMessages, Function(s) s.StartsWith("City Ledger Credit Limit exceeded by " & 10D.ToString("C")))
         Answering(Sub() Click(fo, "btnCasDetCheckOut_Click"), sButtons:="Yes")
         Assert.Equal(2, CInt(Value("SELECT ResStatusID FROM Reservation")))
         fo.Close()
@@ -407,6 +410,12 @@ Public Class BackOfficeTests
         Click(home, "mnuSubAcc_AgiRep_Click")
         Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_AgiRep)(home), "grdAcc_AgiRep")
         Assert.Equal("ACME|50|50", grd(0, 0) & "|" & CDec(grd(0, 3)).ToString("0") & "|" & CDec(grd(0, 7)).ToString("0"))
+        ' The account list and the adjust/void list (as the account's detail opens it) take ACME's own postings.
+        Click(home, "mnuSubAcc_AccLis_Click_1")
+        Assert.Equal(50D, CDec(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_AccLis)(home), "grdCLAccListing_C1")(0, 8)))
+        home.ShowTraLogAjustVoids(1)
+        grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_TraLogAjustVoid)(home), "grdAcc_TraLog")
+        Assert.Equal({"CK|-60", "DB|110"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 3) & "|" & CDec(grd(r, 6)).ToString("0")).ToArray())
     End Sub
 
 #End Region

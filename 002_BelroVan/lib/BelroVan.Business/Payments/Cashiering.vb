@@ -671,10 +671,15 @@ Public Class Cashiering
         Return QueryDT("SELECT * FROM CityLedger WHERE CLID = @ID", "CityLedger", P("@ID", iCLID))
     End Function
 
-    ''' <summary>The credit still available on a city ledger account: its limit less its open balance.</summary>
+    ''' <summary>
+    ''' The credit still available on a city ledger account: its limit less its open balance (its own
+    ''' postings, not the folio postings billed to it, which carry its CLID too); 0 for an account
+    ''' without a limit, which the folio screen checks against no limit.
+    ''' </summary>
     Public Shared Function GetCLBalance(ByVal iCLID As Integer) As Decimal
         Dim decLimit As Decimal = ScalarDec("SELECT ISNULL(CreditLimit, 0) FROM CityLedger WHERE CLID = @ID", P("@ID", iCLID))
-        Dim decOpen As Decimal = ScalarDec("SELECT ISNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE CLID = @ID AND Void = 0", P("@ID", iCLID))
+        If decLimit = 0 Then Return 0
+        Dim decOpen As Decimal = ScalarDec("SELECT ISNULL(SUM(PostingAmount), 0) FROM CashieringTransLog WHERE CLID = @ID AND Void = 0 AND ResSubFolioID IS NULL AND GroupSubFolioID IS NULL", P("@ID", iCLID))
         Return decLimit - decOpen
     End Function
 

@@ -28,8 +28,11 @@ Public Class CityLedger
         Return " WHERE " & s
     End Function
 
-    ''' <summary>The open balance of the accounts (postings not void), as a sub-query per CLID.</summary>
-    Private Const BALANCE_SQL As String = "(SELECT ISNULL(SUM(T.PostingAmount), 0) FROM CashieringTransLog T WHERE T.CLID = CityLedger.CLID AND T.Void = 0)"
+    ''' <summary>
+    ''' The open balance of the accounts (their own postings not void, as the aging: a guest's or
+    ''' group's folio posting billed to an account carries its CLID too), as a sub-query per CLID.
+    ''' </summary>
+    Private Const BALANCE_SQL As String = "(SELECT ISNULL(SUM(T.PostingAmount), 0) FROM CashieringTransLog T WHERE T.CLID = CityLedger.CLID AND T.Void = 0 AND T.ResSubFolioID IS NULL AND T.GroupSubFolioID IS NULL)"
 
 #Region "Accounts"
 
@@ -181,7 +184,7 @@ Public Class CityLedger
     End Function
 
     ''' <summary>
-    ''' The postings of an account between two dates, newest first, in the adjust/void screen's
+    ''' The account's own postings (not the folio postings billed to it) between two dates, newest first, in the adjust/void screen's
     ''' column order: posting, account, confirmation number, code, description, date, amount, the
     ''' adjusted amount (an override), void and clerk.
     ''' </summary>
@@ -190,7 +193,7 @@ Public Class CityLedger
                        "T.Void, E.EmpLogIn AS Clerk FROM CashieringTransLog T LEFT JOIN AccountingCode C ON C.AcctCodeID = T.AcctCodeID " &
                        "LEFT JOIN CashieringTransLog F ON F.CashTransLogID = T.BillFromTransLogID LEFT JOIN ReservationSubFolio S ON S.ResSubFolioID = F.ResSubFolioID " &
                        "LEFT JOIN SecEmployee E ON E.EmployeeID = T.PostedByID " &
-                       "WHERE T.CLID = @ID AND CONVERT(date, T.PostedDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY T.PostedDate DESC, T.CashTransLogID DESC", "CityLedger",
+                       "WHERE T.CLID = @ID AND T.ResSubFolioID IS NULL AND T.GroupSubFolioID IS NULL AND CONVERT(date, T.PostedDate) BETWEEN CONVERT(date, @S) AND CONVERT(date, @E) ORDER BY T.PostedDate DESC, T.CashTransLogID DESC", "CityLedger",
                        P("@ID", iCLID), P("@S", dStart), P("@E", dEnd))
     End Function
     ''' <summary>The account a folio posting was moved to: the posting (CashieringTransLog) and its invoice line (CLInvoiceDetail).</summary>

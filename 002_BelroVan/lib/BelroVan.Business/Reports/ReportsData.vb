@@ -1070,11 +1070,12 @@ Partial Public Module Reports
 
     ''' <summary>
     ''' The ledgers' postings C, as the night audit keeps their balances: the guests' (guest and
-    ''' group folios, and the house accounts kept on it, not moved to the city ledger), the city
-    ''' ledger's and the other house accounts'.
+    ''' group folios, a payment billed to a city ledger account too, and the house accounts kept on
+    ''' it, not moved to the city ledger), the city ledger's (its accounts' own) and the other house
+    ''' accounts'.
     ''' </summary>
-    Private ReadOnly LEDGERS()() As String = {New String() {"GUEST LEDGER", "C.CLID IS NULL AND (C.ResSubFolioID IS NOT NULL OR C.GroupSubFolioID IS NOT NULL OR C.HouseAcctID IN (SELECT H.HouseAcctID FROM HouseAccount H WHERE H.GuestLedger = 1))"},
-                                               New String() {"CITY LEDGER", "C.CLID IS NOT NULL"},
+    Private ReadOnly LEDGERS()() As String = {New String() {"GUEST LEDGER", "(C.ResSubFolioID IS NOT NULL OR C.GroupSubFolioID IS NOT NULL OR (C.CLID IS NULL AND C.HouseAcctID IN (SELECT H.HouseAcctID FROM HouseAccount H WHERE H.GuestLedger = 1)))"},
+                                               New String() {"CITY LEDGER", "C.CLID IS NOT NULL AND C.ResSubFolioID IS NULL AND C.GroupSubFolioID IS NULL"},
                                                New String() {"HOUSE ACCOUNTS", "C.CLID IS NULL AND C.HouseAcctID IN (SELECT H.HouseAcctID FROM HouseAccount H WHERE H.GuestLedger = 0)"}}
 
     ''' <summary>
@@ -1123,7 +1124,7 @@ Partial Public Module Reports
         If CInt(QueryDecimal("SELECT COUNT(*) FROM CLMemberCode WHERE MemberCode = @Ledger", Param("@Ledger", Trim(sLedger & "")))) = 0 Then
             Return LedgerBalance("CITY", LEDGERS(1)(1), dDate, "OpeningBalance")
         End If
-        Return QueryDecimal("SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE C.Void = 0 AND CAST(C.PostedDate AS date) < CAST(@D AS date) AND C.CLID IN " &
+        Return QueryDecimal("SELECT ISNULL(SUM(C.PostingAmount), 0) FROM CashieringTransLog C WHERE C.Void = 0 AND CAST(C.PostedDate AS date) < CAST(@D AS date) AND C.ResSubFolioID IS NULL AND C.GroupSubFolioID IS NULL AND C.CLID IN " &
                             "(SELECT CL.CLID FROM CityLedger CL JOIN CLMemberCode M ON M.MemberCodeID = CL.MemberCodeID WHERE M.MemberCode = @Ledger)", Param("@D", dDate.Date), Param("@Ledger", Trim(sLedger & "")))
     End Function
 
