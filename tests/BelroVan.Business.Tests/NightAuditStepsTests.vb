@@ -170,7 +170,7 @@ Public Class NightAuditStepsTests
     ''' </summary>
     <Fact>
     Public Sub RunningTheDayAgainAddsNothingTwice()
-        Run("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, CommissionPercent) VALUES (7, '123', 'Agency', 10)",
+        Run("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Commission) VALUES (7, '123', 'Agency', 10)",
             "UPDATE Reservation SET TravelAgentID = 7 WHERE ResID = 1")
         RunStepsToRollover()
         RunStepsToRollover()

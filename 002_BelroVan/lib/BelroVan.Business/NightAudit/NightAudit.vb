@@ -470,7 +470,7 @@ Partial Public Class NightAudit
     ''' revenue by agent are added to the period's TravelAgentStatistic, and the night's room
     ''' revenue to the commission line of the stay (TACurrentDetail, one unpaid line a
     ''' reservation), whose commission is its percentage of the stay's revenue: the
-    ''' reservation's TACommission, else the agent's CommissionPercent, else the default
+    ''' reservation's TACommission, else the agent's Commission, else the default
     ''' (SystemParam.TADefCommRegular).
     ''' </summary>
     Public Shared Sub UpdateTravelAgentStatistics()
@@ -481,7 +481,7 @@ Partial Public Class NightAudit
         Dim dt As DataTable = Query("SELECT n.ResID, n.TravelAgentID, n.RoomRevenue, n.CashTransLogID, r.ArrivalDate, r.DepartureDate, rm.RoomNumber, " &
                                     "ISNULL(g.FirstName, '') + ' ' + ISNULL(g.LastName, '') AS GuestName, " &
                                     "ISNULL(NULLIF(r.CentralConfNumber, ''), ISNULL(NULLIF(r.AltConfNumber, ''), CAST(r.ResID AS nvarchar(20)))) AS ConfNumber, " &
-                                    "ISNULL(r.TACommission, ISNULL(a.CommissionPercent, (SELECT MAX(TADefCommRegular) FROM SystemParam))) AS CommPercent " &
+                                    "ISNULL(r.TACommission, ISNULL(a.Commission, (SELECT MAX(TADefCommRegular) FROM SystemParam))) AS CommPercent " &
                                     "FROM NightAuditRoomTax n JOIN Reservation r ON r.ResID = n.ResID JOIN TravelAgent a ON a.TravelAgentID = n.TravelAgentID " &
                                     "LEFT JOIN Room rm ON rm.RoomID = n.RoomID LEFT JOIN GuestHistory g ON g.GuestHistoryID = n.GuestHistoryID WHERE " & OnDay("n.AuditDate"),
                                     "TACurrentDetail", Param("@Day", dDay))

@@ -707,7 +707,7 @@ Partial Public Module Reports
         Return WithLetterText(ReservationHeader("usp_VM_RegConfirmHeaderTA", iResSubFolioID,
             ", TA.AgencyName, TA.IATA, TA.Addr1 AS TAAddr1, TA.Addr2 AS TAAddr2, TA.City AS TACity, TA.State AS TAState, TA.Zip AS TAZip, " & CountryName("TA.CountryID", "NULL") & " AS TACountry, " &
             "RTRIM(ISNULL(TA.ContactFName, '') + ' ' + ISNULL(TA.ContactLName, '')) AS TAContact, ISNULL(TA.AreaCode, '') + ISNULL(TA.Telephone, '') AS TAPhone, " &
-            "ISNULL(R.TACommission, TA.CommissionPercent) AS TACommission", " LEFT JOIN TravelAgent TA ON TA.TravelAgentID = R.TravelAgentID"), iLanguageID)
+            "ISNULL(R.TACommission, TA.Commission) AS TACommission", " LEFT JOIN TravelAgent TA ON TA.TravelAgentID = R.TravelAgentID"), iLanguageID)
     End Function
 
     ''' <summary>The advance deposit letter's header: the folio's header (AdvDeposit) with the deposit letter's text (FormText ADV).</summary>
