@@ -4535,7 +4535,7 @@ SELECT T.IATA, T.AgencyName, T.TravelAgentID AS ID, TT.Description AS TATypeCode
        LTRIM(ISNULL(T.ContactFName, '') + ' ' + ISNULL(T.ContactLName, '')) AS ContactName,
        LTRIM(ISNULL(T.AreaCode + ' ', '') + ISNULL(T.Telephone, '')) AS Telephone, T.Fax, T.Email,
        T.TravelAgentID, T.TASourceCodeID, TS.Description AS TASourceCode, T.Addr1, T.Addr2, T.City, T.State, T.Zip, CN.CountryName,
-       T.CommissionPercent, L.ArrivalDate, L.DateMade,
+       T.Commission AS CommissionPercent, L.ArrivalDate, L.DateMade,
        (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.TravelAgentID = T.TravelAgentID AND S.ThisYear = 1) AS Rev,
        (SELECT ISNULL(SUM(S.Nights), 0) FROM vw_VM_SAMStay S WHERE S.TravelAgentID = T.TravelAgentID AND S.ThisYear = 1) AS Nights,
        (SELECT ISNULL(SUM(S.RoomRev), 0) FROM vw_VM_SAMStay S WHERE S.TravelAgentID = T.TravelAgentID) AS TotalRev,
