@@ -164,8 +164,8 @@ Public Class frmFroGroPic
                                 Me.grdRoomList(iR + 1, iC) = mds.Tables("RoomPickup").Rows(iCtr).Item("Pickup")
                                 Me.grdRoomList(iR + 2, iC) = mds.Tables("RoomPickup").Rows(iCtr).Item("Remaining")
 
-                                ' Only nights whose allocation has dropped turn red, even when the
-                                ' label reads DROPPED.
+                                ' The remaining counts turn red once the allocation has dropped, as
+                                ' the label reads DROPPED.
                                 If Reservation.HasAllocDropped(miGroupID, CDate(mds.Tables("RoomPickup").Rows(iCtr).Item("DateReserved"))) Then
                                     .SetCellStyle(iR + 2, iC, csDropped)
                                 End If

@@ -235,8 +235,8 @@ Partial Public Class frmFroRes
         blnReturn = True
 
         Try
-            ' Once the group allocation has dropped by dToDate, the group allocation is not
-            ' checked at all.
+            ' Once the group allocation has dropped, the group allocation is not checked at
+            ' all.
             If Reservation.HasAllocDropped(iGroupID, dToDate) Then
                 Return True
             End If

@@ -311,6 +311,11 @@ Public Class FrontOfficeGroupsTests
             Choose(gro, "cboAllocDropCode", 0)
             Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
             NewGroupReservation(fo, "Lee", dArr)
+            ' Not dropped yet: the pick-ups read REMAINING and colour no night's count red.
+            OpenEntry(fo, Nothing, "GroupPickUps")
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(fo.ActiveMdiChild, "grdRoomList")
+            Assert.Equal(";;;REMAINING;1;1", Rows(grd)(4))
+            Assert.All({4, 5}, Sub(c) Assert.NotEqual("Dropped", grd.GetCellStyle(4, c)?.Name))
         End Using
         ' The group drops on its arrival; the reservation is in it.
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT A.AllocationDropDate FROM Reservation R JOIN GroupAllocation A ON A.GroupAllocationID = R.GroupID")

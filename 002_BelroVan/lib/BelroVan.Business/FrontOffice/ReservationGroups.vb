@@ -21,9 +21,12 @@ Partial Public NotInheritable Class Reservation
         Return CDate(o).Date
     End Function
 
-    ''' <summary>Whether the group's allocation has dropped by dDate (its drop date is on or before it).</summary>
+    ''' <summary>
+    ''' Whether the group's allocation has dropped for the night dDate, its remaining rooms released:
+    ''' the accounting date is on or after its drop date, as the pick-ups read DROPPED.
+    ''' </summary>
     Public Shared Function HasAllocDropped(ByVal iGroupAllocationID As Integer, ByVal dDate As Date) As Boolean
-        Return GetAllocationDropDate(iGroupAllocationID) <= dDate.Date
+        Return Utility.AccountingTimeStamp().Date >= GetAllocationDropDate(iGroupAllocationID)
     End Function
 
     ''' <summary>
