@@ -457,6 +457,8 @@ Public Class FrontOfficeDeskTests
             Assert.Equal("Wait", Find(Of TextBox)(res, "txtLName").Text)
             Assert.Equal(dArrival, CDate(Find(Of TextBox)(res, "txtArrival").Text))
             Assert.Equal(CInt(Constants.ResWaitStatus.Filled), CInt(Scalar("SELECT ResWaitStatusID FROM ResWaitList")))
+            ' Filled, it is no longer listed under Avail/Pending.
+            Assert.Equal(grd.Rows.Fixed, grd.Rows.Count)
 
             Find(Of ComboBox)(res, "cboDCodeWk").SelectedValue = 1
             Find(Of ComboBox)(res, "cboRateType").SelectedValue = 1

@@ -553,8 +553,9 @@ Partial Public NotInheritable Class Reservation
     End Function
 
     ''' <summary>
-    ''' The wait list of a status (0 all) whose last name starts with sLastName, arriving from
-    ''' dFrom to dTo when given. The grid shows the first ten columns; ResWaitListID is the 11th.
+    ''' The wait list of a status (0 the waiting and available ones: the screen's Avail/Pending)
+    ''' whose last name starts with sLastName, arriving from dFrom to dTo when given. The grid shows
+    ''' the first ten columns; ResWaitListID is the 11th.
     ''' A waiting request is first marked available when the rooms it asks for of its type are
     ''' free on each night of its stay (GetNumRoomsAvail), and an available one waits again when
     ''' they are not (the screen lets no one set either status by hand).
@@ -577,6 +578,9 @@ Partial Public NotInheritable Class Reservation
         If iStatusID > 0 Then
             sSQL &= " AND ResWaitStatusID = @Status"
             oPars.Add(P("@Status", iStatusID))
+        Else
+            sSQL &= " AND ResWaitStatusID IN (@Pending, @Avail)"
+            oPars.AddRange({P("@Pending", CInt(Constants.ResWaitStatus.Pending)), P("@Avail", CInt(Constants.ResWaitStatus.Avail))})
         End If
         If dFrom <> Nothing Then
             sSQL &= " AND CONVERT(date, ArrivalDate) >= CONVERT(date, @From) AND CONVERT(date, ArrivalDate) <= CONVERT(date, @To)"
