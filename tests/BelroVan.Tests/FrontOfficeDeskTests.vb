@@ -296,7 +296,7 @@ Public Class FrontOfficeDeskTests
     Public Sub WalkInIsCheckedInToItsRoomWithItsCardPrintedAndTakesAWakeUpCall()
         Using fo As frmFrontOffice = OpenFrontOffice()
             Dim iCards As Integer = Printed("FroRegCard").Length
-            WalkIn(fo, "Walk", 1)
+            Dim res As frmFroRes = WalkIn(fo, "Walk", 1)
             Assert.Empty(mMessages)
             Assert.Equal(1, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
             Assert.Equal(1, CInt(Scalar("SELECT RoomID FROM ReservationSubFolio")))
@@ -317,6 +317,14 @@ Public Class FrontOfficeDeskTests
             Invoke(pbx, "pbAddNew_Click", pbx, EventArgs.Empty)
             Assert.Equal(1, CInt(Scalar("SELECT RoomID FROM PBXWakeupCalls")))
             Assert.Equal("06:30", CDate(Scalar("SELECT WakeUpDate FROM PBXWakeupCalls")).ToString("HH:mm"))
+
+            ' Moved to room 102 on the reservation screen (Yes: 101 dirty), its folio shows 102 in cashiering.
+            Dim cbo As ComboBox = Find(Of ComboBox)(res, "cboRoomCheckedIn")
+            cbo.SelectedValue = 2
+            Invoke(res, "cboRoomCheckedIn_SelectionChangeCommitted", cbo, EventArgs.Empty)
+            Dim sub1 As Control = CashieringOf(fo, "102").Controls.Find("SubFolio1", True).First()
+            Invoke(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
+            Assert.Equal("102", Find(Of TextBox)(fo.ActiveMdiChild, "txtRoomNum").Text)
         End Using
     End Sub
 

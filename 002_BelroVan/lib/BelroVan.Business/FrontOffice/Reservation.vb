@@ -133,6 +133,9 @@ Partial Public NotInheritable Class Reservation
                 ' Given another room type, its nights from the accounting date on are priced anew, at that type's rates.
                 Exec("DELETE FROM ResRateTier WHERE ResID = @ResID AND CONVERT(date, TierDate) >= CONVERT(date, @D) AND (SELECT RoomTypeID FROM Reservation WHERE ResID = @ResID) <> @RT",
                      P("@ResID", r("ResID")), P("@D", SqlDate(Utility.AccountingTimeStamp().Date)), P("@RT", r("RoomTypeID")))
+                ' Given another room (a room move), its folios in the stored room go with it.
+                Exec("UPDATE ReservationSubFolio SET RoomID = @Room WHERE ResID = @ResID AND RoomID = (SELECT RoomID FROM Reservation WHERE ResID = @ResID)",
+                     P("@Room", r("RoomID")), P("@ResID", r("ResID")))
             End If
         Next
         SaveTable(dtRes, "Reservation", "ResID")
