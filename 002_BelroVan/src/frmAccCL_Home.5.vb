@@ -36,7 +36,10 @@ Partial Public Class frmAccCL_Home
     ''' </summary>
     Private Sub CleanCboBoxes()
 
-        cboAccNum.Text = ""
+        ' No entry selected, as Windows leaves the account list when its text is set to "" (none of
+        ' its entries is blank), so that the account selected next by its value shows its number;
+        ' Mono keeps the entry selected and blanks only the text.
+        cboAccNum.SelectedIndex = -1
         cboAcc_ComName.Text = ""
         cboCountry_CoAdd.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country") Is System.DBNull.Value, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0).Item("Country"))
         ' Drops any data bindings on the billing country before the default is set. CleanCboBoxesX

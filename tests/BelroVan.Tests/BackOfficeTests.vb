@@ -242,7 +242,7 @@ Public Class BackOfficeTests
 
     ''' <summary>
     ''' Two accounts are added with two authorised bookers each, which the accounts show again
-    ''' when reopened; a third with a number already used is refused.
+    ''' with their numbers when reopened; a third with a number already used is refused.
     ''' </summary>
     <Fact>
     Public Sub CityLedgerAccountsAreAddedOnTheAccountScreenAndADuplicateNumberIsRefused()
@@ -251,13 +251,13 @@ Public Class BackOfficeTests
         AddAccount(home, "ACME", "Acme Corp", "1 Main St", "Ann Lee", "Bob Ray")
         AddAccount(home, "BETA", "Beta LLC", "2 Oak St", "Cy Fox", "Di Ng")
         AddAccount(home, "ACME", "Another Acme", "3 Elm St")
-        ' Each account reopened shows its authorised bookers as typed.
+        ' Each account reopened shows its number and its authorised bookers as typed.
         Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
         Dim bookers As New List(Of String)
         For Each sAcct As String In {"ACME", "BETA"}
             Pick(acct, "cboAccNum", sAcct)
             acct.GetType().GetMethod("cboAccNum_SelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(acct, New Object() {acct, EventArgs.Empty})
-            bookers.Add(sAcct & ": " & String.Join(", ", {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}.Select(Function(n) Find(Of Control)(acct, n).Text)))
+            bookers.Add(Find(Of ComboBox)(acct, "cboAccNum").Text & ": " & String.Join(", ", {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}.Select(Function(n) Find(Of Control)(acct, n).Text)))
         Next
 
         Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
