@@ -83,7 +83,7 @@ namespace C1.Win.C1TrueDBGrid
             var fmt = NumberFormat;
             if (f != null && !string.IsNullOrEmpty(fmt))
             {
-                if (fmt == "Currency") fmt = "C"; else if (fmt == "Standard") fmt = "N2"; else if (fmt == "Percent") fmt = "P"; else if (fmt == "Short Date") fmt = "d"; else if (fmt == "General Number") fmt = "G";
+                if (fmt == "Currency") fmt = "C"; else if (fmt == "Standard") fmt = "N2"; else if (fmt == "Percent") fmt = "P"; else if (fmt == "Short Date") fmt = "d"; else if (fmt == "Short Time") fmt = "t"; else if (fmt == "General Number") fmt = "G";
                 return f.ToString(fmt, CultureInfo.CurrentCulture);
             }
             return Convert.ToString(v, CultureInfo.CurrentCulture);
