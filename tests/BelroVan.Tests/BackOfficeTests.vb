@@ -242,7 +242,8 @@ Public Class BackOfficeTests
 
     ''' <summary>
     ''' Two accounts are added with two authorised bookers each, which the accounts show again
-    ''' with their numbers when reopened; a third with a number already used is refused.
+    ''' with their numbers when reopened; a third with a number already used is refused. A change
+    ''' saved is shown in the account's change log.
     ''' </summary>
     <Fact>
     Public Sub CityLedgerAccountsAreAddedOnTheAccountScreenAndADuplicateNumberIsRefused()
@@ -260,10 +261,24 @@ Public Class BackOfficeTests
             bookers.Add(Find(Of ComboBox)(acct, "cboAccNum").Text & ": " & String.Join(", ", {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}.Select(Function(n) Find(Of Control)(acct, n).Text)))
         Next
 
+        ' An address changed on BETA is in its change log, shown with the time and the clerk.
+        Type(acct, "txtAdd1_ComAdd", "9 Elm St")
+        Click(acct, "btnSave_Click")
+        Pick(acct, "cboAccNum", "BETA")
+        Run(acct, "cboAccNum_SelectionChangeCommitted", acct, EventArgs.Empty)
+        Dim sLog As String = Nothing
+        mDialogs("frmAccModDetail") = Sub(f)
+                                          Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdModDetail")
+                                          sLog = String.Join("|", Enumerable.Range(1, 5).Select(Function(i) grd.Columns(i).CellText(0)))
+                                          f.Close()
+                                      End Sub
+        Click(acct, "btnModDet_Click")
+        Assert.Equal(CDate(Value("SELECT ModifiedDate FROM CLModDetail")).ToShortTimeString() & "|ADMIN|Addr1_Company|2 Oak St|9 Elm St", sLog)
+
         Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
         Assert.Equal({"ACME: Ann Lee, Bob Ray, ", "BETA: Cy Fox, Di Ng, "}, bookers)
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT CLAcct, Company, Addr1, TermTypeID, CreditLimit, StatusActive FROM CityLedger ORDER BY CLAcct", "CityLedger")
-        Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|2 Oak St|2|500|True"},
+        Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|9 Elm St|2|500|True"},
                      dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o))))).ToArray())
     End Sub
 

@@ -156,9 +156,13 @@ Public Class CityLedger
         Return DS(QueryDT("SELECT * FROM CLModDetail WHERE 1 = 0", "CLModDetail"))
     End Function
 
-    ''' <summary>The change log of an account, newest first (ModDetail).</summary>
+    ''' <summary>
+    ''' The change log of an account, newest first (ModDetail), in the columns the modification
+    ''' detail screen lays out by position: date, time, clerk, field, old and new value (the
+    ''' order of the group's change log).
+    ''' </summary>
     Public Shared Function GetCLModDetail(ByVal iCLID As Integer) As DataSet
-        Return DS(QueryDT("SELECT M.ModifiedDate, M.FieldName, M.OldValue, M.NewValue, ISNULL(E.EmpLogIn, '') AS EmpLogIn FROM CLModDetail M " &
+        Return DS(QueryDT("SELECT M.ModifiedDate AS [Date], M.ModifiedDate AS [Time], ISNULL(E.EmpLogIn, '') AS Clerk, M.FieldName, M.OldValue, M.NewValue FROM CLModDetail M " &
                           "LEFT JOIN SecEmployee E ON E.EmployeeID = M.ModifiedByID WHERE M.CLID = @ID ORDER BY M.ModifiedDate DESC", "ModDetail", P("@ID", iCLID)))
     End Function
 
