@@ -257,6 +257,12 @@ namespace C1.Win.C1TrueDBGrid
         protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (DataSource == null) base.OnUserAddedRow(e); }
 
         /// <summary>
+        /// Mono's looks for the cell under the mouse after raising DoubleClick, through its window: where the screen's handler
+        /// closed the screen (a listing that opens the row double-clicked on another screen), the grid is gone by then.
+        /// </summary>
+        protected override void OnDoubleClick(EventArgs e) { try { base.OnDoubleClick(e); } catch (ObjectDisposedException) when (IsDisposed) { } }
+
+        /// <summary>
         /// Mono's begins the cell's edit as the current cell is clicked (setting it current again), and on a key's down,
         /// character and up alike: a check box is toggled once, by the click (CellClick) or the key's down.
         /// </summary>

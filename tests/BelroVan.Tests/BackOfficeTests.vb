@@ -243,7 +243,8 @@ Public Class BackOfficeTests
     ''' <summary>
     ''' Two accounts are added with two authorised bookers each, which the accounts show again
     ''' with their numbers when reopened; a third with a number already used is refused. A change
-    ''' saved is shown in the account's change log.
+    ''' saved is shown in the account's change log, and the account listing opens the account
+    ''' double-clicked.
     ''' </summary>
     <Fact>
     Public Sub CityLedgerAccountsAreAddedOnTheAccountScreenAndADuplicateNumberIsRefused()
@@ -274,6 +275,11 @@ Public Class BackOfficeTests
                                       End Sub
         Click(acct, "btnModDet_Click")
         Assert.Equal(CDate(Value("SELECT ModifiedDate FROM CLModDetail")).ToShortTimeString() & "|ADMIN|Addr1_Company|2 Oak St|9 Elm St", sLog)
+        ' ACME double-clicked in the account listing opens on the account screen.
+        Click(home, "mnuSubAcc_AccLis_Click_1")
+        Dim lis As Control = Find(Of Control)(Screen(Of frmAccCLAcc_AccLis)(home), "grdCLAccListing_C1").Controls(0)
+        Run(lis, "OnDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 40, 30, 0))
+        Assert.Equal("ACME", Find(Of ComboBox)(Screen(Of frmAccCL_Home)(home), "cboAccNum").Text)
 
         Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
         Assert.Equal({"ACME: Ann Lee, Bob Ray, ", "BETA: Cy Fox, Di Ng, "}, bookers)
