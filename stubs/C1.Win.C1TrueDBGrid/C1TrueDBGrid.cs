@@ -83,7 +83,7 @@ namespace C1.Win.C1TrueDBGrid
             var fmt = NumberFormat;
             if (f != null && !string.IsNullOrEmpty(fmt))
             {
-                if (fmt == "Currency") fmt = "C"; else if (fmt == "Standard") fmt = "N2"; else if (fmt == "Percent") fmt = "P"; else if (fmt == "Short Date") fmt = "d"; else if (fmt == "General Number") fmt = "G";
+                if (fmt == "Currency") fmt = "C"; else if (fmt == "Standard") fmt = "N2"; else if (fmt == "Percent") fmt = "P"; else if (fmt == "Short Date") fmt = "d"; else if (fmt == "Short Time") fmt = "t"; else if (fmt == "General Number") fmt = "G";
                 return f.ToString(fmt, CultureInfo.CurrentCulture);
             }
             return Convert.ToString(v, CultureInfo.CurrentCulture);
@@ -255,6 +255,12 @@ namespace C1.Win.C1TrueDBGrid
     internal class GridView : DataGridView
     {
         protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (DataSource == null) base.OnUserAddedRow(e); }
+
+        /// <summary>
+        /// Mono's looks for the cell under the mouse after raising DoubleClick, through its window: where the screen's handler
+        /// closed the screen (a listing that opens the row double-clicked on another screen), the grid is gone by then.
+        /// </summary>
+        protected override void OnDoubleClick(EventArgs e) { try { base.OnDoubleClick(e); } catch (ObjectDisposedException) when (IsDisposed) { } }
 
         /// <summary>
         /// Mono's begins the cell's edit as the current cell is clicked (setting it current again), and on a key's down,

@@ -242,7 +242,9 @@ Public Class BackOfficeTests
 
     ''' <summary>
     ''' Two accounts are added with two authorised bookers each, which the accounts show again
-    ''' when reopened; a third with a number already used is refused.
+    ''' with their numbers when reopened; a third with a number already used is refused. A change
+    ''' saved is shown in the account's change log, and the account listing opens the account
+    ''' double-clicked.
     ''' </summary>
     <Fact>
     Public Sub CityLedgerAccountsAreAddedOnTheAccountScreenAndADuplicateNumberIsRefused()
@@ -251,19 +253,38 @@ Public Class BackOfficeTests
         AddAccount(home, "ACME", "Acme Corp", "1 Main St", "Ann Lee", "Bob Ray")
         AddAccount(home, "BETA", "Beta LLC", "2 Oak St", "Cy Fox", "Di Ng")
         AddAccount(home, "ACME", "Another Acme", "3 Elm St")
-        ' Each account reopened shows its authorised bookers as typed.
+        ' Each account reopened shows its number and its authorised bookers as typed.
         Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
         Dim bookers As New List(Of String)
         For Each sAcct As String In {"ACME", "BETA"}
             Pick(acct, "cboAccNum", sAcct)
             acct.GetType().GetMethod("cboAccNum_SelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(acct, New Object() {acct, EventArgs.Empty})
-            bookers.Add(sAcct & ": " & String.Join(", ", {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}.Select(Function(n) Find(Of Control)(acct, n).Text)))
+            bookers.Add(Find(Of ComboBox)(acct, "cboAccNum").Text & ": " & String.Join(", ", {"txtAllowtoBk1", "txtAllowToBk2", "txtAllowToBk3"}.Select(Function(n) Find(Of Control)(acct, n).Text)))
         Next
+
+        ' An address changed on BETA is in its change log, shown with the time and the clerk.
+        Type(acct, "txtAdd1_ComAdd", "9 Elm St")
+        Click(acct, "btnSave_Click")
+        Pick(acct, "cboAccNum", "BETA")
+        Run(acct, "cboAccNum_SelectionChangeCommitted", acct, EventArgs.Empty)
+        Dim sLog As String = Nothing
+        mDialogs("frmAccModDetail") = Sub(f)
+                                          Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdModDetail")
+                                          sLog = String.Join("|", Enumerable.Range(1, 5).Select(Function(i) grd.Columns(i).CellText(0)))
+                                          f.Close()
+                                      End Sub
+        Click(acct, "btnModDet_Click")
+        Assert.Equal(CDate(Value("SELECT ModifiedDate FROM CLModDetail")).ToShortTimeString() & "|ADMIN|Addr1_Company|2 Oak St|9 Elm St", sLog)
+        ' ACME double-clicked in the account listing opens on the account screen.
+        Click(home, "mnuSubAcc_AccLis_Click_1")
+        Dim lis As Control = Find(Of Control)(Screen(Of frmAccCLAcc_AccLis)(home), "grdCLAccListing_C1").Controls(0)
+        Run(lis, "OnDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 40, 30, 0))
+        Assert.Equal("ACME", Find(Of ComboBox)(Screen(Of frmAccCL_Home)(home), "cboAccNum").Text)
 
         Assert.Equal({"Account Number is already used, Please try another!"}, mMessages.Distinct())
         Assert.Equal({"ACME: Ann Lee, Bob Ray, ", "BETA: Cy Fox, Di Ng, "}, bookers)
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT CLAcct, Company, Addr1, TermTypeID, CreditLimit, StatusActive FROM CityLedger ORDER BY CLAcct", "CityLedger")
-        Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|2 Oak St|2|500|True"},
+        Assert.Equal({"ACME|Acme Corp|1 Main St|2|500|True", "BETA|Beta LLC|9 Elm St|2|500|True"},
                      dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) If(TypeOf o Is Decimal, CDec(o).ToString("0"), CStr(o))))).ToArray())
     End Sub
 
