@@ -384,7 +384,8 @@ Public Class BackOfficeTests
     ''' <summary>
     ''' A direct bill on the small hotel (DB to the city ledger and CK made on the code screen, the
     ''' house account CL, the account ACME): Smith's folio owing 110 is paid with DB to ACME and
-    ''' holds one credit, is at 0 and checks out; invoiced, and 60 by CK applied, ACME ages at 50.
+    ''' holds one credit, is at 0 and checks out; invoiced, and 60 by CK applied, ACME ages at 50; the day's
+    ''' daily report lists the 110 as the folio's payment by DB.
     ''' </summary>
     <Fact>
     Public Sub DirectBillLeavesTheFolioAtZeroAndTheAgingAtTheInvoiceLessThePayment()
@@ -437,6 +438,15 @@ Public Class BackOfficeTests
         home.ShowTraLogAjustVoids(1)
         grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_TraLogAjustVoid)(home), "grdAcc_TraLog")
         Assert.Equal({"CK|-60", "DB|110"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 3) & "|" & CDec(grd(r, 6)).ToString("0")).ToArray())
+        ' The day's daily report (night audit, reprint, view): the direct bill is the folio's payment by DB, its charge the city ledger's; the check stays.
+        Click(home, "btnNigAud_B_Click")
+        Click(home, "tabRepRep_NA_Click")
+        Type(Screen(Of frmAccNig_RepRep)(home), "txtDayOf", Utility.AccountingTimeStamp().ToShortDateString())
+        Click(Screen(Of frmAccNig_RepRep)(home), "pbViewDailyRpt_Click")
+        Dim sFile As String = Path.Combine(mFolder, "daily.txt")
+        CType(Find(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(Screen(Of frmAccNARep)(home), "m_CrystalViewer").ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, sFile)
+        Dim sDaily As String = File.ReadAllText(sFile).Replace(vbTab, "|")
+        Assert.All({"|DB|Direct Bill|2|Payment|17|City Ledger|-110|", " 17|City Ledger|110|", " 13|Check|60|", "CITY LEDGER|0|110|60|50"}, Sub(s) Assert.Contains(s, sDaily))
     End Sub
 
 #End Region

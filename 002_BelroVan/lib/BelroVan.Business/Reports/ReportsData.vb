@@ -1028,8 +1028,12 @@ Partial Public Module Reports
         Return s
     End Function
 
-    ''' <summary>The postings C (not void) of the year to date of @D and of a year before.</summary>
-    Private Const YEAR_POSTINGS As String = " C.Void = 0 AND (CAST(C.PostedDate AS date) BETWEEN CAST(@Y AS date) AND CAST(@D AS date) OR CAST(C.PostedDate AS date) BETWEEN CAST(@YLY AS date) AND CAST(@DLY AS date))"
+    ''' <summary>
+    ''' The postings C (not void) of the year to date of @D and of a year before; a folio's posting
+    ''' billed to a city ledger account counts on the folio, not again as the account's charge of it
+    ''' (on no folio, BillFromTransLogID the folio's posting), which is the city ledger's.
+    ''' </summary>
+    Private Const YEAR_POSTINGS As String = " C.Void = 0 AND NOT (C.CLID IS NOT NULL AND C.BillFromTransLogID IS NOT NULL AND C.ResSubFolioID IS NULL AND C.GroupSubFolioID IS NULL) AND (CAST(C.PostedDate AS date) BETWEEN CAST(@Y AS date) AND CAST(@D AS date) OR CAST(C.PostedDate AS date) BETWEEN CAST(@YLY AS date) AND CAST(@DLY AS date))"
 
     ''' <summary>The postings of the day, month and year to date (and a year before) by accounting code: Amt…, with its type and posting type.</summary>
     Public Function DailyReportDetailListing(ByVal dDate As Date, ByVal iVarFmt As Integer) As DataTable
