@@ -337,8 +337,9 @@ namespace C1.Win.C1FlexGrid
             var ci = Cell(row, col, false);
             if (ci != null && ci.Check != CheckEnum.None) return ci.Check;
             var v = GetData(row, col);
+            // The column's data type, not the value's, makes a check box: a Boolean column shows 1 or 0 (an int column's) ticked or not.
+            if (row >= _rows.Fixed && col < _cols.Count && _cols[col].DataType == typeof(bool)) v = Coerce(v is DBNull ? null : v, typeof(bool)) ?? false;
             if (v is bool) return (bool)v ? CheckEnum.Checked : CheckEnum.Unchecked;
-            if (row >= _rows.Fixed && col < _cols.Count && _cols[col].DataType == typeof(bool) && (v == null || v is DBNull)) return CheckEnum.Unchecked;
             return CheckEnum.None;
         }
         public void SetCellCheck(int row, int col, CheckEnum check)
@@ -711,7 +712,7 @@ namespace C1.Win.C1FlexGrid
                 var box = new Rectangle(inner.X + (inner.Width - s) / 2, inner.Y + (inner.Height - s) / 2, s, s);
                 var state = check == CheckEnum.Checked || check == CheckEnum.TSChecked ? ButtonState.Checked : check == CheckEnum.TSGrayed ? ButtonState.Inactive | ButtonState.Checked : ButtonState.Normal;
                 ControlPaint.DrawCheckBox(g, box, state | ButtonState.Flat);
-                if (GetData(r, c) is bool) return;
+                if (GetData(r, c) is bool || _cols[c].DataType == typeof(bool)) return;
             }
             var text = GetDataDisplay(r, c);
             if (text.Length == 0) return;

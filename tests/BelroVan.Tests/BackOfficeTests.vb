@@ -330,11 +330,13 @@ Public Class BackOfficeTests
         Assert.Equal("PRINT INVOICES|ACME|BETA", drLog("Event") & "|" & drLog("StartCLAcct") & "|" & drLog("EndCLAcct"))
     End Sub
 
-    ''' <summary>Applies the selected payment to the invoice of a row by ticking its Apply cell.</summary>
+    ''' <summary>Applies the selected payment to the invoice of a row by a click on its Apply cell, an unticked check box.</summary>
     Private Shared Sub Apply(ByVal frm As frmAccCLAcc_Pay, ByVal iInvoiceRow As Integer)
         Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdAcc_Pay_Inv")
-        grd(iInvoiceRow, 7) = True
-        frm.GetType().GetMethod("grdAcc_Pay_Inv_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(iInvoiceRow, 7)})
+        Assert.Equal(C1.Win.C1FlexGrid.CheckEnum.Unchecked, grd.GetCellCheck(iInvoiceRow, 7))
+        Dim pt As Drawing.Point = (From x In Enumerable.Range(0, grd.Width \ 4) From y In Enumerable.Range(0, grd.Height \ 4)
+                                   Let h = grd.HitTest(x * 4, y * 4) Where h.Row = iInvoiceRow AndAlso h.Column = 7 Select New Drawing.Point(x * 4, y * 4)).First()
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grd, New Object() {New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0)})
         Pump()
     End Sub
 
@@ -429,6 +431,7 @@ Public Class BackOfficeTests
         Type(pay, "txtAccountInfo", "1001")
         Click(pay, "pbPost_Click")
         Apply(pay, 1)
+        Assert.Equal(50D, CDec(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdAcc_Pay_Inv")(1, 6)))
         Click(home, "mnuSubAcc_AgiRep_Click")
         Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_AgiRep)(home), "grdAcc_AgiRep")
         Assert.Equal("ACME|50|50", grd(0, 0) & "|" & CDec(grd(0, 3)).ToString("0") & "|" & CDec(grd(0, 7)).ToString("0"))
