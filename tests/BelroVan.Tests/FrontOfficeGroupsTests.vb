@@ -323,6 +323,49 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub GuestsOfABlockOfEveryRoomOfItsTypeAreBookedAndJoined()
+        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+        ' KING's rate on the nights (management's season and rates screens), which a reservation asks for.
+        Dim mgmt As frmManagement = HotelSetup.OpenModule(Of frmManagement)()
+        HotelSetup.AddSeason(mgmt, dArr, dArr.AddDays(2), "Season")
+        HotelSetup.SetRoomRates(mgmt, "Season", "KING", "100", "100")
+        mgmt.Close()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            ' The block holds both KING rooms, every one the small hotel has.
+            Invoke(NewGroup(fo, dArr), "pbSave_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            mMessages.Clear()
+            For Each sLast In {"Vance", "Ward", "Xu"}
+                Invoke(fo, "ResRes_Click", fo, EventArgs.Empty)
+                Invoke(fo, "btnRes_Click", fo, EventArgs.Empty)
+                Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+                Find(Of TextBox)(res, "txtFName").Text = "Ann"
+                Find(Of TextBox)(res, "txtLName").Text = sLast
+                Find(Of TextBox)(res, "txtArrival").Text = dArr.ToShortDateString()
+                Find(Of TextBox)(res, "txtDeparture").Text = dArr.AddDays(2).ToShortDateString()
+                ' The room type picked from its list checks the nights' availability.
+                Dim cbo As ComboBox = Find(Of ComboBox)(res, "cboRoomType")
+                cbo.SelectedValue = 1
+                Invoke(res, "cboRoomType_SelectionChangeCommitted", cbo, EventArgs.Empty)
+                If sLast = "Xu" Then Exit For
+                For Each n In {"cboDCodeWk", "cboRateType", "cboMarket", "cboReferral", "cboReason"}
+                    Find(Of ComboBox)(res, n).SelectedValue = 1
+                Next
+                res.pbSave_Click(res, EventArgs.Empty)
+                ' Saved, then joined to the group by its Group button.
+                mDialogs("GenSearch") = Sub(d) d.AcceptButton.PerformClick()
+                mAnswers.Enqueue("Yes")
+                Invoke(res, "btnGroupAdd_Click", res, EventArgs.Empty)
+                res.pbSave_Click(res, EventArgs.Empty)
+            Next
+            ' A third guest finds the type sold out.
+            Assert.Equal({"Do you want to associate this reservation to CHOIR?", "Do you want to associate this reservation to CHOIR?", "Room Type Oversold for this period!"}, mMessages)
+            SearchGroup(fo, "Cho")
+            OpenEntry(fo, Nothing, "GroupPickUps")
+            Assert.Equal(";;;PICKUP;2;2", Rows(Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(fo.ActiveMdiChild, "grdRoomList"))(3))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GuestRequestIsSavedAndShownAgain()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
         Using fo As frmFrontOffice = OpenFrontOffice()

@@ -37,22 +37,23 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>
     ''' The rooms of the type held on the night d though not sold: those blocked for maintenance
     ''' (MaintRoomBlock) and those of a group's block that its reservations have not taken, until
-    ''' its allocation drops (as IsPastDropDate), the block of the group iGroupID left to its own.
+    ''' its allocation drops (as IsPastDropDate), the block of the group iGroupID left to its own;
+    ''' without bBlocks the maintenance blocks alone.
     ''' </summary>
-    Private Shared Function RoomsHeld(ByVal iRoomTypeID As Integer, ByVal d As Date, ByVal iGroupID As Integer) As Integer
+    Private Shared Function RoomsHeld(ByVal iRoomTypeID As Integer, ByVal d As Date, ByVal iGroupID As Integer, ByVal bBlocks As Boolean) As Integer
         Return ScalarInt("SELECT (SELECT COUNT(*) FROM MaintRoomBlock B JOIN Room Rm ON Rm.RoomID = B.RoomID WHERE Rm.RoomTypeID = @RT AND Rm.OutOfService = 0 " &
                          "AND CONVERT(date, B.BlockDate) = CONVERT(date, @D)) + (SELECT ISNULL(SUM(CASE WHEN A.Allocated > A.PickedUp THEN A.Allocated - A.PickedUp ELSE 0 END), 0) FROM (SELECT " &
                          "(SELECT ISNULL(SUM(D.NumberRoomsAllocated), 0) FROM GroupAllocationDetail D WHERE D.GroupID = G.GroupAllocationID AND D.RoomTypeID = @RT AND CONVERT(date, D.DateReserved) = CONVERT(date, @D)) AS Allocated, " &
                          "(SELECT COUNT(*) FROM Reservation R WHERE R.GroupID = G.GroupAllocationID AND R.RoomTypeID = @RT AND R.ResStatusID IN " & ACTIVE_STATUS &
                          " AND CONVERT(date, R.ArrivalDate) <= CONVERT(date, @D) AND CONVERT(date, R.DepartureDate) > CONVERT(date, @D)) AS PickedUp FROM GroupAllocation G " &
-                         "WHERE G.GroupAllocationID <> @Group AND ISNULL(G.ResStatusID, 0) <> 5 AND (G.AllocationDropDate IS NULL OR CONVERT(date, G.AllocationDropDate) > CONVERT(date, @Today))) AS A)",
-                         P("@RT", iRoomTypeID), P("@D", SqlDate(d)), P("@Group", iGroupID), P("@Today", SqlDate(Utility.AccountingTimeStamp().Date)))
+                         "WHERE @Blocks = 1 AND G.GroupAllocationID <> @Group AND ISNULL(G.ResStatusID, 0) <> 5 AND (G.AllocationDropDate IS NULL OR CONVERT(date, G.AllocationDropDate) > CONVERT(date, @Today))) AS A)",
+                         P("@RT", iRoomTypeID), P("@D", SqlDate(d)), P("@Group", iGroupID), P("@Blocks", If(bBlocks, 1, 0)), P("@Today", SqlDate(Utility.AccountingTimeStamp().Date)))
     End Function
 
-    Private Shared Function MaxSold(ByVal iRoomTypeID As Integer, ByVal dFrom As Date, ByVal dTo As Date, Optional ByVal iGroupID As Integer = 0) As Integer
+    Private Shared Function MaxSold(ByVal iRoomTypeID As Integer, ByVal dFrom As Date, ByVal dTo As Date, Optional ByVal iGroupID As Integer = 0, Optional ByVal bBlocks As Boolean = True) As Integer
         Dim iMax As Integer = 0
         For Each d As Date In Nights(dFrom, dTo)
-            iMax = Math.Max(iMax, RoomsSold(iRoomTypeID, d) + RoomsHeld(iRoomTypeID, d, iGroupID))
+            iMax = Math.Max(iMax, RoomsSold(iRoomTypeID, d) + RoomsHeld(iRoomTypeID, d, iGroupID, bBlocks))
         Next
         Return iMax
     End Function
@@ -90,7 +91,9 @@ Partial Public NotInheritable Class Reservation
     ''' Whether iNumRooms more rooms of the type can be sold from dFrom to the night before dTo,
     ''' and the room iRoomID with them: 0 yes, 1 oversold (beyond the rooms it may be overbooked
     ''' by), 2 the room is already blocked for another reservation, 3 invalid dates, 4 overbooked
-    ''' (the override password allows it).
+    ''' (the override password allows it). The rooms sold and those blocked for maintenance count,
+    ''' not the groups' blocks: the reservation screen books a group's guests as reservations that
+    ''' join it once saved, where its block is checked (CheckAvailabilityGroup).
     ''' </summary>
     Public Shared Function GetRoomAvailabilityStatus(ByVal dFrom As Date, ByVal dTo As Date, ByVal iRoomTypeID As Integer, ByVal iRoomID As Integer, ByVal iNumRooms As Integer) As Integer
         If dTo.Date <= dFrom.Date Then Return 3
@@ -100,7 +103,7 @@ Partial Public NotInheritable Class Reservation
                          P("@Room", iRoomID), P("@From", SqlDate(dFrom)), P("@To", SqlDate(dTo)), P("@RT", iRoomTypeID), P("@Num", iNumRooms)) > 0 Then Return 2
         End If
         Dim iTotal As Integer = RoomsOfType(iRoomTypeID)
-        Dim iSold As Integer = MaxSold(iRoomTypeID, dFrom, dTo) + iNumRooms
+        Dim iSold As Integer = MaxSold(iRoomTypeID, dFrom, dTo, 0, False) + iNumRooms
         If iSold > iTotal + OverbookCount(iRoomTypeID) Then Return 1
         If iSold > iTotal Then Return 4
         Return 0
