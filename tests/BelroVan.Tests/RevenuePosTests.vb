@@ -234,6 +234,47 @@ Public Class RevenuePosTests
     End Sub
 
     ''' <summary>
+    ''' Specific competitors, listed by Update from the OTA Insight stand-in (its rates.csv: set 77,
+    ''' hotels 12 and 15): 12 with no rate alert and priority 1; 15 with a rate alert, whose priority 1
+    ''' is refused and 2 taken; both kept and shown again when the definition is reopened.
+    ''' </summary>
+    <Fact>
+    Public Sub DefinitionKeepsSpecificCompetitorsWithTheirAlertsAndPriorities()
+        Dim sExe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/OTAInsight/bin/Debug/net48/OTAInsight.exe"))
+        Dim shown As New List(Of String)
+        Using ota As Process = Process.Start(New ProcessStartInfo("mono", """" & sExe & """ --port 47814") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            ota.StandardOutput.ReadLine()
+            OpenRevenue(Sub(frm)
+                            Dim f As Form = Pick(frm, "Setup", "Definition")
+                            Find(Of TextBox)(f, "txtCompSet").Text = "77"
+                            HotelSetup.Pick(Find(Of ComboBox)(f, "cboChannel"), "bookingdotcom")
+                            HotelSetup.Pick(Find(Of ComboBox)(f, "CboRateType"), "YES")
+                            shown.AddRange(Answering(Sub() Click(f, "btnUpdate_Click")))
+                            HotelSetup.Pick(Find(Of ComboBox)(f, "cboReport"), "Specific")
+                            Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdCompetitors")
+                            shown.AddRange(Answering(Sub() HotelSetup.TypeRow(grd, 1, "12", "NO", "", "", "1", "NO")))
+                            HotelSetup.ClickNewRow(grd, 1)
+                            For Each sCell As String In {"15", "YES", "90", "100", "1"}
+                                shown.AddRange(Answering(Sub() HotelSetup.TypeCell(grd, sCell, Keys.Tab)))
+                            Next
+                            HotelSetup.Key(HotelSetup.GridView(grd), Keys.Escape)
+                            shown.AddRange(Answering(Sub()
+                                                         HotelSetup.TypeCell(grd, "2", Keys.Tab)
+                                                         HotelSetup.TypeCell(grd, "YES", Keys.Enter)
+                                                     End Sub))
+                            Pick(frm, "Setup", "Budget")
+                            f = Pick(frm, "Setup", "Definition")
+                            grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(f, "grdCompetitors")
+                            shown.Add(Find(Of ComboBox)(f, "cboReport").Text)
+                            shown.AddRange(Enumerable.Range(0, 2).Select(Function(r) String.Join(",", {1, 2, 5, 6}.Select(Function(c) grd.Columns(c).CellText(r)))))
+                        End Sub)
+            ota.Kill()
+        End Using
+        Assert.Equal({"Comparative Priority Allowed only once. Change Priority", "Specific Competitor", "12 Harbour Inn,NO,1,NO", "15 Parkside Suites,YES,2,YES"}, shown)
+        Assert.Equal("12|False|1|False;15|True|2|True", Rows(RevMan.GetRevMgmtSetupCompetitors(), "HotelID", "RateAlert", "Priority", "RateNAAlert"))
+    End Sub
+
+    ''' <summary>
     ''' The daily budget: an occupancy target above 100 is refused; the targets typed for two days
     ''' are kept and shown again.
     ''' </summary>

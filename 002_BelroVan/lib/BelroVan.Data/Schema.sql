@@ -2213,11 +2213,11 @@ CREATE TABLE RevMgmtHotels (
 CREATE TABLE RevMgmtSetupCompetitors (
     CompetitorID INTEGER PRIMARY KEY,
     HotelID int NOT NULL,
-    RateAlert int NULL,
+    RateAlert bit NULL,
     RateOffsetFrom decimal(19,4) NULL,
     RateOffsetTo decimal(19,4) NULL,
     Priority int NULL,
-    RateNAAlert int NULL,
+    RateNAAlert bit NULL,
     Monitor bit NOT NULL DEFAULT 1,
     RateLevelID int NULL,
     IncludeInAvg bit NOT NULL DEFAULT 1
