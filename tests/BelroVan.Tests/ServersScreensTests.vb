@@ -154,6 +154,58 @@ Public Class ServersScreensTests
     End Sub
 
     ''' <summary>
+    ''' Front Office, Supervisor, Upgrade with the corporate reporting stand-in (its address typed on
+    ''' the parameters screen, the serial number the site's installation row): ADMIN is offered the
+    ''' property's Versions but the database's 1.0.0.0, and Process sends the one picked to the device
+    ''' server stand-in; a Protected property is told its upgrade must be scheduled.
+    ''' </summary>
+    <Fact>
+    Public Sub UpgradeListsTheCorporateVersionsAndSendsThePickedOneToTheDeviceServer()
+        Dim sCorp As String = Path.Combine(mFolder, "corp"), sStubs As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/")
+        Directory.CreateDirectory(sCorp)
+        Dim sProperty As String = "<Property SerialNum='4711'><Values><Value Name='Versions'>0.9.0.0,1.0.0.0,1.1.0.0</Value>{0}</Values><Reports /></Property>"
+        File.WriteAllText(Path.Combine(sCorp, "property-4711.xml"), String.Format(sProperty, ""))
+        SQLServer.ExecSQL("UPDATE SystemParam SET SerialNum = 4711")
+        Dim sOut As New ConcurrentQueue(Of String)
+        Using corp As Process = Process.Start(New ProcessStartInfo("mono", """" & sStubs & "CorpReporting/bin/Debug/net48/CorpReporting.exe"" --port 47810 --data """ & sCorp & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}),
+              dev As Process = Process.Start(New ProcessStartInfo("mono", """" & sStubs & "DeviceServer/bin/Debug/net48/DeviceServer.exe"" --port 47365") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            AddHandler dev.OutputDataReceived, Sub(s, e) sOut.Enqueue(e.Data)
+            dev.BeginOutputReadLine()
+            Try
+                corp.StandardOutput.ReadLine()
+                Threading.SpinWait.SpinUntil(Function() sOut.Count > 0, 5000)
+                VM_Date.VM_InitDates()
+                HotelSetup.Run(New frmMain, "SignIn", 1)
+                Using mgmt As frmManagement = OpenModule(Of frmManagement)()
+                    Dim par As frmSetProPar = OpenScreen(Of frmSetProPar)(mgmt, "Management.PropertyParameters")
+                    HotelSetup.Run(par, "AddedKeyDownHandler", Find(Of Control)(par, "txtCorpRepURL"), New KeyEventArgs(Keys.H))
+                    Find(Of Control)(par, "txtCorpRepURL").Text = "http://127.0.0.1:47810/wsCorpReporting.asmx"
+                    par.Close()
+                End Using
+                Dim listed As String = ""
+                Using fo As frmFrontOffice = OpenModule(Of frmFrontOffice)()
+                    Dim seen As List(Of String) = Answering(Sub() Press(fo, "btnSupUpgrade_Click"),
+                                                            Sub(f)
+                                                                listed = String.Join(",", Find(Of ComboBox)(f, "cboVersion").Items.Cast(Of Object)())
+                                                                Pick(Find(Of ComboBox)(f, "cboVersion"), "1.1")
+                                                                Press(f, "pbProcess_Click")
+                                                                Press(f, "pbCancel_Click")
+                                                            End Sub)
+                    Assert.True(Threading.SpinWait.SpinUntil(Function() sOut.Contains("Interface SRV, function 15: 1.1.0.0 admin"), 5000), String.Join(vbLf, sOut))
+                    File.WriteAllText(Path.Combine(sCorp, "property-4711.xml"), String.Format(sProperty, "<Value Name='Protected'>true</Value>"))
+                    seen.AddRange(Answering(Sub() Press(fo, "btnSupUpgrade_Click")))
+                    Assert.Equal({"frmFroSupUpgrade", "You are about to run an Upgrade. Everyone should be off of the system before proceeding!", "frmFroSupUpgrade",
+                                  "This property's upgrade must be scheduled!" & vbCrLf & vbCrLf & "** Please contact an Image Supervisor ** "}, seen)
+                End Using
+                Assert.Equal("0.9.0.0,1.1.0.0", listed)
+            Finally
+                corp.Kill()
+                dev.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A device server on the port of the settings for one test: it takes the program's link,
     ''' keeps each message and sends what fAnswer gives for it (Nothing: no answer).
     ''' </summary>

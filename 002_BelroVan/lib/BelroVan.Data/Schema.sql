@@ -181,8 +181,10 @@ CREATE TABLE SystemParam (
     [LeastUsedRoom#Days] bit NOT NULL DEFAULT 0
 );
 
-INSERT INTO SystemParam (SystemParamID, CurrencySymbol, ReportsCurrencySymbol, TimeFormat, DateFormat, HomeCurrencyID, LangID, PaperSizeID, AuditDate)
-VALUES (1, '$', NULL, NULL, 'MM/DD/YY', 1, 1, 1, CONVERT(date, DATEADD(day, -1, GETDATE())));
+-- DBVersion: the version the database is installed with, the program's build (its assemblies' version 1.0.0.0, which the
+-- night audit reports to the corporate service as the property's Version); the service's upgrades are those newer than it.
+INSERT INTO SystemParam (SystemParamID, CurrencySymbol, ReportsCurrencySymbol, TimeFormat, DateFormat, HomeCurrencyID, LangID, PaperSizeID, AuditDate, DBVersion)
+VALUES (1, '$', NULL, NULL, 'MM/DD/YY', 1, 1, 1, CONVERT(date, DATEADD(day, -1, GETDATE())), '1.0.0.0');
 
 CREATE TABLE PropertyInfo (
     PropertyInfoID INTEGER PRIMARY KEY,
