@@ -155,13 +155,7 @@ Public Class FrontOfficeGroupsTests
     ''' <summary>A new reservation for the guest sLast over the group's two nights, joined to the group by its Group
     ''' button (the group picked in the search, Yes to join it), then saved.</summary>
     Private Sub NewGroupReservation(ByVal fo As frmFrontOffice, ByVal sLast As String, ByVal dArrival As Date)
-        Invoke(fo, "ResRes_Click", fo, EventArgs.Empty)
-        Invoke(fo, "btnRes_Click", fo, EventArgs.Empty)
-        Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
-        Find(Of TextBox)(res, "txtFName").Text = "Ann"
-        Find(Of TextBox)(res, "txtLName").Text = sLast
-        Find(Of TextBox)(res, "txtArrival").Text = dArrival.ToShortDateString()
-        Find(Of TextBox)(res, "txtDeparture").Text = dArrival.AddDays(2).ToShortDateString()
+        Dim res As frmFroRes = NewReservation(fo, sLast, dArrival)
         For Each n In {"cboRoomType", "cboDCodeWk", "cboRateType", "cboMarket", "cboReferral", "cboReason"}
             Find(Of ComboBox)(res, n).SelectedValue = 1
         Next
@@ -170,6 +164,18 @@ Public Class FrontOfficeGroupsTests
         Invoke(res, "btnGroupAdd_Click", res, EventArgs.Empty)
         res.pbSave_Click(res, EventArgs.Empty)
     End Sub
+
+    ''' <summary>The front office's NEW reservation for the guest sLast over two nights from dArrival, as typed.</summary>
+    Private Shared Function NewReservation(ByVal fo As frmFrontOffice, ByVal sLast As String, ByVal dArrival As Date) As frmFroRes
+        Invoke(fo, "ResRes_Click", fo, EventArgs.Empty)
+        Invoke(fo, "btnRes_Click", fo, EventArgs.Empty)
+        Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+        Find(Of TextBox)(res, "txtFName").Text = "Ann"
+        Find(Of TextBox)(res, "txtLName").Text = sLast
+        Find(Of TextBox)(res, "txtArrival").Text = dArrival.ToShortDateString()
+        Find(Of TextBox)(res, "txtDeparture").Text = dArrival.AddDays(2).ToShortDateString()
+        Return res
+    End Function
 
     ''' <summary>The group tab's search: the name's start typed, the first group found double-clicked.</summary>
     Private Shared Function SearchGroup(ByVal fo As frmFrontOffice, ByVal sName As String) As frmFroGro
@@ -335,13 +341,7 @@ Public Class FrontOfficeGroupsTests
             Invoke(NewGroup(fo, dArr), "pbSave_Click", fo.ActiveMdiChild, EventArgs.Empty)
             mMessages.Clear()
             For Each sLast In {"Vance", "Ward", "Xu"}
-                Invoke(fo, "ResRes_Click", fo, EventArgs.Empty)
-                Invoke(fo, "btnRes_Click", fo, EventArgs.Empty)
-                Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
-                Find(Of TextBox)(res, "txtFName").Text = "Ann"
-                Find(Of TextBox)(res, "txtLName").Text = sLast
-                Find(Of TextBox)(res, "txtArrival").Text = dArr.ToShortDateString()
-                Find(Of TextBox)(res, "txtDeparture").Text = dArr.AddDays(2).ToShortDateString()
+                Dim res As frmFroRes = NewReservation(fo, sLast, dArr)
                 ' The room type picked from its list checks the nights' availability.
                 Dim cbo As ComboBox = Find(Of ComboBox)(res, "cboRoomType")
                 cbo.SelectedValue = 1
