@@ -54,7 +54,11 @@ Partial Public Class frmRevDetail
         mnuReports.DropDownItems.Add(m_sMsg_Menu_Projected_Occupancy, Nothing, Sub() ShowScreen(New frmRevMngProjOcc))
         mnuReports.DropDownItems.Add(m_sMsg_Menu_Rate_History, Nothing, Sub() ShowScreen(New frmRevMngRateHistory))
         mnuReports.DropDownItems.Add(m_sMsg_Menu_Change_Log, Nothing, Sub() ShowScreen(New frmRevMngChangeLog))
-        Dim mnuClose As New ToolStripMenuItem(m_sMsg_Menu_Close, Nothing, Sub() Me.Close())
+        ' The set-up screen shown is closed first: its changes are written when it closes.
+        Dim mnuClose As New ToolStripMenuItem(m_sMsg_Menu_Close, Nothing, Sub()
+                                                                              CloseScreen()
+                                                                              Me.Close()
+                                                                          End Sub)
         mnuRevenue.Items.AddRange(New ToolStripItem() {mnuTabs, mnuSetup, mnuReports, mnuClose})
 
         ' The window's own controls move down below the menu.

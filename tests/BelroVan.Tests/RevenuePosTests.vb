@@ -236,10 +236,16 @@ Public Class RevenuePosTests
     ''' <summary>
     ''' Specific competitors, listed by Update from the OTA Insight stand-in (its rates.csv: set 77,
     ''' hotels 12 and 15): 12 with no rate alert and priority 1; 15 with a rate alert, whose priority 1
-    ''' is refused and 2 taken; both kept and shown again when the definition is reopened.
+    ''' is refused and 2 taken; both kept and shown again when the definition is reopened. With a
+    ''' report of the revenue management stand-in, the window opens with no message and the
+    ''' Competitors tab's report names both; All Competitor picked and the menu's Close is kept.
     ''' </summary>
     <Fact>
     Public Sub DefinitionKeepsSpecificCompetitorsWithTheirAlertsAndPriorities()
+        SQLServer.Dispose()
+        HotelSetup.CopyTo(Path.Combine(mFolder, "BelroVan.db"), "LEIS")
+        SQLServer.Init(0, "")
+        Run(mMain, "SignIn", 1)
         Dim sExe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/OTAInsight/bin/Debug/net48/OTAInsight.exe"))
         Dim shown As New List(Of String)
         Using ota As Process = Process.Start(New ProcessStartInfo("mono", """" & sExe & """ --port 47814") With {.UseShellExecute = False, .RedirectStandardOutput = True})
@@ -270,7 +276,22 @@ Public Class RevenuePosTests
                         End Sub)
             ota.Kill()
         End Using
-        Assert.Equal({"Comparative Priority Allowed only once. Change Priority", "Specific Competitor", "12 Harbour Inn,NO,1,NO", "15 Parkside Suites,YES,2,YES"}, shown)
+        Dim sService As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/RevMngService/bin/Debug/net48/RevMngService.exe"))
+        Using svc As Process = Process.Start(New ProcessStartInfo("mono", """" & sService & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            svc.StandardOutput.ReadToEnd()
+            svc.WaitForExit()
+        End Using
+        Dim seen As List(Of String) = OpenRevenue(Sub(frm)
+                                                      Pick(frm, "Revenue", "Competitors")
+                                                      Dim oFields = Find(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(frm, "crvCompetitor").ParameterFieldInfo.Cast(Of CrystalDecisions.Shared.ParameterField)()
+                                                      shown.Add(String.Join(",", oFields.Where(Function(p) p.ParameterFieldName Like "HotelName#").Select(Function(p) p.CurrentValues.ToString())))
+                                                      HotelSetup.Pick(Find(Of ComboBox)(Pick(frm, "Setup", "Definition"), "cboReport"), "All")
+                                                      frm.MainMenuStrip.Items.Cast(Of ToolStripMenuItem)().Single(Function(m) m.Text = "Close").PerformClick()
+                                                  End Sub)
+        seen.AddRange(OpenRevenue(Sub(frm) shown.Add(Find(Of ComboBox)(Pick(frm, "Setup", "Definition"), "cboReport").Text)))
+        Assert.Equal({"frmRevDetail", "frmRevDetail"}, seen.Where(Function(s) Not s.StartsWith("Cannot obtain weather")))
+        Assert.Equal({"Comparative Priority Allowed only once. Change Priority", "Specific Competitor", "12 Harbour Inn,NO,1,NO", "15 Parkside Suites,YES,2,YES",
+                      "Harbour Inn,Parkside Suites,,,,,,,", "All Competitor"}, shown)
         Assert.Equal("12|False|1|False;15|True|2|True", Rows(RevMan.GetRevMgmtSetupCompetitors(), "HotelID", "RateAlert", "Priority", "RateNAAlert"))
     End Sub
 

@@ -84,10 +84,17 @@ Public NotInheritable Class RevMan
         Return SelectAll("RevMgmtSetupCompetitors", "CompetitorID")
     End Function
 
-    ''' <summary>The hotels: all of them (0), or only those monitored as competitors (1).</summary>
+    ''' <summary>
+    ''' The hotels: all of them (0), or only those monitored as competitors (1), then, when there
+    ''' is one, rows with no name up to the nine competitor names of the rates report (frmRevDetail.RefreshReport).
+    ''' </summary>
     Public Shared Function GetHotels(ByVal iMonitoredOnly As Integer) As DataTable
         If iMonitoredOnly = 0 Then Return SelectAll("RevMgmtHotels", "HotelID")
-        Return Management.ReadDT("SELECT h.* FROM [RevMgmtHotels] h WHERE h.HotelID IN (SELECT HotelID FROM [RevMgmtSetupCompetitors] WHERE Monitor = 1) ORDER BY h.HotelID", "RevMgmtHotels")
+        Dim dt As DataTable = Management.ReadDT("SELECT h.* FROM [RevMgmtHotels] h WHERE h.HotelID IN (SELECT HotelID FROM [RevMgmtSetupCompetitors] WHERE Monitor = 1) ORDER BY h.HotelID", "RevMgmtHotels")
+        While dt.Rows.Count > 0 AndAlso dt.Rows.Count < 9
+            dt.Rows.Add(dt.NewRow())
+        End While
+        Return dt
     End Function
 
     Public Shared Function GetRateLevelTiering() As DataTable
