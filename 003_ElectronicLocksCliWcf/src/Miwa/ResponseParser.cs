@@ -82,9 +82,8 @@ namespace ElectronicLocks.Cli.Wcf.Miwa
         public static string ExtractFromSerialData(string serialData)
         {
             var match = Regex.Match(serialData, @"\u0002(.*?)\u0003");
-            // Groups.Count is the same whether or not the match succeeded, so an unmatched input
-            // returns an empty group value here rather than reaching the fallback below.
-            if (match.Groups.Count > 1)
+            // Only a successful match is unwrapped; an unmatched input reaches the fallback below.
+            if (match.Success)
             {
                 return match.Groups[1].Value;
             }
