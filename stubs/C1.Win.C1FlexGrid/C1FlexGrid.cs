@@ -1019,7 +1019,7 @@ namespace C1.Win.C1FlexGrid
 
     public class C1FlexGrid : C1FlexGridBase
     {
-        /// <summary>frmFroRes.35 assigns the grid to a DataView variable: that gives the bound view (Nothing when unbound).</summary>
+        /// <summary>frmFroRes.ActivityDetailsMouseUp assigns the grid to a DataView variable: that gives the bound view (Nothing when unbound).</summary>
         public static explicit operator System.Data.DataView(C1FlexGrid grid) { return grid?.BoundList as System.Data.DataView; }
     }
 }

@@ -3579,7 +3579,7 @@ CREATE TABLE Activity (
     ActivityAllowedOnSaturday bit NOT NULL DEFAULT 1
 );
 
--- Packages of a group (frmFroRes.21 reads them with their date) and the regrets the front office records.
+-- Packages of a group (frmFroRes.SaveButton reads them with their date) and the regrets the front office records.
 CREATE TABLE GroupPackage (
     GroupPackageID int IDENTITY(1,1) PRIMARY KEY,
     GroupID int NOT NULL,
