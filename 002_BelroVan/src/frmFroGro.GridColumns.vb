@@ -1,7 +1,7 @@
 Partial Public Class frmFroGro
 
     ''' <summary>
-    ''' Columns of grdRestrictions as its editor events read them (frmFROGRO.26.vb): 1 the date,
+    ''' Columns of grdRestrictions as its editor events read them (frmFroGro.RestrictionsAndCRSSync.vb): 1 the date,
     ''' 2 the status, 3 the number of nights.
     ''' </summary>
     Private Enum eRESTRICTGRID
@@ -11,7 +11,7 @@ Partial Public Class frmFroGro
     End Enum
 
     ''' <summary>
-    ''' Positions of cboAllocDropCode's list (frmFroGro.6.vb), which are also the stored
+    ''' Positions of cboAllocDropCode's list (frmFroGro.NewGroupHistoryAndClear.vb), which are also the stored
     ''' AllocDropCode: days before arrival, arrival date, departure date, days from the audit date
     ''' (the rolling allocation).
     ''' </summary>
