@@ -122,7 +122,7 @@ Public Class DatabaseObjectsTests
              "INSERT INTO AccountingCode (AcctCodeID, AcctCode, AcctTypeID) VALUES (1, 'RM', 1), (2, 'CASH', 2)",
              "INSERT INTO CashieringTransLog (AcctCodeID, PostingAmount, GroupSubFolioID) VALUES (2, -150, 30), (2, -50, 31), (1, 120, 30), (2, -999, 31)",
              "UPDATE CashieringTransLog SET Void = 1 WHERE PostingAmount = -999")
-        ' frmFrontOffice.10 DoWorkEmail: the header of the group folio.
+        ' frmFrontOffice.ExtraButtons DoWorkEmail: the header of the group folio.
         Dim rst As DataTable = SQLServer.ExecSQLReturnDT("SELECT *, '' AS Text FROM dbo.udf_VM_RegConfirmHdrGRP(" & 30 & ") ", "NewTable")
         Assert.Equal(1, rst.Rows.Count)
         Assert.Equal(-200D, CDec(rst.Rows(0)("AdvDeposit")))

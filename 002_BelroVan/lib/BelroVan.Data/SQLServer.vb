@@ -17,7 +17,7 @@ Imports Mono.Data.Sqlite
 ''' <remarks>
 ''' The class is named SQLServerDatabase and not SQLServer: a type named SQLServer directly in
 ''' BelroVan.Data would be ambiguous with BelroVan.Business.Globals.SQLServer in the program's
-''' files that import both namespaces (modMain.vb, frmFrontOffice.8.vb).
+''' files that import both namespaces (modMain.vb, frmFrontOffice.TabsAndActionButtons.vb).
 ''' The program's own database file is DatabasePath: the environment variable BELROVAN_DB, else
 ''' the appSettings key "BelroVan.Database", else BelroVan.db beside the program. It is created
 ''' from Schema.sql when it is missing. Any other catalog named at Init (e.g. "master") is the file
