@@ -1,4 +1,0 @@
-Partial Public Class frmSetIntAccCC
-	Inherits System.Windows.Forms.Form
-
-End Class
