@@ -1,4 +1,0 @@
-Partial Class frmSetProPar
-    Inherits System.Windows.Forms.Form
-
-End Class
