@@ -1,6 +1,6 @@
 Partial Public Class frm_EYSetIntAcc
 
-    ''' <summary>Columns of grdSeasons as the form fills it (frm_EYSetIntAcc.2.vb).</summary>
+    ''' <summary>Columns of grdSeasons as the form fills it (frm_EYSetIntAcc.GridSetup.vb).</summary>
     Private Enum enumSeasons
         SeasonID = 0
         StartDate = 1
