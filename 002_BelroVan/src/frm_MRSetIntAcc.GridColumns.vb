@@ -1,7 +1,7 @@
 Partial Public Class frm_MRSetIntAcc
 
     ' Column positions of the three grids, as the form fills and reads them by number
-    ' (frm_MRSetIntAcc.3.vb, .4.vb): 7, 12 and 16 columns in the designer.
+    ' (frm_MRSetIntAcc.SeasonsAndRoomTypes.vb, .DiscountsAndAllocations.vb): 7, 12 and 16 columns in the designer.
 
     ' grdMRRT: room type ID, room type, number of rooms, closed (cutoff).
     Private Const gdRTNumIdx As Integer = 0
