@@ -1,7 +1,7 @@
 Partial Public Class frm_PG_SetIntAcc
 
     ' Column positions of the grids, as the form fills and reads them by number
-    ' (frm_PG_SetIntAcc.2.vb, .3.vb, .4.vb) and as sbFillF maps them.
+    ' (frm_PG_SetIntAcc.GridSetup.vb, .SeasonsAndRoomTypes.vb, .DiscountsAndAllocations.vb) and as sbFillF maps them.
 
     ''' <summary>grdGRAlloc: discount ID, allowed, plan code, discount, weekday/weekend confirm and cancel codes, allocated, changed flag.</summary>
     Public Enum AllocPGGridCols
