@@ -1,7 +1,7 @@
 Partial Public Class frm_SYSetIntAcc
 
     ' Column positions of the three grids, as the form fills and reads them by number
-    ' (frm_SYSetIntAcc.2.vb, .3.vb, .5.vb): 7, 12 and 16 columns in the designer.
+    ' (frm_SYSetIntAcc.SeasonsAndRoomTypes.vb, .DiscountsAllocationsAndOnClosed.vb, .Events.vb): 7, 12 and 16 columns in the designer.
 
     ''' <summary>grdSyRT: room type ID, room type, number of rooms, closed (cutoff); 4 and 5 hold the cutoff ID and changed flag, 6 the threshold.</summary>
     Public Enum eSyRT

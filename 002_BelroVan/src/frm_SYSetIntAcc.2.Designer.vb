@@ -1,4 +1,0 @@
-Partial Class frm_SYSetIntAcc
-  Inherits System.Windows.Forms.Form
-
-End Class
