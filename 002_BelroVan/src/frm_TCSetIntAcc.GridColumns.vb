@@ -1,7 +1,7 @@
 Partial Public Class frm_TCSetIntAcc
 
     ' Column positions of the three grids, as the form fills and reads them by number
-    ' (frm_TCSetIntAcc.3.vb, .4.vb): 7, 12 and 16 columns in the designer.
+    ' (frm_TCSetIntAcc.SeasonsAndRoomTypes.vb, .DiscountsAndAllocations.vb): 7, 12 and 16 columns in the designer.
 
     ''' <summary>grdTCRT: room type ID, room type, number of rooms, closed (cutoff).</summary>
     Public Enum enuTCRTGrid
