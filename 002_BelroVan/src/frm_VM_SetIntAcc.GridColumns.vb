@@ -1,7 +1,7 @@
 Partial Public Class frm_VM_SetIntAcc
 
     ' Column positions of the three grids, as the form fills and reads them by number
-    ' (frm_VM_SetIntAcc.2.vb): 7, 12 and 16 columns in the designer.
+    ' (frm_VM_SetIntAcc.SeasonsAndRoomTypes.vb): 7, 12 and 16 columns in the designer.
 
     ' grdILRT: room type ID, room type, number of rooms, closed (cutoff).
     Private Const C_RUF_INTL_OVRD_ID_Indx As Integer = 0

@@ -1,4 +1,0 @@
-Partial Class frm_VM_SetIntAcc
-    Inherits System.Windows.Forms.Form
-
-End Class
