@@ -1,4 +1,0 @@
-Partial Class frmSAMSource
-    Inherits System.Windows.Forms.Form
-
-End Class
