@@ -54,7 +54,7 @@ Public Class GlobalsTests
         Assert.Equal("€", Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencySymbol)
     End Sub
 
-    ''' <summary>Issue 10: the button images of language 1 and 2 come from the Lang1 library.</summary>
+    ''' <summary>The button images of language 1 and 2 come from the Lang1 library.</summary>
     <Fact>
     Public Sub ButtonImagesComeFromTheLanguagesLibrary()
         Translate.LanguageID = 1

@@ -97,7 +97,7 @@ CREATE TABLE SystemParam (
     term_id nvarchar(50) NULL,
     -- Whether the guest's company prints on the folio, registration card and letters (the folio's and letters' given SQL reads it).
     PrintCompanyOnGuestForms bit NOT NULL DEFAULT 0,
-    -- Front office screens (issue 23): the settings, tables and columns that the front office's screens read and write and
+    -- Front office screens: the settings, tables and columns that the front office's screens read and write and
     -- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
     IsReqAddress1 bit NOT NULL DEFAULT 0,
     IsReqAddress2 bit NOT NULL DEFAULT 0,
@@ -200,7 +200,7 @@ CREATE TABLE PropertyInfo (
     Email nvarchar(100) NULL,
     WebAddress nvarchar(100) NULL,
     TaxID nvarchar(30) NULL,
-    -- Sales & marketing, management, revenue management and point of sale screens (issue 25): the property's mailing and
+    -- Sales & marketing, management, revenue management and point of sale screens: the property's mailing and
     -- dealer addresses, and the settings the set-up screens keep in SystemParam.
     PropertyID nvarchar(20) NULL,
     MailAddr1 nvarchar(100) NULL,
@@ -827,7 +827,7 @@ CREATE TABLE Room (
     OwnerID int NULL
 );
 
--- House accounts (issue 25), in the columns' order of the house account set-up grids: the code, the description,
+-- House accounts, in the columns' order of the house account set-up grids: the code, the description,
 -- whether the account is on the guest ledger (else the city ledger) and whether it is in use.
 CREATE TABLE HouseAccount (
     HouseAcctID INTEGER PRIMARY KEY,
@@ -1832,7 +1832,7 @@ CREATE TABLE CLModDetail (
     ModifiedByID int NULL
 );
 -- How a room type's rate is split over accounting codes (revenue distribution).
--- A room type's rate split over accounting codes, in the columns' order of its set-up grid (issue 25): a fixed amount
+-- A room type's rate split over accounting codes, in the columns' order of its set-up grid: a fixed amount
 -- or a percent, per room or per adult (children included or not), with the tax and service codes charged on it.
 CREATE TABLE RateDistribution (
     RateDistID INTEGER PRIMARY KEY,
@@ -1886,7 +1886,7 @@ CREATE TABLE RoomQualifier (
     RoomID int NOT NULL,
     QualifierTypeID int NOT NULL
 );
--- The seasons, in the columns' order of the season grids (issue 25): start, end, description.
+-- The seasons, in the columns' order of the season grids: start, end, description.
 CREATE TABLE Season (
     SeasonID INTEGER PRIMARY KEY,
     StartDate datetime NOT NULL,
@@ -1916,7 +1916,7 @@ CREATE TABLE SeasonDiscountRate (
     RatePerOne decimal(19,4) NULL, RatePerTwo decimal(19,4) NULL, RatePerThree decimal(19,4) NULL,
     RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL
 );
--- A season's packages and their parts, in the columns' order of the package set-up grids (issue 25): the package's
+-- A season's packages and their parts, in the columns' order of the package set-up grids: the package's
 -- code, description, accounting code, nights and the discount code of its room revenue; a part's accounting code, its
 -- amount for 1 (Amount) to 6 persons, a child's and whether it posts separately.
 CREATE TABLE Package (
@@ -2189,7 +2189,7 @@ CREATE TABLE tblRevMgmtSetupGeneralSettings (
     Description nvarchar(50) NOT NULL,
     ParamValue nvarchar(100) NULL
 );
--- The high occupancy alerts, in the columns' order of their set-up grid (issue 25): the days (month and day) and the
+-- The high occupancy alerts, in the columns' order of their set-up grid: the days (month and day) and the
 -- occupancy percent of week days and of weekends that raise the alert.
 CREATE TABLE RevMgmtHighOccAlerts (
     HighOccAlertID INTEGER PRIMARY KEY,
@@ -2210,7 +2210,7 @@ CREATE TABLE RevMgmtHotels (
     HotelID INTEGER PRIMARY KEY,
     HotelName nvarchar(100) NOT NULL DEFAULT ''
 );
--- The competitors watched, in the columns' order of their set-up grid (issue 25): the hotel, whether a rate alerts,
+-- The competitors watched, in the columns' order of their set-up grid: the hotel, whether a rate alerts,
 -- the rate offsets from and to, the comparative priority and whether a missing rate alerts.
 CREATE TABLE RevMgmtSetupCompetitors (
     CompetitorID INTEGER PRIMARY KEY,
@@ -2305,7 +2305,7 @@ CREATE TABLE YieldRateLevelOpenClose (
     IsClose bit NOT NULL DEFAULT 0
 );
 -- The revenue data of each projected day as computed on each report date.
--- The revenue data of a projected day as the revenue management service reports it on a report date (issue 25: in the
+-- The revenue data of a projected day as the revenue management service reports it on a report date (in the
 -- columns' order the revenue details screen reads after its twelve own columns, ProjectedDate first and the alert
 -- messages from the 42nd column): occupancy projected, set by hand and on the books with its rooms, pick-up, revenue,
 -- ADR and RevPAR, last year's and the budget's figures, the competitors' rates, the recommended tier and its rate, how
@@ -4680,7 +4680,7 @@ CREATE TABLE EmailDirectory (
     RepFormatID int NOT NULL DEFAULT 1
 );
 
--- Reports (issue 19): what the reports read that no other table holds: the airport pick-ups and
+-- Reports: what the reports read that no other table holds: the airport pick-ups and
 -- drop-offs of a folio, how a posting was made (AutoPostType: 0 by hand, 1 by the program), the
 -- number of a general ledger account, and the letterhead of the printed forms (PropertyLogo HEADER,
 -- which the folio, registration card, letters and invoices read: no logo image, address and phone shown).
@@ -4697,14 +4697,14 @@ CREATE TABLE AirportSchedule (
 INSERT INTO AutoPostType (AutoPostTypeID, Description) VALUES (0, 'MANUAL'), (1, 'AUTO');
 INSERT INTO PropertyLogo (LogoID, Logo, LogoHeight, LogoWidth, DisplayLogo, DisplayAddress, DisplayPhone) VALUES (1, 'HEADER', 0, 0, 0, 1, 1);
 
--- Outside services (issue 21): the weather forecast kept by day for the revenue details, and the
+-- Outside services: the weather forecast kept by day for the revenue details, and the
 -- catering server's charge recorded as a group activity (so it is recorded once).
 CREATE TABLE RevMgmtWeather (
     WeatherDate nvarchar(10) NOT NULL PRIMARY KEY,
     Forecast nvarchar(100) NULL
 );
 
--- Back office (issue 24): a city ledger payment as the payment screen writes it (PaymentAmount is negative for a payment
+-- Back office: a city ledger payment as the payment screen writes it (PaymentAmount is negative for a payment
 -- received), the check posting type of the payment codes, the payment terms an account is given; the travel agents'
 -- source codes, commission defaults (regular and in-house agents) and incentive periods of their set-up screen; the
 -- e-mail addresses the night audit's reports go to (a flag for each report); a room's owner (Room.OwnerID), with the
@@ -4818,7 +4818,7 @@ CREATE VIEW GroupForEventsList AS SELECT GroupAllocationID AS GroupID, GroupName
 -- The card kinds an accounting code of a card payment names (AccountingCode.CreditCardTypeID, the accounting set-up lists them; CreditCard.CCType).
 INSERT INTO AcctCreditCardType (CreditCardTypeID, Description) VALUES (1, 'Visa'), (2, 'MasterCard'), (3, 'Discover'), (4, 'American Express');
 
--- Revenue management (issue 25, revpos): the medium and high occupancy levels its set-up shows and keeps only in a row of
+-- Revenue management: the medium and high occupancy levels its set-up shows and keeps only in a row of
 -- their own (its defaults, 66 and 80); the reports and the high occupancy days read them.
 INSERT INTO tblRevMgmtSetupGeneralSettings (Description, ParamValue) VALUES ('OccLevelMed', '66'), ('OccLevelHi', '80');
 
