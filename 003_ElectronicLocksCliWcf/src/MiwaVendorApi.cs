@@ -74,9 +74,9 @@ namespace ElectronicLocks.Cli.Wcf
         /// </summary>
         void CleanConnection(TcpClient client)
         {
-            var reader = client.GetStream();
+            var stream = client.GetStream();
 
-            var writer = new StreamWriter(reader);
+            var writer = new StreamWriter(stream);
             writer.Write(MessageBuilder.ACK);
             writer.Flush();
 
@@ -85,7 +85,7 @@ namespace ElectronicLocks.Cli.Wcf
             // to the next command.
             if (client.Client.Poll(Convert.ToInt32(TimeSpan.FromMilliseconds(500).TotalMilliseconds) * 1000, SelectMode.SelectRead) && client.Available > 0)
             {
-                reader.Read(bytes, 0, Math.Min(client.Available, bytes.Length));
+                stream.Read(bytes, 0, Math.Min(client.Available, bytes.Length));
             }
         }
 
@@ -132,14 +132,14 @@ namespace ElectronicLocks.Cli.Wcf
 
             // Replies that fail to parse with InvalidOperationException are dropped. Only
             // terminals that gave a parseable status are listed, by ID.
-            var enumerators =
+            var terminalIds =
                 results
                     .Select(x =>
                     {
                         try
                         {
-                            var encoder = ResponseParser.ParseTerminalStatusResponse(x);
-                            return (true, encoder);
+                            var terminalStatus = ResponseParser.ParseTerminalStatusResponse(x);
+                            return (true, terminalStatus);
                         }
                         catch (InvalidOperationException)
                         {
@@ -150,7 +150,7 @@ namespace ElectronicLocks.Cli.Wcf
                     .Where(x => x.Item1)
                     .Select(x => x.Item2.TerminalId.ToString()).ToList();
 
-            return enumerators;
+            return terminalIds;
         }
 
         private async Task<string> Send(string command)
@@ -229,10 +229,10 @@ namespace ElectronicLocks.Cli.Wcf
             return result;
         }
 
-        private string GetResponse(NetworkStream reader)
+        private string GetResponse(NetworkStream stream)
         {
             var bytes = new byte[512];
-            reader.Read(bytes, 0, bytes.Length);
+            stream.Read(bytes, 0, bytes.Length);
             // A single read of up to 512 bytes is treated as the whole reply. Each byte becomes
             // one char, and the text stops at the first zero byte.
             var response = new String(bytes.TakeWhile(x => x != 0).Select(Convert.ToChar).ToArray());

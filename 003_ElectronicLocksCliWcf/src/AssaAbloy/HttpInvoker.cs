@@ -52,16 +52,16 @@ namespace ElectronicLocks.Cli.Wcf.AssaAbloy
 
         private HttpWebRequest CreateHttpWebRequest(AssaAbloyHttpRequest request)
         {
-            var httpRequestMessage = (HttpWebRequest)WebRequest.Create(CreateUriWithQueryParams(request));
+            var httpRequest = (HttpWebRequest)WebRequest.Create(CreateUriWithQueryParams(request));
             // Each call opens a fresh connection instead of reusing one.
-            httpRequestMessage.KeepAlive = false;
+            httpRequest.KeepAlive = false;
 
-            httpRequestMessage.Timeout = _requestTimeout;
+            httpRequest.Timeout = _requestTimeout;
 
-            httpRequestMessage.Method = request.HttpVerb.Method;
-            Log(httpRequestMessage.Method + " - " + CreateUriWithQueryParams(request));
+            httpRequest.Method = request.HttpVerb.Method;
+            Log(httpRequest.Method + " - " + CreateUriWithQueryParams(request));
 
-            return httpRequestMessage;
+            return httpRequest;
         }
 
         private void Log(string message)
@@ -89,8 +89,8 @@ namespace ElectronicLocks.Cli.Wcf.AssaAbloy
             {
                 // GetResponse blocks the calling thread; only the reading of the body is
                 // asynchronous.
-                var httpResponseMessage = (HttpWebResponse)httpRequest.GetResponse();
-                using (var responseStream = httpResponseMessage.GetResponseStream())
+                var httpResponse = (HttpWebResponse)httpRequest.GetResponse();
+                using (var responseStream = httpResponse.GetResponseStream())
                 using (var reader = new StreamReader(responseStream))
                 {
                     return await reader.ReadToEndAsync();
@@ -120,7 +120,7 @@ namespace ElectronicLocks.Cli.Wcf.AssaAbloy
             }
         }
 
-        private void ApplyHeaders(AssaAbloyHttpRequest request, HttpWebRequest httpRequestMessage)
+        private void ApplyHeaders(AssaAbloyHttpRequest request, HttpWebRequest httpRequest)
         {
             // Date and Content-Type must be set through properties; HttpWebRequest rejects them in
             // Headers.Add.
@@ -130,19 +130,19 @@ namespace ElectronicLocks.Cli.Wcf.AssaAbloy
             {
                 // Single throws if a header name appears more than once.
                 var date = request.Headers.Single(x => x.Item1 == "Date");
-                httpRequestMessage.Date = DateTime.Parse(date.Item2);
+                httpRequest.Date = DateTime.Parse(date.Item2);
             }
 
             if (request.Headers.Any(x => x.Item1 == "Content-Type"))
             {
                 var contentType = request.Headers.Single(x => x.Item1 == "Content-Type");
-                httpRequestMessage.ContentType = contentType.Item2;
+                httpRequest.ContentType = contentType.Item2;
             }
 
             request.Headers
                 .Where(x => !restrictedHeaders.Contains(x.Item1))
                 .ToList()
-                .ForEach(x => httpRequestMessage.Headers.Add(x.Item1, x.Item2));
+                .ForEach(x => httpRequest.Headers.Add(x.Item1, x.Item2));
         }
 
         /// <summary>
