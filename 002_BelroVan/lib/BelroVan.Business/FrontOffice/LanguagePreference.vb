@@ -26,7 +26,7 @@ Partial Public NotInheritable Class LanguagePreference
     ''' group's or house account's folio (2, 3) the default.
     ''' </summary>
     Public Shared Function GetLanguageIDBySubFolioID(ByVal iFolioType As Integer, ByVal iSubFolioID As Integer) As Integer
-        If iFolioType = 1 Then
+        If iFolioType = FolioType.Reservation Then
             Dim i As Integer = ScalarInt("SELECT R.ResLanguage FROM ReservationSubFolio S JOIN Reservation R ON R.ResID = S.ResID WHERE S.ResSubFolioID = @ID", P("@ID", iSubFolioID))
             If i > 0 Then Return i
         End If

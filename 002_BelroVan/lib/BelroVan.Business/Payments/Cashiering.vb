@@ -336,7 +336,7 @@ Public Class Cashiering
 
     ''' <summary>The folio (sFolioNumber) of a reservation (iFolioType 1) or group (2); 0 when there is none.</summary>
     Public Shared Function GetSubFolioID(ByVal iID As Integer, ByVal sFolioNumber As String, ByVal iFolioType As Integer) As Integer
-        If iFolioType = 2 Then
+        If iFolioType = FolioType.Group Then
             Return ScalarInt("SELECT GroupSubFolioID FROM GroupSubFolio WHERE GroupID = @ID AND FolioNumber = @N", P("@ID", iID), P("@N", sFolioNumber))
         End If
         Return ScalarInt("SELECT ResSubFolioID FROM ReservationSubFolio WHERE ResID = @ID AND FolioNumber = @N", P("@ID", iID), P("@N", sFolioNumber))
@@ -406,7 +406,7 @@ Public Class Cashiering
     Public Shared Sub CheckOutFolio(ByVal iFolioID As Integer, ByVal iFolioType As Integer, ByVal iEmployeeID As Integer, ByRef bEarlyCheckOut As Boolean)
         Dim decBal As Decimal = CreditCard.GetFolioBalance(iFolioID, iFolioType, False)
         If decBal <> 0 Then Throw New InvalidOperationException("The folio cannot be checked out: its balance is " & decBal.ToString("0.00") & ".")
-        If iFolioType = 2 Then
+        If iFolioType = FolioType.Group Then
             FrontOfficeDb.Exec("UPDATE GroupSubFolio SET ResStatusID = 2 WHERE GroupSubFolioID = @ID", P("@ID", iFolioID))
             Return
         End If

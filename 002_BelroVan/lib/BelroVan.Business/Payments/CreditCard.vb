@@ -327,7 +327,7 @@ Partial Public Module CreditCard
 
     ''' <summary>Makes an authorization the current card of a guest folio (1) or group folio (2).</summary>
     Public Sub UpdateCurrentCCAuth(ByVal iFolioID As Integer, ByVal iFolioType As Integer, ByVal iCCAuthID As Integer)
-        If iFolioType = 2 Then
+        If iFolioType = FolioType.Group Then
             FrontOfficeDb.Exec("UPDATE GroupSubFolio SET CurrentCCAuthID = @A WHERE GroupSubFolioID = @ID", P("@A", iCCAuthID), P("@ID", iFolioID))
         Else
             FrontOfficeDb.Exec("UPDATE ReservationSubFolio SET CurrentCCAuthID = @A WHERE ResSubFolioID = @ID", P("@A", iCCAuthID), P("@ID", iFolioID))

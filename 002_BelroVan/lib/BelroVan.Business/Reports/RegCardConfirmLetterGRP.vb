@@ -43,7 +43,7 @@ Public Class RegCardConfirmLetterGRP
         Reports.SetParamFieldValue(params, "CurrSymb", VM_Format.CurrSymb(True), "")
         Reports.SetParamFieldValue(params, "LanguageID", iLanguageID, "")
         Reports.SetParamFieldValue(params, "Footer", Reports.GetFooter("FOLIOFOOTER", iLanguageID), "")
-        Reports.SetParamFieldValue(params, "Cancellation", Translate.Translate_sStr(If(iStatus = 5, "YES", "NO"), False), "")
+        Reports.SetParamFieldValue(params, "Cancellation", Translate.Translate_sStr(If(iStatus = Reservation.enResStatus.Canceled, "YES", "NO"), False), "")
 
         ' The hotel's address prints when the header format asks for it (3); a pre-printed paper
         ' (1) shows no logo.

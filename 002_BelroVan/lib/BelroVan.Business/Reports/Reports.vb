@@ -144,11 +144,11 @@ Partial Public Module Reports
     ''' </summary>
     Public Function GetConfLetterID(ByVal iResStatusID As Integer, ByVal iLanguageID As Integer, ByVal dAdvDeposit As Decimal, Optional ByVal iResID As Integer = 0) As Integer
         Dim sForm As String
-        If iResStatusID = 5 Then
+        If iResStatusID = Reservation.enResStatus.Canceled Then
             sForm = "CXL"
         ElseIf dAdvDeposit > 0 Then
             sForm = "ADV"
-        ElseIf iResStatusID = 3 Then
+        ElseIf iResStatusID = Reservation.enResStatus.Guaranteed Then
             sForm = "GTD"
         Else
             sForm = "Non-GTD"

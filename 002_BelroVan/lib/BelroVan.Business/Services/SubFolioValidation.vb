@@ -23,7 +23,7 @@ Public Class SubFolioValidation
     ''' <summary>The guest the folio is billed to: the sub-folio's, else its reservation's (a group folio: the sub-folio's, else the group's).</summary>
     Private Shared Function FolioGuest(ByVal folio As ICashierFolio) As DataRow
         Dim sGuest As String
-        If folio.FolioType = 2 Then
+        If folio.FolioType = FolioType.Group Then
             sGuest = "SELECT COALESCE(F.GuestHistoryID, G.GuestHistoryID) FROM GroupSubFolio F JOIN GroupAllocation G ON G.GroupAllocationID = F.GroupID WHERE F.GroupSubFolioID = @F"
         Else
             sGuest = "SELECT COALESCE(F.GuestHistoryID, R.GuestHistoryID) FROM ReservationSubFolio F JOIN Reservation R ON R.ResID = F.ResID WHERE F.ResSubFolioID = @F"
@@ -98,9 +98,9 @@ Public Class MaxChargeValidationService
         Dim dtLimit As DataTable = QueryDT("SELECT CashMax, CashNotEU FROM Spesometro ORDER BY SpesometroID", "Spesometro")
         If dtLimit.Rows.Count = 0 OrElse Not IsNumeric(dtLimit.Rows(0)("CashMax")) OrElse CDec(dtLimit.Rows(0)("CashMax")) <= 0 Then Return lst
         Dim decLimit As Decimal = CDec(dtLimit.Rows(0)("CashMax"))
-        Dim sFolioColumn As String = If(iFolioType = 2, "GroupSubFolioID", "ResSubFolioID")
+        Dim sFolioColumn As String = If(iFolioType = FolioType.Group, "GroupSubFolioID", "ResSubFolioID")
         If Not IsDBNull(dtLimit.Rows(0)("CashNotEU")) AndAlso CBool(dtLimit.Rows(0)("CashNotEU")) Then
-            Dim sGuest As String = If(iFolioType = 2,
+            Dim sGuest As String = If(iFolioType = FolioType.Group,
                 "SELECT COALESCE(F.GuestHistoryID, G.GuestHistoryID) FROM GroupSubFolio F JOIN GroupAllocation G ON G.GroupAllocationID = F.GroupID WHERE F.GroupSubFolioID = @F",
                 "SELECT COALESCE(F.GuestHistoryID, R.GuestHistoryID) FROM ReservationSubFolio F JOIN Reservation R ON R.ResID = F.ResID WHERE F.ResSubFolioID = @F")
             Dim sCountry As String = ScalarStr("SELECT C.CountryCode FROM GuestHistory GH JOIN Country C ON C.CountryID = GH.CountryID WHERE GH.GuestHistoryID = (" & sGuest & ")", P("@F", iFolioID))

@@ -131,7 +131,7 @@ Namespace Front_Office.ElectronicLocks
             AssertIsConfigured()
             Dim dr As DataRow = ReadReservationRoom(iResId)
             Dim iStatus As Integer = CInt(dr("ResStatusID"))
-            If iStatus = 2 OrElse iStatus = 5 Then Throw New CommonValidationException("Keys cannot be made for a reservation that is checked out or cancelled.")
+            If iStatus = Reservation.enResStatus.CheckedOut OrElse iStatus = Reservation.enResStatus.Canceled Then Throw New CommonValidationException("Keys cannot be made for a reservation that is checked out or cancelled.")
             If IsDBNull(dr("RoomNumber")) OrElse CStr(dr("RoomNumber")) = "" Then Throw New CommonValidationException("The reservation has no room assigned.")
             If Not IsPinging() Then Throw New CommonNotificationException("The electronic lock system does not answer.")
         End Sub
