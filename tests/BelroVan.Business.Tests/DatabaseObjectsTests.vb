@@ -243,7 +243,7 @@ Public Class DatabaseObjectsTests
              "INSERT INTO ItalyFiscalDocument (SubFolioID, FolioType, DocumentType, DocumentNumber, DocumentDate, Amount) VALUES " &
              "(100, 1, 'EI', 7, '2026-12-14', 171), (30, 2, 'ER', 4, '2026-12-14 18:00:00', 0), (31, 2, 'ER', 3, '2026-12-13', 0)")
         ' frmAccNig_RepRep pbDocumentiFiscali_Click.
-        Dim sDay As String = Format(CDate("2026-12-14"), "yyyy-MM-dd")
+        Dim sDay As String = Format(#12/14/2026#, "yyyy-MM-dd")
         Dim dt As DataTable = SQLServer.ExecSQLReturnDT("Select * From dbo.udf_VM_ItalyFiscalDocuments('" & sDay & "') Order By InvoiceType, InvoiceNumber, TaxRate", "NewTable")
         Assert.Equal(3, dt.Rows.Count)
         Assert.Equal("EI", dt.Rows(0)("InvoiceType"))
@@ -293,7 +293,7 @@ Public Class DatabaseObjectsTests
         Exec("UPDATE Reservation SET CRS_PREPAID = 1 WHERE ResID = 10",
              "INSERT INTO CashieringTransLog (AcctCodeID, PostingAmount, PostedDate, ResSubFolioID) VALUES (3, -200, '2026-12-14 08:00:00', 100), (1, 100, '2026-12-14', 100), (3, -50, '2026-12-13', 100)")
         ' frmAccNig_RepRep PrintCCTrans.
-        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("Exec usp_VM_CRSPrepaidDeposit '" & VM_Date.ToSql(CDate("2026-12-14")) & "' ", "NewTable")
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("Exec usp_VM_CRSPrepaidDeposit '" & VM_Date.ToSql(#12/14/2026#) & "' ", "NewTable")
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal(-200D, CDec(dt.Rows(0)("PostingAmount")))
         Assert.Equal("NewTable", dt.TableName)
@@ -407,7 +407,7 @@ Public Class DatabaseObjectsTests
         ' frmSAMTraLis: all, and by source code with no type ("", 0 are the unused filters).
         Assert.Equal(2, SQLServer.ExecSPReturnDS("usp_VM_GetTAList", Nothing, "TravelAgent").Tables(0).Rows.Count)
         Dim eparms(1) As SqlParameter
-        eparms(0) = New SqlParameter("@SourceCodeID", CStr(CInt(6)))
+        eparms(0) = New SqlParameter("@SourceCodeID", "6")
         eparms(1) = New SqlParameter("@TypeID", 0)
         Dim dtTA As DataTable = SQLServer.ExecSPReturnDS("usp_VM_GetTARange", eparms, "TravelAgent").Tables(0)
         Assert.Equal(9, dtTA.Columns.Count)
@@ -489,9 +489,9 @@ Public Class DatabaseObjectsTests
         Assert.Equal("50.0", dtAdd.Rows(2)("Day1"))
 
         ' GetRateCalc: tier 0 is the day's own tier, any other the one given; 3 adults pay one extra person.
-        Dim sSQLCmd As String = " SELECT dbo.udf_RoomRate(' " & VM_Date.ToSql(#12/14/2026#) & "', " & CStr(1) & "," & CStr(3) & ", 0, " & CStr(0) & ")"
+        Dim sSQLCmd As String = " SELECT dbo.udf_RoomRate(' " & VM_Date.ToSql(#12/14/2026#) & "', 1,3, 0, 0)"
         Assert.Equal(140D, CDec(SQLServer.ExecSQLReturnDT(sSQLCmd, "GetRateCalc").Rows(0)(0)))
-        sSQLCmd = " SELECT dbo.udf_RoomRateByTier" & " (' " & VM_Date.ToSql(#12/14/2026#) & "', " & CStr(1) & "," & CStr(2) & "," & CStr(3) & "," & CStr(0) & ")"
+        sSQLCmd = " SELECT dbo.udf_RoomRateByTier" & " (' " & VM_Date.ToSql(#12/14/2026#) & "', 1,2,3,0)"
         Assert.Equal(150D, CDec(SQLServer.ExecSQLReturnDT(sSQLCmd, "GetRateCalc").Rows(0)(0)))
         ' A peak day takes the highest tier.
         sSQLCmd = " SELECT dbo.udf_RoomRate(' " & VM_Date.ToSql(#12/15/2026#) & "', 1,2, 0, 0)"
