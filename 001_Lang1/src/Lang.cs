@@ -53,13 +53,12 @@ namespace Lang1
             foreach (object script in this.m_sScripts)
             {
                 // Compares the trimmed, upper-cased argument with each full resource name using
-                // binary comparison, so only a name already stored in upper case can match, and a
-                // name with leading or trailing spaces is never found.
-                if (Operators.ConditionalCompareObjectEqual(Strings.UCase(Strings.Trim(sFileName)), script, false))
+                // text comparison, so case is ignored.
+                if (Operators.ConditionalCompareObjectEqual(Strings.UCase(Strings.Trim(sFileName)), script, true))
                 {
-                    // Opens the stream with the untrimmed argument, while the match above used the
-                    // trimmed one; no match leaves the result null.
-                    image = new Bitmap(assembly.GetManifestResourceStream(sFileName), true);
+                    // Opens the stream with the matched resource name, which the match above found
+                    // whatever the case and spaces of the argument; no match leaves the result null.
+                    image = new Bitmap(assembly.GetManifestResourceStream((string)script), true);
                     break;
                 }
             }
