@@ -251,9 +251,8 @@ namespace ElectronicLocks.Cli.Wcf.AssaAbloy
         public static string Md5Hash(string input)
         {
             var md5 = MD5.Create();
-            // Encoding.Default is the system code page while the body is sent as UTF-8; the two
-            // agree only for ASCII bodies.
-            var inputBytes = Encoding.Default.GetBytes(input);
+            // The body is sent as UTF-8, so the hash is taken over the same UTF-8 bytes.
+            var inputBytes = Encoding.UTF8.GetBytes(input);
             var hash = md5.ComputeHash(inputBytes);
 
             return Convert.ToBase64String(hash);
