@@ -75,8 +75,8 @@ Public Class AccOwnerPrintDetailHistory
     End Sub
 
     ''' <summary>
-    ''' Follows the same steps as PrintReport, but with ShowPrintDialog on it takes the remembered
-    ''' name even when that name is blank.
+    ''' Follows the same steps as PrintReport: with ShowPrintDialog on it takes the remembered name,
+    ''' and the dialog opens while that name is blank.
     ''' </summary>
     Public Sub PrintOwnerDetailHistory(ByRef dt As DataTable, ByVal sFilter As String)
         Dim ps As PrintDialog = New PrintDialog()
@@ -182,7 +182,7 @@ Public Class AccOwnerPrintDetailHistory
             ps.PrinterSettings.FromPage = 1
             ps.PrinterSettings.ToPage = 999
             ' print directly or display printer dialog
-            If m_bDisplayPrintDialog AndAlso m_sPrinterName IsNot Nothing AndAlso m_sPrinterName.Trim <> "" Then
+            If m_bDisplayPrintDialog Then
                 .PrintOptions.PrinterName = Trim(m_sPrinterName)
             Else
                 .PrintOptions.PrinterName = ps.PrinterSettings.PrinterName
