@@ -37,48 +37,51 @@ Public Class AccTAPrintDetailHistory
         Dim objPD = New Windows.Forms.PrintDialog
         If m_dt.Rows.Count > 0 Then
             objDoc = ReportFactory.Get("TAAcctDetailHistory", False, False)
-            Dim iCopies As Integer
-            objDoc.SetDataSource(m_dt)
-            ' The hotel name and the current time share one parameter.
-            objDoc.SetParameterValue("HotelName", GetHotelName() & " " & VM_Date._Now)
-            objDoc.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
-            objDoc.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
-            objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            objDoc.SetParameterValue("Filter", m_sFilter)
-            objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
-            objPD.Document = New Printing.PrintDocument
-            ' A new PrinterSettings points at the system default printer, and the branch without a
-            ' dialog takes its name from here.
-            objPD.PrinterSettings = New Printing.PrinterSettings
-            If m_bDisplayPrintDialog Then
-                ' Only the report's copy is trimmed. The comparison below uses the untrimmed
-                ' stored name, so surrounding spaces bring up the dialog.
-                objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
-                m_sPrinterName = objPD.PrinterSettings.PrinterName
-            End If
-            ' Option Compare Text makes this comparison case-insensitive. A blank stored name
-            ' always opens the dialog.
-            If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
-                ' Cancelling prints nothing, but the report is still closed below.
-                If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    ' Only the dialog path uses a copy count; the direct path always prints one
-                    ' copy.
-                    iCopies = objPD.PrinterSettings.Copies
-                    Dim strPrinter As String = objPD.PrinterSettings.PrinterName
-                    m_sPrinterName = strPrinter
-                    objDoc.PrintOptions.PrinterName = strPrinter
-                    ' Printed collated, pages 1 to 999; any page after 999 is not printed.
-                    objDoc.PrintToPrinter(iCopies, True, 1, 999)
+            Try
+                Dim iCopies As Integer
+                objDoc.SetDataSource(m_dt)
+                ' The hotel name and the current time share one parameter.
+                objDoc.SetParameterValue("HotelName", GetHotelName() & " " & VM_Date._Now)
+                objDoc.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
+                objDoc.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
+                objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                objDoc.SetParameterValue("Filter", m_sFilter)
+                objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
+                objPD.Document = New Printing.PrintDocument
+                ' A new PrinterSettings points at the system default printer, and the branch without a
+                ' dialog takes its name from here.
+                objPD.PrinterSettings = New Printing.PrinterSettings
+                If m_bDisplayPrintDialog Then
+                    ' Only the report's copy is trimmed. The comparison below uses the untrimmed
+                    ' stored name, so surrounding spaces bring up the dialog.
+                    objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
+                    m_sPrinterName = objPD.PrinterSettings.PrinterName
                 End If
-            Else
-                objDoc.PrintToPrinter(1, True, 1, 999)
-            End If
-            ' Runs on both paths, including after a cancelled dialog.
-            objDoc.Close()
-            objDoc.SetDataSource(Nothing)
+                ' Option Compare Text makes this comparison case-insensitive. A blank stored name
+                ' always opens the dialog.
+                If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
+                    ' Cancelling prints nothing, but the report is still closed below.
+                    If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        ' Only the dialog path uses a copy count; the direct path always prints one
+                        ' copy.
+                        iCopies = objPD.PrinterSettings.Copies
+                        Dim strPrinter As String = objPD.PrinterSettings.PrinterName
+                        m_sPrinterName = strPrinter
+                        objDoc.PrintOptions.PrinterName = strPrinter
+                        ' Printed collated, pages 1 to 999; any page after 999 is not printed.
+                        objDoc.PrintToPrinter(iCopies, True, 1, 999)
+                    End If
+                Else
+                    objDoc.PrintToPrinter(1, True, 1, 999)
+                End If
+            Finally
+                ' Runs on both paths, including after a cancelled dialog.
+                objDoc.Close()
+                objDoc.SetDataSource(Nothing)
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -90,36 +93,39 @@ Public Class AccTAPrintDetailHistory
         Dim objPD = New Windows.Forms.PrintDialog
         If dt.Rows.Count > 0 Then
             objDoc = ReportFactory.Get("TAAcctDetailHistory", False, False)
-            Dim iCopies As Integer
-            objDoc.SetDataSource(dt)
-            objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            objDoc.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
-            objDoc.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
-            objDoc.SetParameterValue("Clerk", UCase(VM_EmpLogIn.EmpLogIn))
-            objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            objDoc.SetParameterValue("Filter", (sFilter))
-            objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
-            objPD.Document = New Printing.PrintDocument
-            objPD.PrinterSettings = New Printing.PrinterSettings
-            If m_bDisplayPrintDialog Then
-                objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
-                m_sPrinterName = objPD.PrinterSettings.PrinterName
-            End If
-            If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
-                If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    iCopies = objPD.PrinterSettings.Copies
-                    Dim strPrinter As String = objPD.PrinterSettings.PrinterName
-                    m_sPrinterName = strPrinter
-                    objDoc.PrintOptions.PrinterName = strPrinter
-                    objDoc.PrintToPrinter(iCopies, True, 1, 999)
+            Try
+                Dim iCopies As Integer
+                objDoc.SetDataSource(dt)
+                objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                objDoc.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
+                objDoc.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
+                objDoc.SetParameterValue("Clerk", UCase(VM_EmpLogIn.EmpLogIn))
+                objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                objDoc.SetParameterValue("Filter", (sFilter))
+                objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
+                objPD.Document = New Printing.PrintDocument
+                objPD.PrinterSettings = New Printing.PrinterSettings
+                If m_bDisplayPrintDialog Then
+                    objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
+                    m_sPrinterName = objPD.PrinterSettings.PrinterName
                 End If
-            Else
-                objDoc.PrintToPrinter(1, True, 1, 999)
-            End If
-            objDoc.Close()
-            objDoc.SetDataSource(Nothing)
+                If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
+                    If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        iCopies = objPD.PrinterSettings.Copies
+                        Dim strPrinter As String = objPD.PrinterSettings.PrinterName
+                        m_sPrinterName = strPrinter
+                        objDoc.PrintOptions.PrinterName = strPrinter
+                        objDoc.PrintToPrinter(iCopies, True, 1, 999)
+                    End If
+                Else
+                    objDoc.PrintToPrinter(1, True, 1, 999)
+                End If
+            Finally
+                objDoc.Close()
+                objDoc.SetDataSource(Nothing)
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -130,36 +136,39 @@ Public Class AccTAPrintDetailHistory
         Dim objPD = New Windows.Forms.PrintDialog
         If dt.Rows.Count > 0 Then
             objDoc = ReportFactory.Get("TACheckRegistryALL", False, False)
-            Dim iCopies As Integer
-            objDoc.SetDataSource(CObj(dt))
-            objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            objDoc.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
-            objDoc.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
-            objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            objDoc.SetParameterValue("Filter", (sFilter))
-            objDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
-            objPD.Document = New Printing.PrintDocument
-            objPD.PrinterSettings = New Printing.PrinterSettings
-            If m_bDisplayPrintDialog Then
-                objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
-                m_sPrinterName = objPD.PrinterSettings.PrinterName
-            End If
-            If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
-                If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    iCopies = objPD.PrinterSettings.Copies
-                    Dim strPrinter As String = objPD.PrinterSettings.PrinterName
-                    m_sPrinterName = strPrinter
-                    objDoc.PrintOptions.PrinterName = strPrinter
-                    objDoc.PrintToPrinter(iCopies, True, 1, 999)
+            Try
+                Dim iCopies As Integer
+                objDoc.SetDataSource(CObj(dt))
+                objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                objDoc.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
+                objDoc.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
+                objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                objDoc.SetParameterValue("Filter", (sFilter))
+                objDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
+                objPD.Document = New Printing.PrintDocument
+                objPD.PrinterSettings = New Printing.PrinterSettings
+                If m_bDisplayPrintDialog Then
+                    objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
+                    m_sPrinterName = objPD.PrinterSettings.PrinterName
                 End If
-            Else
-                objDoc.PrintToPrinter(1, True, 1, 999)
-            End If
-            objDoc.Close()
-            objDoc.SetDataSource(Nothing)
+                If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
+                    If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        iCopies = objPD.PrinterSettings.Copies
+                        Dim strPrinter As String = objPD.PrinterSettings.PrinterName
+                        m_sPrinterName = strPrinter
+                        objDoc.PrintOptions.PrinterName = strPrinter
+                        objDoc.PrintToPrinter(iCopies, True, 1, 999)
+                    End If
+                Else
+                    objDoc.PrintToPrinter(1, True, 1, 999)
+                End If
+            Finally
+                objDoc.Close()
+                objDoc.SetDataSource(Nothing)
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -170,41 +179,44 @@ Public Class AccTAPrintDetailHistory
         Dim objPD = New Windows.Forms.PrintDialog
         If dt.Rows.Count > 0 Then
             objDoc = ReportFactory.Get("TACheckRegistry", False, False)
-            Dim iCopies As Integer
-            objDoc.SetDataSource(dt)
-            objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            objDoc.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
-            objDoc.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
-            objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            objDoc.SetParameterValue("Filter", (sFilter))
-            objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
-            objDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
-            objPD.Document = New Printing.PrintDocument
-            objPD.PrinterSettings = New Printing.PrinterSettings
-            If m_bDisplayPrintDialog Then
-                objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
-                m_sPrinterName = objPD.PrinterSettings.PrinterName
-            End If
-            If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
-                If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    iCopies = objPD.PrinterSettings.Copies
-                    Dim strPrinter As String = objPD.PrinterSettings.PrinterName
-                    m_sPrinterName = strPrinter
-                    objDoc.PrintOptions.PrinterName = strPrinter
-                    objDoc.PrintToPrinter(iCopies, True, 1, 999)
+            Try
+                Dim iCopies As Integer
+                objDoc.SetDataSource(dt)
+                objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                objDoc.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
+                objDoc.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
+                objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                objDoc.SetParameterValue("Filter", (sFilter))
+                objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
+                objDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
+                objPD.Document = New Printing.PrintDocument
+                objPD.PrinterSettings = New Printing.PrinterSettings
+                If m_bDisplayPrintDialog Then
+                    objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
+                    m_sPrinterName = objPD.PrinterSettings.PrinterName
                 End If
-            Else
-                objDoc.PrintToPrinter(1, True, 1, 999)
-            End If
-            objDoc.Close()
-            objDoc.SetDataSource(Nothing)
+                If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
+                    If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        iCopies = objPD.PrinterSettings.Copies
+                        Dim strPrinter As String = objPD.PrinterSettings.PrinterName
+                        m_sPrinterName = strPrinter
+                        objDoc.PrintOptions.PrinterName = strPrinter
+                        objDoc.PrintToPrinter(iCopies, True, 1, 999)
+                    End If
+                Else
+                    objDoc.PrintToPrinter(1, True, 1, 999)
+                End If
+            Finally
+                objDoc.Close()
+                objDoc.SetDataSource(Nothing)
+            End Try
         End If
     End Sub
     ''' <summary>
-    ''' Reconciliation report. The dates are formatted to text here with the application's formats.
+    ''' Reconciliation report. Both dates are formatted to text here with the application's date format.
     ''' The sort text and the integer status go to the report unchanged.
     ''' </summary>
     Public Sub PrintCheckReconcile_ALL(ByRef dt As DataTable, ByVal sFilter As String, ByVal sSortBy As String, ByVal iStatus As Integer)
@@ -212,39 +224,42 @@ Public Class AccTAPrintDetailHistory
         Dim objPD = New Windows.Forms.PrintDialog
         If dt.Rows.Count > 0 Then
             objDoc = ReportFactory.Get("TAReconcileCheck_ALL", False, False)
-            Dim iCopies As Integer
-            objDoc.SetDataSource(dt)
-            objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            objDoc.SetParameterValue("FromDate", Format(m_StartDate, VM_Date.VM_DateInfo.dtShortFormat))
-            objDoc.SetParameterValue("ToDate", Format(m_EndDate, VM_Date.VM_DateInfo.dtDateFormat))
-            objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            objDoc.SetParameterValue("Filter", sFilter)
-            objDoc.SetParameterValue("Sort", sSortBy)
-            objDoc.SetParameterValue("Status", iStatus)
-            objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
+            Try
+                Dim iCopies As Integer
+                objDoc.SetDataSource(dt)
+                objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                objDoc.SetParameterValue("FromDate", Format(m_StartDate, VM_Date.VM_DateInfo.dtDateFormat))
+                objDoc.SetParameterValue("ToDate", Format(m_EndDate, VM_Date.VM_DateInfo.dtDateFormat))
+                objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                objDoc.SetParameterValue("Filter", sFilter)
+                objDoc.SetParameterValue("Sort", sSortBy)
+                objDoc.SetParameterValue("Status", iStatus)
+                objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
 
-            objPD.Document = New Printing.PrintDocument
-            objPD.PrinterSettings = New Printing.PrinterSettings
-            If m_bDisplayPrintDialog Then
-                objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
-                m_sPrinterName = objPD.PrinterSettings.PrinterName
-            End If
-            If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
-                If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    iCopies = objPD.PrinterSettings.Copies
-                    Dim strPrinter As String = objPD.PrinterSettings.PrinterName
-                    m_sPrinterName = strPrinter
-                    objDoc.PrintOptions.PrinterName = strPrinter
-                    objDoc.PrintToPrinter(iCopies, True, 1, 999)
+                objPD.Document = New Printing.PrintDocument
+                objPD.PrinterSettings = New Printing.PrinterSettings
+                If m_bDisplayPrintDialog Then
+                    objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
+                    m_sPrinterName = objPD.PrinterSettings.PrinterName
                 End If
-            Else
-                objDoc.PrintToPrinter(1, True, 1, 999)
-            End If
-            objDoc.Close()
-            objDoc.SetDataSource(Nothing)
+                If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
+                    If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        iCopies = objPD.PrinterSettings.Copies
+                        Dim strPrinter As String = objPD.PrinterSettings.PrinterName
+                        m_sPrinterName = strPrinter
+                        objDoc.PrintOptions.PrinterName = strPrinter
+                        objDoc.PrintToPrinter(iCopies, True, 1, 999)
+                    End If
+                Else
+                    objDoc.PrintToPrinter(1, True, 1, 999)
+                End If
+            Finally
+                objDoc.Close()
+                objDoc.SetDataSource(Nothing)
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -256,38 +271,41 @@ Public Class AccTAPrintDetailHistory
         Dim objPD = New Windows.Forms.PrintDialog
         If dt.Rows.Count > 0 Then
             objDoc = ReportFactory.Get("TAReconcileCheck", False, False)
-            Dim iCopies As Integer
-            objDoc.SetDataSource(dt)
-            objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            objDoc.SetParameterValue("FromDate", Format(m_StartDate, VM_Date.VM_DateInfo.dtDateFormat))
-            objDoc.SetParameterValue("ToDate", Format(m_EndDate, VM_Date.VM_DateInfo.dtDateFormat))
-            objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            objDoc.SetParameterValue("Filter", sFilter)
-            objDoc.SetParameterValue("Sort", sSortBy)
-            objDoc.SetParameterValue("Status", iStatus)
-            objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
-            objPD.Document = New Printing.PrintDocument
-            objPD.PrinterSettings = New Printing.PrinterSettings
-            If m_bDisplayPrintDialog Then
-                objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
-                m_sPrinterName = objPD.PrinterSettings.PrinterName
-            End If
-            If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
-                If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    iCopies = objPD.PrinterSettings.Copies
-                    Dim strPrinter As String = objPD.PrinterSettings.PrinterName
-                    m_sPrinterName = strPrinter
-                    objDoc.PrintOptions.PrinterName = strPrinter
-                    objDoc.PrintToPrinter(iCopies, True, 1, 999)
+            Try
+                Dim iCopies As Integer
+                objDoc.SetDataSource(dt)
+                objDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                objDoc.SetParameterValue("FromDate", Format(m_StartDate, VM_Date.VM_DateInfo.dtDateFormat))
+                objDoc.SetParameterValue("ToDate", Format(m_EndDate, VM_Date.VM_DateInfo.dtDateFormat))
+                objDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                objDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                objDoc.SetParameterValue("Filter", sFilter)
+                objDoc.SetParameterValue("Sort", sSortBy)
+                objDoc.SetParameterValue("Status", iStatus)
+                objDoc.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
+                objPD.Document = New Printing.PrintDocument
+                objPD.PrinterSettings = New Printing.PrinterSettings
+                If m_bDisplayPrintDialog Then
+                    objDoc.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    objDoc.PrintOptions.PrinterName = objPD.PrinterSettings.PrinterName
+                    m_sPrinterName = objPD.PrinterSettings.PrinterName
                 End If
-            Else
-                objDoc.PrintToPrinter(1, True, 1, 999)
-            End If
-            objDoc.Close()
-            objDoc.SetDataSource(Nothing)
+                If objDoc.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
+                    If objPD.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        iCopies = objPD.PrinterSettings.Copies
+                        Dim strPrinter As String = objPD.PrinterSettings.PrinterName
+                        m_sPrinterName = strPrinter
+                        objDoc.PrintOptions.PrinterName = strPrinter
+                        objDoc.PrintToPrinter(iCopies, True, 1, 999)
+                    End If
+                Else
+                    objDoc.PrintToPrinter(1, True, 1, 999)
+                End If
+            Finally
+                objDoc.Close()
+                objDoc.SetDataSource(Nothing)
+            End Try
         End If
     End Sub
     Public Property Filter() As String
