@@ -67,7 +67,7 @@ Public Class KeyCreationForm
     Private Sub createKeysButton_Click_1(sender As Object, e As EventArgs) Handles createKeysButton.Click
         'this will store the encoder selection between tab / enter or if the form is reinitialized via dialog exit
         EncoderSelectionCache = encoderComboBox.SelectedItem
-        Dim keyCreationSession = New KeyCreationSessionForm(New KeyCreationSessionArgs With {
+        Using keyCreationSession = New KeyCreationSessionForm(New KeyCreationSessionArgs With {
             .RoomNumber = ViewModel.RoomNumber,
             .NumberOfKeys = numberOfKeysComboBox.SelectedValue,
             .DepartureDate = ViewModel.DepartureDate,
@@ -76,10 +76,11 @@ Public Class KeyCreationForm
             .SelectedEncoder = encoderComboBox.SelectedValue
          })
 
-        ' Any result other than OK leaves this form open, with the chosen encoder already cached.
-        If keyCreationSession.ShowDialog(Me) = DialogResult.OK Then
-            Me.Close()
-        End If
+            ' Any result other than OK leaves this form open, with the chosen encoder already cached.
+            If keyCreationSession.ShowDialog(Me) = DialogResult.OK Then
+                Me.Close()
+            End If
+        End Using
     End Sub
 
     Private Sub cancelButton_Click(sender As Object, e As EventArgs) Handles cancelButton.Click
