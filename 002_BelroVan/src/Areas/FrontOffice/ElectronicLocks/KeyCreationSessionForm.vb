@@ -94,12 +94,13 @@ Public Class KeyCreationSessionForm
         Dim currentStatusItem = TargetStatusItems.First()
         
         ' The continuation runs however the encoding chain ends. The dialog closes with OK only if
-        ' Cancel was not pressed; otherwise the cancel handler has already closed it with Cancel.
-        Task.Factory.StartNew(Function() TryEncodingRecurse(currentStatusItem), EncodingCancellationSource.Token).ContinueWith(
+        ' the chain did not fault and Cancel was not pressed; a faulted chain closes it with Cancel.
+        ' If Cancel was pressed, the cancel handler has already closed it with Cancel.
+        Task.Factory.StartNew(Function() TryEncodingRecurse(currentStatusItem), EncodingCancellationSource.Token).Unwrap().ContinueWith(
             Sub(x)
                 If Not EncodingCancellationSource.Token.IsCancellationRequested() Then
                     BeginInvoke(Sub()
-                                    DialogResult = DialogResult.OK
+                                    DialogResult = If(x.IsFaulted, DialogResult.Cancel, DialogResult.OK)
                                     Me.Close()
                                 End Sub)
                 End If
@@ -246,12 +247,12 @@ Public Class KeyCreationSessionForm
     ''' long time</summary>
     Private Function CreateKey(request As CreateKeyRequest) As Task(Of ResponseMessage)
         ' The blocking encoder call runs on a pool thread so the dialog stays responsive.
-        Return Task.Factory.StartNew(Function(x)
+        Return Task.Factory.StartNew(Function()
                                          Dim result As ResponseMessage = Nothing
 
                                          FormsHelper.WithDependency(Of ElectronicLockActions)(Sub(actions) result = actions.CreateKey(request))
                                          Return result
-                                     End Function, EncodingCancellationSource.Token, TaskCreationOptions.AttachedToParent)
+                                     End Function, EncodingCancellationSource.Token, TaskCreationOptions.AttachedToParent, TaskScheduler.Current)
     End Function
     
     ''' <summary>Ensures that changing the Status happens in the UI thread.</summary>
