@@ -73,7 +73,7 @@ Public Class GroupKeyCreationForm
         Dim roomingListItems = GetSelectedRoomingListItems()
 
         For Each roomingListItem As GroupRoomingListKeyItem In roomingListItems
-            Dim keyForm = New KeyCreationSessionForm(New KeyCreationSessionArgs() With {
+            Using keyForm = New KeyCreationSessionForm(New KeyCreationSessionArgs() With {
                   .RoomNumber = roomingListItem.RoomNumber,
                   .IsDuplicate = False,
                   .ResId = roomingListItem.ResId,
@@ -81,11 +81,12 @@ Public Class GroupKeyCreationForm
                   .SelectedEncoder = encoder,
                   .DepartureDate = roomingListItem.DepartureDate})
 
-            keyForm.ShowDialog(Me)
+                keyForm.ShowDialog(Me)
 
-            ' Cancelling one room's session stops the whole run. Rooms already encoded keep their
-            ' keys, and later rooms are not reached.
-            If keyForm.DialogResult = DialogResult.Cancel Then Exit For
+                ' Cancelling one room's session stops the whole run. Rooms already encoded keep
+                ' their keys, and later rooms are not reached.
+                If keyForm.DialogResult = DialogResult.Cancel Then Exit For
+            End Using
         Next
 
         ' The grid is reloaded after the loop, even after a cancel, so "Keys Created" shows the
@@ -114,13 +115,14 @@ Public Class GroupKeyCreationForm
         ' With no rows selected, the options dialog is never shown.
         If Not GetSelectedRoomingListItems().Any() Then Return
 
-        Dim optionsForm = New GroupEncodingOptionsForm()
+        Using optionsForm = New GroupEncodingOptionsForm()
 
-        optionsForm.ShowDialog(Me)
+            optionsForm.ShowDialog(Me)
 
-        If optionsForm.DialogResult = DialogResult.OK Then
-            StartEncoding(optionsForm)
-        End If
+            If optionsForm.DialogResult = DialogResult.OK Then
+                StartEncoding(optionsForm)
+            End If
+        End Using
     End Sub
 
     Private Sub selectRemainingButton_Click_1(sender As Object,
