@@ -115,11 +115,11 @@ Public Class AutoLogOff
 
         Dim Success As Boolean = False
 
-        ' Option Compare Text makes these name and password comparisons case-insensitive. A name
-        ' matching the current session's user is checked only against the session password, not
-        ' the employee records.
+        ' Option Compare Text makes the name comparison case-insensitive; the password is compared
+        ' ordinally, so its letter case must match. A name matching the current session's user is
+        ' checked only against the session password, not the employee records.
         If txtUserName.Text = Globals.VM_App.DBuserid Then
-            If txtPassword.Text = Globals.VM_App.DBpassword Then
+            If String.Equals(txtPassword.Text, Globals.VM_App.DBpassword, StringComparison.Ordinal) Then
                 Success = True
                 EmpLogIn = Globals.VM_EmpLogIn.EmpLogIn
                 EmpID = Globals.VM_EmpLogIn.EmployeeID
