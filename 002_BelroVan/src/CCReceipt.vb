@@ -84,8 +84,8 @@ Public Class CCReceipt
         dtReceipt = GetReceipt(intCCAuthDtlID, iLangaugeID)
 
         If dtReceipt IsNot Nothing AndAlso dtReceipt.Rows.Count > 0 Then
-            ' The report is loaded once per instance and reused on later calls.
-            If m_rpt Is Nothing Then
+            ' The report is loaded when this instance has none open, since each print closes it.
+            If m_rpt Is Nothing OrElse Not m_rpt.IsLoaded Then
                 m_rpt = BelroVan.Business.ReportFactory.Get("FroCCReceiptMoneris", False, False)
             End If
 
@@ -158,10 +158,10 @@ Public Class CCReceipt
                 End If
             End If
 
-            ' The document is closed and its data detached after each print, but the m_rpt
+            ' The data is detached and the document closed after each print, but the m_rpt
             ' reference is kept.
-            m_rpt.Close()
             m_rpt.SetDataSource(Nothing)
+            m_rpt.Close()
         End If
 
     End Sub
