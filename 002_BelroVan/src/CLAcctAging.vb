@@ -94,58 +94,61 @@ Public Class CLAcctAging
 
             If m_dtAcctTable.Rows.Count > 0 Then
                 rptDocument = BelroVan.Business.ReportFactory.Get("CLRepAging", False, False)
+                Try
 
-                rptDocument.SetDataSource(m_dtAcctTable)
-                rptDocument.SetParameterValue("HotelName", BelroVan.Business.Utility.GetHotelName() & BelroVan.Business.Globals.VM_Date._Now())
+                    rptDocument.SetDataSource(m_dtAcctTable)
+                    rptDocument.SetParameterValue("HotelName", BelroVan.Business.Utility.GetHotelName() & BelroVan.Business.Globals.VM_Date._Now())
 
 
-                ' An unset Date equals #12:00:00 AM#, so a missing AsOfDate prints the accounting
-                ' timestamp date instead.
-                If m_dAsOfDate = #12:00:00 AM# OrElse Not IsDate(m_dAsOfDate) Then
-                    rptDocument.SetParameterValue("StartDate", BelroVan.Business.Utility.AccountingTimeStamp().ToShortDateString)
-                Else
-                    rptDocument.SetParameterValue("StartDate", m_dAsOfDate.ToShortDateString)
-                End If
-
-                rptDocument.SetParameterValue("Clerk", BelroVan.Business.Globals.VM_EmpLogIn.EmpLogIn)
-                rptDocument.SetParameterValue("ReportLocation", m_sApplicationArea)
-                rptDocument.SetParameterValue("CurrSymb", BelroVan.Business.Globals.VM_Format.CurrSymb(True))
-
-                PrintDlg.Document = New System.Drawing.Printing.PrintDocument
-                PrintDlg.PrinterSettings = New System.Drawing.Printing.PrinterSettings
-
-                ' ShowPrintDialog defaults to False here, so by default the system default printer
-                ' is used. It is remembered for later calls.
-                If m_bDisplayPrintDialog = True Then
-                    rptDocument.PrintOptions.PrinterName = Trim(m_sPrinterName)
-                Else
-                    rptDocument.PrintOptions.PrinterName = PrintDlg.PrinterSettings.PrinterName
-                    m_sPrinterName = PrintDlg.PrinterSettings.PrinterName
-                End If
-
-                ' The dialog appears when no usable printer name exists, or when the report does
-                ' not keep the assigned name.
-                If rptDocument.PrintOptions.PrinterName <> m_sPrinterName Or _
-                   Trim(m_sPrinterName) = String.Empty Then
-                    If PrintDlg.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                        ' The chosen printer is kept for the next call on this instance.
-                        m_sPrinterName = PrintDlg.PrinterSettings.PrinterName
-                        Dim iCopies As Integer = PrintDlg.PrinterSettings.Copies
-                        Dim sPrinter As String
-                        sPrinter = PrintDlg.PrinterSettings.PrinterName
-                        rptDocument.PrintOptions.PrinterName = sPrinter
-                        rptDocument.PrintToPrinter(iCopies, True, 1, 999)
-                        bReturn = True
+                    ' An unset Date equals #12:00:00 AM#, so a missing AsOfDate prints the accounting
+                    ' timestamp date instead.
+                    If m_dAsOfDate = #12:00:00 AM# OrElse Not IsDate(m_dAsOfDate) Then
+                        rptDocument.SetParameterValue("StartDate", BelroVan.Business.Utility.AccountingTimeStamp().ToShortDateString)
                     Else
-                        bReturn = False
+                        rptDocument.SetParameterValue("StartDate", m_dAsOfDate.ToShortDateString)
                     End If
-                Else
-                    rptDocument.PrintToPrinter(1, True, 1, 999)
-                    bReturn = True
-                End If
 
-                rptDocument.Close()
-                rptDocument.SetDataSource(Nothing)
+                    rptDocument.SetParameterValue("Clerk", BelroVan.Business.Globals.VM_EmpLogIn.EmpLogIn)
+                    rptDocument.SetParameterValue("ReportLocation", m_sApplicationArea)
+                    rptDocument.SetParameterValue("CurrSymb", BelroVan.Business.Globals.VM_Format.CurrSymb(True))
+
+                    PrintDlg.Document = New System.Drawing.Printing.PrintDocument
+                    PrintDlg.PrinterSettings = New System.Drawing.Printing.PrinterSettings
+
+                    ' ShowPrintDialog defaults to False here, so by default the system default printer
+                    ' is used. It is remembered for later calls.
+                    If m_bDisplayPrintDialog = True Then
+                        rptDocument.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                    Else
+                        rptDocument.PrintOptions.PrinterName = PrintDlg.PrinterSettings.PrinterName
+                        m_sPrinterName = PrintDlg.PrinterSettings.PrinterName
+                    End If
+
+                    ' The dialog appears when no usable printer name exists, or when the report does
+                    ' not keep the assigned name.
+                    If rptDocument.PrintOptions.PrinterName <> m_sPrinterName Or _
+                       Trim(m_sPrinterName) = String.Empty Then
+                        If PrintDlg.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                            ' The chosen printer is kept for the next call on this instance.
+                            m_sPrinterName = PrintDlg.PrinterSettings.PrinterName
+                            Dim iCopies As Integer = PrintDlg.PrinterSettings.Copies
+                            Dim sPrinter As String
+                            sPrinter = PrintDlg.PrinterSettings.PrinterName
+                            rptDocument.PrintOptions.PrinterName = sPrinter
+                            rptDocument.PrintToPrinter(iCopies, True, 1, 999)
+                            bReturn = True
+                        Else
+                            bReturn = False
+                        End If
+                    Else
+                        rptDocument.PrintToPrinter(1, True, 1, 999)
+                        bReturn = True
+                    End If
+
+                Finally
+                    rptDocument.Close()
+                    rptDocument.SetDataSource(Nothing)
+                End Try
             End If
 
             Return bReturn
