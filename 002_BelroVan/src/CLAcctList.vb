@@ -78,46 +78,49 @@ Public Class CLAcctList
 
         If m_dtAcctTable.Rows.Count > 0 Then
             rptDocument = BelroVan.Business.ReportFactory.Get("CLAcctListing", False, False)
-            rptDocument.SetDataSource(m_dtAcctTable)
+            Try
+                rptDocument.SetDataSource(m_dtAcctTable)
 
-            rptDocument.SetParameterValue("HotelName", BelroVan.Business.Utility.GetHotelName() & BelroVan.Business.Globals.VM_Date._Now())
-            ' The listing always uses the accounting timestamp date, since there is no as-of date
-            ' option.
-            rptDocument.SetParameterValue("StartDate", BelroVan.Business.Utility.AccountingTimeStamp().ToShortDateString)
-            rptDocument.SetParameterValue("Clerk", BelroVan.Business.Globals.VM_EmpLogIn.EmpLogIn)
-            rptDocument.SetParameterValue("ReportLocation", m_sApplicationArea)
+                rptDocument.SetParameterValue("HotelName", BelroVan.Business.Utility.GetHotelName() & BelroVan.Business.Globals.VM_Date._Now())
+                ' The listing always uses the accounting timestamp date, since there is no as-of date
+                ' option.
+                rptDocument.SetParameterValue("StartDate", BelroVan.Business.Utility.AccountingTimeStamp().ToShortDateString)
+                rptDocument.SetParameterValue("Clerk", BelroVan.Business.Globals.VM_EmpLogIn.EmpLogIn)
+                rptDocument.SetParameterValue("ReportLocation", m_sApplicationArea)
 
-            PrintDlg.Document = New System.Drawing.Printing.PrintDocument
-            PrintDlg.PrinterSettings = New System.Drawing.Printing.PrinterSettings
+                PrintDlg.Document = New System.Drawing.Printing.PrintDocument
+                PrintDlg.PrinterSettings = New System.Drawing.Printing.PrinterSettings
 
-            If m_bDisplayPrintDialog = True Then
-                rptDocument.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                rptDocument.PrintOptions.PrinterName = PrintDlg.PrinterSettings.PrinterName
-                m_sPrinterName = PrintDlg.PrinterSettings.PrinterName
-            End If
-
-            If rptDocument.PrintOptions.PrinterName <> m_sPrinterName Or _
-               Trim(m_sPrinterName) = String.Empty Then
-                If PrintDlg.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                    Dim iCopies As Integer = PrintDlg.PrinterSettings.Copies
-                    Dim sPrinter As String
-                    sPrinter = PrintDlg.PrinterSettings.PrinterName
-                    ' The chosen printer is kept for later calls on this instance.
-                    m_sPrinterName = sPrinter
-                    rptDocument.PrintOptions.PrinterName = sPrinter
-                    rptDocument.PrintToPrinter(iCopies, True, 1, 999)
-                    bReturn = True
+                If m_bDisplayPrintDialog = True Then
+                    rptDocument.PrintOptions.PrinterName = Trim(m_sPrinterName)
                 Else
-                    bReturn = False
+                    rptDocument.PrintOptions.PrinterName = PrintDlg.PrinterSettings.PrinterName
+                    m_sPrinterName = PrintDlg.PrinterSettings.PrinterName
                 End If
-            Else
-                rptDocument.PrintToPrinter(1, True, 1, 999)
-                bReturn = True
-            End If
 
-            rptDocument.Close()
-            rptDocument.SetDataSource(Nothing)
+                If rptDocument.PrintOptions.PrinterName <> m_sPrinterName Or _
+                   Trim(m_sPrinterName) = String.Empty Then
+                    If PrintDlg.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                        Dim iCopies As Integer = PrintDlg.PrinterSettings.Copies
+                        Dim sPrinter As String
+                        sPrinter = PrintDlg.PrinterSettings.PrinterName
+                        ' The chosen printer is kept for later calls on this instance.
+                        m_sPrinterName = sPrinter
+                        rptDocument.PrintOptions.PrinterName = sPrinter
+                        rptDocument.PrintToPrinter(iCopies, True, 1, 999)
+                        bReturn = True
+                    Else
+                        bReturn = False
+                    End If
+                Else
+                    rptDocument.PrintToPrinter(1, True, 1, 999)
+                    bReturn = True
+                End If
+
+            Finally
+                rptDocument.Close()
+                rptDocument.SetDataSource(Nothing)
+            End Try
         End If
 
         Return bReturn
