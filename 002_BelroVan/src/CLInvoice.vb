@@ -171,6 +171,7 @@ Public Class CLInvoice
                 mMessage.Attachments.Add(MailAttachment1)
 
                 System.Web.Mail.SmtpMail.Send(mMessage)
+                bStatus = True
                 MailAttachment1 = Nothing
             Catch Ex As Exception
                 Dim sMessage As String
@@ -189,6 +190,7 @@ Public Class CLInvoice
             End Try
         End If
 
+        Return bStatus
     End Function
 
     Private Function PrintInvoice(ByVal iInvoiceID As Integer, Optional blnIncludeGuestFolio As Boolean = False) As Boolean
@@ -255,7 +257,7 @@ Public Class CLInvoice
                 CityLedger.UnApplyInvoice(iInvoiceID)
                 Throw
             End Try
-            Return False
+            Return True
         End If
 
 
@@ -406,11 +408,11 @@ Public Class CLInvoice
             sCountry = sCountryNAme
             dt_subLogo = PropertyLogo(" WHERE [Logo] = 'HEADER' ")
 
-            If Not CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) Then
+            If dt_subLogo.Rows.Count = 0 OrElse Not CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) Then
                 sCountryNAme = ""
             End If
 
-            If CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) Then
+            If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) Then
                 sGuestCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestCountry")
                 sGuestBillCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestBillCountry")
             Else
@@ -643,6 +645,7 @@ Public Class CLInvoice
 
             objCashFolio.Close()
         Catch ex As Exception
+            Throw
         End Try
         Return dtFolios
 
