@@ -171,13 +171,15 @@ Public Class CLStatement
             End If
             'country from propertyinfo
 
-            iPropertyCountryID = CType(m_dtPropertyInfo.Rows(0)("Country"), Integer)
-            ' The country ID is an Integer, so only digits enter the SQL text. With no row
-            ' returned, sPropertyCountry stays "".
-            dtCountryNames = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iPropertyCountryID.ToString & ")", "NewTable")
+            If m_dtPropertyInfo.Rows(0)("Country") IsNot Convert.DBNull Then
+                iPropertyCountryID = CType(m_dtPropertyInfo.Rows(0)("Country"), Integer)
+                ' The country ID is an Integer, so only digits enter the SQL text. With no row
+                ' returned, sPropertyCountry stays "".
+                dtCountryNames = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iPropertyCountryID.ToString & ")", "NewTable")
 
-            If dtCountryNames IsNot Nothing AndAlso dtCountryNames.Rows.Count > 0 Then
-                sPropertyCountry = CType(dtCountryNames.Rows(0)(0), String)
+                If dtCountryNames IsNot Nothing AndAlso dtCountryNames.Rows.Count > 0 Then
+                    sPropertyCountry = CType(dtCountryNames.Rows(0)(0), String)
+                End If
             End If
         End If
 
@@ -283,7 +285,7 @@ Public Class CLStatement
                             ' unblanked sPropertyCountry1 is still used to hide matching guest
                             ' countries.
                             dt_subLogo = Reports.PropertyLogo(" WHERE [Logo] = 'HEADER' ")
-                            If CBool(dt_subLogo.Rows(0)("PrintPropertyCountry")) = False Then
+                            If dt_subLogo.Rows.Count = 0 OrElse CBool(dt_subLogo.Rows(0)("PrintPropertyCountry")) = False Then
                                 sPrintCountry = ""
                             End If
 
@@ -291,21 +293,21 @@ Public Class CLStatement
                             ' Otherwise each one equal to the hotel's country is blanked. Outside
                             ' the hotel-address format the hotel country is "", so only empty
                             ' guest countries match.
-                            If CBool(dt_subLogo.Rows(0)("PrintGuestCountry")) Then
-                                sPropertyCountryGuest = CType(dtInvoice.Rows(0)("GuestCountry"), String)
-                                sPropertyCountryGuestBILL = CType(dtInvoice.Rows(0)("GuestBillCountry"), String)
+                            If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0)("PrintGuestCountry")) Then
+                                sPropertyCountryGuest = dtInvoice.Rows(0)("GuestCountry").ToString
+                                sPropertyCountryGuestBILL = dtInvoice.Rows(0)("GuestBillCountry").ToString
                             Else
                                 'Hide country here if both matches
-                                If dtInvoice.Rows(0)("GuestCountry") = sPropertyCountry1 Then
+                                If dtInvoice.Rows(0)("GuestCountry").ToString = sPropertyCountry1 Then
                                     sPropertyCountryGuest = ""
                                 Else
-                                    sPropertyCountryGuest = CType(dtInvoice.Rows(0)("GuestCountry"), String)
+                                    sPropertyCountryGuest = dtInvoice.Rows(0)("GuestCountry").ToString
                                 End If
                                 'Hide bill to country here if both matches
-                                If dtInvoice.Rows(0)("GuestBillCountry") = sPropertyCountry1 Then
+                                If dtInvoice.Rows(0)("GuestBillCountry").ToString = sPropertyCountry1 Then
                                     sPropertyCountryGuestBILL = ""
                                 Else
-                                    sPropertyCountryGuestBILL = CType(dtInvoice.Rows(0)("GuestBillCountry"), String)
+                                    sPropertyCountryGuestBILL = dtInvoice.Rows(0)("GuestBillCountry").ToString
                                 End If
                             End If
 
