@@ -304,8 +304,8 @@ Public Class CashieringFolio
                 m_dtContent = Nothing
             End If
         End If
-        If Not m_rpt Is Nothing AndAlso m_rpt.IsLoaded Then
-            m_rpt.Close()
+        If Not m_rpt Is Nothing Then
+            If m_rpt.IsLoaded Then m_rpt.Close()
             m_rpt.Dispose()
             m_rpt = Nothing
         End If
@@ -313,8 +313,8 @@ Public Class CashieringFolio
 
     ''' <summary>
     ''' Tries three routes in turn, each only after the previous one failed: the SMTP helper,
-    ''' then Outlook through COM, then System.Web.Mail. Returns True when the SMTP helper or
-    ''' Outlook sent the message. An empty export path sends the text with no attachment on
+    ''' then Outlook through COM, then System.Web.Mail. Returns True when any of the three
+    ''' routes sent the message. An empty export path sends the text with no attachment on
     ''' every route.
     ''' </summary>
     Public Function EmailReport(ByVal sExportPath As String, ByVal sSubject As String, ByVal sBody As String) As Boolean
@@ -369,6 +369,7 @@ Public Class CashieringFolio
             End If
             Try
                 SmtpMail.Send(objMailMessage)        'Send Message
+                bEmailSuccess = True
                 objMailMessage = Nothing
                 attachment = Nothing
             Catch ex As System.Exception
@@ -990,21 +991,21 @@ Done:
 
                     rptFroCashieringGRP.SetParameterValue("TaxName", "", "FroCashIncTaxSumm.rpt")
                     rptFroCashieringGRP.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
-                    rptFroCashieringGRP.SetParameterValue("DateSent", cfdi.Sent.ToString("yyyy-MM-ddThh:mm:ss"))
+                    rptFroCashieringGRP.SetParameterValue("DateSent", cfdi.Sent.ToString("yyyy-MM-ddTHH:mm:ss"))
                     rptFroCashieringGRP.SetParameterValue("FolioFiscal", cfdi.Uuid)
 
                     rptFroCashieringGRP.SetParameterValue("SerieCertificate", cert.CertificateNumber)
                     rptFroCashieringGRP.SetParameterValue("SerieSat", cfdi.CertificateNumber)
                     rptFroCashieringGRP.SetParameterValue("DigitalSeal", cfdi.SatSeal)
                     rptFroCashieringGRP.SetParameterValue("CfdiDigitalSeal", cfdi.CfdiSeal)
-                    rptFroCashieringGRP.SetParameterValue("DateStamped", cfdi.Created.ToString("yyyy-MM-ddThh:mm:ss"))
+                    rptFroCashieringGRP.SetParameterValue("DateStamped", cfdi.Created.ToString("yyyy-MM-ddTHH:mm:ss"))
                     rptFroCashieringGRP.SetParameterValue("InvoiceNum", folioInfo.SerialNumber)
                     rptFroCashieringGRP.SetParameterValue("RegimenFiscal", pa.RegimenFiscal)
 
                     ' Pipe-delimited text: version 1.0, the UUID, the stamp time, the CFDI
                     ' seal and the certificate number, wrapped in double pipes at both ends.
                     ' The field order is what the printed text shows, so keep it.
-                    Dim cadenaOriginal As String = "||1.0|" & cfdi.Uuid & "|" & cfdi.Created.ToString("yyyy-MM-ddThh:mm:ss") & "|" & cfdi.CfdiSeal & "|" & cfdi.CertificateNumber & "||"
+                    Dim cadenaOriginal As String = "||1.0|" & cfdi.Uuid & "|" & cfdi.Created.ToString("yyyy-MM-ddTHH:mm:ss") & "|" & cfdi.CfdiSeal & "|" & cfdi.CertificateNumber & "||"
                     rptFroCashieringGRP.SetParameterValue("CadenaOriginal", cadenaOriginal)
 
                     ' Every CFDI starts as an Ingreso with an empty heading. Only use code G02
@@ -1142,7 +1143,7 @@ Done:
             Dim M_printDialog As New PrintDialog
 
             ' A new PrintDialog's settings name the system default printer.
-            ' sSelectedPrinterName is therefore used only when no default printer exists.
+            ' sSelectedPrinterName replaces it here only when no default printer exists.
             rptFroCashieringGRP.PrintOptions.PrinterName = M_printDialog.PrinterSettings.PrinterName
 
             If sSelectedPrinterName.Trim.Length > 0 Then
@@ -1153,7 +1154,7 @@ Done:
 
             ' Three routes. An Italian fiscal receipt goes to the invoice printer. An Italian
             ' electronic document asks for a printer, and Cancel prints nothing. Everything
-            ' else prints one copy to the default printer without a dialog.
+            ' else prints one copy to the selected printer, or the default one, without a dialog.
             If bPrint Then
                 If IsItalyLocal AndAlso bFoundReceipt = True Then
                     Call PrintToInvoicePrinter(rptFroCashieringGRP, M_printDialog)
@@ -1165,7 +1166,11 @@ Done:
                             rptFroCashieringGRP.PrintToPrinter(1, True, 0, 0)
                         End If
                     Else
-                        rptFroCashieringGRP.PrintOptions.PrinterName = M_printDialog.PrinterSettings.PrinterName
+                        If sSelectedPrinterName.Trim.Length > 0 Then
+                            rptFroCashieringGRP.PrintOptions.PrinterName = sSelectedPrinterName
+                        Else
+                            rptFroCashieringGRP.PrintOptions.PrinterName = M_printDialog.PrinterSettings.PrinterName
+                        End If
                         rptFroCashieringGRP.PrintToPrinter(1, True, 0, 0)
                     End If
                 End If
@@ -1178,8 +1183,8 @@ Done:
             If bEmail AndAlso bIncludeGuestFolioWithInvoice = False Then
                 Dim exportpath As String = VM_ReportPath() & "GuestFolio" & ".pdf"
                 rptFroCashieringGRP.ExportToDisk(ExportFormatType.PortableDocFormat, exportpath)
-                EmailReport(exportpath, GetHotelName() & " statement ", "Please review the attached PDF hotel statement.")
-                If bMsgboxAfterEmail = True Then
+                Dim bSent As Boolean = EmailReport(exportpath, GetHotelName() & " statement ", "Please review the attached PDF hotel statement.")
+                If bMsgboxAfterEmail = True AndAlso bSent Then
                     MsgBox("The Email was sent to " & m_sMailTo)
                 End If
             ElseIf bEmail Then
@@ -1604,7 +1609,8 @@ Done:
                 m_HeaderFormat = ReportHeaderFormat()
             End If
             If bEmail = True Then m_HeaderFormat = eHeaderFormat.PRINT_HOTEL_ADDRESS
-            m_LanguageID = LanguagePreference.GetLanguageIDBySubFolioID(SubFolioTypePreference.ResSubFolio, iResSubFolioID)
+            Dim iFolioLookupID As Integer = If(bIsHouseAccount AndAlso pRSFoverride = 0, m_iHouseAcctID, iResSubFolioID)
+            m_LanguageID = LanguagePreference.GetLanguageIDBySubFolioID(If(bIsHouseAccount, SubFolioTypePreference.HouseAccount, SubFolioTypePreference.ResSubFolio), iFolioLookupID)
 
             If m_HeaderFormat = eHeaderFormat.PRINT_HOTEL_ADDRESS Then
                 If m_dtPropertyInfo Is Nothing OrElse m_dtPropertyInfo.Rows.Count = 0 Then
@@ -1740,7 +1746,7 @@ Done:
             Dim paymentDescription
 
             If bIsLocal Then
-                paymentDescription = GetLastPaymentMadeDescription(iResSubFolioID, SubFolioTypePreference.ResSubFolio, False)
+                paymentDescription = GetLastPaymentMadeDescription(iFolioLookupID, If(bIsHouseAccount, SubFolioTypePreference.HouseAccount, SubFolioTypePreference.ResSubFolio), False)
                 If paymentDescription <> "" Then
                     m_dtHdr.Rows(0)("PaymentType") = paymentDescription
                 End If
@@ -1796,7 +1802,7 @@ Done:
             End If
 
             If sCreditCardNum = "" OrElse Right(sCreditCardNum, 4) = "XXXX" Then
-                sCreditCardNum = OnlyNumeric(GetLastPaymentMadeDescription(iResSubFolioID, SubFolioTypePreference.ResSubFolio, True))
+                sCreditCardNum = OnlyNumeric(GetLastPaymentMadeDescription(iFolioLookupID, If(bIsHouseAccount, SubFolioTypePreference.HouseAccount, SubFolioTypePreference.ResSubFolio), True))
                 If sCreditCardNum.Length >= 4 Then
                     sCreditCardNum = Right(sCreditCardNum, 4)
                 End If
@@ -1968,10 +1974,10 @@ Done:
                     m_rpt.SetParameterValue("SerieSat", cfdi.CertificateNumber)
                     m_rpt.SetParameterValue("DigitalSeal", cfdi.SatSeal)
                     m_rpt.SetParameterValue("CfdiDigitalSeal", cfdi.CfdiSeal)
-                    m_rpt.SetParameterValue("DateStamped", cfdi.Created.ToString("yyyy-MM-ddThh:mm:ss"))
+                    m_rpt.SetParameterValue("DateStamped", cfdi.Created.ToString("yyyy-MM-ddTHH:mm:ss"))
                     ' Unlike the group folio, DateSent here is prefixed with the trimmed
                     ' property city and state, separated by single spaces.
-                    m_rpt.SetParameterValue("DateSent", Trim(pa.City) & " " & Trim(pa.State) & " " & cfdi.Sent.ToString("yyyy-MM-ddThh:mm:ss"))
+                    m_rpt.SetParameterValue("DateSent", Trim(pa.City) & " " & Trim(pa.State) & " " & cfdi.Sent.ToString("yyyy-MM-ddTHH:mm:ss"))
                     m_rpt.SetParameterValue("InvoiceNum", folioInfo.SerialNumber)
                     m_rpt.SetParameterValue("FolioFiscal", cfdi.Uuid)
                     m_rpt.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
@@ -1981,7 +1987,7 @@ Done:
 
                     ' Same layout as the group folio: version, UUID, stamp time, CFDI seal and
                     ' certificate number, wrapped in double pipes.
-                    Dim cadenaOriginal As String = "||1.0|" & cfdi.Uuid & "|" & cfdi.Created.ToString("yyyy-MM-ddThh:mm:ss") & "|" & cfdi.CfdiSeal & "|" & cfdi.CertificateNumber & "||"
+                    Dim cadenaOriginal As String = "||1.0|" & cfdi.Uuid & "|" & cfdi.Created.ToString("yyyy-MM-ddTHH:mm:ss") & "|" & cfdi.CfdiSeal & "|" & cfdi.CertificateNumber & "||"
                     m_rpt.SetParameterValue("CadenaOriginal", cadenaOriginal)
                     m_rpt.SetParameterValue("TipoComprobante", "I - Ingreso")
                     m_rpt.SetParameterValue("FolioHeading", "")
@@ -2105,7 +2111,7 @@ Done:
             ' Show print dialog
             Dim M_printDialog As New PrintDialog
             ' Same printer choice as the group folio: the system default, and
-            ' sSelectedPrinterName only when no default printer exists.
+            ' sSelectedPrinterName only when no default printer exists; the normal route prefers it.
             m_rpt.PrintOptions.PrinterName = M_printDialog.PrinterSettings.PrinterName
 
             If sSelectedPrinterName.Trim.Length > 0 Then
@@ -2127,7 +2133,11 @@ Done:
                             m_rpt.PrintToPrinter(iReportCount, True, 0, 0)
                         End If
                     Else
-                        m_rpt.PrintOptions.PrinterName = M_printDialog.PrinterSettings.PrinterName
+                        If sSelectedPrinterName.Trim.Length > 0 Then
+                            m_rpt.PrintOptions.PrinterName = sSelectedPrinterName
+                        Else
+                            m_rpt.PrintOptions.PrinterName = M_printDialog.PrinterSettings.PrinterName
+                        End If
                         If iReportCount > 0 Then
                             m_rpt.PrintToPrinter(iReportCount, True, 0, 0)
                         End If
@@ -2168,8 +2178,8 @@ Done:
                         alert = "The Email was sent to "
                     End If
 
-                    EmailReport(exportpath, subject, body)
-                    If bMsgboxAfterEmail = True Then
+                    Dim bSent As Boolean = EmailReport(exportpath, subject, body)
+                    If bMsgboxAfterEmail = True AndAlso bSent Then
                         MsgBox(alert & m_sMailTo)
                     End If
                 Else
