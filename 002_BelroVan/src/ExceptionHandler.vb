@@ -23,15 +23,16 @@ Public Class ExceptionHandler
         ' Type names are matched exactly, so subclasses of the listed types fall to Case Else.
         Select Case BaseException.GetType().ToString()
 
-            ' These cases assign nothing, so Message and LogErrorString keep what the previous
-            ' call left.
-            Case GetType(System.IO.IOException).ToString()
-            Case GetType(NullReferenceException).ToString()
+            ' These cases report a general error together with the exception details.
+            Case GetType(System.IO.IOException).ToString(), GetType(NullReferenceException).ToString(), _
+                 GetType(DBConcurrencyException).ToString(), GetType(DataException).ToString()
+                Message = "An unknown error has occured."
+                LogErrorString = BaseException.GetType().ToString & vbNewLine _
+                               & BaseException.Message & vbNewLine _
+                               & BaseException.ToString() & vbNewLine
+
             Case GetType(SqlClient.SqlException).ToString()
                 CatchSqlError(BaseException)
-
-            Case GetType(DBConcurrencyException).ToString()
-            Case GetType(DataException).ToString()
 
             Case GetType(InvalidCastException).ToString()
                 Message = "Unexpected or missing data. Can not complete task."
