@@ -211,7 +211,7 @@ Public Class FrmFroCasTouristTaxEdit
                     _taxBasis = New Contracts.TouristTaxChargeBasis()
                     _taxBasis.ResRoomMemberID = folioMembers.ResRoomMemberID
                     _folioMember = folioMembers
-                    _touristTaxService.CalculateTax(_folioMember, _taxBasis)
+                    txtChargeAmount.Text = _touristTaxService.CalculateTax(_folioMember, _taxBasis)
 
                     ' Suppresses the combo handlers while PopulateTaxBasis resets the combos.
                     ' Without this, CalculateTax would run once per combo. Because of this, the
@@ -626,6 +626,7 @@ Public Class FrmFroCasTouristTaxEdit
             End If
         Catch ex As Exception
             MsgBox("Unable to update taxes" & Environment.NewLine & ex.Message)
+            Exit Sub
         End Try
 
         Me.DialogResult = DialogResult.OK
