@@ -119,22 +119,25 @@ Public Class FrmItalySetupDocumentNumber
     End Sub
 
     Private Sub btnUpdateInvoiceNumber_Click(sender As Object, e As EventArgs) Handles btnUpdateInvoiceNumber.Click
-        ' Under implicit conversion the "0" prefix turns an empty box into 0 instead of failing,
+        ' The "0" prefix turns an empty box into 0 instead of failing,
         ' e.g. "" becomes "0" = 0 and "42" becomes "042" = 42. The value is only saved if
         ' UpdateWhenValidData accepts the raw text, so an empty box saves nothing.
-        Dim invoiceNumber As Integer = "0" + txtOverrideInvoiceNumber.Text
+        Dim invoiceNumber As Integer
+        If Not Integer.TryParse("0" + txtOverrideInvoiceNumber.Text, invoiceNumber) Then Return
         UpdateWhenValidData(txtOverrideInvoiceNumber, Sub() Me.UpdateInvoiceNumber(invoiceNumber))
     End Sub
 
     Private Sub btnUpdateReceiptNumber_Click(sender As Object, e As EventArgs) Handles btnUpdateReceiptNumber.Click
         ' Same "0" prefix as for invoices: empty text gives 0 and is not saved.
-        Dim receiptNumber As Integer = "0" + txtOverrideReceiptNumber.Text
+        Dim receiptNumber As Integer
+        If Not Integer.TryParse("0" + txtOverrideReceiptNumber.Text, receiptNumber) Then Return
         UpdateWhenValidData(txtOverrideReceiptNumber, Sub() Me.UpdateReceiptNumber(receiptNumber))
     End Sub
 
     Private Sub btnUpdateElectronicNumber_Click(sender As Object, e As EventArgs) Handles btnUpdateElectronicNumber.Click
         ' Same "0" prefix as for invoices: empty text gives 0 and is not saved.
-        Dim electronicNumber As Integer = "0" + txtOverrideElectronicNumber.Text
+        Dim electronicNumber As Integer
+        If Not Integer.TryParse("0" + txtOverrideElectronicNumber.Text, electronicNumber) Then Return
         UpdateWhenValidData(txtOverrideElectronicNumber, Sub() Me.UpdateElectronicNumber(electronicNumber))
     End Sub
 End Class
