@@ -25,6 +25,8 @@ Public Class ItalyInvoicePrinter
                     sPrinter = pd.PrinterSettings.PrinterName
                 End If
             End If
+        Else
+            sPrinter = rd.PrintOptions.PrinterName
         End If
         Dim ps As New PrinterSettings() With {.Copies = 1, .Collate = False}
         ' An empty name leaves the settings on the system default printer. This happens when the
@@ -42,7 +44,7 @@ Public Class ItalyInvoicePrinter
             End If
         Next
         For Each pso As PaperSource In ps.PaperSources
-            If pso.ToString = "Lower Tray" Then
+            If pso.SourceName = "Lower Tray" Then
                 pageSettings.PaperSource = pso
                 Exit For
             End If
