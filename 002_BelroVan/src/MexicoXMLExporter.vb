@@ -69,7 +69,12 @@ Public Class MexicoXMLExporter
                         doc = New CashieringFolioForGroup(mexService, CInt(dr("SubFolioID"))).Generate(False, False, False, False, Now, Now, 0, 0, 0, False)
                 End Select
                 filePathPDF = filePathDirectory & "\" & String.Format("{0}.pdf", CStr(dr("UUID")))
-                doc.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, filePathPDF)
+                Try
+                    doc.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, filePathPDF)
+                Finally
+                    doc.Close()
+                    doc.Dispose()
+                End Try
                 System.IO.File.SetLastWriteTime(filePathPDF, CDate(dr("StampCreated")))
             End If
         Next
