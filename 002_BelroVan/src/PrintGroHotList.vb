@@ -21,7 +21,7 @@ Public Class PrintGroHotList
       rpt.SetParameterValue("DateFormat", VM_Date.VM_DateInfo.dtShortFormat)
       ' A single-day range passes the start date alone. Otherwise both dates are joined with " -
       ' ". IIf evaluates both branches.
-      rpt.SetParameterValue("GroupRange", IIf(startDate = endDate, startDate, CStr(startDate) + " - " + CStr(endDate)))
+      rpt.SetParameterValue("GroupRange", IIf(startDate = endDate, CStr(startDate), CStr(startDate) + " - " + CStr(endDate)))
       rpt.PrintOptions.PrinterName = dlgPrint.PrinterSettings.PrinterName
       ' Uses the copy count chosen in the dialog and prints pages 1 to 999, collated.
       rpt.PrintToPrinter(dlgPrint.PrinterSettings.Copies, True, 1, 999)
