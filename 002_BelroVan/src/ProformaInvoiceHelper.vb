@@ -23,37 +23,40 @@ Public Module ProformaInvoiceHelper
   ''' <param name="proformaInvoice">ProformaInvoice</param>
   Public Sub PrintInvoiceUsingDialog(proformaInvoice As ProformaInvoice)
     Dim reportDocument As ReportDocument = proformaInvoice.GenerateReport()
-    Dim dlgPrint As PrintDialog = New PrintDialog
-    dlgPrint.Document = New System.Drawing.Printing.PrintDocument
-    dlgPrint.PrinterSettings = New System.Drawing.Printing.PrinterSettings
+    Try
+      Dim dlgPrint As PrintDialog = New PrintDialog
+      dlgPrint.Document = New System.Drawing.Printing.PrintDocument
+      dlgPrint.PrinterSettings = New System.Drawing.Printing.PrinterSettings
 
-    ' A new PrinterSettings names the system default printer, so the report normally goes there
-    ' without showing the dialog.
-    reportDocument.PrintOptions.PrinterName = dlgPrint.PrinterSettings.PrinterName
+      ' A new PrinterSettings names the system default printer, so the report normally goes there
+      ' without showing the dialog.
+      reportDocument.PrintOptions.PrinterName = dlgPrint.PrinterSettings.PrinterName
 
-    ' The dialog opens only when no printer name is known. Otherwise one copy goes to the named
-    ' printer without asking.
-    If reportDocument.PrintOptions.PrinterName = "" Then
-      If (dlgPrint.PrinterSettings.PrinterName = String.Empty) Then
-        Dim dlgResult As DialogResult = dlgPrint.ShowDialog()
-        dlgPrint.PrinterSettings.Collate = True
-        If dlgResult = DialogResult.OK Then
-          Dim prnName As String = dlgPrint.PrinterSettings.PrinterName
-          reportDocument.PrintOptions.PrinterName = prnName
-          ' A page range of 0, 0 prints every page. The copy count comes from the dialog.
-          reportDocument.PrintToPrinter(dlgPrint.PrinterSettings.Copies, True, 0, 0)
+      ' The dialog opens only when no printer name is known. Otherwise one copy goes to the named
+      ' printer without asking.
+      If reportDocument.PrintOptions.PrinterName = "" Then
+        If (dlgPrint.PrinterSettings.PrinterName = String.Empty) Then
+          Dim dlgResult As DialogResult = dlgPrint.ShowDialog()
+          dlgPrint.PrinterSettings.Collate = True
+          If dlgResult = DialogResult.OK Then
+            Dim prnName As String = dlgPrint.PrinterSettings.PrinterName
+            reportDocument.PrintOptions.PrinterName = prnName
+            ' A page range of 0, 0 prints every page. The copy count comes from the dialog.
+            reportDocument.PrintToPrinter(dlgPrint.PrinterSettings.Copies, True, 0, 0)
+          End If
+        Else
+          reportDocument.PrintOptions.PrinterName = dlgPrint.PrinterSettings.PrinterName
+          reportDocument.PrintToPrinter(NumberOfCopiesToPrint, True, 0, 0)
         End If
       Else
-        reportDocument.PrintOptions.PrinterName = dlgPrint.PrinterSettings.PrinterName
         reportDocument.PrintToPrinter(NumberOfCopiesToPrint, True, 0, 0)
       End If
-    Else
-      reportDocument.PrintToPrinter(NumberOfCopiesToPrint, True, 0, 0)
-    End If
 
-    ' This report is not in a Using block, so it is closed and its data released here.
-    reportDocument.Close()
-    reportDocument.SetDataSource(Nothing)
+    Finally
+      ' This report is not in a Using block, so it is closed and its data released here.
+      reportDocument.Close()
+      reportDocument.SetDataSource(Nothing)
+    End Try
   End Sub
 
   ''' <summary>
