@@ -317,7 +317,7 @@ Public Class RegCard
             End If
 
             'Zip code for italian language
-            If IDLenguaje = 6 Then
+            If IDLenguaje = 7 Then
                 'Issue#21821- If the IDLenguaje is Italian Change the following:
 
                 '1. The postal code, the city, and the country in the footer of the Registration Card and Folio should be printed as follows:
@@ -651,6 +651,8 @@ Public Class RegCard
 
                     italyRptDoc.PrintOptions.PrinterName = m_rpt.PrintOptions.PrinterName
                     italyRptDoc.PrintToPrinter(1, True, 1, 999)
+                    italyRptDoc.Close()
+                    italyRptDoc.Dispose()
                 End If
 
             End If
