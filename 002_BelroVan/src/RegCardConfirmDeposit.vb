@@ -288,9 +288,9 @@ Public Class RegCardConfirmDeposit
             If tblCountry IsNot Nothing AndAlso tblCountry.Rows.Count > 0 Then
                 sIATA = tblCountry.Rows(0)(0)
             End If
-            ' tblLogo must have a row here. Its PrintPropertyCountry flag decides whether the
+            ' When tblLogo has a row, its PrintPropertyCountry flag decides whether the
             ' property country prints.
-            If CType(tblLogo.Rows(0)("PrintPropertyCountry"), Boolean) = True Then
+            If tblLogo.Rows.Count > 0 AndAlso CType(tblLogo.Rows(0)("PrintPropertyCountry"), Boolean) = True Then
                 sCountry = sIATA
             Else
                 sCountry = ""
@@ -332,12 +332,14 @@ Public Class RegCardConfirmDeposit
 
                 'VM-1656 - Passed decrypted value from dbtable to AcctInfo rptparam.
                 'VM-1703 ...
+                Dim lstMasked As New List(Of DataRow)
                 For Each drow As DataRow In dsReg.Tables("vw_VM_ResAdvDeposit").Rows
                     ' A value with no space and longer than 16 characters is treated as encrypted
                     ' and replaced by a mask that reveals only the last 4 characters. Values
                     ' containing a space are left as they are.
                     If CStr(drow("Account Info")).IndexOf(" ") = -1 AndAlso CStr(drow("Account Info")).Length > 16 Then
                         drow("Account Info") = Utility.GetCCMask(Globals.Crypto2011.DecryptData(CStr(drow("Account Info"))), 4, "X", True, 0)
+                        lstMasked.Add(drow)
                     End If
                 Next
                 'VM-1703 ...
@@ -405,7 +407,7 @@ Public Class RegCardConfirmDeposit
                 '''problem is the GuestCountry is derived from a few different tables, if the reservation is direct then the country is based on
                 '''the basic guest profile, if the reservation is based on a travel agent or corp acct the info is picked up from the agency/corp
                 '''profile.
-                If CType(tblLogo.Rows(0)("PrintGuestCountry"), Boolean) = True Then
+                If tblLogo.Rows.Count > 0 AndAlso CType(tblLogo.Rows(0)("PrintGuestCountry"), Boolean) = True Then
                     ' When the logo settings ask for it, the guest country always prints.
                     Business.Reports.SetParamFieldValue(arrParam, "PrintGuestCountry", "1", "")
                 Else
@@ -421,7 +423,7 @@ Public Class RegCardConfirmDeposit
                 '''</VM-310>
 
                 'VM-1427
-                If CType(Not tblLogo.Rows(0)("SuppressPrintingComanyName"), Boolean) AndAlso m_dtHdr IsNot Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0)("Company")) AndAlso CType(m_dtHdr.Rows(0)("Company"), String) <> "" Then
+                If (tblLogo.Rows.Count = 0 OrElse CType(Not tblLogo.Rows(0)("SuppressPrintingComanyName"), Boolean)) AndAlso m_dtHdr IsNot Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0)("Company")) AndAlso CType(m_dtHdr.Rows(0)("Company"), String) <> "" Then
                     Business.Reports.SetParamFieldValue(arrParam, "GuestCompanyName", m_dtHdr.Rows(0)("Company"), "")
                 Else
                     Business.Reports.SetParamFieldValue(arrParam, "GuestCompanyName", "", "")
@@ -457,9 +459,10 @@ Public Class RegCardConfirmDeposit
                     'VM-1656
                     'Already assigned decrypted value above as report param.
                     sCardType = LCase(Left(CStr(drow("Account Info")), 4))
-                    ' Values starting with "ref " or whose first four characters are numeric are
-                    ' left alone. Every other value goes through decryption and masking again.
-                    If sCardType <> "ref " AndAlso Not IsNumeric(sCardType) Then
+                    ' Values starting with "ref ", whose first four characters are numeric, that
+                    ' contain a space or were masked above are left alone. Every other value goes
+                    ' through decryption and masking.
+                    If sCardType <> "ref " AndAlso Not IsNumeric(sCardType) AndAlso Not lstMasked.Contains(drow) AndAlso CStr(drow("Account Info")).IndexOf(" ") = -1 Then
                         drow("Account Info") = Utility.GetCCMask(Globals.Crypto2011.DecryptData(CStr(drow("Account Info"))), 4, "X", True, 0)
                     End If
                     'VM-1656
@@ -651,7 +654,7 @@ Public Class RegCardConfirmDeposit
         End With
 
         'VM-1427
-        m_rpt.SetParameterValue("TaxID", TaxID)
+        ReportForm.SetParameterValue("TaxID", TaxID)
 
     End Sub
 
