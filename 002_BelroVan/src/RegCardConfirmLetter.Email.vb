@@ -114,7 +114,7 @@ Partial Public Class RegCardConfirmLetter
                 dt = Business.Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & CStr(intHotelCountryID) & ")", "NewTable")
 
                 If (dt IsNot Nothing) AndAlso (dt.Rows.Count > 0) Then BCountryName = CType(dt.Rows(0).Item(0), String)
-                If CBool(m_dtLogo.Rows(0)("PrintPropertyCountry")) Then
+                If m_dtLogo.Rows.Count > 0 AndAlso CBool(m_dtLogo.Rows(0)("PrintPropertyCountry")) Then
                     ReportHotelCountry = BCountryName
                 Else
                     ReportHotelCountry = ""
@@ -204,7 +204,7 @@ Partial Public Class RegCardConfirmLetter
                     ' it is printed only when it differs from the hotel country name, compared
                     ' case-insensitively. BCountryName stays empty unless the header format is
                     ' PRINT_HOTEL_ADDRESS.
-                    If CBool(m_dtLogo.Rows(0)("PrintGuestCountry")) Then
+                    If m_dtLogo.Rows.Count > 0 AndAlso CBool(m_dtLogo.Rows(0)("PrintGuestCountry")) Then
                         Business.Reports.SetParamFieldValue(objParams, "PrintGuestCountry", "1", "")
                     Else
                         If UCase(m_dtHdr.Rows(0)("GuestCountry")) = UCase(BCountryName) Then
@@ -217,7 +217,7 @@ Partial Public Class RegCardConfirmLetter
                     ' The company name is printed only when the logo settings do not suppress it
                     ' and the header Company is non-null and non-empty. The column name is spelled
                     ' as it is in the data.
-                    If (Not m_dtLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso (m_dtHdr IsNot Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0)("Company"))) Then
+                    If (m_dtLogo.Rows.Count = 0 OrElse Not m_dtLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso (m_dtHdr IsNot Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0)("Company"))) Then
                         printCompanyName = CStr(m_dtHdr.Rows(0)("Company")) <> ""
                     Else
                         printCompanyName = False
@@ -318,8 +318,9 @@ Partial Public Class RegCardConfirmLetter
                         ' path never uses them.
                         For Each objName As String In New String() {"Field1", "Field7", "Field13", "Field19", "Field26", "Field32", "Field38"}
                             Dim objField As FieldObject = CType(m_rpt.OpenSubreport("FroRegCardSchedule.rpt").ReportDefinition.ReportObjects(objName), FieldObject)
-                            Dim fontStyle As New Font("Trebuchet MS", 10.5F)
-                            objField.ApplyFont(fontStyle)
+                            Using fontStyle As New Font("Trebuchet MS", 10.5F)
+                                objField.ApplyFont(fontStyle)
+                            End Using
                         Next
 
                         ' The PDF is written to a fixed file name in the report folder, so each
