@@ -116,9 +116,8 @@ Partial Public Class RegCardConfirmLetter
                 If 0 < dt.Rows.Count Then sCntryName = dt.Rows(0).Item(0)
             End If
 
-            ' Rows(0) assumes at least one HEADER logo row. The row-count check further down comes
-            ' too late to guard this line or the PrintGuestCountry test.
-            If dt_subLogo.Rows(0).Item("PrintPropertyCountry") Then
+            ' With no HEADER logo row, the property country is not printed.
+            If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0).Item("PrintPropertyCountry") Then
                 sRegionName = sCntryName
             Else
                 sRegionName = ""
@@ -232,7 +231,7 @@ Partial Public Class RegCardConfirmLetter
 
                 ' When PrintGuestCountry is set, the guest country always prints. Otherwise it
                 ' prints only when it differs from the property's country.
-                If CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) Then
+                If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) Then
                     Reports.SetParamFieldValue(prmFlds, "PrintGuestCountry", "1", "")
                 Else
                     ' sCntryName is only filled when the hotel address is printed. Otherwise it
@@ -247,7 +246,7 @@ Partial Public Class RegCardConfirmLetter
 
                 ' The company name prints only when suppression is off and Company is neither
                 ' DBNull nor empty.
-                Dim bPrintCompany As Boolean = Not dt_subLogo.Rows(0).Item("SuppressPrintingComanyName") AndAlso
+                Dim bPrintCompany As Boolean = (dt_subLogo.Rows.Count = 0 OrElse Not dt_subLogo.Rows(0).Item("SuppressPrintingComanyName")) AndAlso
                                                m_dtHdr IsNot Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso
                                                Not IsDBNull(m_dtHdr.Rows(0).Item("Company")) AndAlso CStr(m_dtHdr.Rows(0).Item("Company")) <> ""
 
@@ -367,7 +366,7 @@ Partial Public Class RegCardConfirmLetter
 
         For Each rowSubFol In dtList.Rows
             If rowSubFol.Item("CentralConfNumber") IsNot System.Convert.DBNull Then
-                PrintRegCardConfirmLetterCentralRes(rowSubFol.Item("ResSubFolioID"), 0)
+                PrintRegCardConfirmLetterCentralRes(rowSubFol.Item("ResLanguage"), rowSubFol.Item("ResSubFolioID"))
             End If
         Next
 
