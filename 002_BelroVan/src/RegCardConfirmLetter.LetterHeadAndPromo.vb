@@ -43,6 +43,7 @@ Partial Public Class RegCardConfirmLetter
                 TaxID = CStr(m_dtPropertyInfo.Rows(0)("TaxID"))
             End If
 
+            sCityStateZip = ""
             If m_dtPropertyInfo.Rows(0)("City") IsNot System.Convert.DBNull Then
                 sCityStateZip = CStr(m_dtPropertyInfo.Rows(0)("City"))
             End If
@@ -54,6 +55,7 @@ Partial Public Class RegCardConfirmLetter
                 sCityStateZip = sCityStateZip & "  " & CStr(m_dtPropertyInfo.Rows(0)("Zip"))
             End If
             'phone
+            sPhone = ""
             If m_dtPropertyInfo.Rows(0)("AreaCode") IsNot System.Convert.DBNull Then
                 sPhone = "(" & CStr(m_dtPropertyInfo.Rows(0)("AreaCode")) & ") "
             End If
@@ -81,7 +83,7 @@ Partial Public Class RegCardConfirmLetter
             End If
             ' PrintPropertyCountry only decides the Country parameter. CountryProperty is passed
             ' either way.
-            If CBool(dt_subLogo.Rows(0)("PrintPropertyCountry")) = True Then   'country is printed
+            If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0)("PrintPropertyCountry")) = True Then   'country is printed
                 sCountry = sCountryProperty
             Else
                 sCountry = ""
@@ -171,7 +173,7 @@ Partial Public Class RegCardConfirmLetter
 
                     dt_subLogo = Reports.PropertyLogo(" WHERE [Logo] = 'HEADER' ")
                     If dtBatchEmail.Rows.Count > 0 Then
-                        If CBool(dt_subLogo.Rows(0)("PrintGuestCountry")) = True Then   'country is printed
+                        If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0)("PrintGuestCountry")) = True Then   'country is printed
                             Reports.SetParamFieldValue(prm, "PrintGuestCountry", "1", "")
                         Else
                             Reports.SetParamFieldValue(prm, "PrintGuestCountry", "0", "")
@@ -297,7 +299,7 @@ Partial Public Class RegCardConfirmLetter
             ' This reads dt_subLogo as SetupLetterHead or an earlier run left it. The fresh query
             ' comes only below.
             If dt.Rows.Count > 0 Then
-                If CBool(dt_subLogo.Rows(0)("PrintGuestCountry")) = True Then   'country is printed
+                If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0)("PrintGuestCountry")) = True Then   'country is printed
                     Reports.SetParamFieldValue(prm, "PrintGuestCountry", "1", "")
                 Else
                     Reports.SetParamFieldValue(prm, "PrintGuestCountry", "0", "")
