@@ -206,6 +206,7 @@ Partial Public Class RegCardConfirmLetter
                     sTaxID = m_dtPropertyInfo.Rows(0)("TaxID")
                 End If
 
+                sCityStateZip = ""
                 If iLanguageID = 6 Then
                     If Not m_dtPropertyInfo.Rows(0)("Zip") Is System.Convert.DBNull Then
                         ' Spaces are removed before the zip is split into three leading and two
@@ -228,6 +229,7 @@ Partial Public Class RegCardConfirmLetter
                     End If
                 End If
 
+                sPhone = ""
                 If Not m_dtPropertyInfo.Rows(0)("AreaCode") Is System.Convert.DBNull Then
                     sPhone = "(" & CStr(m_dtPropertyInfo.Rows(0)("AreaCode")) & ") "
                 End If
@@ -256,7 +258,7 @@ Partial Public Class RegCardConfirmLetter
 
                 ' The property country line depends on the PrintPropertyCountry flag of the header
                 ' logo row.
-                If dt_subLogo.Rows(0)("PrintPropertyCountry") Then
+                If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintPropertyCountry") Then
                     sPropertyCountry = sCountryName
                 Else
                     sPropertyCountry = ""
@@ -333,7 +335,7 @@ Partial Public Class RegCardConfirmLetter
                 ' The guest country prints when the flag is set or when it differs from the
                 ' property country, ignoring case. sCountryName is filled only under
                 ' PRINT_HOTEL_ADDRESS, so otherwise only an empty guest country is suppressed.
-                If dt_subLogo.Rows(0)("PrintGuestCountry") Then
+                If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintGuestCountry") Then
                     Reports.SetParamFieldValue(params, "PrintGuestCountry", "1", "")
                 Else
                     If UCase(m_dtHdr.Rows(0)("GuestCountry")) = UCase(sCountryName) Then
@@ -343,7 +345,7 @@ Partial Public Class RegCardConfirmLetter
                     End If
                 End If
 
-                If Not dt_subLogo.Rows(0)("SuppressPrintingComanyName") AndAlso Not m_dtHdr Is Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0)("Company")) AndAlso CStr(m_dtHdr.Rows(0)("Company")) <> "" Then
+                If (dt_subLogo.Rows.Count = 0 OrElse Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso Not m_dtHdr Is Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0)("Company")) AndAlso CStr(m_dtHdr.Rows(0)("Company")) <> "" Then
                     Reports.SetParamFieldValue(params, "GuestCompanyName", m_dtHdr.Rows(0)("Company"), "")
                 Else
                     Reports.SetParamFieldValue(params, "GuestCompanyName", "", "")
