@@ -144,6 +144,8 @@ Public Class RepResRmAvail
         Else
             m_rpt.PrintToPrinter(1, True, 1, 999)
         End If
+        m_rpt.Close()
+        m_rpt.SetDataSource(CType(Nothing, DataTable))
 
     End Sub
 End Class
@@ -265,27 +267,30 @@ Public Class RoomRackRepGen
             End If
 
 
-            ' Here the dialog flag alone does not force the dialog. It appears only when the
-            ' stored name is blank or differs from the name the report holds.
-            If (Not rpt.PrintOptions.PrinterName = m_sPrinterName) Or Trim(m_sPrinterName) = String.Empty Then
-                If pd.ShowDialog() = DialogResult.OK Then
-                    Dim iCopies As Integer
-                    Dim sPrinterName As String
-                    iCopies = pd.PrinterSettings.Copies
-                    sPrinterName = pd.PrinterSettings.PrinterName
-                    ' Remembers the chosen printer on this instance for the next call.
-                    m_sPrinterName = sPrinterName
-                    rpt.PrintOptions.PrinterName = sPrinterName
-                    rpt.PrintToPrinter(iCopies, True, 1, 999)
+            Try
+                ' Here the dialog flag alone does not force the dialog. It appears only when the
+                ' stored name is blank or differs from the name the report holds.
+                If (Not rpt.PrintOptions.PrinterName = m_sPrinterName) Or Trim(m_sPrinterName) = String.Empty Then
+                    If pd.ShowDialog() = DialogResult.OK Then
+                        Dim iCopies As Integer
+                        Dim sPrinterName As String
+                        iCopies = pd.PrinterSettings.Copies
+                        sPrinterName = pd.PrinterSettings.PrinterName
+                        ' Remembers the chosen printer on this instance for the next call.
+                        m_sPrinterName = sPrinterName
+                        rpt.PrintOptions.PrinterName = sPrinterName
+                        rpt.PrintToPrinter(iCopies, True, 1, 999)
+                    End If
+                Else
+                    rpt.PrintToPrinter(1, True, 1, 999)
                 End If
-            Else
-                rpt.PrintToPrinter(1, True, 1, 999)
-            End If
 
 
-            ' Closes the report and detaches the table once printing is done.
-            rpt.Close()
-            rpt.SetDataSource(CType(Nothing, DataTable))
+            Finally
+                ' Closes the report and detaches the table once printing is done.
+                rpt.Close()
+                rpt.SetDataSource(CType(Nothing, DataTable))
+            End Try
         End If
     End Sub
 
@@ -324,23 +329,26 @@ Public Class RoomRackRepGen
             prs.FromPage = 1
             prs.ToPage = 999
 
-            ' PrintOptions.PrinterName is not set in this overload, so the comparison is against
-            ' the printer the report already holds.
-            If m_bDisplayPrintDialog OrElse Not rpt.PrintOptions.PrinterName = m_sPrinterName OrElse Trim(m_sPrinterName) = String.Empty Then
-                If pd.ShowDialog() = DialogResult.OK Then
-                    ' The dialog's settings, including printer, copies and page range, replace prs
-                    ' entirely.
-                    prs = pd.PrinterSettings
+            Try
+                ' PrintOptions.PrinterName is not set in this overload, so the comparison is against
+                ' the printer the report already holds.
+                If m_bDisplayPrintDialog OrElse Not rpt.PrintOptions.PrinterName = m_sPrinterName OrElse Trim(m_sPrinterName) = String.Empty Then
+                    If pd.ShowDialog() = DialogResult.OK Then
+                        ' The dialog's settings, including printer, copies and page range, replace prs
+                        ' entirely.
+                        prs = pd.PrinterSettings
+                        rpt.PrintToPrinter(prs, ps, False)
+                        m_sPrinterName = pd.PrinterSettings.PrinterName
+                    End If
+                Else
                     rpt.PrintToPrinter(prs, ps, False)
-                    m_sPrinterName = pd.PrinterSettings.PrinterName
                 End If
-            Else
-                rpt.PrintToPrinter(prs, ps, False)
-            End If
 
 
-            rpt.Close()
-            rpt.SetDataSource(CType(Nothing, DataTable))
+            Finally
+                rpt.Close()
+                rpt.SetDataSource(CType(Nothing, DataTable))
+            End Try
         End If
     End Sub
 End Class
