@@ -42,7 +42,7 @@ Public Class SAMPrintCLList
         Dim dvPrint As New DataTable
         Dim oReport As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim printDialog1 As New PrintDialog
-        dt = Data.DataGlobals.Views.vw_VM_SAMGuest(sFilter)
+        dt = Data.DataGlobals.Views.vw_VM_SAMCLAcct(sFilter)
 
 
         'if there are no rows to display then don't produce a report.
