@@ -299,7 +299,7 @@ Public Class SAMPrintSourceList
 
                                 ' Quoted only when the column type is exactly String. With commas,
                                 ' "North", null and 7 give "North", ,7.
-                                sOutPutLine = sOutPutLine & Chr(34) & dtExport.Rows(iRows).Item(i) & Chr(34)
+                                sOutPutLine = sOutPutLine & Chr(34) & Replace(CStr(dtExport.Rows(iRows).Item(i)), Chr(34), Chr(34) & Chr(34)) & Chr(34)
 
                             Else
 
