@@ -125,7 +125,7 @@ Public Class SAMPrintTAList
 								If IsDate(dt.Rows(intCurrentRow)(intCurrentColumn)) Then
 									sCellString &= Format(dt.Rows(intCurrentRow)(intCurrentColumn), VM_Date.VM_DateInfo.dtShortFormat)
 								ElseIf dt.Columns(intCurrentColumn).DataType Is dtType Then
-									sCellString &= """" & CType(dt.Rows(intCurrentRow)(intCurrentColumn), String) & """"
+									sCellString &= """" & CType(dt.Rows(intCurrentRow)(intCurrentColumn), String).Replace("""", """""") & """"
 								Else
 									sCellString &= CType(dt.Rows(intCurrentRow)(intCurrentColumn), String)
 								End If
@@ -143,6 +143,7 @@ Public Class SAMPrintTAList
 						Catch ex As Exception
 							' The export stops at the first cell that fails to convert.
 							MsgBox(ex.Message, , Translate.Translate_sStr("Export Error", False))
+							sw.Close()
 							Exit Sub
 						End Try
 
