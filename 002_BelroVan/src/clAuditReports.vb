@@ -80,31 +80,36 @@ Public Class clAuditReports
         ' as it was.
         If dsRep.Rows.Count > 0 Then
             rptDoc = ReportFactory.Get("AccNADRSalesHistory", False, False)
-            rptDoc.SetDataSource(dsRep)
-            rptDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            rptDoc.SetParameterValue("StartDate", m_dReportDate.ToShortDateString)
-            rptDoc.SetParameterValue("EndDate", m_dReportDate.ToShortDateString)
-            rptDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            rptDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            rptDoc.SetParameterValue("Title", Translate.Translate_sStr("Market Segment Report", False))
-            rptDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
+            Try
+                rptDoc.SetDataSource(dsRep)
+                rptDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                rptDoc.SetParameterValue("StartDate", m_dReportDate.ToShortDateString)
+                rptDoc.SetParameterValue("EndDate", m_dReportDate.ToShortDateString)
+                rptDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                rptDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                rptDoc.SetParameterValue("Title", Translate.Translate_sStr("Market Segment Report", False))
+                rptDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
 
-            Dim sMonth As String = m_dReportDate.Month
-            Dim sDay As String = m_dReportDate.Day
-            Dim sYear As String = m_dReportDate.Year
-            sDate = sMonth & sDay & sYear
+                Dim sMonth As String = m_dReportDate.Month
+                Dim sDay As String = m_dReportDate.Day
+                Dim sYear As String = m_dReportDate.Year
+                sDate = sMonth & sDay & sYear
 
-            sExportFileName = m_sExportDirectory & "\" & m_sExportFileName
-            ' A format outside these three cases exports nothing.
-            Select Case m_eFormat
-                Case eReportFormat.PDF
-                    rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sExportFileName)
-                Case eReportFormat.MSWORD
-                    rptDoc.ExportToDisk(ExportFormatType.WordForWindows, sExportFileName)
-                Case eReportFormat.EXCEL
-                    rptDoc.ExportToDisk(ExportFormatType.Excel, sExportFileName)
+                sExportFileName = m_sExportDirectory & "\" & m_sExportFileName
+                ' A format outside these three cases exports nothing.
+                Select Case m_eFormat
+                    Case eReportFormat.PDF
+                        rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sExportFileName)
+                    Case eReportFormat.MSWORD
+                        rptDoc.ExportToDisk(ExportFormatType.WordForWindows, sExportFileName)
+                    Case eReportFormat.EXCEL
+                        rptDoc.ExportToDisk(ExportFormatType.Excel, sExportFileName)
 
-            End Select
+                End Select
+            Finally
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -121,30 +126,35 @@ Public Class clAuditReports
 
         If dsRep.Rows.Count > 0 Then
             rptDoc = ReportFactory.Get("AccNADRSalesHistory", False, False)
-            rptDoc.SetDataSource(dsRep)
-            rptDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            rptDoc.SetParameterValue("StartDate", m_dReportDate.ToShortDateString)
-            rptDoc.SetParameterValue("EndDate", m_dReportDate.ToShortDateString)
-            rptDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            rptDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            rptDoc.SetParameterValue("Title", Translate.Translate_sStr("Reason For Stay Report", False))
-            rptDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
+            Try
+                rptDoc.SetDataSource(dsRep)
+                rptDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                rptDoc.SetParameterValue("StartDate", m_dReportDate.ToShortDateString)
+                rptDoc.SetParameterValue("EndDate", m_dReportDate.ToShortDateString)
+                rptDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                rptDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                rptDoc.SetParameterValue("Title", Translate.Translate_sStr("Reason For Stay Report", False))
+                rptDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
 
-            Dim sMonth As String = m_dReportDate.Month
-            Dim sDay As String = m_dReportDate.Day
-            Dim sYear As String = m_dReportDate.Year
-            sDate = sMonth & sDay & sYear
+                Dim sMonth As String = m_dReportDate.Month
+                Dim sDay As String = m_dReportDate.Day
+                Dim sYear As String = m_dReportDate.Year
+                sDate = sMonth & sDay & sYear
 
-            sExportFileName = m_sExportDirectory & "\" & m_sExportFileName
-            Select Case m_eFormat
-                Case eReportFormat.PDF
-                    rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sExportFileName)
-                Case eReportFormat.MSWORD
-                    rptDoc.ExportToDisk(ExportFormatType.WordForWindows, sExportFileName)
-                Case eReportFormat.EXCEL
-                    rptDoc.ExportToDisk(ExportFormatType.Excel, sExportFileName)
+                sExportFileName = m_sExportDirectory & "\" & m_sExportFileName
+                Select Case m_eFormat
+                    Case eReportFormat.PDF
+                        rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sExportFileName)
+                    Case eReportFormat.MSWORD
+                        rptDoc.ExportToDisk(ExportFormatType.WordForWindows, sExportFileName)
+                    Case eReportFormat.EXCEL
+                        rptDoc.ExportToDisk(ExportFormatType.Excel, sExportFileName)
 
-            End Select
+                End Select
+            Finally
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -161,30 +171,35 @@ Public Class clAuditReports
 
         If dsRep.Rows.Count > 0 Then
             rptDoc = ReportFactory.Get("AccNADRSalesHistory", False, False)
-            rptDoc.SetDataSource(dsRep)
-            rptDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            rptDoc.SetParameterValue("StartDate", m_dReportDate.ToShortDateString)
-            rptDoc.SetParameterValue("EndDate", m_dReportDate.ToShortDateString)
-            rptDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            rptDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            rptDoc.SetParameterValue("Title", Translate.Translate_sStr("Referral Code Report", False))
-            rptDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
+            Try
+                rptDoc.SetDataSource(dsRep)
+                rptDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                rptDoc.SetParameterValue("StartDate", m_dReportDate.ToShortDateString)
+                rptDoc.SetParameterValue("EndDate", m_dReportDate.ToShortDateString)
+                rptDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                rptDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                rptDoc.SetParameterValue("Title", Translate.Translate_sStr("Referral Code Report", False))
+                rptDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
 
-            Dim sMonth As String = m_dReportDate.Month
-            Dim sDay As String = m_dReportDate.Day
-            Dim sYear As String = m_dReportDate.Year
-            sDate = sMonth & sDay & sYear
+                Dim sMonth As String = m_dReportDate.Month
+                Dim sDay As String = m_dReportDate.Day
+                Dim sYear As String = m_dReportDate.Year
+                sDate = sMonth & sDay & sYear
 
-            sExportFileName = m_sExportDirectory & "\" & m_sExportFileName
-            Select Case m_eFormat
-                Case eReportFormat.PDF
-                    rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sExportFileName)
-                Case eReportFormat.MSWORD
-                    rptDoc.ExportToDisk(ExportFormatType.WordForWindows, sExportFileName)
-                Case eReportFormat.EXCEL
-                    rptDoc.ExportToDisk(ExportFormatType.Excel, sExportFileName)
+                sExportFileName = m_sExportDirectory & "\" & m_sExportFileName
+                Select Case m_eFormat
+                    Case eReportFormat.PDF
+                        rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sExportFileName)
+                    Case eReportFormat.MSWORD
+                        rptDoc.ExportToDisk(ExportFormatType.WordForWindows, sExportFileName)
+                    Case eReportFormat.EXCEL
+                        rptDoc.ExportToDisk(ExportFormatType.Excel, sExportFileName)
 
-            End Select
+                End Select
+            Finally
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -236,28 +251,33 @@ Public Class clAuditReports
 
         If dsRep.Rows.Count > 0 Then
             rptDoc = ReportFactory.Get("SAMRepHistory", False, False)
-            rptDoc.SetDataSource(dsRep)
-            rptDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
-            rptDoc.SetParameterValue("StartDate", m_dReportDate.ToShortDateString)
-            rptDoc.SetParameterValue("EndDate", m_dReportDate.ToShortDateString)
-            rptDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            rptDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
-            rptDoc.SetParameterValue("Title", sTitle)
-            rptDoc.SetParameterValue("ID", sAcctID)
-            rptDoc.SetParameterValue("Desc", sAcctDesc)
-            rptDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
+            Try
+                rptDoc.SetDataSource(dsRep)
+                rptDoc.SetParameterValue("HotelName", GetHotelName() & VM_Date._Now)
+                rptDoc.SetParameterValue("StartDate", m_dReportDate.ToShortDateString)
+                rptDoc.SetParameterValue("EndDate", m_dReportDate.ToShortDateString)
+                rptDoc.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                rptDoc.SetParameterValue("ReportLocation", Translate.Translate_sStr("ACCOUNTING", False))
+                rptDoc.SetParameterValue("Title", sTitle)
+                rptDoc.SetParameterValue("ID", sAcctID)
+                rptDoc.SetParameterValue("Desc", sAcctDesc)
+                rptDoc.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
 
-            ' The file date comes from the accounting timestamp, not ReportDate. MMddyyyy gives
-            ' eight zero-padded digits: month, day, then four-digit year.
-            Dim sDate2 = Format(AccountingTimeStamp(), "MMddyyyy")
+                ' The file date comes from the accounting timestamp, not ReportDate. MMddyyyy gives
+                ' eight zero-padded digits: month, day, then four-digit year.
+                Dim sDate2 = Format(AccountingTimeStamp(), "MMddyyyy")
 
-            ' No separator is inserted, so ExportDirectory must end with one. For example,
-            ' directory "Exports\" and SOURCE give "Exports\SOURCE" plus the eight digits and
-            ' ".pdf".
-            sExportFileName = m_sExportDirectory & sRepName & sDate2 & ".pdf"
+                ' No separator is inserted, so ExportDirectory must end with one. For example,
+                ' directory "Exports\" and SOURCE give "Exports\SOURCE" plus the eight digits and
+                ' ".pdf".
+                sExportFileName = m_sExportDirectory & sRepName & sDate2 & ".pdf"
 
-            rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sExportFileName)
+                rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, sExportFileName)
 
+            Finally
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End Try
         End If
 
     End Sub
