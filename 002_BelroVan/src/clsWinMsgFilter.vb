@@ -26,8 +26,8 @@ Public Class clsWinMsgFilter
     Public Function PreFilterMessage(ByRef m As System.Windows.Forms.Message) As Boolean Implements System.Windows.Forms.IMessageFilter.PreFilterMessage
         Select Case m.Msg
             Case WM_KEYDOWN
-                ' 112–122 are the virtual-key codes F1–F11. Other keys pass through at once and do
-                ' not refresh the sign-off time.
+                ' 112–122 are the virtual-key codes F1–F11. Other keys refresh the sign-off time and
+                ' pass through at once.
                 If m.WParam.ToInt32() >= 112 AndAlso m.WParam.ToInt32 <= 122 Then
 
                     ' A denied key returns False, so the key still reaches the focused control,
@@ -111,7 +111,7 @@ Public Class clsWinMsgFilter
                         NewMain.pbBtn1_Click(Nothing, Nothing)
                     End If
                 Else
-
+                    dSign_Off_Timer = [Now]
                     Return False
                 End If
 
