@@ -255,10 +255,10 @@ Public Class frmAccCLAcc_AccLis
         ' Creates the where part of the sql statement
         If Len(Trim(sStrWhere)) > 0 Then sStrWhere = " WHERE " & sStrWhere
 
-        ' Compared with the literal "CL ACCT", not the translated m_sMsg_CL_ACCT. Option Compare
+        ' Compared with the translated m_sMsg_CL_ACCT. Option Compare
         ' Text makes the match case-insensitive. Any other text, including an empty box, sorts by
         ' Company.
-        If Trim(cboSorting.Text) = "CL ACCT" Then
+        If Trim(cboSorting.Text) = Trim(m_sMsg_CL_ACCT) Then
             sStrWhere = sStrWhere & " ORDER BY CLAcct "
         Else
             sStrWhere = sStrWhere & " ORDER BY Company "
@@ -310,7 +310,13 @@ Public Class frmAccCLAcc_AccLis
         Application.DoEvents()
 
         'First refresh the table
-        pbRefresh_Click(Nothing, Nothing)
+        Try
+            Call Accounts()
+        Catch ex As System.Exception
+            MsgBox(ex.Message)
+            Cursor.Current = Cursors.Arrow
+            Exit Sub
+        End Try
 
         cacctlist.AcctTable = mdtAccounts
         cacctlist.ApplicationArea = m_sMsg_0x7a1b09f0_ACCOUNTING
