@@ -116,6 +116,7 @@ Public Class frmAccCLAcc_InvLisHis
         intGrpID = cboAccount.SelectedValue
         If intGrpID = 0 Then
             grdStyle()
+            grdAccCLAcc_InvHis.DataSource = Nothing
             grdAccCLAcc_InvDetHis.DataSource = Nothing
             grdAccCLAcc_InvHis_PayApp.DataSource = Nothing
             Exit Sub
@@ -161,8 +162,8 @@ Public Class frmAccCLAcc_InvLisHis
             ' DataView date literals between # signs are read month-first. The end date runs to
             ' 23:59:59, so invoices from the last day are included. The result has the form "Date
             ' >= #MM/dd/yy 00:00:00# And Date <= #MM/dd/yy 23:59:59#".
-            dvPayHis.RowFilter = "Date >= #" & Format(CDate(txtStartDate.Text), "MM/dd/yy") & " 00:00:00#" _
-                    & " And Date <= #" & Format(CDate(txtEndDate.Text), "MM/dd/yy") & " 23:59:59#"
+            dvPayHis.RowFilter = "Date >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & " 00:00:00#" _
+                    & " And Date <= #" & CDate(txtEndDate.Text).ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & " 23:59:59#"
         Else
             dvPayHis.RowFilter = ""
         End If
@@ -507,6 +508,7 @@ Public Class frmAccCLAcc_InvLisHis
     Private Sub txtEndDate_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtEndDate.Validating
         If txtEndDate.Text <> "" AndAlso Not IsDate(txtEndDate.Text) Then
             MsgBox(m_sMsg_Please_Enter_Valid_End_Date)
+            e.Cancel = True
         End If
     End Sub
 #End Region
