@@ -146,7 +146,7 @@ Public Class frmAccCLAcc_MemBil
 
     Private Sub UpdateCLmemCode()
         Try
-            HSKP.UpdateDs(mdsMemBil.GetChanges(DataRowState.Added Or DataRowState.Deleted), "CLMemberCode")
+            HSKP.UpdateDs(mdsMemBil, "CLMemberCode")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -200,6 +200,7 @@ Public Class frmAccCLAcc_MemBil
         If dv.Count = Nothing Then
         Else
             MsgBox(m_sMsg_Cant_Delete_this_MemberID_Active_MemberCode)
+            e.Handled = True
             ShowData()
         End If
 
