@@ -782,7 +782,7 @@ Public Class frmAccCLAcc_Pay
                                     If (decApply * mintCrDb) >= decRemain Then
                                         CityLedger.DistributePayment(CInt(grdAcc_Pay_Pay.Item(intPayRow, colPAY_PID)), CInt(grdAcc_Pay_Inv.Item(intInvRow, colINV_ID)), decApply * mintCrDb)
                                     Else
-                                        decApply = decRemain
+                                        decApply = decRemain * mintCrDb
                                         CityLedger.DistributePayment(CInt(grdAcc_Pay_Pay.Item(intPayRow, colPAY_PID)), CInt(grdAcc_Pay_Inv.Item(intInvRow, colINV_ID)), decApply * mintCrDb)
                                     End If
                                 Else
