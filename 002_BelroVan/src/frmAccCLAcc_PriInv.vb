@@ -229,6 +229,7 @@ Partial Public Class frmAccCLAcc_PriInv
     End Sub
 
     Private Sub DropCbo()
+        RemoveHandler Me.cboAccount.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler Me.cboAccount.KeyDown, AddressOf Utility.ComboKeyDown
     End Sub
 
@@ -303,12 +304,12 @@ Partial Public Class frmAccCLAcc_PriInv
             ' reformatted. Start is padded to 00:00:00 and end to 23:59:59 so the whole end day is
             ' included. CDate throws on text that is not a date; btnRefresh_Click shows that in a
             ' message box.
-            strS &= "Date >= #" & Format(CDate(txtStartDate.Text), "MM/dd/yy") & " 00:00:00#"
+            strS &= "Date >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & " 00:00:00#"
         End If
 
         If Trim(txtEndDate.Text) <> "" Then
             If strS <> "" Then strS &= " AND "
-            strS &= "Date <= #" & Format(CDate(txtEndDate.Text), "MM/dd/yy") & " 23:59:59#"
+            strS &= "Date <= #" & CDate(txtEndDate.Text).ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & " 23:59:59#"
         End If
         dvFilter.RowFilter = strS
 
