@@ -127,8 +127,8 @@ Public Class frmAccCLAcc_TraLog
       ' Column 9 is AMOUNT. Column 0 takes its date format from the global date settings.
       .Columns(9).NumberFormat = "Currency"
 
-      ' The loop starts at 1, so column 0 (DATE) is not locked while every other column is.
-      For intIndex = 1 To .Splits(0).DisplayColumns.Count - 1
+      ' The loop starts at 0, so every column, including column 0 (DATE), is locked.
+      For intIndex = 0 To .Splits(0).DisplayColumns.Count - 1
         .Splits(0).DisplayColumns(intIndex).Locked = True
       Next
 
