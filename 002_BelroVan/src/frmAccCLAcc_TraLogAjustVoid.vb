@@ -270,6 +270,7 @@ Public Class frmAccCLAcc_TraLogAjustVoid
             ' gCLID is updated before loading so a later refresh queries the same account.
             gCLID = CInt(cboAccNum.SelectedValue)
             setup_grdAcc_TraLog(CInt(cboAccNum.SelectedValue))
+            FillTextbox_2ndSelected()
         End If
         Me.Cursor = Cursors.Default
     End Sub
