@@ -313,7 +313,7 @@ Partial Class frmAccCLDigitalInvoice
         Me.txtZipCode.MaxLength = 5
         Me.txtZipCode.Name = "txtZipCode"
         Me.txtZipCode.Size = New System.Drawing.Size(169, 22)
-        Me.txtZipCode.TabIndex = 605
+        Me.txtZipCode.TabIndex = 305
         '
         'txtAddress
         '
