@@ -221,8 +221,9 @@ Public Class frmAccCLDigitalInvoice
     Private Sub btnCustomElements_Click(sender As Object, e As EventArgs) Handles btnCustomElements.Click
         ' The named parameter must match the constructor parameter name of the custom-elements
         ' form for the container to pass the id.
-        Dim form = FormsHelper.Create(Of frmAccCL_DI_Custom)(New Autofac.NamedParameter("cityLedgerId", _cityLedgerId))
-        form.ShowDialog(Me)
+        Using form = FormsHelper.Create(Of frmAccCL_DI_Custom)(New Autofac.NamedParameter("cityLedgerId", _cityLedgerId))
+            form.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
