@@ -87,10 +87,11 @@ Public Class frmAccCLInvoiceComm
     Private Sub pbSaveBox_G_Click(sender As Object, e As EventArgs) Handles pbSaveBox_G.Click
         Try
 
-            ' Moving focus away from the edited text box validates it, which pushes its pending
-            ' text into the bound settings before saving. Leaving the country code box this way
-            ' also re-runs the province enable check.
-            Label11.Focus()
+            ' The edited box's bindings write its pending text into the settings before saving
+            ' (a click on the save picture leaves the focus in the box). The province enable
+            ' check for the country code is then re-run.
+            If TypeOf ActiveControl Is TextBox Then ActiveControl.DataBindings.Cast(Of Binding)().ToList().ForEach(Sub(b) b.WriteValue())
+            txtStabileCountryCode_Leave(sender, e)
             _configService.Save(_invoiceSettings)
 
             Me.Close()
