@@ -286,7 +286,7 @@ Partial Public Class frmAccCL_Home
             If cboAcc_RatOve.Text = vbNullString Then
                 cboAcc_RatOve.Focus()
                 Throw New Exception(m_sMsg_0x45e8092e_Select_the_RATE_OVERRIDE_Option)
-            ElseIf cboAcc_RatOve.Text = "Yes" Then
+            ElseIf cboAcc_RatOve.Text = m_sMsg_0x00005f23_Yes Then
                 ' OrElse short-circuits, so CDec runs only on text that IsNumeric accepts. Both
                 ' rates must be numeric and non-zero when the override is on.
                 If txtOveRatWkDay.Text = vbNullString OrElse Not IsNumeric(txtOveRatWkDay.Text) OrElse CDec(txtOveRatWkDay.Text) = 0 Then
