@@ -200,7 +200,7 @@ Partial Public Class frmAccCL_Home
                             ' columns up to 42 get an empty string, and any column that refuses a
                             ' string keeps its null. Columns after 42 are never cleaned, which is
                             ' why cases 47, 48 and 52 test for DBNull themselves.
-                            Case 13, 18 To 21, 32 To 36, 41, 42
+                            Case 13, 18 To 21, 30 To 36, 41, 42
                                 odrDV.Item(iColumn3) = 0
                             Case Is <= 42
                                 Try
