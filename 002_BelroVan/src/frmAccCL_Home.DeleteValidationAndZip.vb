@@ -114,7 +114,13 @@ Partial Public Class frmAccCL_Home
 
         ' The text goes through VB's Integer conversion, which rounds. For example, "50.4" becomes
         ' 50 and passes the limit.
-        s = txtDiscount_CreInf.Text
+        Try
+            s = txtDiscount_CreInf.Text
+        Catch
+            MsgBox(m_sMsg_0x9f60ac6e_Only_NUMBERS_are_allowed)
+            e.Cancel = True
+            Exit Sub
+        End Try
 
         ' 50 itself is allowed and 51 is refused. The InputBox result is written back without
         ' passing this check.
@@ -136,7 +142,13 @@ Partial Public Class frmAccCL_Home
         End If
 
 
-        s = txtDays_CreInf.Text
+        Try
+            s = txtDays_CreInf.Text
+        Catch
+            MsgBox(m_sMsg_0x9f60ac6e_Only_NUMBERS_are_allowed)
+            e.Cancel = True
+            Exit Sub
+        End Try
 
         ' 120 days is allowed and 121 is refused. The re-entered value is written back without
         ' this check.
