@@ -122,13 +122,13 @@ Partial Public Class frmAccCL_Home
         '   switch the value of the Country cbo automatically for them.
         '---------------------------------------------------------------------------
 
-        If Trim(txtState.Text) <> "" Then
+        If Trim(txtState1.Text) <> "" Then
             'First - test for Canadian State and Zip Code
             If txtZip_BilAdd.Text.Length = 7 AndAlso Utility.IsValidCanadianZip(txtZip_BilAdd.Text) Then
 
                 cboCountry_BilAdd.SelectedValue = 31
 
-            ElseIf Utility.IsValidCanadianState(txtState.Text) Then
+            ElseIf Utility.IsValidCanadianState(txtState1.Text) Then
 
                 cboCountry_BilAdd.SelectedValue = 31
             Else
@@ -191,37 +191,38 @@ Partial Public Class frmAccCL_Home
 
             ' The dialog opens with the account's current tax values. No exempt reason is passed,
             ' and the reason box and its label are hidden.
-            Dim frmT = New frmFroResMulti(miTaxStatus, miExemptFixedFee, miExemptFlatTax, mSalesTaxExemptCode, mRevTaxExemptCode, "")
-            frmT.Mode = frmFroResMulti.FormMode.RevenueTax
-            frmT.txtTaxExemptReason.Visible = False
-            frmT.Label28.Visible = False
-            If frmT.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                mdsCityLedger.Tables("CityLedger").Rows(0).Item("TaxStatus") = frmT.TaxStatus
-                mdsCityLedger.Tables("CityLedger").Rows(0).Item("ExemptFixedFee") = frmT.ExemptFixedFee
-                mdsCityLedger.Tables("CityLedger").Rows(0).Item("ExemptFlatTax") = frmT.ExemptFlatTax
-                ' A code of 0 or below is stored as DBNull, so the row holds no exempt code rather
-                ' than 0.
-                If frmT.RevTaxExemptCode > 0 Then
-                    mdsCityLedger.Tables("CityLedger").Rows(0).Item("RevTaxExemptCodeID") = frmT.RevTaxExemptCode
-                Else
-                    mdsCityLedger.Tables("CityLedger").Rows(0).Item("RevTaxExemptCodeID") = System.DBNull.Value
-                End If
-                If frmT.SalesTaxExemptCode > 0 Then
-                    mdsCityLedger.Tables("CityLedger").Rows(0).Item("SalesTaxExemptCodeID") = frmT.SalesTaxExemptCode
-                Else
-                    mdsCityLedger.Tables("CityLedger").Rows(0).Item("SalesTaxExemptCodeID") = System.DBNull.Value
-                End If
+            Using frmT As New frmFroResMulti(miTaxStatus, miExemptFixedFee, miExemptFlatTax, mSalesTaxExemptCode, mRevTaxExemptCode, "")
+                frmT.Mode = frmFroResMulti.FormMode.RevenueTax
+                frmT.txtTaxExemptReason.Visible = False
+                frmT.Label28.Visible = False
+                If frmT.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    mdsCityLedger.Tables("CityLedger").Rows(0).Item("TaxStatus") = frmT.TaxStatus
+                    mdsCityLedger.Tables("CityLedger").Rows(0).Item("ExemptFixedFee") = frmT.ExemptFixedFee
+                    mdsCityLedger.Tables("CityLedger").Rows(0).Item("ExemptFlatTax") = frmT.ExemptFlatTax
+                    ' A code of 0 or below is stored as DBNull, so the row holds no exempt code rather
+                    ' than 0.
+                    If frmT.RevTaxExemptCode > 0 Then
+                        mdsCityLedger.Tables("CityLedger").Rows(0).Item("RevTaxExemptCodeID") = frmT.RevTaxExemptCode
+                    Else
+                        mdsCityLedger.Tables("CityLedger").Rows(0).Item("RevTaxExemptCodeID") = System.DBNull.Value
+                    End If
+                    If frmT.SalesTaxExemptCode > 0 Then
+                        mdsCityLedger.Tables("CityLedger").Rows(0).Item("SalesTaxExemptCodeID") = frmT.SalesTaxExemptCode
+                    Else
+                        mdsCityLedger.Tables("CityLedger").Rows(0).Item("SalesTaxExemptCodeID") = System.DBNull.Value
+                    End If
 
-                ' The fields are read back from the row so they match what was stored, and then
-                ' the tax list is updated to show them.
-                miTaxStatus = CInt(mdsCityLedger.Tables("CityLedger").Rows(0).Item("TaxStatus"))
-                miExemptFixedFee = CInt(mdsCityLedger.Tables("CityLedger").Rows(0).Item("ExemptFixedFee"))
-                miExemptFlatTax = CInt(mdsCityLedger.Tables("CityLedger").Rows(0).Item("ExemptFlatTax"))
-                mRevTaxExemptCode = frmT.RevTaxExemptCode
-                mSalesTaxExemptCode = frmT.SalesTaxExemptCode
-                SetUpTax()
-                frmT.Dispose()
-            End If
+                    ' The fields are read back from the row so they match what was stored, and then
+                    ' the tax list is updated to show them.
+                    miTaxStatus = CInt(mdsCityLedger.Tables("CityLedger").Rows(0).Item("TaxStatus"))
+                    miExemptFixedFee = CInt(mdsCityLedger.Tables("CityLedger").Rows(0).Item("ExemptFixedFee"))
+                    miExemptFlatTax = CInt(mdsCityLedger.Tables("CityLedger").Rows(0).Item("ExemptFlatTax"))
+                    mRevTaxExemptCode = frmT.RevTaxExemptCode
+                    mSalesTaxExemptCode = frmT.SalesTaxExemptCode
+                    SetUpTax()
+                    frmT.Dispose()
+                End If
+            End Using
         Catch x As Exception
 
         End Try
@@ -273,7 +274,7 @@ Partial Public Class frmAccCL_Home
         ' parameter name of the form.
         Dim newFormForClick = FormsHelper.Create(Of frmAccCLDigitalInvoice)(New NamedParameter("cityLedgerId", gCLID))
 
-        newFormForClick.Location = Me.PointToScreen(Me.Location)
+        newFormForClick.Location = Me.PointToScreen(System.Drawing.Point.Empty)
         newFormForClick.ShowDialog(Me)
     End Sub
 
