@@ -28,7 +28,7 @@ Public Class frmAccModDetail
     ''' </summary>
     Default Public Property CityLedgerID(ByVal iValue As Integer) As Integer
         Get
-            mCLID = iValue
+            Return mCLID
         End Get
         Set(ByVal Value As Integer)
             mCLID = Value
