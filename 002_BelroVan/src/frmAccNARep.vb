@@ -358,9 +358,7 @@ Public Class frmAccNARep
             ' Case reads m_iMode again.
             Select Case m_iMode
                 Case eMode.DAILY_XLOG
-                    If IsDate(Trim(txtFrom.Text)) Then
-                        ' Only txtFrom is tested. txtTo goes straight to CDate, which throws if it
-                        ' does not hold a date.
+                    If IsDate(Trim(txtFrom.Text)) AndAlso IsDate(Trim(txtTo.Text)) Then
                         dtStartDate = CDate(Trim(txtFrom.Text))
                         dtEndDate = CDate(Trim(txtTo.Text))
                     Else
@@ -908,14 +906,19 @@ Public Class frmAccNARep
             discValueHotelName.Value = Utility.GetHotelName & " " & VM_Date._Now
 
             ' The date captions differ by mode. DAILY_XLOG, REV_TAXSUMMARY and TAX_EXEMPT read the
-            ' text boxes directly, so both boxes must hold dates here or CDate throws. The GL
+            ' text boxes when both hold dates, and otherwise show the report date. The GL
             ' modes use the range from the first pass. Every other mode shows the report date as
             ' both start and end. Each caption is the day name from GetDayOfWeek, a comma and a
             ' space, then the short date.
             Select Case m_iMode
                 Case eMode.DAILY_XLOG, eMode.REV_TAXSUMMARY, eMode.TAX_EXEMPT
-                    discValueStartDate.Value = Utility.GetDayOfWeek(CDate(Trim(txtFrom.Text)), 1) & ", " & CDate(Trim(txtFrom.Text)).ToShortDateString
-                    discValueEndDate.Value = Utility.GetDayOfWeek(CDate(Trim(txtTo.Text)), 1) & ", " & CDate(Trim(txtTo.Text)).ToShortDateString
+                    If IsDate(Trim(txtFrom.Text)) AndAlso IsDate(Trim(txtTo.Text)) Then
+                        discValueStartDate.Value = Utility.GetDayOfWeek(CDate(Trim(txtFrom.Text)), 1) & ", " & CDate(Trim(txtFrom.Text)).ToShortDateString
+                        discValueEndDate.Value = Utility.GetDayOfWeek(CDate(Trim(txtTo.Text)), 1) & ", " & CDate(Trim(txtTo.Text)).ToShortDateString
+                    Else
+                        discValueStartDate.Value = Utility.GetDayOfWeek(m_ReportDate, 1) & ", " & m_ReportDate.ToShortDateString
+                        discValueEndDate.Value = Utility.GetDayOfWeek(m_ReportDate, 1) & ", " & m_ReportDate.ToShortDateString
+                    End If
                 Case eMode.GENERALLEDGER, eMode.GENERALLEDGER_SUMMARY
                     discValueStartDate.Value = Utility.GetDayOfWeek(dtStartDate, 1) & ", " & dtStartDate.ToShortDateString
                     discValueEndDate.Value = Utility.GetDayOfWeek(dtEndDate, 1) & ", " & dtEndDate.ToShortDateString
@@ -1355,12 +1358,11 @@ Public Class frmAccNARep
                 Case eMode.DAILY_XLOG '7
                     ' A SelectedValue of 0 is the ALL row added by the Mode setter and means no
                     ' filter. A positive ID goes through CInt and CStr, so the WHERE text holds
-                    ' only an integer. These calls read txtFrom and txtTo untrimmed, not the
-                    ' dtStartDate set above.
+                    ' only an integer. These calls read the dtStartDate and dtEndDate set above.
                     If CInt(cboAcctCode.SelectedValue) > 0 Then
-                        m_dtPrimary = Business.Reports.DailyReportOperatorTransAll(CDate(txtFrom.Text), CDate(txtTo.Text), "Where AcctCodeID = " & CStr(CInt(cboAcctCode.SelectedValue)), cbExcludeDtl.Checked)
+                        m_dtPrimary = Business.Reports.DailyReportOperatorTransAll(dtStartDate, dtEndDate, "Where AcctCodeID = " & CStr(CInt(cboAcctCode.SelectedValue)), cbExcludeDtl.Checked)
                     Else
-                        m_dtPrimary = Business.Reports.DailyReportOperatorTransAll(CDate(txtFrom.Text), CDate(txtTo.Text), "", cbExcludeDtl.Checked)
+                        m_dtPrimary = Business.Reports.DailyReportOperatorTransAll(dtStartDate, dtEndDate, "", cbExcludeDtl.Checked)
                     End If
 
 
@@ -1736,7 +1738,7 @@ Public Class frmAccNARep
             m_CrystalViewer.ShowFirstPage()
 
         End If
-        Cursor.Current = Cursors.WaitCursor
+        Cursor.Current = Cursors.Default
 
     End Sub
     ''' <summary>
@@ -2213,10 +2215,12 @@ Public Class frmAccNARep
                 ' follows every written field except the one in the second-to-last column.
                 While index1 < dt.Columns.Count - 1
                     'skip the last Column
-                    cvsHeader = cvsHeader + _
-                        dt.Columns(index1).ColumnName
-                    If index1 < dt.Columns.Count - 2 Then
-                        cvsHeader = cvsHeader + delimit
+                    If Trim(dt.Columns(index1).ColumnName) <> "AcctCodeID" Then
+                        cvsHeader = cvsHeader + _
+                            dt.Columns(index1).ColumnName
+                        If index1 < dt.Columns.Count - 2 Then
+                            cvsHeader = cvsHeader + delimit
+                        End If
                     End If
 
                     index1 += 1
@@ -2231,7 +2235,7 @@ Public Class frmAccNARep
                         sIntNum = ""
                         sFracNum = ""
                         sHoldUp = ""
-                        ' AcctCodeID is skipped in data rows only.
+                        ' AcctCodeID is skipped in the header and data rows.
                         If Trim(dt.Columns(index1).ColumnName) <> "AcctCodeID" Then 'suppress acctcodeid
                             Try
                                 If Not (dt.Rows(index2).Item(index1) Is System.Convert.DBNull) Then
