@@ -99,6 +99,7 @@ Public Class frmAccNig_GueDue
         Dim tDataArgs As New CasFolioEventArgs
 
         ' Selection.r1 is the top selected row, and the ID comes from hidden column 0.
+        If grdGuestsDue.Selection.r1 < grdGuestsDue.Rows.Fixed OrElse grdGuestsDue.Selection.r1 >= grdGuestsDue.Rows.Count Then Exit Sub
         tDataArgs.FolioID = CInt(grdGuestsDue(grdGuestsDue.Selection.r1, 0))
         ' Every folio opened from this list is sent as a master folio.
         tDataArgs.FolioType = FolioType.Master
