@@ -1183,9 +1183,9 @@ Partial Public Class frmAccNig_OneBut
 
 							For Each dtr In dtLORDATIXInfo.Rows
 								Dim objXML As New Xml.XmlDocument
-								' Each member row has its own silent catch. A failed call, or
-								' a reply missing any element read below, skips that row
-								' without a warning. For a missing element, Item(0) is Nothing
+								' Each member row has its own catch. A failed call, or a
+								' reply missing any element read below, skips that row
+								' with a logged warning. For a missing element, Item(0) is Nothing
 								' and reading InnerText throws.
 								Try
 									LORDATIX_Interface.LORDATIX_Clear()
@@ -1253,10 +1253,10 @@ Partial Public Class frmAccNig_OneBut
 												If (.Item("GCCITier") & "") <> Strings.Left(LORDATIX_Interface.ClubTier, 20) Then
 													.Item("GCCITier") = Strings.Left(LORDATIX_Interface.ClubTier, 20)
 												End If
-												' The promotion is replaced only when the new ID is
-												' positive and differs from an existing non-null
-												' value. A null value is never filled in.
-												If LORDATIX_PromotionID <> 0 AndAlso Not IsDBNull(.Item("LORDATIX_PromotionID")) AndAlso CInt(.Item("LORDATIX_PromotionID")) <> LORDATIX_PromotionID AndAlso LORDATIX_PromotionID > 0 Then
+												' The promotion is set only when the new ID is
+												' positive and the stored value is null or
+												' differs from it.
+												If LORDATIX_PromotionID > 0 AndAlso (IsDBNull(.Item("LORDATIX_PromotionID")) OrElse CInt(.Item("LORDATIX_PromotionID")) <> LORDATIX_PromotionID) Then
 													.Item("LORDATIX_PromotionID") = LORDATIX_PromotionID
 												End If
 												.EndEdit()
@@ -1265,6 +1265,8 @@ Partial Public Class frmAccNig_OneBut
 										End If
 									End If
 								Catch ex As Exception
+									LogError(ex)
+									sErrMsg &= m_sMsg_Updating_LORDATIX_GuestInfo & " " & m_sMsg_Warning & "!" & vbNewLine & vbTab & ex.Message & vbNewLine
 								End Try
 							Next dtr
 							' All member rows are saved in one update after the loop. If it
