@@ -170,8 +170,8 @@ Partial Public Class frmAccNig_OneBut
         Dim sFileName As String
         Dim sLetterPath As String
 
-        ' One Try covers the whole loop, so an exception on any reservation silently stops the
-        ' rest of the reminders.
+        ' One Try covers the whole loop, so an exception on any reservation is logged and stops
+        ' the rest of the reminders.
         Try
             dtSys = Supervisor.GetSystemParamDT()
 
@@ -227,6 +227,7 @@ Partial Public Class frmAccNig_OneBut
                 End If
             Next
         Catch ex As Exception
+            LogError(ex)
         End Try
     End Sub
 
@@ -287,6 +288,7 @@ Partial Public Class frmAccNig_OneBut
 
             Next
         Catch ex As Exception
+            LogError(ex)
         End Try
     End Sub
 
@@ -364,6 +366,7 @@ Partial Public Class frmAccNig_OneBut
 
             Next
         Catch ex As Exception
+            LogError(ex)
         End Try
     End Sub
 
@@ -397,6 +400,7 @@ Partial Public Class frmAccNig_OneBut
 NextBirthDay:
             Next
         Catch ex As Exception
+            LogError(ex)
         End Try
     End Sub
 
