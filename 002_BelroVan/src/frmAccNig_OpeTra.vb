@@ -294,9 +294,19 @@ Public Class frmAccNig_OpeTra
                                         decCh = decCh + CDec(drOCO.Item("Checks"))
                                         decCa = decCa + CDec(drOCO.Item("Cards"))
                                     Else
+                                        decPC = 0
+                                        decPCh = 0
+                                        decPCa = 0
+                                        For Each drSys As DataRow In mdtCashOutTotal.Rows
+                                            If CInt(drSys.Item("PostedByID")) = CInt(drOCO.Item("PostedByID")) AndAlso UCase(drSys.Item("Type")) = "SYSTEM" Then
+                                                decPC = drSys.Item("Cash")
+                                                decPCh = drSys.Item("Checks")
+                                                decPCa = drSys.Item("Cards")
+                                            End If
+                                        Next
                                         If CDec(drOCO.Item("Cash")) <> 0 OrElse CDec(drOCO.Item("Checks")) <> 0 OrElse CDec(drOCO.Item("Cards")) <> 0 Then
-                                            ' decPC/decPCh/decPCa hold the most recent SYSTEM row
-                                            ' seen. The call passes Nothing for the reported
+                                            ' decPC/decPCh/decPCa hold this operator's own SYSTEM
+                                            ' row. The call passes Nothing for the reported
                                             ' amounts, and the held values are cleared afterwards
                                             ' so they are not reused for another operator.
                                             Business.NightAudit.UpdateOTCashOut(dtpAuditDate.Value, drOCO.Item("PostedByID"), Nothing, Nothing, Nothing, decPC, decPCh, decPCa)
@@ -309,8 +319,8 @@ Public Class frmAccNig_OpeTra
                                     decSC = decSC + CDec(drOCO.Item("Cash"))
                                     decSCh = decSCh + CDec(drOCO.Item("Checks"))
                                     decSCa = decSCa + CDec(drOCO.Item("Cards"))
-                                    ' Kept separately from the running sums so the next non-first
-                                    ' REPORTED row can save this operator's own system figures.
+                                    ' Kept separately from the running sums. Each non-first
+                                    ' REPORTED row reloads its own operator's system figures.
                                     decPC = drOCO.Item("Cash")
                                     decPCh = drOCO.Item("Checks")
                                     decPCa = drOCO.Item("Cards")
