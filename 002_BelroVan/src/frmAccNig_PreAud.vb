@@ -136,6 +136,7 @@ Public Class frmAccNig_PreAud
 
     Private Sub grdPreAudit_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdPreAudit.DoubleClick
         Dim evt As New ResEventArgs
+        If grdPreAudit.Selection.r1 < grdPreAudit.Rows.Fixed Then Exit Sub
         ' Column 0 holds the reservation ID and column 3 the folio number; both key the lock. The
         ' stay is handed to LoadRes only after the lock is granted, otherwise the user is told who
         ' holds it.
