@@ -507,6 +507,8 @@ Partial Public Class frmAccNig_RepRep
             PrintReferralMethod(iCopies, cboMktRM_Format.SelectedIndex, cbEmail_MktRM.Checked)
             Cursor.Current = Cursors.Arrow
         Catch ex As Exception
+            Cursor.Current = Cursors.Arrow
+            MsgBox(ex.Message)
         Finally
             Globals.Translate.EndTranslateWithSystemLanguage()
         End Try
@@ -565,6 +567,7 @@ Partial Public Class frmAccNig_RepRep
             oMsg.Attachments.Add(oAttachment1)
             Try
                 System.Web.Mail.SmtpMail.Send(oMsg)
+                bSentMail = True
                 oMsg = Nothing
                 oAttachment1 = Nothing
             Catch ex As Exception
@@ -573,6 +576,7 @@ Partial Public Class frmAccNig_RepRep
                      sExportPath)
             End Try
         End If
+        Return bSentMail
     End Function
 
     Private Sub PrintOpTrans(ByVal iNumCopies As Integer, ByVal iFormat As Integer, ByVal bEMail As Boolean)
