@@ -19,7 +19,7 @@ Partial Public Class frmAccOwn_AccDet
             miRoomID = Value
             ' Before Load has filled the room list this only stores the value; zero or negative
             ' values never select a room or reload the grid.
-            If Value > 0 AndAlso arrRooms IsNot Nothing Then cboRoom.SelectedValue = miRoomID : SetUpGrid()
+            If Value > 0 AndAlso arrRooms IsNot Nothing Then cboRoom.SelectedValue = miRoomID : gOwnerRoomID = miRoomID : SetUpGrid()
         End Set
     End Property
     Public m_sMsg_Conf As String = "Conf"
@@ -168,7 +168,7 @@ Partial Public Class frmAccOwn_AccDet
             Dim objCasFolioEventArgs As New Global.BelroVan.Controls.CasFolioEventArgs
             Dim objChecksDetl As New frmAccOwn_HistoryCheck
 
-            If grdOwner.ColSel = 6 Then  'fee column
+            If grdOwner.Col = 6 Then  'fee column
                 objChecksDetl.FlagFee = 1
                 ' Hidden column 12 holds the history detail ID; a null cell makes CInt throw.
                 objChecksDetl.OwnerHistoryDetailID = CInt(grdOwner(grdOwner.Row, 12))
@@ -179,6 +179,7 @@ Partial Public Class frmAccOwn_AccDet
                     .BringToFront()
                     .ShowDialog()
                     .ResumeLayout()
+                    .Dispose()
                 End With
                 ' Stops a fee double-click from also opening the cash folio.
                 Exit Sub
