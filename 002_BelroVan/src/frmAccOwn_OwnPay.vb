@@ -106,6 +106,7 @@ Public Class frmAccOwn_OwnPay
                     Globals.Tables.Update(mdtOwnUpdate)
                     mdtOwnUpdate.AcceptChanges()
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             End If
         End If
