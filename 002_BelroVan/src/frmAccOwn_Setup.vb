@@ -26,6 +26,7 @@ Partial Public Class frmAccOwn_Setup
     Dim mintCurrentRow As Integer
     Dim mintMgmtFeeID As Integer
     Dim mintMgmtCatCodeID As Integer
+    Dim mblnSaveOk As Boolean
 
     Dim dtCategoryCode As DataTable
     Dim dtAccCode As DataTable
@@ -82,8 +83,8 @@ Partial Public Class frmAccOwn_Setup
             .BackColor = Utility.GridBkgrColor
 
             ' Column indexes assume the column order returned by Globals.Tables.ManFee.
-            .Splits(0).DisplayColumns(0).Visible = False        '** Owner Category Code Id
-            .Splits(0).DisplayColumns(1).Visible = False        '** Agent Code
+            .Splits(0).DisplayColumns(0).Visible = False        '** Management Fee Id
+            .Splits(0).DisplayColumns(1).Visible = False        '** Owner Category Code Id
             .Splits(0).DisplayColumns(2).Visible = False        '** Account codeID
             .Splits(0).DisplayColumns(3).Width = 100            '** Account Code
             .Splits(0).DisplayColumns(3).HeadingStyle.HorizontalAlignment = AlignHorzEnum.Center
@@ -151,6 +152,7 @@ Partial Public Class frmAccOwn_Setup
 
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
         SaveAll()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub grdCategoryCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdCategoryCode.Click
@@ -164,12 +166,14 @@ Partial Public Class frmAccOwn_Setup
         grdCategoryCode.UpdateData()
         grdManFees.UpdateData()
 
+        mblnSaveOk = False
         Try
             ' Categories are written before fees, which carry an OwnerCatCodeId.
             Globals.Tables.Update(dtCategoryCode)
             Globals.Tables.Update(dtToGrManFee)
+            mblnSaveOk = True
         Catch ex As Exception
-            ' Errors are only shown, so callers are not told whether the save succeeded.
+            ' Errors are shown, and mblnSaveOk tells callers whether the save succeeded.
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
         End Try
     End Sub
@@ -234,7 +238,7 @@ Partial Public Class frmAccOwn_Setup
                             grdManFees.Columns(4).Text = dtAccCode.Rows(intID)("Description")
                             grdManFees.Columns(5).Text = "0.00"
                             grdManFees.Columns(6).Text = "0.00"
-                            grdManFees.Columns(7).Value = True
+                            grdManFees.Columns(7).Value = False
                             Exit For
                         End If
                     Next
@@ -275,7 +279,7 @@ Partial Public Class frmAccOwn_Setup
             ' The save must come before the reload, because SetupGrdManFee replaces dtToGrManFee
             ' and unsaved fee edits would be dropped.
             SaveAll()
-            SetupGrdManFee()
+            If mblnSaveOk Then SetupGrdManFee()
         End If
 
     End Sub
