@@ -26,7 +26,7 @@ Public Class frmAccOwn_Tra
         arrRooms = Utility.BuildComboArray("vw_VM_GenRoomsOwners", "Owners", "RoomID", "", "", "", "", True)
 
         With cboRoom
-            ' Blank first choice has ID 0. If left selected, Save moves the entries to room 0.
+            ' Blank first choice has ID 0. If left selected, Save asks for a room and changes nothing.
             arrRooms.Insert(0, New ComboArray("", 0))
             .DataSource = arrRooms
             .ValueMember = "ID"
@@ -71,6 +71,11 @@ Public Class frmAccOwn_Tra
 
         n = 0
         Dim iRoomID As Integer = CInt(cboRoom.SelectedValue)
+        If iRoomID = 0 Then
+            MsgBox("Please select a room.")
+            cboRoom.Focus()
+            Exit Sub
+        End If
         ' Owner is looked up once for the chosen room and reused for every entry.
         dtOwners = BelroVan.Business.Owner.GetOwnerID(iRoomID)
         Try
