@@ -48,16 +48,17 @@ Public Class frmAccOwn_VoiChe
         Dim OwnChkFr, OwnChkTo As Integer
 
         ' The start number is required. IsNumeric accepts decimals, and CInt rounds them (12.7
-        ' becomes 13), while text beyond the Integer range throws an OverflowException here.
-        If IsNumeric(txtStart.Text) Then
+        ' becomes 13), while text beyond the Integer range is rejected as invalid.
+        If IsNumeric(txtStart.Text) AndAlso Math.Round(CDbl(txtStart.Text)) >= Integer.MinValue AndAlso Math.Round(CDbl(txtStart.Text)) <= Integer.MaxValue Then
             OwnChkFr = CInt(txtStart.Text)
         Else
             MsgBox(m_sMsg_Starting_Check_Number_is_invalid)
             Return
         End If
 
-        ' A blank or non-numeric ending number gives no error; it leaves the range open upward.
-        If IsNumeric(txtEnd.Text) Then
+        ' A blank, non-numeric or out-of-range ending number gives no error; it leaves the range
+        ' open upward.
+        If IsNumeric(txtEnd.Text) AndAlso Math.Round(CDbl(txtEnd.Text)) >= Integer.MinValue AndAlso Math.Round(CDbl(txtEnd.Text)) <= Integer.MaxValue Then
             OwnChkTo = CInt(txtEnd.Text)
         Else
             OwnChkTo = 99999        'default value that is high enough to include all further checks
