@@ -462,13 +462,13 @@ Public Class frmAccPrintChecks
             Else    ' User selected not to print checks so the checks are void
 
                 Me.SaveChanges = False
-                TravelAgent.TAVoidChecks(CInt(txtStartChkNum.Text), CInt(txtStartChkNum.Text) + m_aTAID.Count)
+                TravelAgent.TAVoidChecks(CInt(txtStartChkNum.Text), iChkNum)
 
             End If
 
         Else
 
-            TravelAgent.TAVoidChecks(CInt(txtStartChkNum.Text), iLastCheckNumber)
+            TravelAgent.TAVoidChecks(CInt(txtStartChkNum.Text), iChkNum)
 
         End If
 
@@ -895,8 +895,9 @@ Public Class frmAccPrintChecks
 
             Dim gg_PropertyCountry As String
 
-            ' Needs a HEADER logo row. Rows(0) is read here and again for PrintGuestCountry.
-            If Not CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) Then
+            ' Without a HEADER logo row neither country flag is set. Rows(0) is read here and
+            ' again for PrintGuestCountry.
+            If dt_subLogo.Rows.Count = 0 OrElse Not CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) Then
                 gg_PropertyCountry = ""
             Else
                 gg_PropertyCountry = ComputedCountryName
@@ -904,7 +905,7 @@ Public Class frmAccPrintChecks
 
             Dim guestCountry As String
 
-            If CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) Then
+            If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) Then
                 guestCountry = UCase(dtContactInfo.Rows(0).Item("CountryName") & "")
             Else
                 If UCase(dtContactInfo.Rows(0).Item("CountryName") & "") = UCase(ComputedCountryName) Then
@@ -1164,9 +1165,9 @@ Public Class frmAccPrintChecks
 
             End Select
 
-            ' Only three- and four-digit dollar parts get a hundreds word. Four digits are read as
-            ' hundreds: 1234 gives TWELVE HUNDRED THIRTY FOUR, 2500 gives TWENTY FIVE HUNDRED and
-            ' 1034 gives TEN HUNDRED THIRTY FOUR.
+            ' Three- and four-digit dollar parts get a hundreds word, five and six digits a
+            ' thousands word. Four digits are read as hundreds: 1234 gives TWELVE HUNDRED THIRTY
+            ' FOUR, 2500 gives TWENTY FIVE HUNDRED and 1034 gives TEN HUNDRED THIRTY FOUR.
             Select Case iLenSAmt
                 Case 4
                     ' Chars(1) is the hundreds digit and Chars(0) the thousands digit. With a zero
@@ -1199,6 +1200,11 @@ Public Class frmAccPrintChecks
 
                 Case 3
                     sDollarsLeft = AmtOnes(CInt(CStr(sAmt.Chars(0))) - 1) & "HUNDRED "
+                Case 5, 6
+                    sRes = HundredsWords(Mid(sAmt, 1, iLenSAmt - 3)) & "THOUSAND "
+                    If sAmt.Chars(iLenSAmt - 3) <> "0" Then
+                        sDollarsLeft = AmtOnes(CInt(CStr(sAmt.Chars(iLenSAmt - 3))) - 1) & "HUNDRED "
+                    End If
             End Select
         Else
             ' Amounts under one dollar read as ZERO. 0.75 gives "ZERO  DOLLARS  AND 75/100 ".
@@ -1208,6 +1214,25 @@ Public Class frmAccPrintChecks
         ' Each word carries its own trailing space, so 1234.50 comes out as "TWELVE HUNDRED THIRTY
         ' FOUR  DOLLARS  AND 50/100 ", with double spaces.
         BuildAmountString = sRes & sDollarsLeft & sTens & sTemp & " DOLLARS " & sCents
+
+    End Function
+
+    ' Words for a number of up to three digits, nothing for zero.
+    Private Function HundredsWords(ByVal sDigits As String) As String
+
+        Dim iNum As Integer = CInt(sDigits) Mod 1000
+        Dim sWords As String = ""
+
+        If iNum \ 100 > 0 Then sWords = AmtOnes(iNum \ 100 - 1) & "HUNDRED "
+        iNum = iNum Mod 100
+        If iNum >= 11 And iNum <= 19 Then
+            sWords = sWords & AmtTeens(iNum - 11)
+        Else
+            If iNum \ 10 > 0 Then sWords = sWords & AmtTens(iNum \ 10 - 1)
+            If iNum Mod 10 > 0 Then sWords = sWords & AmtOnes(iNum Mod 10 - 1)
+        End If
+
+        Return sWords
 
     End Function
 
