@@ -92,7 +92,7 @@ Public Class frmAccTra_AccDet
 
             .SelectedIndex = -1
 
-            AddHandler cboIATA.KeyDown, AddressOf Business.Utility.ComboKeyDown
+            AddHandler cboAgency.KeyDown, AddressOf Business.Utility.ComboKeyDown
         End With
 
 
