@@ -540,7 +540,11 @@ Public Class frmAccTra_AgiRep
         dtReport = GetReportTable()
 
         m_bDisplayPrintDialog = True
-        PrintAccounts(dtReport)
+        Try
+            PrintAccounts(dtReport)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
 
         Cursor.Current = Cursors.Arrow
         Application.DoEvents()
@@ -566,64 +570,67 @@ Public Class frmAccTra_AgiRep
         If dtReport.Rows.Count > 0 Then
 
             CRD = ReportFactory.Get("TAAcctAging", False, False)
-            CRD.SetDataSource(dtReport)
+            Try
+                CRD.SetDataSource(dtReport)
 
-            CRD.SetParameterValue("HotelName", Utility.GetHotelName & VM_Date._Now)
-            CRD.SetParameterValue("AuditDate", Utility.AccountingTimeStamp().ToShortDateString)
-            CRD.SetParameterValue("StartDate", txtEndDate.Text)
-            CRD.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
-            CRD.SetParameterValue("ReportLocation", m_sApplicationArea)
+                CRD.SetParameterValue("HotelName", Utility.GetHotelName & VM_Date._Now)
+                CRD.SetParameterValue("AuditDate", Utility.AccountingTimeStamp().ToShortDateString)
+                CRD.SetParameterValue("StartDate", txtEndDate.Text)
+                CRD.SetParameterValue("Clerk", VM_EmpLogIn.EmpLogIn)
+                CRD.SetParameterValue("ReportLocation", m_sApplicationArea)
 
-            If Not cboStaAcc.SelectedValue = 0 Then
-                ' The range label shows the trimmed descriptions of both combos.
-                CRD.SetParameterValue("IATA#", m_sMsg_IATA_Num & Trim(CType(cbostaAcc.SelectedItem, ComboArray).Description) & " - #" & Trim(CType(cboEndAcc.SelectedItem, ComboArray).Description))
-            Else
-                CRD.SetParameterValue("IATA#", m_sMsg_ALL)
-            End If
-
-            CRD.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
-
-            prtDsp.Document = New Printing.PrintDocument
-            prtDsp.PrinterSettings = New Printing.PrinterSettings
-
-            ' The print button always sets the flag to True, so the stored printer name is used.
-            ' On the first print it is empty, so the dialog opens. After a printer is chosen
-            ' there, later prints go straight to it with one copy and no dialog.
-            If m_bDisplayPrintDialog = True Then
-                CRD.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                CRD.PrintOptions.PrinterName = prtDsp.PrinterSettings.PrinterName
-                m_sPrinterName = prtDsp.PrinterSettings.PrinterName
-            End If
-
-            ' A name that differs from the stored one, or a blank one, forces the dialog so that
-            ' the user picks a printer and copy count.
-            If CRD.PrintOptions.PrinterName <> m_sPrinterName Or _
-                        Trim(m_sPrinterName) = String.Empty Then
-
-                If prtDsp.ShowDialog = Windows.Forms.DialogResult.OK Then
-
-                    sPrinter = prtDsp.PrinterSettings.PrinterName
-                    m_sPrinterName = sPrinter
-                    iCopies = prtDsp.PrinterSettings.Copies
-                    CRD.PrintOptions.PrinterName = sPrinter
-                    ' Prints pages 1 to 999, collated, using the copy count from the dialog.
-                    CRD.PrintToPrinter(iCopies, True, 1, 999)
-
-                    PrintAccounts = True
+                If Not cboStaAcc.SelectedValue = 0 Or Not cboEndAcc.SelectedValue = 0 Then
+                    ' The range label shows the trimmed descriptions of both combos.
+                    CRD.SetParameterValue("IATA#", m_sMsg_IATA_Num & Trim(CType(cbostaAcc.SelectedItem, ComboArray).Description) & " - #" & Trim(CType(cboEndAcc.SelectedItem, ComboArray).Description))
                 Else
-                    PrintAccounts = False
+                    CRD.SetParameterValue("IATA#", m_sMsg_ALL)
                 End If
 
-            Else
+                CRD.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
 
-                CRD.PrintToPrinter(1, True, 1, 999)
-                PrintAccounts = True
+                prtDsp.Document = New Printing.PrintDocument
+                prtDsp.PrinterSettings = New Printing.PrinterSettings
 
-            End If
+                ' The print button always sets the flag to True, so the stored printer name is used.
+                ' On the first print it is empty, so the dialog opens. After a printer is chosen
+                ' there, later prints go straight to it with one copy and no dialog.
+                If m_bDisplayPrintDialog = True Then
+                    CRD.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    CRD.PrintOptions.PrinterName = prtDsp.PrinterSettings.PrinterName
+                    m_sPrinterName = prtDsp.PrinterSettings.PrinterName
+                End If
 
-            CRD.Close()
-            CRD.SetDataSource(Nothing)
+                ' A name that differs from the stored one, or a blank one, forces the dialog so that
+                ' the user picks a printer and copy count.
+                If CRD.PrintOptions.PrinterName <> m_sPrinterName Or _
+                            Trim(m_sPrinterName) = String.Empty Then
+
+                    If prtDsp.ShowDialog = Windows.Forms.DialogResult.OK Then
+
+                        sPrinter = prtDsp.PrinterSettings.PrinterName
+                        m_sPrinterName = sPrinter
+                        iCopies = prtDsp.PrinterSettings.Copies
+                        CRD.PrintOptions.PrinterName = sPrinter
+                        ' Prints pages 1 to 999, collated, using the copy count from the dialog.
+                        CRD.PrintToPrinter(iCopies, True, 1, 999)
+
+                        PrintAccounts = True
+                    Else
+                        PrintAccounts = False
+                    End If
+
+                Else
+
+                    CRD.PrintToPrinter(1, True, 1, 999)
+                    PrintAccounts = True
+
+                End If
+
+            Finally
+                CRD.Close()
+                CRD.SetDataSource(Nothing)
+            End Try
 
         Else
             MsgBox(m_sMsg_There_are_no_data_to_print, MsgBoxStyle.Information, m_sMsg_No_Data)
