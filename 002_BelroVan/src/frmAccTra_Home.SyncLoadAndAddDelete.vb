@@ -570,7 +570,7 @@ Partial Public Class frmAccTra_Home
             .ValueMember = "ID"
             .DisplayMember = "Description"
             .SelectedIndex = 0
-            AddHandler cboIATA.KeyDown, AddressOf ComboKeyDown
+            AddHandler cboAgency.KeyDown, AddressOf ComboKeyDown
         End With
 
         With cboLang
