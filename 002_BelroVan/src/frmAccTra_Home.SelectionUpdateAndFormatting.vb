@@ -459,12 +459,9 @@ Partial Public Class frmAccTra_Home
 	
 	Private Function UnformatPhone(ByVal sValue As String) As String
 		Dim sResult As String
-		' Expects the dash right after the first iTelephonePart2 characters, as FormatPhone places
-		' it. Only iTelephonePart3 characters after the dash are kept. With 3 and 4, "555-1234"
-		' becomes "5551234".
+		' Removes every dash, wherever it is placed. "555-1234" becomes "5551234".
 		If InStr(sValue, "-", CompareMethod.Text) > 0 Then
-			sResult = Mid(sValue, 1, Business.Globals.VM_App.iTelephonePart2)
-			sResult = sResult & Mid(sValue, Business.Globals.VM_App.iTelephonePart2 + 2, Business.Globals.VM_App.iTelephonePart3)
+			sResult = Replace(sValue, "-", "")
 		Else
 			sResult = sValue
 		End If
