@@ -106,10 +106,10 @@ Partial Public Class frmAccTra_Home
                                 cboCountry.SelectedValue = 159
                             End If
 
-                            lResultForm.Dispose()
-
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
+                        Finally
+                            If lResultForm IsNot Nothing Then lResultForm.Dispose()
                         End Try
                     End If
 
@@ -136,10 +136,10 @@ Partial Public Class frmAccTra_Home
                             txtState.Text = IIf(CStr(dt.Rows(lIndex)("State")) = "", "", CStr(dt.Rows(lIndex)("State")))
                         End If
 
-                        lResultForm.Dispose()
-
                     Catch ex As Exception
-
+                        MsgBox(ex.Message)
+                    Finally
+                        If lResultForm IsNot Nothing Then lResultForm.Dispose()
                     End Try
                 End If
             End If
