@@ -75,9 +75,10 @@ Partial Public Class frmAccTra_Home
                                     txtAdd2.Text = IIf(CStr(DTzip.Rows(frmZip.RowNumber)("Addr2")) = "", "", CStr(DTzip.Rows(frmZip.RowNumber)("Addr2")))
                                     cboCountry.SelectedValue = 159
                                 End If
-                                frmZip.Dispose()
                             Catch ex As Exception
 
+                            Finally
+                                If frmZip IsNot Nothing Then frmZip.Dispose()
                             End Try
                         End If
 
@@ -105,9 +106,10 @@ Partial Public Class frmAccTra_Home
                             txtState.Text = IIf(CStr(DTzip.Rows(frmZip.RowNumber)("State")) = "", "", CStr(DTzip.Rows(frmZip.RowNumber)("State")))
                             cboCountry.SelectedValue = IIf(CInt(DTzip.Rows(frmZip.RowNumber)("CountryID")) > 0, CInt(DTzip.Rows(frmZip.RowNumber)("CountryID")), 0)
                         End If
-                        frmZip.Dispose()
                     Catch ex As Exception
 
+                    Finally
+                        If frmZip IsNot Nothing Then frmZip.Dispose()
                     End Try
                 End If
                 ' Focus moves to the city even when no row matched.
