@@ -113,7 +113,7 @@ Public Class frmAccTra_Setup
         Dim found As Boolean
 
         While i < mdtSource.Rows.Count
-            If Trim(UCase(mdtSource.Rows(i)("SourceCode"))) = Trim(UCase(sCode)) Then
+            If mdtSource.Rows(i).RowState <> DataRowState.Deleted AndAlso Trim(UCase(mdtSource.Rows(i)("SourceCode"))) = Trim(UCase(sCode)) Then
                 CodeExists = i
                 found = True
                 Exit While
@@ -170,7 +170,7 @@ Public Class frmAccTra_Setup
         If IsDate(Trim(grdTAIncentive.Columns(1).Text)) AndAlso IsDate(Trim(grdTAIncentive.Columns(2).Text)) Then
             ' Both dates must parse, and the end must fall strictly after the start, so a one-day
             ' range with equal dates is rejected.
-            If CDate(Trim(grdTAIncentive.Columns(1).Text)) >= CDate(Trim(grdTAIncentive.Columns(2).CellText(mGrdRow))) Then
+            If CDate(Trim(grdTAIncentive.Columns(1).Text)) >= CDate(Trim(grdTAIncentive.Columns(2).Text)) Then
                 MsgBox(m_sMsg_End_Date_must_be_greater_than_Start_Date)
                 e.Cancel = True
                 Exit Sub
@@ -184,11 +184,14 @@ Public Class frmAccTra_Setup
         Dim dStart As Date = Trim(grdTAIncentive.Columns(1).Text)
         Dim dEnd As Date = Trim(grdTAIncentive.Columns(2).Text)
         Dim dr As DataRow
+        Dim drEdit As DataRow = Nothing
+        ' The row being edited, at the grid's row in the table's default view the grid shows.
+        If grdTAIncentive.Row >= 0 AndAlso grdTAIncentive.Row < mdtIncentive.DefaultView.Count Then drEdit = mdtIncentive.DefaultView(grdTAIncentive.Row).Row
 
         For Each dr In mdtIncentive.Rows
-            ' Compares against every other stored range. The row being edited is skipped by its
-            ' ID, and a row with no ID yet is checked against all rows.
-            If dr("TAIncentiveID") Is Convert.DBNull OrElse grdTAIncentive.Columns(0).Text = "" OrElse CInt(dr("TAIncentiveID")) <> CInt(Trim(grdTAIncentive.Columns(0).Text)) Then
+            ' Compares against every other stored range. The row being edited and deleted rows are
+            ' skipped, and a row with no ID yet is checked against all other rows.
+            If dr IsNot drEdit AndAlso dr.RowState <> DataRowState.Deleted AndAlso (dr("TAIncentiveID") Is Convert.DBNull OrElse grdTAIncentive.Columns(0).Text = "" OrElse CInt(dr("TAIncentiveID")) <> CInt(Trim(grdTAIncentive.Columns(0).Text))) Then
                 ' Bounds are inclusive: if an existing range ends on the 20th, a new range
                 ' starting on the 20th is rejected.
                 If (dStart >= CDate(dr("StartDate"))) And (dStart <= CDate(dr("EndDate"))) Then
@@ -215,7 +218,6 @@ Public Class frmAccTra_Setup
     End Sub
 
     Private Sub grdTAIncentive_RowColChange(ByVal sender As System.Object, ByVal e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs) Handles grdTAIncentive.RowColChange
-        ' Tracks the current row for the end-date lookup in BeforeUpdate.
         mGrdRow = grdTAIncentive.Row
     End Sub
 
