@@ -164,7 +164,7 @@ Public Class frmAccTra_TAListing
     End Function
 
     Private Sub grdTravelAgent_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles grdTravelAgent.DoubleClick
-        If grdTravelAgent.Col > 0 Then
+        If grdTravelAgent.Row >= grdTravelAgent.Rows.Fixed Then
             ' Column 0 is hidden but holds the agent ID. The flag is set before Close because
             ' FormClosed checks it.
             gTAID = grdTravelAgent.GetData(grdTravelAgent.Row, 0)
