@@ -130,7 +130,8 @@ Public Class frmAccTra_Worksheet
     End Sub
 
     Private Sub UpdateData()
-        grdTravelAgent.Update()
+        grdTravelAgent.FinishEditing()
+        grdTravelAgent.BindingContext(mdtTA.DefaultView).EndCurrentEdit()
         ' Only modified rows are sent.
         Globals.Tables.Update(mdtTA.GetChanges(DataRowState.Modified))
         ' Marks the saved rows unchanged so the next save does not resend them.
