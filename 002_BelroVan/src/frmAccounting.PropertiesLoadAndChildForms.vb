@@ -151,8 +151,6 @@ Private Sub frmAccounting_Load(sender As Object, e As System.EventArgs) Handles 
             btnBIExport.Visible = False
         End If
 
-        Globals.DeviceServer.sbSend(enFNCodesToSRV.PanicAlarmEvent, 1.ToString & "~")
-
     End Sub
 
     ''' <summary>
