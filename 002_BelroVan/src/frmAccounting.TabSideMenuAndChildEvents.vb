@@ -745,10 +745,13 @@ Partial Public Class frmAccounting
             If frmQuickLink.Key <> 0 Then
                 Dim intKey As Integer = frmQuickLink.Key
                 frmQuickLink.Close()
+                frmQuickLink.Dispose()
                 frmQuickLink = Nothing
                 KeyShortCut = intKey
                 btnSideClose_Click(sender, e)
                 Me.Close()
+            Else
+                frmQuickLink.Dispose()
             End If
         End If
     End Sub
@@ -804,7 +807,7 @@ Partial Public Class frmAccounting
         Dim AppName As String = System.Environment.CurrentDirectory & "\" & "VM_VNC.exe "
         If System.IO.File.Exists(AppName) Then
             ' Shell starts the utility and returns at once, without waiting for it to exit.
-            Call Shell(AppName, vbNormalFocus)
+            Call Shell("""" & AppName.Trim() & """", vbNormalFocus)
         Else
             MsgBox(m_sMsg_The_remote_connection_utility_was_not_found)
         End If
