@@ -69,9 +69,8 @@ Partial Public Class frmAccounting
 
     Private Sub PbVMOnline_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PbVMOnline.Click
         Dim strFile As String
-        ' CurDir is the process working directory, not the executable's folder, so the tool is
-        ' only found when the two match.
-        strFile = CurDir() & "\vmImageSupport.exe"
+        ' The tool is looked up in the executable's folder, whatever the working directory is.
+        strFile = System.Windows.Forms.Application.StartupPath & "\vmImageSupport.exe"
         Dim My_Info As New ProcessStartInfo(strFile)
         My_Info.WindowStyle = ProcessWindowStyle.Normal
         Process.Start(My_Info)
@@ -119,6 +118,7 @@ Partial Public Class frmAccounting
                 exporter.Export(f.SelectedDate.Date, True)
                 MsgBox("Successfully exported IStat Report!")
             End If
+            f.Dispose()
         End If
     End Sub
 
@@ -141,6 +141,7 @@ Partial Public Class frmAccounting
             exporter.Export(f.Dates)
             MsgBox("Successfully exported Tourist Tax Report!")
         End If
+        f.Dispose()
     End Sub
 
     Private Sub btnGLExport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGLExport.Click
@@ -154,6 +155,7 @@ Partial Public Class frmAccounting
                 exporter.Export(f.SelectedDate)
                 MsgBox("Successfully exported General Ledger Report!")
             End If
+            f.Dispose()
         End If
     End Sub
 
@@ -166,12 +168,14 @@ Partial Public Class frmAccounting
                 WithDependency(Of Italy_BI_Service)(Sub(exporter) exporter.Export(f.SelectedDate))
                 MsgBox("Successfully exported Business Intelligence Report!")
             End If
+            f.Dispose()
         End If
     End Sub
 
     Private Sub pbOnCall_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pbOnCall.Click
         Dim f As New frmOnCall
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub pbOnCall_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles pbOnCall.MouseEnter
@@ -182,6 +186,7 @@ Partial Public Class frmAccounting
         ' Only front office supervisors may open pending guest requests; everyone else gets the
         ' access-denied message.
         If VM_EmpLogIn.AccessFRONTOFFICE_SUPERVISOR Then
+            Dim bSideCloseVisible As Boolean = btnSideClose.Visible
             Try
                 ' Keeps the close panel above the child form that is about to fill the client
                 ' area.
@@ -201,6 +206,8 @@ Partial Public Class frmAccounting
                 End With
 
             Catch ex As Exception
+                btnSideClose.Visible = bSideCloseVisible
+                MsgBox(ex.Message)
             End Try
         Else
             MsgBox(m_sMsg_Access_Denied)
