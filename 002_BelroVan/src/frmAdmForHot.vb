@@ -68,6 +68,8 @@ Public Class frmAdmForHot
         grdAdjustments.Styles.EmptyArea.BackColor = Utility.GridCellBkgrColor
         grdAdjustments.BackColor = Utility.GridBkgrColor
         grdAdjustments.ForeColor = Utility.GridTextColor
+        LoadCashOnHand()
+        LoadAdjustments()
         mblnLoaded = True
     End Sub
 
@@ -274,6 +276,7 @@ Public Class frmAdmForHot
             txtTotal.Text = Format(dec5, "C")
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             Cursor.Current = Cursors.Default
         End Try
