@@ -64,6 +64,7 @@ Public Class frmAdmForMix
             If m_dtStats.Rows.Count > 0 Then
                 m_dtStats.Clear()
                 m_rpt.Close()
+                m_rptgraph.Close()
             End If
 
             Select Case cboReportView.SelectedIndex
@@ -365,6 +366,12 @@ Public Class frmAdmForMix
         'of the reportsource to the viewer control is because it will set properties that
         'will not allow you to releses the report to close the form. 
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+        End If
+        If m_rptgraph IsNot Nothing Then
+            m_rptgraph.Close()
+        End If
 
     End Sub
 #End Region
