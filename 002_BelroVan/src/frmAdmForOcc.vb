@@ -91,7 +91,7 @@ Public Class frmAdmForOcc
                 Me.lblWarning.Visible = True
                 Me.m_CrystalViewer.Visible = False
                 Me.m_CrystalViewer.Enabled = False
-                Exit Sub
+                GoTo Cont
             Else
                 Me.lblWarning.Visible = False
                 Me.lblWarning.SendToBack()
@@ -364,8 +364,13 @@ Cont:
     End Sub
 
     Private Sub frmAdmForOcc_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.FormClosing
-        ' Detaches the report from the viewer before the form closes.
+        ' Detaches the report from the viewer and releases it before the form closes.
         Me.m_CrystalViewer.ReportSource = Nothing
+        If Me.m_rpt IsNot Nothing Then
+            Me.m_rpt.Close()
+            Me.m_rpt.Dispose()
+            Me.m_rpt = Nothing
+        End If
     End Sub
 
 End Class
