@@ -55,8 +55,12 @@ Public Class frmAdmForRev
             ' empty filter; any other entry gives a Day clause built from the translated short day
             ' name.
             sDayToRun = If(Trim$(Me.cboDayOfWeek.Text) <> m_sMsg_0x0000458c_ALL AndAlso Trim$(Me.cboDayOfWeek.Text) <> "", " ( Day = '" + Globals.Translate.GetDayOfWeekShort(Trim$(Me.cboDayOfWeek.Text)) + "' ) ", "")
-            ' CDate throws on date text it cannot parse, and nothing in this method catches it.
+            ' CDate runs only on date text that IsDate accepts; otherwise nothing is fetched.
             ' Both checkboxes are passed as 1 or 0.
+            If Not IsDate(Me.txtResArrival1.Text) OrElse Not IsDate(Me.txtResArrival2.Text) Then
+                Cursor.Current = Cursors.Arrow
+                Exit Sub
+            End If
             Me.m_dtStats = Reports.RevenueForecast(CDate(Me.txtResArrival1.Text), CDate(Me.txtResArrival2.Text), IIf(Me.cbIncludeHLD.Checked = True, 1, 0), sDayToRun, IIf(Me.ChkIncludeTax.Checked = True, 1, 0))
 
             ' An empty result shows the warning and leaves the viewer hidden and disabled until a
@@ -388,6 +392,14 @@ Public Class frmAdmForRev
     Private Sub frmAdmForRev_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
 
         Me.m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+        End If
+        If m_graph IsNot Nothing Then
+            m_graph.Close()
+            m_graph.Dispose()
+        End If
 
     End Sub
 
