@@ -332,12 +332,17 @@ Public Class frmAdmForYie
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As System.EventArgs)
+        MyBase.OnActivated(e)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
     End Sub
 
     Private Sub frmAdmForYie_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
-        ' Detaches the report from the viewer before the form closes.
+        ' Detaches the report from the viewer and releases it before the form closes.
         Me.m_CrystalViewer.ReportSource = Nothing
+        If Not e.Cancel AndAlso Me.m_rpt IsNot Nothing Then
+            Me.m_rpt.Close()
+            Me.m_rpt.Dispose()
+        End If
     End Sub
 
 #End Region 'End Local Procedures
