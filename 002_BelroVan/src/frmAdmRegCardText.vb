@@ -166,7 +166,7 @@ Public Class frmAdmRegCardText
                 End If
                 sText = sText & sTemp & vbCrLf
             Next
-            sResult = Trim(sText)
+            sResult = Trim(sText.TrimEnd(Chr(13), Chr(10), " "c))
         Catch ex As Exception
             ' If wrapping fails, the typed text is saved unwrapped, only trimmed.
             sResult = Trim(s)
@@ -224,10 +224,11 @@ Public Class frmAdmRegCardText
     End Sub
 
     ''' <summary>
-    ''' This runs on every close, after OK and after Cancel. ReportText therefore ends up as the
-    ''' raw, unwrapped box text, replacing what pbOK_Click or pbCancel_Click set.
+    ''' This runs on every close. When no dialog result was set, ReportText becomes the raw,
+    ''' unwrapped box text; otherwise what pbOK_Click or pbCancel_Click set is kept.
     ''' </summary>
     Private Sub frmAdmRegCardText_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.None Then Exit Sub
         Select Case UCase(sFormName)
             Case UCase("Registration Card")
                 m_sText = txtMessage.Text
