@@ -183,7 +183,7 @@ Public Class frmAdmRepCensus
                             If CType(m_CrystalViewer.Controls.Item(i).Controls.Item(j), TabControl).TabPages.Count > 0 Then
                                 Dim sKey As String = "Census"
                                 Dim sText = Translate.TranslatePhrase(Nothing, "sRep_" & sKey)
-                                sText = IIf(sKey.Length > 0, sText, sKey)
+                                sText = IIf(Len(sText) > 0, sText, sKey)
                                 CType(m_CrystalViewer.Controls.Item(i).Controls.Item(j), TabControl).TabPages(0).Text = sText
                                 Exit While
                             End If
@@ -245,15 +245,15 @@ Public Class frmAdmRepCensus
         ' Only quarters of this year that have already ended are offered, and this year's Oct -
         ' Dec never is. For example, an accounting date of Aug 15 adds Jan - Mar and Apr - Jun,
         ' giving indices 0 to 5.
-        If dDate >= CDate("Apr 01 " & sThisYear) Then
-            If dDate < CDate("Jul 01 " & sThisYear) And dDate >= CDate("Apr 01 " & sThisYear) Then
+        If dDate >= New Date(CInt(sThisYear), 4, 1) Then
+            If dDate < New Date(CInt(sThisYear), 7, 1) And dDate >= New Date(CInt(sThisYear), 4, 1) Then
                 cboTier.Items.Add(sJanMar & sThisYear)
 
-            ElseIf dDate < CDate("Oct 01 " & sThisYear) And dDate >= CDate("Jul 01 " & sThisYear) Then
+            ElseIf dDate < New Date(CInt(sThisYear), 10, 1) And dDate >= New Date(CInt(sThisYear), 7, 1) Then
                 cboTier.Items.Add(sJanMar & sThisYear)
                 cboTier.Items.Add(sAprJun & sThisYear)
 
-            ElseIf dDate >= CDate("Oct 01 " & sThisYear) Then
+            ElseIf dDate >= New Date(CInt(sThisYear), 10, 1) Then
                 cboTier.Items.Add(sJanMar & sThisYear)
                 cboTier.Items.Add(sAprJun & sThisYear)
                 cboTier.Items.Add(sJulSep & sThisYear)
@@ -288,6 +288,11 @@ Public Class frmAdmRepCensus
     Private Sub frmAdmRepCensus_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         ' The report is detached from the viewer when the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+            m_rpt = Nothing
+        End If
     End Sub
 
     Private Sub pbSetup_Click(sender As Object, e As EventArgs)
