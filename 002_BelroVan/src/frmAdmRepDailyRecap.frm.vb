@@ -130,8 +130,10 @@ Public Class frmAdmRepDailyRecap
             paramFields.Add(paramClerkParameterField)
             paramFields.Add(paramReportLocationParameterField)
             paramFields.Add(paramDateFormat)
+            paramFields.Add(paramCurrSymb)
             paramFields.Add(paramParameterField)
             paramFields.Add(paramParameterField2)
+            paramFields.Add(paramParameterField3)
             m_rpt.SetDataSource(m_dtRpt)
             m_CrystalViewer.ParameterFieldInfo = paramFields
             m_CrystalViewer.ReportSource = m_rpt
@@ -262,6 +264,7 @@ Public Class frmAdmRepDailyRecap
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
         m_CrystalViewer.ReportSource = Nothing
         RefreshReports()
     End Sub
@@ -271,8 +274,13 @@ Public Class frmAdmRepDailyRecap
     End Sub
 
     Private Sub frmAdmRepDailyRecap_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.FormClosing
-        ' Detaches the report from the viewer when the form closes.
+        ' Detaches the report from the viewer and releases it when the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+            m_rpt = Nothing
+        End If
     End Sub
 
     Private Sub pbSetup_Click(sender As Object, e As EventArgs)
