@@ -36,7 +36,11 @@ Public Class frmAdmRepOpe
             End If
 
             ' Both text boxes must hold dates that CDate can convert in the current culture, or
-            ' this throws.
+            ' no report is built.
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
+                Exit Sub
+            End If
             m_dtRpt = Reports.GetOperDepSum(CDate(txtResArrival1.Text), CDate(txtResArrival2.Text), 1)
             If (m_dtRpt.Rows.Count <= 0) Then
                 lblWarning.BringToFront()
