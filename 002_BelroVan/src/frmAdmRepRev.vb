@@ -347,6 +347,20 @@ Public Class frmAdmRepRev
         m_CrystalViewer.ReportSource = Nothing
     End Sub
 
+    Private Sub frmAdmRepRev_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        ' The loaded report documents are released once the form has closed.
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+            m_rpt = Nothing
+        End If
+        If m_graph IsNot Nothing Then
+            m_graph.Close()
+            m_graph.Dispose()
+            m_graph = Nothing
+        End If
+    End Sub
+
     Private Sub pbSetup_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbSetup.MouseEnter
         pbSetup.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbSetup_C")
     End Sub
