@@ -343,5 +343,13 @@ Public Class frmAdmRepRmPop
 
     Private Sub frmAdmRepRmPop_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
         m_CrystalViewer.ReportSource = Nothing
+        If Not m_rpt Is Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+        End If
+        If Not m_grph Is Nothing Then
+            m_grph.Close()
+            m_grph.Dispose()
+        End If
     End Sub
 End Class
