@@ -423,7 +423,7 @@ Partial Public Class frmAdmSec
 					End Try
 				Next
 
-				cboLanguagePreference.SelectedValue = Not Me.cbAlert_Secondary.Checked
+				cboLanguagePreference.SelectedValue = Globals.Translate.LanguageID
 				cbAlert_CreditC.Checked = False
 				chkHSKP.Checked = False
 				chkMAINT.Checked = False
