@@ -72,6 +72,9 @@ Partial Public Class frmAdmSec
                             dvRow.EndEdit()
                             bChanges = True
                         End If
+                    Else
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.FRONTOFFICE, eResFn.RESERVATIONS)
+                        bChanges = True
                     End If
                     If cbFO_Group.Checked Then
                         findArray(1) = eResFn.GROUPS
@@ -478,6 +481,9 @@ Partial Public Class frmAdmSec
                             dvRow.EndEdit()
                             bChanges = True
                         End If
+                    Else
+                        Call Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.MAINTENANCE, eMaintFn.WORKORDERS)
+                        bChanges = True
                     End If
                     If cbMaint_Preventative.Checked Then
                         findArray(1) = eMaintFn.PREVENTATIVE
