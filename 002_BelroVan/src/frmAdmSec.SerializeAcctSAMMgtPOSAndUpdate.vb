@@ -198,8 +198,7 @@ Partial Public Class frmAdmSec
             If cbSAM.Checked Then
                 params(0) = eArea.SAM
                 If m_SecurityView.Count > 0 Then
-                    ' In this branch a cleared source box revokes nothing. Only the other SAM
-                    ' functions have a revoke path.
+                    ' Each SAM function, source included, has a revoke path when cleared.
                     If cbSAM_Source.Checked Then
                         params(1) = eSAMFn.SOURCE
 
@@ -213,6 +212,9 @@ Partial Public Class frmAdmSec
                             End With
                             fAllowed = True
                         End If
+                    Else
+                        Business.Management.RemoveScreenPermission(m_EmployeeID, 5, eSAMFn.SOURCE)
+                        fAllowed = True
                     End If
 
                     If cbSAM_TA.Checked Then
@@ -449,8 +451,7 @@ Partial Public Class frmAdmSec
 #End Region
 #Region "Serialize MGT Checbox to Datatable"
     ''' <summary>
-    ''' Saves the management checkboxes for m_EmployeeID. It works like the other areas, except that
-    ''' a cleared admin box revokes nothing while the view has rows.
+    ''' Saves the management checkboxes for m_EmployeeID. It works like the other areas.
     ''' </summary>
     Private Function SerializeMGTCheckBoxToDT() As Boolean
         Dim fAllowed As Boolean
@@ -478,9 +479,12 @@ Partial Public Class frmAdmSec
                             End With
                             fAllowed = True
                         End If
+                    Else
+                        Business.Management.RemoveScreenPermission(m_EmployeeID, 6, eMGTFn.ADMIN)
+                        fAllowed = True
                     End If
 
-                    ' Only setup and key rotation have a revoke path when cleared.
+                    ' Admin, setup and key rotation each have a revoke path when cleared.
                     If cbMGT_Setup.Checked Then
                         params(1) = eMGTFn.SETUP
 
