@@ -520,8 +520,10 @@ Partial Public Class frmAdmSec
             cbMaint_Setup.Enabled = False
             cbMaint_Warranty.Enabled = False
             cbMaint_WorkOrders.Enabled = False
-        Else
-            cbMaint_WorkOrders.Checked = True
+        ElseIf cbMaint.Checked Then
+            ' While an employee is loaded, Work Orders keeps what was stored; the other functions
+            ' are enabled here, as UpdateCheckBoxes does not enable them.
+            If Not m_bLoading Then cbMaint_WorkOrders.Checked = True
             cbMaint_Preventative.Enabled = True
             cbMaint_Reports.Enabled = True
             cbMaint_Setup.Enabled = True
