@@ -85,8 +85,7 @@ Public Class frmCLAcc_AccDet
             ' been set above.
             PopuAgeStaTxtBoxes()
             yeahGo = False
-            ' Recorded only after the full load. The commit handler compares against it to decide
-            ' whether gCLID needs updating.
+            ' Recorded only after the full load.
             oldgCLID = gCLID
         End Set
     End Property
@@ -670,9 +669,8 @@ Public Class frmCLAcc_AccDet
             grdAcc_AccDet_InvPay.Clear(ClearFlags.UserData)
             grdAcc_AccDet_InvPay.Rows.Count = 1
 
-            ' gCLID follows the combo only when it differs from the account last loaded through
-            ' CLID.
-            If oldgCLID <> cboAccNum.SelectedValue Then
+            ' gCLID follows the combo whenever it differs from the current gCLID.
+            If gCLID <> cboAccNum.SelectedValue Then
                 gCLID = cboAccNum.SelectedValue
             End If
         End If
@@ -687,7 +685,9 @@ Public Class frmCLAcc_AccDet
     ''' Handles Enter, not MouseEnter. The account list is rebuilt every time the combo gets focus.
     ''' </summary>
     Private Sub cboAccNum_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboAccNum.Enter
+        Dim selID As Object = cboAccNum.SelectedValue
         FillupSelection()
+        If selID IsNot Nothing Then cboAccNum.SelectedValue = selID
     End Sub
 
     ''' <summary>
@@ -697,6 +697,7 @@ Public Class frmCLAcc_AccDet
     Private Sub cboAccNum_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboAccNum.Leave
         Me.Cursor = Cursors.WaitCursor
         AutoComplete_ComboBox.AutoCompleteCombo_Leave(cboAccNum)
+        gCLID = cboAccNum.SelectedValue
 
         ' Load txtCLAcct
         FillTextbox_2ndSelected()
@@ -733,7 +734,7 @@ Public Class frmCLAcc_AccDet
     End Sub
 
     Private Sub btnVoidAdjust_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnVoidAdjust.Click
-        ' Uses gCLID, which is updated by the commit handler when the combo changes.
+        ' Uses gCLID, which is updated by the commit and Leave handlers when the combo changes.
         CType(ParentForm, frmAccounting).ShowTraLogAjustVoids(gCLID)
     End Sub
 
