@@ -10,6 +10,7 @@ Public Class frmCancelReason
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        Me.KeyPreview = True
         ' Runs after InitializeComponent so the controls exist to be translated.
         Globals.Translate.TranslateForm(Me)
     End Sub
