@@ -279,12 +279,12 @@ Public Class frmCompanyLookUp
 
    End Sub
 
-   Private Sub grdCompany_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub grdCompany_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCompany.DoubleClick
 
       If Not IsNothing(dtCompany) Then
          If dtCompany.Rows.Count > 0 Then
-            ' The row is always past the header here, because selection is only flagged for r1 >
-            ' 0.
+            ' When reached from Save the row is past the header, because selection is only flagged
+            ' for r1 > 0.
             iCompanyID = grdCompany.GetData(grdCompany.Row, 0)
             txtCompanyID.Text = grdCompany.GetDataDisplay(grdCompany.Row, 1)
             txtCompanyName.Text = grdCompany.GetDataDisplay(grdCompany.Row, 2)
