@@ -137,18 +137,19 @@ Public Class frmEventCalendar
             mdvEvents = mdtEvents.DefaultView
             ' DataView expressions read #...# date literals month first, so the date is formatted
             ' MM/dd/yy whatever the display culture.
-            mdvEvents.RowFilter = "Eventdate = #" & Format(CDate(txtEventDate.Text), "MM/dd/yy") & "# AND GroupID = " & mintGroupID
+            mdvEvents.RowFilter = "Eventdate = #" & CDate(txtEventDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# AND GroupID = " & mintGroupID
         Else
             txtEventDate.Text = Utility.AccountingTimeStamp.Date.ToShortDateString
             mdtEvents = Globals.Tables.EventCalendarInf(" ORDER BY EventDate, EventTime")
             mdvEvents = mdtEvents.DefaultView
-            mdvEvents.RowFilter = "Eventdate = #" & Format(CDate(txtEventDate.Text), "MM/dd/yy") & "#"
+            mdvEvents.RowFilter = "Eventdate = #" & CDate(txtEventDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
         End If
         mdvEvents.Sort = "EventTime"
         SetUpGrid()
         ' Hides the save button even after the permission check above showed it, so edits are
         ' written back only in OnClosed.
         Me.pbSave.Visible = False
+        MyBase.OnLoad(e)
 
     End Sub
 
@@ -207,9 +208,9 @@ Public Class frmEventCalendar
     End Sub
 
     Private Sub RefreshGridEvents()
-        Dim sFilter As String = "Eventdate = #" & Format(CDate(txtEventDate.Text), "MM/dd/yy") & "#"
+        Dim sFilter As String = "Eventdate = #" & CDate(txtEventDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
         If mblnReadOnly OrElse mintGroupID > 0 Then
-            sFilter = "Eventdate = #" & Format(CDate(txtEventDate.Text), "MM/dd/yy") & "# AND GroupID = " & mintGroupID
+            sFilter = "Eventdate = #" & CDate(txtEventDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# AND GroupID = " & mintGroupID
         End If
         mdvEvents.RowFilter = ""
         mdvEvents.RowFilter = sFilter
@@ -372,7 +373,9 @@ Public Class frmEventCalendar
 
     Private Sub txtEventDate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEventDate.KeyDown
         If e.KeyCode = Keys.Return Or e.KeyCode = Keys.Tab Then
-            RefreshGridEvents()
+            Dim oArgs As New System.ComponentModel.CancelEventArgs
+            txtEventDate_Validating(txtEventDate, oArgs)
+            If Not oArgs.Cancel Then RefreshGridEvents()
         End If
     End Sub
 
