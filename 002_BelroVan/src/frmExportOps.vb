@@ -20,6 +20,7 @@ Public Class frmExportOps
         COMMA_DELIMITED = 1
         TAB_DELIMITED = 2
         XML = 3
+        IIF = 4
     End Enum
 
     Public Property SelectedFormat() As eFormat
