@@ -139,9 +139,9 @@ Partial Public Class frmFroGro
         For iRow = 1 To Me.grdRestrictions.Rows.Count - 1
             If iRow <> intRowID Then
                 If (CType(Me.grdRestrictions(iRow, 1), String) <> "") AndAlso IsDate(Me.grdRestrictions(iRow, 1)) Then
-                    ' Only the calendar day of the other row is compared, so a time part stored in
-                    ' that cell does not prevent a match.
-                    If CType(Me.grdRestrictions(iRow, 1), DateTime).Date = DayOf Then
+                    ' Only the calendar days are compared, so a time part in either date does not
+                    ' prevent a match.
+                    If CType(Me.grdRestrictions(iRow, 1), DateTime).Date = DayOf.Date Then
                         blnDupStatus = True
                     End If
                 End If
