@@ -425,14 +425,14 @@ Partial Public Class frmFroCC
                             ' gives 120 to release.
                             dblTotalAmount = dblTotalAmount + CDec(drCCAuthDtl("AuthAmount"))
                             If (VMB.CreditCard.CCProcessorType() = VMB.CreditCard.CCProcessor.Chase_Tandem OrElse VMB.CreditCard.CCProcessorType() = VMB.CreditCard.CCProcessor.Planetpayment) _
-                                AndAlso Not IsDBNull(mdrCCAuthDtl("MLTranID")) AndAlso CStr(mdrCCAuthDtl("MLTranID")) <> "" Then
-                                mstrMLTranID1 = mdrCCAuthDtl("MLTranID")
+                                AndAlso Not IsDBNull(drCCAuthDtl("MLTranID")) AndAlso CStr(drCCAuthDtl("MLTranID")) <> "" Then
+                                mstrMLTranID1 = drCCAuthDtl("MLTranID")
                             End If
                         Case VMB.CreditCard.CCTransReq.Reversal
                             dblTotalAmount = dblTotalAmount + CDec(drCCAuthDtl("AuthAmount"))
                             If (VMB.CreditCard.CCProcessorType() = VMB.CreditCard.CCProcessor.Chase_Tandem OrElse VMB.CreditCard.CCProcessorType() = VMB.CreditCard.CCProcessor.Planetpayment) _
-                                AndAlso Not IsDBNull(mdrCCAuthDtl("MLTranID")) AndAlso CStr(mdrCCAuthDtl("MLTranID")) <> "" Then
-                                mstrMLTranID2 = mdrCCAuthDtl("MLTranID")
+                                AndAlso Not IsDBNull(drCCAuthDtl("MLTranID")) AndAlso CStr(drCCAuthDtl("MLTranID")) <> "" Then
+                                mstrMLTranID2 = drCCAuthDtl("MLTranID")
                             End If
                         Case VMB.CreditCard.CCTransReq.Deposit, VMB.CreditCard.CCTransReq.Collection
                             dblTotalAmount = dblTotalAmount - CDec(drCCAuthDtl("AuthAmount"))
