@@ -131,7 +131,7 @@ Partial Public Class frmFroCC
                 If mintCashTransLogID <> 0 Then
                     ' When tied to a cash transaction, the amount is reduced by what was already
                     ' charged and locked, so 150 becomes 120.
-                    txtAmount.Text = Format(CDec(txtAmount.Text) - mdecNetChargeAmount, "0.00")
+                    txtAmount.Text = Format(If(IsNumeric(txtAmount.Text), CDec(txtAmount.Text), 0D) - mdecNetChargeAmount, "0.00")
                     txtAmount.ReadOnly = True
                 End If
 
@@ -208,7 +208,7 @@ Partial Public Class frmFroCC
                 '2/13/2013 - Add in condition if mode = void.
                 If Mode = CCFormMode.Void Then
                     AuthMode = CCAuthMode.DontChange
-                ElseIf CDec(txtAmount.Text) >= 0 Then
+                ElseIf IsNumeric(txtAmount.Text) = False OrElse CDec(txtAmount.Text) >= 0 Then
                     AuthMode = CCAuthMode.InitialCharge
                 Else
                     AuthMode = CCAuthMode.PartialCredit
@@ -220,6 +220,7 @@ Partial Public Class frmFroCC
                 'Look up previously swiped data by card number.
                 If dvCCAuth.Count = 0 _
                     OrElse IsDBNull(dvCCAuth.Item(0)("CCAuthID")) _
+                    OrElse IsDBNull(dvCCAuth.Item(0)("TrackOne")) _
                     OrElse CStr(dvCCAuth.Item(0)("TrackOne")) = "" Then
                     txtSwiped.ForeColor = System.Drawing.Color.Red
                     txtSwiped.Text = m_sMsg_0x19e2e515_NO_PLEASE_SWIPE_CARD & " "
