@@ -812,6 +812,7 @@ Partial Public Class frmFroCC
                 Case CCAuthMode.Credit
                     ' Credits post no detail row in this method, so the detail ID is reset.
                     mintCCAuthDtlID = 0
+                    Dim blnCreditSent As Boolean = False
 
                     If CCProcessorType() = CCProcessor.LinkPoint OrElse CCProcessorType() = CCProcessor.Elavon Then
                         'Linkpoint and Elavon tokenize to save card details
@@ -926,7 +927,9 @@ Partial Public Class frmFroCC
                                         Globals.CC_Interface.CCD_TL_Lane = GetCCLaneByWorkStation(Globals.CC_Interface.CCD_WorkStation, True, True)
                                         Globals.CC_Interface.CCD_ML_Lane = GetCCLaneByWorkStation(Globals.CC_Interface.CCD_WorkStation, True, False)
                                         Globals.CC_Interface.CCD_ClientMAC = GetCLientMACByLane(Globals.CC_Interface.CCD_TL_Lane)
-                                        Globals.CC_Interface.CCD_RoomNumber = Reservation.GetRoomNumByResID(CInt(drRes.Rows(0).Item("ResID")))
+                                        If drRes IsNot Nothing AndAlso drRes.Rows.Count > 0 Then
+                                            Globals.CC_Interface.CCD_RoomNumber = Reservation.GetRoomNumByResID(CInt(drRes.Rows(0).Item("ResID")))
+                                        End If
                                         Globals.CC_Interface.CCD_CardEntryMode = Globals.CC_Interface.CC_Swipe
                                         Globals.CC_Interface.CCD_Compliance = ""
                                         If IsCustomerPresent(mintCCAuthID, False) Then
@@ -934,6 +937,7 @@ Partial Public Class frmFroCC
                                         Else
                                             Globals.CC_Interface.CCD_CustomerPresent = "1"
                                         End If
+                                        blnCreditSent = True
                                         Globals.CC_Interface.ProcessCC(enFNCodesToCLI.CLI_Offline_Credit, False, enQuePrio.Normal, 30000)
 
                                     Else
@@ -985,10 +989,10 @@ Partial Public Class frmFroCC
 
                     End If
 
-                    ' Elavon credits are reported by the request above. Every other processor
-                    ' reaches CCResult here with "AA:OK!" and False, including when no tokenize
-                    ' request was sent.
-                    If CCProcessorType() <> CCProcessor.Elavon Then
+                    ' Elavon credits are reported by the request above when one was sent. Every
+                    ' other processor, and Elavon when no request was sent, reaches CCResult here
+                    ' with "AA:OK!" and False, including when no tokenize request was sent.
+                    If CCProcessorType() <> CCProcessor.Elavon OrElse Not blnCreditSent Then
                         CCResult("AA:OK!", False)
                     End If
 
@@ -1062,11 +1066,11 @@ Partial Public Class frmFroCC
                                 Globals.CC_Interface.CCD_SpecialProgCode = "2"
                             End If
 
-                            ' Only a blank track or the swiped marker sends the card number. Any
-                            ' other text, the inserted marker included, goes out as track one with
-                            ' swipe "2".
+                            ' A blank track or either marker sends the card number. Any other text
+                            ' goes out as track one with swipe "2".
                             If txtTrackOne.Text = "" _
-                                OrElse LCase(Trim(txtTrackOne.Text)) = "** card swiped **" Then
+                                OrElse LCase(Trim(txtTrackOne.Text)) = "** card swiped **" _
+                                OrElse LCase(Trim(txtTrackOne.Text)) = "** card inserted **" Then
                                 Globals.CC_Interface.CC_CardNum(False) = txtCCNum.Text
                                 Globals.CC_Interface.CC_Exp = txtExpDate.Text
                                 Globals.CC_Interface.CC_Swipe = "1"
