@@ -381,8 +381,6 @@ Partial Public Class frmFroCC_EMV
             strInvoiceNum = intCCAuthID
             dtTrans = GetCCAuthDtl(intCCAuthID)
 
-            decAuthAmount = dtTrans.Rows(0)("AuthAmount")
-
             mstrMLTranID1 = ""
             ' Only approved online detail rows count. Offline rows were never sent, so there is
             ' nothing to reverse for them.
@@ -400,8 +398,8 @@ Partial Public Class frmFroCC_EMV
                         decAuthAmount += CDec(drCCAuthDtl("AuthAmount"))
                         If (CCProcessorType() = CCProcessor.TransactionLink OrElse
                             CCProcessorType() = CCProcessor.Elavon) AndAlso
-                            (Not IsDBNull(mdrCCAuthDtl("MLTranID")) AndAlso CStr(mdrCCAuthDtl("MLTranID")) <> "") Then
-                            mstrMLTranID1 = mdrCCAuthDtl("MLTranID") 'TTP-24260
+                            (Not IsDBNull(drCCAuthDtl("MLTranID")) AndAlso CStr(drCCAuthDtl("MLTranID")) <> "") Then
+                            mstrMLTranID1 = drCCAuthDtl("MLTranID") 'TTP-24260
                         End If
                     Case CCTransReq.Authorize_Complete
                         ' Net amount = authorizations + completions − voids and refunds. Example:
