@@ -100,14 +100,14 @@ Partial Public Class frmFroCC_EMV
                     Case CCFormMode.Auth, CCFormMode.Charge, CCFormMode.Return
                         Me.txtAuthAmount.Text = Format(mdecNetAuthAmount, "0.00")
                 End Select
+                If Me.txtAmount.Text = "" OrElse Not IsNumeric(Me.txtAmount.Text) Then Me.txtAmount.Text = "0.00"
+
                 If mintCashTransLogID <> 0 Then
                     ' The amount already charged is taken off, and the amount is locked. Example:
                     ' 150.00 entered with 40.00 charged gives 110.00.
                     Me.txtAmount.Text = Format(CDec(Me.txtAmount.Text) - mdecNetChargeAmount, "0.00")
                     Me.txtAmount.ReadOnly = True
                 End If
-
-                If Me.txtAmount.Text = "" OrElse Not IsNumeric(Me.txtAmount.Text) Then Me.txtAmount.Text = "0.00"
 
                 ' The amount may not push the net authorization below zero. Example: net
                 ' authorization 50.00 with amount -80.00 becomes -50.00.
@@ -178,7 +178,7 @@ Partial Public Class frmFroCC_EMV
                 If Me.Mode = CCFormMode.Auth Then
                     Me.AuthMode = CCAuthMode.Reauth
                 Else
-                    If CDec(Me.txtAmount.Text) >= 0 Then
+                    If Not IsNumeric(Me.txtAmount.Text) OrElse CDec(Me.txtAmount.Text) >= 0 Then
                         Me.AuthMode = CCAuthMode.Sale   '1
                     Else
                         Me.AuthMode = CCAuthMode.Credit '5
