@@ -130,7 +130,7 @@ Partial Public Class frmFroCC_EMV
 			End If
 		End If
 		'VERIFY THAT INCREMENT AMOUNT IS GREATER THAT AUTHORIZED AMOUNT'
-		If mintAuthMode = CreditCard.CCAuthMode.Incremental AndAlso CDec(Me.txtAmount.Text) <= CDec(Me.txtAuthAmount.Text) Then
+		If mintAuthMode = CreditCard.CCAuthMode.Incremental AndAlso (Not IsNumeric(Me.txtAmount.Text) OrElse Not IsNumeric(Me.txtAuthAmount.Text) OrElse CDec(Me.txtAmount.Text) <= CDec(Me.txtAuthAmount.Text)) Then
 			strMsg &= m_sMsg_Increment_amount_must_be_greate & vbCrLf
 			Me.txtAmount.Focus()
 		End If
@@ -700,7 +700,7 @@ mintResSubFolioID, mintGroupSubFolioID, mintCashTransLogID, Me.txtNameOnCard.Tex
 									If UBound(arrCC, 1) >= 0 Then strTranID = arrCC(0)
 									If UBound(arrCC, 1) >= 1 Then strCCNum = arrCC(1)
 									If strTranID <> "" AndAlso strCCNum <> "" Then
-										If UBound(arrCC, 1) >= 2 Then intHouseAcctID = CInt(arrCC(2))
+										If UBound(arrCC, 1) >= 2 Then intHouseAcctID = CInt("0" & arrCC(2))
 										If UBound(arrCC, 1) >= 3 Then strExpDate = arrCC(3)
 										If UBound(arrCC, 1) >= 4 Then strRetVar1 = arrCC(4)
 										If UBound(arrCC, 1) >= 5 Then strNameOnCard = arrCC(5)
@@ -722,14 +722,17 @@ mintResSubFolioID, mintGroupSubFolioID, mintCashTransLogID, Me.txtNameOnCard.Tex
 										CCResult("AA:OK!", False)
 									Else
 										MsgBox(m_sMsg_Unknown_Error & Mid(Globals.CC_Interface.CC_RawData, 10), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, m_sMsg_Credit_Card_Processing)
+										mblnAuthorizing = False
 									End If
 								Else
 									MsgBox(m_sMsg_Unknown_Error & Mid(Globals.CC_Interface.CC_RawData, 10), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, m_sMsg_Credit_Card_Processing)
+									mblnAuthorizing = False
 								End If
 								'ITS-P04-240 ------ T-L FAILS TO RESPOND AFTER THE CARD IS APPROVED '
 							Else
 								'TIM-00511'
 								MsgBox(m_sMsg_Timeout_Error, MsgBoxStyle.Information, m_sMsg_Credit_Card_Processing)
+								mblnAuthorizing = False
 							End If
 						Else
 							'DON'T NEED TO TOKENIZE--ALREADY HAVE A TOKEN'
