@@ -67,7 +67,8 @@ Partial Public Class frmFroCC_EMV
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
