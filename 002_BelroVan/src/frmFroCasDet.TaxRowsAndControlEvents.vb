@@ -171,7 +171,7 @@ Partial Public Class frmFroCasDet
         If blnTaxInclusive Then
             ' Posts the remaining untaxed base under the charge's own account code, so the details
             ' add up to the original amount.
-            Business.Cashiering.PostCashTransLogDtl(lngSavedRowID, CInt(drNewRow!AcctCodeID), decTaxBase, datAuditDate)
+            Business.Cashiering.PostCashTransLogDtl(CInt(drNewRow!CashTransLogID), CInt(drNewRow!AcctCodeID), decTaxBase, datAuditDate)
         End If
     End Sub
 
@@ -260,6 +260,7 @@ Partial Public Class frmFroCasDet
 
         End If
         frmTransactions.ShowDialog()
+        frmTransactions.Dispose()
     End Sub
 
 
