@@ -30,5 +30,6 @@ Partial Public Class frmFroCasDet
         If frmAccomTT.DialogResult = Windows.Forms.DialogResult.OK Then
             LoadFormData(mintFolioID, mintFolioType, "")
         End If
+        frmAccomTT.Dispose()
     End Sub
 End Class
