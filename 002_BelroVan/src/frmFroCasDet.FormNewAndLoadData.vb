@@ -251,9 +251,9 @@ Partial Public Class frmFroCasDet
 
                     Dim dtReservation As DataTable = Business.Reservation.GetReservationByID(mintResID)
                     If dtReservation IsNot Nothing AndAlso dtReservation.Rows.Count > 0 Then
-                        ' A DBNull Comments or RatePrivate value throws here and ends the load.
-                        txtComments.Text = dtReservation.Rows(0)("Comments")
-                        m_bRatePrivate_Reservation = dtReservation.Rows(0)("RatePrivate")
+                        ' A DBNull Comments value shows as empty, and a DBNull RatePrivate counts as not private.
+                        txtComments.Text = dtReservation.Rows(0)("Comments") & ""
+                        m_bRatePrivate_Reservation = Not IsDBNull(dtReservation.Rows(0)("RatePrivate")) AndAlso CBool(dtReservation.Rows(0)("RatePrivate"))
                     End If
 
 
@@ -439,7 +439,8 @@ Partial Public Class frmFroCasDet
             End If
 
         Catch ex As Exception
-            'nothing
+            blnLoadingForm = False
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
