@@ -108,9 +108,9 @@ Partial Public Class frmFroCasDet
             dvPosting.RowFilter = "AcctCodeID = " & grdCharges.Columns("AcctCodeID").Value
             If dvPosting.Count > 0 Then
                 If dvPosting(0)("AcctTypeID") = 1 AndAlso dvPosting(0)("AcctPostingTypeID") = 1 Then
-                    ' This takes the first selected grid row, not the current row used in Split,
-                    ' so a row must be selected.
-                    drvPosting = dvTransLog(grdCharges.SelectedRows(0))
+                    ' This takes the current grid row, as Split does, so it is the row whose
+                    ' code was checked above.
+                    drvPosting = dvTransLog(grdCharges.Row)
                     If Not drvPosting("Void") Then
                         BelroVan.Business.Utility.GetSysAccountingDates(dtmGuestPostedDateTime, dtmSysAccountDt)
                         BelroVan.Business.Cashiering.GetGuestIncentiveCodes(PointsAcctCodeID, IncentiveRooAcctCodeID, IncentiveResAcctCodeID)
