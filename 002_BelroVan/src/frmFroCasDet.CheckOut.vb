@@ -145,15 +145,21 @@ Partial Public Class frmFroCasDet
                     Try
                         Catering.PostBanquetCharges(CType(dtFolio.Rows(0).Item("GroupID"), Integer), CType(dtFolio.Rows(0).Item("ArrivalDate"), Date), CType(dtFolio.Rows(0).Item("DepartureDate"), Date))
                     Catch ex As Exception
+                        MsgBox(ex.Message)
+                        Exit Function
                     End Try
                     Try
                         Call Cashiering.PostResActivities(0, intEmpIDLogIn, intTaxStatus, dDate, CType(dtFolio.Rows(0).Item("GroupID"), Integer), dtTax)
                     Catch ex As Exception
+                        MsgBox(ex.Message)
+                        Exit Function
                     End Try
                 Else
                     Try
                         Call Cashiering.PostResActivities(mintResID, intEmpIDLogIn, intTaxStatus, dDate, 0, dtTax)
                     Catch ex As Exception
+                        MsgBox(ex.Message)
+                        Exit Function
                     End Try
                 End If
 
@@ -241,7 +247,7 @@ Partial Public Class frmFroCasDet
             End If
 
             If sErrorMsg = "" Then
-                Dim frmGSearch As frmGenSearch
+                Dim frmGSearch As frmGenSearch = Nothing
 
 
                 Select Case mintFolioType
@@ -265,6 +271,7 @@ Partial Public Class frmFroCasDet
                                         If prevInvoiceForm.ShowDialog = Windows.Forms.DialogResult.OK AndAlso prevInvoiceForm.RefSubFolioID > 0 Then
                                             Call invoiceReceiptRepo.UpdateRefSubFolioIDByGroupSubFolioID(mintFolioID, prevInvoiceForm.RefSubFolioID)
                                         End If
+                                        prevInvoiceForm.Dispose()
                                     End If
                                 End If
                             End If
@@ -315,6 +322,8 @@ Partial Public Class frmFroCasDet
                             End If
                         Catch ex As Exception
                             MsgBox(ex.Message)
+                        Finally
+                            If frmGSearch IsNot Nothing Then frmGSearch.Dispose()
                         End Try
 
                     Case 1
@@ -337,6 +346,7 @@ Partial Public Class frmFroCasDet
                                         If prevInvoiceForm.ShowDialog(Me) = Windows.Forms.DialogResult.OK AndAlso prevInvoiceForm.RefSubFolioID > 0 Then
                                             Call invoiceReceiptRepo.UpdateRefSubFolioIDByResSubFolioID(mintFolioID, prevInvoiceForm.RefSubFolioID)
                                         End If
+                                        prevInvoiceForm.Dispose()
                                     End If
                                 End If
                             End If
@@ -379,6 +389,7 @@ Partial Public Class frmFroCasDet
                                     'Open up the comments page.
                                     Dim ecoForm As New frmFroCasDetECO With {.FolioID = mintFolioID}
                                     ecoForm.ShowDialog(Me)
+                                    ecoForm.Dispose()
 
 
                                     If Globals.LicenseKey.CRZalriTro2 Then
@@ -527,6 +538,7 @@ Partial Public Class frmFroCasDet
                                         Dim MexUseOfCFDI As New frmFroCasDetUoC()
                                         MexUseOfCFDI.ShowDialog()
                                         UoCID = MexUseOfCFDI.CFDI_Use
+                                        MexUseOfCFDI.Dispose()
                                     Else
                                         UoCID = "G02"
                                     End If
