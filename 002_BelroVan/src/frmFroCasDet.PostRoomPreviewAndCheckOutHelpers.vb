@@ -129,14 +129,16 @@ Partial Class frmFroCasDet
             ' the auth-only ID (mstrMLTranID1) is passed to CCD_MLTranID.
             mstrMLTranID1 = ""
             mstrMLTranID2 = ""
+            strCCAuthDtlID = ""
+            strLastCCARN = ""
 
             dtCCAuthDtls = CreditCard.GetCCAuthDtl(intCCAuthID)
             ' Auths with no detail rows are skipped and keep their current status.
             If dtCCAuthDtls.Rows.Count > 0 Then
-                ' The remaining amount starts from the first detail row's AuthAmount and is then
-                ' adjusted row by row. For example, a seed of 50.00, an approved online pre-auth
-                ' of 100.00 and a check-in of 60.00 leave 90.00 to release.
-                decAuthAmount = CDec(dtCCAuthDtls.Rows(0).Item("AuthAmount"))
+                ' The remaining amount starts from zero and is adjusted row by row. For example,
+                ' an approved online pre-auth of 150.00 and a check-in of 60.00 leave 90.00 to
+                ' release.
+                decAuthAmount = 0
                 For Each drCCAuthDtl In dtCCAuthDtls.Rows
                     ' Only approved ("AA") online rows change the remaining amount. Declined or
                     ' offline rows are ignored.
@@ -515,11 +517,12 @@ Partial Class frmFroCasDet
 			
 			objFolio.Preview_CheckoutONLY = False
 			objFolio.Preview_ApplyFilters = True
-			' The date filter uses the entered range only when the from-date is a valid date.
+			' The date filter uses the entered dates only when the from-date is a valid date, and
+			' an invalid to-date then falls back to the default date.
 			' Otherwise both ends fall back to the default date.
 			If IsDate(Trim(txtDateFrom.Text)) Then
 				objFolio.Preview_DateFrom = CDate(Trim(txtDateFrom.Text))
-                objFolio.Preview_DateTo = CDate(Trim(txtDateThru.Text))
+                objFolio.Preview_DateTo = If(IsDate(Trim(txtDateThru.Text)), CDate(Trim(txtDateThru.Text)), VM_Date.gdatDefaultDate)
             Else
                 objFolio.Preview_DateFrom = VM_Date.gdatDefaultDate
                 objFolio.Preview_DateTo = VM_Date.gdatDefaultDate
