@@ -47,7 +47,7 @@ Partial Public Class frmFroCasDet
             ' When the From box is not a date, both bounds use the default date.
             If IsDate(Trim(txtDateFrom.Text)) Then
                 cashieringReport.Preview_DateFrom = CDate(Trim(txtDateFrom.Text))
-                cashieringReport.Preview_DateTo = CDate(Trim(txtDateThru.Text))
+                cashieringReport.Preview_DateTo = If(IsDate(Trim(txtDateThru.Text)), CDate(Trim(txtDateThru.Text)), VM_Date.gdatDefaultDate)
             Else
                 cashieringReport.Preview_DateFrom = VM_Date.gdatDefaultDate
                 cashieringReport.Preview_DateTo = VM_Date.gdatDefaultDate
@@ -71,13 +71,13 @@ Partial Public Class frmFroCasDet
                         Return
                     End If
                     Dim strSubject As String = Utility.GetHotelName() & " " & Format(cfdi.Created, VM_Date.VM_DateInfo.dtShortFormat) & " Folio: " & cfdi.Uuid
+                    Dim cashieringFolioReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
                     Try
                         Dim dir As String = Path.Combine(Utility.VM_SharePath(), "Reports\Temp\")
                         ' The PDF and the XML both take the receipt UUID as their name, so the two
                         ' attachments pair up.
                         Dim xmlName = $"{cfdi.Uuid}.xml"
                         Dim reportTaxService = FormsHelper.Create(Of [Shared].Contracts.Interfaces.IMexTaxService)()
-                        Dim cashieringFolioReport As CrystalDecisions.CrystalReports.Engine.ReportDocument
                         Select Case mintFolioType
                             Case 1
                                 ' CDate on the date boxes runs inside the Try, so a date that does
@@ -110,6 +110,11 @@ Partial Public Class frmFroCasDet
                         MsgBox("Recibo Certificado enviado a " & email)
                     Catch ex As Exception
                         MsgBox("Error al enviar correo: " & ex.Message)
+                    Finally
+                        If cashieringFolioReport IsNot Nothing Then
+                            cashieringFolioReport.Close()
+                            cashieringFolioReport.Dispose()
+                        End If
                     End Try
                 End If
             End If
