@@ -86,7 +86,7 @@ Partial Public Class frmFroCasDet
 
                         '************************************************************************************
                         '*** To test if the amount has no more than 2 decimal places
-                        If VM_EmpLogIn.EmployeeID <> 1 AndAlso CDec(txtAmount.Value) - CDec(Format(CDec(txtAmount.Value), "0.00")) <> System.Decimal.Zero Then
+                        If VM_EmpLogIn.EmployeeID <> 1 AndAlso txtAmount.Value <> "" AndAlso CDec(txtAmount.Value) - CDec(Format(CDec(txtAmount.Value), "0.00")) <> System.Decimal.Zero Then
                             ' Rounding to two places must leave the value unchanged. For example,
                             ' 12.30 passes, while 12.345 differs from its two-place form and
                             ' fails. Employee ID 1 skips this check.
@@ -95,7 +95,7 @@ Partial Public Class frmFroCasDet
                         End If
 
                         '*** To test if the cashier has enough credit to post the charge
-                        If mintCLID <> 0 AndAlso mdecCLCreditAvailable <> 0 AndAlso (mdecCLCreditAvailable - CDec(txtAmount.Value)) < 0 Then
+                        If mintCLID <> 0 AndAlso mdecCLCreditAvailable <> 0 AndAlso txtAmount.Value <> "" AndAlso (mdecCLCreditAvailable - CDec(txtAmount.Value)) < 0 Then
                             ' A credit available of zero means no limit is checked. For example,
                             ' 500.00 available against 650.00 reports 150.00 over.
                             strMsg = strMsg & m_sMsg_0xc6c1aec9_City_Ledger_Credit_Limit_exceed & " " & Format((-1) * (mdecCLCreditAvailable - CDec(txtAmount.Value)), "C") & vbCrLf
@@ -463,8 +463,8 @@ Partial Public Class frmFroCasDet
                     End If
 
                     'Amount validation for City Ledger
-                    If mintCLID <> 0 AndAlso mdecCLCreditAvailable <> 0 AndAlso (mdecCLCreditAvailable - CDec(txtAmount.Value)) < 0 Then
-                        strMsg = strMsg & m_sMsg_0xc6c1aec9_City_Ledger_Credit_Limit_exceed & " " & Format((-1) * (mdecCLCreditAvailable - CDec(txtAmount.Value)), "C") & vbCrLf
+                    If mintCLID <> 0 AndAlso mdecCLCreditAvailable <> 0 AndAlso txtOverride.Value <> "" AndAlso (mdecCLCreditAvailable - CDec(txtOverride.Value)) < 0 Then
+                        strMsg = strMsg & m_sMsg_0xc6c1aec9_City_Ledger_Credit_Limit_exceed & " " & Format((-1) * (mdecCLCreditAvailable - CDec(txtOverride.Value)), "C") & vbCrLf
                         txtOverride.Focus()
                     End If
                     dv = dtAcctCodes.DefaultView
