@@ -45,7 +45,7 @@ Partial Class frmFroCasDetECO
         'cmdOK
         '
         Me.cmdOK.BackColor = System.Drawing.Color.Transparent
-        Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.cmdOK.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cmdOK.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdOK.ForeColor = System.Drawing.Color.Transparent
