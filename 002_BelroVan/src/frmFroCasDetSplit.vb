@@ -330,9 +330,9 @@ Public Class frmFroCasDetSplit
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
-        ' This is the only check before saving. It looks at the total only, so blank boxes count
-        ' as 0 and individual shares are not range-checked.
-        If Val(txtFiPor.Text) + Val(txtSePor.Text) + Val(txtThPor.Text) + Val(txtFoPor.Text) = 100 Then
+        ' This is the only check before saving. It looks at the total and rejects negative
+        ' shares; blank boxes count as 0.
+        If Val(txtFiPor.Text) + Val(txtSePor.Text) + Val(txtThPor.Text) + Val(txtFoPor.Text) = 100 AndAlso Val(txtFiPor.Text) >= 0 AndAlso Val(txtSePor.Text) >= 0 AndAlso Val(txtThPor.Text) >= 0 AndAlso Val(txtFoPor.Text) >= 0 Then
             ' Index 0 is the blank item, a single 100 % share; OK then closes without splitting.
             If cboSplit.SelectedIndex > 0 Then
                 ' The split count is passed as the selected item text ("2".."4"), and disabled
