@@ -29,6 +29,7 @@ Public Class frmFroCasDetUoC
         If cboCFDI_Use.SelectedIndex >= 0 Then
             Me.Close()
         Else
+            Me.DialogResult = DialogResult.None
             MsgBox(m_sMsg_Must_select__CFDI_Use)
         End If
 
