@@ -153,8 +153,8 @@ Public Class frmFroCasSea
                 End If
 
                 ' Only the From box decides whether dates are sent. If From is filled but To is
-                ' not a date, CDate throws, the message is shown, and mdtSearch keeps its previous
-                ' table.
+                ' not a date, CDate throws, the message is shown, and the search stops with the
+                ' grid left empty.
                 If CStr(txtSDDate.Text) = "" Then       ' No entry on one of the optional parameters.
                     ' Nothing sets a DateTime to its minimum value. The no-date overload is called
                     ' anyway.
@@ -174,6 +174,7 @@ Public Class frmFroCasSea
                         MsgBox(ex.Message)
                         SDate = DateTime.Today
                         EDate = DateTime.Today
+                        Exit Sub
                     End Try
                 End If
 
@@ -271,8 +272,10 @@ Public Class frmFroCasSea
                         EDate = CDate(txtEDDate.Text)
                         mdtSearch = Business.Cashiering.GetGroupSearchResults(cboGroupSearch.SelectedIndex, strParam, SDate, EDate)
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                         SDate = DateTime.Today
                         EDate = DateTime.Today
+                        Exit Sub
                     End Try
                 End If
 
@@ -336,6 +339,7 @@ Public Class frmFroCasSea
 
         ' Column 0 is the hidden ID column in both layouts, so the folio ID comes from there
         ' whatever columns are shown.
+        If grdSearch.Row < grdSearch.Rows.Fixed Then Exit Sub
         Ar.SubFolioID = CInt(grdSearch.GetData(grdSearch.Row, 0))
         Ar.SubFolioType = Mode
         Ar.FolioStatus = 2
@@ -358,6 +362,8 @@ Public Class frmFroCasSea
                     mbIsComboSearch = True
                 Case 1
                     txtSearch.Text = ""
+                    txtSearch.BringToFront()
+                    mbIsComboSearch = False
                 Case 2 ' Credit Card Number
                     LblLast4CC.Visible = True
                     txtSearch.Text = ""
@@ -520,7 +526,7 @@ Public Class frmFroCasSea
                     End If
                     txtSDDate.Focus()
                 Case CalMode.ToDate
-                    If CDate(txtSDDate.Text) > e.Start Then
+                    If CStr(txtSDDate.Text) <> "" AndAlso CDate(txtSDDate.Text) > e.Start Then
                         txtEDDate.Focus()
                         Throw New Exception(m_sMsg_To_Date_must_be_greater_t) ' "To Date must be greater than the From Date.")
                     ElseIf e.Start <> e.End Then
