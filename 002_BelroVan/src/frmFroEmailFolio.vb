@@ -84,6 +84,11 @@ Public Class frmFroEmailFolio
 
 
     Private Sub pbOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbOK.Click
+        If cbEmail.Checked AndAlso Trim(txtEmail.Text) <> "" AndAlso Business.Utility.IsValidEMail(Trim(txtEmail.Text)) = False Then
+            MsgBox(m_sMsg_0x12f65c5a_Invalid_Email_Address, MsgBoxStyle.Information)
+            txtEmail.Focus()
+            Exit Sub
+        End If
         EmailFolio = cbEmail.Checked
         PrintFolio = cbPrint.Checked
         EmailAddress = Trim(txtEmail.Text)
