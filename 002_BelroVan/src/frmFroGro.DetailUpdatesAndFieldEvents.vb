@@ -39,7 +39,7 @@ Partial Public Class frmFroGro
                     ' Combination 1:  Open, Voucher - these can have NumNights filled
                     ' Combination 2:  Blank, Closed, Pickup - these have a Blank for NumNights
                     If ActiveRowView.Count > 0 Then
-                        If ActiveRowView(0)("TW_StatusID") <> CInt(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictStatus)) _
+                        If IsDBNull(ActiveRowView(0)("TW_StatusID")) OrElse ActiveRowView(0)("TW_StatusID") <> CInt(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictStatus)) _
                         OrElse (IsDBNull(ActiveRowView(0)("TW_StatusID")) AndAlso IsNothing(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictStatus)) = False _
                         OrElse (IsDBNull(ActiveRowView(0)("NumNights")) = False AndAlso (IsNothing(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictNights)) OrElse CInt(ActiveRowView(0)("NumNights")) <> CInt(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictNights))))) Then
                             ActiveRowView(0).BeginEdit()
@@ -86,8 +86,8 @@ Partial Public Class frmFroGro
                 If RowExists = False Then
                     ' The row has been deleted, so we must erase it from both the
                     ' dataset and the table
-                    InsertRowView.Delete()
                     maCmdList.Add(CDate(InsertRowView("RestrictionDate")))
+                    InsertRowView.Delete()
                 End If
             Next InsertRowView
         End If
@@ -183,13 +183,13 @@ Partial Public Class frmFroGro
         End With
         If txtDeparture.Text <> "" AndAlso txtArrival.Text <> "" Then
             With mdsFroResGro.Tables("GroupAllocationDetail")
-                For rThis = 0 To .Rows.Count - 1
+                For rThis = .Rows.Count - 1 To 0 Step -1
                     With .Rows(rThis)
 
                         ' Rows dated before arrival, or on or after departure, are deleted, so the
                         ' departure night is never kept. For example, arrival 10 May and departure
                         ' 13 May keep 10, 11 and 12 May. mblnDropAll deletes every row.
-                        If mblnDropAll = True OrElse CDate(.Item("DateReserved")).Date < CDate(txtArrival.Text).Date OrElse CDate(.Item("DateReserved")).Date >= CDate(txtDeparture.Text).Date Then
+                        If .RowState <> DataRowState.Deleted AndAlso (mblnDropAll = True OrElse CDate(.Item("DateReserved")).Date < CDate(txtArrival.Text).Date OrElse CDate(.Item("DateReserved")).Date >= CDate(txtDeparture.Text).Date) Then
 
                             .Delete()
                             bChanged = True
