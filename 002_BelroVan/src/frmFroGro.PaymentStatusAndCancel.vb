@@ -16,6 +16,7 @@ Partial Public Class frmFroGro
             If f.ShowDialog(Me) = DialogResult.OK Then
                 cboIATA.SelectedValue = f.miTravelAgentID
             End If
+            f.Dispose()
         End If
     End Sub
 
@@ -159,6 +160,7 @@ Partial Public Class frmFroGro
                                     ' On cancel, the combo goes back to the method stored on the
                                     ' sub-folio.
                                     cboPmtMethod.SelectedValue = CInt(mdsFroResGro.Tables("GroupSubFolio").Rows(0)("PaymentMethodID"))
+                                    f.Dispose()
                                     Exit Sub
                                 End If
                                 ' These processors finish here, so the standard card dialog below
@@ -219,6 +221,7 @@ Partial Public Class frmFroGro
                             miCLID = 0
                         Else
                             cboPmtMethod.SelectedValue = CInt(mdsFroResGro.Tables("GroupSubFolio").Rows(0)("PaymentMethodID"))
+                            fCC.Dispose()
                             Exit Sub
                         End If
                         fCC.Dispose()
@@ -392,6 +395,7 @@ Partial Public Class frmFroGro
                                 ' folios.
                                 If Not .ShowDialog(Me) = DialogResult.OK Then bNotOK = True
                             End With
+                            fRCI.Dispose()
                         Next
                         ' Errors while releasing authorizations are swallowed so they cannot stop
                         ' the cancellation.
