@@ -43,7 +43,7 @@ Partial Public Class frmFroGro
                 ' Once group reservations exist for the previous room type, the row can only keep
                 ' the same code.
                 If Reservation.GetGroupResByRoomType(miGroupAllocationID, miRoomType).Rows.Count > 0 Then
-                    If grdRmAllocation.GetDataDisplay(iRow, e.Col) <> msRoomType Then
+                    If RTrim(grdRmAllocation.Editor.Text) <> msRoomType Then
                         grdRmAllocation(iRow, iCol) = miRoomType
                         e.Cancel = True
                         grdRmAllocation.FinishEditing(e.Cancel)
@@ -61,9 +61,9 @@ Partial Public Class frmFroGro
                         Throw New Exception(m_sMsg_Rooms_have_already_been_a_del)
                     Else
                         'Delete GroupAllocationDetail of that Room Type
-                        For ctr = 0 To mdsFroResGro.Tables("GroupAllocationDetail").Rows.Count - 1
+                        For ctr = mdsFroResGro.Tables("GroupAllocationDetail").Rows.Count - 1 To 0 Step -1
                             row = mdsFroResGro.Tables("GroupAllocationDetail").Rows(ctr)
-                            If row("RoomTypeID") = miRoomType Then
+                            If row.RowState <> DataRowState.Deleted AndAlso row("RoomTypeID") = miRoomType Then
                                 row.Delete()
                             End If
                             row = Nothing
@@ -332,8 +332,8 @@ Partial Public Class frmFroGro
                         txtAdd2.Text = IIf(CStr(dt.Rows(0)("Addr2")) = "", "", CStr(dt.Rows(0)("Addr2")))
                         cboCountry.SelectedValue = 159
                     ElseIf dt.Rows.Count > 1 Then
+                        Dim frm As New Controls.frmSelectZipCityCountry()
                         Try
-                            Dim frm As New Controls.frmSelectZipCityCountry()
                             frm.DT = dt
                             frm.ShowDialog()
                             If frm.RowNumber >= 0 Then
@@ -342,9 +342,10 @@ Partial Public Class frmFroGro
                                 txtAdd2.Text = IIf(CStr(dt.Rows(frm.RowNumber)("Addr2")) = "", "", CStr(dt.Rows(frm.RowNumber)("Addr2")))
                                 cboCountry.SelectedValue = 159
                             End If
-                            frm.Dispose()
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
+                        Finally
+                            frm.Dispose()
                         End Try
                     End If
                     txtAdd1.Focus()
@@ -358,8 +359,8 @@ Partial Public Class frmFroGro
                     ' A CountryID of 0 or less sets the country to 0.
                     cboCountry.SelectedValue = IIf(CInt(dt.Rows(0)("CountryID")) > 0, CInt(dt.Rows(0)("CountryID")), 0)
                 ElseIf dt.Rows.Count > 1 Then
+                    Dim frm As New Controls.frmSelectZipCityCountry()
                     Try
-                        Dim frm As New Controls.frmSelectZipCityCountry()
                         frm.DT = dt
                         frm.ShowDialog()
                         If frm.RowNumber >= 0 Then
@@ -367,9 +368,10 @@ Partial Public Class frmFroGro
                             txtState.Text = IIf(CStr(dt.Rows(frm.RowNumber)("State")) = "", "", CStr(dt.Rows(frm.RowNumber)("State")))
                             cboCountry.SelectedValue = IIf(CInt(dt.Rows(frm.RowNumber)("CountryID")) > 0, CInt(dt.Rows(frm.RowNumber)("CountryID")), 0)
                         End If
-                        frm.Dispose()
                     Catch ex As Exception
-
+                        MsgBox(ex.Message)
+                    Finally
+                        frm.Dispose()
                     End Try
                 End If
                 txtCity.Focus()
