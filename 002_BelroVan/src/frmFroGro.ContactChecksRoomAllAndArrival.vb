@@ -453,7 +453,7 @@ Partial Public Class frmFroGro
                 If IsNumeric(objReservationDataSet.Tables("Discounts").Rows(0).Item(intCount)) Then
                     grdRmAllocation(intRow, intCol + 1) = objReservationDataSet.Tables("Discounts").Rows(0).Item(intCount)
                     intCount = intCount + 1
-                ElseIf Not objReservationDataSet.Tables("RoomRate") Is Nothing AndAlso objReservationDataSet.Tables("RoomRate").Rows.Count > 0 Then
+                ElseIf Not objReservationDataSet.Tables("RoomRate") Is Nothing AndAlso objReservationDataSet.Tables("RoomRate").Rows.Count > 1 Then
                     grdRmAllocation(intRow, intCol + 1) = objReservationDataSet.Tables("RoomRate").Rows(1).Item(intCount - 1)
                     intCount = intCount + 1
                 End If
