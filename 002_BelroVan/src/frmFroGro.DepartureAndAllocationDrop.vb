@@ -356,15 +356,16 @@ skipcondition:
             If txtGroupID.Text = "" Then Exit Sub
 
 
-            Dim efrm As New frmEventCalendar
-            efrm.ReadOnlyMode = False
-            efrm.GroupID =
-                CInt(txtGroupID.Text)
-            efrm.Arrival =
-                CDate(txtArrival.Text)
-            efrm.Departure =
-                CDate(txtDeparture.Text)
-            efrm.ShowDialog()
+            Using efrm As New frmEventCalendar
+                efrm.ReadOnlyMode = False
+                efrm.GroupID =
+                    CInt(txtGroupID.Text)
+                efrm.Arrival =
+                    CDate(txtArrival.Text)
+                efrm.Departure =
+                    CDate(txtDeparture.Text)
+                efrm.ShowDialog()
+            End Using
         Catch ex As Exception
 
         End Try
