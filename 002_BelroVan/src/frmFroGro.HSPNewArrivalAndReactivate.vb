@@ -137,12 +137,12 @@ Partial Public Class frmFroGro
                     sContact = Trim(VM_Xml.GetXML(sHSGroup, "<Group>", "<contact", ">", 1, False))
                     ' Phone parts are split on "-". "1-305-555-1234" gives country 1, area 305 and
                     ' number "555-1234". "305-555-1234" gives area 305 and the same number. No
-                    ' dash puts the first 8 characters in the number. Four or more dashes match no
-                    ' case, so the phone boxes keep their previous values.
+                    ' dash or one dash puts the first 8 characters in the number. Four or more
+                    ' dashes match no case, so the phone boxes keep their previous values.
                     sTemp = Trim(VM_Xml.GetXML(sHSGroup, "<Group>", "<phone", ">", 1, False)).Split(CChar("-"))
                     Select Case sTemp.GetUpperBound(0)
                         Case Is < 2
-                            txtTelephone.Text = Microsoft.VisualBasic.Left(sTemp(0), 8)
+                            txtTelephone.Text = Microsoft.VisualBasic.Left(String.Join("-", sTemp), 8)
                             txtAreaCode.Text = ""
                             txtCountryCode.Text = ""
                         Case 2
