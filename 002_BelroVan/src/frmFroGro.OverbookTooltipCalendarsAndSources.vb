@@ -267,8 +267,8 @@ Partial Public Class frmFroGro
                     If mblnIsFall2013Groups Then
                         Select Case cboAllocDropCode.SelectedIndex()
                             Case 0, 1
-                                Cal1.SelectionStart = DateAdd(DateInterval.Day, (-1 * CDbl(txtAllocDropDays.Text)), CDate(txtArrival.Text))
-                                Cal1.SelectionEnd = DateAdd(DateInterval.Day, (-1 * CDbl(txtAllocDropDays.Text)), CDate(txtArrival.Text))
+                                Cal1.SelectionStart = DateAdd(DateInterval.Day, (-1 * iDays), CDate(txtArrival.Text))
+                                Cal1.SelectionEnd = DateAdd(DateInterval.Day, (-1 * iDays), CDate(txtArrival.Text))
                             Case Else
                                 Cal1.SelectionStart = mdatAuditDate
                                 Cal1.SelectionEnd = mdatAuditDate
@@ -285,8 +285,8 @@ Partial Public Class frmFroGro
                 If mblnIsFall2013Groups Then
                     Select Case cboAllocDropCode.SelectedIndex()
                         Case 0, 1
-                            Cal1.SelectionStart = DateAdd(DateInterval.Day, (-1 * CDbl(txtAllocDropDays.Text)), CDate(txtArrival.Text))
-                            Cal1.SelectionEnd = DateAdd(DateInterval.Day, (-1 * CDbl(txtAllocDropDays.Text)), CDate(txtArrival.Text))
+                            Cal1.SelectionStart = DateAdd(DateInterval.Day, (-1 * iDays), CDate(txtArrival.Text))
+                            Cal1.SelectionEnd = DateAdd(DateInterval.Day, (-1 * iDays), CDate(txtArrival.Text))
                         Case Else
                             Cal1.SelectionStart = mdatAuditDate
                             Cal1.SelectionEnd = mdatAuditDate
@@ -401,6 +401,7 @@ Partial Public Class frmFroGro
                 RefreshCompanyCombo(intSourceCodeID)
             End If
         End If
+        frmFroResMul.Dispose()
     End Sub
 
     Private Sub btnCompanyAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCompanyAdd.Click
@@ -414,6 +415,7 @@ Partial Public Class frmFroGro
                 cboSource.SelectedValue = frmCompLook.iCompanyID
             End If
         End If
+        frmCompLook.Dispose()
     End Sub
 
     Private Sub RefreshCompanyCombo(ByVal intSourceCodeID As Integer)
