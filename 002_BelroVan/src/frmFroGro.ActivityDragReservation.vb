@@ -84,6 +84,7 @@ Partial Public Class frmFroGro
 
             If liBegin < miColBegin Then
                 liBegin = miColBegin
+                rgRange.c1 = liBegin
             End If
 
             ' Only the first date column of the selection is compared with the audit date. Any
@@ -312,6 +313,11 @@ Partial Public Class frmFroGro
                 Next
             End If
 
+            If grdActivities.Item(grdActivities.RowSel, 4) = "Revolving" AndAlso Not dTotaltime > 0 AndAlso dur = 0 Then
+                MsgBox(m_sMsg_Activity_is_unavailable_i)
+                Exit Sub
+            End If
+
             Dim strMessage As String = ""
             ' A single date is shown in the long format. A range shows the end date in the short
             ' format.
@@ -360,7 +366,7 @@ Partial Public Class frmFroGro
                                 bred = True
                             End If
 
-                            If (grdActivities.Item(grdActivities.RowSel, 4) = "Revolving" AndAlso (CInt(grdActivityDetails(i, a)) >= tpt + tst OrElse bred)) OrElse (grdActivities.Item(grdActivities.RowSel, 4) = "Open Times" AndAlso CInt(grdActivityDetails(i, a)) >= 1) Then
+                            If (grdActivities.Item(grdActivities.RowSel, 4) = "Revolving" AndAlso (CInt(grdActivityDetails(i, a)) >= tpt + tst OrElse bred)) OrElse ((grdActivities.Item(grdActivities.RowSel, 4) = "Open Times" OrElse dTotaltime > 0) AndAlso CInt(grdActivityDetails(i, a)) >= 1) Then
                                 If strStartTime.Trim = "" Then
                                     strStartTime = Format(Convert.ToDateTime(grdActivityDetails(i, 2)), "hh:mm tt")
                                 End If
