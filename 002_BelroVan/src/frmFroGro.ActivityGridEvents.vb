@@ -167,9 +167,9 @@ Partial Public Class frmFroGro
                             End If
                         End If
 
-                        ' Text that CInt cannot convert throws, and the outer Catch then ends the
-                        ' handler silently without cancelling the edit. A 0 only reaches this
-                        ' point when the activity rate is nonzero, and it is refused.
+                        ' Text that CInt cannot convert throws, and the outer Catch then reports it
+                        ' and cancels the edit. A 0 only reaches this point when the activity rate
+                        ' is nonzero, and it is refused.
                         If CInt(grdResActivityDetail.Editor.Text.Trim) = 0 Then
                             e.Cancel = True
                             MsgBox(m_sMsg_Number_of_Items_cant_be)
@@ -233,7 +233,7 @@ Partial Public Class frmFroGro
                         ' Adults plus children from column 12 must come to at least one person.
                         ' Availability is checked against that total, not against either count
                         ' alone.
-                        If CInt(grdResActivityDetail.Editor.Text.Trim) + CInt(grdResActivityDetail.Item(e.Row, 12)) = 0 Then
+                        If CInt(grdResActivityDetail.Editor.Text.Trim) + GetCountOrZero(grdResActivityDetail.Item(e.Row, 12)) = 0 Then
                             e.Cancel = True
                             MsgBox(m_sMsg_Number_of_Adults_And_Chil)
                             Exit Sub
@@ -242,7 +242,7 @@ Partial Public Class frmFroGro
                             Dim iAvailQty As Integer
                             iAvailQty = Activity.GetActivityAvail(miSelActivityID, dtStartDate, dtEndDate, dtActivitySDate, dtActivityEDate, 0, intResActvtyDetailID, 0)
 
-                            If iAvailQty < CInt(grdResActivityDetail.Editor.Text.Trim) + CInt(grdResActivityDetail.Item(e.Row, 12)) Then
+                            If iAvailQty < CInt(grdResActivityDetail.Editor.Text.Trim) + GetCountOrZero(grdResActivityDetail.Item(e.Row, 12)) Then
                                 MsgBox(m_sMsg_Adult_And_Child_Count_Exc & " (" & m_sMsg_Avail & ":" & iAvailQty & ")")
                                 grdResActivityDetail.Editor.Text = strAdults
                                 Exit Sub
@@ -252,7 +252,7 @@ Partial Public Class frmFroGro
 
                         ' Example: 2 adults at 40 and 1 child at 20 give 2*40 + 1*20 = 100. The
                         ' string rates are converted to numbers here.
-                        grdResActivityDetail.Item(e.Row, 16) = CInt(grdResActivityDetail.Editor.Text.Trim) * strAdultRate + CInt(grdResActivityDetail.Item(e.Row, 12)) * strChildRate
+                        grdResActivityDetail.Item(e.Row, 16) = CInt(grdResActivityDetail.Editor.Text.Trim) * strAdultRate + GetCountOrZero(grdResActivityDetail.Item(e.Row, 12)) * strChildRate
 
                         mblnSaveGroupActvMode = True
                         SaveEditedResActivityData(e.Row, e.Col)
@@ -290,7 +290,7 @@ Partial Public Class frmFroGro
                             End If
                         End If
 
-                        If (CInt(grdResActivityDetail.Editor.Text.Trim) + CInt(grdResActivityDetail.Item(e.Row, 11))) = 0 Then
+                        If (CInt(grdResActivityDetail.Editor.Text.Trim) + GetCountOrZero(grdResActivityDetail.Item(e.Row, 11))) = 0 Then
                             e.Cancel = True
                             MsgBox(m_sMsg_Number_of_Adults_And_Chil)
                             Exit Sub
@@ -299,7 +299,7 @@ Partial Public Class frmFroGro
                             Dim iAvailQty As Integer
                             iAvailQty = Activity.GetActivityAvail(miSelActivityID, dtStartDate, dtEndDate, dtActivitySDate, dtActivityEDate, 0, intResActvtyDetailID, "")
 
-                            If iAvailQty < CInt(grdResActivityDetail.Item(e.Row, 11) + CInt(grdResActivityDetail.Editor.Text.Trim)) Then
+                            If iAvailQty < GetCountOrZero(grdResActivityDetail.Item(e.Row, 11)) + CInt(grdResActivityDetail.Editor.Text.Trim) Then
                                 MsgBox(m_sMsg_Adult_And_Child_Count_Exc & " (" & m_sMsg_Avail & ":" & iAvailQty & ")")
                                 grdResActivityDetail.Editor.Text = strChildren
                                 Exit Sub
@@ -307,7 +307,7 @@ Partial Public Class frmFroGro
 
                         End If
 
-                        grdResActivityDetail.Item(e.Row, 16) = CInt(grdResActivityDetail.Editor.Text.Trim) * strChildRate + CInt(grdResActivityDetail.Item(e.Row, 11)) * strAdultRate
+                        grdResActivityDetail.Item(e.Row, 16) = CInt(grdResActivityDetail.Editor.Text.Trim) * strChildRate + GetCountOrZero(grdResActivityDetail.Item(e.Row, 11)) * strAdultRate
 
                         mblnSaveGroupActvMode = True
                         SaveEditedResActivityData(e.Row, e.Col)
@@ -326,6 +326,9 @@ Partial Public Class frmFroGro
 
             End Select
         Catch exp As Exception
+            mblnSaveGroupActvMode = False
+            e.Cancel = True
+            MsgBox(exp.Message)
         End Try
     End Sub
 
@@ -356,6 +359,13 @@ Partial Public Class frmFroGro
         Catch exp As Exception
         End Try
     End Sub
+
+    Private Function GetCountOrZero(ByVal value As Object) As Integer
+        If value Is Nothing OrElse value Is DBNull.Value OrElse Convert.ToString(value).Trim = "" Then
+            Return 0
+        End If
+        Return CInt(value)
+    End Function
 
 #End Region
 
