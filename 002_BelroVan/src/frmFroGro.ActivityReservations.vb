@@ -82,7 +82,7 @@ Partial Public Class frmFroGro
 
                     If sReservationDetailID <> "" Then
                         ' A non-numeric ID throws here, before the row is deleted. The outer
-                        ' handler swallows it, so nothing changes.
+                        ' handler shows its message, and nothing changes.
                         nResDetailID = Integer.Parse(sReservationDetailID)
                     End If
 
@@ -104,6 +104,7 @@ Partial Public Class frmFroGro
                 End If
             End If
         Catch ex As System.Exception
+            MsgBox(ex.Message)
 
         End Try
     End Sub
@@ -277,6 +278,10 @@ Partial Public Class frmFroGro
                 iDateChangecount = CType(DateDiff(DateInterval.Day, CDate(mdsFroGro.Tables("GroupAllocation").Rows(0).Item("ArrivalDate")), CDate(txtArrival.Text)), Integer)
             End If
             For iRow As Integer = 1 To .Rows.Count - 1
+                iActivityID = 0
+                dAdultCharge = 0
+                dChildCharge = 0
+                dChargeTotals = 0
                 If .Item(iRow, 0) IsNot Nothing AndAlso .Item(iRow, 0) IsNot DBNull.Value AndAlso CStr(.Item(iRow, 0)).Trim <> "" Then
                     iActivityID = CType(.Item(iRow, 0), Double)
                 End If
