@@ -199,6 +199,7 @@ Partial Public Class frmFroGro
                 Next
             End With
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
         mblnSettingupGrid = False
     End Sub
@@ -223,7 +224,7 @@ Partial Public Class frmFroGro
                 End If
             End If
             ' With blnSkipSettingDate True and an empty start date, CDate("") throws, the Catch
-            ' swallows it, and the grid is not rebound.
+            ' shows its message, and the grid is not rebound.
             Dim dSDate As DateTime = CDate(txtSDDate.Text.Trim)
             Dim dArrivalDate As DateTime = CDate(txtArrival.Text.Trim)
             Dim dDepartureDate As DateTime = CDate(txtDeparture.Text.Trim)
@@ -322,6 +323,7 @@ Partial Public Class frmFroGro
 
             lblSelectedActivity.Text = ""
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
         mblnSettingupGrid = False
     End Sub
