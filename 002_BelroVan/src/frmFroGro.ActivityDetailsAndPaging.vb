@@ -56,16 +56,16 @@ Partial Public Class frmFroGro
                             If Not .GetDataDisplay(iIndex, 13).Trim = "" Then
                                 strActivity += " " & m_sMsg_0x472ac861_Additional_Rental_Charge_is & " " & .GetDataDisplay(iIndex, 14) & " " & m_sMsg_0x00006082_for & " " & .GetDataDisplay(iIndex, 13) & m_sMsg_0x004bf91e_Mins
                             End If
-                            ' CInt throws on a non-numeric charge. The Catch below swallows it,
+                            ' CDec throws on a non-numeric charge. The Catch below swallows it,
                             ' which leaves the label blank while m_intActivityID keeps the id set
                             ' above.
-                            If Not .GetDataDisplay(iIndex, 8).Trim = "" AndAlso Not CInt(.GetDataDisplay(iIndex, 8).Trim) = 0 Then
+                            If Not .GetDataDisplay(iIndex, 8).Trim = "" AndAlso Not CDec(.GetDataDisplay(iIndex, 8).Trim) = 0 Then
                                 strActivity += "  " & m_sMsg_0x417ba7db_ChargeItem & ": " & .GetDataDisplay(iIndex, 8)
                             End If
-                            If Not .GetDataDisplay(iIndex, 9).Trim = "" AndAlso Not CInt(.GetDataDisplay(iIndex, 9).Trim) = 0 Then
+                            If Not .GetDataDisplay(iIndex, 9).Trim = "" AndAlso Not CDec(.GetDataDisplay(iIndex, 9).Trim) = 0 Then
                                 strActivity += "  " & m_sMsg_0x17b36dd0_ChargeAdult & ": " & .GetDataDisplay(iIndex, 9)
                             End If
-                            If Not .GetDataDisplay(iIndex, 10).Trim = "" AndAlso Not CInt(.GetDataDisplay(iIndex, 10).Trim) = 0 Then
+                            If Not .GetDataDisplay(iIndex, 10).Trim = "" AndAlso Not CDec(.GetDataDisplay(iIndex, 10).Trim) = 0 Then
                                 strActivity += " " & m_sMsg_0x6fd1b1c6_and_ChargeChild & ": " & .GetDataDisplay(iIndex, 10)
                             End If
                             If Not .GetDataDisplay(iIndex, 16).Trim = "" Then
@@ -138,6 +138,7 @@ Partial Public Class frmFroGro
             End If
 
             sdDate = CDate(txtSDDate.Text.Trim)
+            mdBeginDate = sdDate
             Try
                 ' intLength is the number of days from the start date to departure. It stays 0
                 ' when departure does not parse, which leaves only the first day column visible.
@@ -162,8 +163,7 @@ Partial Public Class frmFroGro
                 For ColIndex = miColBegin To .Cols.Count - 1
                     .Cols(ColIndex).Width = 70
                     ' Column ColIndex stands for mdBeginDate plus (ColIndex - miColBegin) days.
-                    ' The header dates come from mdBeginDate, not sdDate, so callers must set
-                    ' mdBeginDate before loading.
+                    ' The header dates come from mdBeginDate, which is set to sdDate above.
                     .Cols(ColIndex).Caption = Globals.VM_Date.FmtDayMonth(DateAdd(DateInterval.Day, ColIndex - miColBegin, CDate(mdBeginDate)))
                     maArrayDateCol(ColIndex) = DateAdd(DateInterval.Day, ColIndex - miColBegin, CDate(mdBeginDate))
                 Next
@@ -247,7 +247,7 @@ Partial Public Class frmFroGro
                     txtSDDate.Text = mdatAuditDate.ToShortDateString
                 End If
 
-            ElseIf DateDiff(DateInterval.Day, CDate(txtArrival.Text), DateAdd(DateInterval.Day, -7, CDate(txtSDDate.Text))) > 0 Then
+            ElseIf DateDiff(DateInterval.Day, CDate(txtArrival.Text), DateAdd(DateInterval.Day, -7, CDate(txtSDDate.Text))) > 0 AndAlso DateDiff(DateInterval.Day, DateAdd(DateInterval.Day, -7, CDate(txtSDDate.Text)), mdatAuditDate) <= 0 Then
                 txtSDDate.Text = DateAdd(DateInterval.Day, -7, CDate(txtSDDate.Text)).ToShortDateString
             ElseIf DateDiff(DateInterval.Day, CDate(txtArrival.Text), mdatAuditDate) <= 0 Then
                 txtSDDate.Text = txtArrival.Text
@@ -255,8 +255,6 @@ Partial Public Class frmFroGro
                 txtSDDate.Text = mdatAuditDate.ToShortDateString
             End If
 
-            ' mdBeginDate must be set before the load, because LoadActivityDetails(True) keeps
-            ' txtSDDate and builds its headers from mdBeginDate.
             mdBeginDate = CDate(txtSDDate.Text)
             LoadActivityDetails(True)
         End If
