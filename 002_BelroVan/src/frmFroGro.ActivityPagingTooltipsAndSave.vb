@@ -173,7 +173,7 @@ Partial Public Class frmFroGro
                     lstr_SuppliedActivitybookingID = .Editor.Text
                 End If
             Else
-                If .Editor.Text IsNot Nothing OrElse .Editor.Text.Trim <> "" Then
+                If .GetData(row, 19) IsNot DBNull.Value AndAlso Not .GetData(row, 19) Is Nothing Then
                     lstr_SuppliedActivitybookingID = CStr(.Item(row, 19))
                 End If
             End If
@@ -189,31 +189,31 @@ Partial Public Class frmFroGro
             ' For the column being edited, the value comes from the editor text. Every other
             ' column is read from the grid cell.
             If col = 10 Then
-                If .Editor.Text IsNot Nothing OrElse .Editor.Text.Trim <> "" Then
+                If .Editor.Text IsNot Nothing AndAlso .Editor.Text.Trim <> "" Then
                     lint_Adults = CInt(.Editor.Text)
                 End If
             Else
-                If .Editor.Text IsNot Nothing OrElse .Editor.Text.Trim <> "" Then
+                If .GetData(row, 10) IsNot DBNull.Value AndAlso Not .GetData(row, 10) Is Nothing Then
                     lint_Adults = CInt(.Item(row, 10))
                 End If
             End If
 
             If col = 11 Then
-                If .Editor.Text IsNot Nothing OrElse .Editor.Text.Trim <> "" Then
+                If .Editor.Text IsNot Nothing AndAlso .Editor.Text.Trim <> "" Then
                     lint_Children = CInt(.Editor.Text)
                 End If
             Else
-                If .Editor.Text IsNot Nothing OrElse .Editor.Text.Trim <> "" Then
+                If .GetData(row, 11) IsNot DBNull.Value AndAlso Not .GetData(row, 11) Is Nothing Then
                     lint_Children = CInt(.Item(row, 11))
                 End If
             End If
 
             If col = 12 Then
-                If .Editor.Text IsNot Nothing OrElse .Editor.Text.Trim <> "" Then
+                If .Editor.Text IsNot Nothing AndAlso .Editor.Text.Trim <> "" Then
                     lint_Infants = CInt(.Editor.Text)
                 End If
             Else
-                If .Editor.Text IsNot Nothing OrElse .Editor.Text.Trim <> "" Then
+                If .GetData(row, 12) IsNot DBNull.Value AndAlso Not .GetData(row, 12) Is Nothing Then
                     lint_Infants = CInt(.Item(row, 12))
                 End If
             End If
