@@ -29,12 +29,12 @@ public class LangTests
     }
 
     [Fact]
-    public void ScriptList_CountsEveryEmbeddedJpeg_AndGetImagesMatchesOnlyUpperCaseNames()
+    public void ScriptList_CountsEveryEmbeddedJpeg_AndGetImagesFindsAMixedCaseName()
     {
         var lang = new Lang1.Lang();
         Assert.Equal(lang.ScriptsArrayList.Count, lang.ScriptCount);
         Assert.Contains("Lang2.pbSave_C.jpg", lang.ScriptsArrayList.ToArray());
-        // The embedded names are mixed case, so the upper-cased argument never equals one of them.
-        Assert.Null(lang.GetImages("Lang1.pbSave_C.jpg"));
+        // The embedded names are mixed case; the upper-cased argument is compared without regard to case.
+        Assert.NotNull(lang.GetImages("Lang1.pbSave_C.jpg"));
     }
 }
