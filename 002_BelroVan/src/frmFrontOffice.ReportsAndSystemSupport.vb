@@ -583,9 +583,12 @@ Partial Public Class frmFrontOffice
             If (Not frmQuickLink.Key = 0) Then
                 intFormKey = frmQuickLink.Key
                 frmQuickLink.Close()
+                frmQuickLink.Dispose()
                 frmQuickLink = Nothing
 
                 KeyShortCut = intFormKey
+            Else
+                frmQuickLink.Dispose()
             End If
 
             ShowQuickLinkForm(intFormKey)
@@ -756,7 +759,7 @@ Partial Public Class frmFrontOffice
 
         If File.Exists(sSpawnVNCProcess) Then
             ' Shell starts the utility and returns without waiting for it to exit.
-            Shell(sSpawnVNCProcess, AppWinStyle.NormalFocus)
+            Shell("""" & sSpawnVNCProcess.Trim() & """", AppWinStyle.NormalFocus)
         Else
             MsgBox(m_sMsg_The_remote_connection_utility_was_not_found)
         End If
