@@ -28,6 +28,8 @@ Partial Public Class frmFrontOffice
         ' Only supervisors reach the guest-request view; everyone else gets the access-denied
         ' message.
         If Globals.VM_EmpLogIn.AccessFRONTOFFICE_SUPERVISOR = True Then
+            Dim bSubCloseVisible As Boolean = Me.btnSubClose.Visible
+            Dim bSubCancelVisible As Boolean = Me.btnSubCancel.Visible
             Try
                 subClose.BringToFront() 'close the sub nav. window
                 Me.btnSubClose.Visible = True
@@ -50,7 +52,9 @@ Partial Public Class frmFrontOffice
                     .ResumeLayout()
                 End With
             Catch ex As Exception
-
+                Me.btnSubClose.Visible = bSubCloseVisible
+                Me.btnSubCancel.Visible = bSubCancelVisible
+                MsgBox(ex.Message)
             End Try
 
         Else
@@ -75,9 +79,8 @@ Partial Public Class frmFrontOffice
 
     Private Sub PbVMOnline_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PbVMOnline.Click
 
-        ' The tool is looked up in the process's current directory at click time, not the form's
-        ' folder.
-        Dim info As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo(CurDir() & "\vmImageSupport.exe")
+        ' The tool is looked up in the executable's folder, whatever the working directory is.
+        Dim info As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo(Application.StartupPath & "\vmImageSupport.exe")
         info.WindowStyle = ProcessWindowStyle.Normal
         System.Diagnostics.Process.Start(info)
 
@@ -227,6 +230,7 @@ Partial Public Class frmFrontOffice
         Dim oFrmOncall As New frmOnCall
         ' Modal, so the front office waits until the on-call report is closed.
         oFrmOncall.ShowDialog()
+        oFrmOncall.Dispose()
     End Sub
 
     Private Sub pbOnCall_MouseEnter(sender As Object, e As EventArgs) Handles pbOnCall.MouseEnter
