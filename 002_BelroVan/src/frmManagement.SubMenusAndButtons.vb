@@ -261,12 +261,14 @@ Partial Public Class frmManagement
             ' Key is copied into iKey before frmQuickLink is closed and set to Nothing, because it
             ' cannot be read from frmQuickLink after that.
             Dim iKey As Integer = frmQuickLink.Key
-            frmQuickLink.Close() : frmQuickLink = Nothing
+            frmQuickLink.Close() : frmQuickLink.Dispose() : frmQuickLink = Nothing
             ' KeyShortCut is set before this form closes, so the chosen shortcut is already stored
             ' once the form is gone.
             KeyShortCut = iKey
             pbClose_Click(sender, e)
             Me.Close()
+        Else
+            frmQuickLink.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -303,7 +305,7 @@ Partial Public Class frmManagement
         Dim sFilename As String = System.Environment.CurrentDirectory & "\VM_VNC.exe "
         If System.IO.File.Exists(sFilename) Then
             ' Shell starts the tool and returns at once, without waiting for it to exit.
-            Call Shell(sFilename, AppWinStyle.NormalFocus)
+            Call Shell("""" & sFilename.Trim() & """", AppWinStyle.NormalFocus)
         Else
             MsgBox(m_sMsg_Remote_Utility_Not_Found)
         End If
@@ -330,7 +332,7 @@ Partial Public Class frmManagement
     Private Sub PbVMOnline_Click(sender As System.Object, e As System.EventArgs) Handles PbVMOnline.Click
         ' No existence check is made here. If the file is missing, Process.Start throws instead of
         ' showing a message.
-        Dim startInfo As New ProcessStartInfo(CurDir() & "\vmImageSupport.exe")
+        Dim startInfo As New ProcessStartInfo(Application.StartupPath & "\vmImageSupport.exe")
         startInfo.WindowStyle = ProcessWindowStyle.Normal
         Process.Start(startInfo)
     End Sub
@@ -385,6 +387,7 @@ Partial Public Class frmManagement
         Dim OCWin As New frmOnCall
         ' ShowDialog keeps the on-call schedule modal, so this form waits until it is closed.
         OCWin.ShowDialog()
+        OCWin.Dispose()
     End Sub
 
     Private Sub pbOnCall_MouseEnter(sender As Object, e As EventArgs) Handles pbOnCall.MouseEnter
@@ -406,10 +409,11 @@ Partial Public Class frmManagement
         ' Only front office supervisors may open the guest-request window. Everyone else gets the
         ' access-denied message.
         If VM_EmpLogIn.AccessFRONTOFFICE_SUPERVISOR = True Then
+            Dim bSubCloseVisible As Boolean = btnSubClose.Visible
             Try
                 ' The close panel and its button are brought up before the child window is
-                ' created. If creating or showing the child fails, the exception is dropped and
-                ' the panel stays in front.
+                ' created. If creating or showing the child fails, the button is put back and the
+                ' user is told.
                 subClose.BringToFront()
                 btnSubClose.Visible = True
                 With New frmFroSupResSrq(True)
@@ -422,6 +426,8 @@ Partial Public Class frmManagement
                     .ResumeLayout()
                 End With
             Catch ex As Exception
+                btnSubClose.Visible = bSubCloseVisible
+                MsgBox(ex.Message)
             End Try
         Else
             MsgBox(m_sMsg_Access_Denied)
