@@ -516,10 +516,13 @@ Public Class frmMaintenance
         If frmQuickLink.Key <> 0 Then
             Dim vKey As Integer = frmQuickLink.Key
             frmQuickLink.Close()
+            frmQuickLink.Dispose()
             frmQuickLink = Nothing
             KeyShortCut = vKey
             Call pbClose_Click(sender, e)
             Me.Close()
+        Else
+            frmQuickLink.Dispose()
         End If
     End Sub
 
@@ -544,7 +547,7 @@ Public Class frmMaintenance
         ' from the executable's folder.
         Dim StrVM_VNCPath As String = IO.Directory.GetCurrentDirectory & "\" & "VM_VNC.exe "
         If IO.File.Exists(StrVM_VNCPath) Then
-            Shell(StrVM_VNCPath, AppWinStyle.NormalFocus, False)
+            Shell("""" & StrVM_VNCPath.Trim() & """", AppWinStyle.NormalFocus, False)
         Else
             MsgBox(m_sMsg_The_remote_connection_utility_was_not_found)
         End If
@@ -567,12 +570,13 @@ Public Class frmMaintenance
     End Sub
 
     Private Sub PbVMOnline_Click(sender As Object, e As EventArgs) Handles PbVMOnline.Click
-        System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(CurDir() & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
+        System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(Application.StartupPath & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
     End Sub
 
     Private Sub pbOnCall_Click(sender As Object, e As EventArgs) Handles pbOnCall.Click
         Dim FrmOnCall As New frmOnCall
         FrmOnCall.ShowDialog()
+        FrmOnCall.Dispose()
     End Sub
 
     Private Sub pbOnCall_MouseEnter(sender As Object, e As EventArgs) Handles pbOnCall.MouseEnter
@@ -587,9 +591,10 @@ Public Class frmMaintenance
 
     Private Sub lblGuestRequestsPending_Click(sender As Object, e As EventArgs) Handles lblGuestRequestsPending.Click
         ' Opening pending guest requests needs the front office supervisor right, not a
-        ' maintenance right. The screen opens over the current one with the close strip showing,
-        ' and failures while creating it are ignored.
+        ' maintenance right. The screen opens over the current one with the close strip showing;
+        ' a failure while creating it puts the close button back and is shown to the user.
         If Globals.VM_EmpLogIn.AccessFRONTOFFICE_SUPERVISOR = True Then
+            Dim bSubCloseVisible As Boolean = btnSubClose.Visible
             Try
                 subClose.BringToFront()
                 btnSubClose.Visible = True
@@ -603,6 +608,8 @@ Public Class frmMaintenance
                     .ResumeLayout()
                 End With
             Catch ex As Exception
+                btnSubClose.Visible = bSubCloseVisible
+                MsgBox(ex.Message)
             End Try
         Else
             MsgBox(m_sMsg_Access_Denied)
