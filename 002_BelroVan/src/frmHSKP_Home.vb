@@ -575,10 +575,13 @@ Public Class frmHSKP_Home
             Dim iKey As Integer
             iKey = CInt(frmQuickLink.Key)
             frmQuickLink.Close()
+            frmQuickLink.Dispose()
             frmQuickLink = Nothing
             KeyShortCut = iKey
             btnClose_Click(sender, e)
             Me.Close()
+        Else
+            frmQuickLink.Dispose()
         End If
 
     End Sub
@@ -638,7 +641,7 @@ Public Class frmHSKP_Home
         Dim sCmd As String
         sCmd = Environment.CurrentDirectory & "\VM_VNC.exe "
         If IO.File.Exists(sCmd) = True Then
-            lResult = Shell(sCmd, vbNormalFocus)
+            lResult = Shell("""" & sCmd.Trim() & """", vbNormalFocus)
         Else
             MsgBox(m_sMsg_The_remote_connection_uti)
         End If
@@ -660,7 +663,7 @@ Public Class frmHSKP_Home
 
     Private Sub PbVMOnline_Click(sender As Object, e As EventArgs) Handles PbVMOnline.Click
         '"Live help" featured introduced in 2.42.05 release
-        Process.Start(New ProcessStartInfo($"{CurDir()}\vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
+        Process.Start(New ProcessStartInfo($"{Application.StartupPath}\vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
     End Sub
 
 
@@ -672,6 +675,7 @@ Public Class frmHSKP_Home
     Private Sub pbOnCall_Click(sender As Object, e As EventArgs) Handles pbOnCall.Click
         Dim frmOnCallDevice As New frmOnCall
         frmOnCallDevice.ShowDialog()
+        frmOnCallDevice.Dispose()
     End Sub
     Private Sub pbOnCall_MouseEnter(sender As Object, e As EventArgs) Handles pbOnCall.MouseEnter
         pbOnCall.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbOnCall_Over")
@@ -688,7 +692,7 @@ Public Class frmHSKP_Home
     ''' </summary>
     Private Sub lblGuestRequestsPending_Click(sender As Object, e As EventArgs) Handles lblGuestRequestsPending.Click
         If Globals.VM_EmpLogIn.AccessFRONTOFFICE_SUPERVISOR = True Then
-
+            Dim bSubCloseVisible As Boolean = Me.btnSubClose.Visible
             Try
                 ' Raises the close panel so the user has a way back from the request screen.
                 Me.subClose.BringToFront()
@@ -705,7 +709,8 @@ Public Class frmHSKP_Home
                 frontsupervisor.ResumeLayout()
                 frontsupervisor = Nothing
             Catch ex As Exception
-
+                Me.btnSubClose.Visible = bSubCloseVisible
+                MsgBox(ex.Message)
             End Try
         Else
             MsgBox(m_sMsg_Access_Denied)
