@@ -704,10 +704,13 @@ Partial Public Class frmSalesMarket
         If frmQuickLink.Key <> 0 Then
             Dim vKey As Integer = frmQuickLink.Key
             frmQuickLink.Close()
+            frmQuickLink.Dispose()
             frmQuickLink = Nothing
             KeyShortCut = vKey
             Call pbClose_Click(sender, e)
             Me.Close()
+        Else
+            frmQuickLink.Dispose()
         End If
     End Sub
 
@@ -723,7 +726,7 @@ Partial Public Class frmSalesMarket
         ' The utility is looked up in the process's current working directory.
         Dim StrVM_VNCPath As String = IO.Directory.GetCurrentDirectory & "\" & "VM_VNC.exe "
         If IO.File.Exists(StrVM_VNCPath) Then
-            Shell(StrVM_VNCPath, AppWinStyle.NormalFocus, False)
+            Shell("""" & StrVM_VNCPath.Trim() & """", AppWinStyle.NormalFocus, False)
         Else
             MsgBox(m_sMsg_The_remote_connection_utility_was_not_found)
         End If
@@ -745,12 +748,13 @@ Partial Public Class frmSalesMarket
     End Sub
 
     Private Sub PbVMOnline_Click(sender As Object, e As EventArgs) Handles PbVMOnline.Click
-        System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(CurDir() & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
+        System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(Application.StartupPath & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
     End Sub
 
     Private Sub pbOnCall_Click(sender As Object, e As EventArgs) Handles pbOnCall.Click
         Dim FrmOnCall As New frmOnCall
         FrmOnCall.ShowDialog()
+        FrmOnCall.Dispose()
     End Sub
 
     Private Sub pbOnCall_MouseEnter(sender As Object, e As EventArgs) Handles pbOnCall.MouseEnter
@@ -763,8 +767,8 @@ Partial Public Class frmSalesMarket
 
     Private Sub lblGuestRequestsPending_Click(sender As Object, e As EventArgs) Handles lblGuestRequestsPending.Click
         ' Opening pending guest requests needs the front office supervisor right. The screen opens
-        ' over the current one with the close strip showing, and failures while creating it are
-        ' ignored.
+        ' over the current one with the close strip showing; a failure while creating it is shown
+        ' to the user.
         If Globals.VM_EmpLogIn.AccessFRONTOFFICE_SUPERVISOR = True Then
             Try
                 subClose.BringToFront()
@@ -778,6 +782,7 @@ Partial Public Class frmSalesMarket
                     .ResumeLayout()
                 End With
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         Else
             MsgBox(m_sMsg_Access_Denied)
