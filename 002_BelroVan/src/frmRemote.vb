@@ -309,7 +309,7 @@ Filled_IT_Tech_environment:
             ' folder.
             sEXE = Environment.CurrentDirectory & "\VM_VNC.exe "
             If System.IO.File.Exists(sEXE) Then
-                Shell(sEXE + sCmdline, AppWinStyle.NormalFocus)
+                Shell("""" & sEXE.Trim() & """" + sCmdline, AppWinStyle.NormalFocus)
             Else
                 MsgBox(Me.m_sMsg_44_The_remote_connection_utility_was_not_f)
             End If
