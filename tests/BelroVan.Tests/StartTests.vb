@@ -127,4 +127,14 @@ Public Class StartTests
         Assert.Equal(1, CInt(SQLServer.ExecSQLReturnDT("SELECT COUNT(*) FROM SecurityLog WHERE Description = 'Invalid Login Attempt: ADMIN' AND SecLogType = 1", "SecurityLog").Rows(0)(0)))
     End Sub
 
+    ''' <summary>A letter typed into a field, with no mouse move, counts as activity for the automatic sign-off.</summary>
+    <Fact>
+    Public Sub TypingRefreshesTheSignOffTime()
+        Dim fSignOff As FieldInfo = ModMain.GetField("dSign_Off_Timer", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static)
+        fSignOff.SetValue(Nothing, Date.Now.AddHours(-1))
+        Dim m As Message = Message.Create(IntPtr.Zero, &H100, New IntPtr(Keys.A), IntPtr.Zero)
+        Assert.False(New clsWinMsgFilter().PreFilterMessage(m))
+        Assert.True(CDate(fSignOff.GetValue(Nothing)) > Date.Now.AddMinutes(-1))
+    End Sub
+
 End Class
