@@ -124,4 +124,19 @@ Public Class FrontOfficeScreensTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The event calendar (the info screen's calendar picture): Enter in its date box holding no
+    ''' date is reported, and the screen stays open.
+    ''' </summary>
+    <Fact>
+    Public Sub EventCalendarReportsANonDateEnteredInItsDateBox()
+        Using frm As New frmEventCalendar
+            frm.Show()
+            Find(Of TextBox)(frm, "txtEventDate").Text = "abc"
+            Invoke(frm, "txtEventDate_KeyDown", frm, New KeyEventArgs(Keys.Return))
+            Assert.Equal({"Please enter valid Date"}, mMessages)
+            Assert.True(frm.Visible)
+        End Using
+    End Sub
+
 End Class
