@@ -350,15 +350,16 @@ Public Class CLInvoice
 
                 End If
 
-                ' Country is assigned without a DBNull check, so the property row must carry a
-                ' country, or the Integer assignment throws.
-                iCountryID = m_dtPropertyInfo.Rows(0).Item("Country")
+                ' A null Country leaves the country name empty.
+                If Not m_dtPropertyInfo.Rows(0).Item("Country") Is System.Convert.DBNull Then
+                    iCountryID = m_dtPropertyInfo.Rows(0).Item("Country")
 
-                Dim dt As DataTable = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountryID & ")", "NewTable")
-                If Not dt Is Nothing Then
-                    If dt.Rows.Count > 0 Then
-                        sCountryNAme = dt.Rows(0)(0)
+                    Dim dt As DataTable = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountryID & ")", "NewTable")
+                    If Not dt Is Nothing Then
+                        If dt.Rows.Count > 0 Then
+                            sCountryNAme = dt.Rows(0)(0)
 
+                        End If
                     End If
                 End If
 
