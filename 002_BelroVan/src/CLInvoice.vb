@@ -414,19 +414,19 @@ Public Class CLInvoice
             End If
 
             If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) Then
-                sGuestCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestCountry")
-                sGuestBillCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestBillCountry")
+                sGuestCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestCountry").ToString
+                sGuestBillCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestBillCountry").ToString
             Else
-                If dti_CLInvoiceDetail.Rows(0).Item("GuestCountry") = sCountry Then
+                If dti_CLInvoiceDetail.Rows(0).Item("GuestCountry").ToString = sCountry Then
                     sGuestCountry = ""
                 Else
-                    sGuestCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestCountry")
+                    sGuestCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestCountry").ToString
                 End If
-                If dti_CLInvoiceDetail.Rows(0).Item("GuestBillCountry") = sCountry Then
+                If dti_CLInvoiceDetail.Rows(0).Item("GuestBillCountry").ToString = sCountry Then
                     sGuestBillCountry = ""
                 Else
 
-                    sGuestBillCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestBillCountry")
+                    sGuestBillCountry = dti_CLInvoiceDetail.Rows(0).Item("GuestBillCountry").ToString
                 End If
             End If
 
