@@ -385,7 +385,7 @@ Public Class RegCard
 
             ' PrintPropertyCountry controls only the header country; the name is still used below
             ' to hide guest countries that match it.
-            If dtPropertyLogo.Rows(0)("PrintPropertyCountry") Then
+            If dtPropertyLogo.Rows.Count > 0 AndAlso dtPropertyLogo.Rows(0)("PrintPropertyCountry") Then
                 RegCardPropertyCountry = sPropertyCountryName
             Else
                 RegCardPropertyCountry = ""
@@ -495,7 +495,7 @@ Public Class RegCard
 
             ' With PrintGuestCountry set, both countries always print on their own line; otherwise
             ' a country equal to the property's country is left out.
-            If (dtPropertyLogo.Rows(0)("PrintGuestCountry")) Then
+            If dtPropertyLogo.Rows.Count > 0 AndAlso (dtPropertyLogo.Rows(0)("PrintGuestCountry")) Then
                 GuestCountry = vbCrLf & m_dtHdr.Rows(0)("GuestCountry")
                 BillCountry = vbCrLf & m_dtHdr.Rows(0)("BillCountry")
             Else
@@ -522,7 +522,7 @@ Public Class RegCard
 #Region " Hide Company Name or Mask in Crystal Report  "
             ' The guest's company is printed unless SuppressPrintingComanyName is set or the
             ' company is null or empty.
-            If (Not dtPropertyLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso (m_dtHdr IsNot Nothing) AndAlso (m_dtHdr.Rows.Count > 0) AndAlso (Not IsDBNull(m_dtHdr.Rows(0)("Company"))) AndAlso (m_dtHdr.Rows(0)("Company") <> "") Then
+            If (dtPropertyLogo.Rows.Count = 0 OrElse Not dtPropertyLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso (m_dtHdr IsNot Nothing) AndAlso (m_dtHdr.Rows.Count > 0) AndAlso (Not IsDBNull(m_dtHdr.Rows(0)("Company"))) AndAlso (m_dtHdr.Rows(0)("Company") <> "") Then
                 Reports.SetParamFieldValue(pfdsRegCard, "GuestCompanyName", m_dtHdr.Rows(0)("Company"))
             Else
                 Reports.SetParamFieldValue(pfdsRegCard, "GuestCompanyName", "")
