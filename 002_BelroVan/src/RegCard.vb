@@ -375,12 +375,14 @@ Public Class RegCard
             End If
 #Region " Property Country "
             'for property countryname
-            iCountyrCodeID = m_dtPropertyInfo.Rows(0)("Country")
-            ' Cell (0,0) of the result is the country name. With no row, sPropertyCountryName
-            ' stays Nothing.
-            dtCountrycode = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountyrCodeID & ")")
-            If dtCountrycode IsNot Nothing AndAlso dtCountrycode.Rows.Count > 0 Then
-                sPropertyCountryName = dtCountrycode.Rows(0)(0)
+            ' Cell (0,0) of the result is the country name. With no row, or a null Country,
+            ' sPropertyCountryName stays Nothing.
+            If m_dtPropertyInfo.Rows(0)("Country") IsNot DBNull.Value Then
+                iCountyrCodeID = m_dtPropertyInfo.Rows(0)("Country")
+                dtCountrycode = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountyrCodeID & ")")
+                If dtCountrycode IsNot Nothing AndAlso dtCountrycode.Rows.Count > 0 Then
+                    sPropertyCountryName = dtCountrycode.Rows(0)(0)
+                End If
             End If
 
             ' PrintPropertyCountry controls only the header country; the name is still used below
