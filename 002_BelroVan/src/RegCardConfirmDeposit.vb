@@ -281,12 +281,15 @@ Public Class RegCardConfirmDeposit
             'VM-574 - END
 
             'VM-1427
-            iCountryID = CType(m_dtPropertyInfo.Rows(0)("Country"), Integer)
             ' Country is converted to Integer before being put into the query text, so only a
-            ' number reaches the SQL. The returned country name is held in sIATA.
-            tblCountry = Business.Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountryID & ")", "NewTable")
-            If tblCountry IsNot Nothing AndAlso tblCountry.Rows.Count > 0 Then
-                sIATA = tblCountry.Rows(0)(0)
+            ' number reaches the SQL. The returned country name is held in sIATA, which stays ""
+            ' when Country is null.
+            If m_dtPropertyInfo.Rows(0)("Country") IsNot DBNull.Value Then
+                iCountryID = CType(m_dtPropertyInfo.Rows(0)("Country"), Integer)
+                tblCountry = Business.Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountryID & ")", "NewTable")
+                If tblCountry IsNot Nothing AndAlso tblCountry.Rows.Count > 0 Then
+                    sIATA = tblCountry.Rows(0)(0)
+                End If
             End If
             ' When tblLogo has a row, its PrintPropertyCountry flag decides whether the
             ' property country prints.
