@@ -554,7 +554,8 @@ Public Class RegCardConfirmDeposit
 
     ''' <summary>
     ''' ReportForm is Object, so the SetParameterValue calls are late bound. The address fields
-    ''' filled here are class-level and keep their values between calls.
+    ''' filled here are class-level; the city-state-zip line and the phone are rebuilt on each
+    ''' call, the others keep their values when the property's column is null.
     ''' </summary>
     Private Sub SetupLetterHead(ByRef ReportForm As Object)
         Dim Address2 As String = ""
@@ -590,6 +591,7 @@ Public Class RegCardConfirmDeposit
                 TaxID = CStr(m_dtPropertyInfo.Rows(0)("TaxID"))
             End If
             'VM-1427
+            sCityStateZip = ""
             If m_dtPropertyInfo.Rows(0)("City") IsNot DBNull.Value Then
                 sCityStateZip = CStr(m_dtPropertyInfo.Rows(0)("City"))
             End If
@@ -602,6 +604,7 @@ Public Class RegCardConfirmDeposit
                 sCityStateZip += String.Concat("  ", CStr(m_dtPropertyInfo.Rows(0)("Zip")))
             End If
             'VM-1427
+            sPhone = ""
             If m_dtPropertyInfo.Rows(0)("AreaCode") IsNot DBNull.Value Then
                 sPhone = "(" & CStr(m_dtPropertyInfo.Rows(0)("AreaCode")) & ") "
             End If
