@@ -108,12 +108,14 @@ Partial Public Class RegCardConfirmLetter
                 If Not m_dtPropertyInfo.Rows(0)("Email") Is Convert.DBNull Then ReportHotelemail = CType(m_dtPropertyInfo.Rows(0)("Email"), String)
                 If Not m_dtPropertyInfo.Rows(0)("WebAddress") Is Convert.DBNull Then ReportHotelWebAddr = CType(m_dtPropertyInfo.Rows(0)("WebAddress"), String)
 
-                ' Country is converted with CInt, so the property row must hold a value here.
-                intHotelCountryID = CInt(m_dtPropertyInfo.Rows(0)("Country"))
+                ' A null Country leaves BCountryName empty.
+                If Not m_dtPropertyInfo.Rows(0)("Country") Is Convert.DBNull Then
+                    intHotelCountryID = CInt(m_dtPropertyInfo.Rows(0)("Country"))
 
-                dt = Business.Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & CStr(intHotelCountryID) & ")", "NewTable")
+                    dt = Business.Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & CStr(intHotelCountryID) & ")", "NewTable")
 
-                If (dt IsNot Nothing) AndAlso (dt.Rows.Count > 0) Then BCountryName = CType(dt.Rows(0).Item(0), String)
+                    If (dt IsNot Nothing) AndAlso (dt.Rows.Count > 0) Then BCountryName = CType(dt.Rows(0).Item(0), String)
+                End If
                 If m_dtLogo.Rows.Count > 0 AndAlso CBool(m_dtLogo.Rows(0)("PrintPropertyCountry")) Then
                     ReportHotelCountry = BCountryName
                 Else
