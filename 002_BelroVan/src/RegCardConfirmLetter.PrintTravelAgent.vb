@@ -111,16 +111,16 @@ Partial Public Class RegCardConfirmLetter
                HotelWebAddr = CStr(m_dtPropertyInfo.Rows(0).Item("WebAddress"))
             End If
 
-            ' Country is not checked for DBNull, so it must hold a value here because CInt on DBNull
-            ' throws.
-            IdCountry = CInt(m_dtPropertyInfo.Rows(0).Item("Country"))
+            ' A null Country or an empty result leaves HotelCountry empty, and the guest country
+            ' test below then compares against an empty string.
+            If m_dtPropertyInfo.Rows(0).Item("Country") IsNot System.Convert.DBNull Then
+               IdCountry = CInt(m_dtPropertyInfo.Rows(0).Item("Country"))
 
-            Dim dt_Country As DataTable = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & IdCountry & ")", "NewTable")
+               Dim dt_Country As DataTable = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & IdCountry & ")", "NewTable")
 
-            ' An empty result leaves HotelCountry empty, and the guest country test below then
-            ' compares against an empty string.
-            If dt_Country IsNot Nothing AndAlso dt_Country.Rows.Count > 0 Then
-               HotelCountry = CStr(dt_Country.Rows(0).Item(0))
+               If dt_Country IsNot Nothing AndAlso dt_Country.Rows.Count > 0 Then
+                  HotelCountry = CStr(dt_Country.Rows(0).Item(0))
+               End If
             End If
 
             If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) = True Then
