@@ -116,13 +116,15 @@ Partial Public Class RegCardConfirmLetter
                     strWebAddr = CStr(m_dtPropertyInfo.Rows(0)("WebAddress"))
                 End If
                 'Country
-                iCountryID = CInt(m_dtPropertyInfo.Rows(0)("Country"))
                 ' iCountryID is an Integer, so only digits are concatenated into this statement.
-                ' CInt above throws if Country is DBNull, unlike the fields checked before it.
-                dtCountry = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountryID & ")", "NewTable")
-                If Not dtCountry Is Nothing Then
-                    If dtCountry.Rows.Count > 0 Then
-                        strCountry = CStr(dtCountry.Rows(0)(0))
+                ' A null Country leaves strCountry empty.
+                If m_dtPropertyInfo.Rows(0)("Country") IsNot DBNull.Value Then
+                    iCountryID = CInt(m_dtPropertyInfo.Rows(0)("Country"))
+                    dtCountry = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountryID & ")", "NewTable")
+                    If Not dtCountry Is Nothing Then
+                        If dtCountry.Rows.Count > 0 Then
+                            strCountry = CStr(dtCountry.Rows(0)(0))
+                        End If
                     End If
                 End If
                 'Display the code if the propery option indicates so
