@@ -105,15 +105,16 @@ Partial Public Class RegCardConfirmLetter
                 sWebAddr = m_dtPropertyInfo.Rows(0).Item("WebAddress")
             End If
 
-            ' Country has no DBNull check and must hold an integer country ID.
-            iCntryID = m_dtPropertyInfo.Rows(0).Item("Country")
+            ' If Country is null or the function returns no row, sCntryName stays "", and the
+            ' country line and the guest-country comparison use "".
+            If m_dtPropertyInfo.Rows(0).Item("Country") IsNot System.Convert.DBNull Then
+                iCntryID = m_dtPropertyInfo.Rows(0).Item("Country")
 
-            ' Make call to database to find which Country text to use
-            dt = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCntryID & ")", "NewTable")
-            ' If the function returns no row, sCntryName stays "", and the country line and the
-            ' guest-country comparison use "".
-            If Not dt Is Nothing Then
-                If 0 < dt.Rows.Count Then sCntryName = dt.Rows(0).Item(0)
+                ' Make call to database to find which Country text to use
+                dt = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCntryID & ")", "NewTable")
+                If Not dt Is Nothing Then
+                    If 0 < dt.Rows.Count Then sCntryName = dt.Rows(0).Item(0)
+                End If
             End If
 
             ' With no HEADER logo row, the property country is not printed.
