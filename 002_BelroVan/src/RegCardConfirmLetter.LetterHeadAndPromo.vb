@@ -73,12 +73,15 @@ Partial Public Class RegCardConfirmLetter
                 sWeb = CStr(m_dtPropertyInfo.Rows(0)("WebAddress"))
             End If
             dt_subLogo = Reports.PropertyLogo(" WHERE [Logo] = 'HEADER' ")
-            iCountry = CType(m_dtPropertyInfo.Rows(0)("Country"), Integer)
-            sSQL = "Select dbo.udf_VM_GetCountryNameByID (" & CStr(iCountry) & ")"
-            dtTempCountry = BelroVan.Business.Globals.SQLServer.ExecSQLReturnDT(sSQL, "NewTable")
-            If Not (dtTempCountry Is Nothing) Then
-                If dtTempCountry.Rows.Count > 0 Then
-                    sCountryProperty = CStr(dtTempCountry.Rows(0).Item(0))
+            ' A null Country leaves sCountryProperty as the caller passed it.
+            If m_dtPropertyInfo.Rows(0)("Country") IsNot System.Convert.DBNull Then
+                iCountry = CType(m_dtPropertyInfo.Rows(0)("Country"), Integer)
+                sSQL = "Select dbo.udf_VM_GetCountryNameByID (" & CStr(iCountry) & ")"
+                dtTempCountry = BelroVan.Business.Globals.SQLServer.ExecSQLReturnDT(sSQL, "NewTable")
+                If Not (dtTempCountry Is Nothing) Then
+                    If dtTempCountry.Rows.Count > 0 Then
+                        sCountryProperty = CStr(dtTempCountry.Rows(0).Item(0))
+                    End If
                 End If
             End If
             ' PrintPropertyCountry only decides the Country parameter. CountryProperty is passed
