@@ -249,11 +249,14 @@ Partial Public Class RegCardConfirmLetter
                 End If
 
 
-                iCountry = CInt(m_dtPropertyInfo.Rows(0)("Country"))
-                dtPropertyCountry = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountry & ")", "NewTable")
+                ' A null Country leaves sCountryName empty.
+                If Not m_dtPropertyInfo.Rows(0)("Country") Is System.Convert.DBNull Then
+                    iCountry = CInt(m_dtPropertyInfo.Rows(0)("Country"))
+                    dtPropertyCountry = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountry & ")", "NewTable")
 
-                If Not dtPropertyCountry Is Nothing AndAlso dtPropertyCountry.Rows.Count > 0 Then
-                    sCountryName = dtPropertyCountry.Rows(0)(0)
+                    If Not dtPropertyCountry Is Nothing AndAlso dtPropertyCountry.Rows.Count > 0 Then
+                        sCountryName = dtPropertyCountry.Rows(0)(0)
+                    End If
                 End If
 
                 ' The property country line depends on the PrintPropertyCountry flag of the header
