@@ -57,8 +57,7 @@ Partial Public Class RegCardConfirmLetter
         m_dtPropertyInfo = Globals.Tables.PropertyInfo("")
         m_HeaderFormat = DirectCast(Business.Reports.ReportHeaderFormat, eHeaderFormat)
 
-        ' Row 0 of this table is read later without a row check, both here and outside the
-        ' hotel-address branch, so at least one HEADER row must exist.
+        ' With no HEADER row, its country and company flags count as off.
         Dim headerData As DataTable = Business.Reports.PropertyLogo(" WHERE [Logo] = 'HEADER' ")
 
         If m_HeaderFormat = eHeaderFormat.PRINT_HOTEL_ADDRESS Then
@@ -104,7 +103,7 @@ Partial Public Class RegCardConfirmLetter
             dtCountry = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountry & ")", "NewTable")
             If Not dtCountry Is Nothing AndAlso dtCountry.Rows.Count > 0 Then sCountry = CStr(dtCountry.Rows(0).Item(0))
 
-            If CBool(headerData.Rows(0).Item("PrintPropertyCountry")) Then
+            If headerData.Rows.Count > 0 AndAlso CBool(headerData.Rows(0).Item("PrintPropertyCountry")) Then
                 sPrintCountry = sCountry
             Else
                 sPrintCountry = ""
@@ -196,7 +195,7 @@ Partial Public Class RegCardConfirmLetter
                 ' the property country, compared without regard to case. "france" against "France"
                 ' gives "0". Outside the hotel-address format, sCountry stays empty, so only an
                 ' empty guest country is suppressed.
-                If CBool(headerData.Rows(0).Item("PrintGuestCountry")) Then
+                If headerData.Rows.Count > 0 AndAlso CBool(headerData.Rows(0).Item("PrintGuestCountry")) Then
                     Business.Reports.SetParamFieldValue(objParamfields, "PrintGuestCountry", "1", "")
                 Else
                     If UCase(m_dtHdr.Rows(0).Item("GuestCountry")) = UCase(sCountry) Then
@@ -208,7 +207,7 @@ Partial Public Class RegCardConfirmLetter
                 Dim pval As Boolean
                 ' The company name prints only when it is not suppressed and is neither null nor
                 ' empty.
-                If Not headerData.Rows(0).Item("SuppressPrintingComanyName") AndAlso Not m_dtHdr Is Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0).Item("Company")) Then
+                If (headerData.Rows.Count = 0 OrElse Not headerData.Rows(0).Item("SuppressPrintingComanyName")) AndAlso Not m_dtHdr Is Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0).Item("Company")) Then
                     pval = (CStr(m_dtHdr.Rows(0).Item("Company")) <> "")
                 Else
                     pval = False
