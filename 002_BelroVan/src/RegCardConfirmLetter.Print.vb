@@ -97,11 +97,12 @@ Partial Public Class RegCardConfirmLetter
             If m_dtPropertyInfo.Rows(0).Item("Email") IsNot Convert.DBNull Then sEmail = CStr(m_dtPropertyInfo.Rows(0).Item("Email"))
             If m_dtPropertyInfo.Rows(0).Item("WebAddress") IsNot Convert.DBNull Then sWebAddr = CStr(m_dtPropertyInfo.Rows(0).Item("WebAddress"))
 
-            ' Country is converted with no DBNull check, so the property row must carry a country
-            ' ID.
-            iCountry = CInt(m_dtPropertyInfo.Rows(0).Item("Country"))
-            dtCountry = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountry & ")", "NewTable")
-            If Not dtCountry Is Nothing AndAlso dtCountry.Rows.Count > 0 Then sCountry = CStr(dtCountry.Rows(0).Item(0))
+            ' A null Country leaves sCountry empty.
+            If m_dtPropertyInfo.Rows(0).Item("Country") IsNot Convert.DBNull Then
+                iCountry = CInt(m_dtPropertyInfo.Rows(0).Item("Country"))
+                dtCountry = Globals.SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & iCountry & ")", "NewTable")
+                If Not dtCountry Is Nothing AndAlso dtCountry.Rows.Count > 0 Then sCountry = CStr(dtCountry.Rows(0).Item(0))
+            End If
 
             If headerData.Rows.Count > 0 AndAlso CBool(headerData.Rows(0).Item("PrintPropertyCountry")) Then
                 sPrintCountry = sCountry
