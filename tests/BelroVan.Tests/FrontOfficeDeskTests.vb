@@ -575,6 +575,37 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Confirmation letters saved one after another on one letter object, as the audit's arrival reminders save them, under
+    ''' the hotel-address letterhead: each shows the hotel's phone (no area code) once, and a travel agent's booking gives
+    ''' back the file of its letter.
+    ''' </summary>
+    <Fact>
+    Public Sub ConfirmationLettersSavedInOneRunShowThePhoneOnceAndGiveBackTheirFiles()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Dim dArrival As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
+            For Each sLast As String In {"Lee", "Kim", "Tour"}
+                TypeReservation(res, sLast, "Ann", dArrival, 1)
+                res.pbSave_Click(res, EventArgs.Empty)
+                Click(fo, "btnRes_Click")
+                res = CType(fo.ActiveMdiChild, frmFroRes)
+                dArrival = dArrival.AddDays(2)
+            Next
+            SQLServer.ExecSQL("UPDATE FormText SET ReportFormatID = 3")
+            SQLServer.ExecSQL("UPDATE PropertyInfo SET AreaCode = NULL, Telephone = '5551234'")
+            SQLServer.ExecSQL("INSERT INTO TravelAgent (IATA, AgencyName) VALUES ('123', 'Far Tours')")
+            SQLServer.ExecSQL("UPDATE Reservation SET TravelAgentID = (SELECT MAX(TravelAgentID) FROM TravelAgent) WHERE GuestHistoryID IN (SELECT GuestHistoryID FROM GuestHistory WHERE LastName = 'Tour')")
+            Dim folio = Function(sLast As String) CInt(Scalar("SELECT F.ResSubFolioID FROM ReservationSubFolio F JOIN Reservation R ON R.ResID = F.ResID JOIN GuestHistory G ON G.GuestHistoryID = R.GuestHistoryID WHERE F.FolioNumber = 'A' AND G.LastName = '" & sLast & "'"))
+            Dim letters As New RegCardConfirmLetter
+            For Each sLast As String In {"Lee", "Kim"}
+                Assert.Contains("  Phone = 555-1234" & Environment.NewLine, File.ReadAllText(letters.SaveConfirmLetterToFile(folio(sLast))))
+            Next
+            Dim sFile As String = letters.SaveConfirmLetterToFile(folio("Tour"))
+            Assert.Contains("Report: FroRegConfirmLetterTA", File.ReadAllText(sFile))
+        End Using
+    End Sub
+
     ''' <summary>The newest file the printer folder holds of a report.</summary>
     Private Shared Function LastPrinted(ByVal sReport As String) As String
         Return File.ReadAllText(Printed(sReport).Max())
