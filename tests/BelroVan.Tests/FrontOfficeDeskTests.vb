@@ -606,6 +606,21 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>The day's central reservation run prints the confirmation letter of a booking the central system made that day.</summary>
+    <Fact>
+    Public Sub CentralReservationRunPrintsTheLetterOfTheDaysCentralBooking()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            TypeReservation(res, "Crs", "Ann", Business.Utility.AccountingTimeStamp().Date.AddDays(3), 2)
+            res.pbSave_Click(res, EventArgs.Empty)
+            SQLServer.ExecSQL("UPDATE Reservation SET CentralConfNumber = 'CRS-1'")
+            Dim iLetters As Integer = Printed("FroRegConfirmLetter").Length
+            Call New RegCardConfirmLetter().BatchProcessCentralResConfNum()
+            Assert.Equal(iLetters + 1, Printed("FroRegConfirmLetter").Length)
+            Assert.Contains("  LanguageID = 1" & Environment.NewLine, LastPrinted("FroRegConfirmLetter"))
+        End Using
+    End Sub
+
     ''' <summary>The newest file the printer folder holds of a report.</summary>
     Private Shared Function LastPrinted(ByVal sReport As String) As String
         Return File.ReadAllText(Printed(sReport).Max())
