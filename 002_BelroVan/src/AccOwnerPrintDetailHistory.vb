@@ -83,56 +83,59 @@ Public Class AccOwnerPrintDetailHistory
         If dt.Rows.Count > 0 Then
 
             Dim rpt As ReportDocument = Business.ReportFactory.Get("OwnerAcctDetailHistory", False, False)
-            rpt.SetDataSource(dt)
-            rpt.SetParameterValue("HotelName", Business.Utility.GetHotelName & Business.Globals.VM_Date._Now)
-            ' Dates that were never set go out as the Date default value.
-            rpt.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
-            rpt.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
-            rpt.SetParameterValue("Clerk", Business.Globals.VM_EmpLogIn.EmpLogIn)
-            rpt.SetParameterValue("ReportLocation", m_ReportLocation)
-            rpt.SetParameterValue("Filter", sFilter)
-            rpt.SetParameterValue("DateFormat", Business.Globals.VM_Date.VM_DateInfo.dtShortFormat)
-            rpt.SetParameterValue("CurrSymb", Business.Globals.VM_Format.CurrSymb(True))
+            Try
+                rpt.SetDataSource(dt)
+                rpt.SetParameterValue("HotelName", Business.Utility.GetHotelName & Business.Globals.VM_Date._Now)
+                ' Dates that were never set go out as the Date default value.
+                rpt.SetParameterValue("StartDate", m_StartDate.ToShortDateString)
+                rpt.SetParameterValue("EndDate", m_EndDate.ToShortDateString)
+                rpt.SetParameterValue("Clerk", Business.Globals.VM_EmpLogIn.EmpLogIn)
+                rpt.SetParameterValue("ReportLocation", m_ReportLocation)
+                rpt.SetParameterValue("Filter", sFilter)
+                rpt.SetParameterValue("DateFormat", Business.Globals.VM_Date.VM_DateInfo.dtShortFormat)
+                rpt.SetParameterValue("CurrSymb", Business.Globals.VM_Format.CurrSymb(True))
 
-            ps.Document = New Printing.PrintDocument
-            ps.PrinterSettings = New Printing.PrinterSettings
-            ps.AllowSomePages = True
-            ps.AllowSelection = True
-            ps.PrinterSettings.FromPage = 1
-            ' This is the default page range offered in the dialog. Direct printing also stops at
-            ' page 999.
-            ps.PrinterSettings.ToPage = 999
+                ps.Document = New Printing.PrintDocument
+                ps.PrinterSettings = New Printing.PrinterSettings
+                ps.AllowSomePages = True
+                ps.AllowSelection = True
+                ps.PrinterSettings.FromPage = 1
+                ' This is the default page range offered in the dialog. Direct printing also stops at
+                ' page 999.
+                ps.PrinterSettings.ToPage = 999
 
-            ' With ShowPrintDialog off, the default printer is used and becomes the remembered
-            ' one.
-            If m_bDisplayPrintDialog Then
-                rpt.PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                rpt.PrintOptions.PrinterName = ps.PrinterSettings.PrinterName
-                m_sPrinterName = ps.PrinterSettings.PrinterName
-            End If
-            ' Option Compare Text makes <> case-insensitive. Trim turns Nothing into an empty
-            ' string, so the first call with ShowPrintDialog on opens the dialog. Once a printer
-            ' is chosen, later calls print to it directly.
-            If rpt.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
-                ' Cancel prints nothing.
-                If ps.ShowDialog = DialogResult.OK Then
-                    Dim c As Integer = ps.PrinterSettings.Copies
-                    Dim printerName As String = ps.PrinterSettings.PrinterName
-                    m_sPrinterName = printerName
-                    rpt.PrintOptions.PrinterName = printerName
-                    ' Copies and page range come from the dialog.
-                    rpt.PrintToPrinter(c, True, ps.PrinterSettings.FromPage, ps.PrinterSettings.ToPage)
+                ' With ShowPrintDialog off, the default printer is used and becomes the remembered
+                ' one.
+                If m_bDisplayPrintDialog Then
+                    rpt.PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    rpt.PrintOptions.PrinterName = ps.PrinterSettings.PrinterName
+                    m_sPrinterName = ps.PrinterSettings.PrinterName
                 End If
-            Else
-                ' print control directly to printer, defaults to all pages plus 1 copy
-                rpt.PrintToPrinter(1, True, 1, 999)
-            End If 'end the display print dialog option
+                ' Option Compare Text makes <> case-insensitive. Trim turns Nothing into an empty
+                ' string, so the first call with ShowPrintDialog on opens the dialog. Once a printer
+                ' is chosen, later calls print to it directly.
+                If rpt.PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
+                    ' Cancel prints nothing.
+                    If ps.ShowDialog = DialogResult.OK Then
+                        Dim c As Integer = ps.PrinterSettings.Copies
+                        Dim printerName As String = ps.PrinterSettings.PrinterName
+                        m_sPrinterName = printerName
+                        rpt.PrintOptions.PrinterName = printerName
+                        ' Copies and page range come from the dialog.
+                        rpt.PrintToPrinter(c, True, ps.PrinterSettings.FromPage, ps.PrinterSettings.ToPage)
+                    End If
+                Else
+                    ' print control directly to printer, defaults to all pages plus 1 copy
+                    rpt.PrintToPrinter(1, True, 1, 999)
+                End If 'end the display print dialog option
 
-            ' Closing and detaching the table ends this report instance's use of it.
-            rpt.Close()
-            rpt.SetDataSource(Nothing)
-            rpt = Nothing
+            Finally
+                ' Closing and detaching the table ends this report instance's use of it.
+                rpt.Close()
+                rpt.SetDataSource(Nothing)
+                rpt = Nothing
+            End Try
 
         End If
 
@@ -162,49 +165,52 @@ Public Class AccOwnerPrintDetailHistory
         Dim ps As PrintDialog = New PrintDialog()
         Dim ReportSource As ReportDocument = rpt
         With ReportSource
-            .SetDataSource(dtSource)
+            Try
+                .SetDataSource(dtSource)
 
-            .SetParameterValue("HotelName", Business.Utility.GetHotelName & Business.Globals.VM_Date._Now)
-            .SetParameterValue("StartDate", m_StartDate.ToShortDateString)
-            .SetParameterValue("EndDate", m_EndDate.ToShortDateString)
+                .SetParameterValue("HotelName", Business.Utility.GetHotelName & Business.Globals.VM_Date._Now)
+                .SetParameterValue("StartDate", m_StartDate.ToShortDateString)
+                .SetParameterValue("EndDate", m_EndDate.ToShortDateString)
 
-            .SetParameterValue("Clerk", Business.Globals.VM_EmpLogIn.EmpLogIn)
-            .SetParameterValue("ReportLocation", m_ReportLocation)
-            .SetParameterValue("Filter", sFilter)
-            .SetParameterValue("DateFormat", Business.Globals.VM_Date.VM_DateInfo.dtShortFormat)
-            .SetParameterValue("CurrSymb", Business.Globals.VM_Format.CurrSymb(True))
+                .SetParameterValue("Clerk", Business.Globals.VM_EmpLogIn.EmpLogIn)
+                .SetParameterValue("ReportLocation", m_ReportLocation)
+                .SetParameterValue("Filter", sFilter)
+                .SetParameterValue("DateFormat", Business.Globals.VM_Date.VM_DateInfo.dtShortFormat)
+                .SetParameterValue("CurrSymb", Business.Globals.VM_Format.CurrSymb(True))
 
-            ps.Document = New Printing.PrintDocument
-            'Set the properties of the PrintDialog object and display the control.
-            ps.PrinterSettings = New Printing.PrinterSettings
-            ps.AllowSomePages = True
-            ps.AllowSelection = True
-            ps.PrinterSettings.FromPage = 1
-            ps.PrinterSettings.ToPage = 999
-            ' print directly or display printer dialog
-            If m_bDisplayPrintDialog Then
-                .PrintOptions.PrinterName = Trim(m_sPrinterName)
-            Else
-                .PrintOptions.PrinterName = ps.PrinterSettings.PrinterName
-                m_sPrinterName = ps.PrinterSettings.PrinterName
-            End If
-            ' This is the same case-insensitive comparison. The dialog opens only when the names
-            ' differ or the remembered name is blank.
-            If .PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
-                If ps.ShowDialog = DialogResult.OK Then
-                    Dim c As Integer = ps.PrinterSettings.Copies
-                    Dim printerName As String = ps.PrinterSettings.PrinterName
-                    m_sPrinterName = printerName
-                    .PrintOptions.PrinterName = printerName
-                    .PrintToPrinter(c, True, ps.PrinterSettings.FromPage, ps.PrinterSettings.ToPage)
+                ps.Document = New Printing.PrintDocument
+                'Set the properties of the PrintDialog object and display the control.
+                ps.PrinterSettings = New Printing.PrinterSettings
+                ps.AllowSomePages = True
+                ps.AllowSelection = True
+                ps.PrinterSettings.FromPage = 1
+                ps.PrinterSettings.ToPage = 999
+                ' print directly or display printer dialog
+                If m_bDisplayPrintDialog Then
+                    .PrintOptions.PrinterName = Trim(m_sPrinterName)
+                Else
+                    .PrintOptions.PrinterName = ps.PrinterSettings.PrinterName
+                    m_sPrinterName = ps.PrinterSettings.PrinterName
                 End If
-            Else
-                ' print control directly to printer, defaults to all pages plus 1 copy
-                .PrintToPrinter(1, True, 1, 999)
-            End If
+                ' This is the same case-insensitive comparison. The dialog opens only when the names
+                ' differ or the remembered name is blank.
+                If .PrintOptions.PrinterName <> m_sPrinterName Or Trim(m_sPrinterName) = String.Empty Then
+                    If ps.ShowDialog = DialogResult.OK Then
+                        Dim c As Integer = ps.PrinterSettings.Copies
+                        Dim printerName As String = ps.PrinterSettings.PrinterName
+                        m_sPrinterName = printerName
+                        .PrintOptions.PrinterName = printerName
+                        .PrintToPrinter(c, True, ps.PrinterSettings.FromPage, ps.PrinterSettings.ToPage)
+                    End If
+                Else
+                    ' print control directly to printer, defaults to all pages plus 1 copy
+                    .PrintToPrinter(1, True, 1, 999)
+                End If
 
-            .Close()
-            .SetDataSource(Nothing)
+            Finally
+                .Close()
+                .SetDataSource(Nothing)
+            End Try
         End With
 
     End Sub
