@@ -84,11 +84,8 @@ Public Class CLAcctAging
 
             bReturn = True
 
-            ' A blank area becomes "ACCOUNTING". Any other value is replaced by the translated
-            ' phrase, so the caller's own text never prints.
+            ' A blank area becomes the translated phrase; any other value prints as the caller gave it.
             If Trim(m_sApplicationArea) = String.Empty Then
-                m_sApplicationArea = "ACCOUNTING"
-            Else
                 m_sApplicationArea = BelroVan.Business.Globals.Translate.TranslatePhrase(Nothing, "sRep_ACCOUNTING")
             End If
 
