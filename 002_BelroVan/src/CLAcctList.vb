@@ -69,10 +69,8 @@ Public Class CLAcctList
 
         bReturn = True
 
-        ' A blank area becomes "ACCOUNTING". Any other value is replaced by the translated phrase.
+        ' A blank area becomes the translated phrase; any other value prints as the caller gave it.
         If Trim(m_sApplicationArea) = String.Empty Then
-            m_sApplicationArea = "ACCOUNTING"
-        Else
             m_sApplicationArea = BelroVan.Business.Globals.Translate.TranslatePhrase(Nothing, "sRep_ACCOUNTING")
         End If
 
