@@ -44,7 +44,7 @@ Public Class SAMPrintSourceList
 
         Dim oReport As CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim printDialog1 As New PrintDialog
-        dt = Data.DataGlobals.Views.vw_VM_SAMGuest(sFilter)
+        dt = Data.DataGlobals.Views.vw_VM_SAMSource(sFilter)
 
 
         'if there are no rows to display then don't produce a report.
