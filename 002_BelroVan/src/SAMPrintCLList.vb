@@ -315,7 +315,7 @@ Public Class SAMPrintCLList
 
                                 ' Only columns typed exactly as String are quoted. With commas,
                                 ' "Smith", a null and 12.5 give the line "Smith", ,12.5.
-                                sOutPutLine = sOutPutLine & Chr(34) & dtExport.Rows(iRows).Item(i) & Chr(34)
+                                sOutPutLine = sOutPutLine & Chr(34) & Replace(CStr(dtExport.Rows(iRows).Item(i)), Chr(34), Chr(34) & Chr(34)) & Chr(34)
 
                             Else
 
