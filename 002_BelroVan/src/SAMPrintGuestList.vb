@@ -300,7 +300,7 @@ Public Class SAMPrintGuestList
 
                                 ' Quotes go only on columns whose type is exactly String. "Lee",
                                 ' null and 3 give "Lee", ,3 with commas.
-                                sOutPutLine = sOutPutLine & Chr(34) & dtExport.Rows(iRows).Item(i) & Chr(34)
+                                sOutPutLine = sOutPutLine & Chr(34) & Replace(CStr(dtExport.Rows(iRows).Item(i)), Chr(34), Chr(34) & Chr(34)) & Chr(34)
 
                             Else
 
