@@ -152,20 +152,20 @@ Namespace Front_Office.Cashiering.Reports
             rpt.SetParameterValue("SerieSat", cfdi.CertificateNumber)
             rpt.SetParameterValue("DigitalSeal", cfdi.SatSeal)
             rpt.SetParameterValue("CfdiDigitalSeal", cfdi.CfdiSeal)
-            rpt.SetParameterValue("DateStamped", cfdi.Created.ToString("yyyy-MM-ddThh:mm:ss"))
+            rpt.SetParameterValue("DateStamped", cfdi.Created.ToString("yyyy-MM-ddTHH:mm:ss"))
             If eType = SubFolioTypePreference.GroupSubFolio Then
                 rpt.SetParameterValue("TaxName", "", "FroCashIncTaxSumm.rpt")
-                rpt.SetParameterValue("DateSent", cfdi.Sent.ToString("yyyy-MM-ddThh:mm:ss"))
+                rpt.SetParameterValue("DateSent", cfdi.Sent.ToString("yyyy-MM-ddTHH:mm:ss"))
             Else
                 ' Only the individual folio prefixes the property's city and state, and carries the Localizador.
-                rpt.SetParameterValue("DateSent", Trim(pa.City) & " " & Trim(pa.State) & " " & cfdi.Sent.ToString("yyyy-MM-ddThh:mm:ss"))
+                rpt.SetParameterValue("DateSent", Trim(pa.City) & " " & Trim(pa.State) & " " & cfdi.Sent.ToString("yyyy-MM-ddTHH:mm:ss"))
                 rpt.SetParameterValue("Localizador", folioInfo.Localizador)
             End If
             rpt.SetParameterValue("InvoiceNum", folioInfo.SerialNumber)
             rpt.SetParameterValue("FolioFiscal", cfdi.Uuid)
             rpt.SetParameterValue("CurrSymb", VM_Format.CurrSymb(True))
             rpt.SetParameterValue("RegimenFiscal", pa.RegimenFiscal)
-            rpt.SetParameterValue("CadenaOriginal", " + 1.0|" & cfdi.Uuid & "|" & cfdi.Created.ToString("yyyy-MM-ddThh:mm:ss") & "|" & cfdi.CfdiSeal & "|" & cfdi.CertificateNumber & " + ")
+            rpt.SetParameterValue("CadenaOriginal", " + 1.0|" & cfdi.Uuid & "|" & cfdi.Created.ToString("yyyy-MM-ddTHH:mm:ss") & "|" & cfdi.CfdiSeal & "|" & cfdi.CertificateNumber & " + ")
             rpt.SetParameterValue("TipoComprobante", "I - Ingreso")
             rpt.SetParameterValue("FolioHeading", "")
             Select Case cfdi.CfdiUse
