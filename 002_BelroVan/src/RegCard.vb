@@ -663,8 +663,7 @@ Public Class RegCard
                 ' this is the path the last fallback tells the user to mail manually.
                 Dim sExportPath As String = Utility.VM_ReportPath & iResSubfolioID.ToString & ".pdf"
                 m_rpt.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, sExportPath)
-                EmailReport(sExportPath, Utility.GetHotelName() & " statement ", "Please review the attached PDF hotel statement.")
-                If bMsgboxAfterEmail Then
+                If EmailReport(sExportPath, Utility.GetHotelName() & " statement ", "Please review the attached PDF hotel statement.") AndAlso bMsgboxAfterEmail Then
                     MsgBox("The Email was sent to " + m_sMailTo)
                 End If
             End If
@@ -733,12 +732,14 @@ Public Class RegCard
             eMailMessage.Attachments.Add(eMailAttachment)
             Try
                 System.Web.Mail.SmtpMail.Send(eMailMessage)
+                bSent = True
                 eMailMessage = Nothing
                 eMailAttachment = Nothing
             Catch ex As Exception
                 MsgBox("Email feature requires local SMPT or MS Outlook Account. " + vbCrLf + "This report can be mailed (manually) from " + vbCrLf + vbCrLf + sExportPath)
             End Try
         End If
+        Return bSent
     End Function
 #End Region
 
