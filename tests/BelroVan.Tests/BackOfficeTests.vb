@@ -674,6 +674,17 @@ Public Class BackOfficeTests
         Assert.Equal({"ACME|200|385"}, Enumerable.Range(0, grd.RowCount).Select(Function(r) grd(r, 0) & "|" & CDec(grd(r, 5)).ToString("0") & "|" & CDec(grd(r, 6)).ToString("0")).ToArray())
     End Sub
 
+    ''' <summary>The over credit list prints under the area its screen gives it (ACCOUNTING).</summary>
+    <Fact>
+    Public Sub OverCreditListPrintsUnderTheScreensArea()
+        Dim home As frmAccounting = AddAccountsWithPostings()
+        SQLServer.ExecSQL("UPDATE CityLedger SET CreditLimit = 200 WHERE CLAcct = 'ACME'")
+        Click(home, "mnuSubAcc_OveCre_Click")
+        Click(Screen(Of frmAccCLAcc_OveCre)(home), "pbPrint_Click")
+        Dim aPrinted() As String = File.ReadAllLines(Directory.GetFiles(Path.Combine(Path.GetTempPath(), "printer"), "*-CLRepOCLR.txt", SearchOption.AllDirectories).OrderBy(Function(f) File.GetLastWriteTime(f)).Last())
+        Assert.Contains("  ReportLocation = ACCOUNTING", aPrinted)
+    End Sub
+
     ''' <summary>
     ''' An account opened on the account screen is left for its invoice history (its number is no
     ''' duplicate of itself): invoice 1 of 300 with its banquet line; the printed statement holds
