@@ -191,9 +191,9 @@ Public Class frmAccCLDigitalInvoice
 
     Private Sub pbSaveBox_G_Click(sender As Object, e As EventArgs) Handles pbSaveBox_G.Click
         Try
-            ' Focus is moved away from the control being edited, so its binding can write the
-            ' typed value into the settings before they are read below.
-            lblTransmissionCountry.Focus()
+            ' The bindings of the text box being edited write its typed value into the settings
+            ' before they are read below (a click on the save picture leaves the focus there).
+            If TypeOf ActiveControl Is TextBox Then ActiveControl.DataBindings.Cast(Of Binding)().ToList().ForEach(Sub(b) b.WriteValue())
 
             ' Combo items read like "TP01: pagamento a rate "; only the four-character code is
             ' stored, so "TP01: ..." becomes "TP01". An empty or four-character value is left as
