@@ -276,12 +276,14 @@ Partial Public Class frmAccCL_Home
 
         newFormForClick.Location = Me.PointToScreen(System.Drawing.Point.Empty)
         newFormForClick.ShowDialog(Me)
+        newFormForClick.Dispose()
     End Sub
 
     Private Sub btnInvoiceComm_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInvoiceComm.Click
         ' Uses the same "cityLedgerId" parameter name as the digital invoice form.
         Dim newFormForClick = FormsHelper.Create(Of frmAccCLInvoiceComm)(New NamedParameter("cityLedgerId", gCLID))
         newFormForClick.ShowDialog(Me)
+        newFormForClick.Dispose()
     End Sub
 
 #End Region
