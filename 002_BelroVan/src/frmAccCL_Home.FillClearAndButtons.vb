@@ -526,6 +526,7 @@ Partial Public Class frmAccCL_Home
         ' The detail dialog is modal and works on the current gCLID.
         frmAccModDetail.mCLID = gCLID
         frmAccModDetail.ShowDialog(Me)
+        frmAccModDetail.Dispose()
 
 
     End Sub
