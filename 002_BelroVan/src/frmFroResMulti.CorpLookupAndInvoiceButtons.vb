@@ -281,6 +281,7 @@ Partial Public Class frmFroResMulti
         ' this runs.
         frmDigitalInvoice.Location = New Point(Owner.Location.X + 101, Owner.Location.Y + 129)
         frmDigitalInvoice.ShowDialog(Me)
+        frmDigitalInvoice.Dispose()
 
     End Sub
 
@@ -289,6 +290,7 @@ Partial Public Class frmFroResMulti
         Dim frmInvoiceComm = BelroVan.Container.FormsHelper.Create(Of frmAccCLInvoiceComm)(New Autofac.NamedParameter("cityLedgerId", mintCLID))
 
         frmInvoiceComm.ShowDialog(Me)
+        frmInvoiceComm.Dispose()
 
     End Sub
 End Class
