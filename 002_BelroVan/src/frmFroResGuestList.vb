@@ -450,6 +450,7 @@ Public Class frmFroResGuestList
                                 })
                             frmCLDigitalInvoice.Location = New System.Drawing.Point(Me.Owner.Location.X + 101, Me.Owner.Location.Y + 129)
                             frmCLDigitalInvoice.ShowDialog(Me)
+                            frmCLDigitalInvoice.Dispose()
                         End If
 
                         ' ShowDialog does not dispose the form when it closes, so its text boxes
