@@ -330,6 +330,22 @@ Public Class BackOfficeTests
         Assert.Equal("PRINT INVOICES|ACME|BETA", drLog("Event") & "|" & drLog("StartCLAcct") & "|" & drLog("EndCLAcct"))
     End Sub
 
+    ''' <summary>A member code added in the grid of the member billing screen, then its description changed, is kept once with the change.</summary>
+    <Fact>
+    Public Sub MemberCodeAddedThenChangedInTheGridIsKeptOnceWithTheChange()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "mnuSubAcc_Membil_Click")
+        Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccCLAcc_MemBil)(home), "grdMember")
+        AddGridRow(grd, "GOLF", "Golf club")
+        grd.Row = 0
+        grd.Columns(2).Text = "Golf and country club"
+        grd.UpdateData()
+        Pump()
+
+        Assert.Equal({"GOLF|Golf and country club"}, SQLServer.ExecSQLReturnDT("SELECT MemberCode, Description FROM CLMemberCode", "CLMemberCode").
+                     Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1)).ToArray())
+    End Sub
+
     ''' <summary>Applies the selected payment to the invoice of a row by a click on its Apply cell, an unticked check box.</summary>
     Private Shared Sub Apply(ByVal frm As frmAccCLAcc_Pay, ByVal iInvoiceRow As Integer)
         Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdAcc_Pay_Inv")
