@@ -399,6 +399,32 @@ Public Class BackOfficeTests
         Assert.Equal(0D, CDec(CityLedger.dtAccLis("").Rows(0)("Balance")))
     End Sub
 
+    ''' <summary>A cash payment of 100 applied to a 300 invoice with 150 typed as the amount applied takes its 100, as a credit.</summary>
+    <Fact>
+    Public Sub AnAmountAppliedAboveThePaymentTakesThePaymentAsACredit()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctPostingTypeID, IsDebit, GuestLedger, Active) VALUES " &
+                          "(3, '300', 'Restaurant', 1, NULL, 1, 1, 1), (10, '900', 'Cash', 2, 12, 0, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO HouseAccount (HouseAcctID, Description) VALUES (1, 'CITY LEDGER')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        Cashiering.PostCLXfer(Utility.AccountingTimeStamp().Date, 1, 1, 7, 0, 0, 0, 3, "Banquet", 300D, False)
+        CityLedger.UpdateDetailWithInvoiceID(1, CityLedger.AddANewToCLInvoiceTbl())
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Pick(acct, "cboAccNum", "ACME")
+        Run(acct, "cboAccNum_SelectionChangeCommitted", acct, EventArgs.Empty)
+        Click(home, "tabPay_Click")
+        Dim pay As frmAccCLAcc_Pay = Screen(Of frmAccCLAcc_Pay)(home)
+        Pick(pay, "cboPayment", "900 - Cash")
+        Type(pay, "txtAmount", "100")
+        Click(pay, "pbPost_Click")
+
+        Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdAcc_Pay_Inv")(1, 8) = 150D
+        Apply(pay, 1)
+
+        Assert.Equal(-100D, CDec(Value("SELECT Amount FROM CLPayDis")))
+        Assert.Equal(200D, CDec(CityLedger.GetCLAccDetInvoice_sp(1).Tables(0).Rows(0)("Balance")))
+    End Sub
+
     ''' <summary>
     ''' A direct bill on the small hotel (DB to the city ledger and CK made on the code screen, the
     ''' house account CL, the account ACME): Smith's folio owing 110 is paid with DB to ACME and
