@@ -425,6 +425,27 @@ Public Class BackOfficeTests
         Assert.Equal(200D, CDec(CityLedger.GetCLAccDetInvoice_sp(1).Tables(0).Rows(0)("Balance")))
     End Sub
 
+    ''' <summary>The account picked again on the account detail screen, after another, is the one its adjust/void button opens.</summary>
+    <Fact>
+    Public Sub AccountPickedBackOnTheDetailScreenIsTheOneAdjustedOrVoided()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        AddAccount(home, "ACME", "Acme Corp", "1 Main St")
+        AddAccount(home, "BETA", "Beta LLC", "2 Oak St")
+        Dim acct As frmAccCL_Home = Screen(Of frmAccCL_Home)(home)
+        Pick(acct, "cboAccNum", "ACME")
+        Run(acct, "cboAccNum_SelectionChangeCommitted", acct, EventArgs.Empty)
+        Click(home, "tabAccDet_Click")
+        Dim det As frmCLAcc_AccDet = Screen(Of frmCLAcc_AccDet)(home)
+        For Each sAcct As String In {"BETA", "ACME"}
+            Pick(det, "cboAccNum", sAcct)
+            Run(det, "cboAccNum_SelectionChangeCommitted", det, EventArgs.Empty)
+        Next
+
+        Click(det, "btnVoidAdjust_Click")
+
+        Assert.Equal("Acme Corp", Find(Of TextBox)(Screen(Of frmAccCLAcc_TraLogAjustVoid)(home), "txtCLAcct").Text)
+    End Sub
+
     ''' <summary>
     ''' A direct bill on the small hotel (DB to the city ledger and CK made on the code screen, the
     ''' house account CL, the account ACME): Smith's folio owing 110 is paid with DB to ACME and
