@@ -44,13 +44,13 @@ Public Class frmAccTra_VoiChe
         Dim iStartCheck As Integer
         Dim iEndCheck As Integer
 
-        '----- validate the void range
-        If IsNumeric(txtStart.Text) = True Then iStartCheck = txtStart.Text _
+        '----- validate the void range (text beyond the Integer range is invalid too)
+        If IsNumeric(txtStart.Text) = True AndAlso Math.Round(CDbl(txtStart.Text)) >= Integer.MinValue AndAlso Math.Round(CDbl(txtStart.Text)) <= Integer.MaxValue Then iStartCheck = txtStart.Text _
                                            Else MsgBox(m_sMsg_Starting_Check_Number_is_invalid) : Return
 
-        ' A blank or non-numeric end number becomes 99999. For example, start 1200 with a blank
-        ' end voids checks 1200 to 99999.
-        If IsNumeric(txtEnd.Text) = True Then iEndCheck = txtEnd.Text _
+        ' A blank, non-numeric or out-of-range end number becomes 99999. For example, start 1200
+        ' with a blank end voids checks 1200 to 99999.
+        If IsNumeric(txtEnd.Text) = True AndAlso Math.Round(CDbl(txtEnd.Text)) >= Integer.MinValue AndAlso Math.Round(CDbl(txtEnd.Text)) <= Integer.MaxValue Then iEndCheck = txtEnd.Text _
                                          Else iEndCheck = 99999
 
         ' Nothing is voided or logged unless the answer is Yes. The log entry is written only
