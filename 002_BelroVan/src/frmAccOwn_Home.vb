@@ -265,8 +265,9 @@ Partial Public Class frmAccOwn_Home
                     ElseIf dtCityStreet.Rows.Count > 1 Then
                         ' Any error from the picker is ignored, and the address fields keep their
                         ' current text.
+                        Dim objSelectZipCity As Controls.frmSelectZipCityCountry = Nothing
                         Try
-                            Dim objSelectZipCity As New Controls.frmSelectZipCityCountry
+                            objSelectZipCity = New Controls.frmSelectZipCityCountry
 
                             objSelectZipCity.DT = dtCityStreet
                             objSelectZipCity.ShowDialog()
@@ -280,10 +281,10 @@ Partial Public Class frmAccOwn_Home
                                 cboCountry.SelectedValue = 159
                             End If
 
-                            objSelectZipCity.Dispose()
-
                         Catch ex As Exception
 
+                        Finally
+                            If objSelectZipCity IsNot Nothing Then objSelectZipCity.Dispose()
                         End Try
                     End If
                     txtAdd1.Focus()
@@ -297,8 +298,9 @@ Partial Public Class frmAccOwn_Home
                     ' A CountryID of 0 or less selects the blank entry.
                     cboCountry.SelectedValue = IIf(CInt(dtCityStreet.Rows(0).Item("CountryID")) > 0, CInt(dtCityStreet.Rows(0).Item("CountryID")), 0)
                 ElseIf dtCityStreet.Rows.Count > 1 Then
+                    Dim objSelectZipCity As Controls.frmSelectZipCityCountry = Nothing
                     Try
-                        Dim objSelectZipCity As New Controls.frmSelectZipCityCountry
+                        objSelectZipCity = New Controls.frmSelectZipCityCountry
 
                         objSelectZipCity.DT = dtCityStreet
                         objSelectZipCity.ShowDialog()
@@ -309,10 +311,10 @@ Partial Public Class frmAccOwn_Home
                             cboCountry.SelectedValue = IIf(CInt(dtCityStreet.Rows(objSelectZipCity.RowNumber).Item("CountryID")) > 0, CInt(dtCityStreet.Rows(objSelectZipCity.RowNumber).Item("CountryID")), 0)
                         End If
 
-                        objSelectZipCity.Dispose()
-
                     Catch ex As Exception
 
+                    Finally
+                        If objSelectZipCity IsNot Nothing Then objSelectZipCity.Dispose()
                     End Try
                 End If
                 txtCity.Focus()
