@@ -607,10 +607,10 @@ Public Class frmAccPrintChecksOwn
                     Else
                         Reports.SetParamFieldValue(aRptParamFields, "Own_ZIP", "", "")
                     End If
-                    ' Needs at least one HEADER logo row. The owner's country prints when
-                    ' PrintGuestCountry is set, or when it differs from the property's country,
+                    ' Without a HEADER logo row no country flag is set. The owner's country prints
+                    ' when PrintGuestCountry is set, or when it differs from the property's country,
                     ' ignoring case.
-                    If CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) = True Then
+                    If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) = True Then
                         pvGuest_Country = dtStatementData.Rows(0).Item("CountryName") & ""
                     Else
                         If UCase(dtStatementData.Rows(0).Item("CountryName") & "") = UCase(pvCountry) Then
@@ -724,7 +724,7 @@ Public Class frmAccPrintChecksOwn
                             w_sWebAddr = CStr(m_dtPropertyInfo.Rows(0).Item("WebAddress"))
                         End If
 
-                        If CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) = True Then
+                        If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) = True Then
                             w_CountryName = pvCountry
                         Else
                             w_CountryName = ""
@@ -847,7 +847,7 @@ Public Class frmAccPrintChecksOwn
                         w_st.SetParameterValue("Owner_ZIP", "")
                     End If
 
-                    If CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) = True Then
+                    If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintGuestCountry")) = True Then
                         pvGuest_Country = dtStatementData.Rows(0).Item("CountryName") & ""
                     Else
                         If UCase(dtStatementData.Rows(0).Item("CountryName") & "") = UCase(pvCountry) Then
@@ -1022,7 +1022,7 @@ Public Class frmAccPrintChecksOwn
 
             ' pvOwn_Phone carries the property's country name here and feeds the Country parameter
             ' below.
-            If CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) = True Then
+            If dt_subLogo.Rows.Count > 0 AndAlso CBool(dt_subLogo.Rows(0).Item("PrintPropertyCountry")) = True Then
                 pvOwn_Phone = w_CountryName
             Else
                 pvOwn_Phone = ""
