@@ -1359,6 +1359,13 @@ Public Class frmAccPrintChecksOwn
                                     AmtThousandsStr = AmtTens(CInt(CStr(strDollarAmt.Chars(0))) - 1)
                             End Select
                     End Select
+                Case 5, 6
+                    ' Five and six digits get a thousands word: 12345 gives "TWELVE THOUSAND THREE
+                    ' HUNDRED FORTY FIVE".
+                    AmtThousandsStr = HundredsWords(Mid$(strDollarAmt, 1, StrLen - 3)) & "THOUSAND "
+                    If strDollarAmt.Chars(StrLen - 3) <> "0"c Then
+                        AmtHundredsStr = AmtOnes(CInt(CStr(strDollarAmt.Chars(StrLen - 3))) - 1) & "HUNDRED "
+                    End If
                 Case Else
             End Select
         Else
@@ -1366,6 +1373,25 @@ Public Class frmAccPrintChecksOwn
         End If
 
         Return AmtThousandsStr & AmtHundredsStr & AmtTensStr & AmtOnesStr & " DOLLARS " & AmtCentsStr
+
+    End Function
+
+    ' Words for a number of up to three digits, nothing for zero.
+    Private Function HundredsWords(ByVal sDigits As String) As String
+
+        Dim iNum As Integer = CInt(sDigits) Mod 1000
+        Dim sWords As String = ""
+
+        If iNum \ 100 > 0 Then sWords = AmtOnes(iNum \ 100 - 1) & "HUNDRED "
+        iNum = iNum Mod 100
+        If iNum >= 11 And iNum <= 19 Then
+            sWords = sWords & AmtTeens(iNum - 11)
+        Else
+            If iNum \ 10 > 0 Then sWords = sWords & AmtTens(iNum \ 10 - 1)
+            If iNum Mod 10 > 0 Then sWords = sWords & AmtOnes(iNum Mod 10 - 1)
+        End If
+
+        Return sWords
 
     End Function
 
