@@ -613,6 +613,25 @@ Public Class BackOfficeTests
         Assert.Equal("1|10", SQLServer.ExecSQLReturnDT("SELECT CheckNumber, Commission FROM TACurrentDetail", "C").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & CDec(r(1)).ToString("0")).Single())
     End Sub
 
+    ''' <summary>A commission check of 12,345.50 spells its thousands.</summary>
+    <Fact>
+    Public Sub CommissionCheckOfTenThousandOrMoreSpellsItsThousands()
+        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Addr1, City, CommissionPercent, TravelAgentTypeID) VALUES (1, '33333333', 'Grand Tours', '9 Bay', 'Austin', 10, 4)")
+        SQLServer.ExecSQL("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, ArrivalDate, DepartureDate, RoomNumber, GuestName, RoomRevenue, CommPercentage, Commission) VALUES (1, 1, '1', '2026-12-10', '2026-12-12', '101', 'Smith, John', 123455, 10, 12345.5)")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_ComPay_Click")
+        Dim pay As frmTraAge_ComPay = Screen(Of frmTraAge_ComPay)(home)
+        Click(pay, "btnPayAll_Click")
+        PressOn("frmAccPrintChecks", "pbPrint_Click")
+        mAnswers.Enqueue("Yes")
+        Click(pay, "btnPrint_Click")
+
+        Dim sPrinted As String = Directory.GetFiles(Path.Combine(Path.GetTempPath(), "printer"), "*-TACommCheck.txt", SearchOption.AllDirectories).OrderBy(Function(f) File.GetLastWriteTime(f)).
+            Select(Function(f) File.ReadAllText(f)).Last(Function(sText) sText.Contains("Grand Tours"))
+        Assert.Contains("TWELVE THOUSAND THREE HUNDRED FORTY FIVE  DOLLARS  AND 50/100", sPrinted)
+    End Sub
+
 #End Region
 
 #Region "Owners"
