@@ -632,6 +632,24 @@ Public Class BackOfficeTests
         Assert.Contains("TWELVE THOUSAND THREE HUNDRED FORTY FIVE  DOLLARS  AND 50/100", sPrinted)
     End Sub
 
+    ''' <summary>An agent's 21 commissions print on three checks; not marking them paid voids all three.</summary>
+    <Fact>
+    Public Sub EveryCheckOfASplitRunIsVoidedWhenNotMarkedPaid()
+        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Addr1, City, CommissionPercent, TravelAgentTypeID) VALUES (1, '11111111', 'Go Travel', '5 Elm', 'Austin', 10, 4)")
+        SQLServer.ExecSQL("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, ArrivalDate, DepartureDate, RoomNumber, GuestName, RoomRevenue, CommPercentage, Commission) VALUES " &
+                          String.Join(", ", Enumerable.Range(1, 21).Select(Function(i) "(1, " & i & ", '" & i & "', '2026-12-10', '2026-12-12', '101', 'Guest " & i & "', 100, 10, 10)")))
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_ComPay_Click")
+        Dim pay As frmTraAge_ComPay = Screen(Of frmTraAge_ComPay)(home)
+        Click(pay, "btnPayAll_Click")
+        PressOn("frmAccPrintChecks", "pbPrint_Click")
+        mAnswers.Enqueue("No")
+        Click(pay, "btnPrint_Click")
+
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM TACurrentDetail WHERE CheckNumber IS NOT NULL")))
+    End Sub
+
 #End Region
 
 #Region "Owners"
