@@ -879,6 +879,24 @@ Public Class BackOfficeTests
         Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM TravelAgentIncentive WHERE RegTAComm = 10")))
     End Sub
 
+    ''' <summary>An incentive added on the agents' set-up and changed again before the screen closes is kept with the change.</summary>
+    <Fact>
+    Public Sub AgentSetupKeepsAnIncentiveChangedAgainBeforeItIsSaved()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_setup_Click")
+        Dim grd As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(Screen(Of frmAccTra_Setup)(home), "grdTAIncentive")
+        AddGridRow(grd, "12/01/2026", "12/31/2026", "10")
+        grd.Row = 0
+        grd.Columns(3).Text = "12"
+        grd.UpdateData()
+        Pump()
+        Click(home, "mnuTa_TraLog_Click")
+
+        Assert.DoesNotContain("Date range must not overlap.", mMessages)
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM TravelAgentIncentive WHERE RegTAComm = 12")))
+    End Sub
+
     ''' <summary>A check ticked on the reconcile screen is kept as reconciled and leaves the unreconciled list.</summary>
     <Fact>
     Public Sub ReconciledCheckIsKeptAndLeavesTheUnreconciledChecks()
