@@ -365,6 +365,7 @@ Public Class frmTraAge_ComPay
                     ' same rows.
                     mdtTAUpdate.AcceptChanges()
                 Catch ex As System.Exception
+                    MsgBox(ex.Message)
                 End Try
             End If
 
