@@ -753,6 +753,7 @@ Public Class frmAccNig_OpeTra
         ' Column 17 holds an active folio ID and column 19 its status. Columns 18 and 20 hold the
         ' same for an arrival folio. Only statuses 1 and 2 open the folio. Any other status shows
         ' the message.
+        If grdTransDetail.RowSel < grdTransDetail.Rows.Fixed Then Exit Sub
         If CInt(grdTransDetail.Item(grdTransDetail.RowSel, 17)) <> 0 Then
             If CInt(grdTransDetail.Item(grdTransDetail.RowSel, 19)) = 1 OrElse CInt(grdTransDetail.Item(grdTransDetail.RowSel, 19)) = 2 Then
                 CasFolEA.FolioID = grdTransDetail.Item(grdTransDetail.Selection.r1, 17)
