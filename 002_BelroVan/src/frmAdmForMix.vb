@@ -350,6 +350,7 @@ Public Class frmAdmForMix
         pbRefresh.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbRefresh_G")
     End Sub
     Private Sub pbRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
         ' Clearing the source makes RefreshReports query again instead of keeping the current
         ' report.
         m_CrystalViewer.ReportSource = Nothing
