@@ -354,6 +354,7 @@ Cont:
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
+        If Not IsDate(Me.txtResArrival1.Text) OrElse Not IsDate(Me.txtResArrival2.Text) Then Exit Sub
         ' Clearing the source is what makes RefreshReports rebuild instead of doing nothing.
         Me.m_CrystalViewer.ReportSource = Nothing
         RefreshReports()
