@@ -80,8 +80,8 @@ Public Class frmAdmForYie
                 sDOW = ""
             End If
 
-            ' CDate throws on unparsable date text. The tax flag is sent as 1 or 0. When the
-            ' checkbox is hidden it stays unchecked, so 0 is sent.
+            ' pbRefresh_Click lets only date text reach CDate. The tax flag is sent as 1 or 0.
+            ' When the checkbox is hidden it stays unchecked, so 0 is sent.
             Me.m_dtStats = BelroVan.Business.Reports.YieldMgtForecast(CDate(Me.txtResArrival1.Text), CDate(Me.txtResArrival2.Text), sDOW, IIf(Me.ChkIncludeTax.Checked = True, 1, 0))
 
             ' On an empty result the method returns here with the viewer hidden, and it skips the
@@ -326,6 +326,7 @@ Public Class frmAdmForYie
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
+        If Not IsDate(Me.txtResArrival1.Text) OrElse Not IsDate(Me.txtResArrival2.Text) Then Exit Sub
         Me.m_CrystalViewer.ReportSource = Nothing
         Me.RefreshReports(0)
 
