@@ -333,6 +333,7 @@ Public Class frmAdmRepRev
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
         ' The source is cleared so that RefreshReports requeries with the current inputs.
         m_CrystalViewer.ReportSource = Nothing
         RefreshReports()
