@@ -50,7 +50,7 @@ Public Class frmAdmRepRmPop
                 m_grph.Close()
             End If
 
-            ' CDate throws if either text box does not hold a date. The tax check box chooses
+            ' pbRefresh_Click lets only date text reach CDate. The tax check box chooses
             ' whether figures are tax inclusive or exclusive.
             m_dtStats = GetRoomTypePopularityByDate(CDate(txtResArrival1.Text), CDate(txtResArrival2.Text), dheader, IIf(ChkIncludeTax.Checked, CommisionCalculation.Inclusive, CommisionCalculation.Exclusive))
 
@@ -331,6 +331,7 @@ Public Class frmAdmRepRmPop
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
         ' Clearing the source makes RefreshReports query again.
         m_CrystalViewer.ReportSource = Nothing
 
