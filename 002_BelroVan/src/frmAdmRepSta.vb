@@ -559,6 +559,7 @@ Public Class frmAdmRepSta
         '################################################################
         '       Refresh the reports
         '################################################################
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
         m_CrystalViewer.ReportSource = Nothing
 
         RefreshReports()
