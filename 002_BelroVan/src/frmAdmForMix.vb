@@ -357,6 +357,7 @@ Public Class frmAdmForMix
         RefreshReports()
     End Sub
     Protected Overrides Sub OnActivated(ByVal e As System.EventArgs)
+        MyBase.OnActivated(e)
         Cursor.Current = Cursors.Arrow
     End Sub
     Private Sub frmAdmForMix_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
