@@ -361,6 +361,7 @@ Cont:
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As EventArgs)
+        MyBase.OnActivated(e)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
     End Sub
 
