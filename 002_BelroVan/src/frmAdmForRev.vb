@@ -384,6 +384,7 @@ Public Class frmAdmForRev
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As System.EventArgs)
+        MyBase.OnActivated(e)
 
         Cursor.Current = Cursors.Arrow
 
