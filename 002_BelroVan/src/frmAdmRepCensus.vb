@@ -282,6 +282,7 @@ Public Class frmAdmRepCensus
     End Sub
 
     Protected Overloads Overrides Sub OnActivated(ByVal e As EventArgs)
+        MyBase.OnActivated(e)
         Cursor.Current = Cursors.Arrow
     End Sub
 
