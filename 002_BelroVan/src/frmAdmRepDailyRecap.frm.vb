@@ -270,6 +270,7 @@ Public Class frmAdmRepDailyRecap
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As System.EventArgs)
+        MyBase.OnActivated(e)
         Cursor.Current = Cursors.Arrow
     End Sub
 
