@@ -260,6 +260,7 @@ Public Class frmAdmRepOpe
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As System.EventArgs)
+        MyBase.OnActivated(e)
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
 
