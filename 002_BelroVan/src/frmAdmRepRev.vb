@@ -340,6 +340,7 @@ Public Class frmAdmRepRev
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As System.EventArgs)
+        MyBase.OnActivated(e)
         Cursor.Current = Cursors.Arrow
     End Sub
 
