@@ -339,6 +339,7 @@ Public Class frmAdmRepRmPop
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As EventArgs)
+        MyBase.OnActivated(e)
         Cursor.Current = Cursors.Arrow 'Don't remove this line.
     End Sub
 
