@@ -566,6 +566,7 @@ Public Class frmAdmRepSta
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As EventArgs)
+        MyBase.OnActivated(e)
         Cursor.Current = Cursors.Arrow
     End Sub
 
