@@ -571,8 +571,12 @@ Public Class frmAdmRepSta
     End Sub
 
     Private Sub frmAdmRepSta_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
-        ' Detaches the report from the viewer before the form closes.
+        ' Detaches the report from the viewer and releases it before the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+        End If
     End Sub
 
 #End Region
