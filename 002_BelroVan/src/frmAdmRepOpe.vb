@@ -267,6 +267,10 @@ Public Class frmAdmRepOpe
     End Sub
     Private Sub frmAdmRepOpe_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+        End If
     End Sub
 
     Private Sub pbSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
