@@ -224,10 +224,10 @@ Public Class frmAdmForMix
             Else
                 'UI - If no records found, then display Alert dialog
                 Me.lblWarning.BringToFront()
-                ' This path exits before the cursor reset at the end.
                 Me.lblWarning.Visible = True
                 m_CrystalViewer.Visible = False
                 Me.m_CrystalViewer.Enabled = False
+                Cursor.Current = Cursors.Arrow
                 Exit Sub
             End If
         End If
