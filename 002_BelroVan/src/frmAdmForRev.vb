@@ -70,6 +70,7 @@ Public Class frmAdmForRev
                 Me.lblWarning.Visible = True
                 Me.m_CrystalViewer.Visible = False
                 Me.m_CrystalViewer.Enabled = False
+                Cursor.Current = Cursors.Arrow
                 Exit Sub
             End If
 
