@@ -84,13 +84,14 @@ Public Class frmAdmForYie
             ' When the checkbox is hidden it stays unchecked, so 0 is sent.
             Me.m_dtStats = BelroVan.Business.Reports.YieldMgtForecast(CDate(Me.txtResArrival1.Text), CDate(Me.txtResArrival2.Text), sDOW, IIf(Me.ChkIncludeTax.Checked = True, 1, 0))
 
-            ' On an empty result the method returns here with the viewer hidden, and it skips the
-            ' cursor reset at the end.
+            ' On an empty result the method returns here with the viewer hidden, after resetting the
+            ' cursor.
             If Me.m_dtStats.Rows.Count <= 0 Then
                 lblWarning.BringToFront()
                 lblWarning.Visible = True
                 Me.m_CrystalViewer.Visible = False   'Turn off display
                 Me.m_CrystalViewer.Enabled = False
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
                 Exit Sub
             Else
                 lblWarning.Visible = False
