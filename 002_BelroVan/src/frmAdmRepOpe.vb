@@ -47,6 +47,7 @@ Public Class frmAdmRepOpe
                 lblWarning.Visible = True
                 m_CrystalViewer.Visible = False
                 m_CrystalViewer.Enabled = False
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow
                 Exit Sub
             Else
                 lblWarning.Visible = False
