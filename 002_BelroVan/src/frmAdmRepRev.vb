@@ -73,6 +73,7 @@ Public Class frmAdmRepRev
                 lblWarning.Visible = True
                 m_CrystalViewer.Visible = False
                 m_CrystalViewer.Enabled = False
+                Cursor.Current = Cursors.Arrow
                 Exit Sub
             Else
                 lblWarning.Visible = False
