@@ -61,6 +61,7 @@ Public Class frmAdmRepRmPop
                 lblWarning.Visible = True
                 m_CrystalViewer.Visible = False
                 m_CrystalViewer.Enabled = False
+                Cursor.Current = Cursors.Arrow
                 Exit Sub
             Else
                 lblWarning.Visible = False
