@@ -85,6 +85,7 @@ Public Class frmAdmRepSta
                 lblWarning.Visible = True
                 m_CrystalViewer.Visible = False
                 m_CrystalViewer.Enabled = False
+                Cursor.Current = Cursors.Arrow
                 Exit Sub
             End If
             lblWarning.Visible = False
