@@ -1157,6 +1157,19 @@ Public Class MgmtScreensTests
         Assert.Equal("Check-out is at 11 am.", Scalar("SELECT Text FROM FormText WHERE Form = 'Registration Card' AND LanguageID = 1"))
     End Sub
 
+    ''' <summary>The signature pad's text, typed in the same dialog, is kept without a line break after it.</summary>
+    <Fact>
+    Public Sub SignatureCaptureTextIsKeptWithoutATrailingLineBreak()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProFor = OpenScreen(Of frmSetProFor)(frmModule, "Management.PropertyForms")
+        Answering(Sub() Run(frm, "pbRegCardsSigCap_Click", frm, EventArgs.Empty),
+                  Sub(f)
+                      Find(Of TextBox)(f, "txtMessageSigCap").Text = "Sign below."
+                      Run(f, "pbOK_Click", f, EventArgs.Empty)
+                  End Sub)
+        Assert.Equal("Sign below.", Scalar("SELECT Text FROM FormText WHERE Form = 'Signature Capture' AND LanguageID = 1"))
+    End Sub
+
     ''' <summary>
     ''' The override rates screen, left for the minimum night stay before any room type exists (no
     ''' discount list loaded), closes and the next screen opens.
