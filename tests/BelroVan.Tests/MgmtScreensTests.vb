@@ -1170,6 +1170,19 @@ Public Class MgmtScreensTests
         Assert.Equal("Sign below.", Scalar("SELECT Text FROM FormText WHERE Form = 'Signature Capture' AND LanguageID = 1"))
     End Sub
 
+    ''' <summary>The daily recap of a day with a posting hands the report its currency symbol and revenue total.</summary>
+    <Fact>
+    Public Sub DailyRecapPassesTheCurrencySymbolAndRevenue()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, Active) VALUES (3, '300', 'Restaurant', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID) VALUES (3, 'Lunch', 25, '" & VM_Date.ToSql(Utility.AccountingTimeStamp()) & "', 1)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmAdmRepDailyRecap = OpenScreen(Of frmAdmRepDailyRecap)(frmModule, "Management.ReportsDailyRecap")
+        Assert.Empty(Answering(Sub() Run(frm, "pbRefresh_Click", frm, EventArgs.Empty)))
+        Dim names = Find(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(frm, "m_CrystalViewer").ParameterFieldInfo.Cast(Of CrystalDecisions.Shared.ParameterField)().Select(Function(f) f.ParameterFieldName)
+        Assert.Contains("CurrSymb", names)
+        Assert.Contains("Rev", names)
+    End Sub
+
     ''' <summary>
     ''' The override rates screen, left for the minimum night stay before any room type exists (no
     ''' discount list loaded), closes and the next screen opens.
