@@ -943,6 +943,34 @@ Public Class BackOfficeTests
     End Sub
 
     ''' <summary>
+    ''' The front desk's cash-out of two operators (MULTIPLE): the second, who counted 70, is kept
+    ''' with the system cash of the 80 it took, not the 50 the first took.
+    ''' </summary>
+    <Fact>
+    Public Sub MultipleOperatorsCashOutKeepsEachOperatorsOwnSystemCash()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive) VALUES (6, 'ANN', 'Ann', 'Desk', 1), (7, 'BOB', 'Bob', 'Desk', 1)")
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctPostingTypeID, PaymentMethodID, IsDebit, GuestLedger, Active) VALUES (10, '900', 'Cash', 2, 12, 12, 0, 1, 1)")
+        Dim sDay As String = VM_Date.ToSql(Utility.AccountingTimeStamp())
+        SQLServer.ExecSQL("INSERT INTO CashieringTransLog (AcctCodeID, Description, PostingAmount, PostedDate, PostedByID) VALUES (10, 'Cash', -50, '" & sDay & "', 6), (10, 'Cash', -80, '" & sDay & "', 7)")
+        NightAudit.UpdateOTCashOut(Utility.AccountingTimeStamp().Date, 7, 70D, 0D, 0D, 0D, 0D, 0D)
+        Dim fo As frmFrontOffice = OpenModule(Of frmFrontOffice)()
+        Run(fo, "ScreenSettings", [Enum].Parse(GetType(frmMain).Assembly.GetType("BelroVan.modMain+FrontOffice"), "Report8"))
+        Dim frm As frmAccNig_OpeTra = Screen(Of frmAccNig_OpeTra)(fo)
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, "cboOperators")
+        cbo.SelectedValue = 9999
+        Answering(Sub() Click(frm, "cboOperators_SelectedIndexChanged"),
+                  Sub(f)
+                      Dim chk As CheckedListBox = Find(Of CheckedListBox)(f, "chkOperators")
+                      For i As Integer = 0 To chk.Items.Count - 1
+                          chk.SetItemChecked(i, True)
+                      Next
+                      Click(f, "pbOK_Click")
+                  End Sub)
+        Assert.Equal(80D, CDec(Value("SELECT SysCash FROM OperatorCashOut WHERE EmployeeID = 7")))
+        fo.Close()
+    End Sub
+
+    ''' <summary>
     ''' Two stays in house (one exempt from the room tax of 10 %), a guaranteed arrival that did not
     ''' come and a cash payment. The one-button audit is refused while the no-show is open; once
     ''' it is canceled and the audit's screens were seen, it posts each room its rate and tax once,
