@@ -410,6 +410,7 @@ Partial Public Class frmFroCC
 
             mstrMLTranID1 = ""
             mstrMLTranID2 = ""
+            strPrevTxn = ""
             For Each drCCAuthDtl In dtCCAuthDtl.Rows
                 If CStr(drCCAuthDtl("ResponseCode")) = "AA" AndAlso CBool(drCCAuthDtl("Offline")) = False Then
                     Select Case CInt(drCCAuthDtl("CCTransReqID"))
