@@ -379,6 +379,7 @@ Partial Public Class frmFroCC_EMV
             strExpDate = drCCAuth("ExpDate")
 
             strInvoiceNum = intCCAuthID
+            strTxnNumber = ""
             dtTrans = GetCCAuthDtl(intCCAuthID)
 
             mstrMLTranID1 = ""
