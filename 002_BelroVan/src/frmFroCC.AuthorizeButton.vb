@@ -191,7 +191,7 @@ Partial Public Class frmFroCC
         ' For an incremental, the amount entered is the new total and must exceed the amount
         ' already authorized.
         If mintAuthMode = CCAuthMode.Incremental AndAlso
-           CDec(txtAmount.Text) <= CDec(txtAuthAmount.Text) Then
+           (Not IsNumeric(txtAmount.Text) OrElse Not IsNumeric(txtAuthAmount.Text) OrElse CDec(txtAmount.Text) <= CDec(txtAuthAmount.Text)) Then
             'Inc. amount must be greater than orig. amt
             strMessage &= m_sMsg_0x3cdcef51_Increment_amount_must_be_greate & vbNewLine
             txtAmount.Focus()
