@@ -323,7 +323,8 @@ Partial Public Class frmFroCC
 
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
