@@ -376,6 +376,26 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A card's approved pre-authorization of 100.00 on the walk-in's folio (as the processor answered it) is released
+    ''' at check-out for the 100.00 it holds.
+    ''' </summary>
+    <Fact>
+    Public Sub CheckOutReleasesTheFoliosCardHoldForWhatItHolds()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            WalkIn(fo, "Walk", 1)
+            Dim iAuth As Integer = Business.CreditCard.PostCCAuth(Date.Now, Business.CreditCard.CCType.VISA, "4111111111111111", "1230", , , ,
+                                                                  CInt(Scalar("SELECT ResSubFolioID FROM ReservationSubFolio WHERE FolioNumber = 'A'")))
+            Business.CreditCard.PostCCAuthDtl(iAuth, Business.CreditCard.CCTransReq.InPreAuth, 100D, 0D, "AA", "123456")
+            Dim sub1 As Control = CashieringOf(fo, "101").Controls.Find("SubFolio1", True).First()
+            Invoke(sub1, "Postings_DoubleClick", sub1, EventArgs.Empty)
+            mDialogs("frmFroCasDetECO") = Sub(f) f.Close()
+            Click(fo, "btnCasDetCheckOut_Click")
+            Assert.Equal(2, CInt(Scalar("SELECT ResStatusID FROM Reservation")))
+            Assert.Equal(100D, CDec(Scalar("SELECT AuthAmount FROM CCAuthDtl WHERE CCTransReqID = " & CInt(Business.CreditCard.CCTransReq.Reversal))))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PostingDraggedToTheGuestsSecondFolioMovesThere()
         Using fo As frmFrontOffice = OpenFrontOffice()
