@@ -396,6 +396,24 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A void on a Chase Tandem processor releases the folio's earlier approved authorization with that authorization's
+    ''' own transaction ID.
+    ''' </summary>
+    <Fact>
+    Public Sub VoidReleasesTheEarlierAuthorizationWithItsOwnTransactionID()
+        SQLServer.ExecSQL("INSERT INTO DeviceInterface_CC (INTID, Is_Used) VALUES (" & CInt(Business.CreditCard.CCProcessor.Chase_Tandem) & ", 1)")
+        Dim iEarlier As Integer = Business.CreditCard.PostCCAuth(Date.Now, Business.CreditCard.CCType.VISA, "4111111111111111", "1230", , , Business.CreditCard.CCAuthStatus.Approved, 5)
+        SQLServer.ExecSQL("UPDATE CCAuth SET AuthCode = '123456', ACI = 'A', TransDate = '0101', TransTime = '1200', TransID = '7', RetrievalRefNum = '8' WHERE CCAuthID = " & iEarlier)
+        Dim iDtl As Integer = Business.CreditCard.PostCCAuthDtl(iEarlier, Business.CreditCard.CCTransReq.Authorization, 100D, 0D, "AA", "123456")
+        SQLServer.ExecSQL("UPDATE CCAuthDtl SET MLTranID = 'ML-100' WHERE CCAuthDtlID = " & iDtl)
+        Dim iVoided As Integer = Business.CreditCard.PostCCAuth(Date.Now, Business.CreditCard.CCType.VISA, "4111111111111111", "1230", , , Business.CreditCard.CCAuthStatus.Approved, 5)
+        Using frm As New frmFroCC With {.Mode = Business.CreditCard.CCFormMode.Void}
+            frm.ReleasePrevAuths(iVoided)
+        End Using
+        Assert.Equal("ML-100", CC_Interface.CCD_MLTranID)
+    End Sub
+
     <Fact>
     Public Sub PostingDraggedToTheGuestsSecondFolioMovesThere()
         Using fo As frmFrontOffice = OpenFrontOffice()
