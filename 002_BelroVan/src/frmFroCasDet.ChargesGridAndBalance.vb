@@ -60,14 +60,14 @@ Partial Public Class frmFroCasDet
                 If sFilter <> "" Then sFilter &= " And "
                 ' CDate reads the text in the current culture and throws on text it cannot parse.
                 ' The filter literal is always written as MM/dd/yy, whatever the display format.
-                sFilter &= "PostedDate >= #" & Format(CDate(txtDateFrom.Text), "MM/dd/yy") & "#"
+                sFilter &= "PostedDate >= #" & CDate(txtDateFrom.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
             End If
 
             If txtDateThru.Text <> "" Then
                 If sFilter <> "" Then sFilter &= " And "
                 ' Adding 23:59:59 keeps the whole last day, e.g. "12/31/24" becomes "PostedDate <=
                 ' #12/31/24 23:59:59#".
-                sFilter &= "PostedDate <= #" & Format(CDate(txtDateThru.Text), "MM/dd/yy") & " 23:59:59#"
+                sFilter &= "PostedDate <= #" & CDate(txtDateThru.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & " 23:59:59#"
             End If
         End If
 
