@@ -92,7 +92,7 @@ Partial Public Class frmFroRes
                             ' Nights are matched by date through a DataTable.Select date literal,
                             ' e.g. 5 March 2024 becomes #03/05/24#. Nights with no match keep the
                             ' recalculated values.
-                            Dim drOld() As DataRow = dtOrigRates.Select("TierDate = #" & Format(CDate(dtCompRates.Rows(i).Item("TierDate")), "MM/dd/yy") & "#")
+                            Dim drOld() As DataRow = dtOrigRates.Select("TierDate = #" & CDate(dtCompRates.Rows(i).Item("TierDate")).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
                             Dim dTierDate As Date = CDate(dtCompRates.Rows(i).Item("TierDate"))
                             If drOld.Length > 0 Then
                                 If bFound Then
