@@ -49,7 +49,7 @@ Partial Public Class frmFroRes
       aDate = dtNewRates.Rows(ii)("TierDate")
       ' A # date literal in a DataTable filter is read month-first, so this format must stay
       ' MM/dd/yy whatever the display culture is.
-      drArray = dtSaveRates.Select("TierDate = #" & Format(aDate, "MM/dd/yy") & "#")
+      drArray = dtSaveRates.Select("TierDate = #" & aDate.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
       If drArray.Length > 0 Then
         ' A change to or from a null rate is not logged. A new date with no matching saved row is
         ' not logged either, and only the first matching saved row is compared.
