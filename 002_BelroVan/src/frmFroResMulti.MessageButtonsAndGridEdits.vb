@@ -497,7 +497,7 @@ Partial Public Class frmFroResMulti
         For iRow = intStartRow To iEndRow
             ' The grid date in column 1 is matched against TierDate as an MM/dd/yy literal. Only
             ' arrTierRows(0) is read, so every grid row needs a tier row for its date.
-            arrTierRows = mdsTemp.Tables("ResRateTier").Select("TierDate =  #" & Format(CDate(grdRate(iRow, 1)), "MM/dd/yy") & "#")
+            arrTierRows = mdsTemp.Tables("ResRateTier").Select("TierDate =  #" & CDate(grdRate(iRow, 1)).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
             ' Currency strings are compared, so differences below the displayed precision count as
             ' no change.
             If Format(arrTierRows(0)("OverrideRate"), "C") <> Format(grdRate(iRow, 6), "C") Then
