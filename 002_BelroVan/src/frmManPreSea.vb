@@ -485,12 +485,12 @@ Public Class frmManPreSea
         If txtStartDate.Text <> "" Then
             ' Filter dates go between # signs in month-first form; for example, 15 March 2024
             ' becomes #03/15/24#.
-            strFilter &= strAnd & " ( DateAssigned >= #" & Format(CDate(txtStartDate.Text), "MM/dd/yy") & "#)"
+            strFilter &= strAnd & " ( DateAssigned >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#)"
             strAnd = " AND "
         End If
 
         If txtEndDate.Text <> "" Then
-            strFilter &= strAnd & " ( DateAssigned <= #" & Format(CDate(txtEndDate.Text), "MM/dd/yy") & "#) "
+            strFilter &= strAnd & " ( DateAssigned <= #" & CDate(txtEndDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#) "
             strAnd = " AND "
         End If
 
@@ -533,12 +533,12 @@ Public Class frmManPreSea
         End If
 
         If txtStartDate.Text <> "" Then
-            strFilter &= strAnd & " ( DateAssigned >= #" & Format(CDate(txtStartDate.Text), "MM/dd/yy") & "#) "
+            strFilter &= strAnd & " ( DateAssigned >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#) "
             strAnd = " AND "
         End If
 
         If txtEndDate.Text <> "" Then
-            strFilter &= strAnd & " ( DateAssigned <= #" & Format(CDate(txtEndDate.Text), "MM/dd/yy") & "#) "
+            strFilter &= strAnd & " ( DateAssigned <= #" & CDate(txtEndDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#) "
             strAnd = " AND "
         End If
 
