@@ -29,7 +29,7 @@ Partial Public Class frmRevDetail
         style5.WrapText = True
 
         'Filter the grid rows to the displayed date range
-        sFilter = "ProjectedDate >= #" & Format(mdStartDate, "MM/dd/yy") & "# And ProjectedDate <= #" & Format(mdEndDisplayDate, "MM/dd/yy") & "#"
+        sFilter = "ProjectedDate >= #" & mdStartDate.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# And ProjectedDate <= #" & mdEndDisplayDate.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
         ' Status index 1 keeps only rows where a new tier has been entered.
         If cboStatus.SelectedIndex = 1 Then sFilter = sFilter & " AND NewTierEdit <> ''"
         ' Dates inside # in a RowFilter are read month-first whatever the UI culture, so MM/dd/yy
@@ -344,7 +344,7 @@ Partial Public Class frmRevDetail
             Try
                 ' The window is the start date plus 14 days inclusive, up to 15 rows. CDate reads
                 ' the text in the current culture, while the filter needs month-first.
-                datView.RowFilter = "ProjectedDate >= #" & Format(CDate(txtStartDate.Text), "MM/dd/yy") & "# And ProjectedDate <= #" & Format(DateAdd(DateInterval.Day, 14, CDate(txtStartDate.Text)), "MM/dd/yy") & "#"
+                datView.RowFilter = "ProjectedDate >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# And ProjectedDate <= #" & DateAdd(DateInterval.Day, 14, CDate(txtStartDate.Text)).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
 
                 If Not datView Is Nothing Then
                     For Each datRow In datView
