@@ -72,7 +72,7 @@ Partial Public Class frmSetRatPac
 
         ' Lists only seasons ending no earlier than six months before the system date, sorted by
         ' start date. The cutoff goes into the filter as a #MM/dd/yy# literal.
-        mSeasonView = New DataView(Business.Management.GetSeason.Tables(0), "EndDate >= #" & Format(mSystemDate.AddMonths(-6), "MM/dd/yy") & "#", "StartDate", DataViewRowState.CurrentRows)
+        mSeasonView = New DataView(Business.Management.GetSeason.Tables(0), "EndDate >= #" & mSystemDate.AddMonths(-6).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#", "StartDate", DataViewRowState.CurrentRows)
 
         SetupgrdSeason()
         If mSeasonView.Count > 0 Then
