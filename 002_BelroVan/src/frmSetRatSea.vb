@@ -92,7 +92,7 @@ Public Class frmSetRatSea
                     ' Only edited rows that already have a SeasonID and start on or after today's
                     ' accounting date are sent. The date goes into the filter as a #MM/dd/yy#
                     ' literal.
-                    Dim dv As New DataView(mdsSeason.Tables(0), "SeasonID > 0 AND StartDate >= #" & Format(dtCurrentDate, "MM/dd/yy") & "#", "SeasonID", DataViewRowState.ModifiedCurrent)
+                    Dim dv As New DataView(mdsSeason.Tables(0), "SeasonID > 0 AND StartDate >= #" & dtCurrentDate.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#", "SeasonID", DataViewRowState.ModifiedCurrent)
 
                     For Each drv In dv
                         ' Rows still being added are skipped here. Only edits to existing seasons
