@@ -95,7 +95,7 @@ Partial Public Class frmSetTWOverrideRate
 		'=======================================================
 		'Build a list of all the Promotional Codes that match Discount Code
 		'=======================================================
-		sAvailDate = "AvailDate=#" & Format(CDate(grdDiscounts.Item(GrdDiscountRowID, 2)), "MM/dd/yy") & "#"
+		sAvailDate = "AvailDate=#" & CDate(grdDiscounts.Item(GrdDiscountRowID, 2)).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
 		sRoomTypeID = " AND RoomTypeID=" & CStr(grdDiscounts.Item(GrdDiscountRowID, 4))
 		sDiscountCodeID = " AND DiscountCodeID=" & CStr(grdDiscounts.Item(GrdDiscountRowID, 3))
 		sRows = sAvailDate & sRoomTypeID & sDiscountCodeID
