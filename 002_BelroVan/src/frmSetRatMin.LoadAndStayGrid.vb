@@ -154,7 +154,7 @@ Partial Public Class frmSetRatMin
                 ' before IsDate.
                 If CType(grdMNS.Item(iIdx, 0), String) <> "" AndAlso
                     IsDate(grdMNS.Item(iIdx, 0)) Then
-                    If CType(grdMNS.Item(iIdx, 0), Date).Date = DayOf Then
+                    If CType(grdMNS.Item(iIdx, 0), Date).Date = DayOf.Date Then
                         If CType(grdMNS.Item(iIdx, 3), String) <> "" AndAlso
                             IsNumeric(grdMNS.Item(iIdx, 3)) AndAlso
                             CType(grdMNS.Item(iIdx, 3), Integer) = StatusID AndAlso
