@@ -1427,8 +1427,9 @@ Public Class frmInfo
     End Sub
 
     Private Sub pbEventCal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbEventCal.Click
-        Dim frmCal As New frmEventCalendar
-        frmCal.ShowDialog()
+        Using frmCal As New frmEventCalendar
+            frmCal.ShowDialog()
+        End Using
 
     End Sub
 
