@@ -257,6 +257,7 @@ Partial Public Class frmFroRes
                 .ArrivalDate_Switch = mdArrivalDate_Switch      '  C#3507 20130305
             }
             teFroResGroup.ShowDialog()
+            teFroResGroup.Dispose()
 
         Catch ex As Exception
         End Try
