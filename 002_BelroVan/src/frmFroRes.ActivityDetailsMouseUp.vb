@@ -76,10 +76,11 @@ Partial Public Class frmFroRes
             If grdActivityDetails(selection.r1, 0) Is Nothing Then
                 Exit Sub
             End If
-            ' The start column is moved onto the first date column so that the past-date check
-            ' reads a date.
+            ' The start column is moved onto the first date column, in the selection too, so that
+            ' the past-date check and the loops below read dates.
             If beginCol < miColBegin Then
                 beginCol = miColBegin
+                selection.c1 = beginCol
             End If
 
             ' if begin date selected is less than today, don't allow them to reserve
@@ -364,6 +365,11 @@ Partial Public Class frmFroRes
                     Next
                 Next
             End If
+
+            If grdActivities(grdActivities.RowSel, 4) = m_sMsg_0x209b0fd3_Revolving AndAlso Not rateBaseValue > 0 AndAlso rateMaxDivisor = 0 Then
+                MsgBox(m_sMsg_Activity_is_unavailable_in_one_or_more_selected_time_interval_please_try_later)
+                Exit Sub
+            End If
             sDateCol = ""
             If maArrayDateCol(selection.c1) = maArrayDateCol(selection.c2) Then
                 sDateCol = maArrayDateCol(selection.c1).ToShortDateString
@@ -424,7 +430,7 @@ Partial Public Class frmFroRes
                             If (grdActivities(grdActivities.RowSel, 4) = m_sMsg_0x209b0fd3_Revolving AndAlso _
                                 (CInt(grdActivityDetails(row, col)) >= adults + kids OrElse _
                                     isAvailabilityLess = True)) OrElse _
-                                    (grdActivities(grdActivities.RowSel, 4) = m_sMsg_0x3c52ffa5_Open_Times AndAlso _
+                                    ((grdActivities(grdActivities.RowSel, 4) = m_sMsg_0x3c52ffa5_Open_Times OrElse rateBaseValue > 0) AndAlso _
                                     (CInt(grdActivityDetails(row, col)) >= 1)) Then
 
 
