@@ -195,8 +195,8 @@ Partial Public Class frmFroRes
                                 Exit Sub
                             End If
                             ' The new adult count plus the stored child count must not be zero. A
-                            ' cell holding Nothing converts to 0 here.
-                            If CInt(grdResActivityDetail.Editor.Text.Trim()) + CInt(grdResActivityDetail(e.Row, ResActvs.child)) = 0 Then
+                            ' blank or null cell counts as 0 here.
+                            If CInt(grdResActivityDetail.Editor.Text.Trim()) + GetCountOrZero(grdResActivityDetail(e.Row, ResActvs.child)) = 0 Then
                                 e.Cancel = True
                                 MsgBox(m_sMsg_Number_of_Adults_Child_cant_be_zero_please_enter_valid_number_for_this_Activity)
                                 Exit Sub
@@ -205,14 +205,14 @@ Partial Public Class frmFroRes
                                 iActvAvailability = CType(Activity.GetActivityAvail(miSelActivityID, dCheckInDate, dCheckOutDate, dCheckInTime, dcheckoutTime, 0, iReqUnits, CStr(0)), Integer)
                                 ' Adults and children together are checked against availability,
                                 ' not each one alone.
-                                If iActvAvailability < CInt(grdResActivityDetail.Editor.Text.Trim()) + CInt(grdResActivityDetail(e.Row, ResActvs.child)) Then
+                                If iActvAvailability < CInt(grdResActivityDetail.Editor.Text.Trim()) + GetCountOrZero(grdResActivityDetail(e.Row, ResActvs.child)) Then
                                     MsgBox(m_sMsg_Adult_Child_Count_Exceeds_Total_Available_Items_for_this_Activity_Avail & CStr(iActvAvailability) & ")")
                                     grdResActivityDetail.Editor.Text = sPrevData
                                     Exit Sub
                                 Else
                                     ' Both parts are recalculated from the rates. For example, 2
                                     ' adults at 40.0 plus 1 child at 15.0 give 95.0.
-                                    grdResActivityDetail(e.Row, ResActvs.totamount_DataKey) = CType(grdResActivityDetail.Editor.Text.Trim(), Integer) * CType(dAdultRate, Double) + CType(grdResActivityDetail(e.Row, ResActvs.child), Integer) * CType(dChildRate, Double)
+                                    grdResActivityDetail(e.Row, ResActvs.totamount_DataKey) = CType(grdResActivityDetail.Editor.Text.Trim(), Integer) * CType(dAdultRate, Double) + GetCountOrZero(grdResActivityDetail(e.Row, ResActvs.child)) * CType(dChildRate, Double)
 
                                     mblnSaveResActvMode = True
                                     '' SaveEditedResActivityData for activity with adult count
@@ -246,14 +246,14 @@ Partial Public Class frmFroRes
                                 Exit Sub
                             End If
                             ' The new child count plus the stored adult count must not be zero.
-                            If CInt(grdResActivityDetail.Editor.Text.Trim()) + CInt(grdResActivityDetail(e.Row, ResActvs.adult)) = 0 Then
+                            If CInt(grdResActivityDetail.Editor.Text.Trim()) + GetCountOrZero(grdResActivityDetail(e.Row, ResActvs.adult)) = 0 Then
                                 e.Cancel = True
                                 MsgBox(m_sMsg_Number_of_Adults_Child_cant_be_zero_please_enter_valid_number_for_this_Activity)
                                 Exit Sub
                             Else
                                 Dim iActvAvailability As Integer
                                 iActvAvailability = CType(Activity.GetActivityAvail(miSelActivityID, dCheckInDate, dCheckOutDate, dCheckInTime, dcheckoutTime, 0, iReqUnits, CStr(0)), Integer)
-                                If iActvAvailability < CInt(grdResActivityDetail(e.Row, ResActvs.adult) + CInt(grdResActivityDetail.Editor.Text.Trim())) Then
+                                If iActvAvailability < GetCountOrZero(grdResActivityDetail(e.Row, ResActvs.adult)) + CInt(grdResActivityDetail.Editor.Text.Trim()) Then
                                     MsgBox(m_sMsg_Adult_Child_Count_Exceeds_Total_Available_Items_for_this_Activity_Avail & CStr(iActvAvailability) & ")")
                                     grdResActivityDetail.Editor.Text = sPrevData
                                     Exit Sub
@@ -261,7 +261,7 @@ Partial Public Class frmFroRes
                                     ' The same formula as for adults, with the child count taken
                                     ' from the editor. For example, 1 child at 15.0 plus 2 adults
                                     ' at 40.0 give 95.0.
-                                    grdResActivityDetail(e.Row, ResActvs.totamount_DataKey) = CType(grdResActivityDetail.Editor.Text.Trim(), Integer) * CType(dChildRate, Double) + CType(grdResActivityDetail(e.Row, ResActvs.adult), Integer) * CType(dAdultRate, Double)
+                                    grdResActivityDetail(e.Row, ResActvs.totamount_DataKey) = CType(grdResActivityDetail.Editor.Text.Trim(), Integer) * CType(dChildRate, Double) + GetCountOrZero(grdResActivityDetail(e.Row, ResActvs.adult)) * CType(dAdultRate, Double)
 
                                     mblnSaveResActvMode = True
                                     '' SaveEditedResActivityData for activity with child count
@@ -283,8 +283,18 @@ Partial Public Class frmFroRes
                 End Select
             End If
         Catch _ex As Exception
+            mblnSaveResActvMode = False
+            e.Cancel = True
+            MsgBox(_ex.Message)
         End Try
     End Sub
+
+    Private Function GetCountOrZero(ByVal value As Object) As Integer
+        If value Is Nothing OrElse value Is DBNull.Value OrElse Convert.ToString(value).Trim = "" Then
+            Return 0
+        End If
+        Return CInt(value)
+    End Function
 #End Region
 
 End Class
