@@ -239,7 +239,7 @@ Partial Public Class frmFroRes
                     sCashierReceiptText = .Editor.Text
                 End If
             Else
-                If Not .Editor.Text Is Nothing OrElse .Editor.Text.Trim() <> "" Then
+                If Not .GetData(row, 19) Is System.DBNull.Value AndAlso Not .GetData(row, 19) Is Nothing Then
                     sCashierReceiptText = CStr(.Item(row, 19))
                 End If
             End If
@@ -255,33 +255,33 @@ Partial Public Class frmFroRes
 
             'Get the Number of Adults
             If col = 10 Then
-                If Not .Editor.Text Is Nothing OrElse .Editor.Text.Trim() <> "" Then
+                If Not .Editor.Text Is Nothing AndAlso .Editor.Text.Trim() <> "" Then
                     iRowNumAdults = CInt(.Editor.Text)
                 End If
             Else
-                If Not .Editor.Text Is Nothing OrElse .Editor.Text.Trim() <> "" Then
+                If Not .GetData(row, 10) Is System.DBNull.Value AndAlso Not .GetData(row, 10) Is Nothing Then
                     iRowNumAdults = CInt(.Item(row, 10))
                 End If
             End If
 
             'Get the Number of Children
             If col = 11 Then
-                If Not .Editor.Text Is Nothing OrElse .Editor.Text.Trim() <> "" Then
+                If Not .Editor.Text Is Nothing AndAlso .Editor.Text.Trim() <> "" Then
                     iRowNumChildren = CInt(.Editor.Text)
                 End If
             Else
-                If Not .Editor.Text Is Nothing OrElse .Editor.Text.Trim() <> "" Then
+                If Not .GetData(row, 11) Is System.DBNull.Value AndAlso Not .GetData(row, 11) Is Nothing Then
                     iRowNumChildren = CInt(.Item(row, 11))
                 End If
             End If
 
             'Get the Number of Infants
             If col = 12 Then
-                If Not .Editor.Text Is Nothing OrElse .Editor.Text.Trim() <> "" Then
+                If Not .Editor.Text Is Nothing AndAlso .Editor.Text.Trim() <> "" Then
                     iRowNumInfants = CInt(.Editor.Text)
                 End If
             Else
-                If Not .Editor.Text Is Nothing OrElse .Editor.Text.Trim() <> "" Then
+                If Not .GetData(row, 12) Is System.DBNull.Value AndAlso Not .GetData(row, 12) Is Nothing Then
                     iRowNumInfants = CInt(.Item(row, 12))
                 End If
             End If
