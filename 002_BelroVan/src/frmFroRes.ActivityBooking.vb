@@ -142,6 +142,7 @@ Partial Public Class frmFroRes
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -328,6 +329,10 @@ Partial Public Class frmFroRes
 
         With grdResActivityDetail
             For i As Integer = 1 To .Rows.Count - 1
+                intACount = 0
+                strAdultCount = CStr(0)
+                strChildCount = CStr(0)
+                strInfantCount = CStr(0)
                 If .Item(i, 0) IsNot Nothing AndAlso .Item(i, 0) IsNot DBNull.Value AndAlso CStr(.Item(i, 0)).Trim <> "" Then intACount = CInt(CDbl(.Item(i, 0)))
                 If .Item(i, 2) IsNot Nothing AndAlso .Item(i, 2) IsNot DBNull.Value AndAlso CStr(.Item(i, 2)).Trim <> "" Then intRowNum = CInt(.Item(i, 2)) Else intRowNum = 0
                 If .Item(i, 13) IsNot Nothing AndAlso .Item(i, 13) IsNot DBNull.Value AndAlso CStr(.Item(i, 13)).Trim <> "" Then strAdultCount = CStr(CDbl(.Item(i, 13)))
