@@ -151,10 +151,11 @@ Partial Public Class frmFroRes
                 Me.lblSelectedActivity.Text = ""
             End With
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
 
         ' This is outside the Try, so the flag is cleared even when a bad date or a failed lookup
-        ' is swallowed by the empty Catch.
+        ' ends in the Catch.
         mblnSettingupGrid = False
     End Sub
 
