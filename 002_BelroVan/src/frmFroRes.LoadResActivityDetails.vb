@@ -182,7 +182,7 @@ Partial Public Class frmFroRes
                 .Rows(0).StyleDisplay.WordWrap = True
             End With
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
         mblnSettingupGrid = False
     End Sub
