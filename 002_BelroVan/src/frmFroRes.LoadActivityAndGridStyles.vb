@@ -212,22 +212,21 @@ Partial Public Class frmFroRes
                             End If
 
                             If .GetDataDisplay(intRowSel, 8).Trim <> "" Then
-                                ' GetDataDisplay returns the "#,##0.00" formatted text, and CInt
-                                ' rounds it to an integer. A charge of 0.40 (or 0.50, which rounds
-                                ' to even) gives 0 and is left out of the summary.
-                                If CInt(.GetDataDisplay(intRowSel, 8).Trim) <> 0 Then
+                                ' GetDataDisplay returns the "#,##0.00" formatted text, read as a
+                                ' decimal, so a charge below one unit such as 0.40 is shown too.
+                                If CDec(.GetDataDisplay(intRowSel, 8).Trim) <> 0 Then
                                     strSelectedActivity = strSelectedActivity & "  " & m_sMsg_0x17ba7d8e_ChargeItem & " " & .GetDataDisplay(intRowSel, 8)
                                 End If
                             End If
 
                             If .GetDataDisplay(intRowSel, 9).Trim <> "" Then
-                                If CInt(.GetDataDisplay(intRowSel, 9).Trim) <> 0 Then
+                                If CDec(.GetDataDisplay(intRowSel, 9).Trim) <> 0 Then
                                     strSelectedActivity = strSelectedActivity & "  " & m_sMsg_0x7b36dd3b_ChargeAdult & " " & .GetDataDisplay(intRowSel, 9)
                                 End If
                             End If
 
                             If .GetDataDisplay(intRowSel, 10).Trim <> "" Then
-                                If CInt(.GetDataDisplay(intRowSel, 10).Trim) <> 0 Then
+                                If CDec(.GetDataDisplay(intRowSel, 10).Trim) <> 0 Then
                                     strSelectedActivity = strSelectedActivity & " " & m_sMsg_0xfd1b1c5c_and_ChargeChild & " " & .GetDataDisplay(intRowSel, 10)
                                 End If
                             End If
