@@ -26,7 +26,7 @@ Partial Public Class frmFroRes
 
     ''' <summary>
     ''' Fills the activity grid from the start date in txtSDDate up to departure. Pass True when
-    ''' txtSDDate and mdBeginDate have already been set, as the arrow handlers do. Any exception is
+    ''' txtSDDate has already been set, as the arrow handlers do. Any exception is
     ''' swallowed and leaves the grid unbound.
     ''' </summary>
     Public Sub LoadActivityDetails(ByVal blnSkipSettingDate As Boolean)
@@ -56,6 +56,7 @@ Partial Public Class frmFroRes
 
             ' Despite its name, this holds the first date shown, not the arrival.
             dArrivalDate = CDate(txtSDDate.Text.Trim)
+            mdBeginDate = dArrivalDate
             Try
                 ' Days from the start to departure, e.g. start 10th, departure 14th gives 4. On a
                 ' parse failure it stays 0.
@@ -95,7 +96,7 @@ Partial Public Class frmFroRes
                     'VM-MMR 136 - Activity Detail - All columns are showing instead of first 14 day columns
                     For iCounter = miColBegin To .Cols.Count - 1
                         .Cols.Item(iCounter).Width = 70
-                        ' Headers come from mdBeginDate, not the date passed to
+                        ' Headers come from mdBeginDate, which is set to the date passed to
                         ' GetActivityDetails. Column miColBegin + n shows mdBeginDate + n days,
                         ' e.g. with miColBegin 4 and mdBeginDate the 10th, column 6 is the 12th.
                         .Cols.Item(iCounter).Caption = Globals.VM_Date.FmtDayMonth(DateAdd(DateInterval.Day, (iCounter - miColBegin), mdBeginDate))
