@@ -93,4 +93,27 @@ Public Class GroupRoomingListTests
         Assert.Empty(mMessages)
     End Sub
 
+    <Fact>
+    Public Sub AdultCountTypedForABookedActivityWithNoChildCountIsSaved()
+        ' A kayak tour (20 an adult, 10 a child, ten places) booked for the group with one adult and no child count.
+        SQLServer.ExecSQL("INSERT INTO Activity (ActivityID, ActivityCode, Description, AcctCodeID, TotalQty, PerAdultCharge, PerChildCharge) VALUES (1, 'KAYAK', 'Kayak tour', 1, 10, 20, 10)")
+        SQLServer.ExecSQL("INSERT INTO ResActivityDetail (ResActivityDetailID, ResID, ActivityID, AcctCodeID, StartDate, EndDate, StartTime, EndTime, Items, Adults, ChargeItem, ChargeAdult, ChargeChild, SubTotal, GroupID) " &
+                          "VALUES (1, 0, 1, 1, '2026-12-15', '2026-12-15', '10:00 AM', '11:00 AM', 0, 1, 0, 20, 10, 20, 4)")
+        Using frm As New frmFroGro
+            frm.Show()
+            frm.miGroupHistoryID = 10
+            frm.miGroupAllocationID = 4
+            frm.LoadGroupAllocationInfo()
+            GetType(frmFroGro).Assembly.GetType("BelroVan.modMain").GetField("gGroupID", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, 4)
+            frm.LoadResActivityDetails(False)
+            ' Two adults typed into the booking's adults cell.
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdResActivityDetail")
+            grd.Select(1, 11)
+            GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grd, New Object() {New KeyPressEventArgs("2"c)})
+            Assert.True(grd.FinishEditing())
+        End Using
+        Assert.Empty(mMessages)
+        Assert.Equal({"2", "40"}, SQLServer.ExecSQLReturnDT("SELECT Adults, SubTotal FROM ResActivityDetail WHERE ResActivityDetailID = 1", "ResActivityDetail").Rows(0).ItemArray.Select(Function(o) CDec(o).ToString("0")))
+    End Sub
+
 End Class
