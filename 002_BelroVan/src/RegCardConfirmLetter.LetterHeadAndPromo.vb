@@ -215,14 +215,14 @@ Partial Public Class RegCardConfirmLetter
                     If Len(sHTMLFileName) > 0 Then
                         ' A non-empty sSubjectHTML replaces the hotel-name subject. The language
                         ' is looked up per reservation.
-                        Reservation.EmailHTML(sHTMLFileName, Trim(CStr(drow("Email"))), CInt(drow("ResID")), LanguagePreference.GetLanguageIDByResID(CInt(drow("ResID"))), 1, IIf(Len(sSubjectHTML) = 0, sSubject, sSubjectHTML))
-                        If bMsgboxAfterEmail = True Then
+                        Dim bSent As Boolean = Reservation.EmailHTML(sHTMLFileName, Trim(CStr(drow("Email"))), CInt(drow("ResID")), LanguagePreference.GetLanguageIDByResID(CInt(drow("ResID"))), 1, IIf(Len(sSubjectHTML) = 0, sSubject, sSubjectHTML))
+                        If bMsgboxAfterEmail = True AndAlso bSent Then
                             MsgBox(Globals.Translate.TranslatePhrase(Nothing, "sStr_Email Sent") & " " & drow("Email"))
                         End If
                     Else
                         'Else send a generic letter if no HTML
-                        Globals.UtilityEmail.EmailDocument(sFilename, sToAddress, IIf(Len(sSubjectHTML) = 0, sSubject, sSubjectHTML), sText, sEmailSender)
-                        If bMsgboxAfterEmail = True Then
+                        Dim bSent As Boolean = Globals.UtilityEmail.EmailDocument(sFilename, sToAddress, IIf(Len(sSubjectHTML) = 0, sSubject, sSubjectHTML), sText, sEmailSender)
+                        If bMsgboxAfterEmail = True AndAlso bSent Then
                             MsgBox(Globals.Translate.TranslatePhrase(Nothing, "sStr_Email Sent") & " " & drow("Email"))
                         End If
                     End If
