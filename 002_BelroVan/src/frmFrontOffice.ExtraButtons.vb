@@ -153,8 +153,7 @@ Partial Public Class frmFrontOffice
         ' An empty file name means no HTML letter exists for this letter ID. The proforma is then
         ' e-mailed in the body, not as an attachment, for the whole group.
         If Len(BlockA) > 0 Then
-            Reservation.EmailHTML(BlockA, NewMDIGro.txtEmail.Text, NewMDIGro.miGroupAllocationID, languageId, 0, "")
-            MsgBox(m_sMsg_The_Email_was_sent_to + " " + NewMDIGro.txtEmail.Text)
+            If Reservation.EmailHTML(BlockA, NewMDIGro.txtEmail.Text, NewMDIGro.miGroupAllocationID, languageId, 0, "") Then MsgBox(m_sMsg_The_Email_was_sent_to + " " + NewMDIGro.txtEmail.Text)
         Else
             Dim invoiceEmail As BelroVan.Business.Proforma.ProformaInvoiceForGroup = New BelroVan.Business.Proforma.ProformaInvoiceForGroup(languageId, GSFID)
             Dim as_attachment As Boolean = False
