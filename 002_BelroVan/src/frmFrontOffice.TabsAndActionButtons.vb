@@ -587,11 +587,10 @@ Partial Public Class frmFrontOffice
                     iRDLID = oReport.GetConfLetterID(iResStatusID, iLangID, hAdvDeposit)
                     sFileName = Reservation.GetHTMLFileName(NewMDIGro.miGroupAllocationID, True, iRDLID)
                     ' When an HTML file name exists, that file is e-mailed and a confirmation is
-                    ' shown. Otherwise the report object builds and sends the letter itself, with
-                    ' no message here.
+                    ' shown once it is sent. Otherwise the report object builds and sends the letter
+                    ' itself, with no message here.
                     If Len(sFileName) > 0 Then
-                        Reservation.EmailHTML(sFileName, NewMDIGro.txtEmail.Text, NewMDIGro.miGroupAllocationID, iLangID)
-                        MsgBox(m_sMsg_The_Email_was_sent_to & " " & NewMDIGro.txtEmail.Text)
+                        If Reservation.EmailHTML(sFileName, NewMDIGro.txtEmail.Text, NewMDIGro.miGroupAllocationID, iLangID) Then MsgBox(m_sMsg_The_Email_was_sent_to & " " & NewMDIGro.txtEmail.Text)
                     Else
                         oReport.EmailConfirmLetterGRP(iLangID, NewMDIGro.txtEmail.Text, False, NewMDIGro.miGroupAllocationID, True)
                     End If
