@@ -330,9 +330,9 @@ Partial Public Class frmFroRes
                     ' and the mod log entry is written here. GtyCXL is only used on the other two
                     ' paths.
                     If Len(sHTMLFileName) > 0 Then
-                        EmailHTML(sHTMLFileName, email, resv, iLanguageCodeID, 1, "")
+                        Dim bSent As Boolean = EmailHTML(sHTMLFileName, email, resv, iLanguageCodeID, 1, "")
                         AddResModLog(resv, m_sMsg_20_EMail_Confirm_Letter, "", "", VM_EmpLogIn.EmployeeID)
-                        If bMsgboxAfterEmail Then
+                        If bMsgboxAfterEmail AndAlso bSent Then
                             MsgBox(m_sMsg_21_The_Email_was_sent_to & " " & email)
                         End If
 
@@ -418,9 +418,9 @@ Partial Public Class frmFroRes
                     ' routine writes the proforma mod log entry itself.
                     If Len(sHTMLFileName) > 0 Then
 
-                        EmailHTML(sHTMLFileName, email, resv, lngLanguageCodeID, 1, "")
+                        Dim bSent As Boolean = EmailHTML(sHTMLFileName, email, resv, lngLanguageCodeID, 1, "")
                         AddResModLog(resv, m_sMsg_20P_EMail_Proforma_Invoice, "", "", VM_EmpLogIn.EmployeeID)
-                        If bMsgboxAfterEmail Then
+                        If bMsgboxAfterEmail AndAlso bSent Then
                             MsgBox(m_sMsg_21_The_Email_was_sent_to & " " & email)
                         End If
                     Else
