@@ -721,17 +721,18 @@ Done:
                 If Not (m_dtPropertyInfo.Rows(0).Item("WebAddress") Is System.Convert.DBNull) Then
                     sHotelWebAddr = m_dtPropertyInfo.Rows(0).Item("WebAddress")
                 End If
-                ' The Country column is read as a non-NULL integer ID. The name lookup
-                ' returning no row leaves the name empty.
-                i_prop_country_id = m_dtPropertyInfo.Rows(0).Item("Country")
-                dt = SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & i_prop_country_id & ")", "NewTable")
-                If Not dt Is Nothing Then
-                    If dt.Rows.Count > 0 Then sPropertycountry_name = dt.Rows(0)(0)
+                ' A null Country, or the name lookup returning no row, leaves the name empty.
+                If Not IsDBNull(m_dtPropertyInfo.Rows(0).Item("Country")) Then
+                    i_prop_country_id = m_dtPropertyInfo.Rows(0).Item("Country")
+                    dt = SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & i_prop_country_id & ")", "NewTable")
+                    If Not dt Is Nothing Then
+                        If dt.Rows.Count > 0 Then sPropertycountry_name = dt.Rows(0)(0)
+                    End If
                 End If
                 ' PrintPropertyCountry decides only whether the country prints in the hotel
                 ' address. sPropertycountry_name is still compared against the guest countries
                 ' further down.
-                If dt_subLogo.Rows(0)("PrintPropertyCountry") Then
+                If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintPropertyCountry") Then
                     sPropertyCountry = sPropertycountry_name
                 Else
                     sPropertyCountry = ""
@@ -880,7 +881,7 @@ Done:
             End If
             SetParamFieldValue(paramFields, "TaxID", sHotelTaxID, "")
             ' 071912 - Only pass the guest info if printing that info is activated within Property Setup (Print Tab)
-            If dt_subLogo.Rows(0)("PrintGuestCountry") Then
+            If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintGuestCountry") Then
                 SetParamFieldValue(paramFields, "GuestCountry", m_dtHdr.Rows(0)("GuestCountry"), "")
                 SetParamFieldValue(paramFields, "GuestBillCountry", m_dtHdr.Rows(0)("BillCountry"), "")
             Else
@@ -902,7 +903,7 @@ Done:
                 End If
             End If
             ' 071912 - Handle the Guest's Corporate Name as a separate print option.
-            If (Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso
+            If (dt_subLogo.Rows.Count = 0 OrElse Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso
                (Not m_dtHdr Is Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0).Item("Company")) AndAlso
                (m_dtHdr.Rows(0).Item("Company") <> "")) Then
                 SetParamFieldValue(paramFields, "GuestCompanyName", (m_dtHdr.Rows(0).Item("Company")), "")
@@ -1296,13 +1297,15 @@ Done:
             If Not (m_dtPropertyInfo.Rows(0).Item("WebAddress") Is System.Convert.DBNull) Then
                 sHotelWebAddr = m_dtPropertyInfo.Rows(0).Item("WebAddress")
             End If
-            i_prop_country_id = m_dtPropertyInfo.Rows(0).Item("Country")
-            dt = SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & i_prop_country_id & ")", "NewTable")
-            If Not dt Is Nothing Then
-                If dt.Rows.Count > 0 Then sPropertycountry_name = dt.Rows(0)(0)
+            If Not IsDBNull(m_dtPropertyInfo.Rows(0).Item("Country")) Then
+                i_prop_country_id = m_dtPropertyInfo.Rows(0).Item("Country")
+                dt = SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & i_prop_country_id & ")", "NewTable")
+                If Not dt Is Nothing Then
+                    If dt.Rows.Count > 0 Then sPropertycountry_name = dt.Rows(0)(0)
+                End If
             End If
 
-            If dt_subLogo.Rows(0)("PrintPropertyCountry") Then
+            If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintPropertyCountry") Then
                 sPropertyCountry = sPropertycountry_name
             Else
                 sPropertyCountry = ""
@@ -1383,7 +1386,7 @@ Done:
         SetParamFieldValue(paramFields, "TaxID", sHotelTaxID, "")
 
         ' 071912 - Only pass the guest info if printing that info is activated within Property Setup (Print Tab)
-        If dt_subLogo.Rows(0)("PrintGuestCountry") Then
+        If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintGuestCountry") Then
             SetParamFieldValue(paramFields, "GuestCountry", m_dtHdr.Rows(0)("GuestCountry"), "")
             SetParamFieldValue(paramFields, "GuestBillCountry", m_dtHdr.Rows(0)("BillCountry"), "")
         Else
@@ -1400,7 +1403,7 @@ Done:
             End If
         End If
         ' 071912 - Handle the Guest's Corporate Name as a separate print option.
-        If (Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso
+        If (dt_subLogo.Rows.Count = 0 OrElse Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso
            (Not m_dtHdr Is Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0).Item("Company")) AndAlso
            (m_dtHdr.Rows(0).Item("Company") <> "")) Then
             SetParamFieldValue(paramFields, "GuestCompanyName", (m_dtHdr.Rows(0).Item("Company")), "")
@@ -1663,12 +1666,14 @@ Done:
                 If Not (m_dtPropertyInfo.Rows(0).Item("WebAddress") Is System.Convert.DBNull) Then
                     sHotelWebAddr = m_dtPropertyInfo.Rows(0).Item("WebAddress")
                 End If
-                Dim i_prop_country_id As Integer = m_dtPropertyInfo.Rows(0).Item("Country")
-                Dim dt As DataTable = SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & i_prop_country_id & ")", "NewTable")
-                If Not dt Is Nothing Then
-                    If dt.Rows.Count > 0 Then sPropertycountry_name = dt.Rows(0)(0)
+                If Not IsDBNull(m_dtPropertyInfo.Rows(0).Item("Country")) Then
+                    Dim i_prop_country_id As Integer = m_dtPropertyInfo.Rows(0).Item("Country")
+                    Dim dt As DataTable = SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & i_prop_country_id & ")", "NewTable")
+                    If Not dt Is Nothing Then
+                        If dt.Rows.Count > 0 Then sPropertycountry_name = dt.Rows(0)(0)
+                    End If
                 End If
-                If dt_subLogo.Rows(0)("PrintPropertyCountry") Then
+                If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintPropertyCountry") Then
                     sPropertyCountry = sPropertycountry_name
                 Else
                     sPropertyCountry = ""
@@ -1834,7 +1839,7 @@ Done:
             sFolioHeading = GetFolioHeading(m_LanguageID)
             SetParamFieldValue(paramFields, "FolioHeading", sFolioHeading, "")
             ' 071912 - Only pass the guest info if printing that info is activated within Property Setup (Print Tab)
-            If dt_subLogo.Rows(0)("PrintGuestCountry") Then
+            If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintGuestCountry") Then
                 SetParamFieldValue(paramFields, "GuestCountry", m_dtHdr.Rows(0)("GuestCountry"), "")
                 SetParamFieldValue(paramFields, "GuestBillCountry", m_dtHdr.Rows(0)("BillCountry"), "")
             Else
@@ -1851,7 +1856,7 @@ Done:
                 End If
             End If
             ' 071912 - Handle the Guest's Corporate Name as a separate print option.
-            If (Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso
+            If (dt_subLogo.Rows.Count = 0 OrElse Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso
                (Not m_dtHdr Is Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0).Item("Company")) AndAlso
                (m_dtHdr.Rows(0).Item("Company") <> "")) Then
                 SetParamFieldValue(paramFields, "GuestCompanyName", (m_dtHdr.Rows(0).Item("Company")), "")
@@ -2373,13 +2378,15 @@ Done:
             If Not (m_dtPropertyInfo.Rows(0).Item("WebAddress") Is System.Convert.DBNull) Then
                 sHotelWebAddr = m_dtPropertyInfo.Rows(0).Item("WebAddress")
             End If
-            i_prop_country_id = m_dtPropertyInfo.Rows(0).Item("Country")
-            dt = SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & i_prop_country_id & ")", "NewTable")
-            If Not dt Is Nothing Then
-                If dt.Rows.Count > 0 Then sPropertycountry_name = dt.Rows(0)(0)
+            If Not IsDBNull(m_dtPropertyInfo.Rows(0).Item("Country")) Then
+                i_prop_country_id = m_dtPropertyInfo.Rows(0).Item("Country")
+                dt = SQLServer.ExecSQLReturnDT("Select dbo.udf_VM_GetCountryNameByID (" & i_prop_country_id & ")", "NewTable")
+                If Not dt Is Nothing Then
+                    If dt.Rows.Count > 0 Then sPropertycountry_name = dt.Rows(0)(0)
+                End If
             End If
 
-            If dt_subLogo.Rows(0)("PrintPropertyCountry") Then
+            If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintPropertyCountry") Then
                 sPropertyCountry = sPropertycountry_name
             Else
                 sPropertyCountry = ""
@@ -2459,7 +2466,7 @@ Done:
         End If
 
         ' 071912 - Only pass the guest info if printing that info is activated within Property Setup (Print Tab)
-        If dt_subLogo.Rows(0)("PrintGuestCountry") Then
+        If dt_subLogo.Rows.Count > 0 AndAlso dt_subLogo.Rows(0)("PrintGuestCountry") Then
             SetParamFieldValue(paramFields, "GuestCountry", m_dtHdr.Rows(0)("GuestCountry"), "")
             SetParamFieldValue(paramFields, "GuestBillCountry", m_dtHdr.Rows(0)("BillCountry"), "")
         Else
@@ -2477,7 +2484,7 @@ Done:
         End If
         SetParamFieldValue(paramFields, "TaxID", sHotelTaxID, "")
         ' 071912 - Handle the Guest's Corporate Name as a separate print option.
-        If (Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso
+        If (dt_subLogo.Rows.Count = 0 OrElse Not dt_subLogo.Rows(0)("SuppressPrintingComanyName")) AndAlso
            (Not m_dtHdr Is Nothing AndAlso m_dtHdr.Rows.Count > 0 AndAlso Not IsDBNull(m_dtHdr.Rows(0).Item("Company")) AndAlso
            (m_dtHdr.Rows(0).Item("Company") <> "")) Then
             SetParamFieldValue(paramFields, "GuestCompanyName", (m_dtHdr.Rows(0).Item("Company")), "")
