@@ -613,7 +613,8 @@ Partial Public Class frmFroCasDet
 
                             dtLogo = Reports.PropertyLogo(" WHERE [Logo] = 'HEADER' ")
                             ' Only the first HEADER logo row decides whether letters are sent
-                            ' automatically.
+                            ' automatically; without one, none is sent.
+                            If dtLogo.Rows.Count = 0 Then Exit Try
                             pAutoSendThankYouLetter = dtLogo.Rows(0).Item("AutoSendThankYouLetter")
 
                             If pAutoSendThankYouLetter = True Then
