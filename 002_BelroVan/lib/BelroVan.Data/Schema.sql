@@ -858,7 +858,6 @@ CREATE TABLE AccountingCode (
     Active bit NOT NULL DEFAULT 1,
     DetailDailyCategory int NULL,
     PaymentMethodID int NULL,
-    IsMgmtFee bit NOT NULL DEFAULT 0,
     ExtraQty int NULL,
     -- A posting type's category (AcctType: 1 revenue, 2 payment), and the settings of an accounting code that its set-up lists.
     AllowDesc bit NOT NULL DEFAULT 0,

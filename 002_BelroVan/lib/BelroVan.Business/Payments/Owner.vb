@@ -140,14 +140,15 @@ Public Class Owner
     End Function
 
     ''' <summary>
-    ''' The accounting codes that are management fees charged to owners, in the fee set-up's
-    ''' drop-down order: ID, code and description (ComboDesc), description, then the link columns
-    ''' the drop-down hides (an accounting code, its ID, whether it adds up), and last the code and
-    ''' description that a picked fee row copies.
+    ''' The accounting codes that a management fee charged to owners can be posted under: the
+    ''' active revenue codes that are not taxes, as the other revenue lists take them. In the fee
+    ''' set-up's drop-down order: ID, code and description (ComboDesc), description, then the link
+    ''' columns the drop-down hides (an accounting code, its ID, whether it adds up), and last the
+    ''' code and description that a picked fee row copies.
     ''' </summary>
     Public Shared Function GetAcctMgtmFeeCodes() As DataTable
         Return QueryDT("SELECT AcctCodeID AS AcctCodeId, AcctCode + ' - ' + ISNULL(Description, '') AS ComboDesc, Description AS [Desc], 'A' AS LinkerType, AcctCodeID AS LinkerID, 1 AS SummableCode, AcctCode, Description " &
-                       "FROM AccountingCode WHERE Active = 1 AND ISNULL(IsMgmtFee, 0) = 1 ORDER BY AcctCode", "AccountingCode")
+                       "FROM AccountingCode WHERE Active = 1 AND AcctTypeID = 1 AND ISNULL(AcctRevTypeID, 0) <> 1 ORDER BY AcctCode", "AccountingCode")
     End Function
 
     ''' <summary>
