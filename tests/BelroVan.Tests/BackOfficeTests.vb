@@ -714,6 +714,37 @@ Public Class BackOfficeTests
         Assert.Equal("PRINT CHECKS|1|1", drLog("TransType") & "|" & drLog("StartCheck") & "|" & drLog("EndCheck"))
     End Sub
 
+    ''' <summary>
+    ''' The revenue code MF made on the accounting code screen and picked in the fee grid's drop-down
+    ''' of the owners' set-up for the category STD typed there is kept, once the screen closes, for
+    ''' STD with its code and not as a one-time charge.
+    ''' </summary>
+    <Fact>
+    Public Sub ManagementFeePickedOnTheOwnerSetupIsStoredForItsCategoryAndNotAsOneTime()
+        Dim mgmt As frmManagement = OpenModule(Of frmManagement)()
+        Dim seen As List(Of String) = AddDailyDetailCategory(mgmt, "REV", "Revenue")
+        seen.AddRange(AddAccountingCode(mgmt, "MF", "Management fee", True, "Revenue", "", "NO", "Revenue"))
+        mgmt.Close()
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnOwnSta_B_Click")
+        Click(home, "mnuOwnSta_Setup_Click")
+        Dim frm As frmAccOwn_Setup = Screen(Of frmAccOwn_Setup)(home)
+        Dim cat As C1.Win.C1TrueDBGrid.C1TrueDBGrid = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdCategoryCode")
+        seen.AddRange(Answering(Sub()
+                                    TypeRow(cat, 1, "STD", "Standard")
+                                    ' Back on its row the category is saved and the fee grid shows its fees.
+                                    GridView(cat).CurrentCell = GridView(cat).Rows(0).Cells(cat.Columns(1).DataField)
+                                    Pump()
+                                    TypeRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdManFees"), 3, "MF")
+                                    frm.Close()
+                                End Sub))
+
+        Assert.Empty(seen)
+        Assert.Equal({"STD|MF|MF|Management fee|False"}, SQLServer.ExecSQLReturnDT("SELECT C.CategoryCode, A.AcctCode, M.AcctCode, M.Description, M.OneTimeCharge FROM ManFee M " &
+                                                                              "LEFT JOIN OwnerCategoryCode C ON C.OwnerCatCodeID = M.OwnerCatCodeID LEFT JOIN AccountingCode A ON A.AcctCodeID = M.AcctCodeID", "ManFee").
+                     Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray.Select(Function(o) CStr(If(IsDBNull(o), "", o))))).ToArray())
+    End Sub
+
 #End Region
 
 #Region "Accounting reports, histories and the night audit"
