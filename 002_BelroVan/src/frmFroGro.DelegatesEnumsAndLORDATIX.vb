@@ -197,11 +197,13 @@ Partial Public Class frmFroGro
                         ElseIf Len(LORDATIX_Interface.PhoneNumber) > VM_App.iTelephonePart2 + VM_App.iTelephonePart3 Then
                             ' With no country part, the first iTelephonePart1 digits become the
                             ' area code and the rest the telephone.
+                            txtCountryCode.Text = ""
                             txtAreaCode.Text = VB.Left(LORDATIX_Interface.PhoneNumber, VM_App.iTelephonePart1)
                             txtTelephone.Text = Mid(LORDATIX_Interface.PhoneNumber, VM_App.iTelephonePart1 + 1)
                         Else
                             ' If the number is too short for an area code, all of it goes into the
                             ' telephone box.
+                            txtCountryCode.Text = ""
                             txtAreaCode.Text = ""
                             txtTelephone.Text = LORDATIX_Interface.PhoneNumber
                         End If
@@ -216,9 +218,11 @@ Partial Public Class frmFroGro
                             txtFax.Text = Mid(LORDATIX_Interface.FaxNumber, LORDATIX_Interface.FaxNumber.Length _
                                                        - (VM_App.iTelephonePart2 + VM_App.iTelephonePart3) + 1)
                         ElseIf Len(LORDATIX_Interface.FaxNumber) > VM_App.iTelephonePart2 + VM_App.iTelephonePart3 Then
+                            txtFaxCountry.Text = ""
                             txtFaxArea.Text = VB.Left(LORDATIX_Interface.FaxNumber, VM_App.iTelephonePart1)
                             txtFax.Text = Mid(LORDATIX_Interface.FaxNumber, VM_App.iTelephonePart1 + 1)
                         Else
+                            txtFaxCountry.Text = ""
                             txtFaxArea.Text = ""
                             txtFax.Text = LORDATIX_Interface.FaxNumber
                         End If
@@ -314,6 +318,7 @@ Partial Public Class frmFroGro
         ' nothing more is added.
         iLen = Len(OnlyNumeric(txtGroupPlannerLORDATIX.Text))
 
+        If e.KeyCode = Keys.Back Then Exit Sub
         If iLen = 0 Then Exit Sub
         If iLen >= 16 Then Exit Sub
         If iLen Mod 4 = 0 Then
