@@ -220,8 +220,8 @@ Partial Public Class frmFroGro
                 miExemptFlatTax = mdsFroResGro.Tables("GroupAllocation").Rows(0)("ExemptFlatTax")
                 msExemptTaxReason = mdsFroResGro.Tables("GroupAllocation").Rows(0)("ExemptTaxReason")
                 SetUpTax()
-                frmMulti.Dispose()
             End If
+            frmMulti.Dispose()
         Catch ex As Exception
 
         End Try
@@ -256,6 +256,7 @@ Partial Public Class frmFroGro
                         miGroupHistoryID = frmList.miGroupHistoryID
                         LoadGroupInfo()
                     End If
+                    frmList.Dispose()
                 Else
 
                     MsgBox(m_sMsg_No_match_was_found_New_G & "...", MsgBoxStyle.Information, m_sMsg_No_Match)
