@@ -85,7 +85,7 @@ Partial Public Class frmFroGro
             If txtZip.Text <> "" Then
                 iRow("Zip") = txtZip.Text
             End If
-            If cboCountry.SelectedText <> "" Then
+            If cboCountry.Text <> "" Then
                 iRow("CountryID") = CType(cboCountry.SelectedValue, Integer)
             End If
             If txtCountryCode.Text <> "" Then
