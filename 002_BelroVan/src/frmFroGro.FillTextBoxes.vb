@@ -84,7 +84,7 @@ Partial Public Class frmFroGro
 
                     If Not .Item("PaymentMethodID") Is System.DBNull.Value Then cboPmtMethod.SelectedValue = .Item("PaymentMethodID")
 
-                    If CInt(.Item("PaymentMethodID")) = 16 Then
+                    If Not IsDBNull(.Item("PaymentMethodID")) AndAlso CInt(.Item("PaymentMethodID")) = 16 Then
                         ' The card is decrypted and masked only for a new group. Otherwise the
                         ' payment fields keep whatever they already hold. mstrCCNum keeps the full
                         ' decrypted number.
@@ -100,7 +100,7 @@ Partial Public Class frmFroGro
                             End If
                         End If
 
-                    ElseIf CInt(.Item("PaymentMethodID")) = 17 Then
+                    ElseIf Not IsDBNull(.Item("PaymentMethodID")) AndAlso CInt(.Item("PaymentMethodID")) = 17 Then
                         ' Method 17 shows the account and company from the first CLAccount row
                         ' only. With no row, it shows blank.
                         If mdsFroResGro.Tables("CLAccount").Rows.Count > 0 Then
