@@ -67,7 +67,7 @@ Partial Public Class frmFroGro
                             Do While intIndex <= dvGroupAllocation.Count - 1
                                 datEnd = drow("DateReserved")
                                 If intRoomTypeID <> drow("RoomTypeID") Then
-                                    SendSpecificAndAdjust(datBegin, datEnd, intRoomTypeID, mstrOrigPlanCode, 0, True)
+                                    SendSpecificAndAdjust(datBegin, datSavBegin, intRoomTypeID, mstrOrigPlanCode, 0, True)
                                     intRoomTypeID = drow("RoomTypeID")
                                     datBegin = drow("DateReserved")
                                 End If
@@ -125,7 +125,7 @@ Partial Public Class frmFroGro
                                     Else
                                         If intRoomTypeID <> drow("RoomTypeID") Then
                                             If (blnRate) OrElse (blnAdults) OrElse (blnXtraRate) Then
-                                                SendRateChange(datBeginRate, datEnd, intRoomTypeID, mstrOrigPlanCode)
+                                                SendRateChange(datBeginRate, datSavBegin, intRoomTypeID, mstrOrigPlanCode)
                                             End If
                                             blnAdults = False
                                             blnRate = False
@@ -133,7 +133,7 @@ Partial Public Class frmFroGro
                                         End If
 
                                         If intDiff <> 0 Then
-                                            SendSpecificAndAdjust(datBeginAdj, datEnd, intRoomTypeID, mstrOrigPlanCode, intDiff, False)
+                                            SendSpecificAndAdjust(datBeginAdj, datSavBegin, intRoomTypeID, mstrOrigPlanCode, intDiff, False)
                                         End If
 
                                         intRoomTypeID = drow("RoomTypeID")
@@ -462,7 +462,7 @@ Partial Public Class frmFroGro
         RefreshGridDetail()
         Validating_DropDate()
         ' Deposit due is pulled back to the arrival date when it is blank or later than arrival.
-        If txtDepositDue.Text = "" OrElse CDate(txtDepositDue.Text) > CDate(txtArrival.Text) Then
+        If txtDepositDue.Text = "" OrElse (IsDate(txtArrival.Text) AndAlso CDate(txtDepositDue.Text) > CDate(txtArrival.Text)) Then
             txtDepositDue.Text = txtArrival.Text
         End If
     End Sub
@@ -502,8 +502,8 @@ Partial Public Class frmFroGro
             datStart = mdatAuditDate
         End If
         If txtDeparture.Text <> "" AndAlso IsDate(txtDeparture.Text) Then
-            ' If the start is not before departure, the arrival date is used instead.
-            If datStart >= CDate(txtDeparture.Text) Then datStart = CDate(txtArrival.Text)
+            ' If the start is not before departure, the arrival date, when valid, is used instead.
+            If datStart >= CDate(txtDeparture.Text) AndAlso IsDate(txtArrival.Text) Then datStart = CDate(txtArrival.Text)
             lngRange = DateDiff(DateInterval.Day, datStart, CDate(txtDeparture.Text))
         End If
         ' Without a usable departure, lngRange stays 0 and becomes -1, so the grid is left
