@@ -48,6 +48,7 @@ Public Class frmFroGroHSP
     Private mstrAreaCode As String = ""
     Private mstrCountryCode As String = ""
     Private mstrEmail As String = ""
+    Private mblnGroupLoaded As Boolean = False
 #End Region
 
 #Region "Properties"
@@ -165,8 +166,12 @@ Public Class frmFroGroHSP
         Else
             'Get Group Record
             GetGroHSP(txtHSPGroupID.Text)
-            ' OK is returned even when GetGroHSP exits early, so the properties may still hold
-            ' their initial values.
+            ' OK is returned only when GetGroHSP loaded the group record.
+            If Not mblnGroupLoaded Then
+                MsgBox(m_sMsg_Please_Enter_Valid_HSP_Gr)
+                txtHSPGroupID.Focus()
+                Exit Sub
+            End If
             DialogResult = System.Windows.Forms.DialogResult.OK
         End If
         Me.Close()
@@ -196,13 +201,18 @@ Public Class frmFroGroHSP
                 Exit Sub
             End If
             ' These assignments rely on implicit conversion from text, so an empty or unparsable
-            ' id, date or night count throws here, and nothing in this form catches it.
+            ' id, or an unparsable date or night count, throws here, and nothing in this form
+            ' catches it; empty dates and night counts keep their defaults.
             mintHSPGroupID = Trim(VM_Xml.GetXML(strResult, "<Group>", "<id", ">", 1, False))
             mstrEventName = Trim(VM_Xml.GetXML(strResult, "<Group>", "<name", ">", 1, False))
-            mdatArrivalDate = Trim(VM_Xml.GetXML(strResult, "<Group>", "<date_arrival", ">", 1, False))
-            mdatDepartureDate = Trim(VM_Xml.GetXML(strResult, "<Group>", "<date_departure", ">", 1, False))
-            mdatDropDate = Trim(VM_Xml.GetXML(strResult, "<Group>", "<date_release", ">", 1, False))
-            mintNoNights = Trim(VM_Xml.GetXML(strResult, "<Group>", "<no_of_nights", ">", 1, False))
+            Dim strField As String = Trim(VM_Xml.GetXML(strResult, "<Group>", "<date_arrival", ">", 1, False))
+            If strField <> "" Then mdatArrivalDate = strField
+            strField = Trim(VM_Xml.GetXML(strResult, "<Group>", "<date_departure", ">", 1, False))
+            If strField <> "" Then mdatDepartureDate = strField
+            strField = Trim(VM_Xml.GetXML(strResult, "<Group>", "<date_release", ">", 1, False))
+            If strField <> "" Then mdatDropDate = strField
+            strField = Trim(VM_Xml.GetXML(strResult, "<Group>", "<no_of_nights", ">", 1, False))
+            If strField <> "" Then mintNoNights = strField
             ' The account element becomes GroupName, while the name element went to EventName.
             mstrGroupName = Trim(VM_Xml.GetXML(strResult, "<Group>", "<account", ">", 1, False))
             ' Holds the whole contact name until the split below divides it into first and last
@@ -250,12 +260,12 @@ Public Class frmFroGroHSP
                     mstrContactLName = arrContactFName(1) & " " & arrContactFName(2)
                     mstrContactFName = arrContactFName(0)
                 Case Else ' First Name Middle Name - Last Name & Last Name
-                    ' Only the second to fourth words form the last name, so "Ana Maria de la
-                    ' Cruz" gives first name "Ana" and last name "Maria de la", and "Cruz" is
-                    ' dropped.
-                    mstrContactLName = arrContactFName(1) & " " & arrContactFName(2) & " " & arrContactFName(3)
+                    ' The second and later words form the last name, so "Ana Maria de la
+                    ' Cruz" gives first name "Ana" and last name "Maria de la Cruz".
+                    mstrContactLName = String.Join(" ", arrContactFName, 1, arrContactFName.Length - 1)
                     mstrContactFName = arrContactFName(0)
             End Select
+            mblnGroupLoaded = True
         End If
     End Sub
 
