@@ -453,10 +453,14 @@ Partial Public Class frmFroPBXArr
         Else
             txtSDDate.Text = BelroVan.Business.Utility.AccountingTimeStamp.ToShortDateString
             txtEDDate.Text = BelroVan.Business.Utility.AccountingTimeStamp.ToShortDateString
-            m_DateFrom(miMode) = CDate(txtSDDate.Text).ToShortDateString
-            m_DateTo(miMode) = CDate(txtEDDate.Text).ToShortDateString
-            ' On later visits the saved combo choice and search text for the mode are put back,
-            ' and the grid is requeried with them.
+            If Not IsDate(m_DateFrom(miMode)) Then
+                m_DateFrom(miMode) = CDate(txtSDDate.Text).ToShortDateString
+            End If
+            If Not IsDate(m_DateTo(miMode)) Then
+                m_DateTo(miMode) = CDate(txtEDDate.Text).ToShortDateString
+            End If
+            ' On later visits the saved dates, combo choice and search text for the mode are put
+            ' back, and the grid is requeried with them.
             RestoreFormControls(miMode)
             GetSearchResult(False)
         End If
@@ -590,7 +594,11 @@ Partial Public Class frmFroPBXArr
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
-        GetSearchResult(False)
+        If (Trim(txtSDDate.Text) = "" OrElse IsDate(Trim(txtSDDate.Text))) AndAlso (Trim(txtEDDate.Text) = "" OrElse IsDate(Trim(txtEDDate.Text))) Then
+            GetSearchResult(False)
+        Else
+            MsgBox(m_sMsg_32_Please_Select_a_valid_date_Range)
+        End If
     End Sub
 
     Private Sub pbRefresh_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRefresh.MouseEnter
