@@ -227,7 +227,7 @@ Public Class frmFroPBXGue
             .Cols(3).Visible = False
             .Cols(4).Visible = False
             .Cols(5).Visible = False
-            .Cols(5).DataType = Type.GetType("Integer")
+            .Cols(5).DataType = GetType(Integer)
             .Styles.Fixed.BackColor = Utility.GridHeaderBkgrColor
             .Styles.Fixed.ForeColor = Utility.GridHeaderTextColor
 
@@ -272,6 +272,7 @@ Public Class frmFroPBXGue
         txtArrival.Clear()
         txtDeparture.Clear()
         txtComments.Clear()
+        txtInternal.Clear()
 
         cboWakeUpDay.Enabled = False
         dtWakeUpTime.Enabled = False
@@ -523,9 +524,9 @@ Public Class frmFroPBXGue
                 Dim I As Integer = 0
                 m_iSelectedGuestIndex = 0
                 While I < m_dsGuestInfo.Tables(0).Rows.Count
-                    ' This match uses GuestHistoryID only, so the first row for that guest is
-                    ' taken.
-                    If m_GuestID = m_dsGuestInfo.Tables(0).Rows(I).Item("GuestHistoryID") Then
+                    ' This match uses both GuestHistoryID and ResID, so the selected
+                    ' reservation is taken.
+                    If (m_GuestID = m_dsGuestInfo.Tables(0).Rows(I).Item("GuestHistoryID")) And (m_GuestResID = m_dsGuestInfo.Tables(0).Rows(I).Item("ResID")) Then
                         m_iSelectedGuestIndex = I
                         Exit While
                     End If
@@ -750,7 +751,7 @@ Public Class frmFroPBXGue
 
     Private Sub grdRmAllocation_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdRmAllocation.Click
         ' Column 6 is the mark-as-read image, and row 0 is the header.
-        If grdRmAllocation.ColSel = 6 And grdRmAllocation.RowSel > 0 Then
+        If grdRmAllocation.ColSel = 6 And grdRmAllocation.RowSel > 0 AndAlso Trim(CStr(grdRmAllocation.GetData(grdRmAllocation.Row, 0))) <> "" Then
             Dim CurrentDate As DateTime
             Dim time As DateTime
             Dim ReadDateTime As DateTime
@@ -962,8 +963,11 @@ Public Class frmFroPBXGue
                 txtLName.Text = sName
                 PopulateGuestInfo(m_GuestID, dst)
                 If dst.Tables(0).Rows.Count > 0 Then
-                    ' Moving focus to the grid raises txtLName.Leave, which runs its own search.
+                    ' txtLName.Leave is detached while focus moves to the grid, so it does not
+                    ' run its own search.
+                    RemoveHandler txtLName.Leave, AddressOf txtLName_Leave
                     grdGuestInfo.Focus()
+                    AddHandler txtLName.Leave, AddressOf txtLName_Leave
                     grdGuestInfo.Select(1, 2, 1, 6)
                 Else
                     txtLName.Text = ""
@@ -976,9 +980,9 @@ Public Class frmFroPBXGue
     Private Sub pbDND_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbDND.Click
         Dim DNDValue As Integer
         If cboRoom.Text <> String.Empty Then
-            ' The new state is the inverse of m_DNDflag. That flag is set by the room lookups and
-            ' by this handler. Selecting a guest row changes only the button's color and text.
-            m_DNDflag = Not m_DNDflag
+            ' The new state is the inverse of the state the button shows. Room lookups, guest
+            ' row selection and this handler set the button's color and text.
+            m_DNDflag = Not (pbDND.ForeColor = Color.Red)
             If m_DNDflag Then
                 pbDND.ForeColor = Color.Red
                 pbDND.Refresh()
@@ -1046,7 +1050,7 @@ Public Class frmFroPBXGue
                 sGuestFName = Mid$(Trim(txtLName.Text), iPos + 1)
                 ' Unlike the Enter and Tab search, this search does not limit results to IN, GTD
                 ' and HLD.
-                dst = Reservation.GetGuestReservationsByLName(sGuestLName, "FirstName LIKE '" & Replace(Trim(sGuestFName), "'", "''") & "%' ")
+                dst = Reservation.GetGuestReservationsByLName(sGuestLName, "WHERE FirstName LIKE '" & Replace(Trim(sGuestFName), "'", "''") & "%' ")
             Else
                 dst = Reservation.GetGuestReservationsByLName(txtLName.Text, "")
             End If
@@ -1266,7 +1270,7 @@ Public Class frmFroPBXGue
                 If cboRoom.SelectedValue > 0 Then
                     ' We need at least one row selected in Guest Info so that
                     ' We can get the RoomID
-                    If m_iSelectedRoomID = 0 Then
+                    If m_iSelectedRoomID <> CInt(cboRoom.SelectedValue) Then
                         m_iSelectedRoomID = CInt(cboRoom.SelectedValue)
                     End If
 
