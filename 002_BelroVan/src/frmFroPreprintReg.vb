@@ -62,6 +62,7 @@ Public Class frmFroPreprintReg
         Cal1.Visible = False
         Cal1.Enabled = False
         Cal1.SendToBack()
+        If cboSelect.SelectedIndex = 1 Then SetupIndividualCombo("'" & Globals.VM_Date.ToSql(e.Start.Date) & "'")
         ' This does nothing unless Groups Only is selected.
         SetupGroupsCombo()
     End Sub
@@ -76,6 +77,7 @@ Public Class frmFroPreprintReg
             .DisplayMember = "Description"
             .ValueMember = "ID"
             .SelectedValue = 0
+            RemoveHandler cboGroup.KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler cboGroup.KeyDown, AddressOf Utility.ComboKeyDown
         End With
     End Sub
@@ -84,8 +86,8 @@ Public Class frmFroPreprintReg
     ''' list hides the group controls.
     ''' </summary>
     Private Sub SetupGroupsCombo()
-        cboGroup.Enabled = False
         If cboSelect.SelectedIndex = 2 Then
+            cboGroup.Enabled = False
             m_arrGroups = Utility.BuildComboArray("dbo.udf_VM_GrpArrivalList('" & Globals.VM_Date.ToSql(CDate(Trim(txtResArrival1.Text))) & "')", "GroupName", "GroupID", "", "", "", "", True)
             If m_arrGroups.Count > 0 Then
                 ' The blank row at index 0 means no group is preselected.
@@ -242,6 +244,11 @@ Public Class frmFroPreprintReg
 
     Private Sub cboSelect_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSelect.SelectedIndexChanged
         If m_bLoading Then Exit Sub
+        If (cboSelect.SelectedIndex = 1 OrElse cboSelect.SelectedIndex = 2) AndAlso Not IsDate(txtResArrival1.Text) Then
+            MsgBox(m_sMsg_Please_enter_a_valid_arrival_date)
+            cboSelect.SelectedIndex = 0
+            Exit Sub
+        End If
         If cboSelect.SelectedIndex = 1 Then
             ' ToShortDateString drops any time part before the date is quoted into the function
             ' call.
@@ -251,6 +258,10 @@ Public Class frmFroPreprintReg
             lblGroup.Text = m_sMsg_Reservation
             lblGroup.Visible = True
             lblGroup.Enabled = True
+            cboRoom.Visible = False
+            cboRoom.Enabled = False
+            lblRoom.Visible = False
+            lblRoom.Enabled = False
         ElseIf cboSelect.SelectedIndex = 2 Then
             SetupGroupsCombo()
         ElseIf cboSelect.SelectedIndex = 3 Then
