@@ -112,14 +112,14 @@ Partial Public Class frmFroPromoLtr
         ElseIf m_bBeginDateMode = True Then
             txtDayOf_Promo.Text = CStr(e.Start)
             ' auto change end date if it is earlier than start date
-            If txtDayOfEnd_Promo.Text = "" OrElse CDate(txtDayOfEnd_Promo.Text) < e.Start Then
+            If Not IsDate(txtDayOfEnd_Promo.Text) OrElse CDate(txtDayOfEnd_Promo.Text) < e.Start Then
                 txtDayOfEnd_Promo.Text = CStr(e.Start)
             End If
         Else
             txtDayOfEnd_Promo.Text = CStr(e.Start)
-            ' Likewise the start date is lowered to the new end when it is blank or later, so
-            ' start never exceeds end.
-            If txtDayOf_Promo.Text = "" OrElse CDate(txtDayOf_Promo.Text) > e.Start Then
+            ' Likewise the start date is lowered to the new end when it is blank, not a date or
+            ' later, so start never exceeds end.
+            If Not IsDate(txtDayOf_Promo.Text) OrElse CDate(txtDayOf_Promo.Text) > e.Start Then
                 txtDayOf_Promo.Text = CStr(e.Start)
             End If
         End If
@@ -144,6 +144,11 @@ Partial Public Class frmFroPromoLtr
         If Not IsDate(txtDayOf_Promo.Text) Then
             MsgBox(m_sMsg_Please_enter_valid_date_t, MsgBoxStyle.Information, m_sMsg_Missing_Data)
             txtDayOf_Promo.Focus()
+            Exit Sub
+        End If
+        If Not IsDate(txtDayOfEnd_Promo.Text) Then
+            MsgBox(m_sMsg_Please_enter_valid_date_t, MsgBoxStyle.Information, m_sMsg_Missing_Data)
+            txtDayOfEnd_Promo.Focus()
             Exit Sub
         End If
         '...create the registration card object
