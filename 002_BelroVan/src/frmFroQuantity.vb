@@ -36,9 +36,10 @@ Public Class frmFroQuantity
     ''' give a total of 7.50.
     ''' </summary>
     Private Sub CalculateTotal()
+        txtTotal.Text = ""
         If txtQuantity.Text <> "" Then
             If IsNumeric(txtQuantity.Text) Then
-                If CInt(txtQuantity.Text) < 0 Then
+                If CDec(txtQuantity.Text) < 0 Then
                     txtQuantity.Text = ""
                     Exit Sub
                 End If
@@ -53,7 +54,7 @@ Public Class frmFroQuantity
 
         If txtAmountPer.Text <> "" Then
             If IsNumeric(txtAmountPer.Text) Then
-                If CInt(txtAmountPer.Text) < 0 Then
+                If CDec(txtAmountPer.Text) < 0 Then
                     txtAmountPer.Text = ""
                     Exit Sub
                 End If
@@ -67,7 +68,7 @@ Public Class frmFroQuantity
         End If
 
         txtAmountPer.Text = Utility.DecimalToCurrency(CDec(txtAmountPer.Text))
-        txtTotal.Text = Utility.DecimalToCurrency(CDec(txtAmountPer.Text) * CInt(txtQuantity.Text))
+        txtTotal.Text = Utility.DecimalToCurrency(CDec(txtAmountPer.Text) * CDec(txtQuantity.Text))
     End Sub
 
     ''' <summary>
@@ -85,7 +86,7 @@ Public Class frmFroQuantity
         CalculateTotal()
 
         ' A zero quantity or amount keeps the dialog open.
-        If IsNumeric(txtTotal.Text) AndAlso CInt(txtTotal.Text) > 0 Then
+        If IsNumeric(txtTotal.Text) AndAlso CDec(txtTotal.Text) > 0 Then
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         Else
