@@ -386,7 +386,7 @@ Public Class frmFroRLAva
         ' of the system accounting dates instead.
         If Me.txtSDDate.Text = "" Then
             txtSDDate.Text = Utility.AccountingTimeStamp().ToShortDateString
-        Else
+        ElseIf IsDate(txtSDDate.Text) Then
             ' Moves back 14 days, one full grid page. From the 20th with an audit date of the
             ' 10th, the 6th is clamped back to the 10th.
             txtSDDate.Text = DateAdd(DateInterval.Day, -14, CType(txtSDDate.Text, Date)).ToShortDateString
@@ -411,7 +411,7 @@ Public Class frmFroRLAva
 
             EndDate = EndDate.Date
             txtSDDate.Text = EndDate.ToShortDateString()
-        Else
+        ElseIf IsDate(txtSDDate.Text) Then
 
             ' Moving back one day onto the audit date still leaves the start at the audit date.
             txtSDDate.Text = DateAdd(DateInterval.Day, -1, CType(txtSDDate.Text, Date)).ToShortDateString
@@ -436,7 +436,7 @@ Public Class frmFroRLAva
 
             EndDate = EndDate.Date
             txtSDDate.Text = EndDate.ToShortDateString()
-        Else
+        ElseIf IsDate(txtSDDate.Text) Then
             txtSDDate.Text = DateAdd(DateInterval.Day, 1, CType(txtSDDate.Text, Date)).ToShortDateString
         End If
         If IsDate(Trim(txtSDDate.Text)) AndAlso CType(Trim(txtSDDate.Text), Date) > (m_AuditDate) Then
@@ -458,7 +458,7 @@ Public Class frmFroRLAva
 
             EndDate = EndDate.Date
             txtSDDate.Text = EndDate.ToShortDateString()
-        Else
+        ElseIf IsDate(txtSDDate.Text) Then
 
             txtSDDate.Text = DateAdd(DateInterval.Day, 14, CType(txtSDDate.Text, Date)).ToShortDateString
         End If
@@ -577,8 +577,9 @@ Public Class frmFroRLAva
             End If
             ' The dialog opens with the cell's current status selected.
             frmTWS.Status = CType(Me.grdRoomAva.Item(Me.grdRoomAva.Row, Me.grdRoomAva.Col), Integer)
-            If Not IsDate(Trim$(Me.txtSDDate.Text)) Then
+            If Not IsDate(Trim$(Me.txtSDDate.Text)) OrElse CType(Trim$(Me.txtSDDate.Text), Date) < m_AuditDate Then
                 MsgBox(m_sMsg_Date_invalid, MsgBoxStyle.OkOnly)
+                frmTWS.Dispose()
                 Exit Sub
             End If
 
@@ -595,6 +596,7 @@ Public Class frmFroRLAva
                     If Globals.LicenseKey.CRZalriTro2 Then
                         If Not Globals.DeviceServer.isDevActive("CR2", 15000) Then
                             MsgBox(m_sMsg_Two_Way_Interface_not_active_Update_Abort, MsgBoxStyle.OkOnly, m_sMsg_Update_Failed)
+                            frmTWS.Dispose()
                             Exit Sub
                         End If
                     End If
@@ -735,6 +737,7 @@ Public Class frmFroRLAva
             End If
 
         End If
+        frmTWS.Dispose()
 
     End Sub
 
@@ -775,13 +778,14 @@ Public Class frmFroRLAva
 
     ''' <summary>
     ''' Setting txtSDDate.Text in code also raises this event after Load. The arrow buttons first
-    ''' write an unclamped date, which is loaded here if it is valid. They then write the clamped
-    ''' date, which loads again, and then they call the refresh themselves.
+    ''' write an unclamped date, which is loaded here if it is valid and not before the audit
+    ''' date. They then write the clamped date, which loads again, and then they call the refresh
+    ''' themselves.
     ''' </summary>
     Private Sub txtSDDate_TextChanged(sender As Object, e As EventArgs) Handles txtSDDate.TextChanged
         If m_bFormLoaded Then
             If IsDate(Trim$(Me.txtSDDate.Text)) Then
-                If CType(Trim$(Me.txtSDDate.Text), Date) <= Globals.VM_Date.gdatDefaultDate Then
+                If CType(Trim$(Me.txtSDDate.Text), Date) <= Globals.VM_Date.gdatDefaultDate OrElse CType(Trim$(Me.txtSDDate.Text), Date) < m_AuditDate Then
                     Exit Sub
                 End If
             Else
