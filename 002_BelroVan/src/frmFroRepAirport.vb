@@ -48,8 +48,13 @@ Public Class frmFroRepAirport
 
     Private Sub frmFroRepAirport_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
 
-        ' The report is detached from the viewer before the form closes.
+        ' The report is detached from the viewer and released before the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+            m_rpt = Nothing
+        End If
     End Sub
 
     Private Sub frmFroRepAirport_Deactivate(sender As Object, e As EventArgs) Handles MyBase.Deactivate
