@@ -88,15 +88,23 @@ Public Class frmFroRepArr
             ' with a dangling AND.
             sCriteria &= String.Concat(sOpSyntax, "( Status <> 'OUT' )")
 
+            If Not (IsDate(txtResArrival1.Text) AndAlso IsDate(txtResArrival2.Text)) Then
+                Me.GroupBox1.Visible = True
+                Cursor.Current = Cursors.Arrow
+                Return
+            End If
+
             'clear the previous data
             If (m_dtArrivals.Rows.Count > 0) Then
                 m_dtArrivals.Clear()
                 m_dtGrpArrivals.Clear()
-                m_rpt.Close()
-                m_rpt = Nothing
                 m_CrystalViewer.ReportSource = Nothing
                 m_CrystalViewer.ParameterFieldInfo = Nothing
 
+            End If
+            If m_rpt IsNot Nothing Then
+                m_rpt.Close()
+                m_rpt = Nothing
             End If
 
             If (cbConfOnly.Checked = True) Then
