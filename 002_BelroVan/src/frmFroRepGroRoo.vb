@@ -129,7 +129,7 @@ Public Class frmFroRepGroRoo
         Else
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             ' The previous report is closed only when the previous list had rows.
-            If Me.m_dtRoomList.Rows.Count > 0 Then
+            If Not Me.m_dtRoomList Is Nothing AndAlso Me.m_dtRoomList.Rows.Count > 0 Then
                 Me.m_dtRoomList.Clear()
                 Me.m_rpt.Close()
                 Me.m_rpt = Nothing
@@ -151,7 +151,7 @@ Public Class frmFroRepGroRoo
                     Me.m_dtRoomList = Reports.GetGroRoomList(CType(miGroupID, String), "GuestName, RoomNumber")
             End Select
 
-            If Me.m_dtRoomList Is Nothing AndAlso Me.m_dtRoomList.Rows.Count <= 0 Then
+            If Me.m_dtRoomList Is Nothing OrElse Me.m_dtRoomList.Rows.Count <= 0 Then
                 Dim p As New Point
                 p = Nothing
                 p = Me.Location
