@@ -79,7 +79,7 @@ Public Class frmFroRepGroRooLabel
             Cursor.Current = Cursors.WaitCursor
             ' Rows exist only after a report was built, so a previous m_rpt is closed here before
             ' a new one replaces it.
-            If m_dtRoomList.Rows.Count > 0 Then
+            If Not m_dtRoomList Is Nothing AndAlso m_dtRoomList.Rows.Count > 0 Then
                 m_dtRoomList.Clear()
                 m_rpt.Close()
                 m_rpt = Nothing
