@@ -51,7 +51,7 @@ Public Class frmFroRepTWFC
                 End If
             End If
             m_rpt = Nothing
-            m_dtPrimary = BelroVan.Business.Reports.TwoWeekForecast(CDate(txtResArrival1.Text))
+            m_dtPrimary = BelroVan.Business.Reports.TwoWeekForecast(startDate)
 
             ' With no rows, the warning is shown and the sub returns while the viewer is still
             ' hidden. The cursor reset at the end is skipped.
@@ -249,6 +249,7 @@ Public Class frmFroRepTWFC
     Protected Overrides Sub OnActivated(ByVal e As EventArgs)
         ' Resets the cursor on activation, including after an empty result skipped the reset.
         Cursor.Current = Cursors.Arrow
+        MyBase.OnActivated(e)
     End Sub
 
     Private Sub frmFroRepTWFC_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.FormClosing
