@@ -88,6 +88,7 @@ Partial Public Class frmFroRes
                     lblTWConfReq.Visible = True
                     lblTWCxlReq.Visible = False
                     txtTWConfReq.Visible = True
+                    txtTWConfReq.Text = ""
                     Dim sPromo As String
                     sPromo = TwoWay.GetTWPromoCode(gResID)  ' BW CRS - Sure Stay
 
