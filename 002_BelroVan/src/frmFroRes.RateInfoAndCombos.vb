@@ -146,6 +146,7 @@ Partial Public Class frmFroRes
             .DisplayMember = "Description"
             .ValueMember = "ID"
             .SelectedValue = 0
+            RemoveHandler .KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler .KeyDown, AddressOf Utility.ComboKeyDown
         End With
     End Sub
@@ -162,6 +163,7 @@ Partial Public Class frmFroRes
             .DisplayMember = "Description"
             .ValueMember = "ID"
             .SelectedValue = 0
+            RemoveHandler .KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler .KeyDown, AddressOf Utility.ComboKeyDown
         End With
     End Sub
@@ -247,6 +249,7 @@ Partial Public Class frmFroRes
                 .DisplayMember = "Description"
                 .ValueMember = "ID"
                 .SelectedValue = 0
+                RemoveHandler .KeyDown, AddressOf Utility.ComboKeyDown
                 AddHandler .KeyDown,
                     AddressOf Utility.ComboKeyDown
             End With
@@ -272,6 +275,7 @@ Partial Public Class frmFroRes
                 .DisplayMember = "Description"
                 .ValueMember = "ID"
                 .SelectedValue = 0
+                RemoveHandler .KeyDown, AddressOf Utility.ComboKeyDown
                 AddHandler .KeyDown, AddressOf Utility.ComboKeyDown
             End With
             With cboDCodeWknd
@@ -280,6 +284,7 @@ Partial Public Class frmFroRes
                 .DisplayMember = "Description"
                 .ValueMember = "ID"
                 .SelectedValue = 0
+                RemoveHandler .KeyDown, AddressOf Utility.ComboKeyDown
                 AddHandler .KeyDown, AddressOf Utility.ComboKeyDown
             End With
 
@@ -409,6 +414,7 @@ Partial Public Class frmFroRes
                 .ValueMember = "ID"
                 .DisplayMember = "Description"
                 .SelectedValue = 0
+                RemoveHandler .KeyDown, AddressOf Utility.ComboKeyDown
                 AddHandler .KeyDown, AddressOf Utility.ComboKeyDown
             End With
 
@@ -457,6 +463,7 @@ Partial Public Class frmFroRes
                 .DataSource = arrTravel
                 .ValueMember = "ID"
                 .DisplayMember = "Description"
+                RemoveHandler .KeyDown, AddressOf Utility.ComboKeyDown
                 AddHandler .KeyDown, AddressOf Utility.ComboKeyDown
             End With
             txtState.Text = sState
