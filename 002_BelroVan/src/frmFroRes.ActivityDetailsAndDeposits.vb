@@ -149,7 +149,7 @@ Partial Public Class frmFroRes
             Catch ex As Exception
             End Try
 
-            DueDate = DueDate
+            DueDate = Utility.AccountingTimeStamp.Date
             If txtSDDate.Text = "" Then
                 If (txtSDDate.Text.Trim = "") And DateDiff(DateInterval.Day, CDate(txtArrival.Text), DueDate) <= 0 Then
                     'VM-MMR 12 Activity Detail First Column
@@ -224,7 +224,7 @@ Partial Public Class frmFroRes
         Catch ex As Exception
         End Try
         Dim DueDate As Date
-        DueDate = DueDate
+        DueDate = Utility.AccountingTimeStamp.Date
         If txtSDDate.Text = "" Then
             If (txtSDDate.Text.Trim = "") And DateDiff(DateInterval.Day, CDate(txtArrival.Text), DueDate) <= 0 Then
                 'VM-MMR 12 Activity Detail First Column
