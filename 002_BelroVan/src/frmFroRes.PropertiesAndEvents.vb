@@ -207,6 +207,7 @@ Public Property ResWaitListID() As Integer
         frm.ShowDialog()
         ' This runs after the dialog closes, whichever way the picker was left.
         LoadGuestHistoryInfo()
+        frm.Dispose()
       Else
         bNewGuest = True
       End If
@@ -259,7 +260,7 @@ Public Property RoomType() As String
   Set(ByVal Value As String)
     ' The combo is filled first so the value can be matched against its items.
     LoadCombo()
-    cboRoomType.SelectedText = Value
+    cboRoomType.SelectedIndex = cboRoomType.FindStringExact(Value)
     ' This is set only after the room type is in place.
     bLoaded = True
   End Set
