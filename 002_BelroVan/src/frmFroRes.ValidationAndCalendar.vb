@@ -409,15 +409,15 @@ Partial Public Class frmFroRes
                 If CType(mdsFroRes.Tables("Reservation").Rows(0).Item("ResStatusID"), Integer) = BelroVan.ReservationStatus.Reserved AndAlso IsDBNull(mdsFroRes.Tables("Reservation").Rows(0).Item("RoomID")) Then
                     ' We have a reserved room, but have not yet assigned a room
                     ' Select nothing.
-                    cboRoomCheckedIn.SelectedIndex = 0
+                    cboRoomCheckedIn.SelectedIndex = -1
                 Else
                     cboRoomCheckedIn.SelectedValue = mdsFroRes.Tables("Reservation").Rows(0).Item("RoomID")
-                End If
 
-                ' A stored RoomID that is not in the filtered list leaves no selection, so the
-                ' first entry is taken instead.
-                If cboRoomCheckedIn.SelectedValue Is Nothing Then
-                    cboRoomCheckedIn.SelectedIndex = 0
+                    ' A stored RoomID that is not in the filtered list leaves no selection, so the
+                    ' first entry is taken instead.
+                    If cboRoomCheckedIn.SelectedValue Is Nothing Then
+                        cboRoomCheckedIn.SelectedIndex = 0
+                    End If
                 End If
             End If
         End If
