@@ -197,10 +197,12 @@ Partial Public Class frmFroRes
 							mintCCAuthID = mfrmCC.CCAuthID
 							' The city-ledger account is cleared once a card is authorized.
 							miCLID = 0
+							mfrmCC.Dispose()
 						Else
 							' If the dialog is cancelled, the reservation stays saved. The payment
 							' method combo goes back to the stored value and the rest of the save
 							' is skipped.
+							mfrmCC.Dispose()
 							mdsFroRes.Tables.Remove("ReservationSubFolio")
 							' Lets reget the sub-folio again
 							mdsFroRes.Tables.Add(Reservation.GetReservationSubFolio(gResID, gFolioNumber))
@@ -258,7 +260,9 @@ Partial Public Class frmFroRes
 							If ResStatus = 4 Then UpdateResStatusChange(3)
 							mintCCAuthID = mfrmCC.CCAuthID
 							miCLID = 0
+							mfrmCC.Dispose()
 						Else
+							mfrmCC.Dispose()
 							mdsFroRes.Tables.Remove("ReservationSubFolio")
 							' Lets reget the sub-folio again
 							mdsFroRes.Tables.Add(Reservation.GetReservationSubFolio(gResID, gFolioNumber))
