@@ -128,6 +128,11 @@ Partial Public Class frmFroRes
 
             ' A limit of 0 means no limit. Prefixing "0" turns blank kids into 0. For example, 2
             ' adults + 1 kid = 3, which is rejected for a limit of 2.
+            If (aMaxGuestsByRoomType <> 0 AndAlso Not IsNumeric("0" & txtKids.Text)) Then
+                txtKids.Focus()
+                Throw New Exception(m_sMsg_Cannot_exceed & " " & CStr(aMaxGuestsByRoomType) & " " & m_sMsg_guests_defined_for_Room_Type)
+            End If
+
             If (aMaxGuestsByRoomType <> 0 AndAlso CInt(txtAdults.Text) + CInt("0" & txtKids.Text) > aMaxGuestsByRoomType) Then
 
                 ' For an existing reservation, the saved counts are restored before the error. New
