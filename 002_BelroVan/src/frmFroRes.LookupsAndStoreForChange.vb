@@ -49,6 +49,7 @@ Partial Public Class frmFroRes
             .DisplayMember = "Description"
             .SelectedIndex = -1
 
+            RemoveHandler .KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler .KeyDown, AddressOf Utility.ComboKeyDown
         End With
     End Sub
@@ -155,6 +156,7 @@ Partial Public Class frmFroRes
                 .DisplayMember = "Description"
                 .SelectedIndex = -1
 
+                RemoveHandler cboIATA.KeyDown, AddressOf Utility.ComboKeyDown
                 AddHandler cboIATA.KeyDown, AddressOf Utility.ComboKeyDown
             End With
             If cboIATA.Enabled Then
