@@ -87,7 +87,7 @@ Partial Public Class frmFroRes
                         ElseIf IsDBNull(ldrRes("Kids")) = False AndAlso
                             Not mTW_NumKids = CInt(ldrRes("Kids")) Then
                             lbSendMCIRoomAsgn = True
-                        ElseIf mTW_NumKids <> 0 Then
+                        ElseIf IsDBNull(ldrRes("Kids")) AndAlso mTW_NumKids <> 0 Then
                             lbSendMCIRoomAsgn = True
                         Else
                             With mdsFroRes.Tables("GuestHistory").Rows(0)
@@ -128,8 +128,7 @@ Partial Public Class frmFroRes
                 lbSendMCIRoomAsgn = True
 
 
-            ElseIf IsDBNull(ldrRes("Comments")) = False AndAlso
-            mTW_Comments <> CStr(ldrRes("Comments")) Then
+            ElseIf mTW_Comments <> CStr(ldrRes("Comments") & "") Then
                 lbSend = True
             ElseIf (IsDBNull(ldrRes("Kids")) = False AndAlso
             Not mTW_NumKids = CInt(ldrRes("Kids"))) OrElse
