@@ -346,6 +346,7 @@ ExitForWI_Check:
                 RefreshCompanyCombo(iSourceCodeID)
             End If
         End If
+        frmResMulti.Dispose()
 
     End Sub
 
@@ -359,6 +360,7 @@ ExitForWI_Check:
             .CityLedgerID = Me.miCLID
         End With
         frmResMulti.ShowDialog(Me)
+        frmResMulti.Dispose()
     End Sub
 
     Private Sub BuildArrayForTA()
