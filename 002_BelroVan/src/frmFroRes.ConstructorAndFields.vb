@@ -380,7 +380,7 @@ Partial Public Class frmFroRes
     Private m_sMsg_Address_Change = "Address Change"
     Private m_sMsg_Please_enter_an_arrival_date = "Please enter an arrival date!"
     Private m_sMsg_Invalid_Email_Address = "Invalid Email Address!"
-    Private m_sMsg_This_group_does_not_allow_the_front_desk_to_pick_up_rooms_Please_change_the_group_settings = """This group does not allow the front desk to pick up rooms. Please change the group settings."
+    Private m_sMsg_This_group_does_not_allow_the_front_desk_to_pick_up_rooms_Please_change_the_group_settings = "This group does not allow the front desk to pick up rooms. Please change the group settings."
     Private m_sMsg_Do_you_want_to_associate_this_reservation_to_ = "Do you want to associate this reservation to"
     Private m_sMsg_Unable_to_associate_Reservation_with_Group_since_the_groups_allocation_drop_date_has_already_occurred_You_can_alter_the_allocation_drop_date_in_the_group_program = "Unable to associate Reservation with Group since the group's allocation drop date has already occurred. You can alter the allocation drop date in the group program."
     Private m_sMsg_The_groups_allocation_drop_date_has_already_occurred = "The group's allocation drop date has already occurred."
