@@ -83,21 +83,30 @@ Partial Public Class frmFroRes
 
             ' id scan file
             strPath = ".\ID_Scan.jpg"
-            If System.IO.File.Exists(strPath) Then
-                System.IO.File.Delete(strPath)
-            End If
+            Try
+                If System.IO.File.Exists(strPath) Then
+                    System.IO.File.Delete(strPath)
+                End If
+            Catch
+            End Try
 
             ' id picture file
             strPath = ".\ID_Pic.jpg"
-            If System.IO.File.Exists(strPath) Then
-                System.IO.File.Delete(strPath)
-            End If
+            Try
+                If System.IO.File.Exists(strPath) Then
+                    System.IO.File.Delete(strPath)
+                End If
+            Catch
+            End Try
 
             ' id signture file
             strPath = ".\ID_Sig.jpg"
-            If System.IO.File.Exists(strPath) Then
-                System.IO.File.Delete(strPath)
-            End If
+            Try
+                If System.IO.File.Exists(strPath) Then
+                    System.IO.File.Delete(strPath)
+                End If
+            Catch
+            End Try
 
 
         Catch ex As Exception
@@ -264,8 +273,7 @@ Partial Public Class frmFroRes
 
             ' just check for the 600663 hotel code. not the entire length.
             ' brands have different length membership id numbers.
-            If Mid(tmpLORDATIXNumber, 2, 6) = "600663" _
-            AndAlso tmpLORDATIXNumber.Length = 17 Then
+            If Mid(tmpLORDATIXNumber, 2, 6) = "600663" Then
 
                 ' Drops the leading character, so a 17-character value keeps 16 characters that
                 ' begin with "600663".
