@@ -182,9 +182,11 @@ Partial Public Class frmFroRes
                             txtAreaCode.Text = Microsoft.VisualBasic.Mid(LORDATIX_Interface.PhoneNumber, LORDATIX_Interface.PhoneNumber.Length - (VM_App.iTelephonePart1 + VM_App.iTelephonePart2 + VM_App.iTelephonePart3) + 1, VM_App.iTelephonePart1)
                             txtTelephone.Text = Microsoft.VisualBasic.Mid(LORDATIX_Interface.PhoneNumber, LORDATIX_Interface.PhoneNumber.Length - (VM_App.iTelephonePart2 + VM_App.iTelephonePart3) + 1)
                         ElseIf Len(LORDATIX_Interface.PhoneNumber) > (VM_App.iTelephonePart2 + VM_App.iTelephonePart3) Then
+                            txtCountryCode.Text = ""
                             txtAreaCode.Text = Microsoft.VisualBasic.Left(LORDATIX_Interface.PhoneNumber, VM_App.iTelephonePart1)
                             txtTelephone.Text = Microsoft.VisualBasic.Mid(LORDATIX_Interface.PhoneNumber, VM_App.iTelephonePart1 + 1)
                         Else
+                            txtCountryCode.Text = ""
                             txtAreaCode.Text = ""
                             txtTelephone.Text = LORDATIX_Interface.PhoneNumber
                         End If
@@ -194,9 +196,11 @@ Partial Public Class frmFroRes
                             txtFaxArea.Text = Microsoft.VisualBasic.Mid(LORDATIX_Interface.FaxNumber, LORDATIX_Interface.FaxNumber.Length - (VM_App.iTelephonePart1 + VM_App.iTelephonePart2 + VM_App.iTelephonePart3) + 1, VM_App.iTelephonePart1)
                             txtFax.Text = Microsoft.VisualBasic.Mid(LORDATIX_Interface.FaxNumber, LORDATIX_Interface.FaxNumber.Length - (VM_App.iTelephonePart2 + VM_App.iTelephonePart3) + 1)
                         ElseIf Len(LORDATIX_Interface.FaxNumber) > (VM_App.iTelephonePart2 + VM_App.iTelephonePart3) Then
+                            txtFaxCountry.Text = ""
                             txtFaxArea.Text = Microsoft.VisualBasic.Left(LORDATIX_Interface.FaxNumber, VM_App.iTelephonePart1)
                             txtFax.Text = Microsoft.VisualBasic.Mid(LORDATIX_Interface.FaxNumber, VM_App.iTelephonePart1 + 1)
                         Else
+                            txtFaxCountry.Text = ""
                             txtFaxArea.Text = ""
                             txtFax.Text = LORDATIX_Interface.FaxNumber
                         End If
@@ -214,6 +218,7 @@ Partial Public Class frmFroRes
 
 
         End If
+        frmLORDATIX.Dispose()
     End Sub
 
 #End Region
@@ -233,7 +238,8 @@ Partial Public Class frmFroRes
                 ' keeps focus in the nights field.
                 txtDeparture_Validating(sender, e)
             Catch eX As Exception
-                Throw eX
+                ' Nights that do not convert keep focus here; a blank field may be left.
+                e.Cancel = txtNights.Text <> ""
             End Try
         End If
 
@@ -324,9 +330,10 @@ Partial Public Class frmFroRes
 
         ' The room type check runs again only for an existing reservation whose room count differs
         ' from the saved count.
-        If gResID <> 0 AndAlso
+        Dim iNoRoomResvd As Integer
+        If gResID <> 0 AndAlso Integer.TryParse(txtNoRoomResvd.Text, iNoRoomResvd) AndAlso
             Not (mdsFroRes.Tables("Reservation").Rows.Count > 0 AndAlso
-              mdsFroRes.Tables("Reservation").Rows(0)("NoRoomResvd") = CInt(txtNoRoomResvd.Text)) Then
+              mdsFroRes.Tables("Reservation").Rows(0)("NoRoomResvd") = iNoRoomResvd) Then
             cboRoomType_SelectionChangeCommitted(sender, Nothing)
         End If
 
