@@ -134,7 +134,7 @@ Partial Public Class frmFroRes
 
                     ' The user should be forced to select at least (rateMinMaxTotal / miOpenTimesDivisor) number of intervals
                     ' More intervals than that are OK
-                    If (rateMinMaxTotal / miOpenTimesDivisor) > (((grdActivityDetails.Selection.r2 - grdActivityDetails.Selection.r1) + 1)) Then
+                    If miOpenTimesDivisor > 0 AndAlso (rateMinMaxTotal / miOpenTimesDivisor) > (((grdActivityDetails.Selection.r2 - grdActivityDetails.Selection.r1) + 1)) Then
                         sMsg = m_sMsg_Min_Rental_Period_for_this_Open_times_Activity_is & ": " & rateMinMaxTotal.ToString & ", " & m_sMsg_please_select_and_reserve_again
                         MsgBox(sMsg)
                         Exit Sub
@@ -419,6 +419,7 @@ Partial Public Class frmFroRes
                              (CInt(grdActivityDetails(row, col)) < adults + kids) AndAlso _
                              isAvailabilityLess = False Then
                                 If MsgBox(sMsg, MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                                    If saveResActivityDetail = True Then UpdateRateInfo() : LoadResActivityDetails(False)
                                     Exit Sub
                                 End If
                                 isAvailabilityLess = True
@@ -443,12 +444,14 @@ Partial Public Class frmFroRes
                                 MsgBox(m_sMsg_Activity_is_unavailable_in_one_or_more_selected_time_interval_please_try_later)
 
                                 LoadActivityDetails(True)
+                                If saveResActivityDetail = True Then UpdateRateInfo() : LoadResActivityDetails(False)
                                 Exit Sub
 
                             End If
                         Else
                             MsgBox(m_sMsg_Activity_is_unavailable_in_one_or_more_selected_time_interval_please_try_later)
                             LoadActivityDetails(True)
+                            If saveResActivityDetail = True Then UpdateRateInfo() : LoadResActivityDetails(False)
                             Exit Sub
                         End If
                         Try
@@ -479,7 +482,7 @@ Partial Public Class frmFroRes
                                 iActvRowNum = CInt(DateDiff(DateInterval.Minute, dStartDate, dEndDate))
 
                                 Try
-                                    If (iActvRowNum - rateMinMaxTotal) > 0 Then
+                                    If (iActvRowNum - rateMinMaxTotal) > 0 AndAlso miOpenTimesDivisor > 0 Then
                                         ' Minutes beyond the minimum rental period are charged per
                                         ' interval at the base value, on top of the per-person
                                         ' amount. Example: 150 minutes, minimum 60, interval 30,
@@ -592,6 +595,7 @@ Partial Public Class frmFroRes
                             Else
                                 MsgBox(m_sMsg_Activity_is_unavailable_in_one_or_more_selected_time_interval_please_try_later)
                                 LoadActivityDetails(True)
+                                If saveResActivityDetail = True Then UpdateRateInfo() : LoadResActivityDetails(False)
                                 Exit Sub
                             End If
                         End If
@@ -608,6 +612,7 @@ Partial Public Class frmFroRes
                               (CInt(grdActivityDetails(row, col)) < (adults + kids)) AndAlso _
                             isAvailabilityLess = False Then
                                 If MsgBox(sMsg, MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                                    If saveResActivityDetail = True Then UpdateRateInfo() : LoadResActivityDetails(False)
                                     Exit Sub
                                 End If
                                 isAvailabilityLess = True
@@ -689,11 +694,13 @@ Partial Public Class frmFroRes
                             Else
                                 MsgBox(m_sMsg_Activity_is_unavailable_in_one_or_more_selected_time_interval_please_try_later)
                                 LoadActivityDetails(True)
+                                If saveResActivityDetail = True Then UpdateRateInfo() : LoadResActivityDetails(False)
                                 Exit Sub
                             End If
                         Else
                             MsgBox(m_sMsg_Activity_is_unavailable_in_one_or_more_selected_time_interval_please_try_later)
                             LoadActivityDetails(True)
+                            If saveResActivityDetail = True Then UpdateRateInfo() : LoadResActivityDetails(False)
                             Exit Sub
                         End If
                         availability = Activity.GetActivityAvail( _
@@ -731,6 +738,7 @@ Partial Public Class frmFroRes
                             ' Activity is unavailable
                             MsgBox(m_sMsg_Activity_is_unavailable_in_one_or_more_selected_time_interval_please_try_later)
                             LoadActivityDetails(True)
+                            If saveResActivityDetail = True Then UpdateRateInfo() : LoadResActivityDetails(False)
                             Exit Sub
 
 
