@@ -507,6 +507,7 @@ Partial Public Class frmFroRes
                 m_RegCard.PrintRegCard(cboLanguage.SelectedValue, nSubFolioID, frmGuestEmail.EmailFolio, frmGuestEmail.PrintFolio, True)
             Else
                 ' Cancel in the dialog returns here, before the Close call below.
+                frmGuestEmail.Dispose()
                 Exit Sub
             End If
         End If
@@ -514,6 +515,7 @@ Partial Public Class frmFroRes
         If m_RegCard IsNot Nothing Then
             m_RegCard.Close()
         End If
+        frmGuestEmail.Dispose()
     End Sub
 
 
