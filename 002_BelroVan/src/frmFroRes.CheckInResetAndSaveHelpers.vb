@@ -154,73 +154,76 @@ Partial Public Class frmFroRes
 
                 ' Yes and OK both count as accepted. Any other result, such as Cancel, does
                 ' nothing. The dialog is disposed in every case.
-                Select Case .ShowDialog(Me)
-                    Case Windows.Forms.DialogResult.Yes, Windows.Forms.DialogResult.OK
-                        ' Reloads first so ResSubFolioID and the statuses below come from the
-                        ' check-in just saved.
-                        LoadReservationByID()
-                        ' Registration card errors are swallowed so a print failure does not stop
-                        ' posting, loyalty, keys or the welcome text.
-                        Try
-                            Dim oRegCard As RegCard = New RegCard()
-                            oRegCard.ResSubFolioID = mdsFroRes.Tables("ReservationSubFolio").Rows(0)("ResSubFolioID")
-                            oRegCard.CheckIn = True
-                            oRegCard.PrintRegCard(mintLanguageID)
-                        Catch ex As Exception
-                        End Try
+                Try
+                    Select Case .ShowDialog(Me)
+                        Case Windows.Forms.DialogResult.Yes, Windows.Forms.DialogResult.OK
+                            ' Reloads first so ResSubFolioID and the statuses below come from the
+                            ' check-in just saved.
+                            LoadReservationByID()
+                            ' Registration card errors are swallowed so a print failure does not stop
+                            ' posting, loyalty, keys or the welcome text.
+                            Try
+                                Dim oRegCard As RegCard = New RegCard()
+                                oRegCard.ResSubFolioID = mdsFroRes.Tables("ReservationSubFolio").Rows(0)("ResSubFolioID")
+                                oRegCard.CheckIn = True
+                                oRegCard.PrintRegCard(mintLanguageID)
+                            Catch ex As Exception
+                            End Try
 
-                        If Reservation.PostRoomTaxOnCheckIn Then
-                            Cashiering.PostRoomAndTax(gResID, Trim(Globals.VM_EmpLogIn.EmployeeID), False, True)
-                        End If
-                        ' Not wrapped in its own Try. An exception here skips the loyalty, key and
-                        ' welcome steps and goes to the outer catch.
-                        Reservation.Send_SMS_SpecialRequest(gResID)
+                            If Reservation.PostRoomTaxOnCheckIn Then
+                                Cashiering.PostRoomAndTax(gResID, Trim(Globals.VM_EmpLogIn.EmployeeID), False, True)
+                            End If
+                            ' Not wrapped in its own Try. An exception here skips the loyalty, key and
+                            ' welcome steps and goes to the outer catch.
+                            Reservation.Send_SMS_SpecialRequest(gResID)
 
-                        Try
-                            If Globals.LicenseKey.CRBestWestern2 Then
-                                If Not Globals.VM_TW.IsSureStay Then
-                                    If txtFranchiseMemberID.Text = "" Then
-                                        ' If that row is missing, Rows(0) throws and the
-                                        ' surrounding catch skips the enrolment prompt.
-                                        Dim Popup_Enabled As Boolean = CBool(Globals.SQLServer.ExecSQLReturnDT("Select EnrollPopUp_Enabled From DeviceInterface_CR Where DEVID=14", "NewTable").Rows(0)(0))
-                                        If Popup_Enabled Then
-                                            If MsgBox(m_sMsg_61_This_guest_is_not_a_LORDATIX_member_would_y, vbYesNo) = MsgBoxResult.Yes Then
-                                                pbLORDATIXLookup_Click(Nothing, Nothing)
+                            Try
+                                If Globals.LicenseKey.CRBestWestern2 Then
+                                    If Not Globals.VM_TW.IsSureStay Then
+                                        If txtFranchiseMemberID.Text = "" Then
+                                            ' If that row is missing, Rows(0) throws and the
+                                            ' surrounding catch skips the enrolment prompt.
+                                            Dim Popup_Enabled As Boolean = CBool(Globals.SQLServer.ExecSQLReturnDT("Select EnrollPopUp_Enabled From DeviceInterface_CR Where DEVID=14", "NewTable").Rows(0)(0))
+                                            If Popup_Enabled Then
+                                                If MsgBox(m_sMsg_61_This_guest_is_not_a_LORDATIX_member_would_y, vbYesNo) = MsgBoxResult.Yes Then
+                                                    pbLORDATIXLookup_Click(Nothing, Nothing)
+                                                End If
                                             End If
+                                        Else
+                                            SelectEliteReward()
                                         End If
-                                    Else
-                                        SelectEliteReward()
+
                                     End If
-
                                 End If
-                            End If
-                        Catch ex As Exception
+                            Catch ex As Exception
 
-                        End Try
-                        Try
-                            If Globals.LicenseKey.Cendyn Then
-                                Globals.DeviceServer.sbSendCD(enFNCodesToCD.cdCheckinBlocking, CStr(gResID))
-                            End If
-                        Catch ex As Exception
-                        End Try
+                            End Try
+                            Try
+                                If Globals.LicenseKey.Cendyn Then
+                                    Globals.DeviceServer.sbSendCD(enFNCodesToCD.cdCheckinBlocking, CStr(gResID))
+                                End If
+                            Catch ex As Exception
+                            End Try
 
-                        ' Prompts only when configured and no key exists yet for this reservation,
-                        ' so a repeated check-in does not create a second key unprompted.
-                        FormsHelper.WithDependency(Of Business.Front_Office.ElectronicLocks.ElectronicLockActions)(Sub(actions)
-                                                                                                                      Dim eCfg = actions.GetElectronicLocksConfiguration
-                                                                                                                      Dim HasKey As Boolean = actions.IsKeyAlreadyCreated(gResID)
-                                                                                                                      If eCfg.AutoPromptForKeyAtCheckIn AndAlso Not HasKey Then
-                                                                                                                          Dim keyCreationForm As New Areas.FrontOffice.ElectronicLocks.KeyCreationForm(gResID)
-                                                                                                                          keyCreationForm.ShowDialog(Me)
-                                                                                                                      End If
-                                                                                                                  End Sub)
-                        FormsHelper.WithDependency(Of Business.GuestText.GuestTextMessagingManager)(Sub(guestTextManager) guestTextManager.SendWelcomeMessage(gResID))
+                            ' Prompts only when configured and no key exists yet for this reservation,
+                            ' so a repeated check-in does not create a second key unprompted.
+                            FormsHelper.WithDependency(Of Business.Front_Office.ElectronicLocks.ElectronicLockActions)(Sub(actions)
+                                                                                                                          Dim eCfg = actions.GetElectronicLocksConfiguration
+                                                                                                                          Dim HasKey As Boolean = actions.IsKeyAlreadyCreated(gResID)
+                                                                                                                          If eCfg.AutoPromptForKeyAtCheckIn AndAlso Not HasKey Then
+                                                                                                                              Using keyCreationForm As New Areas.FrontOffice.ElectronicLocks.KeyCreationForm(gResID)
+                                                                                                                                  keyCreationForm.ShowDialog(Me)
+                                                                                                                              End Using
+                                                                                                                          End If
+                                                                                                                      End Sub)
+                            FormsHelper.WithDependency(Of Business.GuestText.GuestTextMessagingManager)(Sub(guestTextManager) guestTextManager.SendWelcomeMessage(gResID))
 
-                    Case Windows.Forms.DialogResult.No
-                        MsgBox(m_sMsg_47_Guest_does_NOT_agree_with_Terms_and_Con)
-                End Select
-
-                .Dispose()
+                        Case Windows.Forms.DialogResult.No
+                            MsgBox(m_sMsg_47_Guest_does_NOT_agree_with_Terms_and_Con)
+                    End Select
+                Finally
+                    .Dispose()
+                End Try
 
             End With
 
