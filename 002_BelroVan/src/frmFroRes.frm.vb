@@ -437,6 +437,7 @@ Partial Public Class frmFroRes
             Dim frmReq As New frmFroResMulti
             frmReq.Mode = frmFroResMulti.FormMode.SpecialReqRes
             frmReq.ShowDialog()
+            frmReq.Dispose()
             ' Refreshed after the dialog closes, whatever its result.
             CheckForSpecialRequestStatus()
         End If
