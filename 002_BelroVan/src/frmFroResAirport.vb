@@ -66,6 +66,7 @@ Public Class frmFroResAirport
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        MyBase.OnLoad(e)
         Try
             ' miSubFolioID is an Integer, so only a number is appended to the filter.
             mdtAirport = Business.Globals.Tables.AirportSchedule("WHERE ResSubFolioID = " & miSubFolioID)
@@ -147,7 +148,7 @@ Public Class frmFroResAirport
 
             ' Every loaded row is deleted and the filled sides are re-added, so a save replaces
             ' the folio's schedule instead of editing rows in place.
-            For Each MyNewRow In mdtAirport.Rows
+            For Each MyNewRow In mdtAirport.Select()
                 MyNewRow.Delete()
             Next
 
@@ -167,7 +168,11 @@ Public Class frmFroResAirport
                     MyNewRow.Item("FlightDate") = DBNull.Value
                 End If
                 txtTime_pu.SelectionLength = 10
-                MyNewRow.Item("FlightTime") = ValidateTime(txtTime_pu.Text)
+                If txtTime_pu.Text.Trim.Length > 1 Then
+                    MyNewRow.Item("FlightTime") = ValidateTime(txtTime_pu.Text)
+                Else
+                    MyNewRow.Item("FlightTime") = DBNull.Value
+                End If
 
                 mdtAirport.Rows.Add(MyNewRow)
             End If
@@ -185,7 +190,11 @@ Public Class frmFroResAirport
                 Else
                     MyNewRow.Item("FlightDate") = DBNull.Value
                 End If
-                MyNewRow.Item("FlightTime") = ValidateTime(txtTime_do.Text)
+                If txtTime_do.Text.Trim.Length > 1 Then
+                    MyNewRow.Item("FlightTime") = ValidateTime(txtTime_do.Text)
+                Else
+                    MyNewRow.Item("FlightTime") = DBNull.Value
+                End If
                 mdtAirport.Rows.Add(MyNewRow)
             End If
 
