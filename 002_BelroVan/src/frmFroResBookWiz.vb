@@ -455,6 +455,7 @@ Public Class frmFroResBookWiz
                 .ShowDialog(Me)
 
                 rs = .GuestList
+                .Dispose()
             End With
             Select Case rs
                 Case frmFroResGuestList.GuestListResult.AddNew
@@ -669,6 +670,7 @@ Public Class frmFroResBookWiz
                     MsgBox("Scan Failed!")
                 End Try
             End If
+            frm.Dispose()
             System.Windows.Forms.Cursor.Current = Cursors.Default
             Exit Sub
         End If
@@ -720,6 +722,7 @@ Public Class frmFroResBookWiz
                     Exit Do
                 Else
                     If frmRegion.bExit Then
+                        frmRegion.Dispose()
                         Exit Sub
                     End If
                 End If
@@ -768,6 +771,7 @@ Public Class frmFroResBookWiz
                     Case -1
                         MsgBox(m_sMsg_0xfe2262d4_ERROR_Scanner_type_is_not_supp)
                 End Select
+                frmRegion.Dispose()
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 Exit Sub
             End If
@@ -807,6 +811,7 @@ Public Class frmFroResBookWiz
                         Exit Do
                     Else
                         If frmRegion.bExit Then
+                            frmRegion.Dispose()
                             Exit Sub
                         End If
                     End If
@@ -830,6 +835,8 @@ Public Class frmFroResBookWiz
                     End If
                 End If
             End If
+
+            frmRegion.Dispose()
 
             'Load the DL data from the barcode(ProcState) or OCR data(Autodetect)
             retCode = clsIdData.ProcState("", State)
