@@ -366,7 +366,7 @@ Partial Public Class frmFroResMulti
 	Private Sub txtOverrideWD_Leave(sender As Object, e As EventArgs) Handles txtOverrideWD.Leave
 		' The weekday rate fills the weekend only when the weekend is blank or zero. For example,
 		' weekday 89.00 with weekend 0 gives weekend 89.00, while a weekend of 95 is kept.
-		If Trim(txtOverrideWE.Text) = "" OrElse CDec(txtOverrideWE.Text) = 0 Then
+		If Trim(txtOverrideWE.Text) = "" OrElse (IsNumeric(txtOverrideWE.Text) AndAlso CDec(txtOverrideWE.Text) = 0) Then
 			txtOverrideWE.Text = txtOverrideWD.Text
 		End If
 	End Sub
