@@ -61,16 +61,16 @@ Partial Public Class frmFroResMulti
                 Try
                     objXMLDoc.LoadXml(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML)
 
-                    ' Any CorpRateLookup entries switch the view from the authorisation group to
-                    ' the history group so the user can pick a row.
+                    ' More than one CorpRateLookup entry switches the view from the authorisation
+                    ' group to the history group so the user can pick a row.
                     Dim lst1 As Xml.XmlNodeList = objXMLDoc.GetElementsByTagName("CorpRateLookup")
-                    If lst1.Count > 0 Then
+                    If lst1.Count > 1 Then
                         grpHistory.Visible = True
                         grpHistory.BringToFront()
                         grpAuthToBook.Visible = False
                         grpAuthToBook.SendToBack()
                         LoadMultiCorpResults(lst1)
-                    Else
+                    ElseIf lst1.Count = 1 Then
                         objXMLDoc.LoadXml(lst1.Item(0).OuterXml)
                         ' Corp IDs are cut to 20 characters here and in btnSelect_Click.
                         txtCode.Text = Strings.Left(objXMLDoc.GetElementsByTagName("CorpNumber").Item(0).InnerText, 20)
@@ -101,6 +101,7 @@ Partial Public Class frmFroResMulti
 
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.OkOnly, m_sMsg_Lookup_Errors)
                 End Try
             Else
                 Dim iMsg As String = ""
