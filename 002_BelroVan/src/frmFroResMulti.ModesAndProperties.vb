@@ -119,7 +119,7 @@ Partial Public Class frmFroResMulti
                     grpSpecialRequest.Text = ""
                     Width = grpSpecialRequest.Width + 16
 
-                    Height = grpSpecialRequest.Top + grpGrid.Height + mintButtonOffset
+                    Height = grpSpecialRequest.Top + grpSpecialRequest.Height + mintButtonOffset
 
                     cmdSave.Visible = False
 
