@@ -547,9 +547,11 @@ Partial Public Class frmFroResMulti
             sourceCodeFilteredTable = Globals.Tables.SalesSourceTotal(" Where AcctPeriodID = " & accountPeriodID &
                                                                             " AND SourceCodeID = " & mintSourceCodeID)
 
-            ' This expects at least one totals row. An empty result throws, and with no Try here
-            ' the exception reaches the caller.
-            txtRevMTD.Text = Format(sourceCodeFilteredTable.Rows(0)("CurrentYearRoomRev"), "c")
+            ' The month-to-date box is filled only when a totals row exists; with none it is left
+            ' as it was.
+            If sourceCodeFilteredTable IsNot Nothing AndAlso sourceCodeFilteredTable.Rows.Count > 0 Then
+                txtRevMTD.Text = Format(sourceCodeFilteredTable.Rows(0)("CurrentYearRoomRev"), "c")
+            End If
 
             ' The year-to-date figure comes from a separate calculation and is assigned without
             ' currency formatting here.
