@@ -222,6 +222,12 @@ Partial Public Class frmFroResMulti
                         mdsTemp.Tables("SpecialRequest").Rows.Add(objRow)
                         Reservation.UpdateResSpecialRequest(mdsTemp)
 
+                    ElseIf mbIsDirty Then
+                        If mintResID > 0 Then
+                            intResID = mintResID
+                        Else
+                            intResID = CInt(gResID)
+                        End If
                     End If
                     ' After a save the button is hidden, so a second click cannot add the same
                     ' request again.
