@@ -66,7 +66,7 @@ Partial Public Class frmFroResMulti
             Me.m_dtPBXMessages_Pending.AcceptChanges()
 
             'Check if Guest is checked in and has a room, then send the Message Waiting signal
-            If Me.m_dsGuestInfo.Tables(0).Rows(Me.m_iSelectedGuestIndex).Item("STATUS") = "IN" AndAlso Me.msRoomNo <> "" Then
+            If Me.m_dsGuestInfo.Tables(0).Rows.Count > 0 AndAlso Me.m_dsGuestInfo.Tables(0).Rows(Me.m_iSelectedGuestIndex).Item("STATUS") = "IN" AndAlso Me.msRoomNo <> "" Then
                 ' The command is "PBX~StartMsgWaiting~room~1", with the room number trimmed.
                 DeviceServer.sbSend(enFNCodesToSRV.SendCommands, "PBX~" & enAction.StartMsgWaiting.ToString & "~" & VB.Trim(msRoomNo) & "~1")
             End If
