@@ -362,8 +362,8 @@ Partial Public Class frmFroResMulti
         Select Case Me.miMode
             Case FormMode.PendingMessage
                 ' Only a click on the mark-as-read icon column counts, and row 0 is the fixed
-                ' header. The ID below is read from Row, while this test uses RowSel.
-                If Me.grdRate.ColSel = 6 And Me.grdRate.RowSel > 0 Then
+                ' header. This test and the ID below both use the cursor cell, Row and Col.
+                If Me.grdRate.Col = 6 And Me.grdRate.Row > 0 Then
                     Dim lngResMsgID As Integer
                     Dim dtReadDate As Date = Nothing
                     Dim dtDate As Date = Nothing
