@@ -47,6 +47,8 @@ Partial Public Class frmFroResMulti
             End Select
         Catch ex As Exception
 
+        Finally
+            oForm.Dispose()
         End Try
 
     End Sub
@@ -260,6 +262,11 @@ Partial Public Class frmFroResMulti
     Private Sub btnApply_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnApply.Click
 
         If (Len(Trim(txtOverrideWD.Text)) > 0) Then
+            If Not IsNumeric(txtOverrideWD.Text) Then
+                txtOverrideWD.Text = ""
+                txtOverrideWD.Focus()
+                Exit Sub
+            End If
             ' The upper limit is 99,999,999.99.
             If (CDbl(CDec(txtOverrideWD.Text)) > 99999999.99) Then
                 txtOverrideWD.Text = ""
@@ -278,6 +285,11 @@ Partial Public Class frmFroResMulti
         End If
 
         If (Len(Trim(txtOverrideWE.Text)) > 0) Then
+            If Not IsNumeric(txtOverrideWE.Text) Then
+                txtOverrideWE.Text = ""
+                txtOverrideWE.Focus()
+                Exit Sub
+            End If
             If (CDbl(CDec(txtOverrideWE.Text)) > 99999999.99) Then
                 txtOverrideWE.Text = ""
                 MsgBox(m_sMsg_Amount_must_not_be_greate)
