@@ -142,9 +142,11 @@ Public Class frmFroResResWai
 
                 mdsFroWaiList = Reservation.GetWaitList(CInt(cboStatus.SelectedValue), strLastName, SDate, EDate)
 
-            Catch
+            Catch ex As System.Exception
                 SDate = Date.Today
                 EDate = Date.Today
+                MsgBox(ex.Message)
+                Exit Sub
             End Try
         End If
 
@@ -262,7 +264,7 @@ Public Class frmFroResResWai
                 ' The end must be strictly after the start.
                 Case 270
                     ' from date can not be greater than the to date
-                    If CDate(txtSDDate.Text) >= e.Start Then
+                    If txtSDDate.Text <> "" AndAlso CDate(txtSDDate.Text) >= e.Start Then
                         txtEDDate.Focus()
                         Throw New Exception(m_sMsg_To_Date_must_be_greater_than_the_From_Date)
                     End If
