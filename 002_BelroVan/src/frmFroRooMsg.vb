@@ -307,7 +307,7 @@ Public Class frmFroRooMsg
         ' seconds zeroed. For example, at 00:30, before the accounting day has rolled over, the
         ' message is stamped with the previous accounting day at 00:30.
         ldtReadDate = New Date(ldtAcctgTstamp.Year, ldtAcctgTstamp.Month, ldtAcctgTstamp.Day, ldtReadDate.Hour, ldtReadDate.Minute, 0)
-        If grdRmAllocation.ColSel = 6 And grdRmAllocation.RowSel > 0 Then
+        If grdRmAllocation.ColSel = 6 And grdRmAllocation.RowSel > 0 AndAlso IsNumeric(grdRmAllocation.GetData(grdRmAllocation.Row, 0)) Then
             ' Column 0 holds ResMsgID, which is used as the message key.
             liMsgID = grdRmAllocation.GetData(grdRmAllocation.Row, 0)
             liByID = Globals.VM_EmpLogIn.EmployeeID
