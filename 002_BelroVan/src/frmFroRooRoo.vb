@@ -829,12 +829,14 @@ Partial Public Class frmFroRooRoo
             Dim iForm As Integer = 1
             frm = New Controls.RoomPhoto(iForm, CInt(grdExpanded.GetData(grdExpanded.Row, 0)), CStr(grdExpanded.GetData(grdExpanded.Row, 1)))
             frm.ShowDialog()
+            frm.Dispose()
         ElseIf grdExpanded.ColSel = 13 And grdExpanded.RowSel > 0 Then
             'Bring up details of modifiers
             If Trim(grdExpanded.GetData(grdExpanded.Row, 10)) <> "" Then
                 RmQualifier = New frmLU_Qualifiers
                 RmQualifier.m_sRoomNumber = CInt(grdExpanded.GetData(grdExpanded.Row, 1)).ToString
                 RmQualifier.ShowDialog()
+                RmQualifier.Dispose()
             End If
         End If
 
@@ -1125,13 +1127,12 @@ Partial Public Class frmFroRooRoo
         End If
         If cboQua2.SelectedIndex > 0 Then
             If cboQua2.SelectedValue <> cboQua1.SelectedValue And cboQua2.SelectedValue <> cboQua3.SelectedValue And cboQua2.SelectedValue <> cboQua4.SelectedValue Then
-
+                iFilterCount += 1
+                sFilterRoomQual &= sConcat & CInt(cboQua2.SelectedValue).ToString
+                sConcat = ","c
             Else
                 cboQua2.SelectedIndex = 0
             End If
-            iFilterCount += 1
-            sFilterRoomQual &= sConcat & CInt(cboQua2.SelectedValue).ToString
-            sConcat = ","c
         End If
         If cboQua3.SelectedIndex > 0 Then
             If cboQua3.SelectedValue <> cboQua1.SelectedValue And cboQua3.SelectedValue <> cboQua2.SelectedValue And cboQua3.SelectedValue <> cboQua4.SelectedValue Then
@@ -1228,6 +1229,7 @@ Partial Public Class frmFroRooRoo
 
         ' Nothing is printed when the filter dialog is cancelled.
         If Not frmRmRackFilter.ShowDialog = DialogResult.OK Then
+            frmRmRackFilter.Dispose()
             Exit Sub
         End If
         Cursor.Current = Cursors.WaitCursor
@@ -1239,6 +1241,7 @@ Partial Public Class frmFroRooRoo
         Else
             MsgBox(m_sMsg_33_No_rooms_match_selected_criteria)
         End If
+        frmRmRackFilter.Dispose()
         Cursor.Current = Cursors.Arrow
     End Sub
     Private Sub pbPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbPrint.Click
@@ -1283,7 +1286,7 @@ Partial Public Class frmFroRooRoo
             Exit Sub
         End If
 
-        msRoomNo = Trim(grdSummary(grdSummary.MouseRow, grdSummary.MouseCol))
+        msRoomNo = Trim(grdSummary(grdSummary.MouseRow, grdSummary.MouseCol - (grdSummary.MouseCol Mod 3)))
         If Len(msRoomNo) = 0 Then
             m_grdRightClickContextMenu.MenuItems.Clear()
             Exit Sub
@@ -1329,7 +1332,7 @@ Partial Public Class frmFroRooRoo
                 style = grdSummary.GetCellStyle(grdSummary.MouseRow, grdSummary.MouseCol)
                 If Not style Is Nothing Then
                     Select Case style.Name
-                        Case "Vacant"
+                        Case "Vacant", "MaidInRm"
                             mCurrentRmStatus = eRoomStatus.VACANT
                             dvRoom = RoomRack.GetRoomHSKPStatus().DefaultView
                             dvRoom.RowFilter = "RoomNumber = '" & Trim(grdSummary(grdSummary.MouseRow, iColCountToExamine)) & "'"
@@ -1343,10 +1346,10 @@ Partial Public Class frmFroRooRoo
                                 miRoomID = dvRoom.Item(0).Item("RoomID")
                             End If
                             m_grdRightClickContextMenu.MenuItems.Add(m_MenuItemRmSetOutOfService)
-                        Case "In", "Due"
+                        Case "In", "Due", "MaidInRmIn"
                             ' Option Compare Text makes this comparison case-insensitive, so the
                             ' "In" style name matches "IN" here.
-                            If style.Name = "IN" Then
+                            If style.Name = "IN" OrElse style.Name = "MaidInRmIn" Then
                                 mCurrentRmStatus = eRoomStatus.GUEST_IN
                             Else
                                 mCurrentRmStatus = eRoomStatus.DUE_OUT
@@ -1496,6 +1499,7 @@ Partial Public Class frmFroRooRoo
         frm.RoomNo = msRoomNo
         frm.Mode = 3   ' SpReq
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -1519,6 +1523,7 @@ Partial Public Class frmFroRooRoo
         frmHskp.RoomID = miRoomID
         frmHskp.RoomNo = msRoomNo
         frmHskp.ShowDialog(Me)
+        frmHskp.Dispose()
 
         ' Refreshes after the dialog closes, whatever its result, so the new housekeeping state
         ' shows.
@@ -1532,6 +1537,7 @@ Partial Public Class frmFroRooRoo
         frmHskp.RoomID = miRoomID
         frmHskp.RoomNo = msRoomNo
         frmHskp.ShowDialog(Me)
+        frmHskp.Dispose()
 
         btnRefresh_Click(Nothing, Nothing)
     End Sub
@@ -1570,6 +1576,7 @@ Partial Public Class frmFroRooRoo
         frmWakeUP.DepartureDate = mdtDeparture
         frmWakeUP.RoomNo = msRoomNo
         frmWakeUP.ShowDialog(Me)
+        frmWakeUP.Dispose()
         frmWakeUP = Nothing
     End Sub
 
@@ -1581,6 +1588,7 @@ Partial Public Class frmFroRooRoo
         frmWorOrd.RoomID = miRoomID
         frmWorOrd.RoomNo = msRoomNo
         frmWorOrd.ShowDialog(Me)
+        frmWorOrd.Dispose()
 
         btnRefresh_Click(Nothing, Nothing)
     End Sub
@@ -1592,6 +1600,7 @@ Partial Public Class frmFroRooRoo
             frmWorOrd.RoomID = miRoomID
             frmWorOrd.RoomNo = msRoomNo
             frmWorOrd.ShowDialog(Me)
+            frmWorOrd.Dispose()
 
             btnRefresh_Click(Nothing, Nothing)
         Catch ex As Exception
@@ -1614,6 +1623,7 @@ Partial Public Class frmFroRooRoo
         frmMsg.DepartureDate = mdtDeparture
         frmMsg.RoomNo = msRoomNo
         frmMsg.ShowDialog(Me)
+        frmMsg.Dispose()
         frmMsg = Nothing
 
     End Sub
