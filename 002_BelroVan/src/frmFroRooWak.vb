@@ -96,7 +96,7 @@ Public Class frmFroRooWak
             .Cols(3).Visible = False
             .Cols(4).Visible = False
             .Cols(5).Visible = False
-            .Cols(5).DataType = Type.GetType("Integer")
+            .Cols(5).DataType = GetType(Integer)
             .Styles.Fixed.BackColor = Utility.GridHeaderBkgrColor
             .Styles.Fixed.ForeColor = Utility.GridHeaderTextColor
             .AllowMerging = AllowMergingEnum.FixedOnly
@@ -160,7 +160,7 @@ Public Class frmFroRooWak
                 grdWakupCall(iRow, 1) = CDate(ldr("WakeUpDate")).ToShortTimeString
                 grdWakupCall(iRow, 2) = ldr("EnteredByName")
                 grdWakupCall(iRow, 3) = CDate(ldr("EnteredDate")).ToShortDateString
-                grdWakupCall(iRow, 4) = CDate(ldr("EnteredDate")).ToShortDateString
+                grdWakupCall(iRow, 4) = CDate(ldr("EnteredDate")).ToShortTimeString
                 grdWakupCall(iRow, 5) = CInt(ldr("WakeUpCallID"))
                 iRow += 1
             Next
@@ -265,6 +265,10 @@ Public Class frmFroRooWak
         ' EnteredDate is the accounting date combined with the current clock time, so it can
         ' differ from the calendar date.
         dtNewWakeUpTime = New DateTime(d.Year, d.Month, d.Day, dtNewWakeUpTimeTmp.Hour, dtNewWakeUpTimeTmp.Minute, 0)
+        If dtUserSelectDateTime < dtNewWakeUpTime Then
+            MsgBox(m_sMsg_23_Cannot_set_WakeUp_Call, MsgBoxStyle.Information)
+            Exit Sub
+        End If
         ' Any time on the departure day is allowed, up to 23:59:59. With departure on the 5th, a
         ' call on the 6th at 06:00 is rejected.
         If New DateTime(mdtDeparture.Year, mdtDeparture.Month, mdtDeparture.Day, 23, 59, 59) < dtUserSelectDateTime Then
@@ -306,6 +310,7 @@ Public Class frmFroRooWak
     Private Sub pbDetail_Click(sender As Object, e As EventArgs) Handles pbDetail.Click
         Dim PBXWakeUpSummary As New frmFroPBXwakeupSum
         PBXWakeUpSummary.ShowDialog()
+        PBXWakeUpSummary.Dispose()
     End Sub
 
 End Class
