@@ -449,12 +449,14 @@ Public Class frmFroRooWorOrd
         Dim dOutOfServiceDate As Date
         Dim drNew As DataRow
 
-        dBackInServiceDate = CDate(txtBackInServiceDate.Text)
-        dOutOfServiceDate = CDate(txtOutOfServiceDate.Text)
+        If txtBackInServiceDate.Text <> "" Then
+            dBackInServiceDate = CDate(txtBackInServiceDate.Text)
+            dOutOfServiceDate = CDate(txtOutOfServiceDate.Text)
 
-        If dBackInServiceDate < dOutOfServiceDate Then 'back in service date must be greater than or equal to out of service date
-            MsgBox(m_sMsg_78_Back_in_service_date_must_be_greater_, , m_sMsg_25_Can_not_create_work_order)
-            Exit Sub
+            If dBackInServiceDate < dOutOfServiceDate Then 'back in service date must be greater than or equal to out of service date
+                MsgBox(m_sMsg_78_Back_in_service_date_must_be_greater_, , m_sMsg_25_Can_not_create_work_order)
+                Exit Sub
+            End If
         End If
 
         Select Case miMode
