@@ -121,7 +121,7 @@ Public Class frmFroRoomMemberSearch
 
             ' MemberHistory must be assigned before the form loads.
             If MemberHistory.Count > 0 Then
-                .Rows.Item(0).Selected = True
+                .Rows.Item(1).Selected = True
                 Me.btnGuestOK.Enabled = True
             End If
         End With
