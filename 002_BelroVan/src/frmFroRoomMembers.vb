@@ -93,8 +93,8 @@ Public Class frmFroRoomMembers
         ResRoomMember1.TotalGuests = iTotalRoomMemberCount
         Me.txtRoomNumber.Text = _roomInfo.RoomNumber
         Me.txtAdults.Text = _roomInfo.NumAdults
-        ' NumKids is nullable, and .Value throws when it holds no value.
-        Me.txtKids.Text = _roomInfo.NumKids.Value
+        ' NumKids is nullable; a count that is not stored shows as an empty box.
+        Me.txtKids.Text = _roomInfo.NumKids.ToString()
         Me.txtArrival.Text = _roomInfo.ArrivalDate
         Me.txtDeparture.Text = _roomInfo.DepartureDate
     End Sub
@@ -113,18 +113,20 @@ Public Class frmFroRoomMembers
 
         lstHistory = rms.HistorySearch(sLastName, sFirstName)
 
-        With New frmFroRoomMemberSearch
-            .ResRoomMemberID = iResRoomMemberID
-            .MemberHistory = lstHistory
-            .ShowDialog(Me)
-            ' Only a single picked member is returned. Any other choice leaves guest as Nothing,
-            ' and both handlers then do nothing.
-            If .GuestList = frmFroRoomMemberSearch.GuestListResult.OK Then
-                guest = .Member
-            Else
-                Dim selectedGuests = .GuestList
-            End If
-        End With
+        Using frmSearch As New frmFroRoomMemberSearch
+            With frmSearch
+                .ResRoomMemberID = iResRoomMemberID
+                .MemberHistory = lstHistory
+                .ShowDialog(Me)
+                ' Only a single picked member is returned. Any other choice leaves guest as Nothing,
+                ' and both handlers then do nothing.
+                If .GuestList = frmFroRoomMemberSearch.GuestListResult.OK Then
+                    guest = .Member
+                Else
+                    Dim selectedGuests = .GuestList
+                End If
+            End With
+        End Using
 
         Return guest
     End Function
@@ -244,7 +246,7 @@ Public Class frmFroRoomMembers
             If bDNDStatus = False AndAlso _roomInfo.ResStatus = ResStatus.CheckedIn Then
                 ' The server message that follows is PBX~UpdateDND~room~flag~last name. The fourth
                 ' field is 1 in this branch and 0 in the other.
-                PBX.UpdateDNDStatusByRoomNumber(Trim(_roomInfo.RoomNumber), False)
+                PBX.UpdateDNDStatusByRoomNumber(Trim(_roomInfo.RoomNumber), True)
                 ' All Calls to PBX are tracked thru the server (ElectronicLocks)
                 Globals.DeviceServer.sbSend(Business.enFNCodesToSRV.Server, _
                                             "PBX~" & enAction.UpdateDND.ToString _
