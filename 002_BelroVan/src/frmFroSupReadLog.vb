@@ -66,7 +66,7 @@ Public Class frmFroSupReadLog
     ''' ShowDialog; later changes are not displayed.
     ''' </summary>
     Private Sub frmSupReadLog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        txtDate.Text = PostedDate.ToString & " " & PostedDate.ToString
+        txtDate.Text = PostedDate.ToShortDateString & " " & PostedDate.ToShortTimeString
         txtPostedBy.Text = EnteredBy
         txtLog.Text = Comments
         ' Puts the caret at the start with nothing selected, so the log opens scrolled to the top.
