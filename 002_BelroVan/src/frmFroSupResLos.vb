@@ -374,12 +374,12 @@ Public Class frmFroSupResLos
             Select Case Cal1.Left
                 Case 130
                     ' A dragged range fills both fields. A single day replaces the start date only
-                    ' if it is not after the current end date. Otherwise nothing changes and the
-                    ' calendar just closes.
+                    ' if the end date is empty or it is not after the end date. Otherwise nothing
+                    ' changes and the calendar just closes.
                     If e.Start <> e.End Then
                         txtStartDate.Text = e.Start
                         txtEndDate.Text = e.End
-                    ElseIf e.Start <= CDate(txtEndDate.Text) Then
+                    ElseIf txtEndDate.Text = "" OrElse e.Start <= CDate(txtEndDate.Text) Then
                         txtStartDate.Text = e.Start
                     End If
                     Cal1.Visible = False
@@ -387,7 +387,7 @@ Public Class frmFroSupResLos
                     If e.Start <> e.End Then
                         txtStartDate.Text = e.Start
                         txtEndDate.Text = e.End
-                    ElseIf e.Start >= CDate(txtStartDate.Text) Then
+                    ElseIf txtStartDate.Text = "" OrElse e.Start >= CDate(txtStartDate.Text) Then
                         txtEndDate.Text = e.Start
                     Else
                         txtEndDate.Text = e.Start
