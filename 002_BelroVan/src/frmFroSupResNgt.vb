@@ -303,8 +303,10 @@ Public Class frmFroSupResNgt
         End If
 
         ' refresh screen
-        mdtRes = Business.Supervisor.GetNonGtdRes(CType(txtStartDate.Text, Date), CType(txtEndDate.Text, Date), cboListOptions.SelectedValue)
-        SetupgrdNonGTD()
+        If txtStartDate.Text <> "" AndAlso txtEndDate.Text <> "" Then
+            mdtRes = Business.Supervisor.GetNonGtdRes(CType(txtStartDate.Text, Date), CType(txtEndDate.Text, Date), cboListOptions.SelectedValue)
+            SetupgrdNonGTD()
+        End If
     End Sub
 
     Private Sub cboSeasons_SelectedValueChanged(sender As System.Object, e As System.EventArgs) Handles cboSeasons.SelectedValueChanged
