@@ -93,6 +93,7 @@ Public Class frmFroSupResRea
             ' matching EmpLogIn instead.
             .Columns(7).ValueItems.Presentation = C1.Win.C1TrueDBGrid.PresentationEnum.ComboBox
             .Columns(7).ValueItems.Translate = True
+            .Columns(7).ValueItems.Values.Clear()
             For Each row As DataRow In mdtEmployee.Rows
                 Dim newItem As New C1.Win.C1TrueDBGrid.ValueItem
                 grdReason.Columns(7).ValueItems.Values.Add(newItem)
@@ -194,7 +195,7 @@ Public Class frmFroSupResRea
                     If e.Start <> e.End Then
                         txtStartDate.Text = e.Start.ToShortDateString
                         txtEndDate.Text = e.End.ToShortDateString
-                    ElseIf e.Start <= CDate(txtEndDate.Text) Then
+                    ElseIf Not IsDate(txtEndDate.Text) OrElse e.Start <= CDate(txtEndDate.Text) Then
                         txtStartDate.Text = e.Start.ToShortDateString
                     End If
 
