@@ -397,9 +397,8 @@ Public Class frmFroSupResSrq
                     Else 'Only one date was selected
 
                         ' A single start date later than the end date is ignored and the box keeps
-                        ' its old value. If the end box holds no date, CDate throws, the Catch
-                        ' swallows it and Cal1 stays open.
-                        If CDate(e.Start) <= CDate(txtEndDate.Text) Then
+                        ' its old value. If the end box holds no date, the start date is taken as is.
+                        If Not IsDate(txtEndDate.Text) OrElse CDate(e.Start) <= CDate(txtEndDate.Text) Then
                             txtStartDate.Text = e.Start
                         End If
 
@@ -515,7 +514,7 @@ Public Class frmFroSupResSrq
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -530,15 +529,15 @@ Public Class frmFroSupResSrq
 
             If (Me.cboRequestStatus.SelectedIndex <> -1) AndAlso (Me.cboListOptions.SelectedIndex <> -1) Then
 
-                ' Printing always queries with the guest-request flag False, whatever mode the
-                ' form was opened in. It also rebinds the grid to that result.
-                mdtRequests = Supervisor.GetRequests(txtStartDate.Text, txtEndDate.Text, txtSearchBy.Text, CInt(cboRequestStatus.SelectedValue), CInt(cboListOptions.SelectedValue), CInt(cboDEP.SelectedValue), False)
-                mdtSpecialRequests = Supervisor.GetSpecialRequestStatus(txtStartDate.Text, txtEndDate.Text, CInt(cboRequestStatus.SelectedValue), CInt(cboDEP.SelectedValue), False)
+                ' Printing queries with the guest-request flag of the mode the form was opened
+                ' in. It also rebinds the grid to that result.
+                mdtRequests = Supervisor.GetRequests(txtStartDate.Text, txtEndDate.Text, txtSearchBy.Text, CInt(cboRequestStatus.SelectedValue), CInt(cboListOptions.SelectedValue), CInt(cboDEP.SelectedValue), mbGuestRequest)
+                mdtSpecialRequests = Supervisor.GetSpecialRequestStatus(txtStartDate.Text, txtEndDate.Text, CInt(cboRequestStatus.SelectedValue), CInt(cboDEP.SelectedValue), mbGuestRequest)
 
             Else
 
-                mdtRequests = Supervisor.GetRequests(txtStartDate.Text, txtEndDate.Text, txtSearchBy.Text, 0, 0, CInt(cboDEP.SelectedValue), False)
-                mdtSpecialRequests = Supervisor.GetSpecialRequestStatus(txtStartDate.Text, txtEndDate.Text, 0, CInt(cboDEP.SelectedValue), False)
+                mdtRequests = Supervisor.GetRequests(txtStartDate.Text, txtEndDate.Text, txtSearchBy.Text, 0, 0, CInt(cboDEP.SelectedValue), mbGuestRequest)
+                mdtSpecialRequests = Supervisor.GetSpecialRequestStatus(txtStartDate.Text, txtEndDate.Text, 0, CInt(cboDEP.SelectedValue), mbGuestRequest)
 
             End If
 
