@@ -146,9 +146,9 @@ Public Class frmFroSupResSta
             .Cols(2).Width = 65
             .Cols(2).TextAlign = TextAlignEnum.CenterCenter
             .Cols(2).TextAlignFixed = TextAlignEnum.CenterCenter
-            ' Column 2 shows hour and minute followed by the AM/PM designator. HH counts 0 to 23,
-            ' so 2:05 PM appears as 14:05PM.
-            .Cols(2).Format = "HH:mmtt"
+            ' Column 2 shows hour and minute followed by the AM/PM designator. hh counts 1 to 12,
+            ' so 2:05 PM appears as 02:05PM.
+            .Cols(2).Format = "hh:mmtt"
 
             .Cols(3).Width = 95
             .Cols(3).TextAlign = TextAlignEnum.CenterCenter
