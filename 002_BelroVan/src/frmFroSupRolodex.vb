@@ -196,7 +196,9 @@ Public Class frmFroSupRolodex
     Private Sub pbOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbOk.Click
         ' The chosen ID goes back to the caller through frmInfo.mRolodexID before the dialog
         ' closes.
-        frmInfo.mRolodexID = m_iCurrentRolodexID
+        If mdtSupervisorRolodex.Rows.Count > 0 Then
+            frmInfo.mRolodexID = m_iCurrentRolodexID
+        End If
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
