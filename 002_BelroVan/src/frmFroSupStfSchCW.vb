@@ -8,6 +8,7 @@ Public Class frmFroSupStfSchCW
 		AddHandler cboDept.KeyDown, AddressOf BelroVan.Business.Utility.ComboKeyDown
 		AddHandler cboFrom.KeyDown, AddressOf BelroVan.Business.Utility.ComboKeyDown
 		AddHandler cboTo.KeyDown, AddressOf BelroVan.Business.Utility.ComboKeyDown
+		AddHandler cboFrom.SelectedIndexChanged, AddressOf cboFrom_SelectedIndexChanged
 
 		'Add any initialization after the InitializeComponent() call
 		OnNew()
@@ -87,6 +88,7 @@ Public Class frmFroSupStfSchCW
 			' offers the source itself. For example, SelectedWeek 3 gives a first target of
 			' StartDate plus 28 days.
 			mdatToStartDate = mdatStartDate.AddDays(7 * (mintSelectedWeek + 1))
+			marrTo = New ArrayList
 
 			' Lists only the weeks left in the sixteen-week span after the source week. Week 3
 			' gives entries 0 to 11, and week 15 gives an empty list.
@@ -125,6 +127,12 @@ Public Class frmFroSupStfSchCW
 
 	Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
 		Me.Close()
+	End Sub
+
+	Private Sub cboFrom_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+		If cboFrom.SelectedIndex >= 0 AndAlso cboFrom.SelectedIndex <> mintSelectedWeek Then
+			SelectedWeek = cboFrom.SelectedIndex
+		End If
 	End Sub
 
 	Private Sub cmdOK_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.MouseEnter
