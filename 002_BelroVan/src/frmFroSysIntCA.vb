@@ -131,7 +131,7 @@ Public Class frmFroSysIntCA
     Private Sub sbShowRecords()
         'manipulate the records between these two dates by type
         'and display them.
-        Dim iItem As Short
+        Dim iItem As Integer
         Dim dTotCharge As Double
         Dim iRec As Integer
         Dim sFilter As String
@@ -149,8 +149,12 @@ Public Class frmFroSysIntCA
         ' This must run before the loop below, because it fills miPC, which fnGetPostType reads.
         sCodes = fnBuildFilter()
 
-        Dim dStartDate As Date = txtDateStart.Text
-        Dim dEndDate As Date = txtDateEnd.Text
+        If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
+            MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
+            Exit Sub
+        End If
+        Dim dStartDate As Date = CDate(txtDateStart.Text)
+        Dim dEndDate As Date = CDate(txtDateEnd.Text)
         lvReport.Items.Clear()
         dTotCharge = 0
         sFilter = "Where "
@@ -163,6 +167,7 @@ Public Class frmFroSysIntCA
 
         For iRec = 0 To mdtCashTL.Rows.Count - 1
             sPosition = mdtCashTL.Rows(iRec)("AcctCodeID").ToString
+            sRoom = ""
             If mdtCashTL.Rows(iRec)("ResSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
             If mdtCashTL.Rows(iRec)("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
             If mdtCashTL.Rows(iRec)("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
