@@ -340,6 +340,7 @@ Public Class frmFroSysIntCC
         If mdtCCAuth.Rows.Count > 0 Then iAuthID = mdtCCAuth.Rows(iChkOutID).Item("CCAuthID")
 
         iStartRow = 0
+        bND = True
 
         ' Rows are grouped by CCAuthID. When the ID changes, the finished group is added using its
         ' first row for display.
@@ -386,7 +387,7 @@ Public Class frmFroSysIntCC
 
             'show next row
             If iChkOutID = mdtCCAuth.Rows.Count - 1 Then
-                sbShowAuthAdd1(iChkOutID, decTotal, bND, iBatchID)
+                sbShowAuthAdd1(iStartRow, decTotal, bND, iBatchID)
                 Exit For
             End If
 
@@ -479,6 +480,7 @@ Public Class frmFroSysIntCC
             If mdtCCAuth.Rows.Count > 0 Then iAuthID = mdtCCAuth.Rows(iCC).Item("CCAuthID")
 
             iStartRow = 0
+            bND = True
 
             For iCC = 0 To mdtCCAuth.Rows.Count - 1
 
@@ -520,14 +522,14 @@ Public Class frmFroSysIntCC
 
                 'show next row
                 If iCC = mdtCCAuth.Rows.Count - 1 Then
-                    sbShowAuthAdd2(iCC, decTotal, bND)
+                    sbShowAuthAdd2(iStartRow, decTotal, bND)
                 End If
 
             Next
         Catch ex As Exception
-            ' A failure ends the listing with only a console message. The count below then shows
+            ' A failure ends the listing with a message. The count below then shows
             ' just the rows added so far.
-            Console.WriteLine(Err.Description)
+            MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
 
         lblRecNum.Text = lvAuth.Items.Count
@@ -704,13 +706,16 @@ Public Class frmFroSysIntCC
         Dim oFolio As CashieringFolio
 
         ' Employee 1 is sent to the number-fix dialog when the masked card or the expiry fails the
-        ' checks. Cancelling that dialog stops here.
+        ' checks. The handler stops after that dialog, and OK refreshes the lists first.
         If VM_EmpLogIn.EmployeeID = 1 Then
             If IsValidCard(lvAuth.Items(lvAuth.SelectedItems(0).Index).SubItems(1).Text, type) = False OrElse lvAuth.Items(lvAuth.SelectedItems(0).Index).SubItems(2).Text = "" OrElse lvAuth.Items(lvAuth.SelectedItems(0).Index).SubItems(2).Text.Length <> 5 OrElse Mid(lvAuth.Items(lvAuth.SelectedItems(0).Index).SubItems(2).Text, 3, 1) <> "/" Then
                 Dim frmFroCCFixNum As New frmFroCCFixNum
                 frmFroCCFixNum.CCAuthID = lvAuth.Items(lvAuth.SelectedItems(0).Index).SubItems(14).Text
-                If frmFroCCFixNum.ShowDialog() = DialogResult.OK Then
+                Dim dlgResult As DialogResult = frmFroCCFixNum.ShowDialog()
+                frmFroCCFixNum.Dispose()
+                If dlgResult = DialogResult.OK Then
                     pbRefresh_Click(Nothing, Nothing)
+                    Exit Sub
                 Else
                     Exit Sub
                 End If
@@ -764,16 +769,16 @@ Public Class frmFroSysIntCC
                 frmMsgBox.Dispose()
 
                 If sPassword = "" Then
-                    sender.Select(0, sender.Text.Length)
+                    sender.Select()
                     sender.Focus()
                     Exit Sub
                 End If
 
-                ' A bad password is logged first. This throw is outside the Try below, so it
-                ' leaves the handler and does not reach that Catch.
+                ' A bad password is logged first, then reported, and the routine does not run.
                 If Not GetCCResettlePwd(sPassword) Then
                     SetSecurityLog(m_sMsg_Invalid_Credentials, VM_EmpLogIn.EmployeeID, VM_EmpLogIn.EmployeeID, 0, False, Utility.eSecLog.LoginFail)
-                    Throw New Exception(m_sMsg_Invalid_Pwd)
+                    MsgBox(m_sMsg_Invalid_Pwd, MsgBoxStyle.Information)
+                    Exit Sub
                 End If
             End If
 
