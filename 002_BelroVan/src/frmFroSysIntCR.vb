@@ -524,8 +524,6 @@ Private Sub sbShowRecords()
                                 Catch Ex As Exception
                                     MsgBox(Ex.Message, MsgBoxStyle.Exclamation, m_sMsg_Device_Server_Error)
                                 End Try
-                            Else
-                                RequestLookup()
                             End If
                         Else
                             RequestLookup()
@@ -802,10 +800,11 @@ Public Sub Print()
     Dim strPrinterName As String
     Dim strSql As String= ""
 
-    ' Chooses the number column the same way the list does for CR1 and CR2. All other types print
+    ' Chooses the number column the same way the list does for CR1, CR2 and CRF. All other types print
     ' AltConfNumber.
     strSql = "Select DateMade, CASE WHEN CentralResType='CR1' THEN CentralConfNumber "
     strSql += "               WHEN CentralResType='CR2' THEN CentralConfNumber "
+    strSql += "               WHEN CentralResType='CRF' THEN CentralConfNumber "
     strSql += "               ELSE AltConfNumber "
     strSql += "               END As CentralConfNumber "
     strSql += "  ,ResID,ArrivalDate,DepartureDate,LastName,FirstName,CentralResType,ResStatus,AltConfNumber "
@@ -840,24 +839,27 @@ Public Sub Print()
         ' The name was just copied from that default, so this is true only when no default printer
         ' name is found. Normally one copy goes straight to the default printer and no dialog is
         ' shown.
-        If rptRes.PrintOptions.PrinterName <> strPrinterName Or Trim(strPrinterName) = String.Empty Then
-            If objPrintDialog.ShowDialog = DialogResult.OK Then
-                Dim iCopies As Integer = objPrintDialog.PrinterSettings.Copies
-                strPrinterName = objPrintDialog.PrinterSettings.PrinterName
+        Try
+            If rptRes.PrintOptions.PrinterName <> strPrinterName Or Trim(strPrinterName) = String.Empty Then
+                If objPrintDialog.ShowDialog = DialogResult.OK Then
+                    Dim iCopies As Integer = objPrintDialog.PrinterSettings.Copies
+                    strPrinterName = objPrintDialog.PrinterSettings.PrinterName
 
-                strPrinterName = strPrinterName
-                rptRes.PrintOptions.PrinterName = strPrinterName
+                    strPrinterName = strPrinterName
+                    rptRes.PrintOptions.PrinterName = strPrinterName
 
-                ' Collated, pages 1 through 999, with the copy count chosen in the dialog.
-                rptRes.PrintToPrinter(iCopies, True, 1, 999)
+                    ' Collated, pages 1 through 999, with the copy count chosen in the dialog.
+                    rptRes.PrintToPrinter(iCopies, True, 1, 999)
+                End If
+            Else
+                rptRes.PrintToPrinter(1, True, 1, 999)
             End If
-        Else
-            rptRes.PrintToPrinter(1, True, 1, 999)
-        End If
-        ' Closing the report and detaching the table releases them after each print.
-        rptRes.Close()
+        Finally
+            ' Closing the report and detaching the table releases them after each print.
+            rptRes.Close()
 
-        rptRes.SetDataSource(Nothing)
+            rptRes.SetDataSource(Nothing)
+        End Try
     End If
 
 End Sub
