@@ -111,7 +111,7 @@ Public Class frmFroSysIntIC
     End Sub
 
     Private Sub pbMonitor_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbMonitor.MouseLeave
-        pbMonitor.Image = Globals.Translate.GetTranslatedImage("frmPics", ".pbMonCom_G")
+        pbMonitor.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbMonCom_G")
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
@@ -144,7 +144,7 @@ Public Class frmFroSysIntIC
         Dim slStr As String = ""
         Dim slAC As String = ""
         Dim sRoomNum As String = ""
-        Dim liCount As Int16
+        Dim liCount As Integer
         Dim dStart As Date
         Dim dEnd As Date
         Dim dTLD As Date
@@ -168,7 +168,7 @@ Public Class frmFroSysIntIC
         dEnd = CDate(txtDateEnd.Text & " 23:59:59")
 
         ' The codes are joined with "~". With a guest code of 101 and a lost code of 102, "All"
-        ' gives "101~102~0".
+        ' gives "101~102".
         arr = Split(sFilter, "~")
 
         lvReport.Items.Clear()
@@ -180,6 +180,7 @@ Public Class frmFroSysIntIC
             For i = 0 To UBound(arr)
 
                 If slAC = arr(i) And (dTLD >= dStart And dTLD <= dEnd) Then
+                    sRoomNum = ""
                     If mdtCashTL.Rows(j).Item("ResSubFolioID").ToString <> "" Then
                         sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
                     End If
@@ -303,7 +304,7 @@ Public Class frmFroSysIntIC
             Case 0
                 'all
                 cs = miPC(0).ToString & "~"
-                For i = 1 To 2
+                For i = 1 To 1
                     cs &= miPC(i).ToString & "~"
                 Next
                 ' Drop the trailing "~" left by the loop.
