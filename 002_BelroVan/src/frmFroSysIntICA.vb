@@ -54,6 +54,7 @@ Public Class frmFroSysIntICA
     Private marrDefC As ArrayList
 
     Private bFormLoaded As Boolean = False
+    Private bLoading As Boolean = False
 
     Private csPortDesc As String
     Private csDevType As String
@@ -133,7 +134,7 @@ Public Class frmFroSysIntICA
 
     Private Sub sbShowRecords()
         Dim saCashTL() As String
-        Dim iNumFormat As Short
+        Dim iNumFormat As Integer
         Dim dTotal As Double
         Dim i As Integer
         Dim sFilter As String
@@ -147,6 +148,8 @@ Public Class frmFroSysIntICA
         Dim dEnd As Date
         Dim bAllAccts As Boolean
         Dim sAcctStr As String = ""
+
+        If bLoading Then Exit Sub
 
         ' The lookup tables are reloaded on each refresh, so edits made elsewhere show up after
         ' Refresh.
@@ -206,73 +209,80 @@ Public Class frmFroSysIntICA
                 mdtCashTL = Globals.Tables.CashieringTransLog(sSearch1, False, sSearch2)
             End If
         End If
-        For i = 0 To (mdtCashTL.Rows.Count - 1)
-            sAcctCode = mdtCashTL.Rows(i).Item("AcctCodeID").ToString
-            ' If bAllAccts is true NOT ANY PostCodeCode has been selected combo selected was ALL INTERFACES...
-            If bAllAccts = True Then
-                If mdtCashTL.Rows(i).Item("ResSubFolioID").ToString <> "" Then sRoom = mdtCashTL.Rows(i).Item("ResSubFolioID").ToString
-            Else ' Selected a SPECIFIC PostCodeCode
-                If mdtCashTL.Rows(i).Item("ResSubFolioID").ToString <> "" Then
-                    sRoom = fnGetRoom(mdtCashTL.Rows(i).Item("ResSubFolioID").ToString)
+        bLoading = True
+        Try
+            For i = 0 To (mdtCashTL.Rows.Count - 1)
+                sAcctCode = mdtCashTL.Rows(i).Item("AcctCodeID").ToString
+                sRoom = ""
+                ' If bAllAccts is true NOT ANY PostCodeCode has been selected combo selected was ALL INTERFACES...
+                If bAllAccts = True Then
+                    If mdtCashTL.Rows(i).Item("ResSubFolioID").ToString <> "" Then sRoom = mdtCashTL.Rows(i).Item("ResSubFolioID").ToString
+                Else ' Selected a SPECIFIC PostCodeCode
+                    If mdtCashTL.Rows(i).Item("ResSubFolioID").ToString <> "" Then
+                        sRoom = fnGetRoom(mdtCashTL.Rows(i).Item("ResSubFolioID").ToString)
+                    End If
                 End If
-            End If
-            ' Later non-empty fields win: a house account overrides a group folio, which overrides
-            ' a reservation folio.
-            If mdtCashTL.Rows(i).Item("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(i).Item("GroupSubFolioID").ToString)
-            If mdtCashTL.Rows(i).Item("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(i).Item("HouseAcctID").ToString)
+                ' Later non-empty fields win: a house account overrides a group folio, which overrides
+                ' a reservation folio.
+                If mdtCashTL.Rows(i).Item("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(i).Item("GroupSubFolioID").ToString)
+                If mdtCashTL.Rows(i).Item("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(i).Item("HouseAcctID").ToString)
 
-            ' The room filter is an exact text match applied after lookup. Rows whose room
-            ' resolves to "-----" match only that text.
-            If txtRoom.Text = "" Or txtRoom.Text = sRoom Then
-                ' Wake-up references split on "-" into room, the word Wakeup, the wake-up status,
-                ' and the two times. Style 108 times (hh:mi:ss) contain no hyphen, but a hyphen
-                ' inside a room number or phone reference would shift every index.
-                saCashTL = Split(mdtCashTL.Rows(i).Item("reference").ToString, "-")
+                ' The room filter is an exact text match applied after lookup. Rows whose room
+                ' resolves to "-----" match only that text.
+                If txtRoom.Text = "" Or txtRoom.Text = sRoom Then
+                    ' Wake-up references split on "-" into room, the word Wakeup, the wake-up status,
+                    ' and the two times. Style 108 times (hh:mi:ss) contain no hyphen, but a hyphen
+                    ' inside a room number or phone reference would shift every index.
+                    saCashTL = Split(mdtCashTL.Rows(i).Item("reference").ToString, "-")
 
-                ' This code applies to specific Ipc posts NOT to interface posts
-                If CDbl(sAcctCode) > 0 Then ' ISFOLIO IPC POST
-                    sReference = fnGetPostType(CInt(sAcctCode), Trim(saCashTL(0)), sRoom)
-                    sOwner = Trim(saCashTL(0))
-                Else ' INTERFACE 
-                    sRoom = saCashTL(0)
-                    sReference = Trim(saCashTL(1))
-                    Select Case CInt(Trim(saCashTL(2)))
-                        Case 1
-                            sOwner = m_sMsg_0x00005704_SET & ": " 'SET:  OWNER = 1 (Gst=2,Hse=3)
-                            sOwner &= Trim(saCashTL(4)) 'ROOM NUMBER	
-                        Case 2
-                            sOwner = m_sMsg_0x5b630610_ANSWERED & ": " 'ANSWERED: OWNER = 2
-                            sOwner &= Trim(saCashTL(3)) ' PHONE NUMBER	
-                        Case 3
-                            sOwner = m_sMsg_0x5b67ac70_NOT_ANSWERED & ": " 'NOT ANSWERED: OWNER = 3
-                            sOwner &= Trim(saCashTL(3)) ' PHONE NUMBER	
-                        Case Else
-                    End Select
-                End If
+                    ' This code applies to specific Ipc posts NOT to interface posts
+                    If CDbl(sAcctCode) > 0 Then ' ISFOLIO IPC POST
+                        sReference = fnGetPostType(CInt(sAcctCode), Trim(saCashTL(0)), sRoom)
+                        sOwner = Trim(saCashTL(0))
+                    Else ' INTERFACE 
+                        sRoom = saCashTL(0)
+                        sReference = Trim(saCashTL(1))
+                        Select Case CInt(Trim(saCashTL(2)))
+                            Case 1
+                                sOwner = m_sMsg_0x00005704_SET & ": " 'SET:  OWNER = 1 (Gst=2,Hse=3)
+                                sOwner &= Trim(saCashTL(4)) 'ROOM NUMBER	
+                            Case 2
+                                sOwner = m_sMsg_0x5b630610_ANSWERED & ": " 'ANSWERED: OWNER = 2
+                                sOwner &= Trim(saCashTL(3)) ' PHONE NUMBER	
+                            Case 3
+                                sOwner = m_sMsg_0x5b67ac70_NOT_ANSWERED & ": " 'NOT ANSWERED: OWNER = 3
+                                sOwner &= Trim(saCashTL(3)) ' PHONE NUMBER	
+                            Case Else
+                                sOwner = ""
+                        End Select
+                    End If
 
-                ' This text is the item text the list sorts on, so ordering follows the string,
-                ' not the underlying date.
-                lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(i).Item("PostedDate")), Globals.VM_Date.VM_DateInfo.dtShortFormat & " HH:mm:ss"))
-                lvItem.SubItems.Add(sRoom)
-                lvItem.SubItems.Add(sReference)
-                lvItem.SubItems.Add(sOwner)
-                If CBool(mdtCashTL.Rows(i).Item("Void")) Then
-                    lvItem.SubItems.Add("VOID")
-                Else
-                    lvItem.SubItems.Add(Format(Val(mdtCashTL.Rows(i).Item("PostingAmount").ToString), "0.00"))
+                    ' This text is the item text the list sorts on, so ordering follows the string,
+                    ' not the underlying date.
+                    lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(i).Item("PostedDate")), Globals.VM_Date.VM_DateInfo.dtShortFormat & " HH:mm:ss"))
+                    lvItem.SubItems.Add(sRoom)
+                    lvItem.SubItems.Add(sReference)
+                    lvItem.SubItems.Add(sOwner)
+                    If CBool(mdtCashTL.Rows(i).Item("Void")) Then
+                        lvItem.SubItems.Add("VOID")
+                    Else
+                        lvItem.SubItems.Add(Format(Val(mdtCashTL.Rows(i).Item("PostingAmount").ToString), "0.00"))
+                    End If
+                    ' Automatic posts show AUTO in place of the clerk login.
+                    If mdtCashTL.Rows(i).Item("AutoPostType").ToString = "1" Then
+                        lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
+                    Else
+                        lvItem.SubItems.Add(fnGetUser(CStr(mdtCashTL.Rows(i).Item("PostedByID").ToString)))
+                    End If
+                    iNumFormat += 1S
+                    ' Pumps the message queue every 50 added rows so the screen keeps repainting
+                    ' during long loads.
+                    If iNumFormat Mod 50 = 0 Then Application.DoEvents()
                 End If
-                ' Automatic posts show AUTO in place of the clerk login.
-                If mdtCashTL.Rows(i).Item("AutoPostType").ToString = "1" Then
-                    lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
-                Else
-                    lvItem.SubItems.Add(fnGetUser(CStr(mdtCashTL.Rows(i).Item("PostedByID").ToString)))
-                End If
-                iNumFormat += 1S
-                ' Pumps the message queue every 50 added rows so the screen keeps repainting
-                ' during long loads.
-                If iNumFormat Mod 50 = 0 Then Application.DoEvents()
-            End If
-        Next
+            Next
+        Finally
+            bLoading = False
+        End Try
 
         'Clean up Duplicate posts
         For i = (lvReport.Items.Count - 1) To 0 Step -1
