@@ -37,6 +37,7 @@ Public Class frmFroSysIntIRM
     Private marrDefG As ArrayList
     Private marrDefC As ArrayList
     Private bFormLoaded As Boolean = False
+    Private mbShowingRecords As Boolean = False
     Private csPortDesc As String
     Private csDevType As String
     Private csIntNum As String
@@ -108,90 +109,97 @@ Public Class frmFroSysIntIRM
         pbRefresh.Image = BelroVan.Business.Globals.Translate.GetTranslatedImage("frmPics", "pbRefresh_G")
     End Sub
     Private Sub sbShowRecords()
-        'load data
-        mdtCashTL = BelroVan.Business.Globals.Tables.CashieringTransLog("", False, "")
-        mdtRoomLUT = BelroVan.Business.Globals.Tables.RoomLUT("")
-        mdtSecEmp = BelroVan.Business.Globals.Tables.SecEmployee("", 0)
+        If mbShowingRecords Then Exit Sub
+        mbShowingRecords = True
+        Try
+            'load data
+            mdtCashTL = BelroVan.Business.Globals.Tables.CashieringTransLog("", False, "")
+            mdtRoomLUT = BelroVan.Business.Globals.Tables.RoomLUT("")
+            mdtSecEmp = BelroVan.Business.Globals.Tables.SecEmployee("", 0)
 
 
-        Dim sFilter As String
-        sFilter = fnBuildFilter()
-        Dim iCounter1 As Short
-        Dim iTotal As Double
-        Dim iCT As Integer
-        Dim iRow As Integer
-        Dim sRoomNumber As String
-        Dim dRec As Date
-        Dim sType As String
-        Dim dSD As Date
-        Dim dED As Date
-        ' The range covers whole days inclusively, e.g. start 3/1 and end 3/2 gives 3/1 00:00:00
-        ' through 3/2 23:59:59.
-        dSD = CDate(txtDateStart.Text & " 00:00:00")
-        dED = CDate(txtDateEnd.Text & " 23:59:59")
+            Dim sFilter As String
+            sFilter = fnBuildFilter()
+            Dim iCounter1 As Short
+            Dim iTotal As Double
+            Dim iCT As Integer
+            Dim iRow As Integer
+            Dim sRoomNumber As String
+            Dim dRec As Date
+            Dim sType As String
+            Dim dSD As Date
+            Dim dED As Date
+            ' The range covers whole days inclusively, e.g. start 3/1 and end 3/2 gives 3/1 00:00:00
+            ' through 3/2 23:59:59.
+            dSD = CDate(txtDateStart.Text & " 00:00:00")
+            dED = CDate(txtDateEnd.Text & " 23:59:59")
 
-        Dim sFA() As String = Split(sFilter, "~")
+            Dim sFA() As String = Split(sFilter, "~")
 
-        lvReport.Items.Clear()
-        iTotal = 0
-        For iRow = 0 To mdtCashTL.Rows.Count - 1
-            sType = mdtCashTL.Rows(iRow)("AcctCodeID").ToString
-            dRec = CDate(mdtCashTL.Rows(iRow)("PostedDate"))
-            ' Each row is tested against every code in the filter, so a code that appears twice
-            ' lists and totals the same row twice.
-            For iCT = 0 To UBound(sFA)
-                If sType = sFA(iCT) And _
-                    (dRec >= dSD And dRec <= dED) Then
-                    If mdtCashTL.Rows(iRow)("ResSubFolioID").ToString <> "" Then
-                        sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
-                    End If
-                    If mdtCashTL.Rows(iRow)("GroupSubFolioID").ToString <> "" Then
-                        sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
-                    End If
-                    If mdtCashTL.Rows(iRow)("HouseAcctID").ToString <> "" Then
-                        sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
-                    End If
-                    ' An empty room box lists every room. Option Compare Text makes this
-                    ' comparison case-insensitive.
-                    If txtRoom.Text = "" Or txtRoom.Text = sRoomNumber Then
-                        Dim sArry() As String
-                        ' The reference is split on "-" and only the trimmed first part is shown
-                        ' in the phone column. An empty reference still yields one empty element.
-                        sArry = Split(mdtCashTL.Rows(iRow)("reference").ToString, "-")
-                        lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(iRow)("PostedDate")), BelroVan.Business.Globals.VM_Date.VM_DateInfo.dtShortFormat & " HH:mm:ss"))
-                        lvItem.SubItems.Add(sRoomNumber)
-                        lvItem.SubItems.Add(fnGetPostType(CInt(mdtCashTL.Rows(iRow)("AcctCodeID"))))
-                        lvItem.SubItems.Add(Trim(sArry(0)))
-                        ' Void postings show VOID and are left out of the total.
-                        If CBool(mdtCashTL.Rows(iRow)("Void")) Then
-                            lvItem.SubItems.Add(m_sMsg_0x00052bd4_VOID)
-                        Else
-                            ' Val reads the leading number with a period decimal and gives 0 for
-                            ' non-numeric text, e.g. "12.50" becomes 12.5.
-                            lvItem.SubItems.Add(Format(CDbl(Val(mdtCashTL.Rows(iRow)("PostingAmount").ToString)), "0.00"))
-                            iTotal = iTotal + CDbl(Val(mdtCashTL.Rows(iRow)("PostingAmount").ToString))
+            lvReport.Items.Clear()
+            iTotal = 0
+            For iRow = 0 To mdtCashTL.Rows.Count - 1
+                sType = mdtCashTL.Rows(iRow)("AcctCodeID").ToString
+                dRec = CDate(mdtCashTL.Rows(iRow)("PostedDate"))
+                ' Each row is tested against every code in the filter, so a code that appears twice
+                ' lists and totals the same row twice.
+                For iCT = 0 To UBound(sFA)
+                    If sType = sFA(iCT) And _
+                        (dRec >= dSD And dRec <= dED) Then
+                        sRoomNumber = ""
+                        If mdtCashTL.Rows(iRow)("ResSubFolioID").ToString <> "" Then
+                            sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
                         End If
-                        ' Automatic postings show AUTO in place of the clerk login.
-                        If mdtCashTL.Rows(iRow)("AutoPostType").ToString = "1" Then
-                            lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
-                        Else
-                            lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(iRow)("PostedByID").ToString))
+                        If mdtCashTL.Rows(iRow)("GroupSubFolioID").ToString <> "" Then
+                            sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
                         End If
-                        ' iCounter1 is a Short, so more than 32,767 listed rows overflow CShort.
-                        iCounter1 = CShort(iCounter1 + 1S)
-                        ' Every 50 listed rows, queued UI messages are pumped so the screen stays
-                        ' responsive during long loads.
-                        If (iCounter1 Mod 50) = 0 Then
-                            System.Windows.Forms.Application.DoEvents()
+                        If mdtCashTL.Rows(iRow)("HouseAcctID").ToString <> "" Then
+                            sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
+                        End If
+                        ' An empty room box lists every room. Option Compare Text makes this
+                        ' comparison case-insensitive.
+                        If txtRoom.Text = "" Or txtRoom.Text = sRoomNumber Then
+                            Dim sArry() As String
+                            ' The reference is split on "-" and only the trimmed first part is shown
+                            ' in the phone column. An empty reference still yields one empty element.
+                            sArry = Split(mdtCashTL.Rows(iRow)("reference").ToString, "-")
+                            lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(iRow)("PostedDate")), BelroVan.Business.Globals.VM_Date.VM_DateInfo.dtShortFormat & " HH:mm:ss"))
+                            lvItem.SubItems.Add(sRoomNumber)
+                            lvItem.SubItems.Add(fnGetPostType(CInt(mdtCashTL.Rows(iRow)("AcctCodeID"))))
+                            lvItem.SubItems.Add(Trim(sArry(0)))
+                            ' Void postings show VOID and are left out of the total.
+                            If CBool(mdtCashTL.Rows(iRow)("Void")) Then
+                                lvItem.SubItems.Add(m_sMsg_0x00052bd4_VOID)
+                            Else
+                                ' Val reads the leading number with a period decimal and gives 0 for
+                                ' non-numeric text, e.g. "12.50" becomes 12.5.
+                                lvItem.SubItems.Add(Format(CDbl(Val(mdtCashTL.Rows(iRow)("PostingAmount").ToString)), "0.00"))
+                                iTotal = iTotal + CDbl(Val(mdtCashTL.Rows(iRow)("PostingAmount").ToString))
+                            End If
+                            ' Automatic postings show AUTO in place of the clerk login.
+                            If mdtCashTL.Rows(iRow)("AutoPostType").ToString = "1" Then
+                                lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
+                            Else
+                                lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(iRow)("PostedByID").ToString))
+                            End If
+                            ' iCounter1 is a Short, so more than 32,767 listed rows overflow CShort.
+                            iCounter1 = CShort(iCounter1 + 1S)
+                            ' Every 50 listed rows, queued UI messages are pumped so the screen stays
+                            ' responsive during long loads.
+                            If (iCounter1 Mod 50) = 0 Then
+                                System.Windows.Forms.Application.DoEvents()
+                            End If
                         End If
                     End If
-                End If
-            Next iCT
-        Next iRow
+                Next iCT
+            Next iRow
 
-        'set labels
-        lblRecNum.Text = CStr(lvReport.Items.Count)
-        lblTotal.Text = Format(CDbl(iTotal), "0.00")
+            'set labels
+            lblRecNum.Text = CStr(lvReport.Items.Count)
+            lblTotal.Text = Format(CDbl(iTotal), "0.00")
+        Finally
+            mbShowingRecords = False
+        End Try
     End Sub
     ''' <summary>
     ''' Linear lookup of a login by employee ID; returns "-----" when there is no match.
@@ -248,12 +256,12 @@ Public Class frmFroSysIntIRM
         miPC(1) = CInt(Val(mdtDeviceIPC.Rows(0)("lost").ToString))
 
         ' Index follows the combo order: 0 all, 1 movie, 2 lost. For 0, the codes are joined with
-        ' "~" and the trailing separator is trimmed, e.g. "12~34~56~" becomes "12~34~56".
+        ' "~" and the trailing separator is trimmed, e.g. "12~34~" becomes "12~34".
         Select Case cbPC.SelectedIndex
             Case 0
                 iFilter = miPC(0).ToString & "~"
                 Dim lCounter1 As Int32
-                For lCounter1 = 1 To 2
+                For lCounter1 = 1 To 1
                     iFilter = iFilter & miPC(lCounter1).ToString & "~"
                 Next lCounter1
                 iFilter = Microsoft.VisualBasic.Left(iFilter, iFilter.Length - 1)
