@@ -32,6 +32,7 @@ Public Class frmFroSysIntMB
     Private marrDefG As ArrayList
     Private marrDefC As ArrayList
     Private bFormLoaded As Boolean = False
+    Private mbShowing As Boolean = False
     Private csPortDesc As String
     Private csDevType As String
     Private csIntNum As String
@@ -100,72 +101,79 @@ Public Class frmFroSysIntMB
     Private Sub sbShowRecords()
         Dim iRecNum, iIDX As Integer
         Dim sCode As String = ""
-        Dim iItemCnt As Short
+        Dim iItemCnt As Integer
         Dim dTotal As Double
         Dim sRoom As String = ""
-        mdtCashTL = Globals.Tables.CashieringTransLog("", False, "")
-        mdtRoomLUT = Globals.Tables.RoomLUT("")
-        mdtSecEmp = Globals.Tables.SecEmployee("", 0)
-        ' fnBuildFilter also fills miPC, which fnGetPostType reads inside the loop, so it must run
-        ' before the loop.
-        Dim csFilter As String = fnBuildFilter()
-        Dim dtPosted As DateTime
-        ' The date boxes hold text already checked by Validating. The end time makes the end day
-        ' inclusive, so equal start and end dates cover that whole day.
-        Dim dtStart As DateTime = txtDateStart.Text & " " & "00:00:00"
-        Dim dtEnd As DateTime = txtDateEnd.Text & " " & "23:59:59"
-        Dim cArrFields() As String = Split(csFilter, "~")
-        Dim sTempArr() As String
+        If mbShowing Then Exit Sub
+        mbShowing = True
+        Try
+            mdtCashTL = Globals.Tables.CashieringTransLog("", False, "")
+            mdtRoomLUT = Globals.Tables.RoomLUT("")
+            mdtSecEmp = Globals.Tables.SecEmployee("", 0)
+            ' fnBuildFilter also fills miPC, which fnGetPostType reads inside the loop, so it must run
+            ' before the loop.
+            Dim csFilter As String = fnBuildFilter()
+            Dim dtPosted As DateTime
+            ' The date boxes hold text already checked by Validating. The end time makes the end day
+            ' inclusive, so equal start and end dates cover that whole day.
+            Dim dtStart As DateTime = txtDateStart.Text & " " & "00:00:00"
+            Dim dtEnd As DateTime = txtDateEnd.Text & " " & "23:59:59"
+            Dim cArrFields() As String = Split(csFilter, "~")
+            Dim sTempArr() As String
 
-        lvReport.Items.Clear()
-        dTotal = 0
-        For iRecNum = 0 To mdtCashTL.Rows.Count - 1
-            sCode = mdtCashTL.Rows(iRecNum).Item("AcctCodeID").ToString
-            dtPosted = mdtCashTL.Rows(iRecNum).Item("PostedDate")
-            ' A row is added once for each filter entry it matches, so a code that appears twice
-            ' in the filter lists the row twice.
-            For iIDX = 0 To UBound(cArrFields)
-                If sCode = cArrFields(iIDX) And dtPosted >= dtStart And dtPosted <= dtEnd Then
-                    If mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
-                    If mdtCashTL.Rows(iRecNum).Item("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
-                    If mdtCashTL.Rows(iRecNum).Item("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
-                    ' With Option Compare Text, this room match ignores case. An empty box shows
-                    ' every room.
-                    If txtRoom.Text = "" Or txtRoom.Text = sRoom Then
-                        ' Only the text before the first "-" of the reference is shown. A
-                        ' reference with no "-" is shown whole.
-                        sTempArr = Split(mdtCashTL.Rows(iRecNum).Item("reference").ToString, "-")
-                        lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(iRecNum).Item("PostedDate")), Globals.VM_Date.VM_DateInfo.dtShortFormat & " HH:mm:ss"))
-                        lvItem.SubItems.Add(sRoom)
-                        lvItem.SubItems.Add(fnGetPostType(mdtCashTL.Rows(iRecNum).Item("AcctCodeID")))
-                        lvItem.SubItems.Add(Trim(sTempArr(0)))
-                        ' Voided charges are listed but left out of the total.
-                        If CBool(mdtCashTL.Rows(iRecNum).Item("Void")) <> False Then
-                            lvItem.SubItems.Add(m_sMsg_0x00052bd4_VOID)
-                        Else
-                            ' Val reads the leading number and gives 0 for text that isn't
-                            ' numeric, so such amounts add nothing. For example, 12.5 is shown as
-                            ' "12.50".
-                            lvItem.SubItems.Add(Format(Val(mdtCashTL.Rows(iRecNum).Item("PostingAmount").ToString), "0.00"))
-                            dTotal += Val(mdtCashTL.Rows(iRecNum).Item("PostingAmount").ToString)
+            lvReport.Items.Clear()
+            dTotal = 0
+            For iRecNum = 0 To mdtCashTL.Rows.Count - 1
+                sCode = mdtCashTL.Rows(iRecNum).Item("AcctCodeID").ToString
+                dtPosted = mdtCashTL.Rows(iRecNum).Item("PostedDate")
+                ' A row is added once for each filter entry it matches, so a code that appears twice
+                ' in the filter lists the row twice.
+                For iIDX = 0 To UBound(cArrFields)
+                    If sCode = cArrFields(iIDX) And dtPosted >= dtStart And dtPosted <= dtEnd Then
+                        sRoom = ""
+                        If mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
+                        If mdtCashTL.Rows(iRecNum).Item("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
+                        If mdtCashTL.Rows(iRecNum).Item("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
+                        ' With Option Compare Text, this room match ignores case. An empty box shows
+                        ' every room.
+                        If txtRoom.Text = "" Or txtRoom.Text = sRoom Then
+                            ' Only the text before the first "-" of the reference is shown. A
+                            ' reference with no "-" is shown whole.
+                            sTempArr = Split(mdtCashTL.Rows(iRecNum).Item("reference").ToString, "-")
+                            lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(iRecNum).Item("PostedDate")), Globals.VM_Date.VM_DateInfo.dtShortFormat & " HH:mm:ss"))
+                            lvItem.SubItems.Add(sRoom)
+                            lvItem.SubItems.Add(fnGetPostType(mdtCashTL.Rows(iRecNum).Item("AcctCodeID")))
+                            lvItem.SubItems.Add(Trim(sTempArr(0)))
+                            ' Voided charges are listed but left out of the total.
+                            If CBool(mdtCashTL.Rows(iRecNum).Item("Void")) <> False Then
+                                lvItem.SubItems.Add(m_sMsg_0x00052bd4_VOID)
+                            Else
+                                ' Val reads the leading number and gives 0 for text that isn't
+                                ' numeric, so such amounts add nothing. For example, 12.5 is shown as
+                                ' "12.50".
+                                lvItem.SubItems.Add(Format(Val(mdtCashTL.Rows(iRecNum).Item("PostingAmount").ToString), "0.00"))
+                                dTotal += Val(mdtCashTL.Rows(iRecNum).Item("PostingAmount").ToString)
+                            End If
+                            If mdtCashTL.Rows(iRecNum).Item("AutoPostType").ToString = "1" Then
+                                lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
+                            Else
+                                lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(iRecNum).Item("PostedByID").ToString))
+                            End If
+                            iItemCnt += 1
+                            ' DoEvents after every 50 rows keeps the screen responsive while the list
+                            ' fills.
+                            If iItemCnt Mod 50 = 0 Then Windows.Forms.Application.DoEvents()
                         End If
-                        If mdtCashTL.Rows(iRecNum).Item("AutoPostType").ToString = "1" Then
-                            lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
-                        Else
-                            lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(iRecNum).Item("PostedByID").ToString))
-                        End If
-                        iItemCnt += 1
-                        ' DoEvents after every 50 rows keeps the screen responsive while the list
-                        ' fills.
-                        If iItemCnt Mod 50 = 0 Then Windows.Forms.Application.DoEvents()
                     End If
-                End If
-            Next
+                Next
 
-        Next
-        ' The count is taken from the list, so it always matches the rows shown.
-        lblRecNum.Text = lvReport.Items.Count
-        lblTotal.Text = Format(dTotal, "0.00")
+            Next
+            ' The count is taken from the list, so it always matches the rows shown.
+            lblRecNum.Text = lvReport.Items.Count
+            lblTotal.Text = Format(dTotal, "0.00")
+        Finally
+            mbShowing = False
+        End Try
     End Sub
 
     ''' <summary>
