@@ -471,11 +471,11 @@ Public Class frmFroSysIntMonCR
 
             ' fnFixAdd indexes fields 28 to 32, which a cancellation's 16 fields do not have.
             If Microsoft.VisualBasic.Right(vFields(0), 4) <> "0005" Then   '* Remove same address fields
-                sMsg = fnFixAdd(sMsg)
+                vFields = fnFixAdd(Join(vFields, Chr(30))).Split(Chr(30))
             End If
 
-            ' "0003" becomes 3. A non-numeric type throws, the outer Catch swallows it, and the
-            ' grid keeps its previous layout.
+            ' "0003" becomes 3. A non-numeric type throws, and the outer Catch resets the grid to
+            ' its headers.
             Call SetupGrids(CInt(vFields(0)))
 
             Try
@@ -516,6 +516,8 @@ Public Class frmFroSysIntMonCR
 
 
         Catch exp As Exception
+
+            Call SetupGrids(0)
 
         End Try
 
