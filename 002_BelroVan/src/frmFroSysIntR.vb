@@ -53,6 +53,7 @@ Partial Public Class frmFroSysIntR
     Dim mdtSysPar As New DataTable
     Dim marrTypes As ArrayList
     Dim bFormLoaded As Boolean = False
+    Dim mbShowing As Boolean = False
     Dim csPortDesc As String
     Dim csDevType As String
     Dim csIntNum As String
@@ -118,7 +119,13 @@ Partial Public Class frmFroSysIntR
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
-        sbShowRecords()
+        If mbShowing Then Exit Sub
+        mbShowing = True
+        Try
+            sbShowRecords()
+        Finally
+            mbShowing = False
+        End Try
     End Sub
 
     Private Sub pbRefresh_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRefresh.MouseEnter
@@ -130,7 +137,7 @@ Partial Public Class frmFroSysIntR
     End Sub
 
     Private Sub sbShowRecords()
-        Dim cnt As Int16
+        Dim cnt As Integer
         Dim dTotals As Double
         Dim i As Integer, j As Integer
         Dim sDept As String, sRoom As String, sRoomChk As String, sAcctCode As String, sRev As String
@@ -181,6 +188,7 @@ Partial Public Class frmFroSysIntR
             dtDate = CDate(mdtCashTL.Rows(j)("PostedDate").ToString)
             For i = 0 To UBound(arrCharges)
                 If (sDept = arrCharges(i) Or arrCharges(i) = "*") And (dtDate >= dtFrom And dtDate <= dtTo) Then
+                    sRoom = ""
 
                     If mdtCashTL.Rows(j)("ResSubFolioID").ToString <> "" Then
                         sRoom = fnGetRoom(mdtCashTL.Rows(j)("ResSubFolioID").ToString)
@@ -398,7 +406,13 @@ Partial Public Class frmFroSysIntR
         tmrShowLog.Enabled = False
         ' The combos must be bound first because sbShowRecords reads cbRev.Text.
         sbSetupCombos()
-        sbShowRecords()
+        If mbShowing Then Exit Sub
+        mbShowing = True
+        Try
+            sbShowRecords()
+        Finally
+            mbShowing = False
+        End Try
     End Sub
 
 End Class
