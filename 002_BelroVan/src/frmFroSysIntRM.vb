@@ -435,14 +435,17 @@ Public Class frmFroSysIntRM
                 ' The button is disabled while CheckForUpload runs, since the call blocks the form
                 ' until it returns.
                 pbProcess.Enabled = False
-                lblProgress.Text = m_sMsg_Processing & " ..."
-                EasyRMS.CheckForUpload()
-                ' This reruns the query with the filters currently shown, so newly processed rows
-                ' appear. That handler resets the cursor itself.
-                pbRefresh_Click(sender, e)
-                lblProgress.Text = ""
-                pbProcess.Enabled = True
-                Cursor = Cursors.Default
+                Try
+                    lblProgress.Text = m_sMsg_Processing & " ..."
+                    EasyRMS.CheckForUpload()
+                    ' This reruns the query with the filters currently shown, so newly processed rows
+                    ' appear. That handler resets the cursor itself.
+                    pbRefresh_Click(sender, e)
+                Finally
+                    lblProgress.Text = ""
+                    pbProcess.Enabled = True
+                    Cursor = Cursors.Default
+                End Try
 
             End If
 
