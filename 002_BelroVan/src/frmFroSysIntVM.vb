@@ -77,7 +77,7 @@ Public Class frmFroSysIntVM
     ''' lblCurFile and rereads it whole.
     ''' </summary>
     Private Sub DumpLog(ByVal r As IO.StreamReader)
-        Dim iFRCount As Short
+        Dim iFRCount As Integer
         Dim vItem() As String
         Dim sLine As String
         Try
@@ -110,6 +110,7 @@ Public Class frmFroSysIntVM
         Catch
             MsgBox(Err.Description, MsgBoxStyle.Information, _
                 m_sMsg_Error & "# " & Err.Number.ToString)
+            If r IsNot Nothing Then r.Close()
         End Try
     End Sub
 
