@@ -94,7 +94,7 @@ Public Class frmFroTWSTatusLU_RL
             iNumNights = 0
         ElseIf rbSoft.Checked = True Then
             m_iStatus = eTW_Status.SOFT
-            txtNumNights.Text = txtNumNights.Text
+            If Not IsNumeric(txtNumNights.Text) Then txtNumNights.Text = 2 : txtNumNights.Focus() : Exit Sub
             iNumNights = CInt(txtNumNights.Text)
         ElseIf rbOpen.Checked = True Then
             m_iStatus = eTW_Status.OPEN
@@ -104,7 +104,7 @@ Public Class frmFroTWSTatusLU_RL
             iNumNights = 0
         ElseIf rbMLOS.Checked = True Then
             m_iStatus = eTW_Status.MLOS
-            txtNumNights.Text = txtNumNights.Text
+            If Not IsNumeric(txtNumNights.Text) Then txtNumNights.Text = 2 : txtNumNights.Focus() : Exit Sub
             iNumNights = CInt(txtNumNights.Text)
         ElseIf rbCTA.Checked = True Then
             m_iStatus = eTW_Status.CTA
