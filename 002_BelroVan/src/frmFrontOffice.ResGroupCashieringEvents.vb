@@ -86,11 +86,11 @@ Partial Public Class frmFrontOffice
         Try
             Select Case ActiveMdiChild.Name
                 Case "frmFroResRat"
-                    ' After Close, ActiveMdiChild refers to whatever child became active next.
-                    ' The Case Else branch below acts on that form, not on the rate form.
-                    ActiveMdiChild.Close()
+                    ' The rate form is still the active child here. The first branch closes it
+                    ' and the Case Else branch below hides or closes it.
                     Select Case PreviousReservationChild
                         Case FrontOffice.Reservation, FrontOffice.Person, FrontOffice.Account
+                            ActiveMdiChild.Close()
                             ScreenSettings(PreviousReservationChild)
                             ' The saved return target is reset, so a later close lands on the
                             ' reservation screen by default.
@@ -165,6 +165,7 @@ Partial Public Class frmFrontOffice
             End Select
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -352,7 +353,7 @@ Partial Public Class frmFrontOffice
                         NewMDIRes.pbSave.Focus()
                         Throw New Exception(m_sMsg_Please_Save_or_Cancel_pending_reservation)
                     ElseIf Not GetReservationLock(e.ResID, "X", CentralResType.None) Then
-                        Throw New Exception(m_sMsg_Reservation_is_currently_being_updated_by & " " & ReservationLocked(gResID) & ". " & m_sMsg_0xe268608d_Cannot_obtain_current_lock)
+                        Throw New Exception(m_sMsg_Reservation_is_currently_being_updated_by & " " & ReservationLocked(e.ResID) & ". " & m_sMsg_0xe268608d_Cannot_obtain_current_lock)
                     ElseIf gResID AndAlso gResID <> e.ResID Then
                         'unlock the current reservation
                         ReservationUnlock(gResID, CentralResType.None)
