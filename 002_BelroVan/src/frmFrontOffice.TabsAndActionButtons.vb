@@ -312,6 +312,8 @@ Partial Public Class frmFrontOffice
                     nfrmAdv = Nothing
                     NewMDIRes.LoadReservationByID()
                     NewMDIRes.LoadDepositDetail()
+                Else
+                    nfrmAdv.Dispose()
                 End If
 
             Case Else
@@ -510,6 +512,7 @@ Partial Public Class frmFrontOffice
                     NewMDIGro.UpdateResStatusChange(ReservationStatus.Confirmed)
                     NewMDIGro.LoadGroupAllocationInfo()
                 End If
+                nfrmAdv.Dispose()
             Case Else
                 MsgBox(m_sMsg_Can_not_process_Advanced_Deposit_for_this_reservation & m_sSpace, MsgBoxStyle.Information, m_sMsg_Invalid_Status)
         End Select
