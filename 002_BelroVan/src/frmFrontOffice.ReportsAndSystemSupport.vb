@@ -66,7 +66,7 @@ Partial Public Class frmFrontOffice
                 rptRepDowntime.RefreshAllReports()
 
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
         Else
             Exit Sub
@@ -324,10 +324,11 @@ Partial Public Class frmFrontOffice
                 If IsNothing(s) Then
                     s = sDefault
                 End If
-                regKey.Close()
                 Return s
             Catch ex As Exception
                 Return sDefault
+            Finally
+                regKey.Close()
             End Try
         End If
 
