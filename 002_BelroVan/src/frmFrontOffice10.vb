@@ -97,6 +97,7 @@ Partial Public Class frmFrontOffice
         Case "frmFroCasDet"
           frm.Close()
           Dim frmtemp As Form
+          bIsChild = False
           For Each frmTemp In MdiChildren
             If frmTemp.Name = "frmFroCasDet" Then
               bIsChild = True
@@ -410,6 +411,7 @@ Partial Public Class frmFrontOffice
     Try
       ' In the lite edition no groups form is created, but the group tab settings still apply.
       If Not gbVM_Lite Then
+        If NewMDIGro IsNot Nothing AndAlso Not NewMDIGro.IsDisposed Then NewMDIGro.Close()
         NewMDIGro = New frmFroGro
         With NewMDIGro
           .MdiParent = Me
