@@ -399,7 +399,7 @@ Public Class frmFrotoAva
 
             txtSDDate.Text = Utility.AccountingTimeStamp.ToShortDateString
 
-        Else
+        ElseIf IsDate(Trim(txtSDDate.Text)) Then
             ' Moving back 14 days from a start 5 days after the audit date lands before it, so the
             ' check below resets the start to the audit date.
             txtSDDate.Text = DateAdd(DateInterval.Day, -14, CDate(txtSDDate.Text)).ToShortDateString
@@ -441,7 +441,7 @@ Public Class frmFrotoAva
             datTodayEndDate = datTodayEndDate.Date
             txtSDDate.Text = datTodayEndDate.ToShortDateString
 
-        Else
+        ElseIf IsDate(Trim(txtSDDate.Text)) Then
             txtSDDate.Text = DateAdd(DateInterval.Day, -1, CDate(txtSDDate.Text)).ToShortDateString
         End If
 
@@ -475,7 +475,7 @@ Public Class frmFrotoAva
             datTodayEndDate = datTodayEndDate.Date
             txtSDDate.Text = datTodayEndDate.ToShortDateString
 
-        Else
+        ElseIf IsDate(Trim(txtSDDate.Text)) Then
             txtSDDate.Text = DateAdd(DateInterval.Day, 1, CDate(txtSDDate.Text)).ToShortDateString
         End If
 
@@ -509,7 +509,7 @@ Public Class frmFrotoAva
             datTodayEndDate = datTodayEndDate.Date
             txtSDDate.Text = datTodayEndDate.ToShortDateString
 
-        Else
+        ElseIf IsDate(Trim(txtSDDate.Text)) Then
             txtSDDate.Text = DateAdd(DateInterval.Day, 14, CDate(txtSDDate.Text)).ToShortDateString
         End If
 
@@ -612,201 +612,206 @@ Public Class frmFrotoAva
     End Sub
 
     Private Sub grdRoomAva_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdRoomAva.DoubleClick
-        Dim frmTWStatusLU As frmFroTWSTatusLU = New frmFroTWSTatusLU
-        Dim iPCID As Integer = cboPlanCode.SelectedValue
-        Dim strVMPlanCode = UCase(Trim(cboPlanCode.Text))
+        Using frmTWStatusLU As frmFroTWSTatusLU = New frmFroTWSTatusLU
+            Dim iPCID As Integer = cboPlanCode.SelectedValue
+            Dim strVMPlanCode = UCase(Trim(cboPlanCode.Text))
 
-        Dim strDayColumn As String
-        Dim strTW As String
-        Dim strTWStatus As String
-        Dim strVMRoomTypeID As Integer
-        Dim datBeginDate As Date
-        Dim drvRoom As DataView
-        Dim iMinNights As Integer
-        Dim blnSendCommand As Boolean
+            Dim strDayColumn As String
+            Dim strTW As String
+            Dim strTWStatus As String
+            Dim strVMRoomTypeID As Integer
+            Dim datBeginDate As Date
+            Dim drvRoom As DataView
+            Dim iMinNights As Integer
+            Dim blnSendCommand As Boolean
 
-        '216
-        Dim iDCIDAva As Integer = TwoWay.GetDiscountCodeIDByPlanCodeID(iPCID)
+            '216
+            Dim iDCIDAva As Integer = TwoWay.GetDiscountCodeIDByPlanCodeID(iPCID)
 
-        ' Column 0 holds the VM room type ID. Column 1 holds the TW room type ID, which is used
-        ' for the row filter below.
-        strVMRoomTypeID = grdRoomAva.Item(grdRoomAva.Row, 0)
-
-        ' The lookup dialog opens on the cell's current status. The grid's current cell is used as
-        ' is, with no check of which column it is in.
-        frmTWStatusLU.Status = grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col)
-
-        If Not IsDate(Trim(txtSDDate.Text)) Then
-            MsgBox(m_sMsg_12_Date_invalid) '"Date invalid"
-            Exit Sub
-        End If
-
-        If frmTWStatusLU.ShowDialog = DialogResult.OK Then
-            ' The check runs before the cell is touched, so an aborted update leaves the grid and
-            ' the table rows unchanged.
-            If Globals.LicenseKey.CRZalriTro2 AndAlso Not Globals.DeviceServer.isDevActive("CR2", 15000) Then
-                MsgBox(m_sMsg_45_Two_Way_Interface_not_active_Update_Ab, , m_sMsg_14_Update_Failed) 'Process Aborted 'Update Failed
+            If grdRoomAva.Row < 2 OrElse grdRoomAva.Col < 3 Then
                 Exit Sub
             End If
-            ' Nothing is written or sent when the dialog returns the status the cell already had.
-            If frmTWStatusLU.Status <> CInt(grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col)) Then
-                grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col) = frmTWStatusLU.Status
 
-                strTW = ""
+            ' Column 0 holds the VM room type ID. Column 1 holds the TW room type ID, which is used
+            ' for the row filter below.
+            strVMRoomTypeID = grdRoomAva.Item(grdRoomAva.Row, 0)
 
-                strTWStatus = ""
+            ' The lookup dialog opens on the cell's current status. Only day cells of data rows
+            ' reach this point.
+            frmTWStatusLU.Status = grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col)
 
-                Select Case frmTWStatusLU.Status
-                    Case eTW_Status.OPEN
-                        strTWStatus = "OPEN"
+            If Not IsDate(Trim(txtSDDate.Text)) Then
+                MsgBox(m_sMsg_12_Date_invalid) '"Date invalid"
+                Exit Sub
+            End If
 
-                    Case eTW_Status.SOFT
-                        strTWStatus = "SOFT_CLOSE"
+            If frmTWStatusLU.ShowDialog = DialogResult.OK Then
+                ' The check runs before the cell is touched, so an aborted update leaves the grid and
+                ' the table rows unchanged.
+                If Globals.LicenseKey.CRZalriTro2 AndAlso Not Globals.DeviceServer.isDevActive("CR2", 15000) Then
+                    MsgBox(m_sMsg_45_Two_Way_Interface_not_active_Update_Ab, , m_sMsg_14_Update_Failed) 'Process Aborted 'Update Failed
+                    Exit Sub
+                End If
+                ' Nothing is written or sent when the dialog returns the status the cell already had.
+                If frmTWStatusLU.Status <> CInt(grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col)) Then
+                    grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col) = frmTWStatusLU.Status
 
-                    Case eTW_Status.CLOSE
-                        strTWStatus = "CLOSE"
+                    strTW = ""
 
-                    ' HARD and CLOSE both go out as "CLOSE", so this string alone can't tell them
-                    ' apart.
-                    Case eTW_Status.HARD
-                        strTWStatus = "CLOSE"
+                    strTWStatus = ""
 
-                    Case eTW_Status.MLOS
-                        strTWStatus = "MLOS"
+                    Select Case frmTWStatusLU.Status
+                        Case eTW_Status.OPEN
+                            strTWStatus = "OPEN"
 
-                    Case eTW_Status.CTA
-                        strTWStatus = "CTA"
+                        Case eTW_Status.SOFT
+                            strTWStatus = "SOFT_CLOSE"
 
-                End Select
+                        Case eTW_Status.CLOSE
+                            strTWStatus = "CLOSE"
 
-                If iPCID = -1 Then
-                    ' RACK (ID -1) rows come from the all-rates table. Plan code rows come from
-                    ' the plan code table and are also filtered by the discount code tied to that
-                    ' plan.
-                    drvRoom = New DataView(mdtRoomAvaDisp, "TW_RoomTypeID=" & CInt(grdRoomAva.Item(grdRoomAva.Row, 1)), "TW_RoomTypeID", DataViewRowState.CurrentRows)
-                Else
+                        ' HARD and CLOSE both go out as "CLOSE", so this string alone can't tell them
+                        ' apart.
+                        Case eTW_Status.HARD
+                            strTWStatus = "CLOSE"
 
-                    ' The refresh methods clear the table that is not in use, so only the table
-                    ' matching the current plan code selection can return rows here.
-                    drvRoom = New DataView(mdtRoomAvaDispPC, "TW_RoomTypeID=" & CInt(grdRoomAva.Item(grdRoomAva.Row, 1)) & " AND DiscountCodeID=" & iDCIDAva, "TW_RoomTypeID", DataViewRowState.CurrentRows) '216
+                        Case eTW_Status.MLOS
+                            strTWStatus = "MLOS"
+
+                        Case eTW_Status.CTA
+                            strTWStatus = "CTA"
+
+                    End Select
+
+                    If iPCID = -1 Then
+                        ' RACK (ID -1) rows come from the all-rates table. Plan code rows come from
+                        ' the plan code table and are also filtered by the discount code tied to that
+                        ' plan.
+                        drvRoom = New DataView(mdtRoomAvaDisp, "TW_RoomTypeID=" & CInt(grdRoomAva.Item(grdRoomAva.Row, 1)), "TW_RoomTypeID", DataViewRowState.CurrentRows)
+                    Else
+
+                        ' The refresh methods clear the table that is not in use, so only the table
+                        ' matching the current plan code selection can return rows here.
+                        drvRoom = New DataView(mdtRoomAvaDispPC, "TW_RoomTypeID=" & CInt(grdRoomAva.Item(grdRoomAva.Row, 1)) & " AND DiscountCodeID=" & iDCIDAva, "TW_RoomTypeID", DataViewRowState.CurrentRows) '216
+
+                    End If
+
+
+                    For Each drvr As DataRowView In drvRoom
+
+                        Dim iCol As Integer
+
+                        ' Grid column to table column: column 3 is Day1, so column 5 gives iCol 3 and
+                        ' writes "Day3". Columns 0 to 2 hold the two hidden IDs and the room type
+                        ' name.
+                        iCol = grdRoomAva.Col - 2
+
+                        strDayColumn = "Day" & iCol
+
+                        drvr.BeginEdit()
+
+                        drvr.Item(strDayColumn) = CInt(grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col))
+
+                        ' Marks the row as edited in the in-memory table; the grid cell was already
+                        ' set above.
+                        drvr.Item("Changed") = True
+
+                        drvr.EndEdit()
+
+                        datBeginDate = Trim(txtSDDate.Text)
+                        ' The cell's date is the start date plus iCol - 1 days. For example, column 5
+                        ' gives iCol 3, which is the start date plus 2 days. This matches the caption
+                        ' offset of Col - 3 used when the grid is built.
+                        datBeginDate = datBeginDate.AddDays(iCol - 1)
+
+                        ' RACK always builds a command. Other plan codes only build one when
+                        ' UpdateCRSStatus allows it for that code.
+                        If iPCID = -1 Then
+                            strTW = TwoWay.TW_PSTATUS_1Up(datBeginDate, datBeginDate, strVMRoomTypeID, "RACK", strTWStatus, 1, False)
+                        Else
+                            If TwoWay.UpdateCRSStatus(strVMPlanCode) Then
+                                strTW = TwoWay.TW_PSTATUS_1Up(datBeginDate, datBeginDate, strVMRoomTypeID, strVMPlanCode, strTWStatus, 1, False)
+                            End If
+                        End If
+                        If strTW <> "" Then
+                            Globals.DeviceServer.sbSend(enFNCodesToTW.eCRS_PlanCode_Status, strTW)
+                        End If
+
+                        ' The local status is stored even when the plan code has UpdateCRSStatus off
+                        ' and no command was sent.
+                        TwoWay.UpdateTWAvailStatus(datBeginDate, strVMRoomTypeID, iDCIDAva, frmTWStatusLU.Status) 'Shouldn't happen in DCGrid
+
+                        '216 end...
+
+                        If frmTWStatusLU.Status = eTW_Status.OPEN Then
+
+                            '208
+                            iMinNights = 1
+
+                            Dim iMinNightRoomTypeID As Integer
+
+                            ' When minimum nights are not kept per room type, -1 is passed in place of
+                            ' the room type.
+                            If TwoWay.MinNightStayByRT() Then
+                                iMinNightRoomTypeID = strVMRoomTypeID
+                            Else
+                                iMinNightRoomTypeID = -1
+                            End If
+
+                            ' After reopening a day, the status is read back from the database and
+                            ' shown in the cell. It can differ from OPEN, and it decides whether a
+                            ' second command is sent.
+                            Dim iStatusDB As Integer = TwoWay.GetAvailStatusByDate(datBeginDate, strVMRoomTypeID, iDCIDAva)
+                            grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col) = iStatusDB
+
+                            Select Case iStatusDB
+                                Case eTW_Status.OPEN
+                                    strTWStatus = "OPEN"
+                                    blnSendCommand = False
+                                Case eTW_Status.SOFT
+                                    strTWStatus = "SOFT_CLOSE"
+                                    iMinNights = TwoWay.GetNumNightsSoftClose(datBeginDate, iMinNightRoomTypeID, iDCIDAva, False)
+                                    blnSendCommand = True
+                                Case eTW_Status.CLOSE
+                                    strTWStatus = "CLOSE"
+                                    blnSendCommand = False
+                                Case eTW_Status.HARD
+                                    strTWStatus = "CLOSE"
+                                    iMinNights = TwoWay.GetNumNightsClose(datBeginDate, iMinNightRoomTypeID, iDCIDAva, False)
+                                    blnSendCommand = False
+                                Case eTW_Status.MLOS
+                                    strTWStatus = "MLOS"
+                                    iMinNights = TwoWay.GetNumNightsClose(datBeginDate, iMinNightRoomTypeID, iDCIDAva, False)
+                                    blnSendCommand = True
+                                Case eTW_Status.CTA
+                                    strTWStatus = "CTA"
+                                    iMinNights = 1
+                                    blnSendCommand = True
+                            End Select
+
+                            ' Only SOFT, MLOS and CTA send this second command, each with its own
+                            ' minimum night count. OPEN, CLOSE and HARD send nothing more.
+                            If blnSendCommand Then
+
+                                If iPCID = -1 Then
+                                    strTW = TwoWay.TW_PSTATUS_1Up(datBeginDate, datBeginDate, strVMRoomTypeID, "RACK", strTWStatus, iMinNights, False)
+                                Else
+                                    strTW = TwoWay.TW_PSTATUS_1Up(datBeginDate, datBeginDate, strVMRoomTypeID, strVMPlanCode, strTWStatus, iMinNights, False)
+                                End If
+
+                                If strTW <> "" Then
+                                    Globals.DeviceServer.sbSend(enFNCodesToTW.eCRS_PlanCode_Status, strTW)
+                                End If
+
+                            End If
+
+                        End If
+
+                    Next
 
                 End If
-
-
-                For Each drvr As DataRowView In drvRoom
-
-                    Dim iCol As Integer
-
-                    ' Grid column to table column: column 3 is Day1, so column 5 gives iCol 3 and
-                    ' writes "Day3". Columns 0 to 2 hold the two hidden IDs and the room type
-                    ' name.
-                    iCol = grdRoomAva.Col - 2
-
-                    strDayColumn = "Day" & iCol
-
-                    drvr.BeginEdit()
-
-                    drvr.Item(strDayColumn) = CInt(grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col))
-
-                    ' Marks the row as edited in the in-memory table; the grid cell was already
-                    ' set above.
-                    drvr.Item("Changed") = True
-
-                    drvr.EndEdit()
-
-                    datBeginDate = Trim(txtSDDate.Text)
-                    ' The cell's date is the start date plus iCol - 1 days. For example, column 5
-                    ' gives iCol 3, which is the start date plus 2 days. This matches the caption
-                    ' offset of Col - 3 used when the grid is built.
-                    datBeginDate = datBeginDate.AddDays(iCol - 1)
-
-                    ' RACK always builds a command. Other plan codes only build one when
-                    ' UpdateCRSStatus allows it for that code.
-                    If iPCID = -1 Then
-                        strTW = TwoWay.TW_PSTATUS_1Up(datBeginDate, datBeginDate, strVMRoomTypeID, "RACK", strTWStatus, 1, False)
-                    Else
-                        If TwoWay.UpdateCRSStatus(strVMPlanCode) Then
-                            strTW = TwoWay.TW_PSTATUS_1Up(datBeginDate, datBeginDate, strVMRoomTypeID, strVMPlanCode, strTWStatus, 1, False)
-                        End If
-                    End If
-                    If strTW <> "" Then
-                        Globals.DeviceServer.sbSend(enFNCodesToTW.eCRS_PlanCode_Status, strTW)
-                    End If
-
-                    ' The local status is stored even when the plan code has UpdateCRSStatus off
-                    ' and no command was sent.
-                    TwoWay.UpdateTWAvailStatus(datBeginDate, strVMRoomTypeID, iDCIDAva, frmTWStatusLU.Status) 'Shouldn't happen in DCGrid
-
-                    '216 end...
-
-                    If frmTWStatusLU.Status = eTW_Status.OPEN Then
-
-                        '208
-                        iMinNights = 1
-
-                        Dim iMinNightRoomTypeID As Integer
-
-                        ' When minimum nights are not kept per room type, -1 is passed in place of
-                        ' the room type.
-                        If TwoWay.MinNightStayByRT() Then
-                            iMinNightRoomTypeID = strVMRoomTypeID
-                        Else
-                            iMinNightRoomTypeID = -1
-                        End If
-
-                        ' After reopening a day, the status is read back from the database and
-                        ' shown in the cell. It can differ from OPEN, and it decides whether a
-                        ' second command is sent.
-                        Dim iStatusDB As Integer = TwoWay.GetAvailStatusByDate(datBeginDate, strVMRoomTypeID, iDCIDAva)
-                        grdRoomAva.Item(grdRoomAva.Row, grdRoomAva.Col) = iStatusDB
-
-                        Select Case iStatusDB
-                            Case eTW_Status.OPEN
-                                strTWStatus = "OPEN"
-                                blnSendCommand = False
-                            Case eTW_Status.SOFT
-                                strTWStatus = "SOFT_CLOSE"
-                                iMinNights = TwoWay.GetNumNightsSoftClose(datBeginDate, iMinNightRoomTypeID, iDCIDAva, False)
-                                blnSendCommand = True
-                            Case eTW_Status.CLOSE
-                                strTWStatus = "CLOSE"
-                                blnSendCommand = False
-                            Case eTW_Status.HARD
-                                strTWStatus = "CLOSE"
-                                iMinNights = TwoWay.GetNumNightsClose(datBeginDate, iMinNightRoomTypeID, iDCIDAva, False)
-                                blnSendCommand = False
-                            Case eTW_Status.MLOS
-                                strTWStatus = "MLOS"
-                                iMinNights = TwoWay.GetNumNightsClose(datBeginDate, iMinNightRoomTypeID, iDCIDAva, False)
-                                blnSendCommand = True
-                            Case eTW_Status.CTA
-                                strTWStatus = "CTA"
-                                iMinNights = 1
-                                blnSendCommand = True
-                        End Select
-
-                        ' Only SOFT, MLOS and CTA send this second command, each with its own
-                        ' minimum night count. OPEN, CLOSE and HARD send nothing more.
-                        If blnSendCommand Then
-
-                            If iPCID = -1 Then
-                                strTW = TwoWay.TW_PSTATUS_1Up(datBeginDate, datBeginDate, strVMRoomTypeID, "RACK", strTWStatus, iMinNights, False)
-                            Else
-                                strTW = TwoWay.TW_PSTATUS_1Up(datBeginDate, datBeginDate, strVMRoomTypeID, strVMPlanCode, strTWStatus, iMinNights, False)
-                            End If
-
-                            If strTW <> "" Then
-                                Globals.DeviceServer.sbSend(enFNCodesToTW.eCRS_PlanCode_Status, strTW)
-                            End If
-
-                        End If
-
-                    End If
-
-                Next
-
             End If
-        End If
+        End Using
     End Sub
 
     Private Sub cboPlanCode_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPlanCode.SelectedIndexChanged
@@ -879,28 +884,29 @@ Public Class frmFrotoAva
     End Sub
 
     Private Sub pbApplyRange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbApplyRange.Click
-        Dim frmStatus As New frmTWAvailStatus
+        Using frmStatus As New frmTWAvailStatus
 
-        If IsDate(Trim(txtSDDate.Text)) Then
-            If CDate(Trim(Me.txtSDDate.Text)) > Globals.VM_Date.gdatDefaultDate Then
-                frmStatus.StartDate = CDate(txtSDDate.Text)
+            If IsDate(Trim(txtSDDate.Text)) Then
+                If CDate(Trim(Me.txtSDDate.Text)) > Globals.VM_Date.gdatDefaultDate Then
+                    frmStatus.StartDate = CDate(txtSDDate.Text)
 
-                ' Start date plus 13 days covers the same 14 days the grid shows.
-                frmStatus.EndDate = CDate(txtSDDate.Text).AddDays(13)
-                frmStatus.StartingPlanCodeID = cboPlanCode.SelectedValue
+                    ' Start date plus 13 days covers the same 14 days the grid shows.
+                    frmStatus.EndDate = CDate(txtSDDate.Text).AddDays(13)
+                    frmStatus.StartingPlanCodeID = cboPlanCode.SelectedValue
 
-                frmStatus.ShowDialog()
+                    frmStatus.ShowDialog()
 
-                ' The grid is refreshed however the dialog was closed, so any range changes made
-                ' in it are shown.
-                If cboPlanCode.SelectedValue = -1 Then
-                    Me.RefreshGrid()
-                Else
-                    Me.RefreshGridByPlanCode()
+                    ' The grid is refreshed however the dialog was closed, so any range changes made
+                    ' in it are shown.
+                    If cboPlanCode.SelectedValue = -1 Then
+                        Me.RefreshGrid()
+                    Else
+                        Me.RefreshGridByPlanCode()
+                    End If
+
                 End If
-
             End If
-        End If
+        End Using
     End Sub
 
 
