@@ -478,10 +478,10 @@ Public Class frmGenSearch
                         ' rows already checked out stay checked out.
                         Cashiering.CheckOutFolio(CInt(dr("ResSubFolioID")), enCheckOutType.ROOM_CHECKOUT, EmployeeID, False)
                         Try
-                            If intResID <> CInt(mdtSearch.Rows.Item(0).Item("RES #")) Then
+                            If intResID <> CInt(dr("RES #")) Then
+                                intResID = CInt(dr("RES #"))
                                 strRoom = Reservation.GetRoomNumByResID(intResID)
                                 Globals.DeviceServer.sbSend(enFNCodesToSRV.FN_HOUSEKEEPING_STATUS, "GEN~" & enAction.ROOM_UNCHECKOUT.ToString & "~" & strRoom & "~1")
-                                intResID = CInt(mdtSearch.Rows.Item(0).Item("RES #"))
                             End If
                         Catch excpError As Exception
                             ' Errors from the housekeeping step are shown and the remaining rows
@@ -561,6 +561,7 @@ Public Class frmGenSearch
                     CType(frmGenSearchInfo, frmGenSearch).Mode = SearchMode.DetailDetail
 
                     frmGenSearchInfo.ShowDialog()
+                    frmGenSearchInfo.Dispose()
 
                 Case SearchMode.CCInfo
 
@@ -770,8 +771,14 @@ Public Class frmGenSearch
                 Call Utility.SetSecurityLog("View CC#", Globals.VM_EmpLogIn.EmployeeID, Globals.VM_EmpLogIn.EmployeeID, intCCAuthID, True, Utility.eSecLog.Security)
                 frmisSuper.Dispose()
             End If
-            ' Grid row 0 is the header row, so the table index is one less than the grid row.
-            Dim intRow As Integer = grdSearch.RowSel - 1
+            ' The grid may be sorted, so the table row is found by its auth ID in column 0.
+            Dim intRow As Integer = 0
+            For intIndex As Integer = 0 To mdtSearch.Rows.Count - 1
+                If CInt(mdtSearch.Rows(intIndex).Item(0)) = intCCAuthID Then
+                    intRow = intIndex
+                    Exit For
+                End If
+            Next
             ' In this branch the card number comes back from the processor through a reveal
             ' request; otherwise the stored CCNum2 value is decrypted locally.
             If Globals.LicenseKey.TokenizeOnly AndAlso CreditCard.CCProcessorType = CreditCard.CCProcessor.TokenEx Then
@@ -824,7 +831,12 @@ Public Class frmGenSearch
             grdSearch.DataSource = Nothing
             grdSearch.DataSource = mdtSearch
             FillCCAuthGrid()
-            grdSearch.Row = intRow
+            For intIndex As Integer = 1 To grdSearch.Rows.Count - 1
+                If CInt(grdSearch.GetData(intIndex, 0)) = intCCAuthID Then
+                    grdSearch.Row = intIndex
+                    Exit For
+                End If
+            Next
             ' Set even when the reveal call fails or does not return AA, so a failed reveal still
             ' uses up the single view.
             mblnViewedCCNum = True
