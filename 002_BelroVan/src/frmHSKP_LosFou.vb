@@ -610,7 +610,11 @@ Public Class frmHSKP_LosFou
         If pDT.Rows(0).Item("Telephone") Is System.Convert.DBNull Then
             txtPhone.Text = String.Empty
         Else
-            txtPhone.Text = Strings.Left(CStr(pDT.Rows(0).Item("Telephone")), VM_App.iTelephonePart2) & "-" & Strings.Right(CStr(pDT.Rows(0).Item("Telephone")), VM_App.iTelephonePart3)
+            If CStr(pDT.Rows(0).Item("Telephone")).Length >= VM_App.iTelephonePart2 + VM_App.iTelephonePart3 Then
+                txtPhone.Text = Strings.Left(CStr(pDT.Rows(0).Item("Telephone")), VM_App.iTelephonePart2) & "-" & Strings.Right(CStr(pDT.Rows(0).Item("Telephone")), VM_App.iTelephonePart3)
+            Else
+                txtPhone.Text = CStr(pDT.Rows(0).Item("Telephone"))
+            End If
         End If
         If pDT.Rows(0).Item("TelExt") Is System.Convert.DBNull Then
             txtPhoneExt.Text = String.Empty
@@ -620,7 +624,11 @@ Public Class frmHSKP_LosFou
         If pDT.Rows(0).Item("Fax") Is System.Convert.DBNull Then
             txtFax.Text = String.Empty
         Else
-            txtFax.Text = Strings.Left(CStr(pDT.Rows(0).Item("Fax")), VM_App.iTelephonePart2) & "-" & Strings.Right(CStr(pDT.Rows(0).Item("Fax")), VM_App.iTelephonePart3)
+            If CStr(pDT.Rows(0).Item("Fax")).Length >= VM_App.iTelephonePart2 + VM_App.iTelephonePart3 Then
+                txtFax.Text = Strings.Left(CStr(pDT.Rows(0).Item("Fax")), VM_App.iTelephonePart2) & "-" & Strings.Right(CStr(pDT.Rows(0).Item("Fax")), VM_App.iTelephonePart3)
+            Else
+                txtFax.Text = CStr(pDT.Rows(0).Item("Fax"))
+            End If
         End If
         If pDT.Rows(0).Item("Email") Is System.Convert.DBNull Then
             txtEmail.Text = String.Empty
@@ -929,7 +937,7 @@ Public Class frmHSKP_LosFou
                         txtCity.Text = CStr(IIf(CStr(dt.Rows(0)("City")) = "", "", CStr(dt.Rows(0)("City"))))
                         txtAdd2.Text = CStr(IIf(CStr(dt.Rows(0)("Addr2")) = "", "", CStr(dt.Rows(0)("Addr2"))))
                     ElseIf dt.Rows.Count > 1 Then
-                        Dim SelectZipCntry As Controls.frmSelectZipCityCountry
+                        Dim SelectZipCntry As Controls.frmSelectZipCityCountry = Nothing
                         Try
                             SelectZipCntry = New Controls.frmSelectZipCityCountry
                             SelectZipCntry.DT = dt
@@ -939,9 +947,10 @@ Public Class frmHSKP_LosFou
                                 txtCity.Text = CStr(IIf(CStr(dt.Rows(SelectZipCntry.RowNumber)("City")) = "", "", CStr(dt.Rows(SelectZipCntry.RowNumber)("City"))))
                                 txtAdd2.Text = CStr(IIf(CStr(dt.Rows(SelectZipCntry.RowNumber)("Addr2")) = "", "", CStr(dt.Rows(SelectZipCntry.RowNumber)("Addr2"))))
                             End If
-                            SelectZipCntry.Dispose()
                         Catch ex As Exception
 
+                        Finally
+                            If SelectZipCntry IsNot Nothing Then SelectZipCntry.Dispose()
                         End Try
                     End If
                     ' Focus moves to the first address line only on the UK path when rows were
