@@ -234,10 +234,8 @@ Public Class frmHSKP_RepAlert
         ' From here on, s holds the caption given to the viewer's first tab page below.
         s = Globals.Translate.TranslatePhrase(Nothing, "sRep_Service History")
 
-        If Len(s) > 0 Then
-            pdvLoc.Value = s
-        Else
-            pdvLoc.Value = "Service History"
+        If Len(s) = 0 Then
+            s = "Service History"
         End If
 
         m_CrystalViewer.ReportSource = m_rpt
@@ -280,11 +278,11 @@ Public Class frmHSKP_RepAlert
     End Sub
 
     Private Sub PictureBox2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.MouseEnter
-        btnPrint.Image = Globals.Translate.GetTranslatedImage(" frmSAM_pics", "pbPrint_B")
+        btnPrint.Image = Globals.Translate.GetTranslatedImage("frmSAM_pics", "pbPrint_B")
     End Sub
 
     Private Sub PictureBox2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.MouseLeave
-        btnPrint.Image = Globals.Translate.GetTranslatedImage(" frmSAM_pics", "pbPrint_G")
+        btnPrint.Image = Globals.Translate.GetTranslatedImage("frmSAM_pics", "pbPrint_G")
     End Sub
 
 
