@@ -198,10 +198,8 @@ Public Class frmHSKP_RepSerHis
         ' res_s30 now holds the service-history title, which also labels the viewer's first report
         ' tab below.
         res_s30 = Globals.Translate.TranslatePhrase(Nothing, "sRep_Service History")
-        If Len(res_s30) > 0 Then
-            v_Rep_Loc.Value = res_s30
-        Else
-            v_Rep_Loc.Value = "Service History"
+        If Len(res_s30) = 0 Then
+            res_s30 = "Service History"
         End If
 
 
