@@ -224,9 +224,8 @@ Public Class frmHSKP_RooAssMai
 
     Private Sub grdMaidInst_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdMaidInst.AfterEdit
         If (e.Col = eColumns.Instructions) Then
-            ' Grid row N holds table row N-1 because row 0 is the header, so this write relies on
-            ' the grid rows staying in table order.
-            mdtHSKPMaidIns.Rows(e.Row - 1).Item("SpecialInst") = CStr(Me.grdMaidInst.GetData(e.Row, e.Col))
+            ' The table row is found through the hidden ID column, so the grid rows may be in any order.
+            mdtHSKPMaidIns.Select("HSKPMaidAssignmentID = " & CInt(Me.grdMaidInst.GetData(e.Row, eColumns.HSKPMaidAssignmentID)))(0).Item("SpecialInst") = CStr(Me.grdMaidInst.GetData(e.Row, e.Col))
             ' Every edit saves the whole table at once; AcceptChanges then clears the row states,
             ' so the close handler finds nothing left to save.
             HSKP.UpdateDT(mdtHSKPMaidIns)
