@@ -91,10 +91,8 @@ Public Class frmHSKP_RooAssReport
         m_CrystalViewer.ParameterFieldInfo = m_prms
         ' strTemp is reused from here on to hold the caption for the viewer's first tab page.
         strTemp = Globals.Translate.TranslatePhrase(Nothing, "sRep_Housekeeper Assignment")
-        If Len(strTemp) > 0 Then
-            m_reportLocationVal.Value = strTemp
-        Else
-            m_reportLocationVal.Value = "Housekeeper Assignment"
+        If Len(strTemp) = 0 Then
+            strTemp = "Housekeeper Assignment"
         End If
         m_CrystalViewer.ReportSource = m_rpt
         m_CrystalViewer.Zoom(1)
