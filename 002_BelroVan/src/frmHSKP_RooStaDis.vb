@@ -49,8 +49,8 @@ Public Class frmHSKP_RooStaDis
         ' date of the 15th gives rows from the 8th to the 15th.
         Dim varBegDate As DateTime = varCurDate.AddDays(-7)
 
-		' Front desk statuses are read from this table, which is only loaded here, not on each
-		' room change.
+		' Front desk statuses are read from this table, which is loaded here and again after a
+		' clean status update, not on each room change.
 		mdtRoomStatus = HSKP.HSKPRoomStatusAllRooms(0)
 		mdtDiscrepPrimary = HSKP.HSKPMaidDiscrep()
 
@@ -108,6 +108,8 @@ Public Class frmHSKP_RooStaDis
 
 		' Keeps the status combo handlers from acting while the front desk fields are filled.
 		m_bLoading = True
+		m_iFDRoomStatusID = 0
+		m_iFDCleanStatusID = 0
 
 		For Each drDataRow As DataRow In mdtRoomStatus.Rows
 			If CInt(drDataRow.Item("RoomID")) = iRoomID Then
@@ -429,6 +431,7 @@ Public Class frmHSKP_RooStaDis
                 ' notifications are sent.
                 If HSKP.HSKPIsMaidAssignedToday(CInt(cboRoom.SelectedValue)) = False Then
                     HSKP.HSKPUpdateCleanStatus(CInt(cboRoom.SelectedValue), m_iHSKPCleanStatusID)
+                    mdtRoomStatus = HSKP.HSKPRoomStatusAllRooms(0)
                     'Maid needs to be notified that the room is ready today.
                     If m_iHSKPCleanStatusID = 1 OrElse m_iHSKPCleanStatusID = 3 Then
                         'Send the arriving guest a message saying their room is ready
