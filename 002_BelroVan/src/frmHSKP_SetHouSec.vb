@@ -71,7 +71,7 @@ Public Class frmHSKP_SetHouSec
         Dim iCount As Integer = 0
         Dim iCtr As Integer = 0
 
-        While iCtr <= grdSections.Splits(0).Rows.Count - 1
+        While iCtr <= grdSections.RowCount - 1
             Dim sINITIAL As String = UCase(Trim(Me.grdSections.Columns(1).CellText(iCtr)))
 
             If UCase(Trim(sItem)) = sINITIAL Then
@@ -245,6 +245,7 @@ Public Class frmHSKP_SetHouSec
                 UpdateDT(m_dtRooms_SectionPrimary.GetChanges())
                 m_dtRooms_SectionPrimary.AcceptChanges()
             End If
+            m_dtRooms_Section.AcceptChanges()
 
 
         End If
