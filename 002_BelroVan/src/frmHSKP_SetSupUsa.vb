@@ -352,8 +352,8 @@ Public Class frmHSKP_SetSupUsa
 
             grdRoomType.Visible = True
             grdRoomType.Enabled = True
-            m_bLoading = False
         End If
+        m_bLoading = False
     End Sub
 
     ''' <summary>
@@ -378,7 +378,7 @@ Public Class frmHSKP_SetSupUsa
                 datRow("NumberForStayOver") = m_grdRoomType_MakeNum
                 datRow("NumberForCO") = m_grdRoomType_ChangeNum
 
-                m_dtSupplyUsagePrimary.Rows.Add(datRow)
+                If m_grdRoomType_MakeNum <> 0 Or m_grdRoomType_ChangeNum <> 0 Then m_dtSupplyUsagePrimary.Rows.Add(datRow)
             Else
                 ' Existing one seleted, determine whether it should be deleted or just updated
                 Do While rowIndex < m_dtSupplyUsagePrimary.Rows.Count
@@ -455,7 +455,7 @@ Public Class frmHSKP_SetSupUsa
             If m_grdRoomType_ApplyChange = True Then
                 ' Must be read before ApplyChangesToRoomType, which resets both pending counts to
                 ' 0.
-                If m_grdRoomType_ChangeNum = 0 And m_grdRoomType_MakeNum = 0 Then
+                If (m_grdRoomType_ChangeNum = 0 And m_grdRoomType_MakeNum = 0) Or m_grdRoomType_HSKPSUID = 0 Then
                     bRefresh = True
                 Else
                     bRefresh = False
@@ -464,13 +464,12 @@ Public Class frmHSKP_SetSupUsa
                 Call ApplyChangesToRoomType()
             End If
 
-            ' A zero-count record was just deleted, so the grid is rebuilt to clear its usage ID
-            ' from column 0.
+            ' A record was just added or deleted, so the grid is rebuilt to refresh its usage ID
+            ' in column 0.
             If bRefresh = True Then
                 Call SetupGrid_RoomType()
-            Else
-                m_grdRoomType_RowID = grdRoomType.Row
             End If
+            m_grdRoomType_RowID = grdRoomType.Row
         End If
     End Sub
 
