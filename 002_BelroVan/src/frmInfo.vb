@@ -110,7 +110,7 @@ Public Class frmInfo
         ElseIf mWeekStartsOn - dWeekBeginDate.DayOfWeek = 0 Then
             dWeekBeginDate = dWeekBeginDate
         Else
-            dWeekBeginDate = dWeekBeginDate.AddDays(mWeekStartsOn - dWeekBeginDate.DayOfWeek - 6)
+            dWeekBeginDate = dWeekBeginDate.AddDays(mWeekStartsOn - dWeekBeginDate.DayOfWeek - 7)
         End If
         ' The schedule always spans seven days from the begin date, which matches the seven day
         ' rows SetupgrdSchedule fills.
@@ -953,7 +953,7 @@ Public Class frmInfo
             If txtFax.Text = "" Then
                 drAdd.Item("fax") = DBNull.Value
             Else
-                drAdd.Item("fax") = txtFax.Text
+                drAdd.Item("fax") = Utility.OnlyNumeric(Trim(txtFax.Text))
             End If
 
             If txtFaxExt.Text = "" Then
