@@ -257,29 +257,28 @@ Partial Public Class frmLORDATIXLookup
                 End If
                 'START 3015. changes are to handle the V5change of ZalriTro Customer WS.
                 xmlDocLoyalLevel.LoadXml(nodelist(intCount - 1).OuterXml)
-                ' A missing tag makes Item(0) Nothing and throws. The exception is swallowed, so
-                ' that row keeps the columns set before the missing tag and the rest stay blank.
-                ' The tier mapping is also skipped for that row.
+                ' A missing tag or attribute leaves only its own column blank; the other columns
+                ' and the tier mapping for that row are still filled.
                 Try
-                    grdGuests(intCount, 0) = xmlDocLoyalLevel.GetElementsByTagName("MemberShipID").Item(0).InnerText
-                    grdGuests(intCount, 1) = xmlDocLoyalLevel.GetElementsByTagName("LoyalLevel").Item(0).InnerText
+                    grdGuests(intCount, 0) = GetWSNodeValue(xmlDocLoyalLevel, "MemberShipID")
+                    grdGuests(intCount, 1) = GetWSNodeValue(xmlDocLoyalLevel, "LoyalLevel")
                     ' The web-service reply fills no balance, second phone or second e-mail, so
                     ' columns 2, 15 and 17 are blank.
                     grdGuests(intCount, 2) = ""
-                    grdGuests(intCount, 3) = xmlDocLoyalLevel.GetElementsByTagName("NamePrefix").Item(0).InnerText
-                    grdGuests(intCount, 4) = xmlDocLoyalLevel.GetElementsByTagName("GivenName").Item(0).InnerText
-                    grdGuests(intCount, 5) = xmlDocLoyalLevel.GetElementsByTagName("MiddleName").Item(0).InnerText
-                    grdGuests(intCount, 6) = xmlDocLoyalLevel.GetElementsByTagName("Surname").Item(0).InnerText
-                    grdGuests(intCount, 7) = xmlDocLoyalLevel.GetElementsByTagName("NameSuffix").Item(0).InnerText
-                    grdGuests(intCount, 8) = xmlDocLoyalLevel.GetElementsByTagName("AddressLine1").Item(0).InnerText
-                    grdGuests(intCount, 9) = xmlDocLoyalLevel.GetElementsByTagName("AddressLine2").Item(0).InnerText
-                    grdGuests(intCount, 10) = xmlDocLoyalLevel.GetElementsByTagName("CityName").Item(0).InnerText
-                    grdGuests(intCount, 11) = TwoWay.BWEnrollToAusState(xmlDocLoyalLevel.GetElementsByTagName("StateProv").Item(0).Attributes("State").Value)
-                    grdGuests(intCount, 12) = xmlDocLoyalLevel.GetElementsByTagName("PostalCode").Item(0).InnerText
-                    grdGuests(intCount, 13) = xmlDocLoyalLevel.GetElementsByTagName("CountryName").Item(0).Attributes("Code").Value
-                    grdGuests(intCount, 14) = xmlDocLoyalLevel.GetElementsByTagName("PhoneNumber").Item(0).InnerText
+                    grdGuests(intCount, 3) = GetWSNodeValue(xmlDocLoyalLevel, "NamePrefix")
+                    grdGuests(intCount, 4) = GetWSNodeValue(xmlDocLoyalLevel, "GivenName")
+                    grdGuests(intCount, 5) = GetWSNodeValue(xmlDocLoyalLevel, "MiddleName")
+                    grdGuests(intCount, 6) = GetWSNodeValue(xmlDocLoyalLevel, "Surname")
+                    grdGuests(intCount, 7) = GetWSNodeValue(xmlDocLoyalLevel, "NameSuffix")
+                    grdGuests(intCount, 8) = GetWSNodeValue(xmlDocLoyalLevel, "AddressLine1")
+                    grdGuests(intCount, 9) = GetWSNodeValue(xmlDocLoyalLevel, "AddressLine2")
+                    grdGuests(intCount, 10) = GetWSNodeValue(xmlDocLoyalLevel, "CityName")
+                    grdGuests(intCount, 11) = TwoWay.BWEnrollToAusState(GetWSNodeValue(xmlDocLoyalLevel, "StateProv", "State"))
+                    grdGuests(intCount, 12) = GetWSNodeValue(xmlDocLoyalLevel, "PostalCode")
+                    grdGuests(intCount, 13) = GetWSNodeValue(xmlDocLoyalLevel, "CountryName", "Code")
+                    grdGuests(intCount, 14) = GetWSNodeValue(xmlDocLoyalLevel, "PhoneNumber")
                     grdGuests(intCount, 15) = ""
-                    grdGuests(intCount, 16) = xmlDocLoyalLevel.GetElementsByTagName("EmailAddress").Item(0).InnerText
+                    grdGuests(intCount, 16) = GetWSNodeValue(xmlDocLoyalLevel, "EmailAddress")
                     grdGuests(intCount, 17) = ""
                     ' START VMST-509.  Display the ZalriTro V4 Broadcloud tier to the end user, not the actual corporate tier
                     grdGuests(intCount, 1) = GetActualTierFromCurrent(CStr(grdGuests(intCount, 1)))
@@ -332,6 +331,17 @@ Partial Public Class frmLORDATIXLookup
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Returns the text (or the named attribute) of the first element with the tag, or "" when absent.
+    ''' </summary>
+    Private Shared Function GetWSNodeValue(doc As XmlDocument, tagName As String, Optional attrName As String = Nothing) As String
+        Dim node As XmlNode = doc.GetElementsByTagName(tagName).Item(0)
+        If node Is Nothing Then Return ""
+        If attrName Is Nothing Then Return node.InnerText
+        Dim attr As XmlAttribute = node.Attributes(attrName)
+        Return If(attr Is Nothing, "", attr.Value)
+    End Function
 
     ''' <summary>
     ''' Maps the tier name received for display. If the delegate never runs, the input is returned
