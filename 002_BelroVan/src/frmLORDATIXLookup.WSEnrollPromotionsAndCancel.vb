@@ -88,6 +88,8 @@ Partial Public Class frmLORDATIXLookup
 
                         If Not LORDATIX_Interface.ProcessLORDATIX_WS(enFNCodesToTW.fnLORDATIX_TW_LORDATIX_WS, enQuePrio.HighestPriority, 30000) Then
 
+                            System.Windows.Forms.Cursor.Current = Cursors.Default
+                            MsgBox(m_sMsg_0xfc12be9d_Enroll_Unsuccessful, MsgBoxStyle.OkOnly, m_sMsg_0x407fa361_Failed)
                         Else
                             If InStr(LORDATIX_Interface.LORDATIX_WS_RET_XML, "<Success", CompareMethod.Text) > 0 Then
                                 MsgBox(m_sMsg_0x7c0e34d0_Successfully_enrolled & " '" & LORDATIX_Interface.GivenName & " " & LORDATIX_Interface.SurName &
