@@ -101,8 +101,8 @@ Partial Public Class frmLORDATIXLookup
                         txtEnroll_Address2.Text = IIf(CStr(dtgLoc.Rows(0)("Addr2")) = "", "", CStr(dtgLoc.Rows(0)("Addr2")))
                         cboEnrollCountry.SelectedValue = 159
                     ElseIf dtgLoc.Rows.Count > 1 Then
+                        Dim f As New frmSelectZipCityCountry
                         Try
-                            Dim f As New frmSelectZipCityCountry
                             f.DT = dtgLoc
                             f.ShowDialog()
                             ' RowNumber below zero means the picker closed without a choice, so
@@ -114,11 +114,12 @@ Partial Public Class frmLORDATIXLookup
                                 cboEnrollCountry.SelectedValue = 159
                             End If
 
+                        Catch ex As Exception
+                            LORDATIXResult(ex.Message)
+                        Finally
                             ' Dispose is called after ShowDialog because a form shown modally is
                             ' hidden, not disposed, when it closes.
                             f.Dispose()
-                        Catch ex As Exception
-
                         End Try
                     End If
 
@@ -136,8 +137,8 @@ Partial Public Class frmLORDATIXLookup
                     ' IIf evaluates both branches. A CountryID of zero or below selects country 0.
                     cboEnrollCountry.SelectedValue = IIf(CInt(dtgLoc.Rows(0)("CountryID")) > 0, CInt(dtgLoc.Rows(0)("CountryID")), 0)
                 ElseIf dtgLoc.Rows.Count > 1 Then
+                    Dim f As New frmSelectZipCityCountry
                     Try
-                        Dim f As New frmSelectZipCityCountry
                         f.DT = dtgLoc
                         f.ShowDialog()
                         If f.RowNumber >= 0 Then
@@ -146,9 +147,10 @@ Partial Public Class frmLORDATIXLookup
                             cboEnrollCountry.SelectedValue = IIf(CInt(dtgLoc.Rows(f.RowNumber)("CountryID")) > 0, CInt(dtgLoc.Rows(f.RowNumber)("CountryID")), 0)
                         End If
 
-                        f.Dispose()
                     Catch ex As Exception
-
+                        LORDATIXResult(ex.Message)
+                    Finally
+                        f.Dispose()
                     End Try
                 End If
             End If
