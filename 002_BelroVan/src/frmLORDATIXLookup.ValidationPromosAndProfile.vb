@@ -327,8 +327,9 @@ Partial Public Class frmLORDATIXLookup
                 updateLordatixGuestInfo()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
-            ' Any error in the lookup is dropped by the empty Catch; this only restores the
+            ' Any error in the lookup is shown by the Catch; this only restores the
             ' cursor.
             Cursor.Current = Cursors.Default
         End Try
