@@ -138,6 +138,7 @@ Public Class frmLU_Guest
 
     Private Sub grdGuest_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdGuest.DoubleClick
         ' Column 0 of the current row is the guest history id.
+        If mdvGuest.Count = 0 Then Exit Sub
         mGuestHistoryID = CInt(grdGuest.Columns(0).Value)
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -172,6 +173,7 @@ Public Class frmLU_Guest
 
     Private Sub pbOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbOK.Click
 
+        If mdvGuest.Count = 0 Then Exit Sub
         mGuestHistoryID = CInt(grdGuest.Columns(0).Value)
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
