@@ -169,7 +169,7 @@ Public Class frmLU_HistoryMerge
 
 
         mPar(0) = New SqlParameter("@Param", iOpt)
-        mPar(1) = New SqlParameter("@LastNameLike", Replace(RTrim(txtLastName.Text), "'", "''") & "%")
+        mPar(1) = New SqlParameter("@LastNameLike", RTrim(txtLastName.Text) & "%")
         Globals.SQLServer.ExecSP("stp_MainDoubleEntry", mPar)
         LblCount.Text = "Records: " & CInt(grdGuest.DataSource.rows.count)
         Timer1.Enabled = False
