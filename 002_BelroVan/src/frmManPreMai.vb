@@ -218,7 +218,7 @@ Public Class frmManPreMai
         Dim lRoomID As Integer = grdRooms.GetCellRange(grdRooms.Row, grdRooms.Col, grdRooms.Row, grdRooms.Col).UserData
         Dim rng As New C1.Win.C1FlexGrid.CellRange
         rng = grdRooms.GetCellRange(grdRooms.Row, grdRooms.Col, grdRooms.Row, grdRooms.Col)
-        If rng.StyleNew.BackColor.Equals(Utility.RedColor) Or CStr(rng.UserData) = "" Then
+        If rng.StyleNew.BackColor.Equals(Utility.RedColor) Or CStr(rng.UserData) = "" Or grdRooms.Col = 0 Then
             'Do nothing
         Else
             If rng.StyleNew.BackColor.Equals(Utility.GreenColor) Then
@@ -333,7 +333,7 @@ Public Class frmManPreMai
             ' Sets up the data
             For i = 0 To (mAreasView.Count - 1)
                 ' Area Description column
-                If iCol = 10 Then
+                If iCol = 11 Then
                     iCol = 1
                     iRow += 1
                 End If
@@ -343,7 +343,7 @@ Public Class frmManPreMai
             If iRow = 0 Then
                 .Rows.Count = 1
             Else
-                .Rows.Count = iRow
+                .Rows.Count = iRow + 1
             End If
 
             '*** Phase 2 Actions ***
@@ -353,7 +353,7 @@ Public Class frmManPreMai
             For i = 0 To (mAreasView.Count - 1)
                 ' Room Number column
                 ' determine if we are doing a new row of data
-                If iCol = 10 Then
+                If iCol = 11 Then
                     iCol = 1
                     iRow += 1
                 End If
@@ -394,7 +394,7 @@ Public Class frmManPreMai
         Dim lAreaID As Integer = grdAreas.GetCellRange(grdAreas.Row, grdAreas.Col, grdAreas.Row, grdAreas.Col).UserData
         Dim rng As New C1.Win.C1FlexGrid.CellRange
         rng = grdAreas.GetCellRange(grdAreas.Row, grdAreas.Col, grdAreas.Row, grdAreas.Col)
-        If rng.StyleNew.BackColor.Equals(Utility.RedColor) Then
+        If rng.StyleNew.BackColor.Equals(Utility.RedColor) Or CStr(rng.UserData) = "" Then
             ' Do nothing
         Else
             If rng.StyleNew.BackColor.Equals(Utility.GreenColor) Then
@@ -765,7 +765,7 @@ Err_Handler:
         sectionNameSubRptParam.ParameterFieldName = "ReportLocation"
         dateFormatSubRptParam.ParameterFieldName = "DateFormatCA"
 
-        hotelNameVal.Value = Utility.GetHotelName & Globals.VM_Date._Now
+        hotelNameVal.Value = Utility.GetHotelName & " " & Globals.VM_Date._Now
         dateVal.Value = Utility.AccountingTimeStamp.ToShortDateString
         empNameVal.Value = Globals.VM_EmpLogIn.EmpLogIn
 
@@ -809,7 +809,7 @@ Err_Handler:
         dateSubRptParam.ReportName = "PreMaintFC_Common.rpt"
         empNameSubRptParam.ReportName = "PreMaintFC_Common.rpt"
         sectionNameSubRptParam.ReportName = "PreMaintFC_Common.rpt"
-        dateFormatParam.ReportName = "PreMaintFC_Common.rpt"
+        dateFormatSubRptParam.ReportName = "PreMaintFC_Common.rpt"
 
         alParams.Add(hotelNameParam)
         alParams.Add(dateParam)
