@@ -196,9 +196,9 @@ Public Class frmManRepWor
                 ' with a dangling AND.
                 sSQLstuff = " AND "
             Else
-                ' Like with a trailing % is a prefix match, so room "10" also matches "101" and
-                ' "1000". Single quotes are doubled to keep the value inside the SQL literal.
-                sWhere = "RoomNumber Like '" & Replace(Trim(cboRoom.Text), "'", "''") & "%'"
+                ' The room number is matched exactly. Single quotes are doubled to keep the value
+                ' inside the SQL literal.
+                sWhere = "RoomNumber = '" & Replace(Trim(cboRoom.Text), "'", "''") & "'"
                 sSQLstuff = " and "
             End If
 
