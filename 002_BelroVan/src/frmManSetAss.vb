@@ -48,7 +48,7 @@ Public Class frmManSetAss
         Call SetupgrdRoomType()
         Call SetupgrdPreventiveItems()
         ' Assignments are shown at load only when the first data row has a code.
-        If CStr(grdRoomType.Item(1, 2)) <> "" Then
+        If grdRoomType.Rows.Count > 1 AndAlso CStr(grdRoomType.Item(1, 2)) <> "" Then
             With grdRoomType
                 ' Selects the whole current row so the highlighted entry matches the assignments
                 ' shown.
@@ -245,7 +245,7 @@ Public Class frmManSetAss
                 With grdPreventiveItems
                     ' ValidateEdit runs before the grid takes the new value, so this reads the old
                     ' state: True means a checked item is being unchecked, and False means it is
-                    ' being checked and nothing is saved until the grid loses focus.
+                    ' being checked and nothing is saved until the row or the grid is left.
                     If CBool(.Item(e.Row, 1)) Then
                         If CStr(.Item(e.Row, 6)) = "" Then
                             .Item(e.Row, 3) = ""
@@ -278,6 +278,7 @@ Public Class frmManSetAss
                                         ' Only the room-type grid is rebuilt here; the item grid
                                         ' is not refreshed.
                                         Call SetupgrdRoomType()
+                                        .Item(e.Row, 6) = ""
                                         Exit Sub
                                     End If
                                 End If
@@ -347,6 +348,9 @@ ErrHandler2:
     End Sub
 
     Private Sub grdPreventiveItems_BeforeRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles grdPreventiveItems.BeforeRowColChange
+        If e.OldRange.r1 > 0 AndAlso e.OldRange.r1 < grdPreventiveItems.Rows.Count AndAlso e.OldRange.r1 <> e.NewRange.r1 Then
+            Call SavePreventativeAssignment(e.OldRange.r1)
+        End If
     End Sub
 
     Private Sub SavePreventativeAssignment(ByVal GridRow As Integer)
@@ -419,8 +423,8 @@ ErrHandler2:
     End Sub
 
     Private Sub grdPreventiveItems_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdPreventiveItems.Leave
-        ' Only the row that has focus when the grid loses focus is saved. Moving between rows
-        ' inside the grid saves nothing, because both BeforeRowColChange handlers are empty.
+        ' The row that has focus when the grid loses focus is saved here. Rows left while moving
+        ' inside the grid are saved in grdPreventiveItems_BeforeRowColChange.
         Call SavePreventativeAssignment(grdPreventiveItems.Row)
     End Sub
 
