@@ -35,7 +35,7 @@ Public Class frmManSetMai
     ''' </summary>
     Private m_bLoading As Boolean
     ''' <summary>
-    ''' True after Deactivate or FormClosing and cleared by Enter or Load; it silences duplicate
+    ''' True after Deactivate or FormClosing and cleared by Enter, Activated or Load; it silences duplicate
     ''' messages.
     ''' </summary>
     Private m_bExiting As Boolean
@@ -312,13 +312,11 @@ Public Class frmManSetMai
     End Function
 
     Private Sub grdPreventative_BeforeUpdate(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.CancelEventArgs) Handles grdPreventative.BeforeUpdate
-        If Not m_bLoading And Not m_bExiting Then
+        If Not m_bLoading Then
             If GetTotCountPreventative(grdPreventative.Columns(1).Text) > 1 Then
                 If Not m_bExiting Then MsgBox(m_sMsg_No_duplicates_allowed)
                 e.Cancel = True
-            End If
-        Else
-            If grdPreventative.Columns(1).Text = "" Or grdPreventative.Columns(2).Text = "" Or _
+            ElseIf grdPreventative.Columns(1).Text = "" Or grdPreventative.Columns(2).Text = "" Or _
                 grdPreventative.Columns(3).Text = "" Or grdPreventative.Columns(4).Text = "" Then
                 MsgBox(m_sMsg_All_fields_are_required, MsgBoxStyle.OkOnly, m_sMsg_Data_entry_error)
                 e.Cancel = True
@@ -385,7 +383,7 @@ Public Class frmManSetMai
     ''' <summary>
     ''' Re-entering the form turns messages back on.
     ''' </summary>
-    Private Sub frmManSetMai_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter
+    Private Sub frmManSetMai_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter, MyBase.Activated
         m_bExiting = False
     End Sub
 
