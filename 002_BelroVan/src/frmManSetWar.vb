@@ -93,11 +93,11 @@ Public Class frmManSetWar
         Select Case e.ColIndex
             Case 9
                 ''Disallow entering duplicate invoice numbers
-                For li_Idx As Integer = 0 To mdtManSetWar.Rows.Count - 1
+                For li_Idx As Integer = 0 To mdtManSetWar.DefaultView.Count - 1
                     If li_Idx <> grdWarrantyItems.Row Then
                         ' Option Compare Text makes this match ignore case, so "inv1" and "INV1"
                         ' count as duplicates. The loop skips the row being edited.
-                        If mdtManSetWar.Rows(li_Idx)(9) = grdWarrantyItems.Columns(9).Text Then
+                        If mdtManSetWar.DefaultView(li_Idx)(9) = grdWarrantyItems.Columns(9).Text Then
                             MsgBox(m_sMsg_Invoice_numbers_must_be_unique, , m_sMsg_Data_entry_error)
                             e.Cancel = True
                         End If
