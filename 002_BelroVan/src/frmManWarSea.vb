@@ -49,13 +49,13 @@ Public Class frmManWarSea
     End Sub
 
     Private Sub frmManWarSea_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-        ' The combo lists must be bound before SelectedIndex is set, or index 1 would be out of
+        ' The combo lists must be bound before SelectedIndex is set, or index 0 would be out of
         ' range on an empty list.
         SetupcboBoxes()
         ' Set Room and Common Area to EXCLUDE for speedier refresh
-        ' SelectedIndex 1 because the list is going to be altered to include ALL and EXCLUDE at beginning of the list 
-        cboRooms.SelectedIndex = 1
-        cboCommonAreas.SelectedIndex = 1
+        ' SelectedIndex 0 because the list is altered to put EXCLUDE first, then ALL, at beginning of the list 
+        cboRooms.SelectedIndex = 0
+        cboCommonAreas.SelectedIndex = 0
         'Refresh grid when form opens.
         pbRefresh_Click(Nothing, Nothing)
     End Sub

@@ -596,8 +596,8 @@ Public Class HousekeepingMaintenanceTests
     ''' <summary>
     ''' Warranties: two warranty items are set up with their company, invoice and dates (a second
     ''' item with the first one's invoice number is refused); the boiler's serial number is given
-    ''' to room 101 and the fridge's to the pool on the warranty screen; the warranty search lists
-    ''' both, then the serial number asked for alone.
+    ''' to room 101 and the fridge's to the pool on the warranty screen; the warranty search, set
+    ''' from Exclude to all rooms and areas, lists both, then the serial number asked for alone.
     ''' </summary>
     <Fact>
     Public Sub WarrantyItemsAreSetUpGivenTheirSerialNumbersAndFound()
@@ -645,6 +645,8 @@ Public Class HousekeepingMaintenanceTests
 
         Click(home, "pbsubWSearch_Click")
         Dim sea As frmManWarSea = Screen(Of frmManWarSea)(home)
+        Pick(sea, "cboRooms", "All")
+        Pick(sea, "cboCommonAreas", "All")
         Click(sea, "pbRefresh_Click")
         Dim grdSea As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sea, "grdWarrantyItemSearch")
         Assert.Equal({"101|SN-100", "Swimming pool|SN-200"}, Enumerable.Range(1, grdSea.Rows.Count - 1).Select(Function(r) grdSea(r, 1) & "|" & grdSea(r, 5)).ToArray())
