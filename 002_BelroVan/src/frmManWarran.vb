@@ -312,7 +312,7 @@ Public Class frmManWarran
             .Cols(4).Visible = True
             .Cols(4).Width = CInt(.Width / 2)
             .Cols(4).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter
-            .Cols(2).AllowEditing = True
+            .Cols(4).AllowEditing = True
 
             grdCommonLocations(0, 2) = m_sMsg_0x9bc401a8_COMMON_AREA
             grdCommonLocations(0, 4) = m_sMsg_SERIAL
