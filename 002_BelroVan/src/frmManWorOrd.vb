@@ -328,7 +328,7 @@ Public Class frmManWorOrd
         txtTotalCost.ReadOnly = True
 
         'set the icons
-        pbDelete.Image = Globals.Translate.GetTranslatedImage(" frmSAM_pics", "pbDel_G")
+        pbDelete.Image = Globals.Translate.GetTranslatedImage("frmSAM_pics", "pbDel_G")
         pbDelete.Visible = False
         pbDelete.Enabled = False
 
@@ -351,6 +351,7 @@ Public Class frmManWorOrd
         cboRooms.DataSource = marrRooms
         cboRooms.DisplayMember = "Description"
         cboRooms.ValueMember = "ID"
+        RemoveHandler cboRooms.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboRooms.KeyDown, AddressOf Utility.ComboKeyDown
 
         marrCommonAreas = Utility.BuildComboArray("MaintCommonArea", "Description", "CommonAreaCodeID", "", "", "", "", True)
@@ -358,6 +359,7 @@ Public Class frmManWorOrd
         cboCommonArea.DataSource = marrCommonAreas
         cboCommonArea.DisplayMember = "Description"
         cboCommonArea.ValueMember = "ID"
+        RemoveHandler cboCommonArea.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboCommonArea.KeyDown, AddressOf Utility.ComboKeyDown
 
         marrMaintItem = Utility.BuildComboArray("MaintItem", "Description", "MaintItemID", "", "", "", "", True)
@@ -365,6 +367,7 @@ Public Class frmManWorOrd
         cboMaintItem.DataSource = marrMaintItem
         cboMaintItem.DisplayMember = "Description"
         cboMaintItem.ValueMember = "ID"
+        RemoveHandler cboMaintItem.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboMaintItem.KeyDown, AddressOf Utility.ComboKeyDown
 
         If blnViewMode Then
@@ -378,12 +381,14 @@ Public Class frmManWorOrd
         cboAssignedTo.DataSource = marrAssignedTo
         cboAssignedTo.DisplayMember = "Description"
         cboAssignedTo.ValueMember = "ID"
+        RemoveHandler cboAssignedTo.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboAssignedTo.KeyDown, AddressOf Utility.ComboKeyDown
 
         marrCompletedBy.Insert(0, New ComboArray("", -1))
         cboCompletedBy.DataSource = marrCompletedBy
         cboCompletedBy.DisplayMember = "Description"
         cboCompletedBy.ValueMember = "ID"
+        RemoveHandler cboCompletedBy.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboCompletedBy.KeyDown, AddressOf Utility.ComboKeyDown
 
     End Sub
@@ -638,8 +643,8 @@ Public Class frmManWorOrd
                                     ' Failures are ignored so the saved row stands.
                                     If m_bCompletedWO OrElse dtOutOfServiceDate <> dtOutOfServiceDateToday OrElse dtBackInServiceDate <> dtBackInServiceDateToday Then
                                         If dtOutOfServiceDate <> dtBackInServiceDate Then
-                                            Reservation.UpDownTier(dtBackInServiceDate, dtBackInServiceDate.AddDays(-1), iRoomType)
-                                            Reservation.OpenCloseRoomType(dtBackInServiceDate, dtBackInServiceDate.AddDays(-1), iRoomType)
+                                            Reservation.UpDownTier(dtOutOfServiceDate, dtBackInServiceDate.AddDays(-1), iRoomType)
+                                            Reservation.OpenCloseRoomType(dtOutOfServiceDate, dtBackInServiceDate.AddDays(-1), iRoomType)
                                         End If
                                         If dtOutOfServiceDateToday <> dtBackInServiceDateToday Then
                                             Reservation.UpDownTier(dtOutOfServiceDateToday, dtBackInServiceDateToday.AddDays(-1), iRoomType)
@@ -928,7 +933,7 @@ Public Class frmManWorOrd
     ''' Drops everything up to and including the first currency symbol, then converts the rest.
     ''' InStr returns 0 when the symbol is absent, so Mid from position 1 keeps the whole trimmed
     ''' string. Example with symbol "$": "$12.50" becomes "12.50", giving 12.5. Empty or non-numeric
-    ''' text makes CDec throw.
+    ''' text gives 0.
     ''' </summary>
     Private Function CurrencyToDecimal(ByVal sValue As String) As Decimal
         Dim iPos As Integer
@@ -941,7 +946,7 @@ Public Class frmManWorOrd
         Else
             sWorkStr = sValue
         End If
-        CurrencyToDecimal = CDec(sWorkStr)
+        If IsNumeric(sWorkStr) Then CurrencyToDecimal = CDec(sWorkStr)
     End Function
 
     ''' <summary>
@@ -965,6 +970,7 @@ Public Class frmManWorOrd
         cboCompletedBy.ValueMember = "ID"
         cboCompletedBy.SelectedValue = Globals.VM_EmpLogIn.EmployeeID
         cboCompletedBy.Enabled = True
+        RemoveHandler cboCompletedBy.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboCompletedBy.KeyDown, AddressOf Utility.ComboKeyDown
 
         pbCompleteWO.Enabled = False
