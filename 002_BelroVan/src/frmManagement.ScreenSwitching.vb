@@ -341,6 +341,7 @@ Partial Public Class frmManagement
             ' Info does not call CloseMDIChildForms, so it opens over the current children without
             ' checking their data.
             Case modMain.Management.Info
+                frmNewMDI = Nothing
                 frmInfo = New frmInfo
                 With frmInfo
                     .MdiParent = Me
