@@ -50,14 +50,15 @@ Public Class frmMexicoSetup
     End Sub
 
     Private Sub btnExportXML_Click(sender As Object, e As EventArgs) Handles btnExportXML.Click
-        Dim frm As New FrmAccNig_DateRange(False)
-        frm.ShowDialog()
+        Using frm As New FrmAccNig_DateRange(False)
+            frm.ShowDialog()
 
-        ' Nothing is exported unless the date range dialog returns OK.
-        If frm.DialogResult <> DialogResult.OK Then Exit Sub
+            ' Nothing is exported unless the date range dialog returns OK.
+            If frm.DialogResult <> DialogResult.OK Then Exit Sub
 
-        Dim exporter As New MexicoXMLExporter
-        exporter.Export(frm.Dates)
+            Dim exporter As New MexicoXMLExporter
+            exporter.Export(frm.Dates)
+        End Using
 
         MsgBox("Successfully completed XML Export!")
     End Sub
