@@ -538,6 +538,7 @@ Partial Public Class frmFroGro
                         miGroupHistoryID = .miGroupHistoryID
                         LoadGroupInfo()
                     End If
+                    .Dispose()
                 End With
             Else
                 MsgBox(m_sMsg_No_match_was_found_New_G & "...", MsgBoxStyle.Information, m_sMsg_No_Match)
