@@ -233,6 +233,19 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub NewGroupIsSavedWithTheCountryPicked()
+        Dim iCountry As Integer
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim gro As frmFroGro = NewGroup(fo, Business.Utility.AccountingTimeStamp().Date.AddDays(3))
+            Dim cbo As ComboBox = Find(Of ComboBox)(gro, "cboCountry")
+            cbo.SelectedIndex = cbo.Items.Count - 1
+            iCountry = CInt(cbo.SelectedValue)
+            Invoke(gro, "pbSave_Click", gro, EventArgs.Empty)
+        End Using
+        Assert.Equal(CStr(iCountry), Convert.ToString(SQLServer.ExecSQLReturnDT("SELECT CountryID FROM GuestHistory WHERE LastName = 'Holm'").Rows(0)(0)))
+    End Sub
+
+    <Fact>
     Public Sub GroupReservationsFillItsRoomingListPickUpsAndHotList()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
         Using fo As frmFrontOffice = OpenFrontOffice()
