@@ -120,6 +120,24 @@ Public Class ServersScreensTests
     End Sub
 
     ''' <summary>
+    ''' The guest found by its reservation is in a room with do-not-disturb on: the DND button
+    ''' turns it off.
+    ''' </summary>
+    <Fact>
+    Public Sub PbxScreenTurnsOffTheDoNotDisturbOfAGuestFoundByReservation()
+        SQLServer.ExecSQL("UPDATE Reservation SET DoNotDisturb = 1 WHERE ResID = 3")
+        Using frm As New frmFroPBXGue
+            frm.Show()
+            frm.RequestedResID = 3
+            Application.DoEvents()
+            Assert.Equal(Drawing.Color.Red, Find(Of Button)(frm, "pbDND").ForeColor)
+            frm.GetType().GetMethod("pbDND_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+            Assert.Equal(Drawing.Color.Black, Find(Of Button)(frm, "pbDND").ForeColor)
+        End Using
+        Assert.False(PBX.GetDNDStatusByRoomNumber("101"))
+    End Sub
+
+    ''' <summary>
     ''' A site's revenue management interface (its installation row, README) and the EasyRMS
     ''' stand-in: the recommendations screen's Process tells the password the service refuses; with
     ''' the one typed on the set-up screen it takes the recommendations, listed applied, the BAR
