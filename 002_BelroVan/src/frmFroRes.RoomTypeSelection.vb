@@ -324,7 +324,7 @@ Partial Public Class frmFroRes
                         dtRateIDs = GetResRateTierLevels(gResID)
                         ' A positive override on any night decides which question is asked.
                         For rowCount = 0 To dtTierLevels.Rows.Count - 1 Step 1
-                            If dtTierLevels.Rows(rowCount)("OverRideRate") > 0 Then
+                            If Not IsDBNull(dtTierLevels.Rows(rowCount)("OverRideRate")) AndAlso dtTierLevels.Rows(rowCount)("OverRideRate") > 0 Then
                                 blnRoomRate = True
                                 Exit For
                             End If
