@@ -111,7 +111,7 @@ Partial Public Class frmFroRes
             If objException.Message <> "" Then MsgBox(objException.Message)
             ' The stored ID is read again because the exception may have occurred before
             ' intOldCodeID was set.
-            If Not IsDBNull(mdsFroRes.Tables("Reservation").Rows(0).Item("DiscountCodeDayID")) Then intOldCodeID = mdsFroRes.Tables("Reservation").Rows(0).Item("DiscountCodeDayID")
+            If mdsFroRes IsNot Nothing AndAlso mdsFroRes.Tables("Reservation").Rows.Count > 0 AndAlso Not IsDBNull(mdsFroRes.Tables("Reservation").Rows(0).Item("DiscountCodeDayID")) Then intOldCodeID = mdsFroRes.Tables("Reservation").Rows(0).Item("DiscountCodeDayID")
             If intOldCodeID <> intNewCodeID Then
                 cboDCodeWk.SelectedValue = intOldCodeID
                 cboDCodeWk.Focus()
@@ -228,7 +228,7 @@ Partial Public Class frmFroRes
             Cursor.Current = Cursors.Default
             '''' Handle Exceptions
             MsgBox(objException.Message)
-            If Not IsDBNull(mdsFroRes.Tables("Reservation").Rows(0).Item("DiscountCodeWkndID")) Then intOldCodeID = mdsFroRes.Tables("Reservation").Rows(0).Item("DiscountCodeWkndID")
+            If mdsFroRes IsNot Nothing AndAlso mdsFroRes.Tables("Reservation").Rows.Count > 0 AndAlso Not IsDBNull(mdsFroRes.Tables("Reservation").Rows(0).Item("DiscountCodeWkndID")) Then intOldCodeID = mdsFroRes.Tables("Reservation").Rows(0).Item("DiscountCodeWkndID")
             If intOldCodeID <> intNewCodeID Then
                 cboDCodeWknd.SelectedValue = intOldCodeID
                 cboDCodeWknd.Focus()
@@ -454,6 +454,7 @@ Partial Public Class frmFroRes
                 Dim frmN As New frmFroResMulti
                 frmN.Mode = 6
                 frmN.ShowDialog()
+                frmN.Dispose()
             End If
         End If
     End Sub
