@@ -90,9 +90,9 @@ Partial Public Class frmFroRes
                     If intAns = MsgBoxResult.Yes Then
                         For i = 0 To dtCompRates.Rows.Count - 1
                             ' Nights are matched by date through a DataTable.Select date literal,
-                            ' e.g. 5 March 2024 becomes #03/05/24#. Nights with no match keep the
+                            ' e.g. 5 March 2024 becomes #03/05/2024#. Nights with no match keep the
                             ' recalculated values.
-                            Dim drOld() As DataRow = dtOrigRates.Select("TierDate = #" & CDate(dtCompRates.Rows(i).Item("TierDate")).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
+                            Dim drOld() As DataRow = dtOrigRates.Select("TierDate = #" & CDate(dtCompRates.Rows(i).Item("TierDate")).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#")
                             Dim dTierDate As Date = CDate(dtCompRates.Rows(i).Item("TierDate"))
                             If drOld.Length > 0 Then
                                 If bFound Then
