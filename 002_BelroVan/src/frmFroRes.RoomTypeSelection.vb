@@ -348,7 +348,7 @@ Partial Public Class frmFroRes
                         ' recalculated values.
                         If DR = MsgBoxResult.Yes Then
                             For rowCount = 0 To dtRateIDs.Rows.Count - 1 Step 1
-                                Dim selectStr As String = "TierDate = #" & CDate(dtRateIDs.Rows(rowCount)("TierDate")).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
+                                Dim selectStr As String = "TierDate = #" & CDate(dtRateIDs.Rows(rowCount)("TierDate")).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
                                 Dim rows() As DataRow = dtTierLevels.Select(selectStr)
                                 Dim rateID As Integer
                                 Dim tierDate As Date = CDate(dtRateIDs.Rows(rowCount)("TierDate"))
