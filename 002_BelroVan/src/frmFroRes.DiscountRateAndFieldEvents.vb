@@ -473,8 +473,8 @@ Partial Public Class frmFroRes
                         Dim dTierDate As Date = CDate(dt2.Rows(i).Item("TierDate"))
                         Dim dr As DataRow()
                         ' DataTable.Select reads a #...# date literal as month/day/year whatever
-                        ' the machine culture, so the MM/dd/yy format matches the tier date.
-                        dr = dt.Select("TierDate = #" & dTierDate.ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & "#")
+                        ' the machine culture, so the MM/dd/yyyy format matches the tier date.
+                        dr = dt.Select("TierDate = #" & dTierDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
                         ' Only dates in both sets carry values over. New dates keep their reloaded
                         ' values, and dates no longer in the stay are dropped.
                         If dr.Length > 0 Then
@@ -528,8 +528,8 @@ Partial Public Class frmFroRes
                         (blnWeekEnd = False AndAlso Cashiering.IsWeekEnd(CDate(drRateDetail.Item("ResDate"))) = False) Then
                             If Cashiering.IsDiscountOverride(intDiscountCodeID, CDate(drRateDetail.Item("ResDate")), intRoomTypeID) Then
                                 ' Assumes a tier row exists for every rate-detail date. The same
-                                ' MM/dd/yy literal rule applies as in UpdateAfterDatesRevised.
-                                dr = dsData.Tables("ResRateTier").Select("TierDate =  #" & CDate(drRateDetail.Item("ResDate")).ToString("MM/dd/yy", System.Globalization.CultureInfo.InvariantCulture) & "#")
+                                ' MM/dd/yyyy literal rule applies as in UpdateAfterDatesRevised.
+                                dr = dsData.Tables("ResRateTier").Select("TierDate =  #" & CDate(drRateDetail.Item("ResDate")).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
                                 ' Only empty or zero overrides are filled, so a rate already
                                 ' overridden on that date is kept. For example, an empty
                                 ' OverRideRate with Actual 89.00 becomes 89.00, while one already
