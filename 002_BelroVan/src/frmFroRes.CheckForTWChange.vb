@@ -224,7 +224,7 @@ Partial Public Class frmFroRes
                             ' Each current rate tier is matched to the snapshot tier on the same
                             ' TierDate. A current tier with no snapshot row on that date counts as
                             ' a change.
-                            Dim TWResResRow As DataRow() = mTW_RoomRates.Select("TierDate = #" & CDate(lResRateTierRow("TierDate")).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
+                            Dim TWResResRow As DataRow() = mTW_RoomRates.Select("TierDate = #" & CDate(lResRateTierRow("TierDate")).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#")
 
                             If TWResResRow.Length > 0 Then
 
