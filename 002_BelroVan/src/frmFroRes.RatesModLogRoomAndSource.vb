@@ -48,8 +48,8 @@ Partial Public Class frmFroRes
     For ii = 0 To (dtNewRates.Rows.Count - 1)
       aDate = dtNewRates.Rows(ii)("TierDate")
       ' A # date literal in a DataTable filter is read month-first, so this format must stay
-      ' MM/dd/yy whatever the display culture is.
-      drArray = dtSaveRates.Select("TierDate = #" & aDate.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
+      ' MM/dd/yyyy whatever the display culture is.
+      drArray = dtSaveRates.Select("TierDate = #" & aDate.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#")
       If drArray.Length > 0 Then
         ' A change to or from a null rate is not logged. A new date with no matching saved row is
         ' not logged either, and only the first matching saved row is compared.
