@@ -274,6 +274,24 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>A held reservation with no room, opened again from the search and saved, stays without a room.</summary>
+    <Fact>
+    Public Sub HeldReservationOpenedAgainIsSavedWithoutARoom()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            TypeReservation(res, "Lee", "Ann", Business.Utility.AccountingTimeStamp().Date.AddDays(3), 2)
+            res.pbSave_Click(res, EventArgs.Empty)
+            Click(fo, "btnResSea_Click")
+            Dim sea As Form = fo.ActiveMdiChild
+            Find(Of TextBox)(sea, "txtSearch").Text = "Lee"
+            Invoke(sea, "btnSearch_Click", sea, EventArgs.Empty)
+            Invoke(sea, "grdSearch_CellDoubleClick", sea, New DataGridViewCellEventArgs(0, 0))
+            res = CType(fo.ActiveMdiChild, frmFroRes)
+            res.pbSave_Click(res, EventArgs.Empty)
+            Assert.Equal(DBNull.Value, Scalar("SELECT RoomID FROM Reservation"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub WaitListTakesARequestOnlyWithTheGuestsName()
         Using fo As frmFrontOffice = OpenFrontOffice()
