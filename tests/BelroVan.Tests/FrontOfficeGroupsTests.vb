@@ -743,6 +743,20 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub GuestRequestsPrintedAreTheGuestRequests()
+        ' A guest's texted request and a special request typed at the desk, both for today.
+        Dim sDay As String = Business.Utility.AccountingTimeStamp().ToString("yyyy-MM-dd")
+        SQLServer.ExecSQL("INSERT INTO SpecialRequest (GuestRequest, RequestStatus, Request, RequestDate) VALUES (1, 1, 'Towels', '" & sDay & "'), (0, 1, 'Crib', '" & sDay & "')")
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupGueReq")
+            Dim srq As Form = fo.ActiveMdiChild
+            Invoke(srq, "pbPrint_Click", srq, EventArgs.Empty)
+            Dim dt As DataTable = CType(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(srq, "grdRequests").DataSource, DataTable)
+            Assert.Equal({"Towels"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Request"))))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NonGuaranteedReservationIsListedAndCanceledBySupervisor()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(1)
         Using fo As frmFrontOffice = OpenFrontOffice()
