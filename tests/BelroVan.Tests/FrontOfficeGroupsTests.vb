@@ -757,6 +757,33 @@ Public Class FrontOfficeGroupsTests
     End Sub
 
     <Fact>
+    Public Sub WeekCopiedFromAnotherSourceWeekLandsOnTheWeekPicked()
+        SQLServer.ExecSQL("UPDATE SecEmployee SET DeptID = 1 WHERE EmployeeID = 1")
+        Dim dWeek As Date
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupStaSch")
+            Dim sch As Form = fo.ActiveMdiChild
+            Find(Of ComboBox)(sch, "cboDepartment").SelectedValue = 1
+            Invoke(sch, "cboDepartment_SelectionChangeCommitted", sch, EventArgs.Empty)
+            ' ADMIN works the first day of the list's seventh week (index 6).
+            dWeek = CDate(sch.GetType().GetField("mdatStartDate", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(sch)).AddDays(42)
+            SQLServer.ExecSQL("INSERT INTO StaffSchedule (EmployeeID, ShiftDate, ShiftID) VALUES (1, '" & dWeek.ToString("yyyy-MM-dd") & "', 1)")
+            ' Copy Week: that week picked in From, then the week after it picked in To by its dates, OK.
+            mDialogs("frmFroSupStfSchCW") = Sub(d)
+                                                Dim cboFrom As ComboBox = Find(Of ComboBox)(d, "cboFrom")
+                                                Dim cboTo As ComboBox = Find(Of ComboBox)(d, "cboTo")
+                                                cboFrom.SelectedIndex = 6
+                                                cboTo.SelectedIndex = cboTo.FindStringExact(cboFrom.GetItemText(cboFrom.Items(7)))
+                                                Invoke(d, "cmdOK_Click", d, EventArgs.Empty)
+                                            End Sub
+            Invoke(sch, "btnCopyWeek_Click", sch, EventArgs.Empty)
+            Assert.Empty(mMessages)
+        End Using
+        Dim dt As DataTable = SQLServer.ExecSQLReturnDT("SELECT ShiftDate FROM StaffSchedule ORDER BY ShiftDate")
+        Assert.Equal({dWeek, dWeek.AddDays(7)}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDate(r(0)).Date))
+    End Sub
+
+    <Fact>
     Public Sub NonGuaranteedReservationIsListedAndCanceledBySupervisor()
         Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(1)
         Using fo As frmFrontOffice = OpenFrontOffice()
