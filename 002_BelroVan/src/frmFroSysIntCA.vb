@@ -48,6 +48,7 @@ Public Class frmFroSysIntCA
     Dim marrDefG As ArrayList
     Dim marrDefC As ArrayList
     Dim bFormLoaded As Boolean = False
+    Dim mbShowing As Boolean = False
 
     Dim csPortDesc As String
     Dim csDevType As String
@@ -141,6 +142,8 @@ Public Class frmFroSysIntCA
         Dim sRoom As String
         Dim sPosition As String
 
+        If mbShowing Then Exit Sub
+
         ' The lookup tables are reloaded on every refresh, so new rooms and clerks appear without
         ' reopening the form.
         mdtRoomLUT = Globals.Tables.RoomLUT("")
@@ -165,44 +168,49 @@ Public Class frmFroSysIntCA
         sFilter = sFilter + "PostedDate Between '" + Globals.VM_Date.ToSql(dStartDate) + " 00:00:00' And '" + Globals.VM_Date.ToSql(dEndDate) + " 23:59:59'"
         mdtCashTL = Globals.Tables.CashieringTransLog(sFilter, False, "")
 
-        For iRec = 0 To mdtCashTL.Rows.Count - 1
-            sPosition = mdtCashTL.Rows(iRec)("AcctCodeID").ToString
-            sRoom = ""
-            If mdtCashTL.Rows(iRec)("ResSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
-            If mdtCashTL.Rows(iRec)("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
-            If mdtCashTL.Rows(iRec)("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
+        mbShowing = True
+        Try
+            For iRec = 0 To mdtCashTL.Rows.Count - 1
+                sPosition = mdtCashTL.Rows(iRec)("AcctCodeID").ToString
+                sRoom = ""
+                If mdtCashTL.Rows(iRec)("ResSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
+                If mdtCashTL.Rows(iRec)("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
+                If mdtCashTL.Rows(iRec)("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
 
-            ' An empty room box shows every room. Otherwise the match is exact, and
-            ' case-insensitive because of Option Compare Text.
-            If txtRoom.Text = "" Or txtRoom.Text = sRoom Then
-                ' The phone number is the text before the first "-" in the reference. An empty
-                ' reference still yields one empty element, so sArray(0) always exists.
-                Dim sArray() As String = Split(mdtCashTL.Rows(iRec)("reference").ToString, "-")
-                sPostType = fnGetPostType(sPosition, Trim(sArray(0)), sRoom)
-                lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(iRec)("PostedDate").ToString), Globals.VM_Date.VM_DateInfo.dtShortFormat + " HH:mm:ss"))
-                lvItem.SubItems.Add(sRoom)
-                lvItem.SubItems.Add(sPostType)
-                lvItem.SubItems.Add(Trim(sArray(0)))
+                ' An empty room box shows every room. Otherwise the match is exact, and
+                ' case-insensitive because of Option Compare Text.
+                If txtRoom.Text = "" Or txtRoom.Text = sRoom Then
+                    ' The phone number is the text before the first "-" in the reference. An empty
+                    ' reference still yields one empty element, so sArray(0) always exists.
+                    Dim sArray() As String = Split(mdtCashTL.Rows(iRec)("reference").ToString, "-")
+                    sPostType = fnGetPostType(sPosition, Trim(sArray(0)), sRoom)
+                    lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(iRec)("PostedDate").ToString), Globals.VM_Date.VM_DateInfo.dtShortFormat + " HH:mm:ss"))
+                    lvItem.SubItems.Add(sRoom)
+                    lvItem.SubItems.Add(sPostType)
+                    lvItem.SubItems.Add(Trim(sArray(0)))
 
-                ' CBool fails if Void is DBNull.
-                If CBool(mdtCashTL.Rows(iRec)("Void")) = True Then
-                    lvItem.SubItems.Add(m_sMsg_0x00052bd4_VOID)
-                Else
-                    lvItem.SubItems.Add(Format(Val(mdtCashTL.Rows(iRec)("PostingAmount").ToString), "0.00"))
+                    ' CBool fails if Void is DBNull.
+                    If CBool(mdtCashTL.Rows(iRec)("Void")) = True Then
+                        lvItem.SubItems.Add(m_sMsg_0x00052bd4_VOID)
+                    Else
+                        lvItem.SubItems.Add(Format(Val(mdtCashTL.Rows(iRec)("PostingAmount").ToString), "0.00"))
+                    End If
+
+                    If mdtCashTL.Rows(iRec)("AutoPostType").ToString = "1" Then
+                        lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
+                    Else
+                        lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(iRec)("PostedByID").ToString))
+                    End If
+
+                    iItem += 1
+                    ' DoEvents every 50 shown rows keeps the screen responsive during long loads.
+                    If iItem Mod 50 = 0 Then Application.DoEvents()
                 End If
 
-                If mdtCashTL.Rows(iRec)("AutoPostType").ToString = "1" Then
-                    lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
-                Else
-                    lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(iRec)("PostedByID").ToString))
-                End If
-
-                iItem += 1
-                ' DoEvents every 50 shown rows keeps the screen responsive during long loads.
-                If iItem Mod 50 = 0 Then Application.DoEvents()
-            End If
-
-        Next
+            Next
+        Finally
+            mbShowing = False
+        End Try
 
         ' The list is sorted ascending on its first column, so rows with identical text end up
         ' next to each other. Walking backward keeps the remaining indices valid after Remove, and
