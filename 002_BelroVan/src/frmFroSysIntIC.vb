@@ -161,9 +161,12 @@ Public Class frmFroSysIntIC
 
         sFilter = fnBuildFilter()
 
+        If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
+            MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
+            Exit Sub
+        End If
         ' The range covers whole days at both ends. For example, a start of 5/1 and an end of 5/2
-        ' take in 5/1 00:00:00 through 5/2 23:59:59. The text boxes must already hold valid dates,
-        ' or CDate throws.
+        ' take in 5/1 00:00:00 through 5/2 23:59:59.
         dStart = CDate(txtDateStart.Text & " 00:00:00")
         dEnd = CDate(txtDateEnd.Text & " 23:59:59")
 
