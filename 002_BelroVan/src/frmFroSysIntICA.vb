@@ -159,6 +159,10 @@ Public Class frmFroSysIntICA
         ' This must run first because it fills miPC, which fnGetPostType compares against for
         ' every row.
         sFilter = fnBuildFilter()
+        If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
+            MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
+            Exit Sub
+        End If
         ' Both boxes must hold parseable dates. The Validating handlers keep focus in a box until
         ' its text converts.
         dStart = CDate(txtDateStart.Text)
