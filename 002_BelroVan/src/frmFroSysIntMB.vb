@@ -114,6 +114,10 @@ Public Class frmFroSysIntMB
             ' before the loop.
             Dim csFilter As String = fnBuildFilter()
             Dim dtPosted As DateTime
+            If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
+                MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
+                Exit Sub
+            End If
             ' The date boxes hold text already checked by Validating. The end time makes the end day
             ' inclusive, so equal start and end dates cover that whole day.
             Dim dtStart As DateTime = txtDateStart.Text & " " & "00:00:00"
