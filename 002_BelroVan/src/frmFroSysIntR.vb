@@ -169,6 +169,10 @@ Partial Public Class frmFroSysIntR
         sRev = Trim(arrRev(0))
         sAcctCode = fnBuildFilter(sRev)
 
+        If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
+            MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
+            Exit Sub
+        End If
         ' The times widen the range to whole days. With the same date in both boxes, the range
         ' runs from 00:00:00 to 23:59:59.
         dtFrom = CDate(txtDateStart.Text + " 00:00:00")
