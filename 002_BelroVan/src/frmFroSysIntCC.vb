@@ -157,6 +157,10 @@ Public Class frmFroSysIntCC
     End Sub
 
     Private Sub pbRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
+        If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
+            MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
+            Exit Sub
+        End If
         ' Newest audit dates come first. sbShowAuthRecords1 takes the first row whose BatchNum
         ' matches, so this order decides which row wins when numbers repeat.
         mdtCCBatch = Tables.CCBatch("ORDER BY AuditDate DESC, BatchNum DESC")
