@@ -120,7 +120,7 @@ Public Class frmFroSysIntIRM
 
             Dim sFilter As String
             sFilter = fnBuildFilter()
-            Dim iCounter1 As Short
+            Dim iCounter1 As Integer
             Dim iTotal As Double
             Dim iCT As Integer
             Dim iRow As Integer
@@ -129,6 +129,10 @@ Public Class frmFroSysIntIRM
             Dim sType As String
             Dim dSD As Date
             Dim dED As Date
+            If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
+                MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
+                Exit Sub
+            End If
             ' The range covers whole days inclusively, e.g. start 3/1 and end 3/2 gives 3/1 00:00:00
             ' through 3/2 23:59:59.
             dSD = CDate(txtDateStart.Text & " 00:00:00")
@@ -182,8 +186,7 @@ Public Class frmFroSysIntIRM
                             Else
                                 lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(iRow)("PostedByID").ToString))
                             End If
-                            ' iCounter1 is a Short, so more than 32,767 listed rows overflow CShort.
-                            iCounter1 = CShort(iCounter1 + 1S)
+                            iCounter1 = iCounter1 + 1
                             ' Every 50 listed rows, queued UI messages are pumped so the screen stays
                             ' responsive during long loads.
                             If (iCounter1 Mod 50) = 0 Then
