@@ -400,12 +400,15 @@ End Sub
 ''' </summary>
 Private Sub sbShowRecords()
     'Show the Central Reservations searched between the proper dates
+    If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
+        MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
+        Exit Sub
+    End If
     strFilter = "Where CentralResType = '" + Tag + "'"
-    Dim sc As Int16
+    Dim sc As Integer
     Dim r As Integer
     Dim conf As String, name As String
     ' The range covers whole days. Start 3/1 and end 3/2 select 3/1 00:00:00 through 3/2 23:59:59.
-    ' CDate throws on text that is not a date.
     Dim starting As Date = CDate(txtDateStart.Text + " 00:00:00"), ending As Date = CDate(txtDateEnd.Text + " 23:59:59")
     Dim m_dt As Date
     Dim blnFoundData As Boolean
@@ -460,8 +463,7 @@ Private Sub sbShowRecords()
                 blnFoundAllMatch = True
             End If
         End If
-        ' sc is an Int16, so a result of more than 32,767 rows raises an overflow. DoEvents every
-        ' 50 rows keeps the window responsive during long loads.
+        ' DoEvents every 50 rows keeps the window responsive during long loads.
         sc += 1
         If sc Mod 50 = 0 Then
                 Application.DoEvents()
