@@ -37,6 +37,7 @@ Public Class frmFroSysIntIC
     Dim marrDefG As ArrayList
     Dim marrDefC As ArrayList
     Dim bFormLoaded As Boolean = False
+    Dim mbShowing As Boolean = False
     Dim csPortDesc As String
     Dim csDevType As String
     Dim csIntNum As String
@@ -153,6 +154,8 @@ Public Class frmFroSysIntIC
         Dim arr As String()
         Dim arrRef As String()
 
+        If mbShowing Then Exit Sub
+
         ' All three tables are reloaded on every refresh so new postings and rooms show up. The
         ' whole log is filtered in memory.
         mdtCashTL = Globals.Tables.CashieringTransLog("", False, "")
@@ -177,65 +180,70 @@ Public Class frmFroSysIntIC
         lvReport.Items.Clear()
         dAmount = 0
 
-        For j = 0 To mdtCashTL.Rows.Count - 1
-            slAC = mdtCashTL.Rows(j).Item("AcctCodeID").ToString
-            dTLD = CDate(mdtCashTL.Rows(j).Item("PostedDate"))
-            For i = 0 To UBound(arr)
+        mbShowing = True
+        Try
+            For j = 0 To mdtCashTL.Rows.Count - 1
+                slAC = mdtCashTL.Rows(j).Item("AcctCodeID").ToString
+                dTLD = CDate(mdtCashTL.Rows(j).Item("PostedDate"))
+                For i = 0 To UBound(arr)
 
-                If slAC = arr(i) And (dTLD >= dStart And dTLD <= dEnd) Then
-                    sRoomNum = ""
-                    If mdtCashTL.Rows(j).Item("ResSubFolioID").ToString <> "" Then
-                        sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
-                    End If
-
-                    If mdtCashTL.Rows(j).Item("GroupSubFolioID").ToString <> "" Then
-                        sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
-                    End If
-
-                    If mdtCashTL.Rows(j).Item("HouseAcctID").ToString <> "" Then
-                        sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
-                    End If
-
-
-                    ' An empty room box shows every room. Otherwise the room number text must
-                    ' match exactly.
-                    If txtRoom.Text = "" Or txtRoom.Text = sRoomNum Then
-                        ' Only the text before the first "-" of the reference is shown. An empty
-                        ' reference still gives one empty element, so arrRef(0) always exists.
-                        arrRef = Split(mdtCashTL.Rows(j).Item("reference").ToString, "-")
-                        lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(j).Item("PostedDate")), Globals.VM_Date.VM_DateInfo.dtShortFormat & " HH:mm:ss"))
-                        lvItem.SubItems.Add(sRoomNum)
-                        lvItem.SubItems.Add(fnGetPostType(CInt(mdtCashTL.Rows(j).Item("AcctCodeID"))))
-                        lvItem.SubItems.Add(Trim(arrRef(0)))
-                        ' Voided postings still get a row and count toward the record total, but
-                        ' they add nothing to the charge total.
-                        If CBool(mdtCashTL.Rows(j).Item("Void")) Then
-                            lvItem.SubItems.Add(m_sMsg_0x00052bd4_VOID)
-                        Else
-                            ' Val reads only the leading numeric part, so a non-numeric amount
-                            ' counts as 0.
-                            lvItem.SubItems.Add(Format(Val(mdtCashTL.Rows(j).Item("PostingAmount").ToString), "0.00"))
-                            dAmount += Val(mdtCashTL.Rows(j).Item("PostingAmount").ToString)
+                    If slAC = arr(i) And (dTLD >= dStart And dTLD <= dEnd) Then
+                        sRoomNum = ""
+                        If mdtCashTL.Rows(j).Item("ResSubFolioID").ToString <> "" Then
+                            sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
                         End If
 
-                        ' Automatic postings show AUTO in place of a clerk login.
-                        If mdtCashTL.Rows(j).Item("AutoPostType").ToString = "1" Then
-                            lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
-                        Else
-                            lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(j).Item("PostedByID").ToString))
+                        If mdtCashTL.Rows(j).Item("GroupSubFolioID").ToString <> "" Then
+                            sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
                         End If
+
+                        If mdtCashTL.Rows(j).Item("HouseAcctID").ToString <> "" Then
+                            sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
+                        End If
+
+
+                        ' An empty room box shows every room. Otherwise the room number text must
+                        ' match exactly.
+                        If txtRoom.Text = "" Or txtRoom.Text = sRoomNum Then
+                            ' Only the text before the first "-" of the reference is shown. An empty
+                            ' reference still gives one empty element, so arrRef(0) always exists.
+                            arrRef = Split(mdtCashTL.Rows(j).Item("reference").ToString, "-")
+                            lvItem = lvReport.Items.Add(Format(CDate(mdtCashTL.Rows(j).Item("PostedDate")), Globals.VM_Date.VM_DateInfo.dtShortFormat & " HH:mm:ss"))
+                            lvItem.SubItems.Add(sRoomNum)
+                            lvItem.SubItems.Add(fnGetPostType(CInt(mdtCashTL.Rows(j).Item("AcctCodeID"))))
+                            lvItem.SubItems.Add(Trim(arrRef(0)))
+                            ' Voided postings still get a row and count toward the record total, but
+                            ' they add nothing to the charge total.
+                            If CBool(mdtCashTL.Rows(j).Item("Void")) Then
+                                lvItem.SubItems.Add(m_sMsg_0x00052bd4_VOID)
+                            Else
+                                ' Val reads only the leading numeric part, so a non-numeric amount
+                                ' counts as 0.
+                                lvItem.SubItems.Add(Format(Val(mdtCashTL.Rows(j).Item("PostingAmount").ToString), "0.00"))
+                                dAmount += Val(mdtCashTL.Rows(j).Item("PostingAmount").ToString)
+                            End If
+
+                            ' Automatic postings show AUTO in place of a clerk login.
+                            If mdtCashTL.Rows(j).Item("AutoPostType").ToString = "1" Then
+                                lvItem.SubItems.Add(m_sMsg_0x0004400f_AUTO)
+                            Else
+                                lvItem.SubItems.Add(fnGetUser(mdtCashTL.Rows(j).Item("PostedByID").ToString))
+                            End If
+                        End If
+
                     End If
 
-                End If
-
-                liCount += 1
-                ' Yield to the message loop every 50 comparisons. The counter counts every code
-                ' checked against every log row, not only the matches.
-                If liCount Mod 50 = 0 Then
-                    Application.DoEvents()
-                End If
+                    liCount += 1
+                    ' Yield to the message loop every 50 comparisons. The counter counts every code
+                    ' checked against every log row, not only the matches.
+                    If liCount Mod 50 = 0 Then
+                        Application.DoEvents()
+                    End If
+                Next
             Next
-        Next
+        Finally
+            mbShowing = False
+        End Try
 
         ' This count is the number of rows listed, voids included.
         lblRecNum.Text = CStr(lvReport.Items.Count)
