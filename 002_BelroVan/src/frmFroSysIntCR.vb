@@ -55,6 +55,7 @@ Public Class frmFroSysIntCR
     Dim marrDefG As ArrayList
     Dim marrDefC As ArrayList
     Dim bFormLoaded As Boolean = False
+    Dim mbShowing As Boolean = False
     Dim csPortDesc As String
     Dim csDevType As String
     Dim csIntNum As String
@@ -400,6 +401,7 @@ End Sub
 ''' </summary>
 Private Sub sbShowRecords()
     'Show the Central Reservations searched between the proper dates
+    If mbShowing Then Exit Sub
     If Not IsDate(txtDateStart.Text) Or Not IsDate(txtDateEnd.Text) Then
         MsgBox(m_sMsg_Invalid_Date, MsgBoxStyle.Exclamation, m_sMsg_Invalid_Date)
         Exit Sub
@@ -438,37 +440,42 @@ Private Sub sbShowRecords()
     blnFoundData = False
     blnFoundAllMatch = False
 
-    For r = 0 To mdtReserve.Rows.Count - 1
-        m_dt = CDate(mdtReserve.Rows(r).Item("DateMade"))
-        Select Case Tag
-            Case "CR1", "CR2", "CRF"
-                ' & "" turns a DBNull into an empty string before Trim.
-                conf = Trim(mdtReserve.Rows(r).Item("CentralConfNumber") & "")
-            Case Else
-                conf = Trim(mdtReserve.Rows(r).Item("AltConfNumber") & "")
-        End Select
+    mbShowing = True
+    Try
+        For r = 0 To mdtReserve.Rows.Count - 1
+            m_dt = CDate(mdtReserve.Rows(r).Item("DateMade"))
+            Select Case Tag
+                Case "CR1", "CR2", "CRF"
+                    ' & "" turns a DBNull into an empty string before Trim.
+                    conf = Trim(mdtReserve.Rows(r).Item("CentralConfNumber") & "")
+                Case Else
+                    conf = Trim(mdtReserve.Rows(r).Item("AltConfNumber") & "")
+            End Select
 
-        name = Trim(mdtReserve.Rows(r).Item("LastName")) + ", " + Trim(mdtReserve.Rows(r).Item("FirstName"))
-        lvItem = lvReport.Items.Add(conf)
-        ' The column headed Conf # holds ResID. lvReport_DoubleClick depends on this position.
-        lvItem.SubItems.Add(mdtReserve.Rows(r).Item("ResID").ToString)
-        lvItem.SubItems.Add(m_dt.ToShortDateString)
-        lvItem.SubItems.Add(name)
-        lvItem.SubItems.Add(CDate(mdtReserve.Rows(r).Item("ArrivalDate")).ToShortDateString)
-        lvItem.SubItems.Add(CDate(mdtReserve.Rows(r).Item("DepartureDate")).ToShortDateString)
-        lvItem.SubItems.Add(mdtReserve.Rows(r).Item("ResStatus").ToString)
-        blnFoundData = True
-        If blnFoundAllMatch = False Then
-            If Trim(conf) = Trim(txtCR.Text) Then
-                blnFoundAllMatch = True
+            name = Trim(mdtReserve.Rows(r).Item("LastName")) + ", " + Trim(mdtReserve.Rows(r).Item("FirstName"))
+            lvItem = lvReport.Items.Add(conf)
+            ' The column headed Conf # holds ResID. lvReport_DoubleClick depends on this position.
+            lvItem.SubItems.Add(mdtReserve.Rows(r).Item("ResID").ToString)
+            lvItem.SubItems.Add(m_dt.ToShortDateString)
+            lvItem.SubItems.Add(name)
+            lvItem.SubItems.Add(CDate(mdtReserve.Rows(r).Item("ArrivalDate")).ToShortDateString)
+            lvItem.SubItems.Add(CDate(mdtReserve.Rows(r).Item("DepartureDate")).ToShortDateString)
+            lvItem.SubItems.Add(mdtReserve.Rows(r).Item("ResStatus").ToString)
+            blnFoundData = True
+            If blnFoundAllMatch = False Then
+                If Trim(conf) = Trim(txtCR.Text) Then
+                    blnFoundAllMatch = True
+                End If
             End If
-        End If
-        ' DoEvents every 50 rows keeps the window responsive during long loads.
-        sc += 1
-        If sc Mod 50 = 0 Then
-                Application.DoEvents()
-        End If
-    Next
+            ' DoEvents every 50 rows keeps the window responsive during long loads.
+            sc += 1
+            If sc Mod 50 = 0 Then
+                    Application.DoEvents()
+            End If
+        Next
+    Finally
+        mbShowing = False
+    End Try
 
 
     ' Counts list rows, which equal the rows returned.
