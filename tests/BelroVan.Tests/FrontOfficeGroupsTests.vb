@@ -851,6 +851,43 @@ Public Class FrontOfficeGroupsTests
         End Using
     End Sub
 
+    ''' <summary>A date typed with a slip and Refresh clicked at once (the picture box takes no focus, so the box is not
+    ''' checked on leaving): the card screen says the date is not valid.</summary>
+    <Fact>
+    Public Sub CardInterfaceRefreshTellsAnInvalidDateTyped()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupSysIntCC")
+            Dim cc As Form = fo.ActiveMdiChild
+            Find(Of TextBox)(cc, "txtDateStart").Text = "3/4/20x5"
+            Invoke(cc, "pbRefresh_Click", cc, EventArgs.Empty)
+            Assert.Equal({"Invalid Date!"}, mMessages)
+        End Using
+    End Sub
+
+    ''' <summary>A supervisor without the management administration right runs the card incrementals: no password
+    ''' (the prompt left empty) ends quietly, a wrong one is told.</summary>
+    <Fact>
+    Public Sub CardIncrementalsTellAWrongPassword()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive, Supervisor, LanguagePrefID) VALUES (2, 'DESK', 'Dana', 'Desk', 1, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES (2, 1, 6)")
+        Using frm As New frmMain
+            Invoke(frm, "SignIn", 2)
+        End Using
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupSysIntCC")
+            Dim cc As Form = fo.ActiveMdiChild
+            For Each sPassword As String In {"", "wrong"}
+                mAnswers.Enqueue("Yes")
+                mDialogs("frmMsgBox") = Sub(d)
+                                            Find(Of TextBox)(d, "txtPassword").Text = sPassword
+                                            Find(Of Button)(d, "cmdOK").PerformClick()
+                                        End Sub
+                Invoke(cc, "btnAuthorize_Click", Find(Of Button)(cc, "btnAuthorize"), EventArgs.Empty)
+            Next
+            Assert.Equal({"Run the Credit Card Incremental Routine?", "Run the Credit Card Incremental Routine?", "Invalid Password"}, mMessages)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EachEntryOfGroupsSupervisorAndReportsOpensItsScreen()
         ' Each entry: its tab's button, the entry, the screen it opens.
