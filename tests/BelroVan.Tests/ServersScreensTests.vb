@@ -172,6 +172,23 @@ Public Class ServersScreensTests
     End Sub
 
     ''' <summary>
+    ''' The revenue management service out of reach: Process fails, and its button and the progress
+    ''' text are back for the next try.
+    ''' </summary>
+    <Fact>
+    Public Sub RevenueManagementProcessIsOfferedAgainWhenTheServiceCannotBeReached()
+        SQLServer.ExecSQL("INSERT INTO DeviceInterface_RM (INTID, acnt_type, url, UserID, Password, PollingInterval, is_used) VALUES (1, 'EasyRMS', 'http://127.0.0.1:47816/recommendations', 'hotel1', 'pw', 10, 1)")
+        VM_Date.VM_InitDates()
+        HotelSetup.Run(New frmMain, "SignIn", 1)
+        Using frm As New frmFroSysIntRM
+            frm.Show()
+            Answering(Sub() Assert.ThrowsAny(Of Exception)(Sub() Press(frm, "pbProcess_Click")), sButtons:="Yes")
+            Assert.True(Find(Of PictureBox)(frm, "pbProcess").Enabled)
+            Assert.Equal("", Find(Of Label)(frm, "lblProgress").Text)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Front Office, Supervisor, Upgrade with the corporate reporting stand-in (its address typed on
     ''' the parameters screen, the serial number the site's installation row): ADMIN is offered the
     ''' property's Versions but the database's 1.0.0.0, and Process sends the one picked to the device
