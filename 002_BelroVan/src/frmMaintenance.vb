@@ -440,8 +440,12 @@ Public Class frmMaintenance
     End Sub
 
     Private Sub pbWOSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbWorkOrderSearch.Click
-        subClose.BringToFront()
-        ScreenSettings(Maintenance.WorkOrderSearch)
+        If Globals.VM_EmpLogIn.AccessMAINENTANCE_WORKORDERS = True Then
+            subClose.BringToFront()
+            ScreenSettings(Maintenance.WorkOrderSearch)
+        Else
+            MsgBox(m_sMsg_Access_Denied)
+        End If
     End Sub
 
     ''' <summary>
@@ -570,7 +574,11 @@ Public Class frmMaintenance
     End Sub
 
     Private Sub PbVMOnline_Click(sender As Object, e As EventArgs) Handles PbVMOnline.Click
-        System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(Application.StartupPath & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
+        Try
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(Application.StartupPath & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub pbOnCall_Click(sender As Object, e As EventArgs) Handles pbOnCall.Click
