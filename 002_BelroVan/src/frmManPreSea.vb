@@ -105,6 +105,7 @@ Public Class frmManPreSea
             End If
         Next
 
+        MyBase.OnClosed(e)
     End Sub
 
     ''' <summary>
@@ -341,7 +342,7 @@ Public Class frmManPreSea
 
     ''' <summary>
     ''' Unlike the rooms handler, this does not save. The changes stay pending in the work-order
-    ''' table until Complete or close.
+    ''' table until Complete, Refresh or close.
     ''' </summary>
     Private Sub grdAreas_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdAreas.AfterEdit
 
@@ -455,17 +456,18 @@ Public Class frmManPreSea
         Dim strAnd As String = ""
         Dim strFilter As String = ""
 
-        ' Room All and Exclude are tested before common-area Exclude, and common-area Exclude wins
-        ' over a named room. So with a named room and common area set to Exclude, the rooms grid
-        ' lists every room. Room Exclude lists only jobs tied to neither a room nor an area.
+        ' The picture box takes no focus, so the date boxes may not have been validated.
+        If Not (IsDate(txtStartDate.Text) Or txtStartDate.Text = "") OrElse Not (IsDate(txtEndDate.Text) Or txtEndDate.Text = "") Then
+            Exit Sub
+        End If
+
+        ' A named room keeps its own condition whatever the common area is. Room Exclude lists
+        ' only jobs tied to neither a room nor an area.
         If cboRoom.Text = m_sMsg_0x000047ac_All Then
             strFilter = " ( RoomNumber IS NOT NULL ) "
             strAnd = " AND "
         ElseIf cboRoom.Text = m_sMsg_0x42e5b325_Exclude Then
             strFilter = " ( RoomNumber IS NULL AND CommonArea IS NULL ) "
-            strAnd = " AND "
-        ElseIf cboCommonArea.Text = m_sMsg_0x42e5b325_Exclude Then
-            strFilter = " ( RoomNumber IS NOT NULL ) "
             strAnd = " AND "
         Else
             strFilter = " ( RoomNumber = '" & Replace(cboRoom.Text, "'", "''") & "') "
@@ -484,20 +486,24 @@ Public Class frmManPreSea
 
         If txtStartDate.Text <> "" Then
             ' Filter dates go between # signs in month-first form; for example, 15 March 2024
-            ' becomes #03/15/24#.
-            strFilter &= strAnd & " ( DateAssigned >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#)"
+            ' becomes #03/15/2024#.
+            strFilter &= strAnd & " ( DateAssigned >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#)"
             strAnd = " AND "
         End If
 
         If txtEndDate.Text <> "" Then
-            strFilter &= strAnd & " ( DateAssigned <= #" & CDate(txtEndDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#) "
+            strFilter &= strAnd & " ( DateAssigned <= #" & CDate(txtEndDate.Text).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#) "
             strAnd = " AND "
+        End If
+
+        If mdtMaintPreventativeWorkOrder.GetChanges IsNot Nothing Then
+			Business.Maintenance.UpdateMaintPreventativeWorkOrder(mdtMaintPreventativeWorkOrder.GetChanges())
         End If
 
 		mdtPreventativeMaintSearch = Business.Maintenance.Getvw_VM_ManPreMaintSearch()
 
-		' Both tables are reloaded on every search and replace the old ones, so anything not yet
-		' saved from them is dropped here.
+		' Both tables are reloaded on every search and replace the old ones; pending work-order
+		' changes are saved just above first.
 		mdtMaintPreventativeWorkOrder = Business.Maintenance.GetMaintPreventativeWorkOrder()
 
         mRoomsView = New DataView(mdtPreventativeMaintSearch, strFilter, "", DataViewRowState.CurrentRows)
@@ -506,16 +512,12 @@ Public Class frmManPreSea
         strAnd = ""
         strFilter = ""
 
-        ' Mirror of the room logic with the roles swapped. With Room set to Exclude and a named
-        ' area chosen, the areas grid lists every common area.
+        ' Mirror of the room logic with the roles swapped.
         If cboCommonArea.Text = m_sMsg_0x000047ac_All Then
             strFilter = " ( CommonArea IS NOT NULL ) "
             strAnd = " AND "
         ElseIf cboCommonArea.Text = m_sMsg_0x42e5b325_Exclude Then
             strFilter = " ( CommonArea IS NULL AND RoomNumber IS NULL ) "
-            strAnd = " AND "
-        ElseIf cboRoom.Text = m_sMsg_0x42e5b325_Exclude Then
-            strFilter = " ( CommonArea IS NOT NULL ) "
             strAnd = " AND "
         Else
             strFilter = " ( CommonArea = '" & Replace(cboCommonArea.Text, "'", "''") & "') "
@@ -533,12 +535,12 @@ Public Class frmManPreSea
         End If
 
         If txtStartDate.Text <> "" Then
-            strFilter &= strAnd & " ( DateAssigned >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#) "
+            strFilter &= strAnd & " ( DateAssigned >= #" & CDate(txtStartDate.Text).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#) "
             strAnd = " AND "
         End If
 
         If txtEndDate.Text <> "" Then
-            strFilter &= strAnd & " ( DateAssigned <= #" & CDate(txtEndDate.Text).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#) "
+            strFilter &= strAnd & " ( DateAssigned <= #" & CDate(txtEndDate.Text).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#) "
             strAnd = " AND "
         End If
 
@@ -624,9 +626,10 @@ Public Class frmManPreSea
 
         Next
 
-        ' Saves without AcceptChanges; the refresh below reloads both tables anyway.
+        ' Accepts after the save so the refresh below does not save the same changes again.
         If mdtMaintPreventativeWorkOrder.GetChanges IsNot Nothing Then
 			Business.Maintenance.UpdateDataTable(mdtMaintPreventativeWorkOrder.GetChanges)
+            mdtMaintPreventativeWorkOrder.AcceptChanges()
         End If
 
         ' Reloads so the grids show the saved state. The newly completed room rows are then passed
