@@ -62,7 +62,7 @@ Partial Public Class frmManagement
         pbRateYield.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateYield_B")
     End Sub
     Private Sub pbRateRev_Click(sender As System.Object, e As System.EventArgs) Handles pbRateRev.Click
-        ScreenSettings(Management.RateRevDistribution)
+        ScreenSettings(Management.RateRevDistribution) : If m_bSeasonErrorExists Then Exit Sub
         pbRateSeasons.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateSeasons_B")
         pbRateRoom.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRateRoom_B")
         pbRatePackage.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRatePackage_B")
@@ -237,7 +237,7 @@ Partial Public Class frmManagement
         pbRepRep.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRepRep_Audit_Green")
         pbSecurity.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbSecurity_B")
         pbArchives.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbArchives_B")
-        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B.Image")
+        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B")
         pbPropEmail.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropEmail_B")
         ' SubBlank is raised above the other sub-panels.
         SubBlank.BringToFront()
@@ -330,11 +330,11 @@ Partial Public Class frmManagement
 
 #Region " VMOnline "
     Private Sub PbVMOnline_Click(sender As System.Object, e As System.EventArgs) Handles PbVMOnline.Click
-        ' No existence check is made here. If the file is missing, Process.Start throws instead of
-        ' showing a message.
+        ' No existence check is made here. If the file is missing, the error from Process.Start is
+        ' shown as a message.
         Dim startInfo As New ProcessStartInfo(Application.StartupPath & "\vmImageSupport.exe")
         startInfo.WindowStyle = ProcessWindowStyle.Normal
-        Process.Start(startInfo)
+        Try : Process.Start(startInfo) : Catch ex As Exception : MsgBox(ex.Message) : End Try
     End Sub
 #End Region
 
