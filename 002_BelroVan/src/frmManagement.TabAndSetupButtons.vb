@@ -101,7 +101,7 @@ Partial Public Class frmManagement
         pbRepRep.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRepRep_Audit_Gray")
         pbSecurity.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbSecurity_B")
         pbArchives.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbArchives_B")
-        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B.Image")
+        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B")
         pbPropEmail.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropEmail_B")
 
         Me.pAdmin_tabs.Visible = True
@@ -131,7 +131,7 @@ Partial Public Class frmManagement
         pbRepRep.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRepRep_Audit_Gray")
         pbSecurity.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbSecurity_B")
         pbArchives.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbArchives_B")
-        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B.Image")
+        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B")
         pbPropEmail.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropEmail_B")
 
         SubForecast.BringToFront()
@@ -149,7 +149,7 @@ Partial Public Class frmManagement
         pbRepRep.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRepRep_Audit_Gray")
         pbSecurity.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbSecurity_B")
         pbArchives.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbArchives_B")
-        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B.Image")
+        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B")
         pbPropEmail.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropEmail_B")
 
         subReports.BringToFront()
@@ -168,7 +168,7 @@ Partial Public Class frmManagement
         pbRepRep.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRepRep_Audit_Gray")
         pbSecurity.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbSecurity_G")
         pbArchives.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbArchives_B")
-        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B.Image")
+        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B")
         pbPropEmail.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropEmail_B")
 
         ' Security and Archives both bring SubBlank forward, not a panel of their own.
@@ -188,7 +188,7 @@ Partial Public Class frmManagement
         pbRepRep.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRepRep_Audit_Gray")
         pbSecurity.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbSecurity_B")
         pbArchives.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbArchives_G")
-        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B.Image")
+        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B")
         pbPropEmail.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropEmail_B")
 
         SubBlank.BringToFront()
@@ -287,7 +287,7 @@ Partial Public Class frmManagement
         pbRepRep.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbRepRep_Audit_Gray")
         pbSecurity.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbSecurity_B")
         pbArchives.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbArchives_B")
-        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B.Image")
+        pbUtilities.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbUtilities_B")
         pbPropEmail.Image = Translate.GetTranslatedImage("frmManagement_pics", "pbPropEmail_G")
 
     End Sub
