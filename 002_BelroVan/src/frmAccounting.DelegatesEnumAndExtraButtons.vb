@@ -73,7 +73,11 @@ Partial Public Class frmAccounting
         strFile = System.Windows.Forms.Application.StartupPath & "\vmImageSupport.exe"
         Dim My_Info As New ProcessStartInfo(strFile)
         My_Info.WindowStyle = ProcessWindowStyle.Normal
-        Process.Start(My_Info)
+        Try
+            Process.Start(My_Info)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub mnuTA_Reconcile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuTA_Reconcile.Click
