@@ -748,7 +748,11 @@ Partial Public Class frmSalesMarket
     End Sub
 
     Private Sub PbVMOnline_Click(sender As Object, e As EventArgs) Handles PbVMOnline.Click
-        System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(Application.StartupPath & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
+        Try
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(Application.StartupPath & "\" & "vmImageSupport.exe") With {.WindowStyle = ProcessWindowStyle.Normal})
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub pbOnCall_Click(sender As Object, e As EventArgs) Handles pbOnCall.Click
