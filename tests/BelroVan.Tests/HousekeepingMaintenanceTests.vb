@@ -594,6 +594,25 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' Preventive maintenance: a boiler check due in six common areas lists the six areas, five a
+    ''' row, on the preventive maintenance screen.
+    ''' </summary>
+    <Fact>
+    Public Sub SixCommonAreasDueAreListedFiveARow()
+        SQLServer.ExecSQL("INSERT INTO MaintCommonArea (CommonAreaCodeID, CommonAreaCode, Description) VALUES (1, 'A1', 'Area 1'), (2, 'A2', 'Area 2'), (3, 'A3', 'Area 3'), (4, 'A4', 'Area 4'), (5, 'A5', 'Area 5'), (6, 'A6', 'Area 6')")
+        SQLServer.ExecSQL("INSERT INTO MaintPreventativeItem (PreventativeItemID, Description, UnitMaterialCost, UnitLaborCost, UnitMiscCost) VALUES (1, 'Boiler check', 30, 50, 5)")
+        SQLServer.ExecSQL("INSERT INTO MaintPreventativeAssignment (PreventativeItemID, CommonAreaCodeID, FrequencyToChange, Quantity, RefStartDate) SELECT 1, CommonAreaCodeID, 90, 1, '" & VM_Date.ToSql(Utility.AccountingTimeStamp().Date.AddDays(-90)) & "' FROM MaintCommonArea")
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Click(home, "pbPreMaint_Click")
+        Dim pm As frmManPreMai = Screen(Of frmManPreMai)(home)
+        Pick(pm, "cboMaintenanceItem", "Boiler check")
+        Click(pm, "pbRefresh_Click")
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pm, "grdAreas")
+        Assert.Equal(2, grd.Rows.Count)
+        Assert.Equal({"Area 1", "Area 2", "Area 3", "Area 4", "Area 5", "Area 6"}, Enumerable.Range(0, 2).SelectMany(Function(r) {1, 3, 5, 7, 9}.Select(Function(c) CStr(grd(r, c)))).Where(Function(x) x <> "").OrderBy(Function(x) x).ToArray())
+    End Sub
+
+    ''' <summary>
     ''' Warranties: two warranty items are set up with their company, invoice and dates (a second
     ''' item with the first one's invoice number is refused); the boiler's serial number is given
     ''' to room 101 and the fridge's to the pool on the warranty screen; the warranty search, set
