@@ -613,6 +613,29 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' The preventive maintenance search: a material cost given to the pool's job is kept when the
+    ''' search is run again.
+    ''' </summary>
+    <Fact>
+    Public Sub ACommonAreaJobsCostIsKeptWhenTheSearchIsRunAgain()
+        SQLServer.ExecSQL("INSERT INTO MaintCommonArea (CommonAreaCodeID, CommonAreaCode, Description) VALUES (1, 'POOL', 'Swimming pool')")
+        SQLServer.ExecSQL("INSERT INTO MaintPreventativeItem (PreventativeItemID, Description, UnitMaterialCost, UnitLaborCost, UnitMiscCost) VALUES (1, 'Boiler check', 30, 50, 5)")
+        SQLServer.ExecSQL("INSERT INTO MaintPreventativeAssignment (PAssignmentID, PreventativeItemID, CommonAreaCodeID, FrequencyToChange, Quantity) VALUES (1, 1, 1, 90, 1)")
+        SQLServer.ExecSQL("INSERT INTO MaintPreventativeWorkOrder (PWorkOrderID, PAssignmentID, CommonAreaCodeID, DateAssigned) VALUES (1, 1, 1, '" & VM_Date.ToSql(Utility.AccountingTimeStamp().Date) & "')")
+        Dim home As frmMaintenance = OpenHome(Of frmMaintenance)()
+        Click(home, "pbPreMaint_Click")
+        Click(home, "pbSubSearch_Click")
+        Dim sea As frmManPreSea = Screen(Of frmManPreSea)(home)
+        Dim grdAreas As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(sea, "grdAreas")
+        Assert.Equal("Swimming pool", CStr(grdAreas(1, 2)))
+        grdAreas(1, 5) = 12.5D
+        sea.GetType().GetMethod("grdAreas_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sea, New Object() {grdAreas, New C1.Win.C1FlexGrid.RowColEventArgs(1, 5)})
+        Click(sea, "pbRefresh_Click")
+        Assert.Equal({"12.5"}, Rows("SELECT MaterialCost FROM MaintPreventativeWorkOrder"))
+        Assert.Equal(12.5D, CDec(grdAreas(1, 5)))
+    End Sub
+
+    ''' <summary>
     ''' Warranties: two warranty items are set up with their company, invoice and dates (a second
     ''' item with the first one's invoice number is refused); the boiler's serial number is given
     ''' to room 101 and the fridge's to the pool on the warranty screen; the warranty search, set
