@@ -323,6 +323,20 @@ Public Class MgmtScreensTests
         Assert.Equal(1, CInt(Scalar("SELECT GuestHistoryID FROM Reservation WHERE ResID = 10")))
     End Sub
 
+    ''' <summary>The history merge of a last name with an apostrophe merges the guest entered twice.</summary>
+    <Fact>
+    Public Sub HistoryMergeJoinsAGuestWhoseNameHasAnApostrophe()
+        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, Addr1, City) VALUES (1, 'O''Brien', 'Sean', '1 Elm', 'Austin'), (2, 'O''Brien', 'Sean', '1 Elm', 'Austin')")
+        Dim frmModule As frmSalesMarket = OpenModule(Of frmSalesMarket)()
+        Answering(Sub() Run(frmModule, "pbHistoryMerge_Click", frmModule, EventArgs.Empty),
+                  Sub(f)
+                      Find(Of TextBox)(f, "txtLastName").Text = "O'Br"
+                      Run(f, "btnProcess_Click", f, EventArgs.Empty)
+                      f.Close()
+                  End Sub)
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM GuestHistory WHERE LastName = 'O''Brien'")))
+    End Sub
+
     ''' <summary>
     ''' The sales and marketing window's own buttons: the on-call list is refused while a group has
     ''' no one on call and saved once each has; info opens the information screen; the logo says
