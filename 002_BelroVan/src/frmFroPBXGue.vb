@@ -1311,6 +1311,8 @@ Public Class frmFroPBXGue
                     guestname = guestname & " " & m_dsGuestInfo.Tables(0).Rows(m_iSelectedGuestIndex).Item("LastName")
                     MsgBox(m_sMsg_23_Cannot_set_WakeUp_Call & " " & vbCrLf & vbCrLf & guestname & " " & m_sMsg_10_LC_departs_on & " " & DepartureDate.ToShortDateString & ".", MsgBoxStyle.Information)
 
+                ElseIf WakeUpDateTime < CurrentTimeStamp Then
+                    MsgBox(m_sMsg_23_Cannot_set_WakeUp_Call, MsgBoxStyle.Information)
                 Else
                     If MsgBox(m_sMsg_41_Would_you_like_to_Leave_a_wakeup_Call_f & " " & vbCrLf & vbCrLf & Trim(cboWakeUpDay.Text) & " " & dtWakeUpTime.Value.ToShortTimeString & "?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         ' A return value of 0 is treated as failure. The grid is reloaded in
