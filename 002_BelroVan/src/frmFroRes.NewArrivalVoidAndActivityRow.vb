@@ -193,12 +193,12 @@ Partial Public Class frmFroRes
 
             End If
 
-            frmNew = Nothing
-
         Catch ex As Exception
             If ex.Message <> "" Then
                 MsgBox(ex.Message)
             End If
+        Finally
+            If frmNew IsNot Nothing Then frmNew.Dispose()
         End Try
 
     End Sub
@@ -328,7 +328,6 @@ Partial Public Class frmFroRes
                                                 End If
 
 
-                                                BelroVan.Business.Cashiering.OverrideOnOwnerHistoryDetail(CInt(drTransLog.Item("CashTransLogID")), 0, 1)
                                                 dtmTransTS = Utility.AccountingTimeStamp()
                                                 If blnCreditCard Then
                                                     Try
@@ -346,8 +345,10 @@ Partial Public Class frmFroRes
                                                     If VoidReasonForm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                                                         strVoidReason = VoidReasonForm.VoidReason
                                                     End If
+                                                    VoidReasonForm.Dispose()
                                                     Cashiering.VoidTransLog(CInt(drTransLog.Item("CashTransLogID")), dtmTransTS, Globals.VM_EmpLogIn.EmployeeID, strVoidReason)
                                                 End If
+                                                BelroVan.Business.Cashiering.OverrideOnOwnerHistoryDetail(CInt(drTransLog.Item("CashTransLogID")), 0, 1)
 
                                                 CheckForTW_Change()
 
