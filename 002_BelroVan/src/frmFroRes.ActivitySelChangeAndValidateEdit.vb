@@ -80,9 +80,9 @@ Partial Public Class frmFroRes
                     ' 3.5 becomes 4.
                     iReqUnits = CType(grdResActivityDetail(e.Row, ResActvs.bookct), Double)
                 End If
-                ' The activity ID is read from RowSel, not e.Row. It is 0 when that cell is blank.
-                If (grdResActivityDetail(grdResActivityDetail.RowSel, ResActvs.actvid_rowdata) IsNot Nothing) AndAlso (grdResActivityDetail(grdResActivityDetail.RowSel, ResActvs.actvid_rowdata) IsNot DBNull.Value) AndAlso (CStr(grdResActivityDetail(grdResActivityDetail.RowSel, ResActvs.actvid_rowdata)).Trim() <> "") Then
-                    miSelActivityID = CType(grdResActivityDetail(grdResActivityDetail.RowSel, ResActvs.actvid_rowdata), Integer)
+                ' The activity ID is read from e.Row. It is 0 when that cell is blank.
+                If (grdResActivityDetail(e.Row, ResActvs.actvid_rowdata) IsNot Nothing) AndAlso (grdResActivityDetail(e.Row, ResActvs.actvid_rowdata) IsNot DBNull.Value) AndAlso (CStr(grdResActivityDetail(e.Row, ResActvs.actvid_rowdata)).Trim() <> "") Then
+                    miSelActivityID = CType(grdResActivityDetail(e.Row, ResActvs.actvid_rowdata), Integer)
                 Else
                     miSelActivityID = 0
                 End If
