@@ -92,8 +92,8 @@ Partial Public Class frmFroGro
                 intResActvtyDetailID = CDbl(grdResActivityDetail.Item(e.Row, 0))
             End If
 
-            If grdResActivityDetail.Item(grdResActivityDetail.RowSel, 2) IsNot Nothing AndAlso grdResActivityDetail.Item(grdResActivityDetail.RowSel, 2) IsNot DBNull.Value AndAlso Convert.ToString(grdResActivityDetail.Item(grdResActivityDetail.RowSel, 2)).Trim <> "" Then
-                miSelActivityID = grdResActivityDetail.Item(grdResActivityDetail.RowSel, 2)
+            If grdResActivityDetail.Item(e.Row, 2) IsNot Nothing AndAlso grdResActivityDetail.Item(e.Row, 2) IsNot DBNull.Value AndAlso Convert.ToString(grdResActivityDetail.Item(e.Row, 2)).Trim <> "" Then
+                miSelActivityID = grdResActivityDetail.Item(e.Row, 2)
             Else
                 miSelActivityID = 0
             End If
