@@ -383,6 +383,7 @@ Partial Public Class frmFroRes
 
         Dim oComments As New frmFroResCrsComments(gResID, False)
         oComments.ShowDialog(Me)
+        oComments.Dispose()
 
     End Sub
 
@@ -482,6 +483,7 @@ Partial Public Class frmFroRes
                     Else
                         blnUpdate = False
                     End If
+                    oForm.Dispose()
                     If blnUpdate = True Then
                         Business.Reservation.UpdateReservation(mdsFroRes)
                         LoadReservationByID()
