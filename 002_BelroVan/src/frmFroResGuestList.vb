@@ -362,7 +362,9 @@ Public Class frmFroResGuestList
     Private Sub frmFroResGuestList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Globals.Translate.TranslateForm(Me)
         Call Me.SetupGrid()
-        Me.lblTitle.Text = m_sMsg_Please_select_Guest_profi_one & " " & m_sMsg_Please_select_Guest_profi_two
+        If miMode <> FormMode.TAList AndAlso miMode <> FormMode.CityLedger Then
+            Me.lblTitle.Text = m_sMsg_Please_select_Guest_profi_one & " " & m_sMsg_Please_select_Guest_profi_two
+        End If
     End Sub
     ''' <summary>
     ''' Handles both the OK button and a grid double-click. btnAddNew_Click also calls it with a
@@ -464,6 +466,7 @@ Public Class frmFroResGuestList
                     Case DialogResult.Cancel
                         btnCancel_Click(Nothing, Nothing)
                 End Select
+                frmCLAccNewForm.Dispose()
             Case FormMode.TAList
                 Dim frmTANewForm As New frmFroResMulti() With {
                   .Mode = frmFroResMulti.FormMode.TAList
@@ -471,11 +474,10 @@ Public Class frmFroResGuestList
                 frmTANewForm.txtCode.Focus()
                 frmTANewForm.Text = m_sMsg_Add_New_Travel_Agent
                 If (frmTANewForm.ShowDialog(Me) = DialogResult.OK) Then
-                    mdtTAList = BelroVan.Business.Reservation.GetTravelAgentList(False)
-                    ' Clearing DataSource first forces the grid to rebind to the reloaded table.
-                    grdGuestList.DataSource = Nothing
-                    grdGuestList.DataSource = mdtTAList.DefaultView
+                    ' SetupGrid reloads the list and sets its columns again.
+                    Call Me.SetupGrid()
                 End If
+                frmTANewForm.Dispose()
         End Select
     End Sub
 
