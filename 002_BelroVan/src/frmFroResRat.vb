@@ -390,9 +390,13 @@ Public Class frmFroResRat
 
     Private Sub txtSDDate_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSDDate.Validated
         ' Round-tripping through ToShortDateString drops any time part. Text that is not a date
-        ' throws here, and nothing catches it.
-        mdBeginDate = CDate(txtSDDate.Text).ToShortDateString
-        RefreshGrid()
+        ' throws here, and the message is shown.
+        Try
+            mdBeginDate = CDate(txtSDDate.Text).ToShortDateString
+            RefreshGrid()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub txtSDDate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSDDate.KeyPress
@@ -685,6 +689,7 @@ Public Class frmFroResRat
                     Exit For
                 End If
             Next i
+            If crdActive.c2 = 0 AndAlso CDate(txtEDDate.Text) = maArrayDateCol(Me.grdRate.Cols.Count - 1).AddDays(1) Then crdActive.c2 = Me.grdRate.Cols.Count
             crdActive.r1 = 3
 
             ' Only nights are checked, so departure column c2 is excluded. A blank or zero rate on
