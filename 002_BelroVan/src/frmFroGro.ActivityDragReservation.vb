@@ -114,7 +114,7 @@ Partial Public Class frmFroGro
                     ' number of slot rows. For example, a minimum of 60 with a slot time of 15
                     ' needs at least 4 selected rows, and 3 rows are refused. Any error in this
                     ' check is swallowed, so the reservation goes ahead.
-                    If (liMinRental / liSlotTime) > (grdActivityDetails.Selection.r2 - grdActivityDetails.Selection.r1 + 1) Then
+                    If liSlotTime > 0 AndAlso (liMinRental / liSlotTime) > (grdActivityDetails.Selection.r2 - grdActivityDetails.Selection.r1 + 1) Then
                         sQuest = m_sMsg_Min_Rental_Period_for_thi & ": " & liMinRental.ToString() & ", " & m_sMsg_please_select_and_reserve
                         MsgBox(sQuest)
                         Exit Sub
@@ -361,6 +361,7 @@ Partial Public Class frmFroGro
                             If grdActivities.Item(grdActivities.RowSel, 4) = "Revolving" AndAlso CInt(grdActivityDetails(i, a)) >= 1 AndAlso CInt(grdActivityDetails(i, a)) < tpt + tst AndAlso Not bred Then
                                 Dim oResult1 As MsgBoxResult = MsgBox(msgconti, MsgBoxStyle.YesNo)
                                 If oResult1 = MsgBoxResult.No Then
+                                    If blnFlage = True Then LoadResActivityDetails(False) : CheckBalance()
                                     Exit Sub
                                 End If
                                 bred = True
@@ -374,11 +375,13 @@ Partial Public Class frmFroGro
                             Else
                                 MsgBox(m_sMsg_Activity_is_unavailable_i)
                                 LoadActivityDetails(True)
+                                If blnFlage = True Then LoadResActivityDetails(False) : CheckBalance()
                                 Exit Sub
                             End If
                         Else
                             MsgBox(m_sMsg_Activity_is_unavailable_i)
                             LoadActivityDetails(True)
+                            If blnFlage = True Then LoadResActivityDetails(False) : CheckBalance()
                             Exit Sub
                         End If
                         Try
@@ -403,7 +406,7 @@ Partial Public Class frmFroGro
                                     ' dPrice 20 gives (90 - 60) / 15 * 5 + 20 = 30.
                                     dTotalTotaltime = DateDiff(DateInterval.Minute, dtmRangeStartDate, dtmRangeEndDate)
                                     Try
-                                        If dTotalTotaltime - liMinRental > 0 Then
+                                        If dTotalTotaltime - liMinRental > 0 AndAlso liSlotTime > 0 Then
                                             dNStarttime = (dTotalTotaltime - liMinRental) / liSlotTime * dTotaltime + dPrice
                                         Else
                                             dNStarttime = dPrice
@@ -477,6 +480,7 @@ Partial Public Class frmFroGro
                                 Else
                                     MsgBox(m_sMsg_Activity_is_unavailable_i)
                                     LoadActivityDetails(True)
+                                    If blnFlage = True Then LoadResActivityDetails(False) : CheckBalance()
                                     Exit Sub
                                 End If
                             End With
@@ -492,6 +496,7 @@ Partial Public Class frmFroGro
                             If CInt(grdActivityDetails(i, a)) >= 1 AndAlso CInt(grdActivityDetails(i, a)) < tpt + tst AndAlso Not bred Then
                                 Dim oResult1 As MsgBoxResult = MsgBox(msgconti, MsgBoxStyle.YesNo)
                                 If oResult1 = MsgBoxResult.No Then
+                                    If blnFlage = True Then LoadResActivityDetails(False) : CheckBalance()
                                     Exit Sub
                                 End If
                                 bred = True
@@ -556,11 +561,13 @@ Partial Public Class frmFroGro
                             Else
                                 MsgBox(m_sMsg_Activity_is_unavailable_i)
                                 LoadActivityDetails(True)
+                                If blnFlage = True Then LoadResActivityDetails(False) : CheckBalance()
                                 Exit Sub
                             End If
                         Else
                             MsgBox(m_sMsg_Activity_is_unavailable_i)
                             LoadActivityDetails(True)
+                            If blnFlage = True Then LoadResActivityDetails(False) : CheckBalance()
                             Exit Sub
                         End If
                         ' Availability is read again for each cell right before its save, so an
@@ -572,6 +579,7 @@ Partial Public Class frmFroGro
                         Else
                             MsgBox(m_sMsg_Activity_is_unavailable_i)
                             LoadActivityDetails(True)
+                            If blnFlage = True Then LoadResActivityDetails(False) : CheckBalance()
                             Exit Sub
                         End If
                     Next
