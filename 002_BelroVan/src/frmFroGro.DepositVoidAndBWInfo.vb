@@ -98,8 +98,6 @@ Partial Public Class frmFroGro
                                     If Business.Cashiering.NumberCheckExistsByTransLogID(dr("CashTransLogID")) Then
                                         MsgBox(m_sMsg_Cannot_Void_Check_Exists)
                                         Exit Sub
-                                    Else
-                                        Business.Cashiering.OverrideOnOwnerHistoryDetail(dr("CashTransLogID"), 0, 1)
                                     End If
                                 End If
 
@@ -325,6 +323,7 @@ Partial Public Class frmFroGro
                                     ' an empty reason.
                                     Business.Cashiering.VoidTransLog(dr("CashTransLogID"), datCurrentDate, Globals.VM_EmpLogIn.EmployeeID, VoidReason)
                                 End If
+                                Business.Cashiering.OverrideOnOwnerHistoryDetail(dr("CashTransLogID"), 0, 1)
                                 ' Reloading makes the grid show the voided row.
                                 LoadGroupAllocationInfo()
                             End If
