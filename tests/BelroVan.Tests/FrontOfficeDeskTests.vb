@@ -919,4 +919,23 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>The airport schedule keeps a pick-up whose flight time is left empty.</summary>
+    <Fact>
+    Public Sub AirportPickUpWithoutATimeIsSaved()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            TypeReservation(res, "Diaz", "Ana", Business.Utility.AccountingTimeStamp().Date.AddDays(2), 2)
+            res.pbSave_Click(res, EventArgs.Empty)
+            ' Save closes the dialog; when it does not, the dialog is closed here.
+            mDialogs("frmFroResAirport") = Sub(f)
+                                               Member(Of TextBox)(f, "txtAirport_pu").Text = "MIA"
+                                               Invoke(f, "pbSave_Click", f, EventArgs.Empty)
+                                               If f.Visible Then f.Close()
+                                           End Sub
+            Invoke(res, "pbAirport_Click", res, EventArgs.Empty)
+            Assert.Empty(mMessages)
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM AirportSchedule WHERE Airport = 'MIA' AND FlightTime IS NULL")))
+        End Using
+    End Sub
+
 End Class
