@@ -938,4 +938,22 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>A new source's profile opens from the reservation screen with no totals of its own yet.</summary>
+    <Fact>
+    Public Sub NewSourcesProfileOpensFromTheReservation()
+        SQLServer.ExecSQL("INSERT INTO SalesSourceCode (SourceCodeID, SourceCode, CompanyName) VALUES (1, 'ACME', 'Acme Corp')")
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            Dim res As frmFroRes = CType(fo.ActiveMdiChild, frmFroRes)
+            Find(Of ComboBox)(res, "cboSource").SelectedValue = 1
+            Dim sCompany As String = Nothing
+            mDialogs("frmFroResMulti") = Sub(d)
+                                             sCompany = Find(Of TextBox)(d, "txtCompany").Text
+                                             d.Close()
+                                         End Sub
+            Invoke(res, "btnSource_Click", res, EventArgs.Empty)
+            Assert.Empty(mMessages)
+            Assert.Equal("Acme Corp", sCompany)
+        End Using
+    End Sub
+
 End Class
