@@ -34,7 +34,7 @@ Partial Public Class frmFroGro
                 If IsNothing(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictDate)) = False AndAlso IsDate(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictDate)) = True _
                     AndAlso IsNothing(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictStatus)) = False AndAlso IsNumeric(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictStatus)) Then
                     ' Build the RowFilter
-                    ActiveRowView.RowFilter = "RestrictionDate = #" & CDate(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictDate)).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
+                    ActiveRowView.RowFilter = "RestrictionDate = #" & CDate(grdRestrictions(GridRowIndex, eRESTRICTGRID.RestrictDate)).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
                     ' Only valid combination of Status and Nights
                     ' Combination 1:  Open, Voucher - these can have NumNights filled
                     ' Combination 2:  Blank, Closed, Pickup - these have a Blank for NumNights
