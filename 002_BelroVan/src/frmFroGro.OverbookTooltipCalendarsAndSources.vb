@@ -73,7 +73,7 @@ Partial Public Class frmFroGro
                 dr.Item("DateReserved") = DateAdd(DateInterval.Day, iDaysOffset, dr.Item("DateReserved"))
                 ' Get the difference of the new value versus the old value of the reservation.  Make new area here to account for blocks WHERE there is no reservation row.
 
-                dtOriginal.DefaultView.RowFilter = "DateReserved = #" & CDate(dr.Item("DateReserved")).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID = " & CStr(dr.Item("RoomTypeID"))
+                dtOriginal.DefaultView.RowFilter = "DateReserved = #" & CDate(dr.Item("DateReserved")).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID = " & CStr(dr.Item("RoomTypeID"))
                 ' When the original already has a row for that night and room type, only the
                 ' increase is checked. A decrease or no change gives zero or less and is skipped.
                 If dtOriginal.DefaultView.Count > 0 Then
@@ -215,7 +215,7 @@ Partial Public Class frmFroGro
             Else
                 dv = New DataView(dsPickUp.Tables("RoomPickup"))
                 dv.RowStateFilter = DataViewRowState.CurrentRows
-                dv.RowFilter = "RoomType='" & sRT & "' AND DateReserved = #" & dDateReserved.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
+                dv.RowFilter = "RoomType='" & sRT & "' AND DateReserved = #" & dDateReserved.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
 
                 ' If several rows match, the text from the last one is used.
                 For Each drv In dv
