@@ -105,7 +105,7 @@ Partial Public Class frmFroRes
                             ' For example, with offset 3, a new tier on day 13 looks up the
                             ' original tier on day 10. New rows with no match keep the rates read
                             ' after the move.
-                            Dim dataRowsArray() As DataRow = dtResTierLevelsOrig.Select("TierDate = #" & olddatetime.AddDays(-offset).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
+                            Dim dataRowsArray() As DataRow = dtResTierLevelsOrig.Select("TierDate = #" & olddatetime.AddDays(-offset).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#")
                             If dataRowsArray.Length > 0 Then
                                 If blnOffset Then
                                     dtResTierLevelsNew.Rows(iRowCounter).Item("OverRideRate") = dataRowsArray(0).Item("OverRideRate")
