@@ -314,7 +314,7 @@ Partial Public Class frmFroRes
 
         For i As Integer = 0 To dtResRates.Rows.Count - 1
             dtToday = dtResRates.Rows(i).Item("TierDate")
-            RateRows = dtSaveRates.Select("TierDate = #" & dtToday.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
+            RateRows = dtSaveRates.Select("TierDate = #" & dtToday.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#")
             If RateRows.Length = 0 Then
             Else
                 ' With bOverRide False, any override is cleared so the copied room rate applies.
