@@ -495,9 +495,9 @@ Partial Public Class frmFroResMulti
             iEndRow = intStartRow
         End If
         For iRow = intStartRow To iEndRow
-            ' The grid date in column 1 is matched against TierDate as an MM/dd/yy literal. Only
+            ' The grid date in column 1 is matched against TierDate as an MM/dd/yyyy literal. Only
             ' arrTierRows(0) is read, so every grid row needs a tier row for its date.
-            arrTierRows = mdsTemp.Tables("ResRateTier").Select("TierDate =  #" & CDate(grdRate(iRow, 1)).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#")
+            arrTierRows = mdsTemp.Tables("ResRateTier").Select("TierDate =  #" & CDate(grdRate(iRow, 1)).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#")
             ' Currency strings are compared, so differences below the displayed precision count as
             ' no change.
             If Format(arrTierRows(0)("OverrideRate"), "C") <> Format(grdRate(iRow, 6), "C") Then
