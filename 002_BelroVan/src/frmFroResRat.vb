@@ -299,10 +299,10 @@ Public Class frmFroResRat
             For j = 3 To .Rows.Count - 1
                 For i = 2 To .Cols.Count - 1
                     ' DataView filters take date literals between # signs in month/day/year order,
-                    ' hence the fixed MM/dd/yy format whatever the user's culture. DiscountCodeID
+                    ' hence the fixed MM/dd/yyyy format whatever the user's culture. DiscountCodeID
                     ' IS NULL picks restrictions on the base rate.
                     mdsRoomRate.Tables("MinNightStays").DefaultView.RowFilter = "DiscountCodeID IS NULL AND " & _
-                          "MinNightStayDate = #" & maArrayDateCol(i).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
+                          "MinNightStayDate = #" & maArrayDateCol(i).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
 
                     If mdsRoomRate.Tables("MinNightStays").DefaultView.Count > 0 Then
                         ' Only the first matching row counts. StatusID 1, 4 and 5 map to the SOFT
@@ -333,7 +333,7 @@ Public Class frmFroResRat
                 For i = 2 To .Cols.Count - 1
                     If rateLevelsEnabled Then 'we setup min nights and room closed restrictions at the rate level 
                         bMinDisplayed = False
-                        mdsRoomRate.Tables("MinNightStays").DefaultView.RowFilter = "DiscountCodeID IS NULL AND MinNightStayDate = #" & maArrayDateCol(i).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
+                        mdsRoomRate.Tables("MinNightStays").DefaultView.RowFilter = "DiscountCodeID IS NULL AND MinNightStayDate = #" & maArrayDateCol(i).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
                         If mdsRoomRate.Tables("MinNightStays").DefaultView.Count > 0 Then
                             Select Case CInt(mdsRoomRate.Tables("MinNightStays").DefaultView.Item(0).Item("StatusID"))
                                 Case 1
@@ -354,7 +354,7 @@ Public Class frmFroResRat
                         ' Column 0 of grdDiscount holds the DiscountCodeID, so each row is matched
                         ' to its own restrictions.
                         mdsRoomRate.Tables("MinNightStays").DefaultView.RowFilter = "DiscountCodeID = " & .GetData(j, 0) & " AND " & _
-                              "MinNightStayDate = #" & maArrayDateCol(i).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
+                              "MinNightStayDate = #" & maArrayDateCol(i).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
 
 
                         If mdsRoomRate.Tables("MinNightStays").DefaultView.Count > 0 Then
