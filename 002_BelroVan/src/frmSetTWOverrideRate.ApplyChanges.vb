@@ -73,10 +73,10 @@ Partial Public Class frmSetTWOverrideRate
                         ' A change ID of zero or less means the grid row has no stored row yet.
                         iDiscountCodeID = drv("DiscountCodeID")
                         dv2.RowStateFilter = DataViewRowState.CurrentRows
-                        ' The date literal is written month first with a two-digit year, as the #
+                        ' The date literal is written month first with a four-digit year, as the #
                         ' date syntax of a row filter expects. Changing the format string changes
                         ' which rows match.
-                        dv2.RowFilter = "AvailDate=#" & CDate(drv("AvailDate")).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & drv("RoomTypeID") & " AND DiscountCodeID=" & iDiscountCodeID
+                        dv2.RowFilter = "AvailDate=#" & CDate(drv("AvailDate")).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & drv("RoomTypeID") & " AND DiscountCodeID=" & iDiscountCodeID
                         ' Matching on date, room type and discount code reuses a stored row when
                         ' the grid row has no change ID yet, instead of adding a second row for
                         ' the same key.
@@ -160,7 +160,7 @@ Partial Public Class frmSetTWOverrideRate
                         dv2.RowStateFilter = DataViewRowState.CurrentRows
                         ' Room type rows are the stored rows with no discount code. The match uses
                         ' date and room type, not the change ID.
-                        dv2.RowFilter = "AvailDate=#" & CDate(drv("AvailDate")).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & drv("RoomTypeID") & " AND DiscountCodeID IS NULL "
+                        dv2.RowFilter = "AvailDate=#" & CDate(drv("AvailDate")).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & drv("RoomTypeID") & " AND DiscountCodeID IS NULL "
                         ' A tier level of -1 keeps the stored rows and overwrites them. Any other
                         ' tier level queues and removes them.
                         If drv("TierLevelID") = -1 Then
@@ -206,7 +206,7 @@ Partial Public Class frmSetTWOverrideRate
                         End If
                     Else 'ADD
                         dv2.RowStateFilter = DataViewRowState.CurrentRows
-                        dv2.RowFilter = "AvailDate=#" & CDate(drv("AvailDate")).ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & drv("RoomTypeID") & " AND DiscountCodeID IS NULL "
+                        dv2.RowFilter = "AvailDate=#" & CDate(drv("AvailDate")).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & drv("RoomTypeID") & " AND DiscountCodeID IS NULL "
                         If dv2.Count > 0 Then
                             'Update/Modify
                             For Each drv2 In dv2
