@@ -32,7 +32,7 @@ Partial Public Class frmSetTWOverrideRate
                     dvTWOR.RowStateFilter = DataViewRowState.CurrentRows
                     ' The time part of m_SelectedDate is dropped. Only rate rows stored for that
                     ' date with no time part match.
-                    dvTWOR.RowFilter = "AvailDate = #" & m_SelectedDate.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & m_Selected_RTID
+                    dvTWOR.RowFilter = "AvailDate = #" & m_SelectedDate.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & m_Selected_RTID
                     For Each dvRow In dvTWOR
                         If IsDBNull(dvRow("RatePerOne")) OrElse CDec(dvRow("RatePerOne")) = 0 Then
                             grdDiscounts(e.Row, 0) = False
@@ -238,7 +238,7 @@ Partial Public Class frmSetTWOverrideRate
                         m_dvPC.RowStateFilter = DataViewRowState.CurrentRows
                         ' The filter is by day only. Room type and discount code are matched in
                         ' the loop, and every matching row is updated.
-                        m_dvPC.RowFilter = "AvailDate = #" & m_SelectedDate.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "#"
+                        m_dvPC.RowFilter = "AvailDate = #" & m_SelectedDate.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
                         For Each dvRow In m_dvPC
 
                             If CInt(dvRow("RoomTypeID")) = CInt(Me.grdDiscounts(e.Row, 4)) _
