@@ -252,7 +252,7 @@ Partial Public Class frmSetTWOverrideRate
         objTW_rates.RowStateFilter = DataViewRowState.CurrentRows
         ' The DataView filter needs a #-delimited date literal. The rows updated are those for
         ' m_Selected_RTID, not the room type id on the edited grid row.
-        objTW_rates.RowFilter = "AvailDate = #" & m_SelectedDate.ToString("MM/dd/yy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & m_Selected_RTID
+        objTW_rates.RowFilter = "AvailDate = #" & m_SelectedDate.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# AND RoomTypeID=" & m_Selected_RTID
         bChangesMade = True
         ' Any accepted edit turns the row into a user override and drops its tier. In the data the
         ' tier is stored as -1.
