@@ -52,6 +52,7 @@ Partial Public Class frmFrontOffice
                     .ResumeLayout()
                 End With
             Catch ex As Exception
+                If oFrmRes IsNot Nothing Then oFrmRes.Dispose()
                 Me.btnSubClose.Visible = bSubCloseVisible
                 Me.btnSubCancel.Visible = bSubCancelVisible
                 MsgBox(ex.Message)
