@@ -337,7 +337,15 @@ Public Class frmHSKP_Home
     ''' </summary>
     Private Sub btnSubClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSubClose.Click
         Me.subClose.SendToBack()
-        ScreenSettings(mintLastMDIChild)
+        ' The guest request screen is untracked, so closing it goes back to the screen it was
+        ' opened over, and that screen keeps its own way back.
+        If TypeOf ActiveMdiChild Is frmFroSupResSrq Then
+            Dim intLast As HouseKeeping = mintLastMDIChild
+            ScreenSettings(mintCurrentMDIChild)
+            mintLastMDIChild = intLast
+        Else
+            ScreenSettings(mintLastMDIChild)
+        End If
     End Sub
 
     Private Sub btnHSKP_LosFou_B_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHSKP_LosFou_B.Click
@@ -539,8 +547,8 @@ Public Class frmHSKP_Home
     End Sub
 
     ''' <summary>
-    ''' A new frmInfo is created on every click. Because CloseMDIChildForms only hides it, each
-    ''' instance stays among the MDI children.
+    ''' A new frmInfo is created on every click. CloseMDIChildForms closes it on the next screen
+    ''' switch.
     ''' </summary>
     Private Sub btnHSKP_Info_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHSKP_Info.Click
         Dim DefInfo As Object = New frmInfo
@@ -601,8 +609,8 @@ Public Class frmHSKP_Home
 
     ''' <summary>
     ''' Children are matched by form Name. The three report and search forms are closed and their
-    ''' fields cleared, so ScreenSettings builds a new instance next time. All other children are
-    ''' only hidden and kept for reuse, and that includes frmInfo and frmFroSupResSrq.
+    ''' fields cleared, so ScreenSettings builds a new instance next time. frmInfo and
+    ''' frmFroSupResSrq are closed as well. All other children are only hidden and kept for reuse.
     ''' </summary>
     Private Sub CloseMDIChildForms()
         Dim objChildren As Form
@@ -619,6 +627,8 @@ Public Class frmHSKP_Home
                 Case "frmHSKP_LosFouSea"
                     objChildren.Close()
                     Me.ChifrmLosFouSea = Nothing
+                Case "frmInfo", "frmFroSupResSrq"
+                    objChildren.Close()
                 Case Else
                     objChildren.SendToBack()
                     objChildren.Hide()
@@ -688,7 +698,7 @@ Public Class frmHSKP_Home
 
     ''' <summary>
     ''' The request screen is opened as an untracked MDI child. mintCurrentMDIChild is unchanged,
-    ''' and btnSubClose returns to mintLastMDIChild.
+    ''' and btnSubClose returns to it.
     ''' </summary>
     Private Sub lblGuestRequestsPending_Click(sender As Object, e As EventArgs) Handles lblGuestRequestsPending.Click
         If Globals.VM_EmpLogIn.AccessFRONTOFFICE_SUPERVISOR = True Then
