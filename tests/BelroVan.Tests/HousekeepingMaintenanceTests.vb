@@ -383,6 +383,30 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' Supply usage typed for the king rooms, then for the two-queen rooms, then for the king rooms
+    ''' again: the king rooms keep one usage record, with the counts typed last.
+    ''' </summary>
+    <Fact>
+    Public Sub SupplyUsageTypedAgainForARoomTypeIsKeptOnce()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO HSKPItem (HSKPItemID, HSKPItem, Description, Cost) VALUES (1, 'SOAP', 'Bath soap', 0.5), (2, 'TOWEL', 'Bath towel', 3)")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_Setup_B_Click")
+        Click(home, "btnSubMenu_SupUsa_Click_1")
+        Dim frm As frmHSKP_SetSupUsa = Screen(Of frmHSKP_SetSupUsa)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomType")
+        For Each a In {({"KING", "2", "1"}), ({"QQ", "3", "2"}), ({"KING", "4", "1"}), ({"QQ", "3", "2"})}
+            Dim r As Integer = RowOf(grd, 3, a(0))
+            grd.Select(r, 4)
+            Pump()
+            grd(r, 4) = a(1)
+            grd(r, 5) = a(2)
+            frm.GetType().GetMethod("grdRoomType_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(r, 4)})
+        Next
+        Assert.Equal({"1|1|4|1", "1|2|3|2"}, Rows("SELECT HSKPItemID, RoomTypeID, NumberForStayOver, NumberForCO FROM HSKPSupplyUsage ORDER BY RoomTypeID, HSKPSupplyUsageID"))
+    End Sub
+
+    ''' <summary>
     ''' Room discrepancies: a room the maid finds as the front desk shows it is refused; room 101
     ''' found dirty (the front desk shows it clean) becomes dirty, and room 201 found occupied is
     ''' recorded; the discrepancy report lists both.
