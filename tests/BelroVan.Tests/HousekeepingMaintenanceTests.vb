@@ -437,6 +437,24 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' A room found dirty (the front desk shows it clean) is shown dirty at the front desk when it
+    ''' is chosen again on the discrepancy screen.
+    ''' </summary>
+    <Fact>
+    Public Sub ARoomFoundDirtyIsShownDirtyWhenChosenAgain()
+        AddRooms()
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_RooSta_B_Click_1")
+        Click(home, "btnSubMenu_RooDis_Click_1")
+        Dim frm As frmHSKP_RooStaDis = Screen(Of frmHSKP_RooStaDis)(home)
+        Pick(frm, "cboRoom", "101")
+        Pick(frm, "cboRmSta_Dis", "Dirty")
+        Click(frm, "btnSave_Click")
+        Pick(frm, "cboRoom", "101")
+        Assert.Equal("D", Find(Of TextBox)(frm, "txtRmStatus").Text)
+    End Sub
+
+    ''' <summary>
     ''' Maid instructions: the day's two rooms of a maid are listed with her name, and the
     ''' instructions typed for each are kept with the room's assignment.
     ''' </summary>
