@@ -476,6 +476,26 @@ Public Class HousekeepingMaintenanceTests
     End Sub
 
     ''' <summary>
+    ''' The maid instructions sorted by room, last room first: the instruction typed on the first
+    ''' row is kept with that row's room.
+    ''' </summary>
+    <Fact>
+    Public Sub MaidInstructionsTypedOnTheSortedListAreKeptWithTheirRoom()
+        AddRooms()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive) VALUES (6, 'MIA', 'Mia', 'Maid', 1)")
+        SQLServer.ExecSQL("INSERT INTO HSKPMaidAssignment (MaidAssignmentID, AssignDate, MaidID, RoomID, ServiceTypeID, AssignedByID) VALUES (1, '" & VM_Date.ToSql(Utility.AccountingTimeStamp()) & "', 6, 1, 1, 1), (2, '" & VM_Date.ToSql(Utility.AccountingTimeStamp()) & "', 6, 2, 1, 1)")
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnSubMenu_MaiIns_Click_1")
+        Dim frm As frmHSKP_RooAssMai = Screen(Of frmHSKP_RooAssMai)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMaidInst")
+        grd.Sort(C1.Win.C1FlexGrid.SortFlags.Descending, 1)
+        Assert.Equal("102", CStr(grd(1, 1)))
+        grd(1, 5) = "Baby crib"
+        frm.GetType().GetMethod("grdMaidInst_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 5)})
+        Assert.Equal({"1|", "2|Baby crib"}, Rows("SELECT RoomID, SpecialInst FROM HSKPMaidAssignment ORDER BY RoomID"))
+    End Sub
+
+    ''' <summary>
     ''' The other housekeeping reports: the arrivals list the guaranteed stay arriving today and
     ''' not the stay arriving tomorrow; the service history lists the rooms the maid was given (a
     ''' range that is no date is refused); the alert report lists a room move and an early check-out
