@@ -795,6 +795,22 @@ Public Class HousekeepingMaintenanceTests
         Assert.Equal({"Invalid date!"}, mMessages.Distinct())
     End Sub
 
+    ''' <summary>
+    ''' The pending guest requests opened over the discrepancy screen: their close button goes back
+    ''' to the discrepancy screen.
+    ''' </summary>
+    <Fact>
+    Public Sub ClosingTheGuestRequestsGoesBackToTheScreenUnderThem()
+        Dim home As frmHSKP_Home = OpenHome(Of frmHSKP_Home)()
+        Click(home, "btnHSKP_RooSta_B_Click_1")
+        Click(home, "btnSubMenu_RooDis_Click_1")
+        Click(home, "lblGuestRequestsPending_Click")
+        Screen(Of frmFroSupResSrq)(home)
+        Click(home, "btnSubClose_Click")
+        Assert.IsType(Of frmHSKP_RooStaDis)(home.MdiChildren.Single(Function(f) f.Visible AndAlso Not f.IsDisposed))
+        Assert.Empty(mMessages)
+    End Sub
+
     ''' <summary>On a new database, each menu button of the two home forms opens its screen with no message.</summary>
     <Fact>
     Public Sub EveryMenuButtonOpensItsScreen()
