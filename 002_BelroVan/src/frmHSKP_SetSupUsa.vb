@@ -98,7 +98,7 @@ Public Class frmHSKP_SetSupUsa
         Dim iTotCount As Integer
 
         iIndex = 0
-        Do While iIndex < grdUsage.Splits(0).Rows.Count
+        Do While iIndex < grdUsage.RowCount
             Dim sCompItem As String = UCase(Trim(grdUsage.Columns(1).CellText(iIndex)))
 
             If UCase(Trim(sItem)) = sCompItem Then
