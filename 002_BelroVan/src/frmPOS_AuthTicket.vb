@@ -130,7 +130,7 @@ Public Class frmPOS_AuthTicket
                 frmcc.Mode = CreditCard.CCFormMode.AuthOnly
                 frmcc.CCPayTypeID = CreditCard.CCType.NotACard
                 frmcc.TicketID = _TicketID
-                frmcc.HouseAcctID = revenueCenter.HouseAcctID
+                If revenueCenter IsNot Nothing Then frmcc.HouseAcctID = revenueCenter.HouseAcctID
                 frmcc.ChargeAmount = CDec(Me.txtAuthAmount.Text)
 
                 If frmcc.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
@@ -144,12 +144,13 @@ Public Class frmPOS_AuthTicket
                     ccAuthID = 0
                     ccReference = ""
                 End If
+                frmcc.Dispose()
             Else
                 Dim frmcc As New frmFroCC
                 frmcc.Mode = CreditCard.CCFormMode.AuthOnly
                 frmcc.CCPayTypeID = CreditCard.CCType.NotACard
                 frmcc.TicketID = _TicketID
-                frmcc.HouseAcctID = revenueCenter.HouseAcctID
+                If revenueCenter IsNot Nothing Then frmcc.HouseAcctID = revenueCenter.HouseAcctID
                 frmcc.ChargeAmount = CDec(Me.txtAuthAmount.Text)
                 If frmcc.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
                     ccAuthID = frmcc.CCAuthID
@@ -160,6 +161,7 @@ Public Class frmPOS_AuthTicket
                     ccAuthID = 0
                     ccReference = ""
                 End If 'sloans
+                frmcc.Dispose()
             End If  'windsdirect
             ' The dialog closes with OK even when the card form was cancelled. In that case
             ' ccAuthID is 0 and ccReference is empty.
