@@ -151,6 +151,7 @@ Public Class frmPOS_CloseTicket
         cboChargeTo.Items.Clear()
         cboChargeTo.Items.Add(m_sMsg_Room)
         cboChargeTo.Items.Add(m_sMsg_Group)
+        cboChargeTo.Items.Add(m_sMsg_Account)
         ' Items are re-added in this order because the code tests index 0 as Room and index 1 as
         ' Group.
         cboChargeTo.SelectedIndex = -1
@@ -346,6 +347,7 @@ Public Class frmPOS_CloseTicket
                             If frmFroCCEMV.ShowDialog(Me) = DialogResult.OK Then
                                 ccAuthID = frmFroCCEMV.CCAuthID
                                 ccReference = Microsoft.VisualBasic.Right(frmFroCCEMV.txtCCNum.text, 4) & " - " & frmFroCCEMV.OrigAuthCode
+                                ccAuthCode = frmFroCCEMV.OrigAuthCode
                                 btnOK.Enabled = True
                             Else
                                 ccAuthID = 0
@@ -369,6 +371,7 @@ Public Class frmPOS_CloseTicket
                         If frmFroCC.ShowDialog(Me) = DialogResult.OK Then
                             ccAuthID = frmFroCC.CCAuthID
                             ccReference = Microsoft.VisualBasic.Right(frmFroCC.txtCCNum.text, 4) & " - " & frmFroCC.OrigAuthCode
+                            ccAuthCode = frmFroCC.OrigAuthCode
                             btnOK.Enabled = True
                         Else
                             ccAuthID = 0
@@ -532,7 +535,7 @@ Public Class frmPOS_CloseTicket
                     oTicketItem.AcctCodeID = selectedPayment.AcctCodeID
                     oTicketItem.Description = selectedPayment.AcctCode & "-" & selectedPayment.AcctDescription
 
-                    If ccAuthID > 0 AndAlso ccReference.Length > 0 Then
+                    If selectedPayment.AcctPostingTypeID = 16 AndAlso ccAuthID > 0 AndAlso ccReference.Length > 0 Then
                         ' Last four card digits, auth code and ticket number, cut to 21
                         ' characters. Example: "1234 - ABC123:#123456" is exactly 21; a longer
                         ' ticket number loses its trailing digits.
