@@ -271,6 +271,7 @@ Public Class frmPOS_Home
         Next
 
         ' Select the revenue center directly when there is only one
+        RemoveHandler SelectRevCenter, AddressOf RevCenterButtons_Click
         AddHandler SelectRevCenter, AddressOf RevCenterButtons_Click
         ' With exactly one active revenue center it is selected at once, so staff need not click
         ' it.
@@ -433,7 +434,7 @@ Public Class frmPOS_Home
             .Columns("TicketBy").ReadOnly = True
             .Columns("TicketOpened").ReadOnly = True
             .Columns("TicketStatus").ReadOnly = True
-            .Columns("TicketOpened").DefaultCellStyle.Format = "hh:mm:ss"
+            .Columns("TicketOpened").DefaultCellStyle.Format = "HH:mm:ss"
             .Columns("TicketOpened").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             ' No current cell, so binding does not select the first row and fire
             ' grdTickets_SelectionChanged for a ticket the user did not pick.
@@ -1396,7 +1397,7 @@ Public Class frmPOS_Home
 
                         ' Adding needs a house account and a real item code; the blank combo entry
                         ' is -1.
-                        If houseAcctID > 0 AndAlso cboAcctCodes.SelectedValue > 0 AndAlso item Is Nothing Then
+                        If houseAcctID > 0 AndAlso cboAcctCodes.SelectedValue > 0 AndAlso item Is Nothing AndAlso IsNumeric(txtAmount.Text) Then
                             Dim posAcctCode As POS_AcctCode
                             Dim acctCodes As List(Of POS_AcctCode)
                             Dim newItems As List(Of POS_Item)
@@ -1525,9 +1526,9 @@ Public Class frmPOS_Home
     Private Sub txtQty_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtQty.KeyPress
 
         Select Case e.KeyChar
-            ' Every other key, Backspace included, is swallowed; with MaxLength 3 this gives 1 to
+            ' Every other key except Backspace is swallowed; with MaxLength 3 this gives 1 to
             ' 999.
-            Case "0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c   ' allow numbers 
+            Case "0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c, Chr(8)   ' allow numbers and backspace 
                 e.Handled = False               ' Do not negate. This allows event to execute.
             Case Chr(13)    '  On Carriage Return, Save 
                 e.Handled = True
