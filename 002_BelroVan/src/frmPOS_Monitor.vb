@@ -68,6 +68,7 @@ Public Class frmPOS_Monitor
         ' The panel stays hidden while its controls are rebuilt, so the tickets are not seen being
         ' drawn one by one.
         pnlTickets.Visible = False
+        DisposeTicketControls()
         pnlTickets.Controls.Clear()
         Dim totWidth As Integer = Me.pnlTickets.Size.Width
         Dim ticketTop As Integer = padSize
@@ -83,6 +84,7 @@ Public Class frmPOS_Monitor
         Dim cCompleteFore As Color = Color.Black
         curTicket = 1
         Dim tickets As List(Of POS_Ticket) = oPOS_Service.GetTickets(Me.RevenueCenterID, True, 0, 0, 0, Nothing, Nothing)
+        numTickets = 0
         If Not tickets Is Nothing AndAlso tickets.Count > 0 Then
             numTickets = tickets.Count
             For Each dr As POS_Ticket In tickets
@@ -216,9 +218,10 @@ Public Class frmPOS_Monitor
                                             ' space and skips that space, and with no space it
                                             ' cuts hard at lineLen. With lineLen 21, "Extra sauce
                                             ' on the side please" becomes "Extra sauce on the" and
-                                            ' "side please".
+                                            ' "side please". When lineLen is 0 the line is kept
+                                            ' whole.
                                             Do
-                                                If Mid(line, curOffset).Length > lineLen Then
+                                                If lineLen > 0 AndAlso Mid(line, curOffset).Length > lineLen Then
                                                     If Strings.Right(Mid(line, curOffset, lineLen), 1) = " " Then
                                                         out = Mid(line, curOffset, lineLen)
                                                         curOffset += lineLen
@@ -276,7 +279,9 @@ Public Class frmPOS_Monitor
                     ' now than when the oldest pending item was sent, the order is taken to have
                     ' crossed midnight: sent 23:50 and now 00:10 gives (24:00 - 23:50) + 00:10 =
                     ' 20 minutes. Waits of a day or more wrap round.
-                    If elapsedTime < dtCompleted.TimeOfDay Then
+                    If dtCompleted = Globals.VM_Date.gdatDefaultDate Then
+                        elapsedTime = TimeSpan.Zero
+                    ElseIf elapsedTime < dtCompleted.TimeOfDay Then
                         elapsedTime += New TimeSpan(1, 0, 0, 0) - dtCompleted.TimeOfDay
                     Else
                         elapsedTime -= dtCompleted.TimeOfDay
@@ -333,6 +338,24 @@ Public Class frmPOS_Monitor
             End If
         End If
         tmrRefresh.Enabled = True
+    End Sub
+    Private Sub DisposeTicketControls()
+        Dim fonts As New List(Of Font)
+        For Each oTicket As Control In pnlTickets.Controls.Cast(Of Control)().ToList()
+            fonts.Add(oTicket.Font)
+            For Each c As Control In oTicket.Controls
+                fonts.Add(c.Font)
+                If TypeOf c Is ListView Then
+                    For Each li As ListViewItem In CType(c, ListView).Items
+                        fonts.Add(li.Font)
+                    Next
+                End If
+            Next
+            oTicket.Dispose()
+        Next
+        For Each f As Font In fonts.Distinct()
+            f.Dispose()
+        Next
     End Sub
     Private Sub tmrRefresh_Tick(sender As Object, e As EventArgs) Handles tmrRefresh.Tick
         DisplayOpenTickets()
