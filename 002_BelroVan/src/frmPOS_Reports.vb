@@ -79,6 +79,7 @@ Public Class frmPOS_Reports
 
         'Reset
         Dim iIndex As Integer = Me.cboReportName.SelectedIndex
+        If Not IsDate(txtDateBeg.Text) OrElse Not IsDate(txtDateEnd.Text) Then Exit Sub
         ' Indexes follow the order set in Load: 0 Sales, 1 Items, 2 Tip.
         Select Case iIndex
             Case 2      'Report Type (Tips)
