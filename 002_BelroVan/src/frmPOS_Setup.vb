@@ -337,7 +337,7 @@ Public Class frmPOS_Setup
 
     Private Sub FindNextCell(ByVal dgv As DataGridView, ByVal rowindex As Integer, ByVal columnindex As Integer)
         ' If no cell qualifies before the last row, the current cell does not change. A read-only
-        ' cell advances the search by one column, a hidden one by two.
+        ' or hidden cell advances the search by one column.
         While dgv.RowCount > rowindex
             While dgv.Columns.Count > columnindex
                 If Not dgv.Rows(rowindex).Cells(columnindex).ReadOnly Then
@@ -345,7 +345,7 @@ Public Class frmPOS_Setup
                         dgv.CurrentCell = dgv.Rows(rowindex).Cells(columnindex)
                         Return
                     Else
-                        columnindex += 2
+                        columnindex += 1
                     End If
                 Else
                     columnindex += 1
