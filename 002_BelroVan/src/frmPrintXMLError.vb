@@ -223,8 +223,8 @@ Public Class frmPrintXMLError
 
         If Cal1.Visible Then
             Cal1.BringToFront()
-            If IsDate(Trim(txtFrom.Text)) Then
-                Cal1.SetDate(CDate(Trim(txtFrom.Text)))
+            If IsDate(Trim(txtTo.Text)) Then
+                Cal1.SetDate(CDate(Trim(txtTo.Text)))
             Else
                 Cal1.SetDate(BelroVan.Business.Utility.AccountingTimeStamp())
             End If
