@@ -67,6 +67,7 @@ Public Class frmRateSetup
     Dim mttTooltip As ToolTip
     Dim mintMouseRow As Integer
     Dim mintMouseCol As Integer
+    Dim mbSaveFailed As Boolean
 
 
     ''' <summary>
@@ -76,6 +77,7 @@ Public Class frmRateSetup
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Try
             SaveData()
+            If mbSaveFailed Then Exit Sub
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
@@ -110,6 +112,7 @@ Public Class frmRateSetup
     ''' </summary>
     Private Sub SaveData()
 
+        mbSaveFailed = False
         '-- Save Source/Promo Codes
         Try
             If Not mdtWebPromoCode Is Nothing AndAlso mdtWebPromoCode.Rows.Count > 0 Then
@@ -142,6 +145,7 @@ Public Class frmRateSetup
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            mbSaveFailed = True
         End Try
 
         '-- Save 2-way Corp Code data
@@ -157,6 +161,8 @@ Public Class frmRateSetup
                 Globals.SQLServer.UpdateByDataTable(mdtWebCorpCode, "")
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
+            mbSaveFailed = True
         End Try
 
 
@@ -273,8 +279,8 @@ Public Class frmRateSetup
         grdPromoCodes.Cols(7).StyleNew.WordWrap = True 'this alone does not work
         grdPromoCodes.Cols(7).StyleDisplay.WordWrap = True
         grdPromoCodes.Rows(0).Height = 40
-        ' Sorting stays off because deletes turn the selected grid row into a table index with Row
-        ' - 1, and the blank entry row must stay last.
+        ' Sorting stays off because deletes turn the selected grid row into an index of the table's
+        ' default view with Row - 1, and the blank entry row must stay last.
         grdPromoCodes.AllowSorting = AllowSortingEnum.None
         '-- Add row to the end of the grid:
         grdPromoCodes.Rows.Add()
@@ -355,18 +361,22 @@ Public Class frmRateSetup
                 ' from loading.
                 marrMktSgmt = Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", "MarketSegID", "", "", "SegmentActive=1", "", True)
             Catch
+                marrMktSgmt = New ArrayList
             End Try
             Try
                 marrSource = Utility.BuildComboArray("vw_VM_GenSalesSource", "CompanyName", "SourceCodeID", "SourceCode", "", "SourceActive=1", "", False)
             Catch
+                marrSource = New ArrayList
             End Try
             Try
                 marrRefCode = Utility.BuildComboArray("SalesReferralCode", "ReferralCode", "ReferralCodeID", "", "", "ReferralActive=1", "", True)
             Catch
+                marrRefCode = New ArrayList
             End Try
             Try
                 marrRsnCode = Utility.BuildComboArray("SalesReasonForStay", "ReasonCode", "ReasonCodeID", "", "", "ReasonActive=1", "", True)
             Catch
+                marrRsnCode = New ArrayList
             End Try
             Try
                 marrDiscount = Utility.BuildComboArray("DiscountCode", "DiscountCode", "DiscountCodeID", "", "", "", "DiscountCode", True)
@@ -375,6 +385,7 @@ Public Class frmRateSetup
                 ' discount ID may be 0.
                 marrDiscount.Insert(0, New ComboArray(Me.m_sMsg_0x0005657b_RACK, 0))
             Catch
+                If marrDiscount Is Nothing Then marrDiscount = New ArrayList
             End Try
 
             For Each Combo In marrMktSgmt
@@ -509,7 +520,7 @@ Public Class frmRateSetup
             If e.KeyCode = Keys.Delete Then
                 If grdCorpCodes.Row > 0 AndAlso grdCorpCodes.Row < grdCorpCodes.Rows.Count - 1 Then
                     If MsgBox(String.Format(Me.m_sMsg_0x67210191_Delete_Corp_Code_0, Trim(grdCorpCodes.GetDataDisplay(grdCorpCodes.Row, 1))), MsgBoxStyle.YesNo, Me.m_sMsg_0xf07a22c1_Confirm_Delete) = MsgBoxResult.Yes Then
-                        mdtWebCorpCode.Rows(grdCorpCodes.Row - 1).Delete()
+                        mdtWebCorpCode.DefaultView(grdCorpCodes.Row - 1).Delete()
                     End If
                 End If
             End If
@@ -590,7 +601,7 @@ Public Class frmRateSetup
 
         DupSourceID = False
         For i = 1 To grdPromoCodes.Rows.Count - 2
-            If grdPromoCodes.GetDataDisplay(i, 0).Trim = strSourceID.Trim AndAlso grdPromoCodes.GetDataDisplay(i, 1).Trim = strDiscountCode.Trim Then
+            If grdPromoCodes.GetDataDisplay(i, 0).Trim = strSourceID.Trim AndAlso grdPromoCodes.GetDataDisplay(i, 1).Trim = strDiscountCode.Trim AndAlso i <> grdPromoCodes.Row Then
                 DupSourceID = True
                 Exit For
             End If
@@ -624,14 +635,14 @@ Public Class frmRateSetup
     End Sub
 
     ''' <summary>
-    ''' Same row limits and Row - 1 table mapping as the corp-code delete. The prompt shows the
+    ''' Same row limits and Row - 1 view mapping as the corp-code delete. The prompt shows the
     ''' source ID from column 0.
     ''' </summary>
     Private Sub grdPromoCodes_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdPromoCodes.KeyUp
         If e.KeyCode = Keys.Delete Then
             If grdPromoCodes.Row > 0 AndAlso grdPromoCodes.Row < grdPromoCodes.Rows.Count - 1 Then
                 If MsgBox(String.Format(Me.m_sMsg_0xbadc47ad_Delete_Company_Code_0, grdPromoCodes(grdPromoCodes.Row, 0)), MsgBoxStyle.YesNo, Me.m_sMsg_0xf07a22c1_Confirm_Delete) = MsgBoxResult.Yes Then
-                    mdtWebPromoCode.Rows(grdPromoCodes.Row - 1).Delete()
+                    mdtWebPromoCode.DefaultView(grdPromoCodes.Row - 1).Delete()
                 End If
             End If
         End If
@@ -652,7 +663,7 @@ Public Class frmRateSetup
                     Else
                         ' The duplicate pair check runs only after a discount has been chosen.
                         If Not IsDBNull(grdPromoCodes(e.Row, 1)) Then
-                            If grdPromoCodes(e.Row, 1) <> "" Then
+                            If grdPromoCodes.GetDataDisplay(e.Row, 1) <> "" Then
                                 If DupSourceID(Trim(grdPromoCodes.Editor.Text), grdPromoCodes.GetDataDisplay(e.Row, 1)) = True Then
                                     e.Cancel = True
                                     MsgBox(Me.m_sMsg_0x4a04b98b_Cannot_have_duplicate_Source_ID)
