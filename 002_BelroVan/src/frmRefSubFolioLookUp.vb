@@ -31,11 +31,16 @@ Public Class frmRefSubFolioLookUp
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
         Try
-            ' selectedID is filled only by a row change made after loading.
+            ' selectedID is filled by a row change made after loading, or else from the current row.
+            If selectedID <= 0 AndAlso grdPreviousInvoices.RowCount > 0 Then
+                selectedID = CInt(grdPreviousInvoices.Columns("SubFolioID").Value)
+            End If
             If selectedID > 0 Then
                 Me.RefSubFolioID = selectedID
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
+            Else
+                Me.DialogResult = Windows.Forms.DialogResult.None
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
