@@ -108,7 +108,7 @@ Public Class frmRemote
                                                 Net.Sockets.ProtocolType.Tcp)
     Dim sLastData As String
     ''' <summary>
-    ''' Both receive threads add into this counter. A Single counts whole bytes exactly only up to
+    ''' The data receive thread adds into this counter. A Single counts whole bytes exactly only up to
     ''' 16,777,216; beyond that, totals round.
     ''' </summary>
     Dim TotalXferBytes As Single
@@ -219,7 +219,8 @@ Public Class frmRemote
             grdUsersTS.GridColumnStyles.Add(grdCol1TS)
             ' add the gridtablestyle to the datagrids
             Me.grdUsers.TableStyles.Add(grdUsersTS)
-        Catch
+        Catch ex As Exception
+            MsgBox(Me.m_sMsg_35_Error_in_loading_remote_users_names & ": " & ex.Message)
         End Try
 Filled_IT_Tech_environment:
         Me.lblStatus.Text = ""
@@ -453,7 +454,6 @@ Filled_IT_Tech_environment:
                 If FTPShutDownSocket = True Then Exit Do
                 sData = ""
                 bytesRec = sckFTP.Receive(bytes)
-                TotalXferBytes += bytesRec
                 sData = System.Text.Encoding.UTF8.GetString(bytes, 0, bytesRec)
                 ' Five empty reads in a row end the loop, and any non-empty read resets the count.
                 ' Receive returns 0 once the peer closes, so a closed control connection ends this
@@ -544,7 +544,7 @@ Filled_IT_Tech_environment:
                         ' still be writing to fs. The one-second pause comes before fs is closed.
                         System.Threading.Thread.Sleep(1000)
                         fs.Close()
-                        lblStatus.Text = "(" & Me.TotalXferBytes.ToString & ") bytes downloaded"
+                        Me.BeginInvoke(New Action(Of String)(AddressOf SetStatusText), "(" & Me.TotalXferBytes.ToString & ") bytes downloaded")
                         areEndX.Set()
                 End Select
                 sckXFER.Shutdown(System.Net.Sockets.SocketShutdown.Both)
@@ -554,9 +554,12 @@ Filled_IT_Tech_environment:
             Case Else
                 areRecv.Set()
         End Select
-        System.Windows.Forms.Application.DoEvents()
         Return True
     End Function
+
+    Private Sub SetStatusText(ByVal sText As String)
+        lblStatus.Text = sText
+    End Sub
 
     Private Function fnProcessStream(ByVal sIP As String) As Boolean
         'This is just a dummy for now. It keeps everything in sync and logs the
@@ -588,16 +591,16 @@ Filled_IT_Tech_environment:
         Try
             'send the bytes
             If sckFTP.Connected Then
+                areRecv.Reset()
                 sckFTP.Send(iByte)
             Else
-                ' Err.Raise jumps to the Catch, which returns True. Any exception therefore
-                ' reports True, and only a 5-second timeout returns False.
+                ' Err.Raise jumps to the Catch, which returns False. Any exception therefore
+                ' reports False, as does a 5-second timeout.
                 Err.Raise(1)
             End If
             Dim tStart As Date = Now()
             'Wait for the callback
             Do
-                areRecv.Reset()
                 ' Each reply gets up to 5000 ms. A reply with a code other than iCB loops and
                 ' waits again; Any accepts the first reply. For example, after "TYPE I" a stray
                 ' "220" loops, and a "200" ends the wait.
@@ -610,7 +613,7 @@ Filled_IT_Tech_environment:
             Return True
 
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -631,7 +634,14 @@ Filled_IT_Tech_environment:
         TotalXferBytes = 0
         ft = iType
 
-        Call SendPacket(sCmd & " " & sFile, iCB)
+        If Not SendPacket(sCmd & " " & sFile, iCB) Then
+            Select Case iType
+                Case enFileType.ASCII
+                    sw.Close()
+                Case enFileType.Binary
+                    fs.Close()
+            End Select
+        End If
     End Sub
 
 #End Region
@@ -847,6 +857,8 @@ Filled_IT_Tech_environment:
         'Save current directory
         sCurrentDirectory = Environment.CurrentDirectory()
 
+        Try
+
         'Change current directory to Devices
         Environment.CurrentDirectory = sPath
 
@@ -857,16 +869,18 @@ Filled_IT_Tech_environment:
         System.Threading.Thread.Sleep(3000)
 
         'Start ClickYes utility for user on Vista and Windows 7 machines
-        If System.IO.File.Exists("C:\Documents and Settings\All Users\Start Menu\Programs\Startup\ClickYes") Then
+        If System.IO.File.Exists("C:\Documents and Settings\All Users\Start Menu\Programs\Startup\ClickYes.exe") Then
             Shell("C:\Documents and Settings\All Users\Start Menu\Programs\Startup\ClickYes.exe")
         ElseIf System.IO.File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup) & "\ClickYes.exe") Then
             Shell(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup) & "\ClickYes.exe")
         End If
 
+        Finally
         'Fix current directory to indicate current directory being processed
         Environment.CurrentDirectory = sCurrentDirectory
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        End Try
     End Sub
 
 #Region " IT Tech Methods "
