@@ -24,6 +24,7 @@ Public Class frmRepInHouse
     Public m_sMsg_10_UC_FRONT_DESK As String = "FRONT DESK"
     Public m_sMsg_8_InHouse As String = "In-House"
     Public m_sMsg_9_RoomMembers As String = "Room Members"
+    Public m_sMsg_12_Invalid_Date As String = "Invalid Date"
 
     Dim m_dtPrimary As New DataTable
     Dim m_dtSubRpt As New DataTable
@@ -59,6 +60,11 @@ Public Class frmRepInHouse
 
         Me.Validate()
 
+        If Not IsDate(Trim(Me.txtAsOf.Text)) Then
+            MsgBox(m_sMsg_12_Invalid_Date)
+            Exit Sub
+        End If
+
         If iNewSource <> 0 Then
             m_CrystalViewer.ReportSource = Nothing
         End If
@@ -71,11 +77,15 @@ Public Class frmRepInHouse
 
             If m_dtPrimary.Rows.Count > 0 Then
                 m_dtPrimary.Clear()
-                If Not m_rptInHouse Is Nothing Then m_rptInHouse.Close()
-                If Not m_rptChargeVer Is Nothing Then m_rptChargeVer.Close()
-                If Not m_rptPL Is Nothing Then m_rptPL.Close()
-                If Not m_rptMktSeg Is Nothing Then m_rptMktSeg.Close()
             End If
+            If Not m_rptInHouse Is Nothing Then m_rptInHouse.Close()
+            If Not m_rptChargeVer Is Nothing Then m_rptChargeVer.Close()
+            If Not m_rptPL Is Nothing Then m_rptPL.Close()
+            If Not m_rptMktSeg Is Nothing Then m_rptMktSeg.Close()
+            If Not m_rptInHouseHisFreq Is Nothing Then m_rptInHouseHisFreq.Close()
+            If Not m_rptSourceList Is Nothing Then m_rptSourceList.Close()
+            If Not m_rptDL Is Nothing Then m_rptDL.Close()
+            If Not m_rptExtras Is Nothing Then m_rptExtras.Close()
 
             If m_dtSubRpt.Rows.Count > 0 Then m_dtSubRpt.Clear()
 
@@ -87,7 +97,7 @@ Public Class frmRepInHouse
             Dim iTmp As Integer = InStr(Trim(cboGroups.Text), "'", CompareMethod.Text)
 
             If iTmp > 0 Then
-                sGroup = Microsoft.VisualBasic.Left(Trim(cboGroups.Text), iTmp - 1)
+                sGroup = Trim(cboGroups.Text).Replace("'", "''")
             Else
                 sGroup = Trim(cboGroups.Text)
             End If
@@ -348,8 +358,6 @@ Public Class frmRepInHouse
 
                     CrypField6.ParameterFieldName = "GuestLedgerTotal"
                     dscreteval12.Value = BelroVan.Business.Reports.GuestLedgerTotal(CDate(Me.txtAsOf.Text), IIf(chkIncludeCheckOut.Checked, 0, 1))
-                    CrypField6.CurrentValues.Add(dscreteval12)
-                    CrypFields.Add(CrypField6)
 
                     m_rptInHouse.SetDataSource(m_dtPrimary)
 
