@@ -267,10 +267,15 @@ Public Class frmRepOCLR
 
 
     ''' <summary>
-    ''' Detaches the report from the viewer before the form closes.
+    ''' Detaches the report from the viewer and releases it before the form closes.
     ''' </summary>
     Private Sub frmRepOCLR_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.FormClosing
         m_CrystalViewer.ReportSource = Nothing
+        If Not m_rpt Is Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+            m_rpt = Nothing
+        End If
     End Sub
 
 End Class
