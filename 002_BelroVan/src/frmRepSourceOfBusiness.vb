@@ -222,6 +222,7 @@ Public Class frmRepSourceOfBusiness
                     SOBrpt.Subreports("Breakdown").ReportDefinition.Sections("SecondaryFooter").SectionFormat.EnableSuppress = True
                     SOBrpt.Subreports("Breakdown").ReportDefinition.Sections("PrimaryHeader").SectionFormat.EnableSuppress = True
                     SOBrpt.Subreports("Breakdown").ReportDefinition.Sections("PrimaryHeader").ReportObjects("ChanSum").ObjectFormat.EnableSuppress = False
+                    SOBrpt.Subreports("Breakdown").ReportDefinition.Sections("ChannelHeader").ReportObjects("PrimSum").ObjectFormat.EnableSuppress = True
                     SOBrpt.Subreports("Breakdown").ReportDefinition.Sections("PrimaryFooter").SectionFormat.EnableSuppress = True
                     SOBrpt.Subreports("Breakdown").ReportDefinition.Sections("ChannelFooter").SectionFormat.EnableSuppress = True
             End Select
@@ -339,6 +340,7 @@ Public Class frmRepSourceOfBusiness
             ' a string elsewhere.
             cboChannel.ValueMember = "Description"
         End If
+        RemoveHandler cboChannel.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboChannel.KeyDown, AddressOf Utility.ComboKeyDown
     End Sub
     Private Sub loadPrimaries(Date1 As DateTime, Date2 As DateTime, Channel As String)
@@ -362,6 +364,7 @@ Public Class frmRepSourceOfBusiness
             cboPrimary.DisplayMember = "Description"
             cboPrimary.ValueMember = "Description"
         End If
+        RemoveHandler cboPrimary.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboPrimary.KeyDown, AddressOf Utility.ComboKeyDown
     End Sub
 
