@@ -26,20 +26,44 @@ Partial Public Class frmRevDetail
 
     Private Sub CalendarColor()
         Dim mdtStart As Date
-        ' Removes only the first border date on each calendar. CalendarColor re-adds at most one
-        ' border date per calendar on each call.
-        If MonthCal.BorderDates.Count > 0 Then
+        ' Removes every border, white and light-gray date on each calendar. CalendarColor re-adds
+        ' them below on each call.
+        For inx As Integer = 1 To MonthCal.BorderDates.Count
             MonthCal.BorderDates.Remove(1)
-        End If
-        If CtrlMonthCalendar1.BorderDates.Count > 0 Then
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar1.BorderDates.Count
             CtrlMonthCalendar1.BorderDates.Remove(1)
-        End If
-        If CtrlMonthCalendar2.BorderDates.Count > 0 Then
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar2.BorderDates.Count
             CtrlMonthCalendar2.BorderDates.Remove(1)
-        End If
-        If CtrlMonthCalendar3.BorderDates.Count > 0 Then
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar3.BorderDates.Count
             CtrlMonthCalendar3.BorderDates.Remove(1)
-        End If
+        Next
+        For inx As Integer = 1 To MonthCal.WhiteDates.Count
+            MonthCal.WhiteDates.Remove(1)
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar1.WhiteDates.Count
+            CtrlMonthCalendar1.WhiteDates.Remove(1)
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar2.WhiteDates.Count
+            CtrlMonthCalendar2.WhiteDates.Remove(1)
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar3.WhiteDates.Count
+            CtrlMonthCalendar3.WhiteDates.Remove(1)
+        Next
+        For inx As Integer = 1 To MonthCal.LightGrayDates.Count
+            MonthCal.LightGrayDates.Remove(1)
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar1.LightGrayDates.Count
+            CtrlMonthCalendar1.LightGrayDates.Remove(1)
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar2.LightGrayDates.Count
+            CtrlMonthCalendar2.LightGrayDates.Remove(1)
+        Next
+        For inx As Integer = 1 To CtrlMonthCalendar3.LightGrayDates.Count
+            CtrlMonthCalendar3.LightGrayDates.Remove(1)
+        Next
 
         MonthCal.WhiteDates.Add(MonthCal.SelectionStart)
         CtrlMonthCalendar1.WhiteDates.Add(CtrlMonthCalendar1.SelectionStart)
@@ -402,6 +426,8 @@ Partial Public Class frmRevDetail
             End While
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            xmlReader.Close()
         End Try
     End Sub
 
