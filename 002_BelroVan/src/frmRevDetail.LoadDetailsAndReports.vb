@@ -138,6 +138,7 @@ Partial Public Class frmRevDetail
             End With
 
             'Load the Combobox with the Available Rate Types.
+            .Columns(1).ValueItems.Values.Clear()
             Dim oVI As ValueItem = New ValueItem
             ' The blank first item lets the tier be cleared; items 0 to 9 follow.
             .Columns(1).ValueItems.Values.Add(oVI)
@@ -357,9 +358,10 @@ Partial Public Class frmRevDetail
                     dtNewTable.AcceptChanges()
                 End If
             Catch stdEx As Exception
+                MsgBox(stdEx.Message)
             End Try
-            ' A failure while filtering or copying is swallowed, so the table returned may be
-            ' partial or empty.
+            ' A failure while filtering or copying is shown to the user; the table returned may
+            ' then be partial or empty.
             Return dtNewTable
 
         End If
