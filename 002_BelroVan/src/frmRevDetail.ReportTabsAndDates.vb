@@ -158,42 +158,42 @@ Partial Public Class frmRevDetail
             Else
                 discHotel1.Value = ""
             End If
-            If Hotels.Rows(1)("HotelName") IsNot DBNull.Value Then
+            If Hotels.Rows.Count > 1 AndAlso Hotels.Rows(1)("HotelName") IsNot DBNull.Value Then
                 discHotel2.Value = Hotels.Rows(1)("HotelName")
             Else
                 discHotel2.Value = ""
             End If
-            If Hotels.Rows(2)("HotelName") IsNot DBNull.Value Then
+            If Hotels.Rows.Count > 2 AndAlso Hotels.Rows(2)("HotelName") IsNot DBNull.Value Then
                 discHotel3.Value = Hotels.Rows(2)("HotelName")
             Else
                 discHotel3.Value = ""
             End If
-            If Hotels.Rows(3)("HotelName") IsNot DBNull.Value Then
+            If Hotels.Rows.Count > 3 AndAlso Hotels.Rows(3)("HotelName") IsNot DBNull.Value Then
                 discHotel4.Value = Hotels.Rows(3)("HotelName")
             Else
                 discHotel4.Value = ""
             End If
-            If Hotels.Rows(4)("HotelName") IsNot DBNull.Value Then
+            If Hotels.Rows.Count > 4 AndAlso Hotels.Rows(4)("HotelName") IsNot DBNull.Value Then
                 discHotel5.Value = Hotels.Rows(4)("HotelName")
             Else
                 discHotel5.Value = ""
             End If
-            If Hotels.Rows(5)("HotelName") IsNot DBNull.Value Then
+            If Hotels.Rows.Count > 5 AndAlso Hotels.Rows(5)("HotelName") IsNot DBNull.Value Then
                 discHotel6.Value = Hotels.Rows(5)("HotelName")
             Else
                 discHotel6.Value = ""
             End If
-            If Hotels.Rows(6)("HotelName") IsNot DBNull.Value Then
+            If Hotels.Rows.Count > 6 AndAlso Hotels.Rows(6)("HotelName") IsNot DBNull.Value Then
                 discHotel7.Value = Hotels.Rows(6)("HotelName")
             Else
                 discHotel7.Value = ""
             End If
-            If Hotels.Rows(7)("HotelName") IsNot DBNull.Value Then
+            If Hotels.Rows.Count > 7 AndAlso Hotels.Rows(7)("HotelName") IsNot DBNull.Value Then
                 discHotel8.Value = Hotels.Rows(7)("HotelName")
             Else
                 discHotel8.Value = ""
             End If
-            If Hotels.Rows(8)("HotelName") IsNot DBNull.Value Then
+            If Hotels.Rows.Count > 8 AndAlso Hotels.Rows(8)("HotelName") IsNot DBNull.Value Then
                 discHotel9.Value = Hotels.Rows(8)("HotelName")
             Else
                 discHotel9.Value = ""
@@ -222,6 +222,7 @@ Partial Public Class frmRevDetail
         clsparam.Add(pClerk)
         clsparam.Add(pRptLocation)
         clsparam.Add(pDateFormat)
+        clsparam.Add(pCurrSymb)
         clsparam.Add(aTitle)
         clsparam.Add(prptHotel1)
         clsparam.Add(prptHotel2)
