@@ -30,9 +30,9 @@ Partial Public Class frmRevDetail
                 ' check.
                 If grdRevDetails.Columns(e.ColIndex).Value Is DBNull.Value Then
                 ElseIf grdRevDetails.Columns(e.ColIndex).Value <> "" Then
-                    ' CInt rounds rather than raising on fractions, so "9.4" passes as 9. Text
-                    ' that is not numeric raises and goes to ErrHandler.
-                    If CInt(grdRevDetails.Columns(e.ColIndex).Value) < 0 OrElse CInt(grdRevDetails.Columns(e.ColIndex).Value) > 9 Then
+                    ' Convert.ToInt32 raises on fractions such as "9.4" and on text that is not
+                    ' numeric, and that goes to ErrHandler.
+                    If Convert.ToInt32(grdRevDetails.Columns(e.ColIndex).Value) < 0 OrElse Convert.ToInt32(grdRevDetails.Columns(e.ColIndex).Value) > 9 Then
                         MsgBox(m_sMsg_Num_Range)
                         e.Cancel = True
                     End If
@@ -47,10 +47,12 @@ Partial Public Class frmRevDetail
 
             Case 3 ' Projected Occupancy Manual
                 On Error GoTo ErrHandler
-                If Not grdRevDetails.Columns(e.ColIndex).Value Is DBNull.Value Then
+                If grdRevDetails.Columns(e.ColIndex).Value Is DBNull.Value OrElse CStr(grdRevDetails.Columns(e.ColIndex).Value) = "" Then
+                    ' A null or empty value clears the manual occupancy and is accepted.
+                    Exit Sub
+                Else
                     ' The result is discarded. Convert.ToInt32 raises on text that is not a whole
-                    ' number, such as "12.5", and that jumps to ErrHandler. A null value also ends
-                    ' in ErrHandler, because CInt below raises on DBNull.
+                    ' number, such as "12.5", and that jumps to ErrHandler.
                     Convert.ToInt32(grdRevDetails.Columns(e.ColIndex).Value)
                 End If
 
@@ -121,7 +123,7 @@ ErrHandler:
                     ' With no new tier the day is green, and red once a tier is entered. Any alert
                     ' adds yellow to the calendar colour. The calendar is recoloured on every
                     ' paint of this cell.
-                    If oGrid.Columns(1).CellValue(e.Row) = "" Then
+                    If IsDBNull(oGrid.Columns(1).CellValue(e.Row)) OrElse CStr(oGrid.Columns(1).CellValue(e.Row)) = "" Then
                         e.CellStyle.BackColor = Color.Green
                         If Not IsDBNull(oGrid.Columns("AlertMessage1").CellValue(e.Row)) AndAlso CStr(oGrid.Columns("AlertMessage1").CellValue(e.Row)) <> "" OrElse _
                            Not IsDBNull(oGrid.Columns("AlertMessage2").CellValue(e.Row)) AndAlso CStr(oGrid.Columns("AlertMessage2").CellValue(e.Row)) <> "" OrElse _
@@ -173,6 +175,9 @@ ErrHandler:
         ' Only days that are flagged to apply, not yet applied, marked M or R, and whose edited
         ' tier differs from the current tier are processed.
         mdtRevDetails.DefaultView.RowFilter = "ApplyStatusEdit = 1 AND ApplyStatus = 0 And AppliedType In ('M', 'R') AND NewTierEdit <> '' AND NewTierEdit <> CurrentTier"
+
+        ' The form takes no input while the days are processed.
+        Me.Enabled = False
 
         ' Each pass takes the last row of the filtered view and overwrites it with freshly read
         ' data. The loop ends only because that data no longer matches the row filter (applied, or
@@ -269,6 +274,7 @@ ErrHandler:
         System.Windows.Forms.Cursor.Current = Cursors.Default
         Refresh()
         Application.DoEvents()
+        Me.Enabled = True
 
         pbRefresh_C_Click(Nothing, Nothing)
 
