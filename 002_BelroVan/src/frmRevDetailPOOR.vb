@@ -94,11 +94,13 @@ Public Class frmRevDetailPOOR
             End If
         Else
             ' There is no row for this date yet, so a new one is added with the date and chosen
-            ' index.
-            drAdd = mdt.NewRow()
-            drAdd("ProjectedDate") = Me.mdatDayOf
-            drAdd("OCCLevels") = cboOccLevels.SelectedIndex
-            mdt.Rows.Add(drAdd)
+            ' index when a level is chosen.
+            If cboOccLevels.SelectedIndex > 0 Then
+                drAdd = mdt.NewRow()
+                drAdd("ProjectedDate") = Me.mdatDayOf
+                drAdd("OCCLevels") = cboOccLevels.SelectedIndex
+                mdt.Rows.Add(drAdd)
+            End If
         End If
         Globals.SQLServer.UpdateByDataTable(mdt, "")
 
