@@ -41,6 +41,8 @@ Public Class frmRevMngAnalysis
 
         If m_CrystalViewer.ReportSource Is Nothing Then
 
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
+
             m_CrystalViewer.Visible = False
             Cursor.Current = Cursors.WaitCursor
 
@@ -50,8 +52,8 @@ Public Class frmRevMngAnalysis
 
             ' Fetch records for report
             Dim dtStartDate As Date = CDate(txtResArrival1.Text)
-            ' Both boxes must hold text CDate can parse in the current culture, or this line
-            ' raises.
+            ' Both boxes were checked with IsDate above, so CDate can parse them in the current
+            ' culture.
             Dim dtEndDate As Date = CDate(txtResArrival2.Text)
             m_dtAnalysis = BelroVan.Business.RevMan.GetRptAnalysis(dtStartDate, dtEndDate)
 
@@ -213,6 +215,8 @@ Public Class frmRevMngAnalysis
         End If
 
         If m_CrystalViewer.ReportSource Is Nothing Then
+
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
 
             m_CrystalViewer.Visible = False
             Cursor.Current = Cursors.WaitCursor
