@@ -7,6 +7,7 @@ Imports BelroVan.Business
 
 Public Class frmRevMngAnalysis2
     Public m_sMsg_Title As String = "High Occupancy Report"
+    Public m_sMsg_Invalid_Entry As String = "Please enter valid dates and a numeric percentage."
     Dim m_dtAnalysis As New DataTable
     Dim m_rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument
     Dim m_rptNA As CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -50,11 +51,20 @@ Public Class frmRevMngAnalysis2
                 m_rpt.Close()
             End If
 
-            Dim dtResArrival1 As Date = CDate(txtResArrival1.Text)
-            Dim dtResArrival2 As Date = CDate(txtResArrival2.Text)
-            ' The "0" prefix makes an empty box parse as zero instead of failing; "50.00" becomes
-            ' "050.00", which is still 50.
-            Dim decOccPer As Decimal = CDec("0" & txtOccPer.Text)
+            Dim dtResArrival1 As Date
+            Dim dtResArrival2 As Date
+            Dim decOccPer As Decimal
+            Try
+                dtResArrival1 = CDate(txtResArrival1.Text)
+                dtResArrival2 = CDate(txtResArrival2.Text)
+                ' The "0" prefix makes an empty box parse as zero instead of failing; "50.00" becomes
+                ' "050.00", which is still 50.
+                decOccPer = CDec("0" & txtOccPer.Text)
+            Catch ex As Exception
+                Cursor.Current = Cursors.Default
+                MessageBox.Show(m_sMsg_Invalid_Entry, m_sMsg_Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End Try
 
             m_dtAnalysis = RevMan.GetRptAnalysis2(dtResArrival1, dtResArrival2, decOccPer)
 
