@@ -52,6 +52,11 @@ Public Class frmRevMngChangeLog
                 m_rpt.Close()
             End If
 
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then
+                Cursor.Current = Cursors.Default
+                Exit Sub
+            End If
+
             dStart = CType(txtResArrival1.Text, Date)
             dEnd = CType(txtResArrival2.Text, Date)
 
