@@ -48,6 +48,10 @@ Public Class frmRevMngOptimize
 
         ' CDate must be able to read both boxes in the current culture. The thru box is disabled,
         ' so only the start date can change between refreshes.
+        If Not IsDate(txtFromDate.Text) OrElse Not IsDate(txtThruDate.Text) Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
         dt = RevMan.RevMgmt_Optimize(CDate(txtFromDate.Text), CDate(txtThruDate.Text))
         ' When Nothing comes back, the grid keeps showing the previous result.
         If Not dt Is Nothing Then
