@@ -126,6 +126,9 @@ Public Class frmRevMngProjOcc
         End If
 
         If (m_CrystalViewer.ReportSource Is Nothing) Then
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then
+                Exit Sub
+            End If
             m_CrystalViewer.Visible = False
             Cursor.Current = Cursors.WaitCursor
             ' Rows are left in m_dtStats only by a pass that got past the empty check. That pass
@@ -136,7 +139,7 @@ Public Class frmRevMngProjOcc
             End If
 
             sDOWFilter = GetDOW(sFilter)
-            ' CDate raises on unparsable text in either box. Nothing here catches it.
+            ' CDate raises on unparsable text in either box, so both are checked above.
             m_dtStats = Reports.RevMngProjOcc(CDate(txtResArrival1.Text), CDate(txtResArrival2.Text), sDOWFilter, cboComparisson.SelectedIndex)
 
             ' No rows leaves the viewer hidden and disabled with the warning on top. The old
@@ -275,6 +278,9 @@ Public Class frmRevMngProjOcc
             paramFields.Add(DateFormat)
             paramFields.Add(Comparison)
             paramFields.Add(strDOW)
+            paramFields.Add(Currency)
+            paramFields.Add(AuditDate)
+            paramFields.Add(PriorYR)
 
             ' Data and parameters are attached before ReportSource is set, so they are in place
             ' when the viewer loads the report.
@@ -334,6 +340,9 @@ Public Class frmRevMngProjOcc
         End If
 
         If (m_CrystalViewer.ReportSource Is Nothing) Then
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then
+                Exit Sub
+            End If
             m_CrystalViewer.Visible = False
             Cursor.Current = Cursors.WaitCursor
             If m_dtStats.Rows.Count > 0 Then
@@ -484,6 +493,9 @@ Public Class frmRevMngProjOcc
             paramFields.Add(DateFormat)
             paramFields.Add(Comparison)
             paramFields.Add(strDOW)
+            paramFields.Add(Currency)
+            paramFields.Add(AuditDate)
+            paramFields.Add(PriorYR)
             paramFields.Add(OCCLevelMed)
             paramFields.Add(OCCLevelHi)
 
