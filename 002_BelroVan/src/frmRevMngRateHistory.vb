@@ -31,6 +31,13 @@ Public Class frmRevMngRateHistory
         If iNewSource <> 0 Then m_CrystalViewer.ReportSource = Nothing
 
         If m_CrystalViewer.ReportSource Is Nothing Then
+            Dim dtStart As Date
+            Dim dtEnd As Date
+            If Not Date.TryParse(txtResArrival1.Text, dtStart) OrElse Not Date.TryParse(txtResArrival2.Text, dtEnd) Then
+                Cursor.Current = Cursors.Arrow
+                Exit Sub
+            End If
+
             m_CrystalViewer.Visible = False
 
             Cursor.Current = Cursors.WaitCursor
@@ -42,10 +49,10 @@ Public Class frmRevMngRateHistory
                 m_rpt.Close()
             End If
 
-            ' CDate parses the box text with the current culture and throws if it is not a date.
+            ' The box text was parsed above with the current culture.
             ' The -1 asks for every status, matching StatusNum below.
-            m_dtStats = Business.Reports.RevMngRateHistory(CDate(txtResArrival1.Text),
-                                                           CDate(txtResArrival2.Text),
+            m_dtStats = Business.Reports.RevMngRateHistory(dtStart,
+                                                           dtEnd,
                                                            -1)
 
             ' An empty result leaves the viewer hidden and shows the notice instead. The previous
@@ -156,7 +163,11 @@ Public Class frmRevMngRateHistory
             paramFields.Add(paramEndDate)
             paramFields.Add(paramClerk)
             paramFields.Add(paramReportLocation)
+            paramFields.Add(paramFilter)
             paramFields.Add(paramDateFormat)
+            paramFields.Add(paramCurrFmt)
+            paramFields.Add(paramAuditDate)
+            paramFields.Add(paramPriorYear)
             paramFields.Add(paramStatusNum)
 
             m_rpt.SetDataSource(m_dtStats)
@@ -312,8 +323,13 @@ Public Class frmRevMngRateHistory
     End Sub
 
     Private Sub frmRevMngRateHistory_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.FormClosing
-        ' Unbinds the report from the viewer before the form closes.
+        ' Unbinds the report from the viewer and releases it before the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+            m_rpt = Nothing
+        End If
     End Sub
 
 #End Region
