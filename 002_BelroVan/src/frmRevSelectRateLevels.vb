@@ -14,6 +14,8 @@ Public Class frmRevSelectRateLevels
     Public RateLevelsToOpenClose As List(Of RateLevelToOpenClose)
 
     Public s_Msg_Every_RateLevel As String = "Every Rate Level must be configured before saving!"
+
+    Private bLoading As Boolean
 #End Region
 
 
@@ -35,6 +37,7 @@ Public Class frmRevSelectRateLevels
 
 #Region "Form Events"
     Private Sub frmRevSelectRateLevels_Load(sender As Object, e As EventArgs) Handles Me.Load
+        bLoading = True
 
         ' Only indices 0 to 7 have controls; later entries are skipped, and group boxes with no
         ' entry stay hidden as set in the designer.
@@ -84,6 +87,7 @@ Public Class frmRevSelectRateLevels
                     grp8.Visible = True
             End Select
         Next
+        bLoading = False
     End Sub
 
 #End Region
@@ -157,8 +161,9 @@ Public Class frmRevSelectRateLevels
         ' The row comes from the last character of the control name, e.g. "rbClose3" gives 3 - 1 =
         ' 2. This holds only while the names end in a single digit from 1 to 8.
         Dim iIndex As Integer = CInt(Strings.Right(rbTemp.Name, 1)) - 1
-        ' This also runs when Load sets Checked, and runs twice per click because the other button
+        ' Changes made by Load are ignored; this runs twice per click because the other button
         ' in the pair clears.
+        If bLoading Then Exit Sub
         RateLevelsToOpenClose.Item(iIndex).IsModified = True
     End Sub
 #End Region
