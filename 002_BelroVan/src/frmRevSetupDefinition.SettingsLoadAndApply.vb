@@ -469,7 +469,8 @@ Partial Public Class frmRevSetupDefinition
     ''' </summary>
     Private Sub grdCompetitors_BeforeUpdate(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.CancelEventArgs) Handles grdCompetitors.BeforeUpdate
         If grdCompetitors.Columns(2).Value = True Then
-            If RTrim(grdCompetitors.Columns(3).Text) = "" OrElse RTrim(grdCompetitors.Columns(4).Text) = "" Then
+            If RTrim(grdCompetitors.Columns(3).Text) = "" OrElse RTrim(grdCompetitors.Columns(4).Text) = "" _
+                OrElse Not IsNumeric(RTrim(grdCompetitors.Columns(3).Text)) OrElse Not IsNumeric(RTrim(grdCompetitors.Columns(4).Text)) Then
                 MsgBox(m_sMsg_From_To_Reqd, MsgBoxStyle.OkOnly, m_sMsg_Data_Entry_Error)
                 e.Cancel = True
             ElseIf CInt(RTrim(grdCompetitors.Columns(3).Text)) >= CInt(RTrim(grdCompetitors.Columns(4).Text)) Then
