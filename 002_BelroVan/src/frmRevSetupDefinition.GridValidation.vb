@@ -36,14 +36,14 @@ Partial Public Class frmRevSetupDefinition
                     If grdHighOccAlerts.Columns(e.ColIndex).Value <> "" Then
                         If Not IsDate(grdHighOccAlerts.Columns(3).Value & "/" & System.DateTime.Now.Year.ToString) Then
                             Dim dNewDate As Date
-                            dNewDate = Convert.ToDateTime(grdHighOccAlerts.Columns(1).Value & "/" & System.DateTime.Now.Year.ToString)
+                            dNewDate = Convert.ToDateTime(grdHighOccAlerts.Columns(e.ColIndex).Value & "/" & System.DateTime.Now.Year.ToString)
                         End If
                     End If
 
                     If grdHighOccAlerts.Columns(4).Value Is System.DBNull.Value Then
                         'Leave
                     Else
-                        If CDate(grdHighOccAlerts.Columns(e.ColIndex).Value & "/" & CStr(System.DateTime.Now.Year.ToString)) > CDate(grdHighOccAlerts.Columns(2).Value) Then
+                        If CDate(grdHighOccAlerts.Columns(e.ColIndex).Value & "/" & CStr(System.DateTime.Now.Year.ToString)) > CDate(grdHighOccAlerts.Columns(4).Value & "/" & System.DateTime.Now.Year.ToString) Then
                             MsgBox(m_sMsg_Start_Before_End)
                             e.Cancel = True
                         End If
@@ -163,7 +163,7 @@ Partial Public Class frmRevSetupDefinition
                     Next
                 Else
                     'DE1794: Don't display error if other date is undefined.
-                    If grdHighOccAlerts.Columns(1).Text = "" Then
+                    If grdHighOccAlerts.Columns(3).Text = "" Then
                         Exit Sub
                     End If
                     MsgBox(m_sMsg_Enter_End_Hi_Occ, vbOKOnly + vbInformation)
@@ -478,7 +478,7 @@ decError:
                         ' Under Option Compare Text this is a case-insensitive text comparison, so
                         ' names that differ only in letter case count as duplicates. Table rows
                         ' holding null are skipped.
-                        If CStr(grdCompetitors.Columns(1).Value) = CStr(dtCompetitors.Rows(iCnt).Item(1)) Then
+                        If CStr(grdCompetitors.Columns(1).Value) = CStr(dtCompetitors.Rows(iCnt).Item(1)) AndAlso iCnt <> grdCompetitors.Row Then
                             MsgBox(m_sMsg_Comp_Allowed_Once, vbOKOnly, m_sMsg_Data_Entry_Error)
                             e.Cancel = True
                             Exit Sub
@@ -494,7 +494,7 @@ decError:
                     Dim iCnt As Integer
                     For iCnt = 0 To (dtCompetitors.Rows.Count - 1)
                         If IsDBNull(dtCompetitors.Rows(iCnt).Item(5)) = False Then
-                            If CInt(grdCompetitors.Columns(5).Text) = dtCompetitors.Rows(iCnt).Item(5) Then
+                            If CInt(grdCompetitors.Columns(5).Text) = dtCompetitors.Rows(iCnt).Item(5) AndAlso iCnt <> grdCompetitors.Row Then
                                 MsgBox(m_sMsg_Priority_Allowed_Once, vbOKOnly, m_sMsg_Data_Entry_Error)
                                 e.Cancel = True
                                 Exit Sub
@@ -516,10 +516,16 @@ intError:
 
 
     ''' <summary>
-    ''' This handles both Leave and TextChanged, so the check runs on every keystroke as well as on
-    ''' exit. Clearing the box fails TryParse at once and puts back 14.
+    ''' This handles Leave and is also called from txtForecast_TextChanged, so the check runs on
+    ''' every keystroke as well as on exit. A cleared box is checked only on exit, where it fails
+    ''' TryParse and puts back 14.
     ''' </summary>
-    Private Sub txtForecast_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtForecast.Leave, txtForecast.TextChanged
+    Private Sub txtForecast_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtForecast.TextChanged
+        If txtForecast.Text.Trim() = "" Then Return
+        txtForecast_Leave(sender, e)
+    End Sub
+
+    Private Sub txtForecast_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtForecast.Leave
         Dim iForValue As Integer = 0
         If Not Int32.TryParse(txtForecast.Text.Trim(), iForValue) Then
             ' Assigning Text raises TextChanged again. Both "14" and "360" parse and are not above
