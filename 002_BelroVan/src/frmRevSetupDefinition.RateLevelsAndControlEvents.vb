@@ -240,7 +240,8 @@ Partial Public Class frmRevSetupDefinition
 
             Next
         Catch ex As Exception
-
+            e.Cancel = True
+            MsgBox(m_sMsg_Value_1to100)
         End Try
 
     End Sub
