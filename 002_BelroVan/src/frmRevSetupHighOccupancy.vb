@@ -65,6 +65,7 @@ Public Class frmRevSetupHighOccupancy
         Catch exp As Exception
             MsgBox(m_sMsg_Caught_Exp & ": " & exp.Message)
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
 
@@ -88,7 +89,7 @@ Public Class frmRevSetupHighOccupancy
                 Call RevMgmt_Setups_HighOcc_InsertUpdateRecord(row(1), row(2), row(3))
             Next
         Catch exp As Exception
-            MsgBox(m_sMsg_Caught_Exp & ": " & exp.Message)
+            Throw
         End Try
 
     End Sub
