@@ -22,6 +22,10 @@ Public Class frmRooStaRep
         mdtHSKPStatus = Business.HSKP.HSKPRoomStatusReport(dtmSearchDate, 0)
         ' Detaches the previous report before a new one is loaded.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+        End If
         m_rpt = Business.ReportFactory.Get("HSKPRoomSta", False, False)
 
         Dim paramFields As New ParameterFields
@@ -123,6 +127,11 @@ Public Class frmRooStaRep
     Private Sub frmRooStaRep_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
         ' Detaches the report from the viewer as the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+            m_rpt = Nothing
+        End If
     End Sub
 
     Private Sub pbDayOf_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbDayOf.Click
