@@ -250,12 +250,13 @@ Public Class frmRotateKey
         If IsNothing(rkLocal) Then Return (sDefault)
         Try
             ' A missing value makes ToString throw, which the Catch turns into sDefault. On that
-            ' path the key is not closed.
+            ' path the key is closed in the Catch.
             Dim myString As String = rkLocal.GetValue(sKey).ToString()
             If IsNothing(myString) Then myString = sDefault
             rkLocal.Close()
             Return (myString)
         Catch
+            rkLocal.Close()
             Return (sDefault)
         End Try
     End Function
@@ -458,9 +459,10 @@ Public Class frmRotateKey
 
             cboThis.Items.Clear()
             Dim strProgRoot As String = IO.Path.GetPathRoot(Application.StartupPath)
-            ' Every drive except the one holding the program is listed, not only removable ones.
+            ' Only removable drives are listed, except the one holding the program and the omitted drives.
             For Each drive In di
-                If Not drive.Name = strProgRoot Then
+                If Not drive.Name = strProgRoot AndAlso drive.DriveType = DriveType.Removable _
+                   AndAlso InStr(mstrOmitDrives, Strings.Left(drive.Name, 1)) <= 0 Then
                     cboThis.Items.Add(drive.Name)
 
                 End If
@@ -524,7 +526,7 @@ Public Class frmRotateKey
                     Me.Cursor = Cursors.Default
                     If MsgBox(m_sMsg_Insert_Different_USB & vbNewLine & vbNewLine & m_sMsg_Click_OK, _
                               MsgBoxStyle.OkCancel) <> MsgBoxResult.Ok Then
-                        Exit Do
+                        Return (False)
                     End If
                     Me.Cursor = Cursors.WaitCursor
                 Else
@@ -977,6 +979,12 @@ Public Class frmRotateKey
                         AccountingTimeStamp()
                         blnDBRunning = True
                     Catch ex As Exception
+                        If MsgBox(m_sMsg_Error_Restarting_SQL & vbNewLine & vbNewLine & ex.Message, _
+                                  MsgBoxStyle.RetryCancel) <> MsgBoxResult.Retry Then
+                            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+                            Me.Close()
+                            Exit Sub
+                        End If
                     End Try
                 Loop
 
@@ -1054,15 +1062,11 @@ Public Class frmRotateKey
                                             dr0("CCNum") = myEncData
                                         Else
                                             Throw New Exception(m_sMsg_0x284ac068_Failed_to_reencrypt_CCAuthID & ": " & _
-                                                                dr0("CCAuthID") & " " & m_sMsg_0x0047793d_CCNum & ": " & myDecData & _
-                                                                vbNewLine & vbNewLine & _
-                                                                m_sMsg_0x00004701_CC1 & ": " & myEncData & " " & m_sMsg_0x00004702_CC2 & ": " & myDecDataTest & " !")
+                                                                dr0("CCAuthID") & " !")
                                         End If
                                     Else
                                         Throw New Exception(m_sMsg_0x284ac068_Failed_to_reencrypt_CCAuthID & ": " & _
-                                                           dr0("CCAuthID") & " " & m_sMsg_0x0047793d_CCNum & ": " & myDecData & _
-                                                           vbNewLine & vbNewLine & _
-                                                           m_sMsg_0x00004701_CC1 & ": " & myEncData & " " & m_sMsg_0x00004702_CC2 & ": " & myDecDataTest & " ")
+                                                           dr0("CCAuthID") & " ")
                                     End If
 
                                 End If
