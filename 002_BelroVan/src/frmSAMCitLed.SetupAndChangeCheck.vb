@@ -491,7 +491,8 @@ Partial Public Class frmSAMCitLed
                 AddNewCLModDetail(field, OldValue, NewValue)
             End If
 
-            If cboOverride.SelectedIndex = 0 And m_bOverrideFlag = False Then
+            ' m_bOverrideFlag is True when the account was loaded with NO (index 0) chosen.
+            If cboOverride.SelectedIndex = 1 And m_bOverrideFlag = True Then
                 field = "Rate Override"
                 OldValue = m_sMsg_No
                 NewValue = m_sMsg_Yes
@@ -610,7 +611,7 @@ Partial Public Class frmSAMCitLed
                 AddNewCLModDetail(field, OldValue, NewValue)
             End If
 
-            If cboPrivate.SelectedIndex = 0 And m_bPrivate = False Then
+            If cboPrivate.SelectedIndex = 1 And m_bPrivate = False Then
                 field = "Private"
                 OldValue = m_sMsg_No
                 NewValue = m_sMsg_Yes
