@@ -52,7 +52,7 @@ Partial Class frmSAMCitLed
                 Else : mdtCityLedger.Rows(i)("BillState") = txtState1.Text : End If
                 If txtBillZip.Text = "" Then : mdtCityLedger.Rows(i)("BillZip") = DBNull.Value
                 Else : mdtCityLedger.Rows(i)("BillZip") = txtBillZip.Text : End If
-                If cboBillCountry.SelectedValue = -1 Then : mdtCityLedger.Rows(i)("BillCountryID") = DBNull.Value
+                If cboBillCountry.SelectedValue Is Nothing OrElse cboBillCountry.SelectedValue = -1 Then : mdtCityLedger.Rows(i)("BillCountryID") = DBNull.Value
                 Else : mdtCityLedger.Rows(i)("BillCountryID") = cboBillCountry.SelectedValue : End If
                 If cboTerms.SelectedValue Is Nothing OrElse cboTerms.SelectedValue = -1 Then : mdtCityLedger.Rows(i)("TermTypeID") = DBNull.Value
                 Else : mdtCityLedger.Rows(i)("TermTypeID") = cboTerms.SelectedValue : End If
