@@ -324,9 +324,10 @@ Partial Public Class frmSAMCitLed
                         ' A UK-format code always sets the country to 159, whatever the row holds.
                         cboCountry.SelectedValue = 159
                     ElseIf dt.Rows.Count > 1 Then
+                        Dim f As Controls.frmSelectZipCityCountry = Nothing
                         Try
                             Dim result As DialogResult
-                            Dim f As New Controls.frmSelectZipCityCountry
+                            f = New Controls.frmSelectZipCityCountry
                             f.DT = dt
                             result = f.ShowDialog()
                             ' A negative RowNumber means no row was taken from the picker, and the
@@ -341,6 +342,8 @@ Partial Public Class frmSAMCitLed
                             ' is released here.
                             f.Dispose()
                         Catch ex As Exception
+                            If f IsNot Nothing Then f.Dispose()
+                            MessageBox.Show(ex.Message)
                         End Try
                     End If
                     ' After any rows are found, the caret goes to the start of Address1 so the
@@ -357,9 +360,10 @@ Partial Public Class frmSAMCitLed
                     ' value.
                     cboCountry.SelectedValue = IIf(CType(dt.Rows(0).Item("CountryID"), Integer) > 0, CType(dt.Rows(0).Item("CountryID"), Integer), 0)
                 ElseIf dt.Rows.Count > 1 Then
+                    Dim f As Controls.frmSelectZipCityCountry = Nothing
                     Try
                         Dim result As DialogResult
-                        Dim f As New Controls.frmSelectZipCityCountry
+                        f = New Controls.frmSelectZipCityCountry
                         f.DT = dt
                         result = f.ShowDialog()
                         If f.RowNumber >= 0 Then
@@ -369,6 +373,8 @@ Partial Public Class frmSAMCitLed
                         End If
                         f.Dispose()
                     Catch ex As Exception
+                        If f IsNot Nothing Then f.Dispose()
+                        MessageBox.Show(ex.Message)
                     End Try
                 End If
                 ' Focus moves to City after a non-UK lookup, including when no rows matched.
