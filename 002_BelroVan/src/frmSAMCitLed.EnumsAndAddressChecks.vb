@@ -70,9 +70,10 @@ Partial Public Class frmSAMCitLed
                                     txtBillAddress2.Text = IIf(CStr(dt.Rows(uform.RowNumber)("Addr2")) = "", "", CStr(dt.Rows(uform.RowNumber)("Addr2")))
                                     cboBillCountry.SelectedValue = 159
                                 End If
-                                uform.Dispose()
                             Catch ex As Exception
-
+                                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                            Finally
+                                If uform IsNot Nothing Then uform.Dispose()
                             End Try
 
 
@@ -105,9 +106,10 @@ Partial Public Class frmSAMCitLed
                             txtState1.Text = IIf(CStr(dt.Rows(uform.RowNumber)("State")) = "", "", CStr(dt.Rows(uform.RowNumber)("State")))
                             cboBillCountry.SelectedValue = IIf(CInt(dt.Rows(uform.RowNumber)("CountryID")) > 0, CInt(dt.Rows(uform.RowNumber)("CountryID")), 0)
                         End If
-                        uform.Dispose()
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                    Finally
+                        If uform IsNot Nothing Then uform.Dispose()
                     End Try
 
 
