@@ -177,7 +177,8 @@ Public Class frmSAMCitLis
 
 	Private Sub grdCityLedger_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCityLedger.DoubleClick
 		Dim SelectSearchData As New SelectSearchIDEventArgs
-		' This reads the hidden ID column of the current row; CInt throws if that cell is empty.
+		' This reads the hidden ID column of the current row; an empty cell means there is no row to select.
+		If Len(Trim(Me.grdCityLedger.Columns(0).Text)) = 0 Then Exit Sub
 		SelectSearchData.GenID = CInt(Me.grdCityLedger.Columns(0).Text)
 		SelectSearchRaiseEvent(SelectSearchData)
 		' The form goes to the back after raising the event, so whatever handled the selection
