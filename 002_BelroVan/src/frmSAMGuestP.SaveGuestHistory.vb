@@ -66,7 +66,7 @@ Partial Public Class frmSAMGuestP
                     ' but stores it untrimmed.
                     If Trim(txtState.Text) = "" Then mdtGuestHistory.Rows(i).Item("State") = DBNull.Value Else mdtGuestHistory.Rows(i).Item("State") = Trim(txtState.Text)
                     If txtZip.Text = "" Then mdtGuestHistory.Rows(i).Item("Zip") = DBNull.Value Else mdtGuestHistory.Rows(i).Item("Zip") = txtZip.Text
-                    If cboCountry.SelectedValue = -1 Then
+                    If cboCountry.SelectedValue = -1 Or cboCountry.SelectedValue Is Nothing Then
                         mdtGuestHistory.Rows(i).Item("CountryID") = DBNull.Value
                     Else
                         mdtGuestHistory.Rows(i).Item("CountryID") = cboCountry.SelectedValue
@@ -98,7 +98,7 @@ Partial Public Class frmSAMGuestP
                     End If
 
                     ' account number
-                    mdtGuestHistory.Rows(i).Item("AccountNumber") = DBNull.Value
+                    If mblnGoodCCDecrypt Then mdtGuestHistory.Rows(i).Item("AccountNumber") = DBNull.Value
                     If txtAccountNumber.Text = "" Then
                     ElseIf mblnGoodCCDecrypt Then
                         ' By default the displayed text is stored as shown. Only method 16 with a
@@ -242,11 +242,12 @@ Partial Public Class frmSAMGuestP
                     mdtGuestHistory.Rows(i).Item("PhoneTypeID2") = CInt(cboPhoneType2.SelectedValue)
                     ' update data
                     Try
-                        ' A failed update only shows a message. The reload below then replaces the
-                        ' table, so the unsaved edits are lost from it, and the form is cleared.
+                        ' A failed update shows a message and leaves the table and form as they
+                        ' are, so the edits can be saved again.
                         Globals.Tables.Update(mdtGuestHistory)
                     Catch exc As Exception
                         MsgBox(m_sMsg_Could_not_update_record & mGuestHistoryID.ToString)
+                        Exit Sub
                     End Try
                     Exit For
                 End If
@@ -282,7 +283,7 @@ Partial Public Class frmSAMGuestP
             If txtAddr1.Text = "" Then drHist.Item("Addr1") = DBNull.Value Else drHist.Item("Addr1") = txtAddr1.Text
             If txtAddr2.Text = "" Then drHist.Item("Addr2") = DBNull.Value Else drHist.Item("Addr2") = txtAddr2.Text
             If txtCity.Text = "" Then drHist.Item("City") = DBNull.Value Else drHist.Item("City") = txtCity.Text
-            If Trim(txtState.Text) = "" Then drHist.Item("State") = DBNull.Value Else drHist.Item("State") = txtState.Text
+            If Trim(txtState.Text) = "" Then drHist.Item("State") = DBNull.Value Else drHist.Item("State") = Trim(txtState.Text)
             If txtZip.Text = "" Then drHist.Item("Zip") = DBNull.Value Else drHist.Item("Zip") = txtZip.Text
             If cboCountry.SelectedValue = -1 Or cboCountry.SelectedValue Is Nothing Then
                 drHist.Item("CountryID") = DBNull.Value
@@ -293,9 +294,9 @@ Partial Public Class frmSAMGuestP
             If txtCountryCode.Text = "" Then drHist.Item("CountryCode") = DBNull.Value Else drHist.Item("CountryCode") = txtCountryCode.Text
             If txtAreaCode.Text = "" Then drHist.Item("AreaCode") = DBNull.Value Else drHist.Item("AreaCode") = txtAreaCode.Text
             If txtFaxAreaCode.Text = "" Then drHist.Item("FaxAreaCode") = DBNull.Value Else drHist.Item("FaxAreaCode") = txtFaxAreaCode.Text
-            ' This tests the raw text, not the trimmed text as the update branch does, so
-            ' whitespace-only input reaches OnlyNumeric.
-            If txtPhone.Text = "" Then
+            ' This tests the trimmed text, as the update branch does, so whitespace-only input
+            ' is stored as DBNull.
+            If Trim(txtPhone.Text) = "" Then
                 drHist.Item("Telephone") = DBNull.Value
             Else
                 drHist.Item("Telephone") = Microsoft.VisualBasic.Left(Utility.OnlyNumeric(txtPhone.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3)
@@ -450,6 +451,8 @@ Partial Public Class frmSAMGuestP
                 ' The message shows mGuestHistoryID as it stood before the insert. This method
                 ' never assigns the new row's key to it.
                 MsgBox(m_sMsg_Could_not_update_record & mGuestHistoryID.ToString)
+                mdtGuestHistory.Rows.Remove(drHist)
+                Exit Sub
             End Try
         End If
 
@@ -457,7 +460,7 @@ Partial Public Class frmSAMGuestP
         mdtGuestHistory.Clear()
         ' The reload filters on mGuestHistoryID, which this method leaves unchanged, so after an
         ' insert it fetches the row for the earlier ID, not the inserted one. This runs in every
-        ' state, including after a failed save.
+        ' state, but not after a failed save.
         mdtGuestHistory = Globals.Tables.GuestHistory("WHERE GuestHistoryID = " & mGuestHistoryID)
         ' The state and dirty flag are reset before ClearForm, which receives the new browse
         ' state.
