@@ -545,23 +545,25 @@ Partial Public Class frmSAMGuestP
                         txtAddr2.Text = IIf(CStr(dt.Rows(0)("Addr2")) = "", "", CStr(dt.Rows(0)("Addr2")))
                         cboCountry.SelectedValue = 159
                     ElseIf dt.Rows.Count > 1 Then
+                        Dim f As Controls.frmSelectZipCityCountry = Nothing
                         Try
-                            Dim f As New Controls.frmSelectZipCityCountry
+                            f = New Controls.frmSelectZipCityCountry
                             f.DT = dt
                             f.ShowDialog()
 
                             ' A negative RowNumber means the picker closed without a choice, so
                             ' the fields keep their current values.
                             If f.RowNumber >= 0 Then
-                                txtAddr1.Text = IIf(CStr(dt.Rows(f.RowNumber)("Addr1")) = "", "", CStr(dt.Rows(f.RowNumber)("Addr1")))
-                                txtCity.Text = IIf(CStr(dt.Rows(f.RowNumber)("City")) = "", "", CStr(dt.Rows(f.RowNumber)("City")))
-                                txtAddr2.Text = IIf(CStr(dt.Rows(f.RowNumber)("Addr2")) = "", "", CStr(dt.Rows(f.RowNumber)("Addr2")))
+                                txtAddr1.Text = IIf(dt.Rows(f.RowNumber)("Addr1").ToString() = "", "", dt.Rows(f.RowNumber)("Addr1").ToString())
+                                txtCity.Text = IIf(dt.Rows(f.RowNumber)("City").ToString() = "", "", dt.Rows(f.RowNumber)("City").ToString())
+                                txtAddr2.Text = IIf(dt.Rows(f.RowNumber)("Addr2").ToString() = "", "", dt.Rows(f.RowNumber)("Addr2").ToString())
                                 cboCountry.SelectedValue = 159
                             End If
 
-                            f.Dispose()
                         Catch ex As Exception
-
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                        Finally
+                            If f IsNot Nothing Then f.Dispose()
                         End Try
                     End If
                     txtAddr1.Focus()
@@ -576,20 +578,23 @@ Partial Public Class frmSAMGuestP
                     ' A CountryID of 0 or less sets the country to 0 rather than the stored value.
                     cboCountry.SelectedValue = IIf(CInt(dt.Rows(0)("CountryID")) > 0, CInt(dt.Rows(0)("CountryID")), 0)
                 ElseIf dt.Rows.Count > 1 Then
+                    Dim f As Controls.frmSelectZipCityCountry = Nothing
                     Try
-                        Dim f As New Controls.frmSelectZipCityCountry
+                        f = New Controls.frmSelectZipCityCountry
                         f.DT = dt
                         f.ShowDialog()
 
                         If f.RowNumber >= 0 Then
-                            txtCity.Text = IIf(CStr(dt.Rows(f.RowNumber)("City")) = "", "", CStr(dt.Rows(f.RowNumber)("City")))
-                            txtState.Text = IIf(CStr(dt.Rows(f.RowNumber)("State")) = "", "", CStr(dt.Rows(f.RowNumber)("State")))
-                            cboCountry.SelectedValue = IIf(CInt(dt.Rows(f.RowNumber)("CountryID")) > 0, CInt(dt.Rows(f.RowNumber)("CountryID")), 0)
+                            Dim iCountryID As Integer = IIf(IsDBNull(dt.Rows(f.RowNumber)("CountryID")), 0, dt.Rows(f.RowNumber)("CountryID"))
+                            txtCity.Text = IIf(dt.Rows(f.RowNumber)("City").ToString() = "", "", dt.Rows(f.RowNumber)("City").ToString())
+                            txtState.Text = IIf(dt.Rows(f.RowNumber)("State").ToString() = "", "", dt.Rows(f.RowNumber)("State").ToString())
+                            cboCountry.SelectedValue = IIf(iCountryID > 0, iCountryID, 0)
                         End If
 
-                        f.Dispose()
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                    Finally
+                        If f IsNot Nothing Then f.Dispose()
                     End Try
                 End If
                 ' Focus moves to the city on every non-UK lookup, even when no row matched.
