@@ -52,15 +52,15 @@ Public Class frmSAMMaiList
 
     End Sub
     ''' <summary>
-    ''' Counts how often sEntry appears in column iColumn across the rows currently shown
-    ''' (VisibleRows), plus once more if the cell being edited matches. Because of Option Compare
+    ''' Counts how often sEntry appears in column iColumn across all rows of the grid
+    ''' (RowCount), plus once more if the cell being edited matches. Because of Option Compare
     ''' Text the match ignores case, so "VIP" and "vip" count as the same entry.
     ''' </summary>
     Private Function GetMailingListEntryCount(ByVal sEntry As String, ByVal iColumn As Integer) As Integer
         Dim i As Integer = 0
         Dim iCount As Integer = 0
 
-        While i < grdMail_List.VisibleRows
+        While i < grdMail_List.RowCount
 
             If Trim$(Trim$(grdMail_List.Columns(iColumn).CellText(i))) = sEntry Then
                 iCount += 1
@@ -79,7 +79,7 @@ Public Class frmSAMMaiList
         If e.ColIndex = 1 Then
 
             ' The edited text is always counted once by itself, so a count above 1 means another
-            ' shown row already holds the same value.
+            ' row already holds the same value.
             If GetMailingListEntryCount(Trim$(grdMail_List.Columns(1).Text), 1) > 1 Then
                 MsgBox(m_sMsg_Duplicate_Entries_are_not_allowed, vbInformation, m_sMsg_Data_Entry_Error)
 
@@ -147,14 +147,14 @@ Public Class frmSAMMaiList
 
     End Sub
     ''' <summary>
-    ''' Same rule as GetMailingListEntryCount: shown rows plus the cell being edited, compared
+    ''' Same rule as GetMailingListEntryCount: all rows plus the cell being edited, compared
     ''' without regard to case.
     ''' </summary>
     Private Function GetGuestTypeEntryCount(ByVal sEntry As String, ByVal iColumn As Integer) As Integer
         Dim i As Integer = 0
         Dim iCount As Integer = 0
 
-        While i < grdGuestType.VisibleRows
+        While i < grdGuestType.RowCount
 
             If Trim$(Trim$(grdGuestType.Columns(iColumn).CellText(i))) = sEntry Then
                 iCount += 1
@@ -177,7 +177,7 @@ Public Class frmSAMMaiList
 
             If e.ColIndex = 1 Then
 
-                ' A count above 1 means another shown row already holds this guest type.
+                ' A count above 1 means another row already holds this guest type.
                 If GetGuestTypeEntryCount(Trim$(grdGuestType.Columns(1).Text), 1) > 1 Then
                     MsgBox(m_sMsg_Duplicate_Entries_are_not_allowed, vbInformation, m_sMsg_Data_Entry_Error)
 
@@ -236,11 +236,11 @@ Public Class frmSAMMaiList
     Private Sub UpdateData()
         Me.Invalidate()
 
-        ' Push any edit still open in a cell into the data source before DataChanged is read.
+        ' Push any edit still open in a cell into the data source before its changes are read.
         grdMail_List.UpdateData()
         grdGuestType.UpdateData()
 
-        If grdMail_List.DataChanged Then
+        If CType(grdMail_List.DataSource, DataTable).GetChanges() IsNot Nothing OrElse CType(grdGuestType.DataSource, DataTable).GetChanges() IsNot Nothing Then
 
             ' Update
             Try
