@@ -111,7 +111,7 @@ Public Class frmSAMMarCitLis
         Me.Close()
     End Sub
     Private Sub pbExport_Click(sender As Object, e As EventArgs) Handles pbExport.Click
-        Dim m_reportExport As New BelroVan.frmExportOps()
+        Using m_reportExport As New BelroVan.frmExportOps()
         Dim m_printCLList As New SAMPrintCLList()
         If m_reportExport.ShowDialog = Windows.Forms.DialogResult.OK Then
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -125,6 +125,7 @@ Public Class frmSAMMarCitLis
             End If
             Windows.Forms.Cursor.Current = Cursors.Arrow
         End If
+        End Using
     End Sub
     Private Sub pbPrint_Click(sender As Object, e As EventArgs) Handles pbPrint.Click
         Dim m_printCLList As New SAMPrintCLList()
