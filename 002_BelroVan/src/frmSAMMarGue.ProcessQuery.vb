@@ -48,13 +48,14 @@ Partial Public Class frmSAMMarGue
         ' criterion the connector is never used. Cancelling exits after earlier results have
         ' already been released.
         If filterCount > 1 Then
-            Dim frm As New frmFilter1orAll
-            If frm.ShowDialog <> DialogResult.OK Then
-                Exit Sub
-            End If
-            ' m_bAll True joins the criteria with AND, so every criterion must match. False joins
-            ' them with OR.
-            doAnd = frm.m_bAll
+            Using frm As New frmFilter1orAll
+                If frm.ShowDialog <> DialogResult.OK Then
+                    Exit Sub
+                End If
+                ' m_bAll True joins the criteria with AND, so every criterion must match. False joins
+                ' them with OR.
+                doAnd = frm.m_bAll
+            End Using
 
         Else
             doAnd = True
@@ -250,7 +251,7 @@ Partial Public Class frmSAMMarGue
         End If
 
         If m_lCtrlsModified(14) Or m_lCtrlsModified(15) Then
-            If VB.Trim(txtState.Text) <> m_sMsg_All Then
+            If VB.Trim(txtState.Text) <> m_sMsg_All AndAlso VB.Trim(txtState.Text) <> "" Then
 
                 If VB.Trim(txtState1.Text) = "" Or VB.Trim(txtState.Text) = VB.Trim(txtState1.Text) Then
                     sFilterWhere = sFilterWhere & bUseAnd & "State = '" & SqlText(VB.Trim(txtState.Text)) & "'"
@@ -779,13 +780,13 @@ Partial Public Class frmSAMMarGue
     End Function
 
     ''' <summary>
-    ''' Numeric text is passed through unchanged, and anything else, including empty text, becomes
+    ''' Numeric text is written as an invariant-culture number, and anything else, including empty text, becomes
     ''' the literal NULL. For example, "12.5" gives 12.5 and "abc" gives NULL. A comparison with
     ''' NULL such as "YTDRev = NULL" matches no rows under standard SQL null rules.
     ''' </summary>
     Private Function SqlNumber(ByVal sValue As String) As String
         If IsNumeric(sValue) Then
-            Return sValue
+            Return CDbl(sValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
         Return "NULL"
     End Function
