@@ -140,11 +140,12 @@ Partial Public Class frmSAMMarGue
 
 
         Dim ctl As Control
-        For Each ctl In Me.Controls
+        For i As Integer = Me.Controls.Count - 1 To 0 Step -1
+            ctl = Me.Controls(i)
             If ctl IsNot Nothing AndAlso Not ctl.Disposing Then
                 ctl.Dispose()
             End If
-        Next ctl
+        Next i
 
         GC.WaitForPendingFinalizers()
         GC.Collect()
