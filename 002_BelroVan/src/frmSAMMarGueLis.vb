@@ -187,6 +187,7 @@ Public Class frmSAMMarGueLis
 
             Windows.Forms.Cursor.Current = Cursors.Arrow
         End If
+        oExport.Dispose()
     End Sub
 #End Region
     ''' <summary>
