@@ -591,6 +591,10 @@ Public Class frmSAMMarSou
         If (m_lCtrlsModified(eCTRL_ID.txtResArrival1) Or m_lCtrlsModified(eCTRL_ID.txtResArrival2)) Then
             ' A set flag only opens the block. An empty first box still adds no clause, and a
             ' filled second box alone is never used.
+            If Trim(txtResArrival1.Text) <> "" AndAlso (Not IsDate(Trim(txtResArrival1.Text)) OrElse (Trim(txtResArrival2.Text) <> "" AndAlso Not IsDate(Trim(txtResArrival2.Text)))) Then
+                MsgBox(m_sMsg_Can_not_retrieve_data, MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             If Not (Trim(txtResArrival1.Text) = "") Then
                 If ((Trim(txtResArrival2.Text) = "") Or (Trim(txtResArrival1.Text) = Trim(txtResArrival2.Text))) Then
 
@@ -619,6 +623,10 @@ Public Class frmSAMMarSou
 
         'RESERVE/MADE DATE
         If (m_lCtrlsModified(eCTRL_ID.txtResMade1) Or m_lCtrlsModified(eCTRL_ID.txtResMade2)) Then
+            If Trim(txtResMade1.Text) <> "" AndAlso (Not IsDate(Trim(txtResMade1.Text)) OrElse (Trim(txtResMade2.Text) <> "" AndAlso Not IsDate(Trim(txtResMade2.Text)))) Then
+                MsgBox(m_sMsg_Can_not_retrieve_data, MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             If Not (Trim(txtResMade1.Text) = "") Then
                 If ((Trim(txtResMade2.Text) = "") Or (Trim(txtResMade1.Text) = Trim(txtResMade2.Text))) Then
 
