@@ -152,6 +152,7 @@ Partial Public Class frmSAMMarSouLis
             Cursor.Current = Cursors.Arrow
 
         End If
+        sfm.Dispose()
     End Sub
 
 
