@@ -553,9 +553,9 @@ Partial Class frmSAMMarTra
         'txtResMade1
         '
         Me.txtResMade1.AllowNull = BelroVan.Controls.DataColumnBox.YesNo.Yes
-        Me.txtResMade1.DataType = BelroVan.Controls.DataColumnBox.DataTypes.[String]
+        Me.txtResMade1.DataType = BelroVan.Controls.DataColumnBox.DataTypes.[Date]
         Me.txtResMade1.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtResMade1.Format = BelroVan.Controls.DataColumnBox.FormatTypes.None
+        Me.txtResMade1.Format = BelroVan.Controls.DataColumnBox.FormatTypes.ShortDate
         Me.txtResMade1.Location = New System.Drawing.Point(611, 104)
         Me.txtResMade1.Name = "txtResMade1"
         Me.txtResMade1.Size = New System.Drawing.Size(90, 22)
