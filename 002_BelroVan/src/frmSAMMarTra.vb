@@ -215,7 +215,9 @@ Partial Public Class frmSAMMarTra
             nError = frm.ShowDialog()
             If nError = DialogResult.OK Then
                 bOneOrAll = frm.m_bAll
+                frm.Dispose()
             Else
+                frm.Dispose()
                 Exit Sub
             End If
         Else
@@ -304,7 +306,7 @@ Partial Public Class frmSAMMarTra
 
         If (m_lCtrlsModified(CInt(eCTRL_ID.txtState1))) Or (m_lCtrlsModified(CInt(eCTRL_ID.txtState2))) Then
             ' Option Compare Text makes every = and <> on strings in this file case-insensitive.
-            If Trim(txtState.Text) <> m_sMsg_All Then
+            If Trim(txtState.Text) <> "" AndAlso Trim(txtState.Text) <> m_sMsg_All Then
                 ' txtState holds the start of the state range and txtState1 the end. Their
                 ' modified flags are stored at the txtState1 and txtState2 slots of eCTRL_ID.
                 If (Trim(txtState1.Text) = "") Or (Trim(txtState.Text) = Trim(txtState1.Text)) Then
@@ -394,11 +396,12 @@ Partial Public Class frmSAMMarTra
             End If
         End If
 
+        Try
         If (m_lCtrlsModified(CInt(eCTRL_ID.txtResArrival1))) Or (m_lCtrlsModified(CInt(eCTRL_ID.txtResArrival2))) Then
             If Trim(txtResArrival1.Text) <> "" Then
                 If (Trim(txtResArrival2.Text) = "") Or (Trim(txtResArrival1.Text) = Trim(txtResArrival2.Text)) Then
                     ' The text is parsed with CDate and reformatted by VM_Date.ToSql. A date CDate
-                    ' cannot read raises an exception here, before the Try that guards the query.
+                    ' cannot read raises an exception, which the Try around the date filters reports.
                     sFilter = sFilter & sJoiner & "ArrivalDate = '" & Globals.VM_Date.ToSql(CDate(Trim(txtResArrival1.Text))) & "'"
                     If bOneOrAll = True Then
                         sJoiner = " AND "
@@ -439,6 +442,11 @@ Partial Public Class frmSAMMarTra
                 End If
             End If
         End If
+
+        Catch ex As InvalidCastException
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, m_sMsg_Can_not_retrieve_data)
+            Exit Sub
+        End Try
 
         If (m_lCtrlsModified(CInt(eCTRL_ID.txtYTDRev1))) Or (m_lCtrlsModified(CInt(eCTRL_ID.txtYTDRev2))) Then
             If txtYTDRev1.Text <> "" Then
