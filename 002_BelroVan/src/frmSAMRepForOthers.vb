@@ -743,15 +743,16 @@ Public Class frmSAMRepForOthers
 
             GroupBox1.Text = m_sMsg_Company_Detail_Report
 
-            m_rptCpompanyDetailed = Nothing
             m_CrystalViewer.ReportSource = Nothing
-
-            m_rptCpompanyDetailed = ReportFactory.Get("ForecastCompanyDetailed", False, False)
 
             If m_dtCpompanyDetailed.Rows.Count > 0 Then
                 m_dtCpompanyDetailed.Clear()
                 m_rptCpompanyDetailed.Close()
             End If
+
+            m_rptCpompanyDetailed = Nothing
+
+            m_rptCpompanyDetailed = ReportFactory.Get("ForecastCompanyDetailed", False, False)
 
             ' The arguments are start date, end date and the tax flag. There is no empty-result
             ' check in this method, so the report is shown even with no rows.
