@@ -168,6 +168,7 @@ Public Class frmSAMRepHisDemographic
     Private Sub pbRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
         ' RefreshReports rebuilds only when ReportSource is Nothing, so it is cleared here to
         ' force a new query.
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
         m_CrystalViewer.ReportSource = Nothing
         RefreshReports()
     End Sub
