@@ -63,10 +63,9 @@ Public Class frmSAMRepHisSou
         ' changed cell would not count in HasChanges.
         grdForecast.UpdateData()
         Try
-            ' Only Modified rows are sent. Rows added through the grid (AllowAddNew is True) are
-            ' Added, so GetChanges(Modified) leaves them out.
-            If mdsReportsForecast.HasChanges(DataRowState.Modified) Then
-                Dim insertedDataSet As DataSet = mdsReportsForecast.GetChanges(DataRowState.Modified)
+            ' Modified rows and rows added through the grid (AllowAddNew is True) are sent.
+            If mdsReportsForecast.HasChanges(DataRowState.Modified Or DataRowState.Added) Then
+                Dim insertedDataSet As DataSet = mdsReportsForecast.GetChanges(DataRowState.Modified Or DataRowState.Added)
                 Business.SAM.UpdateDataSet(insertedDataSet, "SAMReportForecast")
             End If
         Catch ex As Exception
