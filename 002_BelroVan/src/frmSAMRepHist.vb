@@ -234,6 +234,15 @@ Public Class frmSAMRepHist
 
         pbRefresh.Image = Business.Globals.Translate.GetTranslatedImage("frmPics", "pbRefresh_G")
 
+        ' The setting is read from the first row of the system parameters. When it is off, the box
+        ' stays hidden and unchecked, so the tax flag is always 0.
+        If CBool(Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive")) Then
+            ChkIncludeTax.Visible = True
+            ChkIncludeTax.Checked = True
+        Else
+            ChkIncludeTax.Visible = False
+        End If
+
         ' Outside the front office, the default range runs from 14 days before the accounting date
         ' to the day before it. That is 14 days with a difference of 13, so it prints in detailed
         ' form, and the group filter is hidden.
@@ -251,7 +260,11 @@ Public Class frmSAMRepHist
             ' GroID.
             LoadGroupcombo()
             m_CrystalViewer.ReportSource = Nothing
-            RefreshReports(0, Str(iGroId))
+            If iGroId > 0 Then
+                RefreshReports(0, Str(iGroId))
+            Else
+                RefreshReports(0)
+            End If
         End If
 
         txtResArrival1.ForeColor = Color.Black
@@ -261,15 +274,6 @@ Public Class frmSAMRepHist
         pbArrivalStart.Size = New Size(25, 22)
         pbArrivalEnd.Size = New Size(25, 22)
         GroupBox1.Text = m_sMsg_Group_History
-
-        ' The setting is read from the first row of the system parameters. When it is off, the box
-        ' stays hidden and unchecked, so the tax flag is always 0.
-        If CBool(Business.Management.GetSystemParam.Tables(0).Rows(0).Item("TaxInclusive")) Then
-            ChkIncludeTax.Visible = True
-            ChkIncludeTax.Checked = True
-        Else
-            ChkIncludeTax.Visible = False
-        End If
 
     End Sub
 
@@ -351,7 +355,7 @@ Public Class frmSAMRepHist
                 Case 69
                     If (e.Start >= Business.Utility.AccountingTimeStamp.Date) Then
                         MsgBox(m_sMsg_Please_select_date_prior_to_today)
-                    ElseIf (e.Start >= CDate(txtResArrival1.Text)) Then
+                    ElseIf Not IsDate(txtResArrival1.Text) OrElse (e.Start >= CDate(txtResArrival1.Text)) Then
                         txtResArrival2.Text = e.Start.ToShortDateString
                     End If
                     ' The group list is reloaded even when the chosen date was rejected.
@@ -397,6 +401,9 @@ Public Class frmSAMRepHist
     Private Sub LoadGroupcombo()
         ' Only groups with data in the chosen date range are listed, so the list must be rebuilt
         ' whenever either date changes.
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then
+            Exit Sub
+        End If
         marrGroups = Business.Utility.BuildComboArray("dbo.udf_VM_GroupForecast('" & Business.Globals.VM_Date.ToSql(CDate(txtResArrival1.Text)) & "', '" & Business.Globals.VM_Date.ToSql(CDate(txtResArrival2.Text)) _
             & "')", "GroupName", "GroupID", "", "", "", "GroupID", True)
         With cboGroups
@@ -412,6 +419,7 @@ Public Class frmSAMRepHist
                 .SelectedIndex = -1
 
             End If
+            RemoveHandler cboGroups.KeyDown, AddressOf Business.Utility.ComboKeyDown
             AddHandler cboGroups.KeyDown, AddressOf Business.Utility.ComboKeyDown
         End With
     End Sub
