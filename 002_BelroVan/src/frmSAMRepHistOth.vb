@@ -508,6 +508,12 @@ Public Class frmSAMRepHistOth
     Dim sSQL As String = ""
     Try
       GroupBox1.Text = (m_sMsg_Company_Detail_Report)
+      ' The previous detail table and report are released before they are replaced.
+      If m_dtCpompanyDetailed.Rows.Count > 0 Then
+        ''Clear table and report
+        m_dtCpompanyDetailed.Clear()
+        m_rptCpompanyDetailed.Close()
+      End If
       m_rptCpompanyDetailed = Nothing
       m_CrystalViewer.ReportSource = Nothing
       m_rptCpompanyDetailed = ReportFactory.Get("ForecastCompanyDetailed", False, False)
@@ -522,13 +528,6 @@ Public Class frmSAMRepHistOth
         ' With no period text, both ends of the range fall back to the audit date.
         strStartdate = GetAuditDate()
         strEndDate = GetAuditDate()
-      End If
-
-      ' The previous detail table and report are released before they are replaced.
-      If m_dtCpompanyDetailed.Rows.Count > 0 Then
-        ''Clear table and report
-        m_dtCpompanyDetailed.Clear()
-        m_rptCpompanyDetailed.Close()
       End If
 
       sSQL = "Exec udf_VM_CompanyDetail '" & VM_Date.ToSql(CDate(strStartdate)) & "','"
