@@ -39,6 +39,10 @@ Public Class frmSAMRepMarArr
       Dim sWhere As String
       Dim sAnd As String
 
+      If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then
+        Exit Sub
+      End If
+
       ' The viewer stays hidden from here on and is shown again only when rows come back.
       m_CrystalViewer.Visible = False
 
@@ -407,5 +411,14 @@ Public Class frmSAMRepMarArr
   Private Sub frmSupAdvMarArr_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
     ' This detaches the report from the viewer before the form closes.
     m_CrystalViewer.ReportSource = Nothing
+  End Sub
+
+  Private Sub frmSupAdvMarArr_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    ' The report is released only once the close has gone through; a cancelled close keeps it.
+    If m_rpt IsNot Nothing Then
+      m_rpt.Close()
+      m_rpt.Dispose()
+      m_rpt = Nothing
+    End If
   End Sub
 End Class
