@@ -149,8 +149,8 @@ Public Class frmSAMRepSta
         grdECOReasons.Cols(4).TextAlign = TextAlignEnum.LeftCenter
         grdECOReasons.Cols(4).TextAlignFixed = TextAlignEnum.LeftCenter
 
-        ' Here the time is in column 1, yet the sort is still on column 0.
-        grdECOReasons.Sort(SortFlags.Descending, 0)
+        ' Newest rows come first, since column 1 holds the time.
+        grdECOReasons.Sort(SortFlags.Descending, 1)
 
     End Sub
     ''' <summary>
