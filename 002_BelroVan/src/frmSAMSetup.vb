@@ -34,10 +34,10 @@ Public Class frmSAMSetup
 
 
     ''' <summary>
-    ''' Counts the CODE cells that match sEntry after trimming and upper-casing: every row currently
-    ''' shown on screen (VisibleRows), plus the text of the cell being edited. Rows scrolled out of
-    ''' view are not counted. Callers treat a count above 1 as a duplicate. For example, typing
-    ''' "abc" while another visible row holds "ABC" gives 1 from the rows plus 1 for the edit, a
+    ''' Counts the CODE cells that match sEntry after trimming and upper-casing: every row in the
+    ''' grid (RowCount), plus the text of the cell being edited, including rows scrolled out of
+    ''' view. Callers treat a count above 1 as a duplicate. For example, typing
+    ''' "abc" while another row holds "ABC" gives 1 from the rows plus 1 for the edit, a
     ''' total of 2.
     ''' </summary>
     Private Function GetSCCodesEntryCount(ByVal sEntry As String, iColumn As Int32) As Int32
@@ -45,7 +45,7 @@ Public Class frmSAMSetup
         Dim iEntryCount As Int32 = 0
 
 
-        While (i < grdSourceCategoryCodes.VisibleRows)
+        While (i < grdSourceCategoryCodes.RowCount)
             If Trim(UCase(Trim(grdSourceCategoryCodes.Columns(iColumn).CellText(i)))) = UCase(sEntry) Then
                 iEntryCount += 1
             End If
@@ -66,7 +66,7 @@ Public Class frmSAMSetup
         Dim iEntryCount As Int32 = 0
 
 
-        While (i < grdMarketSegments.VisibleRows)
+        While (i < grdMarketSegments.RowCount)
             If Trim(UCase(Trim(grdMarketSegments.Columns(iColumn).CellText(i)))) = UCase(sEntry) Then
                 iEntryCount += 1
             End If
@@ -87,7 +87,7 @@ Public Class frmSAMSetup
         Dim iEntryCount As Int32 = 0
 
 
-        While (i < grdReasons.VisibleRows)
+        While (i < grdReasons.RowCount)
             If Trim(UCase(Trim(grdReasons.Columns(iColumn).CellText(i)))) = UCase(sEntry) Then
                 iEntryCount += 1
             End If
@@ -108,7 +108,7 @@ Public Class frmSAMSetup
         Dim iEntryCount As Int32 = 0
 
 
-        While (i < grdReferralCodes.VisibleRows)
+        While (i < grdReferralCodes.RowCount)
             If Trim(UCase(Trim(grdReferralCodes.Columns(iColumn).CellText(i)))) = UCase(sEntry) Then
                 iEntryCount += 1
             End If
@@ -237,6 +237,8 @@ Public Class frmSAMSetup
         Catch ex As Exception
             MsgBox(m_sMsg_Caught_exception & ex.Message)
         End Try
+
+        MyBase.OnClosed(e)
     End Sub
 
     ''' <summary>
