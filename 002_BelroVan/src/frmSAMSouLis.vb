@@ -186,6 +186,7 @@ Public Class frmSAMSouLis
         e.Cancel = True
     End Sub
     Private Sub grdSources_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdSources.DoubleClick
+        If grdSources.Columns(0).Text = "" Then Exit Sub
         Dim ee As New SelectSearchIDEventArgs
         ' Reads the hidden ID of the current row, so column 0 must hold an integer.
         ee.GenID = CInt(grdSources.Columns(0).Text)
