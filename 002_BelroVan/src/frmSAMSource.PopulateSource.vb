@@ -153,7 +153,7 @@ Partial Public Class frmSAMSource
                     End If
 
 
-                    If mdtSalesSourceCode.Rows(i).Item("DiscountCodeWkEndID") Is DBNull.Value Then
+                    If mdtSalesSourceCode.Rows(i).Item("DiscountCodeWkEndID") Is DBNull.Value OrElse Not (mdtSalesSourceCode.Rows(i).Item("RateOverride") = True) Then
                         cboDiscountWkEnd.SelectedValue = -1
                     Else
                         cboDiscountWkEnd.SelectedValue = mdtSalesSourceCode.Rows(i).Item("DiscountCodeWkEndID")
@@ -223,8 +223,8 @@ Partial Public Class frmSAMSource
                     Else
                         ' The phone number is shown as its first iTelephonePart2 characters, a
                         ' dash, and its last iTelephonePart3 characters. With 3 and 4, "5551234"
-                        ' becomes "555-1234". RemoveFormatting reverses this with fixed lengths 3
-                        ' and 4.
+                        ' becomes "555-1234". RemoveFormatting reverses this with the same
+                        ' lengths.
                         txtPhone.Text = Microsoft.VisualBasic.Left(CStr(mdtSalesSourceCode.Rows(i).Item("Telephone")), VM_App.iTelephonePart2) + "-" + Microsoft.VisualBasic.Right(CStr(mdtSalesSourceCode.Rows(i).Item("Telephone")), VM_App.iTelephonePart3)
                     End If
 
@@ -328,14 +328,15 @@ Partial Public Class frmSAMSource
     End Sub
 
     ''' <summary>
-    ''' Keeps the first 3 and last 4 characters of the trimmed input, dropping whatever lies between
-    ''' them. For example, "555-1234" becomes "5551234". Empty or all-blank input returns "".
+    ''' Keeps the first iTelephonePart2 and last iTelephonePart3 characters of the trimmed input,
+    ''' dropping whatever lies between them. For example, with 3 and 4, "555-1234" becomes "5551234".
+    ''' Empty or all-blank input returns "".
     ''' </summary>
     Private Function RemoveFormatting(ByVal sParam As String) As String
         Dim sReturn As String = ""
 
         If Len(Trim(sParam)) > 0 Then
-            sReturn = Microsoft.VisualBasic.Left(Trim(sParam), 3) & Microsoft.VisualBasic.Right(Trim(sParam), 4)
+            sReturn = Microsoft.VisualBasic.Left(Trim(sParam), VM_App.iTelephonePart2) & Microsoft.VisualBasic.Right(Trim(sParam), VM_App.iTelephonePart3)
         End If
 
         RemoveFormatting = sReturn
