@@ -71,8 +71,9 @@ Partial Public Class frmSAMSource
                 If rdoTW_UpdateCRS_Yes.Checked Then drv("TW_UpdateCRS") = 1 Else drv("TW_UpdateCRS") = 0
 
                 ' Exiting here skips EndEdit and the database update. Fields already assigned in
-                ' this pass stay in the row's pending edit.
+                ' this pass are discarded with the row's pending edit.
                 If cboRatPrivate.Text = "" Then
+                    drv.CancelEdit()
                     MsgBox(m_sMsg_Select_the_RATE_PRIVATE_Option)
                     Exit Sub
                 ElseIf cboRatPrivate.Text = "Yes" Then
@@ -162,7 +163,7 @@ Partial Public Class frmSAMSource
             Else
                 drNewRow("CountryCode") = txtCountryCode.Text
             End If
-            If txtAreaCode.Text = "" Then
+            If txtAreaCode.Text = "()" Or txtAreaCode.Text = "" Then
                 drNewRow("AreaCode") = System.DBNull.Value
             Else
                 drNewRow("AreaCode") = txtAreaCode.Text
