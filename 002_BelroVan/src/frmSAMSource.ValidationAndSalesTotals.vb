@@ -234,7 +234,7 @@ Partial Public Class frmSAMSource
                         Me.cboCountry.SelectedValue = 159
                     ElseIf dt.Rows.Count > 1 Then
                         Try
-                            Dim frm As New BelroVan.Controls.frmSelectZipCityCountry
+                            Using frm As New BelroVan.Controls.frmSelectZipCityCountry
                             frm.DT = dt
                             frm.ShowDialog()
                             ' A negative RowNumber means the user closed the picker without
@@ -246,8 +246,10 @@ Partial Public Class frmSAMSource
                                 txtAddr2.Text = IIf(CStr(dt.Rows(frm.RowNumber)("Addr2")) = "", "", CStr(dt.Rows(frm.RowNumber)("Addr2")))
                                 Me.cboCountry.SelectedValue = 159
                             End If
-                            frm.Dispose()
+                            End Using
                         Catch ex As Exception
+                            MsgBox(ex.Message, , m_sMsg_Data_Error)
+                            Exit Sub
 
                         End Try
                     End If
@@ -260,15 +262,16 @@ Partial Public Class frmSAMSource
                         txtState.Text = IIf(CStr(dt.Rows(0)("State")) = "", "", CStr(dt.Rows(0)("State")))
                     ElseIf dt.Rows.Count > 1 Then
                         Try
-                            Dim frm As New BelroVan.Controls.frmSelectZipCityCountry
+                            Using frm As New BelroVan.Controls.frmSelectZipCityCountry
                             frm.DT = dt
                             frm.ShowDialog()
                             If frm.RowNumber >= 0 Then
                                 txtCity.Text = IIf(CStr(dt.Rows(frm.RowNumber)("City")) = "", "", CStr(dt.Rows(frm.RowNumber)("City")))
                                 txtState.Text = IIf(CStr(dt.Rows(frm.RowNumber)("State")) = "", "", CStr(dt.Rows(frm.RowNumber)("State")))
                             End If
-                            frm.Dispose()
+                            End Using
                         Catch ex As Exception
+                            MsgBox(ex.Message, , m_sMsg_Data_Error)
 
                         End Try
                     End If
