@@ -535,25 +535,31 @@ Partial Public Class frmSAMSource
                         cboCountry.SelectedValue = 159
 
                     ElseIf dtAddresses.Rows.Count > 1 Then
-                        ' Any error in the picker is swallowed, leaving the fields as they were.
+                        ' Any error in the picker is reported, leaving the fields as they were.
+                        Dim oSelectZipCityCountry As BelroVan.Controls.frmSelectZipCityCountry = Nothing
                         Try
-                            Dim oSelectZipCityCountry As BelroVan.Controls.frmSelectZipCityCountry = New BelroVan.Controls.frmSelectZipCityCountry
+                            oSelectZipCityCountry = New BelroVan.Controls.frmSelectZipCityCountry
                             oSelectZipCityCountry.DT = dtAddresses
                             oSelectZipCityCountry.ShowDialog()
                             ' A negative RowNumber means no row was chosen, and the fields keep
                             ' their current values.
                             If oSelectZipCityCountry.RowNumber >= 0 Then
-                                txtAddr1.Text = IIf(CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("Addr1")) = "", "", CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("Addr1")))
-                                txtCity.Text = IIf(CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("City")) = "", "", CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("City")))
-                                txtAddr2.Text = IIf(CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("Addr2")) = "", "", CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("Addr2")))
+                                Dim sAddr1 As String = CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("Addr1"))
+                                Dim sCity As String = CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("City"))
+                                Dim sAddr2 As String = CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("Addr2"))
+                                txtAddr1.Text = sAddr1
+                                txtCity.Text = sCity
+                                txtAddr2.Text = sAddr2
 
                                 cboCountry.SelectedValue = 159
 
                             End If
+                        Catch Ex As Exception
+                            MsgBox(Ex.Message, MsgBoxStyle.Exclamation)
+                        Finally
                             ' A form shown with ShowDialog is not disposed when it closes, so it
                             ' is disposed explicitly.
-                            oSelectZipCityCountry.Dispose()
-                        Catch Ex As Exception
+                            If oSelectZipCityCountry IsNot Nothing Then oSelectZipCityCountry.Dispose()
                         End Try
                     End If
 
