@@ -85,13 +85,13 @@ Partial Public Class frmSAMSource
                         ' This runs after miTaxStatus is updated so the dropdown shows the newly
                         ' chosen status.
                         SetUpTax()
-
-                        dlg.Dispose()
                     End If
+                    dlg.Dispose()
 
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
