@@ -152,7 +152,11 @@ Partial Public Class frmSAMTraAgt
 
                 ' This conversion needs numeric commission text. ValidateData allows a blank
                 ' commission only for the non-commissionable type.
-                mdtTravelAgent.Rows(intCount).Item("Commission") = CDec(Trim(txtCommission.Text))
+                If Trim(txtCommission.Text) = String.Empty Then
+                    mdtTravelAgent.Rows(intCount).Item("Commission") = 0
+                Else
+                    mdtTravelAgent.Rows(intCount).Item("Commission") = CDec(Trim(txtCommission.Text))
+                End If
                 If rdoEnableYes.Checked = True Then
                     mdtTravelAgent.Rows(intCount).Item("EnableTAIncentive") = 1
                 Else
