@@ -31,7 +31,7 @@ Partial Public Class frmSAMTraAgt
             If mdtTravelAgentStatistic.Rows(i)("TravelAgentID") = mTravelAgentID Then
                 If mdtTravelAgentStatistic.Rows(i)("CurrentYearRoomRev") <> 0 Or mdtTravelAgentStatistic.Rows(i)("CurrentYearRackRev") <> 0 Or mdtTravelAgentStatistic.Rows(i)("CurrentYearNights") <> 0 Or mdtTravelAgentStatistic.Rows(i)("LastYearRoomRev") <> 0 Or mdtTravelAgentStatistic.Rows(i)("LastYearRackRev") <> 0 Or mdtTravelAgentStatistic.Rows(i)("LastYearNights") <> 0 Then
                     MsgBox(m_sMsg_Can_not_delete_travel_agent_Revenue_totals_found, MsgBoxStyle.OkOnly, m_sMsg_Delete_failed)
-                    Exit Function
+                    Return eDeleteResult.CANCELED
                 End If
             End If
         Next i
@@ -520,7 +520,7 @@ Partial Public Class frmSAMTraAgt
                 MoveTravelAgentStatistics()
             Catch ex As Exception
                 ExceptionHandler.CatchError(ex, "add new travel agent totals", True)
-                mdtTravelAgent.RejectChanges()
+                mdtTravelAgentStatistic.RejectChanges()
                 MsgBox(ExceptionHandler.Message, MsgBoxStyle.OkOnly, m_sMsg_Error_creating_travel_agent_records)
             End Try
         End If
