@@ -365,7 +365,7 @@ Partial Public Class frmSAMTraAgt
                             ' With several matches, the user picks one. A RowNumber below 0 leaves
                             ' the fields unchanged. Any exception is discarded, so fields set
                             ' before it stay as they are.
-                            Dim FileForm As New BelroVan.Controls.frmSelectZipCityCountry
+                            Using FileForm As New BelroVan.Controls.frmSelectZipCityCountry
                             FileForm.DT = dtCity
                             FileForm.ShowDialog()
                             If FileForm.RowNumber >= 0 Then
@@ -374,7 +374,7 @@ Partial Public Class frmSAMTraAgt
                                 txtAddr2.Text = IIf(CStr(dtCity.Rows(FileForm.RowNumber).Item("Addr2")) = "", "", CStr(dtCity.Rows(FileForm.RowNumber).Item("Addr2")))
                                 cboCountry.SelectedValue = 159
                             End If
-                            FileForm.Dispose()
+                            End Using
                         Catch er As Exception
                         End Try
                     End If
@@ -393,7 +393,7 @@ Partial Public Class frmSAMTraAgt
                     cboCountry.SelectedValue = IIf(CInt(dtCity.Rows(0).Item("CountryID")) > 0, CInt(dtCity.Rows(0).Item("CountryID")), 0)
                 ElseIf dtCity.Rows.Count > 1 Then
                     Try
-                        Dim FileForm As New BelroVan.Controls.frmSelectZipCityCountry
+                        Using FileForm As New BelroVan.Controls.frmSelectZipCityCountry
                         FileForm.DT = dtCity
                         FileForm.ShowDialog()
                         If FileForm.RowNumber >= 0 Then
@@ -401,8 +401,9 @@ Partial Public Class frmSAMTraAgt
                             txtState.Text = IIf(CStr(dtCity.Rows(FileForm.RowNumber).Item("State")) = "", "", CStr(dtCity.Rows(FileForm.RowNumber).Item("State")))
                             cboCountry.SelectedValue = IIf(CInt(dtCity.Rows(FileForm.RowNumber).Item("CountryID")) > 0, CInt(dtCity.Rows(FileForm.RowNumber).Item("CountryID")), 0)
                         End If
-                        FileForm.Dispose()
+                        End Using
                     Catch er As Exception
+                        MsgBox(er.Message, MsgBoxStyle.Information, m_sMsg_Data_Error)
                     End Try
                 End If
                 ' Focus moves to City whether or not a row was found.
