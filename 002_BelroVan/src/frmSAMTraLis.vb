@@ -174,6 +174,7 @@ Public Class frmSAMTraLis
         Dim ChildEventArgs As New SelectSearchIDEventArgs
         ' Column 0 is the hidden AgentID, so the ID is read from the current row even though it is
         ' not displayed. The text must convert to an Integer.
+        If Len(Trim(grdTravelAgents.Columns(0).Text)) = 0 Then Exit Sub
         ChildEventArgs.GenID = CInt(grdTravelAgents.Columns(0).Text)
         SelectSearchRaiseEvent(ChildEventArgs)
         ' SelectSearchID handlers run before this line, so the host has the ID before the form
