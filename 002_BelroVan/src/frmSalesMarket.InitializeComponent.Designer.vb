@@ -424,6 +424,7 @@ Partial Class frmSalesMarket
         Me.PanelSub.BackgroundImage = CType(resources.GetObject("PanelSub.BackgroundImage"), System.Drawing.Image)
         Me.PanelSub.Controls.Add(Me.subClose)
         Me.PanelSub.Controls.Add(Me.subReportsForecast)
+        Me.PanelSub.Controls.Add(Me.subTravelAgent)
         Me.PanelSub.Controls.Add(Me.subReportsHistory)
         Me.PanelSub.Controls.Add(Me.subSource)
         Me.PanelSub.Controls.Add(Me.subGuestProfiler)
@@ -639,7 +640,6 @@ Partial Class frmSalesMarket
         Me.subReportsForecast.Controls.Add(Me.pbForecastSource)
         Me.subReportsForecast.Controls.Add(Me.pbForecastGroups)
         Me.subReportsForecast.Controls.Add(Me.pbForecastTravel)
-        Me.subReportsForecast.Controls.Add(Me.subTravelAgent)
         Me.subReportsForecast.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.subReportsForecast.Location = New System.Drawing.Point(10, 0)
         Me.subReportsForecast.Name = "subReportsForecast"
@@ -777,7 +777,7 @@ Partial Class frmSalesMarket
         Me.subTravelAgent.BackColor = System.Drawing.Color.Transparent
         Me.subTravelAgent.Controls.Add(Me.pbTravelInfo)
         Me.subTravelAgent.Controls.Add(Me.pbTravelListing)
-        Me.subTravelAgent.Location = New System.Drawing.Point(0, 0)
+        Me.subTravelAgent.Location = New System.Drawing.Point(10, 0)
         Me.subTravelAgent.Name = "subTravelAgent"
         Me.subTravelAgent.Size = New System.Drawing.Size(80, 640)
         Me.subTravelAgent.TabIndex = 140
