@@ -346,7 +346,7 @@ Partial Public Class frmSalesMarket
                     ' already shown when it is placed over the other open children.
                     .BringToFront()
                 End With
-                Business.VM_App.sScreenName = "Forecast Reason Report"
+                Business.VM_App.sScreenName = "Forecast Guest Report"
 
             Case SAM.ReportsForecastFCO ' BEGIN -OCCUPANCY
                 If NewAdmForOcc Is Nothing OrElse NewAdmForOcc.IsDisposed Then
