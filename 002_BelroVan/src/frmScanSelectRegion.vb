@@ -51,6 +51,7 @@ Public Class frmScanSelectRegion
 
 	Private Sub frmScanSelectRegion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Business.Globals.Translate.TranslateForm(Me)
+		Me.KeyPreview = True
 
 		' Len of Nothing is 0, so an unset sTxt shows the default message.
 		If Len(sTxt) > 0 Then
