@@ -66,6 +66,7 @@ Public Class frmSetAccAcc
 
         ' Column 0 is the hidden ID column. It must stay first in the view and hold an integer for
         ' this conversion to work.
+        If Me.grdAccountingCode.Columns(0).Text = "" Then Exit Sub
         oSelectAccountsArgs.AccountCodeID = CType(Me.grdAccountingCode.Columns(0).Text, Integer)
 
         ' The selection is raised before the close request, so the host receives the ID while the
