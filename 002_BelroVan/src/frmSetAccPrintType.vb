@@ -53,18 +53,21 @@ End Sub
 Private Sub pbOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pbOK.Click
   ' Saving comes before the result is set, so the caller sees the stored value.
   SaveRecords()
+  If Not m_bChangesApplied Then Return
   Me.DialogResult = DialogResult.OK
   Me.Close()
 End Sub
 
 Private Sub SaveRecords()
+  m_bChangesApplied = False
   Try
     m_dtSystemParam.Rows(0)("FoliosPerInvoice") = cboFoliosperInv.Text.Trim
     TwoWay.UpdateTable(m_dtSystemParam)
     ' Accepting changes after the update keeps the saved row from being sent again as modified.
     m_dtSystemParam.AcceptChanges()
+    m_bChangesApplied = True
   Catch Exc As Exception
-
+    MessageBox.Show(Exc.Message)
   End Try
 End Sub
 End Class
