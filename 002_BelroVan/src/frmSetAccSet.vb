@@ -180,6 +180,7 @@ Public Class frmSetAccSet
         cboAccountingCode.DataSource = marrAccountingCode
         cboAccountingCode.DisplayMember = "Description"
         cboAccountingCode.ValueMember = "ID"
+        RemoveHandler cboAccountingCode.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboAccountingCode.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the ledger type box
@@ -188,6 +189,7 @@ Public Class frmSetAccSet
         End If
         cboLedgerType.Items.Add(m_sMsg_City)
         cboLedgerType.Items.Add(m_sMsg_Guest)
+        RemoveHandler cboLedgerType.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboLedgerType.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the debit/credit box
@@ -196,6 +198,7 @@ Public Class frmSetAccSet
         End If
         cboDebit.Items.Add(m_sMsg_UC_CR)
         cboDebit.Items.Add(m_sMsg_UC_DB)
+        RemoveHandler cboDebit.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboDebit.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the override description combo box
@@ -204,6 +207,7 @@ Public Class frmSetAccSet
         End If
         cboOverrideDesc.Items.Add(m_sMsg_UC_NO)
         cboOverrideDesc.Items.Add(m_sMsg_UC_YES)
+        RemoveHandler cboOverrideDesc.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboOverrideDesc.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the taxable combo
@@ -213,6 +217,7 @@ Public Class frmSetAccSet
         cboCodeTaxable.Items.Add(m_sMsg_UC_NO)
         cboCodeTaxable.Items.Add(m_sMsg_UC_REVENUE)
         cboCodeTaxable.Items.Add(m_sMsg_UC_SALES)
+        RemoveHandler cboCodeTaxable.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboCodeTaxable.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the posting category combo
@@ -237,6 +242,7 @@ Public Class frmSetAccSet
         cboPostingCat.DataSource = marrPosting
         cboPostingCat.DisplayMember = "Description"
         cboPostingCat.ValueMember = "ID"
+        RemoveHandler cboPostingCat.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboPostingCat.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the posting sub category combo
@@ -258,6 +264,7 @@ Public Class frmSetAccSet
             cboPostingSubCat.DataSource = marrPostingSub
             cboPostingSubCat.DisplayMember = "Description"
             cboPostingSubCat.ValueMember = "ID"
+            RemoveHandler cboPostingSubCat.KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler cboPostingSubCat.KeyDown, AddressOf Utility.ComboKeyDown
         ElseIf cboPostingCat.SelectedValue = 2 Then
             marrPostingSub = Utility.BuildComboArray("vw_VM_SetPostingCategories",
@@ -272,6 +279,7 @@ Public Class frmSetAccSet
             cboPostingSubCat.DataSource = marrPostingSub
             cboPostingSubCat.DisplayMember = "Description"
             cboPostingSubCat.ValueMember = "ID"
+            RemoveHandler cboPostingSubCat.KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler cboPostingSubCat.KeyDown, AddressOf Utility.ComboKeyDown
 
             txtBudget.Enabled = False
@@ -280,6 +288,7 @@ Public Class frmSetAccSet
             cboSales.Enabled = False
             cboCodeTaxable.SelectedIndex = 0
         Else
+            RemoveHandler cboPostingSubCat.KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler cboPostingSubCat.KeyDown, AddressOf Utility.ComboKeyDown
         End If
 
@@ -301,6 +310,7 @@ Public Class frmSetAccSet
         cboSales.DataSource = marrSales
         cboSales.DisplayMember = "Description"
         cboSales.ValueMember = "ID"
+        RemoveHandler cboSales.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboSales.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup exempt codes combo
@@ -322,6 +332,7 @@ Public Class frmSetAccSet
         cboExemptCodes.DataSource = marrExemptCodes
         cboExemptCodes.DisplayMember = "Description"
         cboExemptCodes.ValueMember = "ID"
+        RemoveHandler cboExemptCodes.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboExemptCodes.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the allow void combo
@@ -330,6 +341,7 @@ Public Class frmSetAccSet
         End If
         cboAllowVoid.Items.Add(m_sMsg_UC_NO)
         cboAllowVoid.Items.Add(m_sMsg_UC_YES)
+        RemoveHandler cboAllowVoid.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboAllowVoid.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the supervisor allow void combo
@@ -338,6 +350,7 @@ Public Class frmSetAccSet
         End If
         cboAllowVoidSup.Items.Add(m_sMsg_UC_NO)
         cboAllowVoidSup.Items.Add(m_sMsg_UC_YES)
+        RemoveHandler cboAllowVoidSup.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboAllowVoidSup.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the supervisor code only combo
@@ -348,6 +361,7 @@ Public Class frmSetAccSet
         ' map PlaceinHelp True to index 1, so the two must be kept in step if the order changes.
         cboSupervisorCodeOnly.Items.Add(m_sMsg_UC_YES)
         cboSupervisorCodeOnly.Items.Add(m_sMsg_UC_NO)
+        RemoveHandler cboSupervisorCodeOnly.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboSupervisorCodeOnly.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the Prompt for qty combo
@@ -356,6 +370,7 @@ Public Class frmSetAccSet
         End If
         cboPromptQty.Items.Add(m_sMsg_UC_NO)
         cboPromptQty.Items.Add(m_sMsg_UC_YES)
+        RemoveHandler cboPromptQty.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboPromptQty.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the code active combo box
@@ -364,6 +379,7 @@ Public Class frmSetAccSet
         End If
         cbocodeActive.Items.Add(m_sMsg_UC_NO)
         cbocodeActive.Items.Add(m_sMsg_UC_YES)
+        RemoveHandler cbocodeActive.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cbocodeActive.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the g/l account 1 and 2 combos
@@ -387,6 +403,7 @@ Public Class frmSetAccSet
         cboGLAccount1.DataSource = marrGLAccount1
         cboGLAccount1.DisplayMember = "Description"
         cboGLAccount1.ValueMember = "ID"
+        RemoveHandler cboGLAccount1.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboGLAccount1.KeyDown, AddressOf Utility.ComboKeyDown
         marrGLAccount2 = Utility.BuildComboArray("GLAccount",
                                                  "Description",
@@ -400,6 +417,7 @@ Public Class frmSetAccSet
         cboGLAccount2.DataSource = marrGLAccount2
         cboGLAccount2.DisplayMember = "Description"
         cboGLAccount2.ValueMember = "ID"
+        RemoveHandler cboGLAccount2.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboGLAccount2.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup operator report category combo
@@ -421,6 +439,7 @@ Public Class frmSetAccSet
         cboOperatorReport.DataSource = marrOperator
         cboOperatorReport.DisplayMember = "Description"
         cboOperatorReport.ValueMember = "ID"
+        RemoveHandler cboOperatorReport.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboOperatorReport.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup detailed report category combo
@@ -437,6 +456,7 @@ Public Class frmSetAccSet
         cboDetailReport.DataSource = marrDetailReport
         cboDetailReport.DisplayMember = "Description"
         cboDetailReport.ValueMember = "ID"
+        RemoveHandler cboDetailReport.KeyDown, AddressOf Utility.ComboKeyDown
         AddHandler cboDetailReport.KeyDown, AddressOf Utility.ComboKeyDown
 
         'setup the credit cards combo array
@@ -1205,13 +1225,14 @@ Public Class frmSetAccSet
             Exit Sub
         End If
 
-        ' While the text box is shown (add or modify), the typed code must not match any row's
-        ' code. The comparison is trimmed and ignores case, so "ab1 " clashes with "AB1".
+        ' While the text box is shown (add or modify), the typed code must not match any other
+        ' row's code. The comparison is trimmed and ignores case, so "ab1 " clashes with "AB1".
         If txtAccountingCode.Visible = True Then
             'check for uniqueness of accounting code entry
             For i = 0 To mdtAccountingCode.Rows.Count - 1
                 p_dtrAccountingCode = mdtAccountingCode.Rows(i)
-                If Trim(UCase(txtAccountingCode.Text)) = Trim(UCase(p_dtrAccountingCode("AcctCode"))) Then
+                If (mblnAddNew OrElse i <> cboAccountingCode.SelectedIndex - 1) AndAlso
+                   Trim(UCase(txtAccountingCode.Text)) = Trim(UCase(p_dtrAccountingCode("AcctCode"))) Then
                     MsgBox(m_sMsg_Accounting_code_in_use, MsgBoxStyle.OkOnly, m_sMsg_BelroVan)
                     mvalidated = False
                     txtAccountingCode.Focus()
@@ -1263,7 +1284,7 @@ Public Class frmSetAccSet
             Exit Sub
         End If
 
-        If cboPostingCat.SelectedValue = Nothing Then
+        If cboPostingCat.SelectedValue Is Nothing OrElse CInt(cboPostingCat.SelectedValue) = -1 Then
             MsgBox(m_sMsg_Posting_category_must_not_be_blank, MsgBoxStyle.OkOnly, m_sMsg_BelroVan)
             mvalidated = False
             cboPostingCat.Focus()
@@ -1309,6 +1330,7 @@ Public Class frmSetAccSet
         txtAccountingCode.Visible = False
         cboAccountingCode.Focus()
 
+        mdtAccountingCode.RejectChanges()
         ClearCode()
         EnableControls(False)
         pbSave.Enabled = False
@@ -1333,8 +1355,8 @@ Public Class frmSetAccSet
         End If
 
         pbSave.Enabled = True
-        PopulateAccountingCode()
         EnableControls(True)
+        PopulateAccountingCode()
         EnableControlsByUser()
     End Sub
 
@@ -1357,8 +1379,8 @@ Public Class frmSetAccSet
         If Not m_bLoading Then
             ' A hidden combo means add or modify mode, where the ledger change reopens fields that
             ' a category may have locked. With a code selected, the change goes into the cached
-            ' row instead. It stays there until InitializeForm fetches the table again, which
-            ' Cancel does not do.
+            ' row instead. It stays there until InitializeForm fetches the table again or Cancel
+            ' discards it.
             If cboAccountingCode.Visible = False Then
                 txtBudget.Enabled = True
                 txtFixedAmount.Enabled = True
@@ -1591,7 +1613,8 @@ Public Class frmSetAccSet
         blnCodeAlreadyExists = False
         For i = 0 To mdtAccountingCode.Rows.Count - 1
             p_dtrAccountingCode = mdtAccountingCode.Rows(i)
-            If Trim(UCase(txtAccountingCode.Text)) = Trim(UCase(p_dtrAccountingCode("AcctCode"))) Then
+            If (mblnAddNew OrElse i <> cboAccountingCode.SelectedIndex - 1) AndAlso
+               Trim(UCase(txtAccountingCode.Text)) = Trim(UCase(p_dtrAccountingCode("AcctCode"))) Then
                 MsgBox(m_sMsg_Accounting_code_in_use, MsgBoxStyle.OkOnly, m_sMsg_BelroVan)
                 mvalidated = False
                 blnCodeAlreadyExists = True
