@@ -41,8 +41,9 @@ Partial Public Class frmSetActv
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
-        ' The Catch above swallows every error, so this always runs and the load flag never stays
+        ' The Catch above handles every error, so this always runs and the load flag never stays
         ' set after loading.
         mblnFormLoad = False
     End Sub
@@ -174,6 +175,7 @@ Partial Public Class frmSetActv
             AddHandler cboAddlIncrement.KeyDown, AddressOf BelroVan.Business.Utility.ComboKeyDown
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
