@@ -165,7 +165,8 @@ Partial Public Class frmSetActv
             End With
 
         Catch ex As Exception
-
+            mblnSettingupGrid = False
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
