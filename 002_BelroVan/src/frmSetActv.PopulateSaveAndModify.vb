@@ -186,6 +186,7 @@ Partial Public Class frmSetActv
         ' The flag only becomes True if every conversion and the database update succeed. A blank
         ' or non-numeric date, quantity or duration makes CDate, CInt or CDbl throw, which skips
         ' the update and the button reset.
+        Dim blnRowAdded As Boolean = False
         Try
             mblnRecordSaved = False
             Dim iActivityInfoRow As Integer = 0
@@ -195,6 +196,7 @@ Partial Public Class frmSetActv
             ' with none it lands at index 0.
             If mdtActivity.Rows.Count = 0 OrElse mblnAddNew Then
                 mdtActivity.Rows.Add(mdtActivity.NewRow())
+                blnRowAdded = True
                 iActivityInfoRow = IIf(mdtActivity.Rows.Count > 1, mdtActivity.Rows.Count - 1, 0)
             End If
 
@@ -213,7 +215,7 @@ Partial Public Class frmSetActv
             mdtActivity.Rows(iActivityInfoRow)("EndDate") = CDate(txtEndDate.Text)
             ' A blank time is stored as DBNull rather than an empty string.
             mdtActivity.Rows(iActivityInfoRow)("StartTime") = IIf(cboStartTime.Text.Trim <> "", cboStartTime.Text, DBNull.Value)
-            mdtActivity.Rows(iActivityInfoRow)("EndTime") = IIf(cboStartTime.Text.Trim <> "", cboEndTime.Text, DBNull.Value)
+            mdtActivity.Rows(iActivityInfoRow)("EndTime") = IIf(cboEndTime.Text.Trim <> "", cboEndTime.Text, DBNull.Value)
 
             If cboFrequency.SelectedValue = Activity.ActivityFrequency.TimedInterval Then
                 mdtActivity.Rows(iActivityInfoRow)("StartTime2") = IIf(cboStartTime2.Text.Trim <> "", cboStartTime2.Text, DBNull.Value)
@@ -325,6 +327,7 @@ Partial Public Class frmSetActv
             pbSave.Enabled = True
             mblnAddNew = False
         Catch ex As Exception
+            If blnRowAdded AndAlso Not mblnRecordSaved Then mdtActivity.Rows.RemoveAt(mdtActivity.Rows.Count - 1)
             MsgBox(ex.Message)
         End Try
     End Sub
