@@ -55,7 +55,7 @@ Partial Public Class frmSetActv
         End If
         iMaxRecCount = 0
         If Not mblnAddNew Then
-            BelroVan.Business.Activity.GetMaxReservedCountForActv(m_intActivityID)
+            iMaxRecCount = BelroVan.Business.Activity.GetMaxReservedCountForActv(m_intActivityID)
         End If
         If txtTotalItems.Text.Trim = "" Then
             mblnValidated = False
