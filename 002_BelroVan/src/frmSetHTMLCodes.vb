@@ -47,7 +47,7 @@ Public Class frmSetHTMLCodes
             Me.Close()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
