@@ -379,7 +379,7 @@ Partial Public Class frmSetIntAccBWTW
                         Throw New Exception("Error retrieving CRS RL Check Conversion XML: " & sMsg)
                     End If
                 ElseIf InStr(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML, "<fault", vbTextCompare) > 0 Then
-                    Dim sMsg As String = VM_Xml.GetXML(Globals.LORDATIX_Interface.LORDATIX_XML, "", "<faultstring", ">", 1, False)
+                    Dim sMsg As String = VM_Xml.GetXML(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML, "", "<faultstring", ">", 1, False)
                     If Not sMsg Is Nothing AndAlso Not sMsg.Trim = "" Then
                         Throw New Exception("Error retrieving CRS RL Check Conversion XML: " & sMsg)
                     End If
