@@ -188,6 +188,7 @@ Partial Public Class frmSetIntAccBWTW
             GroupBox6.Visible = False
             GroupBox5.Enabled = False
             GroupBox6.Enabled = False
+            bFormLoaded = bPrevLoad
             Exit Sub
         Else
             GroupBox5.Visible = True
@@ -234,14 +235,14 @@ Partial Public Class frmSetIntAccBWTW
                 .Item(1, 4) = -1
                 .Item(1, 5) = False
             End With
-            ' From here iIndex is the grid offset, one ahead of iDel, while iDel walks mdtTWRT
-            ' from its first row. The appended OVERALL row lies past the end of the loop.
+            ' From here iIndex is the grid offset, advanced only for rows that are shown, while
+            ' iDel walks mdtTWRT from its first row. The appended OVERALL row is skipped by name.
             iIndex += 1
         End If
 
         Dim iDel As Integer
         iDel = 0
-        While iIndex < mdtTWRT.Rows.Count
+        While iDel < mdtTWRT.Rows.Count
             ' Rows with a null room type, or named OVERALL, are not copied, so only the row added
             ' above shows as OVERALL. Option Compare Text makes the name test ignore case.
             If Not mdtTWRT.Rows(iDel)("RoomType") Is Nothing AndAlso mdtTWRT.Rows(iDel)("RoomType") IsNot DBNull.Value Then
@@ -255,9 +256,9 @@ Partial Public Class frmSetIntAccBWTW
                         .Item(iIndex + 1, 4) = CType(mdtTWRT.Rows(iDel)("CutoffID"), Integer)
                         .Item(iIndex + 1, 5) = False
                     End With
+                    iIndex += 1
                 End If
             End If
-            iIndex += 1
             iDel += 1
         End While
 
