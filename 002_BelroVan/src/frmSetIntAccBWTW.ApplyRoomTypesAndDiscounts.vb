@@ -289,9 +289,11 @@ Partial Public Class frmSetIntAccBWTW
                         ' so pending edits are stored against the row being left, not the one
                         ' being entered. Nothing is applied while m_bFirstInit is set.
                         If Not m_bFirstInit Then
+                            m_RowRT = e.OldRange.r2
                             ApplyDiscounts()
                             If mblnRateLevelEnabled AndAlso GrpRateLevel.Visible Then ApplyRateLevelDiscounts()
                             ApplyRoomTypes()
+                            m_RowRT = e.NewRange.r2
                         End If
                         m_iSelected_BWRTID = grdTWRT.Item(e.NewRange.r2, 0)
                         ' A -1 room type or a rate-level grid load skips PopulateAllocations. The
