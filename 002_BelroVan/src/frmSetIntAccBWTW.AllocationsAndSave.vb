@@ -267,8 +267,12 @@ Partial Public Class frmSetIntAccBWTW
             mdtDevice_CR.Rows(0)("WS_ClientID") = txtWS_ClientID.Text
             mdtDevice_CR.Rows(0)("OB_Enabled") = chkOBEnabled.Checked
             ' The "0" prefix turns empty text into 0: "" becomes 0, and "12" becomes "012", which
-            ' is 12.
-            mdtDevice_CR.Rows(0)("OB_MaxRooms") = CInt("0" & txtOBMaxRooms.Text)
+            ' is 12. Text that is still not numeric with the prefix is stored as 0.
+            If IsNumeric("0" & txtOBMaxRooms.Text) Then
+                mdtDevice_CR.Rows(0)("OB_MaxRooms") = CInt("0" & txtOBMaxRooms.Text)
+            Else
+                mdtDevice_CR.Rows(0)("OB_MaxRooms") = 0
+            End If
             mdtDevice_CR.Rows(0)("EnrollPopUp_Enabled") = ChkEnrollPopUp.Checked
             mdtDevice_CR.Rows(0)("EnforceLocalRateLevel") = chkEnforceLocalRateLevel.Checked
             mdtDevice_CR.Rows(0)("EnablePlanPkgMap") = chkEnablePlanPkgMap.Checked
@@ -320,7 +324,8 @@ Partial Public Class frmSetIntAccBWTW
                 Business.Globals.Tables.Update(mdtDeviceIPC)
             End If
             If Not mdtSystemParam Is Nothing AndAlso mdtSystemParam.Rows.Count > 0 Then Business.Globals.SQLServer.UpdateByDataTable(mdtSystemParam, "")
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
