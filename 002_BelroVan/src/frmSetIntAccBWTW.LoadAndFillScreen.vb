@@ -84,13 +84,13 @@ Partial Public Class frmSetIntAccBWTW
             pbCopy.Visible = False
             pbCopy.Enabled = False
         End If
-        pbLORDATIXSetup.Enabled = pbLORDATIXSetup.Visible AndAlso Globals.VM_EmpLogIn.Supervisor AndAlso Not mblnIsSureStay
+        pbLORDATIXSetup.Enabled = Globals.VM_EmpLogIn.Supervisor AndAlso Not mblnIsSureStay
         If mdtSeasons IsNot Nothing AndAlso mdtSeasons.Rows.Count > 0 Then mdtSeasons.Clear()
         mdtSeasons = TwoWay.GetTWSeasonView(0)
 
         Try
             ' m_bFirstInit is True only while the grids are built and ShowBW runs. If either
-            ' throws, the empty Catch leaves it True.
+            ' throws, the Catch clears it.
             m_bFirstInit = True
 
             SetupTwoWaygrids()
@@ -99,8 +99,7 @@ Partial Public Class frmSetIntAccBWTW
             gbCom2.Visible = True
             m_bFirstInit = False
 
-            ' Any exception from here is swallowed. The remaining fields stay unfilled and txtID,
-            ' txtIPaddress and txtIPport keep their designer enabled state.
+            ' Any exception from here is shown and the form is closed without being marked loaded.
             sbFillScreen()
 
             If Globals.VM_EmpLogIn.EmployeeID = 1 Then
@@ -112,7 +111,11 @@ Partial Public Class frmSetIntAccBWTW
                 txtIPaddress.Enabled = False
                 txtIPport.Enabled = False
             End If
-        Catch
+        Catch ex As Exception
+            m_bFirstInit = False
+            MsgBox(ex.Message)
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
+            Exit Sub
         End Try
 
         bFormLoaded = True
