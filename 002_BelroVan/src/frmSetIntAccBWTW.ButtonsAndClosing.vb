@@ -242,6 +242,7 @@ Partial Public Class frmSetIntAccBWTW
 
         ' show form
         f.ShowDialog()
+        f.Dispose()
 
         Dim oCmd As Object
         Dim m_sCurrentCmd As String
@@ -427,12 +428,14 @@ Partial Public Class frmSetIntAccBWTW
 
                 ' show form
                 f.ShowDialog()
+                f.Dispose()
             Else
                 Dim f As New frmFrotoAva
                 f.StartingLoc = Me.PointToScreen(Me.Location)
 
                 ' show form
                 f.ShowDialog()
+                f.Dispose()
             End If
 
             Exit Sub
@@ -445,6 +448,7 @@ Partial Public Class frmSetIntAccBWTW
         Dim f As New frmTWGrpUpload()
 
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
 
@@ -452,6 +456,7 @@ Partial Public Class frmSetIntAccBWTW
         Dim f As New frmTWResUploadOpt
 
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
 
