@@ -353,7 +353,7 @@ Partial Public Class frmSetIntAccBWTW
 
         While n < grdTWRateLevelAlloc.Rows.Count
             ' The scan includes header row 0.
-            If grdTWRateLevelAlloc(n, 5) = RateLevelID Then
+            If CStr(grdTWRateLevelAlloc(n, 5)) = CStr(RateLevelID) Then
                 bExists = True
                 Exit While
             End If
