@@ -67,10 +67,10 @@ Partial Public Class frmSetIntAccBWTW
 
             bFormLoaded = False
             While i < mdtRateLevelAlloc.Rows.Count
-                ' Rows with no CodeTW and LVLA rows are skipped without adding a grid row, so
-                ' later rows still write to i + 1 and leave empty grid rows behind.
+                ' Rows with no CodeTW and LVLA rows are skipped, so later rows still write to
+                ' i + 1 and leave empty grid rows behind.
                 If mdtRateLevelAlloc.Rows(i)("CodeTW") IsNot Nothing AndAlso mdtRateLevelAlloc.Rows(i)("CodeTW") IsNot DBNull.Value AndAlso CStr(mdtRateLevelAlloc.Rows(i)("CodeTW")) <> "LVLA" Then
-                    grdTWRateLevelAlloc.Rows.Add()
+                    grdTWRateLevelAlloc.Rows.Count = i + 3
                     If iVMRTId > 0 Then
                         If CInt(mdtRateLevelAlloc.Rows(i)("TW_SeasonID")) = m_iSelectedSeasonID AndAlso CInt(mdtRateLevelAlloc.Rows(i)("RoomTypeID")) = iVMRTId AndAlso CInt(mdtRateLevelAlloc.Rows(i)("TW_RateLevelID")) <> -1 Then
                             grdTWRateLevelAlloc.Item(i + 1, 0) = CInt(mdtRateLevelAlloc.Rows(i)("TW_RateLevelID"))
@@ -291,6 +291,7 @@ Partial Public Class frmSetIntAccBWTW
             PopulateRoomTypes()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
 
         End Try
@@ -337,6 +338,7 @@ Partial Public Class frmSetIntAccBWTW
 
             ' The dialog is modal, so the references are only released after it closes.
             frmShowCRSVsPMSGridLoc.ShowDialog()
+            frmShowCRSVsPMSGridLoc.Dispose()
             dtCRSRLMasterInfo = Nothing
             dtCRSRLRoomTypeHeaders = Nothing
             dtCRSRLRateHeaders = Nothing
