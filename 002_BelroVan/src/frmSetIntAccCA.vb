@@ -89,11 +89,13 @@ Public Class frmSetIntAccCA
     End Sub
 
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
-        ' Changes are saved when the form closes, and any error during that save is discarded.
+        ' Changes are saved when the form closes, and any error during that save is shown.
         Try
             Call sbSaveData()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub sbSaveData()
@@ -488,6 +490,7 @@ Public Class frmSetIntAccCA
             Next
 
             lstAccType.SetItemChecked(e.Index, True)
+            e.NewValue = CheckState.Checked
             mdsDevice_CA.Tables(0).Rows(e.Index).Item("Is_Used") = True
 
             bFormLoaded = True
@@ -680,6 +683,7 @@ Public Class frmSetIntAccCA
         Try
             Call sbSaveData()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
     Private Sub cbNoCharge_Click(sender As Object, e As EventArgs) Handles cbNoCharge.Click
