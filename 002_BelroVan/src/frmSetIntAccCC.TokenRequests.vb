@@ -269,7 +269,7 @@ Partial Public Class frmSetIntAccCC
                     TokenRaw = arrResponse(1)
                 End If
 
-                Dim PurchAuth As Integer
+                Dim PurchAuth As Integer = entityCC.CCAuthID
                 ' Characters 4 to 8 must read "TOKEN". Other accepted replies leave the row
                 ' unchanged.
                 If Mid(Globals.CC_Interface.CC_RawData, 4, 5) = "TOKEN" Then
@@ -277,7 +277,7 @@ Partial Public Class frmSetIntAccCC
                         If UBound(arrResponse) >= 7 Then
                             ' The eighth field (index 7) gives the row ID to update; the "0"
                             ' prefix turns an empty field into 0. If the reply has fewer fields,
-                            ' PurchAuth stays 0.
+                            ' PurchAuth keeps the card's CCAuthID.
                             PurchAuth = CInt("0" & arrResponse(7))
                         End If
                         CreditCard.UpdateCCAuthToken(PurchAuth, Crypto2011.EncryptData(NewMaskCCNum), TokenRaw, "", CreditCard.CCType.Unknown, "", "", "")
@@ -380,7 +380,7 @@ Partial Public Class frmSetIntAccCC
                 If Mid(Globals.CC_Interface.CC_RawData, 4, 5) = "TOKEN" Then
                     For idx = 0 To ccEntities.Count - 1
                         entityCC = ccEntities.Item(idx)
-                        If Not IsNothing(arrTokens(idx)) AndAlso arrTokens(idx) <> "" Then
+                        If idx <= UBound(arrTokens) AndAlso Not IsNothing(arrTokens(idx)) AndAlso arrTokens(idx) <> "" Then
                             Dim intCCType As Integer
                             ' A returned value is stored only if it passes IsValidCard. Otherwise
                             ' control falls through to the log and mask below.
