@@ -198,7 +198,7 @@ Partial Public Class frmSetIntAccCC
                         ' The real password stays in msCertPW. The box shows only the first and
                         ' last characters, with stars in between, so an 8-character password shows
                         ' as its first character, six stars and its last character.
-                        txtBIN.Text = Strings.Left(msCertPW, 1) & StrDup(Len(msCertPW) - 2, "*") & Strings.Right(msCertPW, 1)
+                        txtBIN.Text = Strings.Left(msCertPW, 1) & StrDup(Math.Max(Len(msCertPW) - 2, 0), "*") & Strings.Right(msCertPW, 1)
                     End If
                     .Dispose()
                 End With
@@ -369,7 +369,7 @@ Partial Public Class frmSetIntAccCC
                     ' EMV shows a single lane column, captioned for Elavon, and adds the IP
                     ' address and port columns.
                     Case "Elavon - EMV"
-                        .Columns(1).Caption = m_sMsg_EL_LANE
+                        .Columns(2).Caption = m_sMsg_EL_LANE
                         .Columns(7).Caption = m_sMsg_IP_Address
                         .Columns(8).Caption = m_sMsg_IP_Port
                         .Splits(0).DisplayColumns(1).Visible = False
