@@ -66,8 +66,8 @@ Partial Public Class frmSetIntAccCC
 
     ''' <summary>
     ''' Runs before the base close handling. The selected port gets the credit card tag, pending
-    ''' edits are committed, and all four device tables are written back. cboPort.Text must hold a
-    ''' whole number, because CInt converts it below.
+    ''' edits are committed, and all four device tables are written back. If cboPort.Text does not
+    ''' hold a number, no port gets the tag.
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         Dim s As Short
@@ -78,7 +78,7 @@ Partial Public Class frmSetIntAccCC
                 ' Option Compare Text makes this comparison case-insensitive, so "credit card" is
                 ' also cleared.
                 If .Rows(s).Item("Description") = csPortDesc Then .Rows(s).Item("Description") = ""
-                If .Rows(s).Item("PortNum") = CInt(cboPort.Text) Then .Rows(s).Item("Description") = csPortDesc
+                If IsNumeric(cboPort.Text) AndAlso .Rows(s).Item("PortNum") = CInt(cboPort.Text) Then .Rows(s).Item("Description") = csPortDesc
             Next
         End With
 
@@ -99,6 +99,8 @@ Partial Public Class frmSetIntAccCC
         ' Runs after the tables are saved, so the interface takes the card type from the settings
         ' just stored.
         Globals.CC_Interface.CC_Type = GetCCType()
+
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub frmSetIntAccCC_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
