@@ -59,7 +59,7 @@ Partial Public Class frmSetIntAccCC
                 ' so "30 days" becomes 30. CInt then rounds halves to even, so "2.5" becomes 2.
                 mdsDevice_CC.Tables(0).Rows(intTemp).Item("fa_days") = CInt(Val(txtFutureDays.Text))
                 mdsDevice_CC.Tables(0).Rows(intTemp).Item("maxdaystoauth") = CInt(Val(txtMaxDaysToAuth.Text))
-                mdsDevice_CC.Tables(0).Rows(intTemp).Item("per_day") = txtPerDay.Text
+                mdsDevice_CC.Tables(0).Rows(intTemp).Item("per_day") = CDec(Val(txtPerDay.Text))
                 mdsDevice_CC.Tables(0).Rows(intTemp).Item("one_time") = chkOneTime.Checked
 
             Case "FDMS - Internet"
@@ -211,13 +211,13 @@ Partial Public Class frmSetIntAccCC
         Select Case CCProcessorType
             Case CCProcessor.ccElavonEMV, CCProcessor.ccElavon, CCProcessor.ccMerchantLink, CCProcessor.ccTransactionLink
                 ' UpdateData commits any pending grid edit before the lane table is saved. An
-                ' exception from the lane save is caught, so the audit entries below are still
+                ' exception from the lane save is shown, and the audit entries below are still
                 ' written.
                 Try
                     grdCCLane.UpdateData()
                     Tables.Update(mdtCCLane)
                 Catch ex As Exception
-
+                    MsgBox(ex.Message)
                 End Try
 
         End Select
@@ -334,7 +334,7 @@ Partial Public Class frmSetIntAccCC
                         mdsDevice_CC.Tables(0).Rows(intTemp).Item("Is_Used") = False
                     Next
                     lstAccType.SetItemChecked(e.Index, True)
-                    mdsDevice_CC.Tables(0).Rows(e.Index).Item("Is_Used") = True
+                    mdsDevice_CC.Tables(0).Rows(e.Index).Item("Is_Used") = (e.NewValue = CheckState.Checked)
                 End If
             Catch ex As Exception
                 If ex.Message <> "" Then MsgBox(ex.Message)
