@@ -256,8 +256,8 @@ Partial Public Class frmSetIntAccCC
                 Me.lblPacket.Text = m_sMsg_15_Sending_Request & "..."
 
                 CC_Interface.CC_AuthCodeID = "0"
-                ' CLng throws on empty or non-numeric input, which lands in the outer Catch and
-                ' leaves "Sending Request..." shown; the format pads to at least four digits, e.g.
+                ' CLng throws on empty or non-numeric input, which lands in the outer Catch that
+                ' clears the status and shows the error; the format pads to at least four digits, e.g.
                 ' 7 gives "0007" and 12345 stays "12345".
                 CC_Interface.CCS_FDMS_VendorID = Format(CLng(txtServiceName.Text), "0000")
                 ' The raw response is shown only when ProcessCC reports success.
@@ -287,9 +287,11 @@ Partial Public Class frmSetIntAccCC
                 CC_Interface.ProcessCC(enFNCodesToCLI.enFN_FDMS_finished, False, enQuePrio.enQP_immediate, 30000)
             End If
 
-        Catch
-            ' Any failure in any branch ends the handler here with no message to the user.
+        Catch ex As Exception
+            ' Any failure in any branch ends the handler here, clears the status and shows the error.
             Console.Write("ERROR")
+            Me.lblPacket.Text = ""
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
