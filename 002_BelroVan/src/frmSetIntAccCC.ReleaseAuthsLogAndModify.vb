@@ -175,7 +175,6 @@ Partial Public Class frmSetIntAccCC
                                     VMGlobals.CC_Interface.CCD_TxnNumber = txNum
                                     VMGlobals.CC_Interface.ProcessCC(enFNCodesToCLI.CCOnVoidPending, True, enQuePrio.Normal, 30000)
                                 End If
-                                UpdateCCAuthStatus(iCCAuthID, CCVoided, 0, True)
                                 ' A reply that does not start with "AA" is turned into an
                                 ' exception, so the per-card handler reports it and the loop goes
                                 ' on to the next card.
@@ -183,6 +182,7 @@ Partial Public Class frmSetIntAccCC
                                     lblPacket.Text = m_sMsg_5_Error & ": " & CC_Interface.CC_RawData
                                     Throw New Exception(m_sMsg_29_Error_Processing_Reversal_for & " : " & GetCCMask(Crypto2011.DecryptData(CStr(dataRow1("CCNum"))), 4, "X", True, 4) & vbNewLine & m_sMsg_4_Data & ": " & CC_Interface.CC_RawData)
                                 End If
+                                UpdateCCAuthStatus(iCCAuthID, CCVoided, 0, True)
                             End If
                         End If
                     Catch ex As Exception
