@@ -159,6 +159,7 @@ Partial Public Class frmSetIntAccCC
         ' The switch goes ahead only if the call succeeds and the reply starts with "AA:".
         If Not CC_Interface.ProcessCC(enFNCodesToCLI.fnSwitchCCS, True, enQuePrio.pmNormal, 30000) _
         OrElse Strings.Left(CC_Interface.CC_RawData, 3) <> "AA:" Then
+            Me.Cursor = Cursors.Default
             MsgBox(m_sMsg_66_MerchantLink_interface_is_not_active_C)
 
             Exit Sub
@@ -223,8 +224,7 @@ Partial Public Class frmSetIntAccCC
 
                 sCmd = "usp_VM_CC_GetForTokenize"
                 dt = Globals.SQLServer.ExecSPReturnDT(sCmd, Nothing, "CCAuth")
-                ' When no card rows come back, everything below is skipped, including
-                ' SetTokenFlag(False) and the success message.
+                ' When no card rows come back, only the card pass is skipped.
                 If Not dt Is Nothing AndAlso dt.Rows.Count > 0 Then
                     prgTokenize.Step = 1
                     prgTokenize.Minimum = 0
@@ -238,6 +238,7 @@ Partial Public Class frmSetIntAccCC
                     Else
                         SingleTokenize(dt, prgTokenize, blnResetEncByDefault, mblnTokenized)
                     End If
+                End If
 
                     If blnResetEncByDefault Then
                         Try
@@ -320,7 +321,6 @@ Partial Public Class frmSetIntAccCC
 
                     lblTokenize.Text = m_sMsg_30_Process_finished_successfully
                     MsgBox(lblTokenize.Text, MsgBoxStyle.OkOnly)
-                End If
             End If
 
         Catch ex As Exception
