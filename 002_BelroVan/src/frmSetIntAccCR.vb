@@ -37,6 +37,7 @@ Partial Public Class frmSetIntAccCR
     Dim sPortDesc As String
     Dim sDevType As String
     Dim sIntNum As String
+    Dim mbSaveFailed As Boolean = False
 #End Region
 
     ''' <summary>
@@ -173,15 +174,15 @@ Partial Public Class frmSetIntAccCR
         ' Lookup rows for this interface are deleted and rebuilt from the grids below, so the
         ' grids alone decide what is stored. A row cleared in a grid is gone after save.
         With mdtDevice_CR_LUTa
-            For i = 0 To .Rows.Count - 1
-                If .Rows(i).Item("AcntType") = CInt(sIntNum) Then
+            For i = .Rows.Count - 1 To 0 Step -1
+                If .Rows(i).RowState <> DataRowState.Deleted AndAlso .Rows(i).Item("AcntType") = CInt(sIntNum) Then
                     .Rows(i).Delete()
                 End If
             Next i
         End With
         With mdtDevice_CR_LUTt
-            For i = 0 To .Rows.Count - 1
-                If .Rows(i).Item("AcntType") = CInt(sIntNum) Then
+            For i = .Rows.Count - 1 To 0 Step -1
+                If .Rows(i).RowState <> DataRowState.Deleted AndAlso .Rows(i).Item("AcntType") = CInt(sIntNum) Then
                     .Rows(i).Delete()
                 End If
             Next i
@@ -213,7 +214,8 @@ Partial Public Class frmSetIntAccCR
 
 
         ' Pending binding edits are committed before any table is written. If one Update throws,
-        ' the tables after it are not written and no message is shown.
+        ' the tables after it are not written and the error is shown.
+        mbSaveFailed = False
         Try
             Me.BindingContext(mdtDevice_CR).EndCurrentEdit()
             Me.BindingContext(mdtDevice_CR_LUTa).EndCurrentEdit()
@@ -229,8 +231,9 @@ Partial Public Class frmSetIntAccCR
             Globals.Tables.Update(mdtDevicePA)
             Globals.Tables.Update(mdtDeviceIPC)
 
-        Catch
-
+        Catch ex As Exception
+            mbSaveFailed = True
+            MessageBox.Show(ex.Message, m_sMsg_0xe4e6d0df_BelroVan, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -629,6 +632,7 @@ Partial Public Class frmSetIntAccCR
     Private Sub pbUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
         ' Saves first, so the stored settings are current when the restart is sent.
         sbSaveData()
+        If mbSaveFailed Then Exit Sub
         DeviceServer.sbSend(enFNCodesToSRV.DeviceRestart, sDevType)
     End Sub
 
