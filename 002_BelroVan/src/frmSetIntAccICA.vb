@@ -170,14 +170,14 @@ Public Class frmSetIntAccICA
     End Sub
 
     ''' <summary>
-    ''' Closing the form always saves, and any error is discarded, so an edit is kept even without
-    ''' pressing Save.
+    ''' Closing the form always saves, and any error is shown in a message, so an edit is kept even
+    ''' without pressing Save.
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         Try
             Call sbSaveData()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -688,32 +688,36 @@ Public Class frmSetIntAccICA
         BindingContext(mdsDeviceIPC, "DeviceInterfacePostingCodes").EndCurrentEdit()
 
         ' Each table is written in its own Try, so one failed update does not stop the others.
-        ' Failures are discarded without a message.
+        ' Failures are collected and raised together once every table has been tried.
+        Dim sErr As String = ""
         Try
             Globals.Tables.Update(mdsDevice_ICA, "DeviceInterface_ICA")
         Catch ex As Exception
-
+            sErr &= ex.Message & vbCrLf
         End Try
         Try
             Globals.Tables.Update(mdsDevice_ICA_WU, "DeviceInterface_ICA_WU")
         Catch ex As Exception
-
+            sErr &= ex.Message & vbCrLf
         End Try
         Try
             Globals.Tables.Update(mdsDevices, "DeviceInterfaces")
         Catch ex As Exception
-
+            sErr &= ex.Message & vbCrLf
         End Try
         Try
             Globals.Tables.Update(mdsDevicePA, "DevicePortAssignment")
         Catch ex As Exception
-
+            sErr &= ex.Message & vbCrLf
         End Try
         Try
             Globals.Tables.Update(mdsDeviceIPC, "DeviceInterfacePostingCodes")
         Catch ex As Exception
-
+            sErr &= ex.Message & vbCrLf
         End Try
+        If sErr <> "" Then
+            Throw New ApplicationException(sErr)
+        End If
 
 
     End Sub
@@ -746,6 +750,7 @@ Public Class frmSetIntAccICA
             Next
 
             lstAccType.SetItemChecked(e.Index, True)
+            e.NewValue = CheckState.Checked
             mdsDevice_ICA.Tables(0).Rows(e.Index)("Is_Used") = True
             mdsDevice_ICA_WU.Tables(0).Rows(e.Index)("Is_Used") = True
             bFormLoaded = True
@@ -753,6 +758,7 @@ Public Class frmSetIntAccICA
     End Sub
 
     Private Sub g1_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g1.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         Dim mdr As DataRow = mdsDevice_ICA.Tables(0).Rows(lstAccType.SelectedIndex)
 
         ' An emptied cell is skipped, so clearing a cell leaves the stored character or position
@@ -861,7 +867,12 @@ Public Class frmSetIntAccICA
     Private Sub pbUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
         ' Saves before notifying the device server, so the rows are written when ICA_UPDATE is
         ' sent.
-        Call sbSaveData()
+        Try
+            Call sbSaveData()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            Exit Sub
+        End Try
         Globals.DeviceServer.sbSend(enFNCodesToSRV.ICA_UPDATE, csDevType)
     End Sub
 
@@ -907,43 +918,43 @@ Public Class frmSetIntAccICA
             mdrICA("ResponseCode") = txtResCode.Text
             mdrICA("postNC") = cbNoCharge.Checked
             mdrICA("VER_c1") = g1.TextMatrix(2, 0)
-            mdrICA("VER_p1") = g1.TextMatrix(2, 1)
+            mdrICA("VER_p1") = IIf(g1.TextMatrix(2, 1) = "", DBNull.Value, Val(g1.TextMatrix(2, 1)))
             mdrICA("VER_c2") = g1.TextMatrix(3, 0)
-            mdrICA("VER_p2") = g1.TextMatrix(3, 1)
+            mdrICA("VER_p2") = IIf(g1.TextMatrix(3, 1) = "", DBNull.Value, Val(g1.TextMatrix(3, 1)))
             mdrICA("VER_c3") = g1.TextMatrix(4, 0)
-            mdrICA("VER_p3") = g1.TextMatrix(4, 1)
+            mdrICA("VER_p3") = IIf(g1.TextMatrix(4, 1) = "", DBNull.Value, Val(g1.TextMatrix(4, 1)))
             mdrICA("VER_c4") = g1.TextMatrix(5, 0)
-            mdrICA("VER_p4") = g1.TextMatrix(5, 1)
-            mdrICA("beg_seq") = g2.TextMatrix(2, 1)
-            mdrICA("end_seq") = g2.TextMatrix(2, 2)
-            mdrICA("beg_date") = g2.TextMatrix(3, 1)
-            mdrICA("end_date") = g2.TextMatrix(3, 2)
-            mdrICA("beg_time") = g2.TextMatrix(4, 1)
-            mdrICA("end_time") = g2.TextMatrix(4, 2)
-            mdrICA("beg_room") = g2.TextMatrix(5, 1)
-            mdrICA("end_room") = g2.TextMatrix(5, 2)
-            mdrICA("beg_phone") = g2.TextMatrix(6, 1)
-            mdrICA("end_phone") = g2.TextMatrix(6, 2)
-            mdrICA("beg_dur") = g2.TextMatrix(7, 1)
-            mdrICA("end_dur") = g2.TextMatrix(7, 2)
-            mdrICA("beg_dur_start") = g2.TextMatrix(8, 1)
-            mdrICA("end_dur_start") = g2.TextMatrix(8, 2)
-            mdrICA("beg_dur_end") = g2.TextMatrix(9, 1)
-            mdrICA("end_dur_end") = g2.TextMatrix(9, 2)
+            mdrICA("VER_p4") = IIf(g1.TextMatrix(5, 1) = "", DBNull.Value, Val(g1.TextMatrix(5, 1)))
+            mdrICA("beg_seq") = Val(g2.TextMatrix(2, 1))
+            mdrICA("end_seq") = Val(g2.TextMatrix(2, 2))
+            mdrICA("beg_date") = Val(g2.TextMatrix(3, 1))
+            mdrICA("end_date") = Val(g2.TextMatrix(3, 2))
+            mdrICA("beg_time") = Val(g2.TextMatrix(4, 1))
+            mdrICA("end_time") = Val(g2.TextMatrix(4, 2))
+            mdrICA("beg_room") = Val(g2.TextMatrix(5, 1))
+            mdrICA("end_room") = Val(g2.TextMatrix(5, 2))
+            mdrICA("beg_phone") = Val(g2.TextMatrix(6, 1))
+            mdrICA("end_phone") = Val(g2.TextMatrix(6, 2))
+            mdrICA("beg_dur") = Val(g2.TextMatrix(7, 1))
+            mdrICA("end_dur") = Val(g2.TextMatrix(7, 2))
+            mdrICA("beg_dur_start") = Val(g2.TextMatrix(8, 1))
+            mdrICA("end_dur_start") = Val(g2.TextMatrix(8, 2))
+            mdrICA("beg_dur_end") = Val(g2.TextMatrix(9, 1))
+            mdrICA("end_dur_end") = Val(g2.TextMatrix(9, 2))
             mdsDevice_ICA.Tables(0).Rows.Add(mdrICA)
 
             Dim mdrICAWU As DataRow = mdsDevice_ICA_WU.Tables(0).NewRow
             mdrICAWU("DEVID") = Val(csIntNum)
             mdrICAWU("Acnt_Type") = sAcntName
             mdrICAWU("Is_Used") = False
-            mdrICAWU("Beg_Room") = g4.TextMatrix(2, 1)
-            mdrICAWU("End_Room") = g4.TextMatrix(2, 2)
-            mdrICAWU("Beg_Date") = g4.TextMatrix(3, 1)
-            mdrICAWU("End_Date") = g4.TextMatrix(3, 2)
-            mdrICAWU("Beg_Time") = g4.TextMatrix(4, 1)
-            mdrICAWU("End_Time") = g4.TextMatrix(4, 2)
-            mdrICAWU("Beg_Time_WU") = g4.TextMatrix(5, 1)
-            mdrICAWU("End_Time_WU") = g4.TextMatrix(5, 2)
+            mdrICAWU("Beg_Room") = Val(g4.TextMatrix(2, 1))
+            mdrICAWU("End_Room") = Val(g4.TextMatrix(2, 2))
+            mdrICAWU("Beg_Date") = Val(g4.TextMatrix(3, 1))
+            mdrICAWU("End_Date") = Val(g4.TextMatrix(3, 2))
+            mdrICAWU("Beg_Time") = Val(g4.TextMatrix(4, 1))
+            mdrICAWU("End_Time") = Val(g4.TextMatrix(4, 2))
+            mdrICAWU("Beg_Time_WU") = Val(g4.TextMatrix(5, 1))
+            mdrICAWU("End_Time_WU") = Val(g4.TextMatrix(5, 2))
             mdrICAWU("Wakeup") = g3.TextMatrix(2, 1)
             mdrICAWU("SetWU") = g3.TextMatrix(3, 1)
             mdrICAWU("AnsweredWU") = g3.TextMatrix(4, 1)
@@ -1026,15 +1037,16 @@ Public Class frmSetIntAccICA
     End Sub
 
     Private Sub pbSetup_Click(sender As System.Object, e As System.EventArgs) Handles pbSetup.Click
-        Dim mFrm As New frmSetIntAccICA_Setup
-        mFrm.ShowDialog(Me)
+        Using mFrm As New frmSetIntAccICA_Setup
+            mFrm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub pbSave_Click(sender As System.Object, e As System.EventArgs) Handles pbSave.Click
         Try
             Call sbSaveData()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
         ' With no selection, SelectedIndex is -1 and the screen falls back to the format in use.
         Call sbFillScreen(lstAccType.SelectedIndex)
@@ -1048,7 +1060,7 @@ Public Class frmSetIntAccICA
         ' The format must have one character per position of the duration field, ends included.
         ' For example, start 30 and end 34 gives 34 - 30 + 1 = 5, which fits "hh:mm". The row is
         ' not updated while the lengths differ.
-        If CInt(g2.TextMatrix(7, 2) - g2.TextMatrix(7, 1)) + 1 <> txtDurFmt.Text.Length Then
+        If CInt(Val(g2.TextMatrix(7, 2)) - Val(g2.TextMatrix(7, 1))) + 1 <> txtDurFmt.Text.Length Then
             MsgBox(m_sMsg_48_The_format_does_not_match_the_the_durat, MsgBoxStyle.Exclamation, m_sMsg_23_Fix_the_Duration_format)
             Exit Sub
         End If
