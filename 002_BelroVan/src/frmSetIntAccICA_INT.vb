@@ -117,6 +117,8 @@ Public Class frmSetIntAccICA_INT
         Me.Cursor = Cursors.Default
         Application.DoEvents()
 
+        MyBase.OnClosed(e)
+
     End Sub
     Private Sub frmSetIntAccICA_INT_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
