@@ -86,6 +86,7 @@ Public Class frmSetIntAccICA_LDAC
         Catch ex As Exception
             MsgBox(m_sMsg_62_There_was_a_problem_saving_the_data_pl & vbCrLf & Err.Description, MsgBoxStyle.Critical, m_sMsg_21_BelroVan_50154)
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
 
@@ -136,12 +137,13 @@ Public Class frmSetIntAccICA_LDAC
     End Sub
 
 
-    Private Sub g1_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g1.AfterEdit
+    Private Sub g1_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles g1.ValidateEdit
         Select Case e.Col
             Case 0
-                ' Under Option Compare Text, a code whose first character sorts before "2" flags
-                ' the edit as cancelled. This covers "0", "1" and an empty entry.
-                If Mid$(g1(e.Row, e.Col), 1, 1) < "2" Then e.Cancel = True
+                ' Under Option Compare Text, a code whose first character sorts before "2", such as
+                ' "0" or "1", is refused before it is stored and the cell keeps its code. An empty
+                ' entry is let through, so a row can still be cleared.
+                If g1.Editor.Text <> "" AndAlso Mid$(g1.Editor.Text, 1, 1) < "2" Then e.Cancel = True
         End Select
     End Sub
 End Class
