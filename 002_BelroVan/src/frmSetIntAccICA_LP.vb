@@ -86,6 +86,9 @@ Public Class frmSetIntAccICA_LP
 				End If
 			Catch ex As Exception
 				Console.Write(Err.Description)
+				MsgBox(m_sMsg_62_There_was_a_problem_saving_the_data_pl, MsgBoxStyle.Critical, m_sMsg_21_BelroVan_50152)
+				mdsDeviceICA_LP.RejectChanges()
+				Exit Sub
 			End Try
 		Next
 
@@ -138,12 +141,12 @@ Public Class frmSetIntAccICA_LP
 		End If
 	End Sub
 
-	Private Sub g1_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g1.AfterEdit
+	Private Sub g1_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles g1.ValidateEdit
 		Select Case e.Col
 			Case 0
-				' Only the first character is compared, as text, so "1805" and "0" are rejected.
-				' An empty cell also compares below "2".
-				If Mid(CStr(g1(e.Row, e.Col)), 1, 1) < "2" Then
+				' Only the first character is compared, as text, so "1805" and "0" are refused
+				' before they are stored. An empty entry is let through, so a row can be cleared.
+				If g1.Editor.Text <> "" AndAlso Mid(g1.Editor.Text, 1, 1) < "2" Then
 					e.Cancel = True
 				End If
 		End Select
