@@ -525,8 +525,8 @@ Public Class frmSetIntAccII
             txtHdrWidth.Text = "0" + mdtWebConfig.Rows(0).Item("HdrWidth")
             txtMaxRooms.Text = "0" + mdtWebConfig.Rows(0).Item("MaxRooms")
             txtMaxNights.Text = "0" + mdtWebConfig.Rows(0).Item("MaxNights")
-            txtDisclaimer.Text = mdtWebConfig.Rows(0).Item("Disclaimer")
-            txtChangeCancelPolicy.Text = mdtWebConfig.Rows(0).Item("ChangeCancelPolicy")
+            txtDisclaimer.Text = "" & mdtWebConfig.Rows(0).Item("Disclaimer")
+            txtChangeCancelPolicy.Text = "" & mdtWebConfig.Rows(0).Item("ChangeCancelPolicy")
             cboDefMktSgmt.SelectedValue = mdtWebConfig.Rows(0).Item("DefMarketSegmentID")
             cboDefRefCode.SelectedValue = mdtWebConfig.Rows(0).Item("DefReferralCodeID")
             cboDefRsnCode.SelectedValue = mdtWebConfig.Rows(0).Item("DefReasonCodeID")
@@ -554,7 +554,7 @@ Public Class frmSetIntAccII
                         e.Cancel = True
                         MsgBox(m_sMsg_21_Must_enter_Source_ID)
                     ElseIf Not IsDBNull(grdPromoCodes.Item(e.Row, 1)) AndAlso
-                                            grdPromoCodes.Item(e.Row, 1) <> "" AndAlso
+                                            grdPromoCodes.GetDataDisplay(e.Row, 1) <> "" AndAlso
                                                   DupSourceID(grdPromoCodes.Editor.Text, grdPromoCodes.GetDataDisplay(e.Row, 1)) Then
                         e.Cancel = True
                         MsgBox(m_sMsg_49_Cannot_have_duplicate_Source_ID_Disco)
@@ -591,15 +591,15 @@ Public Class frmSetIntAccII
                     If grdCloseDays.Editor.Text = "" Then
                         e.Cancel = True
                         MsgBox(m_sMsg_22_Must_select_Room_Type)
-                    ElseIf grdCloseDays.Item(e.Row, 1) <> "" AndAlso
+                    ElseIf grdCloseDays.GetDataDisplay(e.Row, 1) <> "" AndAlso
                                     DupCloseDay(grdCloseDays.Editor.Text, grdCloseDays.GetDataDisplay(e.Row, 1)) Then
                         e.Cancel = True
                         MsgBox(m_sMsg_44_Cannot_have_duplicate_Room_Type_Close)
                     End If
 
                 Case 1 ' Close Date cannot be dup
-                    If grdCloseDays.Item(e.Row, 0) <> 0 AndAlso
-                                   DupCloseDay(grdCloseDays.Editor.Text, grdCloseDays.GetDataDisplay(e.Row, 1)) Then
+                    If grdCloseDays.GetDataDisplay(e.Row, 0) <> "" AndAlso
+                                   DupCloseDay(grdCloseDays.GetDataDisplay(e.Row, 0), grdCloseDays.Editor.Text) Then
                         e.Cancel = True
                         MsgBox(m_sMsg_44_Cannot_have_duplicate_Room_Type_Close)
                     End If
@@ -641,12 +641,12 @@ Public Class frmSetIntAccII
 
         DupSourceID = False
         ' Checks rows 1 to Count - 2, because row 0 is the header and the last row is the blank
-        ' entry row. The row being edited is included. Example: 5 grid rows (header, 3 data,
+        ' entry row. The row being edited is left out. Example: 5 grid rows (header, 3 data,
         ' blank) checks rows 1 to 3.
         For intnr As Integer = 1 To grdPromoCodes.Rows.Count - 2
             ' Option Compare Text makes these comparisons ignore case, so "ab" and "AB" count as
             ' the same value.
-            If grdPromoCodes.GetDataDisplay(intnr, 0).Trim = strSourceID.Trim AndAlso
+            If intnr <> grdPromoCodes.Row AndAlso grdPromoCodes.GetDataDisplay(intnr, 0).Trim = strSourceID.Trim AndAlso
                    grdPromoCodes.GetDataDisplay(intnr, 1).Trim = strDiscountCode.Trim Then
                 Return True
             End If
@@ -659,7 +659,7 @@ Public Class frmSetIntAccII
         DupCloseDay = False
         ' Same range as DupSourceID: the header and the trailing blank row are left out.
         For intnr As Integer = 1 To grdCloseDays.Rows.Count - 2
-            If grdCloseDays.GetDataDisplay(intnr, 0).Trim = strRoomTypeID.Trim AndAlso
+            If intnr <> grdCloseDays.Row AndAlso grdCloseDays.GetDataDisplay(intnr, 0).Trim = strRoomTypeID.Trim AndAlso
                grdCloseDays.GetDataDisplay(intnr, 1).Trim = strCloseDate.Trim Then
                 Return True
             End If
@@ -672,7 +672,7 @@ Public Class frmSetIntAccII
         DupRoomTypeID = False
         ' Same range as DupSourceID; the match is on display text, ignoring case.
         For intnr As Integer = 1 To grdRoomTypes.Rows.Count - 2
-            If grdRoomTypes.GetDataDisplay(intnr, 0).Trim = strRoomType.Trim Then
+            If intnr <> grdRoomTypes.Row AndAlso grdRoomTypes.GetDataDisplay(intnr, 0).Trim = strRoomType.Trim Then
                 Return True
             End If
         Next
@@ -718,10 +718,10 @@ Public Class frmSetIntAccII
     Private Sub grdRoomTypes_KeyUp(sender As Object, e As KeyEventArgs) Handles grdRoomTypes.KeyUp
         If e.KeyCode = Keys.Delete AndAlso grdRoomTypes.Row > 0 AndAlso grdRoomTypes.Row < grdRoomTypes.Rows.Count - 1 Then
             If MsgBox(m_sMsg_16_Delete_Room_Type & ": " & Trim(grdRoomTypes.GetDataDisplay(grdRoomTypes.Row, 0)) & "?", MsgBoxStyle.YesNo, m_sMsg_14_Confirm_Delete) = MsgBoxResult.Yes Then
-                ' Grid row r maps to table row r - 1 because of the single fixed header row, so
-                ' grid row 3 is table row 2. The guard above keeps out the header and the blank
-                ' entry row.
-                mdtWebRoomType.Rows(grdRoomTypes.Row - 1).Delete()
+                ' Grid row r maps to row r - 1 of the table's default view, which the grid shows
+                ' without deleted rows, so grid row 3 is view row 2. The guard above keeps out the
+                ' header and the blank entry row.
+                mdtWebRoomType.DefaultView(grdRoomTypes.Row - 1).Delete()
             End If
         End If
     End Sub
@@ -749,7 +749,8 @@ Public Class frmSetIntAccII
         ' The amenity text lives in the room type table. If no row has the selected ID, the box
         ' keeps its previous text.
         For Each dr As DataRow In mdtWebRoomType.Rows
-            If CInt(dr("RoomTypeID")) = cboRoomTypes.SelectedValue Then
+            If dr.RowState <> DataRowState.Deleted AndAlso Not IsDBNull(dr("RoomTypeID")) AndAlso
+               CInt(dr("RoomTypeID")) = cboRoomTypes.SelectedValue Then
                 If Not IsDBNull(dr("Amenities")) Then
                     txtAmenities.Text = dr("Amenities")
                 Else
