@@ -481,14 +481,14 @@ Public Class frmSetIntAccII_New
         End Try
 
         Try
-            ' These fields have no DBNull check. A null in one throws, which leaves that control
-            ' and every later control in this block unset.
-            chkChange.Checked = mdtWebConfig.Rows(0)("AllowChange")
-            chkCancel.Checked = mdtWebConfig.Rows(0)("AllowCancel")
-            chkCash.Checked = mdtWebConfig.Rows(0)("AllowCash")
-            chkAddress.Checked = mdtWebConfig.Rows(0)("IncludeAddress")
-            chkPhones.Checked = mdtWebConfig.Rows(0)("IncludePhones")
-            chkShowExtras.Checked = mdtWebConfig.Rows(0)("ShowExtras")
+            ' Fields that may be null are checked with IsDBNull, so a null there leaves only that
+            ' control at its default.
+            If Not IsDBNull(mdtWebConfig.Rows(0)("AllowChange")) Then chkChange.Checked = mdtWebConfig.Rows(0)("AllowChange")
+            If Not IsDBNull(mdtWebConfig.Rows(0)("AllowCancel")) Then chkCancel.Checked = mdtWebConfig.Rows(0)("AllowCancel")
+            If Not IsDBNull(mdtWebConfig.Rows(0)("AllowCash")) Then chkCash.Checked = mdtWebConfig.Rows(0)("AllowCash")
+            If Not IsDBNull(mdtWebConfig.Rows(0)("IncludeAddress")) Then chkAddress.Checked = mdtWebConfig.Rows(0)("IncludeAddress")
+            If Not IsDBNull(mdtWebConfig.Rows(0)("IncludePhones")) Then chkPhones.Checked = mdtWebConfig.Rows(0)("IncludePhones")
+            If Not IsDBNull(mdtWebConfig.Rows(0)("ShowExtras")) Then chkShowExtras.Checked = mdtWebConfig.Rows(0)("ShowExtras")
             If Not IsDBNull(mdtWebConfig.Rows(0)("ShowFixedFeesInRateDetail")) Then
                 chkShowFixedFeesInDtl.Checked = mdtWebConfig.Rows(0)("ShowFixedFeesInRateDetail")
             End If
@@ -499,8 +499,8 @@ Public Class frmSetIntAccII_New
             txtHdrWidth.Text = "0" + mdtWebConfig.Rows(0)("HdrWidth")
             txtMaxRooms.Text = "0" + mdtWebConfig.Rows(0)("MaxRooms")
             txtMaxNights.Text = "0" + mdtWebConfig.Rows(0)("MaxNights")
-            txtDisclaimer.Text = mdtWebConfig.Rows(0)("Disclaimer")
-            txtChangeCancelPolicy.Text = mdtWebConfig.Rows(0)("ChangeCancelPolicy")
+            If Not IsDBNull(mdtWebConfig.Rows(0)("Disclaimer")) Then txtDisclaimer.Text = mdtWebConfig.Rows(0)("Disclaimer")
+            If Not IsDBNull(mdtWebConfig.Rows(0)("ChangeCancelPolicy")) Then txtChangeCancelPolicy.Text = mdtWebConfig.Rows(0)("ChangeCancelPolicy")
             If Not IsDBNull(mdtWebConfig.Rows(0)("HeaderHTML")) Then
                 txtHeaderHTML.Text = mdtWebConfig.Rows(0)("HeaderHTML")
             End If
@@ -573,7 +573,7 @@ Public Class frmSetIntAccII_New
                     End If
                 Case 1
                     If (grdCloseDays(e.Row, 0) IsNot DBNull.Value AndAlso CStr(grdCloseDays(e.Row, 0)).Length <> 0) Then
-                        If DupCloseDay(Trim(grdCloseDays.Editor.Text), grdCloseDays.GetDataDisplay(e.Row, 1)) = True Then
+                        If DupCloseDay(grdCloseDays.GetDataDisplay(e.Row, 0), Trim(grdCloseDays.Editor.Text)) = True Then
                             e.Cancel = True
                             MsgBox(Me.m_sMsg_44_Cannot_have_duplicate_Room_Type_Close)  ' "Cannot have duplicate Room Type / Close Day!"
                         End If
@@ -585,13 +585,13 @@ Public Class frmSetIntAccII_New
     End Sub
     ''' <summary>
     ''' Compares the displayed text, so room types match by their shown name. Rows 1 to Count - 2
-    ''' skip the header and the blank entry row.
+    ''' skip the header and the blank entry row, and the row being edited is skipped too.
     ''' </summary>
     Private Function DupCloseDay(ByVal strRoomTypeID As String, ByVal strCloseDate As String) As Boolean
         Dim i As Integer
         DupCloseDay = False
         For i = 1 To grdCloseDays.Rows.Count - 2
-            If grdCloseDays.GetDataDisplay(i, 0).Trim() = strRoomTypeID.Trim() AndAlso grdCloseDays.GetDataDisplay(i, 1).Trim = strCloseDate.Trim Then
+            If i <> grdCloseDays.Row AndAlso grdCloseDays.GetDataDisplay(i, 0).Trim() = strRoomTypeID.Trim() AndAlso grdCloseDays.GetDataDisplay(i, 1).Trim = strCloseDate.Trim Then
                 DupCloseDay = True
                 Exit For
             End If
@@ -642,10 +642,11 @@ Public Class frmSetIntAccII_New
             ' Delete is refused on the header and on the blank entry row.
             If grdCloseDays.Row > 0 AndAlso grdCloseDays.Row < (grdCloseDays.Rows.Count - 1) Then
                 If MsgBox(Me.m_sMsg_16_Delete_Close_Day + ": " & Trim(grdCloseDays.GetDataDisplay(grdCloseDays.Row, 0)) & " " & Me.m_sMsg_13_For_Room_Type + ": " & Trim(grdCloseDays.GetDataDisplay(grdCloseDays.Row, 1)) & "?", MsgBoxStyle.YesNo, Me.m_sMsg_14_Confirm_Delete) = MsgBoxResult.Yes Then  ' "Delete Close Day" ' "For Room Type" ' "Confirm Delete"
-                    ' Grid row r is DataTable row r - 1 because of the header row. Delete drops a
+                    ' Grid row r is row r - 1 of the table's default view, which hides deleted
+                    ' rows, because of the header row. Delete drops a
                     ' row added since loading at once, and marks a loaded row so the save removes
                     ' it.
-                    mdtWebCloseDay.Rows(grdCloseDays.Row - 1).Delete()
+                    mdtWebCloseDay.DefaultView(grdCloseDays.Row - 1).Delete()
                 End If
             End If
         End If
@@ -791,7 +792,7 @@ Public Class frmSetIntAccII_New
                     If grdArrivalTime.Editor.Text.Length > 2 Then
                         e.Cancel = True
                         MsgBox(Me.m_sMsg_60_Please_check_Arrival_Time_entry_maximu)  ' "Please check Arrival Time entry (maximum length allowed: 2)!"
-                    ElseIf Val(grdArrivalTime.Editor.Text) > 12 Then
+                    ElseIf Val(grdArrivalTime.Editor.Text) > 12 OrElse (Val(grdArrivalTime.Editor.Text) < 1 AndAlso grdArrivalTime.Editor.Text <> "") Then
                         e.Cancel = True
                         MsgBox(Me.m_sMsg_64_Please_check_Arrival_Time_entry_allowe)  ' "Please check Arrival Time entry (allowed entry is from 1 to 12)!"
                     ElseIf DupArrivalTimeID(grdArrivalTime.Editor.Text + " " + grdArrivalTime.GetDataDisplay(e.Row, 2), e.Row) = True Then
@@ -802,6 +803,9 @@ Public Class frmSetIntAccII_New
                     If grdArrivalTime.Editor.Text = "" Then
                         e.Cancel = True
                         MsgBox(Me.m_sMsg_42_Please_select_AMPM_for_this_Arrival_Ti)  ' "Please select AM/PM for this Arrival Time!"
+                    ElseIf DupArrivalTimeID(grdArrivalTime.GetDataDisplay(e.Row, 1) + " " + grdArrivalTime.Editor.Text, e.Row) = True Then
+                        e.Cancel = True
+                        MsgBox(Me.m_sMsg_29_Duplicate_Entry_Arrival_Time + ": " + grdArrivalTime.GetDataDisplay(e.Row, 1).Trim() + " " + Me.m_sMsg_19_LC_is_already_entered)  ' "Duplicate Entry, Arrival Time" ' "is already entered!"
                     End If
             End Select
         Catch ex As Exception
@@ -819,7 +823,7 @@ Public Class frmSetIntAccII_New
                     If grdArrivalTime.GetData(e.Row, i) IsNot Nothing AndAlso grdArrivalTime.GetData(e.Row, i) IsNot DBNull.Value AndAlso Trim(CStr(grdArrivalTime.GetData(e.Row, i))) IsNot String.Empty Then
                         grdArrivalTime.Rows.Add()
                         If e.Col + 1 > grdArrivalTime.Cols.Count OrElse e.Row - 1 > grdArrivalTime.Rows.Count Then Exit For
-                        grdArrivalTime.Select(e.Row - 1, e.Col + 1)
+                        grdArrivalTime.Select(e.Row, e.Col + 1)
                         Exit For
                     End If
                 Next
@@ -832,9 +836,10 @@ Public Class frmSetIntAccII_New
             If e.KeyCode = Keys.Delete Then
                 If grdArrivalTime.Row > 0 AndAlso grdArrivalTime.Row < (grdArrivalTime.Rows.Count - 1) Then
                     If MsgBox(Me.m_sMsg_19_Delete_Arrival_Time + ": " & Trim(grdArrivalTime.GetDataDisplay(grdArrivalTime.Row, 1)) & "?", MsgBoxStyle.YesNo, Me.m_sMsg_14_Confirm_Delete) = MsgBoxResult.Yes Then  ' "Delete Arrival Time" ' "Confirm Delete"
-                        ' Grid row r maps to DataTable row r - 1 because of the header row. The
+                        ' Grid row r maps to row r - 1 of the table's default view, which hides
+                        ' deleted rows, because of the header row. The
                         ' delete reaches the database only when the screen closes.
-                        mdtWebArrivalTime.Rows(grdArrivalTime.Row - 1).Delete()
+                        mdtWebArrivalTime.DefaultView(grdArrivalTime.Row - 1).Delete()
                     End If
                 End If
             End If
