@@ -275,6 +275,7 @@ Partial Public Class frmSetIntAccIRM
                 End With
 
             Case "lodgenet", "lodgenet_f", "lodgenet_e"
+                If mdsDevice_IRM_LN.Tables(0).Rows.Count > 0 Then
 
                 ' A blank or zero revenue number is stored as -1 in both RevNum and RevCode.
                 ' sbFillScreen reads "-1" back as an empty slot. For example, txtRev1 "" gives Val
@@ -283,7 +284,7 @@ Partial Public Class frmSetIntAccIRM
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum1") = -1
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode1") = -1
                 Else
-                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum1") = CInt(txtRev1.Text)
+                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum1") = CInt(Val(txtRev1.Text))
                     ' If a number is entered but no code is chosen, the code is stored as -1.
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode1") = IIf(IsNothing(cboRev1.SelectedValue), -1, cboRev1.SelectedValue)
                 End If
@@ -292,7 +293,7 @@ Partial Public Class frmSetIntAccIRM
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum2") = -1
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode2") = -1
                 Else
-                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum2") = CInt(txtRev2.Text)
+                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum2") = CInt(Val(txtRev2.Text))
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode2") = IIf(IsNothing(cboRev2.SelectedValue), -1, cboRev2.SelectedValue)
                 End If
 
@@ -300,7 +301,7 @@ Partial Public Class frmSetIntAccIRM
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum3") = -1
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode3") = -1
                 Else
-                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum3") = CInt(txtRev3.Text)
+                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum3") = CInt(Val(txtRev3.Text))
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode3") = IIf(IsNothing(cboRev3.SelectedValue), -1, cboRev3.SelectedValue)
                 End If
 
@@ -308,7 +309,7 @@ Partial Public Class frmSetIntAccIRM
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum4") = -1
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode4") = -1
                 Else
-                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum4") = CInt(txtRev4.Text)
+                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum4") = CInt(Val(txtRev4.Text))
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode4") = IIf(IsNothing(cboRev4.SelectedValue), -1, cboRev4.SelectedValue)
                 End If
 
@@ -316,11 +317,12 @@ Partial Public Class frmSetIntAccIRM
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum5") = -1
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode5") = -1
                 Else
-                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum5") = CInt(txtRev5.Text)
+                    mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevNum5") = CInt(Val(txtRev5.Text))
                     mdsDevice_IRM_LN.Tables(0).Rows(0).Item("RevCode5") = IIf(IsNothing(cboRev5.SelectedValue), -1, cboRev5.SelectedValue)
                 End If
                 mdsDevice_IRM_LN.Tables(0).Rows(0).Item("Lost") = cboLstChrgsLN.SelectedValue
                 mdsDevice_IRM_LN.Tables(0).Rows(0).Item("Lost_House") = cboLstHouseLN.SelectedValue
+                End If
 
 
         End Select
@@ -631,6 +633,7 @@ Partial Public Class frmSetIntAccIRM
                 mdsDevice_IRM.Tables(0).Rows(iCounter).Item("Is_Used") = False
             Next iCounter
             lstAccType.SetItemChecked(e.Index, True)
+            e.NewValue = CheckState.Checked
             mdsDevice_IRM.Tables(0).Rows(e.Index).Item("Is_Used") = True
             bFormLoaded = True
         End If
@@ -748,6 +751,7 @@ Partial Public Class frmSetIntAccIRM
     Private Sub pbDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbDel.Click
 
         Dim iIndex As Integer = lstAccType.SelectedIndex
+        If iIndex < 0 Then Exit Sub
 
         ' The built-in formats cannot be deleted.
         Select Case LCase(CStr(mdsDevice_IRM.Tables(0).Rows(iIndex).Item("acnt_type")))
