@@ -157,19 +157,19 @@ Public Class frmSetIntAccMB
 
         'Populate data
         Try
-            ' Any missing row or null field throws here, and the rest of the serial settings keep
-            ' their designer defaults.
-            cboPort.Text = mDeviceIFView(0)("port")
-            cboBaud.Text = mDeviceIFView(0)("baud")
-            cboParity.Text = mDeviceIFView(0)("parity")
-            cboData.Text = mDeviceIFView(0)("data_bit")
-            cboStop.Text = mDeviceIFView(0)("stop_bit")
+            ' A missing row throws here, and the serial settings keep their designer defaults. A
+            ' null field leaves only that setting at its default.
+            If Not IsDBNull(mDeviceIFView(0)("port")) Then cboPort.Text = mDeviceIFView(0)("port")
+            If Not IsDBNull(mDeviceIFView(0)("baud")) Then cboBaud.Text = mDeviceIFView(0)("baud")
+            If Not IsDBNull(mDeviceIFView(0)("parity")) Then cboParity.Text = mDeviceIFView(0)("parity")
+            If Not IsDBNull(mDeviceIFView(0)("data_bit")) Then cboData.Text = mDeviceIFView(0)("data_bit")
+            If Not IsDBNull(mDeviceIFView(0)("stop_bit")) Then cboStop.Text = mDeviceIFView(0)("stop_bit")
 
-            chkDTREnable.Checked = mDeviceIFView(0)("DTREnable")
-            chkRTSEnable.Checked = mDeviceIFView(0)("RTSEnable")
+            If Not IsDBNull(mDeviceIFView(0)("DTREnable")) Then chkDTREnable.Checked = mDeviceIFView(0)("DTREnable")
+            If Not IsDBNull(mDeviceIFView(0)("RTSEnable")) Then chkRTSEnable.Checked = mDeviceIFView(0)("RTSEnable")
             ' HandShake is stored as the item index, so the order None, XOnXOff, RTS, RTS/XOnXOff
             ' is the stored encoding.
-            cboHandShake.SelectedIndex = mDeviceIFView(0)("HandShake")
+            If Not IsDBNull(mDeviceIFView(0)("HandShake")) Then cboHandShake.SelectedIndex = mDeviceIFView(0)("HandShake")
         Catch
         End Try
 
@@ -286,11 +286,12 @@ Public Class frmSetIntAccMB
                 ' sbFillScreen reads that back as an empty slot. For example, "" or "0" gives
                 ' -1/-1, and "07" gives 7 with the chosen code. MaxLength 2 keeps the number at 1
                 ' to 99.
+                If mdsDevice_MB_LN.Tables(0).Rows.Count = 0 Then Exit Select
                 If Val(txtRev1.Text) = 0 Then
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum1") = -1
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode1") = -1
                 Else
-                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum1") = CInt(txtRev1.Text)
+                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum1") = CInt(Val(txtRev1.Text))
                     ' A number with no code chosen is still saved, with the code set to -1.
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode1") = IIf(IsNothing(cboRev1.SelectedValue), -1, cboRev1.SelectedValue)
                 End If
@@ -298,28 +299,28 @@ Public Class frmSetIntAccMB
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum2") = -1
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode2") = -1
                 Else
-                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum2") = CInt(txtRev2.Text)
+                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum2") = CInt(Val(txtRev2.Text))
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode2") = IIf(IsNothing(cboRev2.SelectedValue), -1, cboRev2.SelectedValue)
                 End If
                 If Val(txtRev3.Text) = 0 Then
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum3") = -1
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode3") = -1
                 Else
-                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum3") = CInt(txtRev3.Text)
+                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum3") = CInt(Val(txtRev3.Text))
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode3") = IIf(IsNothing(cboRev3.SelectedValue), -1, cboRev3.SelectedValue)
                 End If
                 If Val(txtRev4.Text) = 0 Then
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum4") = -1
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode4") = -1
                 Else
-                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum4") = CInt(txtRev4.Text)
+                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum4") = CInt(Val(txtRev4.Text))
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode4") = IIf(IsNothing(cboRev4.SelectedValue), -1, cboRev4.SelectedValue)
                 End If
                 If Val(txtRev5.Text) = 0 Then
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum5") = -1
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode5") = -1
                 Else
-                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum5") = CInt(txtRev5.Text)
+                    mdsDevice_MB_LN.Tables(0).Rows(0)("RevNum5") = CInt(Val(txtRev5.Text))
                     mdsDevice_MB_LN.Tables(0).Rows(0)("RevCode5") = IIf(IsNothing(cboRev5.SelectedValue), -1, cboRev5.SelectedValue)
                 End If
                 ' The LodgeNet settings are kept only in the first row of that table.
@@ -610,6 +611,7 @@ Public Class frmSetIntAccMB
 
             lstAccType.SetItemChecked(e.Index, True)
             mdsDevice_MB.Tables(0).Rows(e.Index)("Is_Used") = True
+            e.NewValue = System.Windows.Forms.CheckState.Checked
 
             bFormLoaded = True
         End If
@@ -730,6 +732,7 @@ Public Class frmSetIntAccMB
         End Select
         If MsgBox(m_sMsg_44_Are_you_sure_you_want_to_delete_this_fo, MsgBoxStyle.YesNo, m_sMsg_13_Delete_Format) = MsgBoxResult.Yes Then
             mdsDevice_MB.Tables(0).Rows(i).Delete()
+            Tables.Update(mdsDevice_MB, "DeviceInterface_MB")
             lstAccType.Items.RemoveAt(i)
         End If
     End Sub
