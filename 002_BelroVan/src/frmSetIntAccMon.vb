@@ -4,6 +4,7 @@ Public Class frmSetIntAccMon
 
     Dim r As System.IO.StreamReader
     Dim lvItem As ListViewItem
+    Private m_bLoading As Boolean = False
 
     Public m_sMsg_Error As String = "Error"
     Public m_sMsg_Date_Time As String = "Date/Time"
@@ -40,6 +41,8 @@ Public Class frmSetIntAccMon
         Dim i As Integer = 0
         Dim szTemp As String
 
+        If m_bLoading Then Exit Sub
+        m_bLoading = True
         Try
 
             ' The form's r is never assigned, so each load or reload reopens LogFileName from the
@@ -73,13 +76,17 @@ Public Class frmSetIntAccMon
             lvFile.Sorting = SortOrder.Descending
         Catch
             MsgBox(Err.Description, MsgBoxStyle.Information, m_sMsg_Error & "# " & Err.Number.ToString)
+        Finally
+            m_bLoading = False
         End Try
 
     End Sub
 
     Private Sub frmSetIntAccMon_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
+        Dim fe As FormClosingEventArgs = TryCast(e, FormClosingEventArgs)
+        If fe IsNot Nothing AndAlso fe.CloseReason <> CloseReason.UserClosing Then Exit Sub
         Me.Visible = False
-        ' Closing only hides the form, so this instance can be shown again.
+        ' Closing by the user only hides the form, so this instance can be shown again.
         e.Cancel = True
     End Sub
 
