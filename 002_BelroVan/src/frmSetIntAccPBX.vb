@@ -45,7 +45,7 @@ Public Class frmSetIntAccPBX
                     If .Rows(i).Item("Description") = csPortDesc Then                       ' it is assigned to another device
                         .Rows(i).Item("Description") = ""
                     End If
-                    If .Rows(i).Item("PortNum") = Val(cboPort.Text) Then
+                    If rbSerial.Checked AndAlso .Rows(i).Item("PortNum") = Val(cboPort.Text) Then
                         .Rows(i).Item("Description") = csPortDesc
                     End If
                 Next
@@ -81,9 +81,9 @@ Public Class frmSetIntAccPBX
 
             ' sbUpdateTables runs first so the checkbox values reach the format row before saving.
             ' EndCurrentEdit commits pending bound edits before each Update. Any exception skips
-            ' the remaining updates without a message.
+            ' the remaining updates and is shown to the user.
             Try
-                Call sbUpdateTables()
+                If lstAccType.SelectedIndex >= 0 Then Call sbUpdateTables()
                 BindingContext(mdtDevice_PBX).EndCurrentEdit()
                 BindingContext(mdtDevices).EndCurrentEdit()
                 BindingContext(mdtDevicePA).EndCurrentEdit()
@@ -93,7 +93,8 @@ Public Class frmSetIntAccPBX
                 Globals.Tables.Update(mdtDevices)
                 Globals.Tables.Update(mdtDevicePA)
                 Globals.Tables.Update(mdtDeviceIPC)
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         End If
     End Sub
@@ -136,9 +137,9 @@ Public Class frmSetIntAccPBX
                 rbSerial.Checked = True
 
             Else
-                txtIPAddress.Text = mdtDevices.Rows(0).Item("ip_address")
-                txtIPPort.Text = mdtDevices.Rows(0).Item("ip_port")
-                cboProtocol.SelectedIndex = mdtDevices.Rows(0).Item("HandShake")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("ip_address")) Then txtIPAddress.Text = mdtDevices.Rows(0).Item("ip_address")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("ip_port")) Then txtIPPort.Text = mdtDevices.Rows(0).Item("ip_port")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("HandShake")) Then cboProtocol.SelectedIndex = mdtDevices.Rows(0).Item("HandShake")
                 rbIP.Checked = True
             End If
         Catch
@@ -197,7 +198,7 @@ Public Class frmSetIntAccPBX
     Private Sub SetupBindings()
 
         Dim lsPort As String
-        lsPort = mdtDevices.Rows(0).Item("port")
+        lsPort = mdtDevices.Rows(0).Item("port").ToString()
         ' Offers ports that are free (empty description) or already held by this device. Quotes
         ' are doubled so the description cannot break the filter text.
         marrPrtCodes = Utility.BuildComboArray("DevicePortAssignment", "PortNum", "", "", "", "Description = '' or Description = '" & Replace(csPortDesc, "'", "''") & "'", "", True)
@@ -241,6 +242,7 @@ Public Class frmSetIntAccPBX
                 mdtDevice_PBX.Rows(ix).Item("Is_Used") = False
             Next
             lstAccType.SetItemChecked(e.Index, True)
+            e.NewValue = CheckState.Checked
             ' The clicked format becomes the only row marked Is_Used, whatever e.NewValue is.
             mdtDevice_PBX.Rows(e.Index).Item("Is_Used") = True
 
@@ -258,6 +260,7 @@ Public Class frmSetIntAccPBX
         Dim ix As Integer
 
         ix = lstAccType.SelectedIndex
+        If ix < 0 Then Exit Sub
 
         ' The "Custom" format can never be deleted from this screen.
         If mdtDevice_PBX.Rows(ix).Item("acnt_type") = "Custom" Then
@@ -305,8 +308,8 @@ Public Class frmSetIntAccPBX
 
     Private Sub sbUpdateTables()
 
-        ' With no format selected, SelectedIndex is -1 and this throws. The catch in sbSaveData
-        ' then skips every Update.
+        ' With no format selected, SelectedIndex is -1 and this throws. sbSaveData calls this
+        ' only while a format is selected.
         mdtDevice_PBX.Rows(lstAccType.SelectedIndex).Item("wakeup") = cb1.Checked
         mdtDevice_PBX.Rows(lstAccType.SelectedIndex).Item("restrictcash") = cb2.Checked
 
