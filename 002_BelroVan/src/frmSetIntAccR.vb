@@ -210,9 +210,9 @@ Public Class frmSetIntAccR
                 mdtDevices.Rows(0)("HandShake") = cboHandShake.SelectedIndex
             End If
             ' save device_R data
-            mdtDevice_R.Rows(iAcctType)("acctID") = CInt(cboAcctID.Text)
-            mdtDevice_R.Rows(iAcctType)("covers") = CInt(cboCovers.Text)
-            mdtDevice_R.Rows(iAcctType)("terminalID") = CInt(cboTermID.Text)
+            mdtDevice_R.Rows(iAcctType)("acctID") = CInt(Val(cboAcctID.Text))
+            mdtDevice_R.Rows(iAcctType)("covers") = CInt(Val(cboCovers.Text))
+            mdtDevice_R.Rows(iAcctType)("terminalID") = CInt(Val(cboTermID.Text))
             mdtDevice_R.Rows(iAcctType)("prorated") = cbProRate.Checked
             mdtDevice_R.Rows(iAcctType)("vat") = cbValue.Checked
             mdtDevice_R.Rows(iAcctType)("allowcash") = cbCash.Checked
@@ -421,6 +421,7 @@ Public Class frmSetIntAccR
             cboTermID.Enabled = False
             lstAccType.Enabled = False
         End If
+        rbIP_CheckedChanged(sender, e)
 
         ' Set last so the list handlers ignore the events raised while the form is filled.
         bFormLoaded = True
@@ -593,8 +594,10 @@ Public Class frmSetIntAccR
                         g1(iLoop + 1, 0) = mdtDevice_R_RC.Rows(iLoop)("RevCenterNum").ToString
                         g1(iLoop + 1, 1) = mdtDevice_R_RC.Rows(iLoop)("RevCenterDesc")
                     Next 'iLoop
+                    If mdtDevice_R_RC.Rows.Count = 0 Then Exit Sub
                     ' After a rebuild the first revenue center's mappings are shown.
                     iVal = 0
+                    g1.Row = 1
             End Select
 
 
@@ -724,6 +727,7 @@ Public Class frmSetIntAccR
             mdtDevice_R.Rows(iLoop)("Is_Used") = False
         Next 'iLoop
         lstAccType.SetItemChecked(e.Index, True)
+        e.NewValue = CheckState.Checked
         mdtDevice_R.Rows(e.Index)("Is_Used") = True
 
         bFormLoaded = True
@@ -795,7 +799,7 @@ Public Class frmSetIntAccR
                 sbFillRevenueCenter(CShort(g1.Row - 1))
                 Exit Sub
             Case Windows.Forms.MouseButtons.Right
-                If g1.Row = g1.Rows.Count Then Exit Sub
+                If g1.Row = g1.Rows.Count - 1 Then Exit Sub
 
                 iResp = MsgBox(Me.m_sMsg_45_Delete_the_currently_selected_Revenue_C, MsgBoxStyle.YesNo, Me.m_sMsg_22_Delete_Revenue_Center)
                 If iResp = MsgBoxResult.Yes Then
@@ -848,7 +852,7 @@ Public Class frmSetIntAccR
                 iResp = MsgBox(Me.m_sMsg_50_Are_you_sure_you_want_to_delete_the_sel, _
                                MsgBoxStyle.YesNo, Me.m_sMsg_24_Delete_the_Selected_item)
                 If iResp = MsgBoxResult.Yes Then
-                    If g1.Row = g1.Rows.Count Then Exit Sub
+                    If g1.Row = g1.Rows.Count - 1 Then Exit Sub
                     iResp = MsgBox(Me.m_sMsg_45_Delete_the_currently_selected_Revenue_C, _
                                    MsgBoxStyle.YesNo, Me.m_sMsg_22_Delete_Revenue_Center)
                     If iResp = MsgBoxResult.Yes Then
