@@ -27,6 +27,7 @@ Public Class frmSetIntAccVM
     Private marrPrtCodes As ArrayList
 
     Private bFormLoaded As Boolean = False
+    Private bSaveFailed As Boolean = False
 
     Private csPortDesc As String,
             csDevType As String,
@@ -395,12 +396,12 @@ Public Class frmSetIntAccVM
         ' XOnXOff, RequestToSend, RequestToSendXOnXOff.
         mdtDevices.Rows(0).Item("HandShake") = cboHandShake.SelectedIndex
 
-        ' sbUpdateTables copies the screen into the selected format row. EndCurrentEdit then
-        ' commits pending binding edits before the tables are written. Any exception, from the
-        ' copy or from a database write, is caught and dropped, so callers get no sign of a failed
-        ' save.
+        ' sbUpdateTables copies the screen into the selected format row, when one is selected.
+        ' EndCurrentEdit then commits pending binding edits before the tables are written. Any
+        ' exception, from the copy or from a database write, is shown and recorded in bSaveFailed.
+        bSaveFailed = False
         Try
-            sbUpdateTables()
+            If lstAccType.SelectedIndex >= 0 Then sbUpdateTables()
             BindingContext(mdtDevice_VM).EndCurrentEdit()
             BindingContext(mdtDevices).EndCurrentEdit()
             BindingContext(mdtDevicePA).EndCurrentEdit()
@@ -411,6 +412,8 @@ Public Class frmSetIntAccVM
             Globals.Tables.Update(mdtDevicePA)
             Globals.Tables.Update(mdtDeviceIPC)
         Catch ex As Exception
+            bSaveFailed = True
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -487,6 +490,12 @@ Public Class frmSetIntAccVM
             g2.Enabled = False
             g3.Enabled = False
             g4.Enabled = False
+            pbAdd.Enabled = False
+            pbDel.Enabled = False
+            pbSave.Enabled = False
+            chkDTREnable.Enabled = False
+            chkRTSEnable.Enabled = False
+            cboHandShake.Enabled = False
         End If
 
         ' Set last so list events raised while the form fills are ignored.
@@ -794,6 +803,7 @@ Public Class frmSetIntAccVM
         Next i
 
         lstAccType.SetItemChecked(e.Index, True)
+        e.NewValue = CheckState.Checked
         mdtDevice_VM.Rows(e.Index).Item("Is_Used") = True
         bFormLoaded = True
     End Sub
@@ -801,7 +811,7 @@ Public Class frmSetIntAccVM
     Private Sub pbUpdate_Click(sender As Object, e As EventArgs) Handles pbUpdate.Click
         sbSaveData()
         ' Saves first so the device server reloads the values just written.
-        Globals.DeviceServer.sbSend(enFNCodesToSRV.DevUpdate, csDevType)
+        If Not bSaveFailed Then Globals.DeviceServer.sbSend(enFNCodesToSRV.DevUpdate, csDevType)
     End Sub
 
     Private Sub pbAdd_Click(sender As Object, e As EventArgs) Handles pbAdd.Click
@@ -884,6 +894,7 @@ Public Class frmSetIntAccVM
 
     Private Sub pbDel_Click(sender As Object, e As EventArgs) Handles pbDel.Click
         Dim iRow As Integer = lstAccType.SelectedIndex
+        If iRow < 0 Then Exit Sub
         With mdtDevice_VM
             ' The match ignores case under Option Compare Text. The Custom format is always kept.
             If .Rows(iRow).Item("acnt_type") = "Custom" Then
