@@ -393,14 +393,14 @@ Public Class frmSetIntBC
     End Sub
 
     ''' <summary>
-    ''' Employee 1 saves the format and communication settings. A supervisor saves the code
-    ''' mappings. A user who is both saves both. This matches the editing rights granted in Load.
+    ''' Employee 1 saves the format and communication settings. Employee 1 or a supervisor saves
+    ''' the code mappings. A user who is both saves both. This matches the editing rights granted in Load.
     ''' </summary>
     Private Sub frmSetIntBC_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.FormClosing
         If VM_EmpLogIn.EmployeeID = 1 Then
             sbSaveData()
         End If
-        If VM_EmpLogIn.Supervisor Then
+        If VM_EmpLogIn.Supervisor OrElse VM_EmpLogIn.EmployeeID = 1 Then
             ApplyAcctCodes()
         End If
     End Sub
