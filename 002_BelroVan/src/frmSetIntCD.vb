@@ -229,6 +229,10 @@ Public Class frmSetIntCD
     Dim lsTitle As String = "Sync Reservations"
 
     If MsgBox("Are you sure you wish to Sync all reservations from '" & txtStartDate.Text & "' to '" & txtEndDate.Text & "' to Cendyn?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, lsTitle) = MsgBoxResult.Yes Then
+      If Not IsDate(txtStartDate.Text) OrElse Not IsDate(txtEndDate.Text) Then
+        MsgBox(m_sMsg_Please_enter_valid_date)
+        Exit Sub
+      End If
       lblProcessStatus.Text = "Processing ..."
 
       ' ToShortDateString drops the time, so both bounds are midnight of the entered days.
@@ -423,6 +427,10 @@ Public Class frmSetIntCD
     Dim sSig As String
     sSig = ""
 
+    If moHSK Is Nothing Then
+      MsgBox("No application key is available. Please create an Application ID first.")
+      Exit Sub
+    End If
     GetSignOnHeader(sNonce, sSig)
 
     MsgBox(VerifyApp(mApplicationID, sNonce, sSig))
