@@ -288,8 +288,8 @@ Public Class frmSetIntCGE
         RefreshGrid()
 
         ' Only employee 1 may edit the address, user and password. A supervisor gets the Save
-        ' button enabled, but pbSave_Click writes only for employee 1, so for anyone else Save
-        ' just closes with OK.
+        ' button enabled, and pbSave_Click saves only the two system flags for a supervisor who
+        ' is not employee 1.
         If Globals.VM_EmpLogIn.EmployeeID = 1 Then ' If Admin Login
             txtUser.Enabled = True
             txtPwd.Enabled = True
@@ -634,7 +634,13 @@ Public Class frmSetIntCGE
 #End Region
 
     Private Sub pbSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbSave.Click
-        If Globals.VM_EmpLogIn.EmployeeID = 1 Then sbSaveData()
+        If Globals.VM_EmpLogIn.EmployeeID = 1 Then
+            sbSaveData()
+        ElseIf Globals.VM_EmpLogIn.Supervisor Then
+            mdtSysParam.Rows(0).Item("MinNightByRT") = chbxMNSRT.Checked
+            mdtSysParam.Rows(0).Item("RMSOverride") = chbxRMSOverr.Checked
+            Supervisor.UpdateDataTable(mdtSysParam)
+        End If
         Me.DialogResult = Windows.Forms.DialogResult.OK : Me.Close()
     End Sub
 
