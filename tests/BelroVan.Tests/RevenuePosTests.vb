@@ -730,6 +730,8 @@ Public Class RevenuePosTests
         Assert.Equal({"frmPOS_Setup", "frmPOS_Setup", "frmPOS_CloseTicket", "Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, shown)
         Assert.Equal(1, CInt(Scalar("SELECT TicketStatus FROM POS_Ticket")))
         Assert.Equal("1111 - AB1234:#1:-15.5", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT Reference, PostingAmount FROM CashieringTransLog WHERE AcctCodeID = " & iVisa).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDec(r(1)).ToString("0.##"))))
+        ' The card payment's detail, posted last, keeps the voice code it was authorised with.
+        Assert.Equal("AB1234", Scalar("SELECT TOP 1 AuthCode FROM CCAuthDtl ORDER BY CCAuthDtlID DESC"))
         Dim sReceipt As String = File.ReadAllText(Directory.GetFiles(Path.Combine(Path.GetTempPath(), "printer", "default"), "*-POS_TicketReceipt.txt").Max()).Replace(vbCr, "")
         Assert.Contains("TicketID = 1" & vbLf & "  Balance = 0" & vbLf, sReceipt)
         Assert.EndsWith("BURG-Burger" & vbTab & "12.5" & vbLf & "  SODA-Soda" & vbTab & "3" & vbLf & "  VI-Visa" & vbTab & "-15.5" & vbLf, sReceipt)
