@@ -594,6 +594,7 @@ Public Class RevenuePosTests
         Dim shown As New List(Of String)
         Dim grids As New List(Of String)
         Dim reports As New List(Of String)
+        Dim refused As New List(Of String)
         Dim iTicket As Integer
         Dim seen As List(Of String) = OpenPos(
             Sub(frm)
@@ -601,6 +602,11 @@ Public Class RevenuePosTests
                 iTicket = CInt(Field(frm, "ticketID"))
                 Find(Of TextBox)(frm, "txtBarCode").Text = "FRIES"
                 shown.AddRange(Answering(Sub() Click(frm, "txtBarCode_LostFocus")))
+                ' A burger whose amount box was emptied is refused.
+                Find(Of TextBox)(frm, "txtBarCode").Text = "BURG"
+                Click(frm, "txtBarCode_LostFocus")
+                Find(Of TextBox)(frm, "txtAmount").Text = ""
+                refused.AddRange(Answering(Sub() Click(frm, "btnSave_Click")))
                 shown.AddRange(AddItem(frm, "BURG", 1))
                 shown.AddRange(AddItem(frm, "SODA", 2))
                 shown.Add(Find(Of TextBox)(frm, "txtTicketBalance").Text)
@@ -643,6 +649,7 @@ Public Class RevenuePosTests
                 Click(frm, "btnExit_Click")
             End Sub)
         Assert.Equal({"frmPOS_Home"}, seen)
+        Assert.Equal({"Enter Bar/Item Code or Select Item from Drop Down"}, refused)
         Assert.Equal({"ADMIN|OPEN", "ENTERED|ADMIN;ENTERED|ADMIN;ENTERED|ADMIN"}, grids)
         Assert.Equal({"Restaurant|1|3|18.5", "BURG|1|12.5;SODA|2|6"}, reports)
         Assert.Equal({"Item not found!", "18.50", "frmPOS_CloseTicket", "Room not available for billing!", "True", "frmPOS_PickFolio"}, shown.Take(6))
