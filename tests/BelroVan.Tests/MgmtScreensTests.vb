@@ -534,11 +534,18 @@ Public Class MgmtScreensTests
         SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName) VALUES (1, 'Smith', 'John')")
         SQLServer.ExecSQL("INSERT INTO Reservation (ResID, GuestHistoryID, RoomID, ResStatusID, ArrivalDate, DepartureDate) VALUES (10, 1, 1, 1, '2026-12-14', '2026-12-20')")
         SQLServer.ExecSQL("INSERT INTO ReservationSubFolio (ResSubFolioID, ResID) VALUES (55, 10)")
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, AcctPostingTypeID, IsDebit, GuestLedger, TaxableTypeID, Active) VALUES (205, 'PC', 'Pre-Check', 2, NULL, 17, 0, 1, 0, 1)")
+        SQLServer.ExecSQL("INSERT INTO POS_PayCode (RevenueCenterID, AcctCodeID) VALUES (1, 205)")
+        Dim sPreCheck As String = ""
         Dim frm As frmPOS_Home = OpenPos()
         Dim iTicket As Integer = NewTicketWithBurgers(frm, 1)
         Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnCloseTicket_Click", frm, EventArgs.Empty),
                                                Sub(f)
                                                    Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboPaymentMethod")
+                                                   ' Pre-Check, picked first, charges to an account.
+                                                   cbo.SelectedValue = 205
+                                                   Run(f, "cboPaymentMethod_SelectionChangeCommitted", cbo, EventArgs.Empty)
+                                                   sPreCheck = Find(Of ComboBox)(f, "cboChargeTo").Text
                                                    cbo.SelectedValue = 203
                                                    Run(f, "cboPaymentMethod_SelectionChangeCommitted", cbo, EventArgs.Empty)
                                                    Find(Of TextBox)(f, "txtPayment").Text = "12.50"
@@ -562,6 +569,7 @@ Public Class MgmtScreensTests
         Assert.Equal({"frmPOS_CloseTicket", "Ticket is paid in full. Do you wish to close it?", "Ticket is paid in full. Do you wish to print it?"}, seen)
         Assert.Equal(1, CInt(Scalar("SELECT TicketStatus FROM POS_Ticket WHERE TicketID = " & iTicket)))
         Assert.Equal(12.5D, CDec(Scalar("SELECT SUM(PostingAmount) FROM CashieringTransLog WHERE ResSubFolioID = 55")))
+        Assert.Equal("Account", sPreCheck)
     End Sub
 
     ''' <summary>Picking a location: a center that requires one refuses a ticket without it and takes the table picked.</summary>
