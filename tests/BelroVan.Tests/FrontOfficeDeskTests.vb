@@ -869,6 +869,8 @@ Public Class FrontOfficeDeskTests
                 Assert.Equal(iPrinted + 1, Printed(sReport(1)).Length)
                 Assert.Contains("Walk, Wendy", LastPrinted(sReport(1)))
             Next
+            ' The in-house list takes the guest ledger's total once.
+            Assert.Contains("  GuestLedgerTotal = 0" & Environment.NewLine, LastPrinted("FroRepInHouse"))
             Assert.Empty(mMessages)
         End Using
     End Sub
