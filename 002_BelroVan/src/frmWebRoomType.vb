@@ -723,14 +723,14 @@ Public Class frmWebRoomType
                 If (MsgBox(m_sMsg_Delete_Room_Type & ": " & Trim(grdRoomTypes.GetDataDisplay(grdRoomTypes.Row, 0)) & "?", MsgBoxStyle.YesNo, m_sMsg_Confirm_Delete) = MsgBoxResult.Yes) Then
                     Dim intSource As String = ""
 
-                    ' Grid row r maps to table row r - 1 because grid row 0 is the header. This
-                    ' holds only while the grid is not sorted, which is why BeforeSort cancels
-                    ' every sort.
-                    intSource = mdtWebRoomType.Rows(grdRoomTypes.Row - 1)("RoomTypeID")
+                    ' Grid row r maps to row r - 1 of the table's default view, which leaves out
+                    ' deleted rows, because grid row 0 is the header. This holds only while the
+                    ' grid is not sorted, which is why BeforeSort cancels every sort.
+                    intSource = mdtWebRoomType.DefaultView(grdRoomTypes.Row - 1)("RoomTypeID")
 
                     ' An empty RoomTypeID is treated as 0, so Parse always gets a number string.
                     Dim intRoomTypeID As Integer = Int32.Parse(IIf(intSource Is String.Empty, 0, intSource))
-                    mdtWebRoomType.Rows(grdRoomTypes.Row - 1).Delete()
+                    mdtWebRoomType.DefaultView(grdRoomTypes.Row - 1).Delete()
 
                     'delete rows from an unbound table filtered by the common room type id
                     mLstQualifiersView.Sort = "RoomTypeID"
