@@ -354,6 +354,7 @@ Public Class frmPOS_CloseTicket
                                 ccReference = ""
                                 ccAuthCode = ""
                             End If
+                            frmFroCCEMV.Dispose()
 
                             Exit Sub
                         End If
@@ -378,6 +379,7 @@ Public Class frmPOS_CloseTicket
                             ccReference = ""
                             ccAuthCode = ""
                         End If
+                        frmFroCC.Dispose()
 
                     Case 17   'Pre-Check
                         cboChargeTo.SelectedIndex = 2
