@@ -441,6 +441,7 @@ Partial Public Class frmRevSetupDefinition
         Catch ex
             MsgBox(m_sMsg_Caught_Exp & ": " & ex.Message)
         End Try
+        MyBase.OnClosed(e)
     End Sub
     Private Sub cboReport_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboReport.SelectedIndexChanged
         ' Index 0 uses a single rate range for all competitors, so the per-competitor grid is
