@@ -164,6 +164,7 @@ Public Class frmRevSetupBudget
             ' A failed save is only reported and the form still closes.
             MsgBox(m_sMsg_Exp & ": " & ex.Message())
         End Try
+        MyBase.OnClosed(e)
 
     End Sub
 
