@@ -1110,13 +1110,11 @@ DONEWITHCC:
                                             dr0("DriverLicense") = myEncLic
                                         Else
                                             Throw New Exception(m_sMsg_0x8c49b5cf_Failed_to_reencrypt_Drivers_Li & ": " & _
-                                                                dr0("DriverLicense") & " DL#: " & myDecLic & vbNewLine & vbNewLine & _
-                                                                m_sMsg_0x000040f1_DL1 & ": " & myEncLic & " " & m_sMsg_0x000040f2_DL2 & ": " & myDecLicTest & " !")
+                                                                dr0("DriverLicense") & " !")
                                         End If
                                     Else
                                         Throw New Exception(m_sMsg_0x8c49b5cf_Failed_to_reencrypt_Drivers_Li & ": " & _
-                                                           dr0("DriverLicense") & " DL#: " & myDecLic & vbNewLine & vbNewLine & _
-                                                           m_sMsg_0x000040f1_DL1 & ": " & myEncLic & " " & m_sMsg_0x000040f2_DL2 & ": " & myDecLicTest & " !")
+                                                           dr0("DriverLicense") & " !")
                                     End If
                                 End If
                             Next
