@@ -238,7 +238,8 @@ Public Class RevenuePosTests
     ''' hotels 12 and 15): 12 with no rate alert and priority 1; 15 with a rate alert, whose priority 1
     ''' is refused and 2 taken; both kept and shown again when the definition is reopened. With a
     ''' report of the revenue management stand-in, the window opens with no message and the
-    ''' Competitors tab's report names both; All Competitor picked and the menu's Close is kept.
+    ''' Competitors tab's report names both, with the currency symbol; All Competitor picked and the
+    ''' menu's Close is kept.
     ''' </summary>
     <Fact>
     Public Sub DefinitionKeepsSpecificCompetitorsWithTheirAlertsAndPriorities()
@@ -281,10 +282,12 @@ Public Class RevenuePosTests
             svc.StandardOutput.ReadToEnd()
             svc.WaitForExit()
         End Using
+        Dim bCurrSymb As Boolean = False
         Dim seen As List(Of String) = OpenRevenue(Sub(frm)
                                                       Pick(frm, "Revenue", "Competitors")
                                                       Dim oFields = Find(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(frm, "crvCompetitor").ParameterFieldInfo.Cast(Of CrystalDecisions.Shared.ParameterField)()
                                                       shown.Add(String.Join(",", oFields.Where(Function(p) p.ParameterFieldName Like "HotelName#").Select(Function(p) p.CurrentValues.ToString())))
+                                                      bCurrSymb = oFields.Any(Function(p) p.ParameterFieldName = "CurrSymb")
                                                       HotelSetup.Pick(Find(Of ComboBox)(Pick(frm, "Setup", "Definition"), "cboReport"), "All")
                                                       frm.MainMenuStrip.Items.Cast(Of ToolStripMenuItem)().Single(Function(m) m.Text = "Close").PerformClick()
                                                   End Sub)
@@ -292,6 +295,7 @@ Public Class RevenuePosTests
         Assert.Equal({"frmRevDetail", "frmRevDetail"}, seen.Where(Function(s) Not s.StartsWith("Cannot obtain weather")))
         Assert.Equal({"Comparative Priority Allowed only once. Change Priority", "Specific Competitor", "12 Harbour Inn,NO,1,NO", "15 Parkside Suites,YES,2,YES",
                       "Harbour Inn,Parkside Suites,,,,,,,", "All Competitor"}, shown)
+        Assert.True(bCurrSymb)
         Assert.Equal("12|False|1|False;15|True|2|True", Rows(RevMan.GetRevMgmtSetupCompetitors(), "HotelID", "RateAlert", "Priority", "RateNAAlert"))
     End Sub
 
