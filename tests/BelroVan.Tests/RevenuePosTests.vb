@@ -360,7 +360,8 @@ Public Class RevenuePosTests
     ''' not the 3 recommended) and applied:
     ''' the analysis lists both days (and warns of a start before the audit date), the analysis by
     ''' occupancy only the day at 50% or more, the projected occupancy the booked night (one room of
-    ''' two), the rate history and the change log the tier applied.
+    ''' two), the rate history and the change log the tier applied. The projected occupancy and the
+    ''' rate history reports get the currency symbol, the audit date and the prior-year setting.
     ''' </summary>
     <Fact>
     Public Sub ReportsListTheDaysOfTheRevenueDataAndTheTierApplied()
@@ -370,7 +371,7 @@ Public Class RevenuePosTests
                           dToday.ToString("yyyy-MM-dd") & "', '" & d2 & "', 40, 1, 99, 'R')")
         SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID, HskpStatus) VALUES (1, '101', 1, 1), (2, '102', 1, 1)")
         SQLServer.ExecSQL("INSERT INTO Reservation (ResID, RoomID, ResStatusID, ArrivalDate, DepartureDate, Adults, NoShow) VALUES (10, 1, 1, '" & d1 & "', '" & d2 & "', 2, 0)")
-        Dim shown As New List(Of String)
+        Dim shown As New List(Of String), reported As New List(Of String)
         OpenRevenue(Sub(frm)
                         Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdRevDetails")
                         Dim iRow As Integer = Enumerable.Range(0, grd.RowCount).Single(Function(i) CDate(grd.Columns(12).CellValue(i)) = dToday.AddDays(1))
@@ -392,9 +393,14 @@ Public Class RevenuePosTests
                                 Click(f, "txtResArrival1_Validated")
                                 shown.Add(Find(Of Label)(f, "lblWarnPriorDays").Visible.ToString())
                             End If
+                            If t.Item1 = "Projected Occupancy" OrElse t.Item1 = "Rate History" Then
+                                Dim oFields = Find(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(f, "m_CrystalViewer").ParameterFieldInfo.Cast(Of CrystalDecisions.Shared.ParameterField)()
+                                reported.Add(String.Join(",", {"CurrSymb", "AuditDate", "PriorYear"}.Where(Function(s) oFields.Any(Function(p) p.ParameterFieldName = s))))
+                            End If
                         Next
                     End Sub)
         Assert.Equal({d1 & "|85;" & d2 & "|40", "True", d1 & "|85", d1 & "|50", d1 & "|4", d1 & "|4"}, shown)
+        Assert.Equal({"CurrSymb,AuditDate,PriorYear", "CurrSymb,AuditDate,PriorYear"}, reported)
     End Sub
 #End Region
 
