@@ -456,4 +456,11 @@ Public Class frmRevMngAnalysis
             lblWarnPriorDays.Visible = False
         End If
     End Sub
+
+    Private Sub frmRevMngAnalysis_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
+        ' Detaches the report from the viewer and releases both reports as the form closes.
+        m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
+        If m_rptNA IsNot Nothing Then m_rptNA.Close() : m_rptNA.Dispose()
+    End Sub
 End Class
