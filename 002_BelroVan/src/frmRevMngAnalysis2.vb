@@ -291,4 +291,10 @@ Public Class frmRevMngAnalysis2
         pbRefresh.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbRefresh_G")
     End Sub
 
+    Private Sub frmRevMngAnalysis2_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
+        ' Detaches the report from the viewer and releases it as the form closes.
+        m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
+    End Sub
+
 End Class
