@@ -281,4 +281,10 @@ Public Class frmRevMngChangeLog
     Private Sub m_CrystalViewer_Load(sender As Object, e As EventArgs) Handles m_CrystalViewer.Load
 
     End Sub
+
+    Private Sub frmRevMngChangeLog_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
+        ' Detaches the report from the viewer and releases it as the form closes.
+        m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
+    End Sub
 End Class
