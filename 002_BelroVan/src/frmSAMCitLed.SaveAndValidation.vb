@@ -188,7 +188,7 @@ Partial Class frmSAMCitLed
                         ' was chosen, and the fields are left as they were.
                         Case Is > 1
                             Try
-                                Dim fSel As New frmSelectZipCityCountry()
+                                Using fSel As New frmSelectZipCityCountry()
                                 fSel.DT = dt
                                 fSel.ShowDialog()
                                 If fSel.RowNumber >= 0 Then
@@ -197,10 +197,11 @@ Partial Class frmSAMCitLed
                                     txtAddress2.Text = IIf((CStr(dt.Rows(fSel.RowNumber)("Addr2")) = ""), "", (CStr(dt.Rows(fSel.RowNumber)("Addr2"))))
                                     cboCountry.SelectedValue = 159 'United Kingdom of Great Britain & Northern Ireland
                                 End If
-                                ' Errors from the selection dialog are swallowed, so the typed
-                                ' postcode stays and the other fields keep their earlier values.
-                                fSel.Dispose()
+                                ' Using disposes the dialog even when reading the chosen row fails,
+                                ' and that error is shown.
+                                End Using
                             Catch ex As Exception
+                                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                             End Try
                     End Select
                     txtAddress1.Focus()
@@ -217,7 +218,7 @@ Partial Class frmSAMCitLed
 
                     Case Is > 1
                         Try
-                            Dim fSel As New frmSelectZipCityCountry()
+                            Using fSel As New frmSelectZipCityCountry()
                             fSel.DT = dt
                             fSel.ShowDialog()
                             If fSel.RowNumber >= 0 Then
@@ -225,8 +226,9 @@ Partial Class frmSAMCitLed
                                 txtState.Text = IIf((CStr(dt.Rows(fSel.RowNumber)("State")) = ""), "", (CStr(dt.Rows(fSel.RowNumber)("State"))))
 
                             End If
-                            fSel.Dispose()
+                            End Using
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End Try
                 End Select
             End If
