@@ -301,8 +301,8 @@ Partial Public Class frmSAMGuestP
             Else
                 drHist.Item("Telephone") = Microsoft.VisualBasic.Left(Utility.OnlyNumeric(txtPhone.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3)
             End If
-            If txtPhoneExt.Text = "" Then drHist.Item("TelExt") = DBNull.Value Else drHist.Item("TelExt") = txtPhoneExt.Text
-            If txtFax.Text = "" Then
+            If Trim(txtPhoneExt.Text) = "" Then drHist.Item("TelExt") = DBNull.Value Else drHist.Item("TelExt") = txtPhoneExt.Text
+            If Trim(txtFax.Text) = "" Then
                 ' These lowercase names still resolve, because DataRow column lookup by name falls
                 ' back to a case-insensitive match.
                 drHist.Item("fax") = DBNull.Value
