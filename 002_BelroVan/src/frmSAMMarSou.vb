@@ -354,7 +354,9 @@ Public Class frmSAMMarSou
             lfrm1orAll = New frmFilter1orAll
             If lfrm1orAll.ShowDialog() = DialogResult.OK Then
                 lbAll = lfrm1orAll.m_bAll
+                lfrm1orAll.Dispose()
             Else
+                lfrm1orAll.Dispose()
                 Exit Sub
             End If
         Else
