@@ -234,7 +234,9 @@ Public Class frmSAMMarCit
             Dim result As Integer = frmFilter.ShowDialog
             If result = DialogResult.OK Then
                 bAll = frmFilter.m_bAll
+                frmFilter.Dispose()
             Else
+                frmFilter.Dispose()
                 Exit Sub
             End If
         Else
