@@ -340,12 +340,13 @@ Public Class frmSAMMarCit
         End If
 
         'Res Arrival date range
+        Try
         If (m_lCtrlsModified(eCTRL_ID.txtResArrival1) Or m_lCtrlsModified(eCTRL_ID.txtResArrival2)) Then
             If Trim(txtResArrival1.Text) <> "" Then
                 If Trim(txtResArrival2.Text) = "" Or Trim(txtResArrival1.Text) = Trim(txtResArrival2.Text) Then
                     ' CDate reads the text in the current culture, the same culture
                     ' ToShortDateString used when the calendar filled the box. Typed text that
-                    ' isn't a date throws InvalidCastException here.
+                    ' isn't a date throws InvalidCastException, which the Try around the dates reports.
                     sWhere &= sAndor & "ArrivalDate = '" & Globals.VM_Date.ToSql(CDate(Trim(txtResArrival1.Text))) & "'"
                     If bAll Then sAndor = " AND " Else sAndor = " OR "
                 Else
@@ -372,6 +373,10 @@ Public Class frmSAMMarCit
                 End If
             End If
         End If
+        Catch ex As InvalidCastException
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, m_sMsg_Can_not_retrieve_data)
+            Exit Sub
+        End Try
 
         'active/inactive
         If m_lCtrlsModified(eCTRL_ID.cboStatus) Then
