@@ -434,12 +434,13 @@ Partial Public Class frmSAMMarGue
             End If
         End If
 
+        Try
         If m_lCtrlsModified(40) Or m_lCtrlsModified(41) Then
             If VB.Trim(txtBirthday1.Text) <> "" Then
 
                 If VB.Trim(txtBirthday2.Text) = "" Or VB.Trim(txtBirthday1.Text) = VB.Trim(txtBirthday2.Text) Then
                     ' CDate reads the text using the current culture. Text it cannot read raises
-                    ' InvalidCastException before any query is run.
+                    ' InvalidCastException, which the Try around the date filters reports.
                     sFilterWhere = sFilterWhere & bUseAnd & "Birthday = '" & Business.Globals.VM_Date.ToSQL(CDate(VB.Trim(txtBirthday1.Text))) & "'"
                     If doAnd Then
                         bUseAnd = " AND "
@@ -561,6 +562,10 @@ Partial Public Class frmSAMMarGue
 
             End If
         End If
+        Catch ex As InvalidCastException
+            MsgBox(ex.Message, , m_sMsg_Can_not_retrieve_data)
+            Exit Sub
+        End Try
 
         If m_lCtrlsModified(28) Or m_lCtrlsModified(29) Then
             If VB.Trim(txtYTDRev1.Text) <> "" Then
