@@ -135,6 +135,7 @@ Public Class frmSAMMarTraLis
             End If
             Cursor.Current = Cursors.Arrow
         End If
+        frmExportOps_.Dispose()
     End Sub
 
     Private Sub pbPrint_Click(sender As System.Object, e As System.EventArgs) Handles pbPrint.Click
