@@ -2107,6 +2107,7 @@ Public Class frmAccNARep
             End If
         Else : MsgBox(m_sMsg_Please_enter_a_valid_date_range)
         End If
+        frmExp.Dispose()
 
     End Sub
 
