@@ -1435,6 +1435,7 @@ Public Class frmFroGroRoo
             ExportRoomList(expFrmOps.SelectedFormat, expFrmOps.SelectedPath, dt)
             Cursor.Current = Cursors.Arrow
         End If
+        expFrmOps.Dispose()
     End Sub
 
     Private Sub btnExpFroGroRoo_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExpFroGroRoo.MouseEnter
