@@ -212,7 +212,8 @@ Public Class frmSetAccGLA
     Private Sub grdAccountingCodes_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdAccountingCodes.DoubleClick
         Dim objSelectSearchIDEventArgs As New SelectSearchIDEventArgs
         ' Column 0 is hidden but carries the row's ID, so column order in the view must stay
-        ' fixed. CInt throws if the cell text is empty or not a whole number.
+        ' fixed. An empty cell means there is no row to pick.
+        If Len(Trim(grdAccountingCodes.Columns(0).Text)) = 0 Then Exit Sub
         objSelectSearchIDEventArgs.AccountCodeID = CInt(grdAccountingCodes.Columns(0).Text)
         SelectSearchRaiseEvent(objSelectSearchIDEventArgs)
         ' The selection is raised before the close so the caller receives the ID while this form
