@@ -306,19 +306,20 @@ Partial Public Class frmAccCL_Home
                     ElseIf DT.Rows.Count > 1 Then
                         'Need to show selection list to user
                         Try
-                            Dim zipsearch As New frmSelectZipCityCountry()
+                            Using zipsearch As New frmSelectZipCityCountry()
                             zipsearch.DT = DT
                             zipsearch.ShowDialog()
                             ' A negative RowNumber means nothing was picked, and the fields keep
-                            ' their values. Errors in the picker are swallowed by the empty Catch.
+                            ' their values. Errors in the picker are shown by the Catch.
                             If zipsearch.RowNumber >= 0 Then
                                 Me.txtAdd1_ComAdd.Text = IIf(CStr(DT.Rows(zipsearch.RowNumber).Item("Addr1")) = "", "", CStr(DT.Rows(zipsearch.RowNumber).Item("Addr1")))
                                 Me.txtCity_ComAdd.Text = IIf(CStr(DT.Rows(zipsearch.RowNumber).Item("City")) = "", "", CStr(DT.Rows(zipsearch.RowNumber).Item("City")))
                                 Me.txtAdd2_ComAdd.Text = IIf(CStr(DT.Rows(zipsearch.RowNumber).Item("Addr2")) = "", "", CStr(DT.Rows(zipsearch.RowNumber).Item("Addr2")))
                                 Me.cboCountry_CoAdd.SelectedValue = 159
                             End If
-                            zipsearch.Dispose()
+                            End Using
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End Try
                     End If
 
@@ -344,7 +345,7 @@ Partial Public Class frmAccCL_Home
                 ElseIf DT.Rows.Count > 1 Then
                     'Need to show selection list to user
                     Try
-                        Dim citysearch As New frmSelectZipCityCountry()
+                        Using citysearch As New frmSelectZipCityCountry()
                         citysearch.DT = DT
                         citysearch.ShowDialog()
                         If citysearch.RowNumber >= 0 Then
@@ -352,8 +353,9 @@ Partial Public Class frmAccCL_Home
                             Me.txtState.Text = IIf(CStr(DT.Rows(citysearch.RowNumber).Item("State")) = "", "", CStr(DT.Rows(citysearch.RowNumber).Item("State")))
                             Me.cboCountry_CoAdd.SelectedValue = IIf(CInt(DT.Rows(citysearch.RowNumber).Item("CountryID")) > 0, CInt(DT.Rows(citysearch.RowNumber).Item("CountryID")), 0)
                         End If
-                        citysearch.Dispose()
+                        End Using
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                     End Try
                 End If
             End If
@@ -394,7 +396,7 @@ Partial Public Class frmAccCL_Home
                     ElseIf DT.Rows.Count > 1 Then
                         'Need to show selection list to user
                         Try
-                            Dim zipsearch As New frmSelectZipCityCountry()
+                            Using zipsearch As New frmSelectZipCityCountry()
                             zipsearch.DT = DT
                             zipsearch.ShowDialog()
                             If zipsearch.RowNumber >= 0 Then
@@ -403,8 +405,9 @@ Partial Public Class frmAccCL_Home
                                 Me.txtAdd2_BilAdd.Text = IIf(CStr(DT.Rows(zipsearch.RowNumber).Item("Addr2")) = "", "", CStr(DT.Rows(zipsearch.RowNumber).Item("Addr2")))
                                 Me.cboCountry_BilAdd.SelectedValue = 159
                             End If
-                            zipsearch.Dispose()
+                            End Using
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End Try
 
                     End If
@@ -426,7 +429,7 @@ Partial Public Class frmAccCL_Home
                 ElseIf DT.Rows.Count > 1 Then
                     'Need to show selection list to user
                     Try
-                        Dim citysearch As New frmSelectZipCityCountry()
+                        Using citysearch As New frmSelectZipCityCountry()
                         citysearch.DT = DT
                         citysearch.ShowDialog()
                         If citysearch.RowNumber >= 0 Then
@@ -434,8 +437,9 @@ Partial Public Class frmAccCL_Home
                             Me.txtState1.Text = IIf(CStr(DT.Rows(citysearch.RowNumber).Item("State")) = "", "", CStr(DT.Rows(citysearch.RowNumber).Item("State")))
                             Me.cboCountry_BilAdd.SelectedValue = IIf(CInt(DT.Rows(citysearch.RowNumber).Item("CountryID")) > 0, CInt(DT.Rows(citysearch.RowNumber).Item("CountryID")), 0)
                         End If
-                        citysearch.Dispose()
+                        End Using
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                     End Try
                 End If
             End If
