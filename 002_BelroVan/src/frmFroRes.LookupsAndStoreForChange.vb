@@ -203,7 +203,7 @@ Partial Public Class frmFroRes
                     ElseIf dt.Rows.Count > 1 Then
                         ' More than one matched zipcode
                         Try
-                            Dim User_Selection As New frmSelectZipCityCountry
+                            Using User_Selection As New frmSelectZipCityCountry
                             User_Selection.DT = dt
                             User_Selection.ShowDialog()
                             ' A negative RowNumber means no row was chosen, so the fields keep
@@ -214,8 +214,9 @@ Partial Public Class frmFroRes
                                 txtAddr2.Text = If(CStr(dt.Rows(User_Selection.RowNumber)("Addr2")) = "", "", CStr(dt.Rows(User_Selection.RowNumber)("Addr2")))
                                 cboCountry.SelectedValue = 159
                             End If
-                            User_Selection.Dispose()
+                            End Using
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                         End Try
                     End If
@@ -237,7 +238,7 @@ Partial Public Class frmFroRes
                 Else
                     If dt.Rows.Count > 1 Then
                         Try
-                            Dim User_Selection As New frmSelectZipCityCountry
+                            Using User_Selection As New frmSelectZipCityCountry
                             User_Selection.DT = dt
                             User_Selection.ShowDialog()
                             If User_Selection.RowNumber >= 0 Then
@@ -245,8 +246,9 @@ Partial Public Class frmFroRes
                                 txtState.Text = If(CStr(dt.Rows(User_Selection.RowNumber)("State")) = "", "", CStr(dt.Rows(User_Selection.RowNumber)("State")))
                                 cboCountry.SelectedValue = If(CInt(dt.Rows(User_Selection.RowNumber)("CountryID")) > 0, CInt(dt.Rows(User_Selection.RowNumber)("CountryID")), 0)
                             End If
-                            User_Selection.Dispose()
+                            End Using
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                         End Try
                     End If
