@@ -503,7 +503,8 @@ Public Class frmFroResBookWiz
                             End If
                             sfrm.Dispose()
                         Catch ex As Exception
-                            'Do nothing.
+                            If sfrm IsNot Nothing Then sfrm.Dispose()
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End Try
                     End If
                     ' Focus moves to Address1 whenever the UK lookup returned rows, even if no row
@@ -533,6 +534,8 @@ Public Class frmFroResBookWiz
                         End If
                         sfrm.Dispose()
                     Catch ex As Exception
+                        If sfrm IsNot Nothing Then sfrm.Dispose()
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                     End Try
                 End If
