@@ -85,7 +85,7 @@ Partial Public Class frmFroResMulti
 
                     Try
 
-                        Dim selectZipCityCountry As New BelroVan.Controls.frmSelectZipCityCountry()
+                        Using selectZipCityCountry As New BelroVan.Controls.frmSelectZipCityCountry()
                         selectZipCityCountry.DT = dt
                         selectZipCityCountry.ShowDialog()
                         ' A negative RowNumber means no row was picked, and the fields stay
@@ -97,11 +97,12 @@ Partial Public Class frmFroResMulti
                             txtAdd2.Text = IIf((CStr(dt.Rows(selectZipCityCountry.RowNumber)("Addr2")) = ""), "", CStr(dt.Rows(selectZipCityCountry.RowNumber)("Addr2")))
                             cboCountry.SelectedValue = 159
                         End If
-                        ' A form shown with ShowDialog is not disposed when closed, so it is
-                        ' disposed here.
-                        selectZipCityCountry.Dispose()
+                        ' A form shown with ShowDialog is not disposed when closed, so Using
+                        ' disposes it.
+                        End Using
 
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                     End Try
 
@@ -121,7 +122,7 @@ Partial Public Class frmFroResMulti
                     cboCountry.SelectedValue = IIf(CInt(dt.Rows(0)("CountryID")) > 0, CInt(dt.Rows(0)("CountryID")), 0)
                 ElseIf (dt.Rows.Count > 1) Then
                     Try
-                        Dim selectZipCityCountry As New BelroVan.Controls.frmSelectZipCityCountry()
+                        Using selectZipCityCountry As New BelroVan.Controls.frmSelectZipCityCountry()
                         selectZipCityCountry.DT = dt
                         selectZipCityCountry.ShowDialog()
                         If selectZipCityCountry.RowNumber < 0 Then
@@ -130,8 +131,9 @@ Partial Public Class frmFroResMulti
                             txtState.Text = IIf((CStr(dt.Rows(selectZipCityCountry.RowNumber)("State")) = ""), "", CStr(dt.Rows(selectZipCityCountry.RowNumber)("State")))
                             cboCountry.SelectedValue = IIf(CInt(dt.Rows(selectZipCityCountry.RowNumber)("CountryID")) > 0, CInt(dt.Rows(selectZipCityCountry.RowNumber)("CountryID")), 0)
                         End If
-                        selectZipCityCountry.Dispose()
+                        End Using
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                     End Try
 
