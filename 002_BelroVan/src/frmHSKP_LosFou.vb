@@ -948,6 +948,7 @@ Public Class frmHSKP_LosFou
                                 txtAdd2.Text = CStr(IIf(CStr(dt.Rows(SelectZipCntry.RowNumber)("Addr2")) = "", "", CStr(dt.Rows(SelectZipCntry.RowNumber)("Addr2"))))
                             End If
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                         Finally
                             If SelectZipCntry IsNot Nothing Then SelectZipCntry.Dispose()
@@ -977,6 +978,8 @@ Public Class frmHSKP_LosFou
                         End If
                         SelectZipCntry.Dispose()
                     Catch ex As Exception
+                        If SelectZipCntry IsNot Nothing Then SelectZipCntry.Dispose()
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                     End Try
                 End If
