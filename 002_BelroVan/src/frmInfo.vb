@@ -573,7 +573,7 @@ Public Class frmInfo
         ' Runs when focus leaves the postcode box. A postcode passing IsValidUKZip fills the
         ' address lines and city; any other postcode is looked up for city, state and country.
         ' Several matches open a picker, where a RowNumber below 0 leaves the fields unchanged.
-        ' Exceptions from the picker are swallowed.
+        ' Exceptions from the picker are shown.
         If txtZip.TextLength <= 0 Then
             Exit Sub
         End If
@@ -606,6 +606,8 @@ Public Class frmInfo
                             End If
                             Frm.Dispose()
                         Catch ex As Exception
+                            If Frm IsNot Nothing Then Frm.Dispose()
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End Try
                     End If
                     txtAddr1.Focus()
@@ -639,6 +641,8 @@ Public Class frmInfo
                     End If
                     Frm.Dispose()
                 Catch ex As Exception
+                    If Frm IsNot Nothing Then Frm.Dispose()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End If
 
@@ -1470,6 +1474,8 @@ Public Class frmInfo
                             End If
                             Frm.Dispose()
                         Catch ex As Exception
+                            If Frm IsNot Nothing Then Frm.Dispose()
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End Try
                     End If
                     txtAddr1.Focus()
@@ -1498,6 +1504,8 @@ Public Class frmInfo
                         End If
                         Frm.Dispose()
                     Catch ex As Exception
+                        If Frm IsNot Nothing Then Frm.Dispose()
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                     End Try
 
                 End If
