@@ -269,7 +269,7 @@ Partial Public Class frmLORDATIXLookup
                     ElseIf dtgLoc.Rows.Count > 1 Then
 
                         Try
-                            Dim f As New frmSelectZipCityCountry
+                            Using f As New frmSelectZipCityCountry
                             f.DT = dtgLoc
                             f.ShowDialog()
                             If f.RowNumber >= 0 Then
@@ -277,8 +277,9 @@ Partial Public Class frmLORDATIXLookup
                                 cboLookupCountry.SelectedValue = 159
                             End If
 
-                            f.Dispose()
+                            End Using
                         Catch ex As Exception
+                            LORDATIXResult(ex.Message)
                         End Try
                     End If
 
@@ -293,7 +294,7 @@ Partial Public Class frmLORDATIXLookup
                 ElseIf dtgLoc.Rows.Count > 1 Then
 
                     Try
-                        Dim f As New frmSelectZipCityCountry
+                        Using f As New frmSelectZipCityCountry
                         f.DT = dtgLoc
                         f.ShowDialog()
                         If f.RowNumber >= 0 Then
@@ -302,8 +303,9 @@ Partial Public Class frmLORDATIXLookup
                             cboLookupCountry.SelectedValue = IIf(CInt(dtgLoc.Rows(f.RowNumber)("CountryID")) > 0, CInt(dtgLoc.Rows(f.RowNumber)("CountryID")), 0)
                         End If
 
-                        f.Dispose()
+                        End Using
                     Catch ex As Exception
+                        LORDATIXResult(ex.Message)
                     End Try
                 End If
             End If
