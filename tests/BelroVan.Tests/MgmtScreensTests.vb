@@ -255,6 +255,17 @@ Public Class MgmtScreensTests
         Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
         Assert.Equal("9 Oak Ave", Scalar("SELECT Addr1 FROM CityLedger WHERE CLID = 7"))
     End Sub
+
+    ''' <summary>A company's change log: its rate override set to YES is logged; its private flag, left at NO, is not.</summary>
+    <Fact>
+    Public Sub CompanyChangeLogHoldsTheOverrideSetAndNotThePrivateFlagLeft()
+        SQLServer.ExecSQL("INSERT INTO CityLedger (CLID, CLAcct, Company, Addr1, AreaCode, Telephone, PaymentTerms, StatusActive) VALUES (7, 'C100', 'Globex', '5 Elm St', '512', '5550199', 1, 1)")
+        Dim frm As frmSAMCitLed = OpenScreen(Of frmSAMCitLed)(OpenModule(Of frmSalesMarket)(), "SAM.CityLedger")
+        Find(Of ComboBox)(frm, "cboAccount").SelectedValue = 7
+        Find(Of ComboBox)(frm, "cboOverride").SelectedValue = 1
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Assert.Equal("Rate Override", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT FieldName FROM CLModDetail WHERE CLID = 7 AND FieldName IN ('Private', 'Rate Override')").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
+    End Sub
     ''' <summary>
     ''' Guest profiles: a guest looked up by the first letters of his last name is shown; saved
     ''' without his first name he is refused, then kept with a new first name and incentive code.
