@@ -304,12 +304,14 @@ Partial Public Class frmSetIntAccBWTW
 
 #Region "frmSetIntAccBWTW_Closing"
     ''' <summary>
-    ''' Every close applies, saves and sends pending changes. e.Cancel is never set here, so the
-    ''' close always goes ahead.
+    ''' Every close after a full load applies, saves and sends pending changes. e.Cancel is never
+    ''' set here, so the close always goes ahead.
     ''' </summary>
     Private Sub frmSetIntAccBWTW_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         Dim oCmd As Object
         Dim m_sCurrentCmd As String
+        ' A load that failed leaves mblnLoading set; its unfilled fields are not saved.
+        If mblnLoading Then Exit Sub
         Cursor.Current = Cursors.WaitCursor
         m_sCurrentCmd = ""
 
