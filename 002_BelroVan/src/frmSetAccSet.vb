@@ -89,8 +89,8 @@ Public Class frmSetAccSet
             ' Opens the code with this AcctCodeID as if the user had chosen it from the list.
             cboAccountingCode.SelectedValue = Value
             pbSave.Enabled = True
-            PopulateAccountingCode()
             EnableControls(True)
+            PopulateAccountingCode()
             EnableControlsByUser()
         End Set
     End Property
