@@ -1012,9 +1012,9 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
-    ''' Accounting codes and taxes: a new code with the code of another is refused, one with its own
-    ''' code kept with its ledger, side, category and description; the tax screen refuses a new tax
-    ''' rate that is no number and keeps the tax's name and the rate typed.
+    ''' Accounting codes and taxes: a new code with the code of another or with no posting category
+    ''' is refused, one with its own code kept with its ledger, side, category and description; the
+    ''' tax screen refuses a new tax rate that is no number and keeps the tax's name and the rate typed.
     ''' </summary>
     <Fact>
     Public Sub AccountingCodeAndTaxesAreCheckedAndKept()
@@ -1030,6 +1030,8 @@ Public Class MgmtScreensTests
                        Tuple.Create("cboAllowVoidSup", 1), Tuple.Create("cboSupervisorCodeOnly", 0), Tuple.Create("cbocodeActive", 1)}
             Find(Of ComboBox)(frm, t.Item1).SelectedIndex = t.Item2
         Next
+        ' The posting category left at its blank entry is refused.
+        Assert.Equal({"Posting category must not be blank"}, Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
         Find(Of ComboBox)(frm, "cboPostingCat").SelectedValue = 1
         Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty))
         Assert.True(seen.Count = 0, String.Join(vbLf, seen))
