@@ -1013,8 +1013,9 @@ Public Class MgmtScreensTests
 
     ''' <summary>
     ''' Accounting codes and taxes: a new code with the code of another or with no posting category
-    ''' is refused, one with its own code kept with its ledger, side, category and description; the
-    ''' tax screen refuses a new tax rate that is no number and keeps the tax's name and the rate typed.
+    ''' is refused, one with its own code kept with its ledger, side, category and description; a
+    ''' ledger change cancelled is not saved with the next code; the tax screen refuses a new tax
+    ''' rate that is no number and keeps the tax's name and the rate typed.
     ''' </summary>
     <Fact>
     Public Sub AccountingCodeAndTaxesAreCheckedAndKept()
@@ -1036,6 +1037,17 @@ Public Class MgmtScreensTests
         Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty))
         Assert.True(seen.Count = 0, String.Join(vbLf, seen))
         Assert.Equal("Bar|False|True|1", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Description, GuestLedger, IsDebit, AcctTypeID FROM AccountingCode WHERE AcctCode = 'BAR'").Rows(0).ItemArray))
+        ' A ledger changed on one code and cancelled is not saved with the next code.
+        Dim cboCode As ComboBox = Find(Of ComboBox)(frm, "cboAccountingCode")
+        cboCode.SelectedValue = 102
+        Run(frm, "cboAccountingCode_SelectedValue", cboCode, EventArgs.Empty)
+        Find(Of ComboBox)(frm, "cboLedgerType").SelectedIndex = 0
+        Run(frm, "cboLedgerType_SelectionChangeCommitted", frm, EventArgs.Empty)
+        Run(frm, "pbCancel_Click", frm, EventArgs.Empty)
+        cboCode.SelectedValue = CInt(Scalar("SELECT AcctCodeID FROM AccountingCode WHERE AcctCode = 'BAR'"))
+        Run(frm, "cboAccountingCode_SelectedValue", cboCode, EventArgs.Empty)
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Assert.True(CBool(Scalar("SELECT GuestLedger FROM AccountingCode WHERE AcctCode = 'FB'")))
 
         Dim frmTax As frmSetProTax = OpenScreen(Of frmSetProTax)(frmModule, "Management.PropertyTaxes")
         Find(Of TextBox)(frmTax, "txtNewTaxPercent").Text = "8,5%"
