@@ -499,6 +499,7 @@ Public Class frmSetIntAccCA
     End Sub
 
     Private Sub g1_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g1.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         ' Grid edits go to the table row at the selected list index, which relies on list and
         ' table order matching.
         With mdsDevice_CA.Tables(0).Rows(lstAccType.SelectedIndex)
@@ -518,6 +519,7 @@ Public Class frmSetIntAccCA
     End Sub
 
     Private Sub g2_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g2.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         With mdsDevice_CA.Tables(0).Rows(lstAccType.SelectedIndex)
             ' Unlike g1, every cell is written. A blank or non-numeric cell stores 0.
             .Item("beg_seq") = Val(g2.TextMatrix(2, 1))
