@@ -798,6 +798,7 @@ Public Class frmSetIntAccICA
     End Sub
 
     Private Sub g2_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g2.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         Dim mdr As DataRow = mdsDevice_ICA.Tables(0).Rows(lstAccType.SelectedIndex)
 
         ' All sixteen positions are rewritten on every edit. Val turns a blank or non-numeric cell
@@ -821,6 +822,7 @@ Public Class frmSetIntAccICA
     End Sub
 
     Private Sub g3_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g3.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         Dim mdr As DataRow = mdsDevice_ICA_WU.Tables(0).Rows(lstAccType.SelectedIndex)
 
         If g3.TextMatrix(2, 1) <> "" Then
@@ -843,6 +845,7 @@ Public Class frmSetIntAccICA
 
     Private Sub g4_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g4.AfterEdit
 
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         Dim mdr As DataRow = mdsDevice_ICA_WU.Tables(0).Rows(lstAccType.SelectedIndex)
 
         mdr("Beg_Room") = Val(g4.TextMatrix(2, 1))
