@@ -179,6 +179,7 @@ Public Class frmSetIntAccICA
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub frmSetIntAccICA_Activated(sender As Object, e As EventArgs) Handles Me.Activated
