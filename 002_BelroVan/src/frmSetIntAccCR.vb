@@ -98,6 +98,7 @@ Partial Public Class frmSetIntAccCR
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 
     '-----------------------------------------------------------------------------------------------------
