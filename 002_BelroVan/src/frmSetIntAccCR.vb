@@ -572,7 +572,7 @@ Partial Public Class frmSetIntAccCR
         End Select
         With mdtDevice_CR_LUTa
             For iCount = 0 To .Rows.Count - 1
-                If .Rows(iCount).Item("AcntType") = CInt(sIntNum) Then
+                If .Rows(iCount).RowState <> DataRowState.Deleted AndAlso .Rows(iCount).Item("AcntType") = CInt(sIntNum) Then
                     g3.Rows.Add()
                     g3(g3.Rows.Count - 1, 0) = .Rows(iCount).Item("vmRoomTypeID")
                     g3(g3.Rows.Count - 1, 1) = .Rows(iCount).Item("allocation")
@@ -582,7 +582,7 @@ Partial Public Class frmSetIntAccCR
 
         With mdtDevice_CR_LUTt
             For iCount = 0 To .Rows.Count - 1
-                If .Rows(iCount).Item("AcntType") = CInt(sIntNum) Then
+                If .Rows(iCount).RowState <> DataRowState.Deleted AndAlso .Rows(iCount).Item("AcntType") = CInt(sIntNum) Then
                     g2.Rows.Add()
                     g2(g2.Rows.Count - 1, 0) = .Rows(iCount).Item("RoomType")
                     g2(g2.Rows.Count - 1, 1) = .Rows(iCount).Item("RoomQual")
