@@ -88,7 +88,7 @@ Public Class frmSetIntAccICA_LP
 				Console.Write(Err.Description)
 				MsgBox(m_sMsg_62_There_was_a_problem_saving_the_data_pl, MsgBoxStyle.Critical, m_sMsg_21_BelroVan_50152)
 				mdsDeviceICA_LP.RejectChanges()
-				Exit Sub
+				Exit For
 			End Try
 		Next
 
@@ -97,6 +97,7 @@ Public Class frmSetIntAccICA_LP
 		Catch ex As Exception
 			MsgBox(m_sMsg_62_There_was_a_problem_saving_the_data_pl, MsgBoxStyle.Critical, m_sMsg_21_BelroVan_50152)
 		End Try
+		MyBase.OnClosed(e)
 
 	End Sub
 
