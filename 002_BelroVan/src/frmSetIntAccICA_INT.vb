@@ -103,6 +103,9 @@ Public Class frmSetIntAccICA_INT
                 End If
             Catch
                 Console.Write(Err.Description)
+                MsgBox(m_sMsg_62_There_was_a_problem_saving_the_data_pl, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, m_sMsg_21_BelroVan_50153)
+                mdsDeviceICA_INT.RejectChanges()
+                Exit For
             End Try
         Next
 
