@@ -78,6 +78,9 @@ Public Class frmSetIntAccICA_LDAC
                 End If
             Catch
                 Console.Write(Err.Description)
+                MsgBox(m_sMsg_62_There_was_a_problem_saving_the_data_pl & vbCrLf & Err.Description, MsgBoxStyle.Critical, m_sMsg_21_BelroVan_50154)
+                mdsDeviceICA_LDAC.RejectChanges()
+                Exit For
             End Try
         Next
 
