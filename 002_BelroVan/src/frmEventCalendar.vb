@@ -346,6 +346,7 @@ Public Class frmEventCalendar
         Catch ex As Exception
             MsgBox(m_sMsg_Caught_Ex & ": " & ex.Message)
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub txtEventDate_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEventDate.Validated
