@@ -48,6 +48,7 @@ Public Class frmFroSupRolCat
         Catch ex As Exception
             MsgBox(m_sMsg_Caught_Ex & ": " & ex.Message)
         End Try
+        MyBase.OnClosed(e)
 
 
     End Sub
