@@ -63,6 +63,7 @@ Public Class frmManSetAss
             Call UpdateDataTable(mdtMaintPreventativeAssignment.GetChanges)
             Call mdtMaintPreventativeAssignment.AcceptChanges()
         End If
+        MyBase.OnClosed(e)
     End Sub
 
 
