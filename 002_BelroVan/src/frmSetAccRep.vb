@@ -235,6 +235,7 @@ Public Class frmSetAccRep
         Catch ex As System.Exception
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
         End Try
+        MyBase.OnClosed(e)
 
     End Sub
 
