@@ -217,6 +217,7 @@ Public Class frmSetIntAccICA_Setup
 
         Catch
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
     ''' <summary>
