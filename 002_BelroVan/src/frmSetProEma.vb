@@ -326,6 +326,7 @@ Public Class frmSetProEma
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         ' Grid changes reach the database only here, when the form closes.
         Call ApplyEmail()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub grdEmail_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles grdEmail.AfterRowColChange
