@@ -176,6 +176,7 @@ Public Class frmSetProFix
         Catch ex As Exception
             MsgBox(m_sMsg_Caught_exception & ": " & ex.Message)
         End Try
+        MyBase.OnClosed(e)
 
     End Sub
 
