@@ -133,6 +133,7 @@ Public Class frmSetProLet
         Else
             SaveLetterChanges()
         End If
+        MyBase.OnClosed(e)
 
     End Sub
 
