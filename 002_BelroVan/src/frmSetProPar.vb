@@ -390,6 +390,7 @@ Partial Public Class frmSetProPar
             MsgBox(m_sMsg_Caught_exception & ex.Message)
             Return
         End Try
+        MyBase.OnClosed(e)
 
     End Sub
 
