@@ -396,6 +396,7 @@ Partial Public Class frmSetProTax
             End Try
 
         End If
+        MyBase.OnClosed(e)
 
     End Sub
 
