@@ -85,6 +85,7 @@ Partial Public Class frmSetRatDis
         Catch eX As Exception
             MsgBox(m_sMsg_16_Caught_exception & ": " & eX.Message)
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub SetupgrdPackagecboBoxes()
