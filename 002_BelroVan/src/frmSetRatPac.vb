@@ -155,6 +155,7 @@ Partial Public Class frmSetRatPac
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         ' Anything not already saved by insert, Validated or the copy button is saved here.
         SavePackagesAndDetails()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub SetupgrdSeason()
