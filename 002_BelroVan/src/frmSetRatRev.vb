@@ -106,6 +106,7 @@ Public Class frmSetRatRev
         Catch ex As Exception
             MsgBox(m_sMsg_16_Caught_exception & ": " & ex.Message)
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub SetupgrdRoomTypes()
