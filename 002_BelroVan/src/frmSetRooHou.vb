@@ -168,6 +168,7 @@ Public Class frmSetRooHou
             MsgBox(ExceptionHandler.Message, , m_sMsg_35_Error_saving_House_account_records)
             Return
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
 
