@@ -132,6 +132,7 @@ Public Class frmSetRooRooT
         Catch ex As Exception
             MsgBox(m_sMsg_16_Caught_exception & ": " & ex.Message)
         End Try
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub setupgrdRoomTypeConfig()
