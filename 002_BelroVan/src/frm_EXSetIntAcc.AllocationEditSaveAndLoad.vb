@@ -82,6 +82,7 @@ Partial Public Class frm_EXSetIntAcc
     ''' </summary>
     Protected Overrides Sub OnClosed(e As EventArgs)
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
     Private Sub sbSaveData()
 
