@@ -18,6 +18,7 @@ Partial Public Class frm_EYSetIntAcc
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
 
         sbSaveData()
+        MyBase.OnClosed(e)
 
     End Sub
 
