@@ -96,6 +96,7 @@ Partial Public Class frm_GRSetIntAcc
 
     Protected Overrides Sub OnClosed(e As EventArgs)
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub sbSaveData()
