@@ -431,6 +431,7 @@ Partial Public Class frm_ILSetIntAcc
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         ' Unsaved data is written whenever the form closes.
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 #End Region
 End Class
