@@ -539,11 +539,11 @@ Partial Public Class frm_IPSetIntAcc
     End Sub
 
     ''' <summary>
-    ''' sbSaveData runs on every close. MyBase.OnClosed is not called, so the Closed event is not
-    ''' raised.
+    ''' sbSaveData runs on every close, before MyBase.OnClosed raises the Closed event.
     ''' </summary>
     Protected Overrides Sub OnClosed(e As EventArgs)
         'save room types on Reset (Read / Unload) or moving to a different window
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 End Class
