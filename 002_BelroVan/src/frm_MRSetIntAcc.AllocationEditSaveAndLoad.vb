@@ -101,6 +101,7 @@ Partial Public Class frm_MRSetIntAcc
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
         ' Settings are written on every close, with no prompt to discard.
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
     '#Updates Device record 
     Private Sub sbSaveData()
