@@ -103,6 +103,7 @@ Partial Public Class frm_PG_SetIntAcc
 
         ' Closing always saves, so leaving with Exit still keeps screen changes.
         sbSaveData()
+        MyBase.OnClosed(e)
 
     End Sub
 #End Region 'Events
