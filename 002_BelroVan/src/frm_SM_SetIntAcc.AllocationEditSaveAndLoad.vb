@@ -76,6 +76,7 @@ Partial Public Class frm_SM_SetIntAcc
     Protected Overrides Sub OnClosed(e As System.EventArgs)
         ' Saving happens on every close; the screen has no discard path.
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 
     ''' <summary>
