@@ -465,6 +465,7 @@ Partial Public Class frm_SYSetIntAcc
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
         ' Unsaved changes are written when the form closes.
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 #End Region
 
