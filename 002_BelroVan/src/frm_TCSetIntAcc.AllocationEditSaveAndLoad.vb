@@ -95,6 +95,7 @@ Partial Public Class frm_TCSetIntAcc
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
 
         sbSaveData()
+        MyBase.OnClosed(e)
 
     End Sub
 
