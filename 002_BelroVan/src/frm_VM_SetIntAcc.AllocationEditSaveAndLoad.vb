@@ -91,6 +91,7 @@ Partial Public Class frm_VM_SetIntAcc
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub sbSaveData()
