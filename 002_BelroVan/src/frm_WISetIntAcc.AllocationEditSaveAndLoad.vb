@@ -87,6 +87,7 @@ Partial Public Class frm_WISetIntAcc
    Protected Overrides Sub OnClosed(e As System.EventArgs)
       ' Every close saves, and there is no path that discards changes.
       sbSaveData()
+      MyBase.OnClosed(e)
    End Sub
 
    Private Sub sbSaveData()
