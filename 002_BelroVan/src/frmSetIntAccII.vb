@@ -729,8 +729,8 @@ Public Class frmSetIntAccII
     Private Sub grdCloseDays_KeyUp(sender As Object, e As KeyEventArgs) Handles grdCloseDays.KeyUp
         If e.KeyCode = Keys.Delete AndAlso grdCloseDays.Row > 0 AndAlso grdCloseDays.Row < grdCloseDays.Rows.Count - 1 Then
             If MsgBox(m_sMsg_16_Delete_Close_Day & ": " & Trim(grdCloseDays.GetDataDisplay(grdCloseDays.Row, 0)) & " " & m_sMsg_13_For_Room_Type & ": " & Trim(grdCloseDays.GetDataDisplay(grdCloseDays.Row, 1)) & "?", MsgBoxStyle.YesNo, m_sMsg_14_Confirm_Delete) = MsgBoxResult.Yes Then
-                ' Grid row minus one gives the table row, as in the room type grid.
-                mdtWebCloseDay.Rows(grdCloseDays.Row - 1).Delete()
+                ' Grid row minus one gives the default view row, as in the room type grid.
+                mdtWebCloseDay.DefaultView(grdCloseDays.Row - 1).Delete()
             End If
         End If
     End Sub
@@ -738,8 +738,8 @@ Public Class frmSetIntAccII
     Private Sub grdPromoCodes_KeyUp(sender As Object, e As KeyEventArgs) Handles grdPromoCodes.KeyUp
         If e.KeyCode = Keys.Delete AndAlso grdPromoCodes.Row > 0 AndAlso grdPromoCodes.Row < grdPromoCodes.Rows.Count - 1 Then
             If MsgBox(m_sMsg_18_Delete_Source_Code & ": " & grdPromoCodes(grdPromoCodes.Row, 0) & "?", MsgBoxStyle.YesNo, m_sMsg_14_Confirm_Delete) = MsgBoxResult.Yes Then
-                ' Grid row minus one gives the table row, as in the room type grid.
-                mdtWebPromoCode.Rows(grdPromoCodes.Row - 1).Delete()
+                ' Grid row minus one gives the default view row, as in the room type grid.
+                mdtWebPromoCode.DefaultView(grdPromoCodes.Row - 1).Delete()
             End If
         End If
     End Sub
