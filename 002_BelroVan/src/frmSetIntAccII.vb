@@ -770,7 +770,8 @@ Public Class frmSetIntAccII
         For Each dr As DataRow In mdtWebRoomType.Rows
             ' Writes the text back only to the matching room type row; it is saved with the room
             ' type grid when the form closes.
-            If CInt(dr("RoomTypeID")) = cboRoomTypes.SelectedValue Then
+            If dr.RowState <> DataRowState.Deleted AndAlso Not IsDBNull(dr("RoomTypeID")) AndAlso
+               CInt(dr("RoomTypeID")) = cboRoomTypes.SelectedValue Then
                 dr("Amenities") = txtAmenities.Text
                 Exit For
             End If
