@@ -722,6 +722,7 @@ Public Class frmSetIntAccMB
         Dim i As Integer
 
         i = lstAccType.SelectedIndex
+        If i < 0 Then Exit Sub
         ' 04/01/08; TR-44948
         Select Case LCase(mdsDevice_MB.Tables(0).Rows(i)("acnt_type"))
             ' The built-in formats cannot be removed. Only formats added through pbAdd can be
