@@ -763,8 +763,9 @@ Partial Public Class frmSetIntAccIRM
 
         If MsgBox(m_sMsg_44_Are_you_sure_you_want_to_delete_this_fo, MsgBoxStyle.YesNo, m_sMsg_13_Delete_Format) _
         = vbYes Then
-            ' Delete only marks the row. It is removed from the database on the next sbSaveData.
+            ' The delete is written at once, so the table rows keep matching the list items.
             mdsDevice_IRM.Tables(0).Rows(iIndex).Delete()
+            Call Globals.Tables.Update(mdsDevice_IRM, "DeviceInterface_IRM")
             lstAccType.Items.RemoveAt(iIndex)
         End If
     End Sub
