@@ -907,9 +907,10 @@ Public Class frmSetIntAccVM
             If MsgBox(m_sMsg_44_Are_you_sure_you_want_to_delete_this_fo, _
                       MsgBoxStyle.YesNo, _
                       m_sMsg_13_Delete_Format) = MsgBoxResult.Yes Then
-                ' The change stays in memory until the next sbSaveData writes the table. Selecting
-                ' item 0 refreshes the screen.
+                ' The delete is written at once, so the table rows keep matching the list items.
+                ' Selecting item 0 refreshes the screen.
                 .Rows(iRow).Delete()
+                Globals.Tables.Update(mdtDevice_VM)
                 lstAccType.Items.RemoveAt(iRow)
                 lstAccType.SetSelected(0, True)
             End If
