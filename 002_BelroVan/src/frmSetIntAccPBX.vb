@@ -268,6 +268,9 @@ Public Class frmSetIntAccPBX
         Else
             If MsgBox(m_sMsg_44_Are_you_sure_you_want_to_delete_this_fo, MsgBoxStyle.YesNo, m_sMsg_13_Delete_Format) = MsgBoxResult.Yes Then
                 mdtDevice_PBX.Rows(ix).Delete()
+                ' The row leaves the table at once, so the table rows keep matching the list items.
+                ' Only employee 1 saves, so only then is the delete written.
+                If Globals.VM_EmpLogIn.EmployeeID = 1 Then Globals.Tables.Update(mdtDevice_PBX) Else mdtDevice_PBX.AcceptChanges()
                 lstAccType.Items.RemoveAt(ix)
                 lstAccType.SetSelected(0, True)
 
