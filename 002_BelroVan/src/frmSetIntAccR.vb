@@ -804,6 +804,7 @@ Public Class frmSetIntAccR
                 iResp = MsgBox(Me.m_sMsg_45_Delete_the_currently_selected_Revenue_C, MsgBoxStyle.YesNo, Me.m_sMsg_22_Delete_Revenue_Center)
                 If iResp = MsgBoxResult.Yes Then
                     mdtDevice_R_RC.Rows(g1.Row - 1).Delete()
+                    Globals.Tables.Update(mdtDevice_R_RC)
                     g1.RemoveItem(g1.Row)
                 End If
         End Select
@@ -857,6 +858,7 @@ Public Class frmSetIntAccR
                                    MsgBoxStyle.YesNo, Me.m_sMsg_22_Delete_Revenue_Center)
                     If iResp = MsgBoxResult.Yes Then
                         mdtDevice_R_RC.Rows(g1.Row - 1).Delete()
+                        Globals.Tables.Update(mdtDevice_R_RC)
                         g1.RemoveItem(g1.Row)
                     End If
                 End If
