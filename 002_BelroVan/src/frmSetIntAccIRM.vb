@@ -188,6 +188,12 @@ Partial Public Class frmSetIntAccIRM
             lstAccType.Enabled = False
             g1.Enabled = False
             g2.Enabled = False
+            pbAdd.Enabled = False
+            pbDel.Enabled = False
+            pbSave.Enabled = False
+            chkDTREnable.Enabled = False
+            chkRTSEnable.Enabled = False
+            cboHandShake.Enabled = False
         End If
         bFormLoaded = True
     End Sub
