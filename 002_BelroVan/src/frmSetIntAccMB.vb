@@ -204,6 +204,12 @@ Public Class frmSetIntAccMB
             lstAccType.Enabled = False
             g1.Enabled = False
             g2.Enabled = False
+            pbAdd.Enabled = False
+            pbDel.Enabled = False
+            pbSave.Enabled = False
+            chkDTREnable.Enabled = False
+            chkRTSEnable.Enabled = False
+            cboHandShake.Enabled = False
         End If
 
         ' Set last, so list events raised while the form fills are ignored.
