@@ -325,12 +325,12 @@ Public Class frmWebPackageSetup
                         Dim intID As Integer
 
                         'if id not 0 then otherwise it is a row that has not been saved yet
-                        ID = mdtWebPackages.Rows(Me.grdWebPackages.Row - 1)("WebPackageID")
+                        ID = mdtWebPackages.DefaultView(Me.grdWebPackages.Row - 1)("WebPackageID")
                         intID = Integer.Parse(IIf(ID Is String.Empty, 0, ID))
 
                         ' Delete marks a loaded row for removal on the next save. A row added
                         ' since loading leaves the table at once.
-                        mdtWebPackages.Rows(Me.grdWebPackages.Row - 1).Delete()
+                        mdtWebPackages.DefaultView(Me.grdWebPackages.Row - 1).Delete()
                         Me.txtWebPackageDesc.Text = ""
                         Me.txtWebPackageTitle.Text = ""
                         Me.txtWebPackageDesc.Enabled = False
