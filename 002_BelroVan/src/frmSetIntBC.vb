@@ -346,6 +346,7 @@ Public Class frmSetIntBC
                 ' Only one format stays checked: every item is cleared, and then the clicked item
                 ' is checked and selected.
                 lstAccType.SetItemChecked(e.Index, True)
+                e.NewValue = CheckState.Checked
                 lstAccType.SelectedIndex = e.Index
                 mdtDevice_BC.Rows(e.Index).Item("Is_Used") = True
             End If
