@@ -166,13 +166,13 @@ Public Class frmSetIntAccR
         For i As Integer = 0 To oTbl.Rows.Count - 1
 
             ' Each row is cleared and then re-tagged in the same pass. Only the row whose PortNum
-            ' matches the chosen port ends up with this device's description, and any port it held
-            ' before is released.
+            ' matches the chosen serial port ends up with this device's description, and any port
+            ' it held before is released.
             If oTbl.Rows(i)("Description") = csPortDesc Then
                 oTbl.Rows(i)("Description") = ""
             End If
 
-            If oTbl.Rows(i)("PortNum") = Val(cboPort.Text) Then
+            If rbSerial.Checked AndAlso oTbl.Rows(i)("PortNum") = Val(cboPort.Text) Then
                 oTbl.Rows(i)("Description") = csPortDesc
             End If
         Next i
