@@ -149,7 +149,7 @@ Public Class frmSetIntAccR
 
     ''' <summary>
     ''' Copies the screen into the tables and writes them back. Each Try block stops at its first
-    ''' failing step and skips the rest of that block without a message.
+    ''' failing step and skips the rest of that block; only a failed write is shown in a message.
     ''' </summary>
     Private Sub sbSaveData()
         Dim iAcctType As Integer    ' the Active Account type
@@ -297,7 +297,8 @@ Public Class frmSetIntAccR
             Globals.Tables.Update(mdtDevices)
             Globals.Tables.Update(mdtDevicePA)
             Globals.Tables.Update(mdtDeviceIPC)
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
