@@ -144,16 +144,16 @@ Partial Public Class frmSetIntAccIRM
         Call SetupBindings()
 
         ' If the interface row is missing or a value does not convert, this and the remaining port
-        ' fields keep their defaults.
+        ' fields keep their defaults. A null field leaves only that setting at its default.
         Try
-            cboPort.Text = CStr(mDeviceIFView(0).Item("port"))
-            cboBaud.Text = CStr(mDeviceIFView(0).Item("baud"))
-            cboParity.Text = CStr(mDeviceIFView(0).Item("parity"))
-            cboData.Text = CStr(mDeviceIFView(0).Item("data_bit"))
-            cboStop.Text = CStr(mDeviceIFView(0).Item("stop_bit"))
-            chkDTREnable.Checked = CBool(mDeviceIFView(0).Item("DTREnable"))
-            chkRTSEnable.Checked = CBool(mDeviceIFView(0).Item("RTSEnable"))
-            cboHandShake.SelectedIndex = CInt(mDeviceIFView(0).Item("HandShake"))
+            If Not IsDBNull(mDeviceIFView(0).Item("port")) Then cboPort.Text = CStr(mDeviceIFView(0).Item("port"))
+            If Not IsDBNull(mDeviceIFView(0).Item("baud")) Then cboBaud.Text = CStr(mDeviceIFView(0).Item("baud"))
+            If Not IsDBNull(mDeviceIFView(0).Item("parity")) Then cboParity.Text = CStr(mDeviceIFView(0).Item("parity"))
+            If Not IsDBNull(mDeviceIFView(0).Item("data_bit")) Then cboData.Text = CStr(mDeviceIFView(0).Item("data_bit"))
+            If Not IsDBNull(mDeviceIFView(0).Item("stop_bit")) Then cboStop.Text = CStr(mDeviceIFView(0).Item("stop_bit"))
+            If Not IsDBNull(mDeviceIFView(0).Item("DTREnable")) Then chkDTREnable.Checked = CBool(mDeviceIFView(0).Item("DTREnable"))
+            If Not IsDBNull(mDeviceIFView(0).Item("RTSEnable")) Then chkRTSEnable.Checked = CBool(mDeviceIFView(0).Item("RTSEnable"))
+            If Not IsDBNull(mDeviceIFView(0).Item("HandShake")) Then cboHandShake.SelectedIndex = CInt(mDeviceIFView(0).Item("HandShake"))
         Catch
 
         End Try
