@@ -127,13 +127,13 @@ Public Class frmSetIntAccPBX
                 CInt(mdtDevices.Rows(0).Item("port")) <> 0 Then
 
                 cboPort.Text = mdtDevices.Rows(0).Item("port")
-                cboBaud.Text = mdtDevices.Rows(0).Item("baud")
-                cboParity.Text = mdtDevices.Rows(0).Item("parity")
-                cboData.Text = mdtDevices.Rows(0).Item("data_bit")
-                cboStop.Text = mdtDevices.Rows(0).Item("stop_bit")
-                chkDTREnable.Checked = mdtDevices.Rows(0).Item("DTREnable")
-                chkRTSEnable.Checked = mdtDevices.Rows(0).Item("RTSEnable")
-                cboHandShake.SelectedIndex = mdtDevices.Rows(0).Item("HandShake")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("baud")) Then cboBaud.Text = mdtDevices.Rows(0).Item("baud")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("parity")) Then cboParity.Text = mdtDevices.Rows(0).Item("parity")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("data_bit")) Then cboData.Text = mdtDevices.Rows(0).Item("data_bit")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("stop_bit")) Then cboStop.Text = mdtDevices.Rows(0).Item("stop_bit")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("DTREnable")) Then chkDTREnable.Checked = mdtDevices.Rows(0).Item("DTREnable")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("RTSEnable")) Then chkRTSEnable.Checked = mdtDevices.Rows(0).Item("RTSEnable")
+                If Not IsDBNull(mdtDevices.Rows(0).Item("HandShake")) Then cboHandShake.SelectedIndex = mdtDevices.Rows(0).Item("HandShake")
                 rbSerial.Checked = True
 
             Else
