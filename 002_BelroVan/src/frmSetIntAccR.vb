@@ -370,15 +370,15 @@ Public Class frmSetIntAccR
                         cboParity.Text = Convert.ToString(mdtDevices.Rows(0)("parity"))
                         cboData.Text = Convert.ToString(mdtDevices.Rows(0)("data_bit"))
                         cboStop.Text = Convert.ToString(mdtDevices.Rows(0)("stop_bit"))
-                        chkDTREnable.Checked = Convert.ToBoolean(mdtDevices.Rows(0)("DTREnable"))
-                        chkRTSEnable.Checked = Convert.ToBoolean(mdtDevices.Rows(0)("RTSEnable"))
-                        cboHandShake.SelectedIndex = mdtDevices.Rows(0)("HandShake")
+                        If Not IsDBNull(mdtDevices.Rows(0)("DTREnable")) Then chkDTREnable.Checked = Convert.ToBoolean(mdtDevices.Rows(0)("DTREnable"))
+                        If Not IsDBNull(mdtDevices.Rows(0)("RTSEnable")) Then chkRTSEnable.Checked = Convert.ToBoolean(mdtDevices.Rows(0)("RTSEnable"))
+                        If Not IsDBNull(mdtDevices.Rows(0)("HandShake")) Then cboHandShake.SelectedIndex = mdtDevices.Rows(0)("HandShake")
 
                         rbSerial.Checked = True
                     Else
                         txtIPAddress.Text = Convert.ToString(mdtDevices.Rows(0)("ip_address"))
                         txtIPPort.Text = Convert.ToString(mdtDevices.Rows(0)("ip_port"))
-                        cboProtocol.SelectedIndex = mdtDevices.Rows(0)("HandShake")
+                        If Not IsDBNull(mdtDevices.Rows(0)("HandShake")) Then cboProtocol.SelectedIndex = mdtDevices.Rows(0)("HandShake")
 
                         rbIP.Checked = True
                     End If
