@@ -119,6 +119,7 @@ Partial Public Class frmSetIntAccIRM
     ' Save configurations on Form Close.
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         Call sbSaveData()
+        MyBase.OnClosed(e)
 
     End Sub
 
