@@ -133,6 +133,7 @@ Public Class frmSetIntAccMB
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
 
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub frmSetIntAccIRM_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
