@@ -28,6 +28,7 @@ Public Class frmSetIntAccPBX
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         ' Closing the form saves through the same path as the Save button.
         Call sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub sbSaveData()
