@@ -145,6 +145,7 @@ Public Class frmSetIntAccR
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
         ' Settings are saved whenever the form closes, not only on Save.
         sbSaveData()
+        MyBase.OnClosed(e)
     End Sub
 
     ''' <summary>
