@@ -235,6 +235,7 @@ Partial Public Class frmSetIntAccBWTW
     Protected Overrides Sub OnClosed(e As System.EventArgs)
         ' Runs on every close, so any change on the screen is saved without a separate save step.
         sbSaveData()  'Save data before leaving
+        MyBase.OnClosed(e)
     End Sub
 #Region " SaveData "
 
