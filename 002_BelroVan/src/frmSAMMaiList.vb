@@ -262,6 +262,7 @@ Public Class frmSAMMaiList
 
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
         UpdateData()
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub frmSAMMaiList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
