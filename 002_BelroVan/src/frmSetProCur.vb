@@ -57,6 +57,7 @@ Public Class frmSetProCur
             ExceptionHandler.CatchError(ex, m_sMsg_save_Currency_table, True)
             MsgBox(ExceptionHandler.Message, MsgBoxStyle.OkOnly, m_sMsg_Can_not_save_data)
             ' If the currency save fails, the SystemParam save below does not run.
+            MyBase.OnClosed(e)
             Exit Sub
         End Try
 
@@ -69,8 +70,8 @@ Public Class frmSetProCur
         Catch ex As Exception
             ExceptionHandler.CatchError(ex, m_sMsg_save_SystemParam_table, True)
             MsgBox(ExceptionHandler.Message, MsgBoxStyle.OkOnly, m_sMsg_Can_not_save_data)
-            Exit Sub
         End Try
+        MyBase.OnClosed(e)
 
     End Sub
 
