@@ -652,6 +652,7 @@ Partial Public Class frmSetIntAccIRM
     ''' format must be selected.
     ''' </summary>
     Private Sub g1_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g1.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         With mdsDevice_IRM.Tables(0).Rows(lstAccType.SelectedIndex)
             .Item("VER_c1") = g1.TextMatrix(2, 0)
             .Item("VER_p1") = g1.TextMatrix(2, 1)
@@ -668,6 +669,7 @@ Partial Public Class frmSetIntAccIRM
     ''' All five start/end pairs are copied back to the selected format's row as text.
     ''' </summary>
     Private Sub g2_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g2.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         With mdsDevice_IRM.Tables(0).Rows(lstAccType.SelectedIndex)
             .Item("beg_seq") = g2.TextMatrix(2, 1)
             .Item("end_seq") = g2.TextMatrix(2, 2)
