@@ -629,6 +629,7 @@ Public Class frmSetIntAccMB
     ''' edited. A format must be selected.
     ''' </summary>
     Private Sub g1_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g1.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         With mdsDevice_MB.Tables(0).Rows(lstAccType.SelectedIndex)
             .Item("VER_c1") = g1.TextMatrix(2, 0)
             .Item("VER_p1") = g1.TextMatrix(2, 1)
@@ -646,6 +647,7 @@ Public Class frmSetIntAccMB
     ''' column 2 is the end position. For example, cell (3,1) is beg_date.
     ''' </summary>
     Private Sub g2_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles g2.AfterEdit
+        If lstAccType.SelectedIndex < 0 Then Exit Sub
         With mdsDevice_MB.Tables(0).Rows(lstAccType.SelectedIndex)
             .Item("beg_seq") = g2.TextMatrix(2, 1)
             .Item("end_seq") = g2.TextMatrix(2, 2)
