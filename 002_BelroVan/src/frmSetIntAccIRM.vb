@@ -722,13 +722,13 @@ Partial Public Class frmSetIntAccIRM
             dbRow.Item("acnt_type") = sName
             dbRow.Item("is_used") = False
             dbRow.Item("VER_c1") = g1.TextMatrix(2, 0)
-            dbRow.Item("VER_p1") = g1.TextMatrix(2, 1)
+            dbRow.Item("VER_p1") = IIf(g1.TextMatrix(2, 1) = "", DBNull.Value, Val(g1.TextMatrix(2, 1)))
             dbRow.Item("VER_c2") = g1.TextMatrix(3, 0)
-            dbRow.Item("VER_p2") = g1.TextMatrix(3, 1)
+            dbRow.Item("VER_p2") = IIf(g1.TextMatrix(3, 1) = "", DBNull.Value, Val(g1.TextMatrix(3, 1)))
             dbRow.Item("VER_c3") = g1.TextMatrix(4, 0)
-            dbRow.Item("VER_p3") = g1.TextMatrix(4, 1)
+            dbRow.Item("VER_p3") = IIf(g1.TextMatrix(4, 1) = "", DBNull.Value, Val(g1.TextMatrix(4, 1)))
             dbRow.Item("VER_c4") = g1.TextMatrix(5, 0)
-            dbRow.Item("VER_p4") = g1.TextMatrix(5, 1)
+            dbRow.Item("VER_p4") = IIf(g1.TextMatrix(5, 1) = "", DBNull.Value, Val(g1.TextMatrix(5, 1)))
             dbRow.Item("beg_seq") = g2.TextMatrix(2, 1)
             dbRow.Item("end_seq") = g2.TextMatrix(2, 2)
             dbRow.Item("beg_date") = g2.TextMatrix(3, 1)
