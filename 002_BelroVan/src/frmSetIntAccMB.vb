@@ -692,13 +692,13 @@ Public Class frmSetIntAccMB
         row("is_used") = False
         ' The new format starts from whatever layout the grids currently show.
         row("VER_c1") = g1.TextMatrix(2, 0)
-        row("VER_p1") = g1.TextMatrix(2, 1)
+        row("VER_p1") = IIf(g1.TextMatrix(2, 1) = "", DBNull.Value, Val(g1.TextMatrix(2, 1)))
         row("VER_c2") = g1.TextMatrix(3, 0)
-        row("VER_p2") = g1.TextMatrix(3, 1)
+        row("VER_p2") = IIf(g1.TextMatrix(3, 1) = "", DBNull.Value, Val(g1.TextMatrix(3, 1)))
         row("VER_c3") = g1.TextMatrix(4, 0)
-        row("VER_p3") = g1.TextMatrix(4, 1)
+        row("VER_p3") = IIf(g1.TextMatrix(4, 1) = "", DBNull.Value, Val(g1.TextMatrix(4, 1)))
         row("VER_c4") = g1.TextMatrix(5, 0)
-        row("VER_p4") = g1.TextMatrix(5, 1)
+        row("VER_p4") = IIf(g1.TextMatrix(5, 1) = "", DBNull.Value, Val(g1.TextMatrix(5, 1)))
         row("beg_seq") = g2.TextMatrix(2, 1)
         row("end_seq") = g2.TextMatrix(2, 2)
         row("beg_date") = g2.TextMatrix(3, 1)
