@@ -651,6 +651,7 @@ Public Class frmSetIntAccCA
     Private Sub pbDel_Click(sender As Object, e As EventArgs) Handles pbDel.Click
         Dim index As Integer
         index = lstAccType.SelectedIndex
+        If index < 0 Then Exit Sub
         If mdsDevice_CA.Tables(0).Rows(index).Item("acnt_type") = "Custom" Then
             MsgBox(m_sMsg_35_You_Cannot_delete_the_Custom_format, MsgBoxStyle.Information, m_sMsg_16_Invalid_Function)
         Else
