@@ -657,6 +657,7 @@ Public Class frmSetIntAccCA
         Else
             If MsgBox(m_sMsg_44_Are_you_sure_you_want_to_delete_this_fo, MsgBoxStyle.YesNo, m_sMsg_13_Delete_Format) = vbYes Then
                 mdsDevice_CA.Tables(0).Rows(index).Delete()
+                Call Globals.Tables.Update(mdsDevice_CA, "DeviceInterface_CA")
                 lstAccType.Items.RemoveAt(index)
             End If
         End If
