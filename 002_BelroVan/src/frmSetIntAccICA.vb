@@ -1002,10 +1002,12 @@ Public Class frmSetIntAccICA
             Exit Sub
         End If
         If MsgBox(m_sMsg_44_Are_you_sure_you_want_to_delete_this_fo, MsgBoxStyle.YesNo, m_sMsg_13_Delete_Format) = MsgBoxResult.Yes Then
-            ' The same index is deleted in both tables and the list to keep them aligned. Nothing
-            ' reaches the database until sbSaveData.
+            ' The same index is deleted in both tables and the list to keep them aligned. The
+            ' deletes are written at once, so the table rows keep matching the list items.
             mdsDevice_ICA.Tables(0).Rows(Indx).Delete()
             mdsDevice_ICA_WU.Tables(0).Rows(Indx).Delete()
+            Globals.Tables.Update(mdsDevice_ICA, "DeviceInterface_ICA")
+            Globals.Tables.Update(mdsDevice_ICA_WU, "DeviceInterface_ICA_WU")
             lstAccType.Items.RemoveAt(Indx)
         End If
     End Sub
