@@ -282,12 +282,10 @@ Partial Public Class frmSetIntAccCC
                                             If sDL1 = sDL2 Then
                                                 dr("DriverLicense") = sDL
                                             Else
-                                                sErr = sErr & m_sMsg_0x8c49b5cf_Failed_to_reencrypt_Drivers_Li & ": " & CStr(dr("DriverLicense")) & " DL#: " & sDL1 & vbCrLf & _
-                                                       "    " & m_sMsg_0x000040f1_DL1 & ": " & sDL & " " & m_sMsg_0x000040f2_DL2 & ": " & sDL2 & " !" & vbCrLf & vbCrLf
+                                                sErr = sErr & m_sMsg_0x8c49b5cf_Failed_to_reencrypt_Drivers_Li & ": " & CStr(dr("DriverLicense")) & " !" & vbCrLf & vbCrLf
                                             End If
                                         Else
-                                            sErr = sErr & m_sMsg_0x8c49b5cf_Failed_to_reencrypt_Drivers_Li & ": " & CStr(dr("DriverLicense")) & " DL#: " & sDL1 & vbCrLf & _
-                                                   "    " & m_sMsg_0x000040f1_DL1 & ": " & sDL & " " & m_sMsg_0x000040f2_DL2 & ": " & sDL2 & " !" & vbCrLf & vbCrLf
+                                            sErr = sErr & m_sMsg_0x8c49b5cf_Failed_to_reencrypt_Drivers_Li & ": " & CStr(dr("DriverLicense")) & " !" & vbCrLf & vbCrLf
                                         End If
                                     End If
                                 Next
