@@ -62,7 +62,7 @@ Partial Public Class frmSAMTraAgt
             ExceptionHandler.CatchError(ex, "delete travel agent revenue records", False)
             mdtTravelAgentStatistic.RejectChanges()
             MsgBox(ExceptionHandler.Message, MsgBoxStyle.OkOnly, m_sMsg_Delete_failed)
-            Exit Function
+            Return eDeleteResult.UNKNOWN_ERROR
         End Try
         ' AcceptChanges drops the Deleted rows from the table once the database has them.
         mdtTravelAgentStatistic.AcceptChanges()
@@ -81,7 +81,7 @@ Partial Public Class frmSAMTraAgt
             ExceptionHandler.CatchError(ex, "delete travel agent code", False)
             mdtTravelAgent.RejectChanges()
             MsgBox(ExceptionHandler.Message, MsgBoxStyle.OkOnly, m_sMsg_Delete_failed)
-            Exit Function
+            Return eDeleteResult.UNKNOWN_ERROR
         End Try
         mdtTravelAgent.AcceptChanges()
 
