@@ -73,6 +73,8 @@ Public Class frmSAMRepHisSou
             ' not kept.
             MsgBox(m_sMsg_Caught_exception & ex.Message)
         End Try
+
+        MyBase.OnClosed(e)
     End Sub
 
     Private Sub setupgrdForecast()
