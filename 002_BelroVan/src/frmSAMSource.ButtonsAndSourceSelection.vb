@@ -168,7 +168,7 @@ Partial Public Class frmSAMSource
             Else
                 drNewRow("AreaCode") = txtAreaCode.Text
             End If
-            If txtFaxAreaCode.Text = "" Then
+            If txtFaxAreaCode.Text = "()" Or txtFaxAreaCode.Text = "" Then
                 drNewRow("FaxAreaCode") = System.DBNull.Value
             Else
                 drNewRow("FaxAreaCode") = Trim(txtFaxAreaCode.Text)
