@@ -738,9 +738,9 @@ Public Class frmHSKP_LosFou
         If Len(Trim(txtPhoAreCode.Text)) > 0 Then drNew.Item("AreaCode") = Trim(txtPhoAreCode.Text) Else drNew.Item("AreaCode") = System.Convert.DBNull
         If Len(Trim(txtPhone.Text)) > 0 Then drNew.Item("Telephone") = OnlyNumeric(txtPhone.Text) Else drNew.Item("Telephone") = System.Convert.DBNull
         If Len(Trim(txtPhoneExt.Text)) > 0 Then drNew.Item("TelExt") = Trim(txtPhoneExt.Text) Else drNew.Item("TelExt") = System.Convert.DBNull
-        ' Fax is stored as the first 3 and last 4 characters of the trimmed text joined together,
-        ' so "555-1234" is stored as "5551234".
-        If Len(Trim(txtFax.Text)) > 0 Then drNew.Item("Fax") = Strings.Left(Trim(txtFax.Text), 3) & Strings.Right(Trim(txtFax.Text), 4) Else drNew.Item("Fax") = System.Convert.DBNull
+        ' Fax is stored as the first iTelephonePart2 and last iTelephonePart3 characters of the
+        ' trimmed text joined together, so with 3 and 4 "555-1234" is stored as "5551234".
+        If Len(Trim(txtFax.Text)) > 0 Then drNew.Item("Fax") = Strings.Left(Trim(txtFax.Text), VM_App.iTelephonePart2) & Strings.Right(Trim(txtFax.Text), VM_App.iTelephonePart3) Else drNew.Item("Fax") = System.Convert.DBNull
         If Len(Trim(txtFaxExt.Text)) > 0 Then drNew.Item("FaxExt") = Trim(txtFaxExt.Text) Else drNew.Item("FaxExt") = System.Convert.DBNull
         If Len(Trim(txtEmail.Text)) > 0 Then drNew.Item("Email") = Strings.Left(Trim(txtEmail.Text), 30) Else drNew.Item("Email") = System.Convert.DBNull
         If Len(Trim(txtKeyItem1.Text)) > 0 Then drNew.Item("KeyItem1") = Strings.Left(Trim(txtKeyItem1.Text), 30) Else drNew.Item("KeyItem1") = System.Convert.DBNull
@@ -813,7 +813,7 @@ Public Class frmHSKP_LosFou
                 If Len(Trim(txtPhoAreCode.Text)) > 0 Then mdtLosFou_All.Rows(iCtr).Item("AreaCode") = Trim(txtPhoAreCode.Text) Else mdtLosFou_All.Rows(iCtr).Item("AreaCode") = System.Convert.DBNull
                 If Len(Trim(txtPhone.Text)) > 0 Then mdtLosFou_All.Rows(iCtr).Item("Telephone") = OnlyNumeric(txtPhone.Text) Else mdtLosFou_All.Rows(iCtr).Item("Telephone") = System.Convert.DBNull
                 If Len(Trim(txtPhoneExt.Text)) > 0 Then mdtLosFou_All.Rows(iCtr).Item("TelExt") = Trim(txtPhoneExt.Text) Else mdtLosFou_All.Rows(iCtr).Item("TelExt") = System.Convert.DBNull
-                If Len(Trim(txtFax.Text)) > 0 Then mdtLosFou_All.Rows(iCtr).Item("Fax") = Strings.Left(Trim(txtFax.Text), 3) & Strings.Right(Trim(txtFax.Text), 4) Else mdtLosFou_All.Rows(iCtr).Item("Fax") = System.Convert.DBNull
+                If Len(Trim(txtFax.Text)) > 0 Then mdtLosFou_All.Rows(iCtr).Item("Fax") = Strings.Left(Trim(txtFax.Text), VM_App.iTelephonePart2) & Strings.Right(Trim(txtFax.Text), VM_App.iTelephonePart3) Else mdtLosFou_All.Rows(iCtr).Item("Fax") = System.Convert.DBNull
                 If Len(Trim(txtFaxExt.Text)) > 0 Then mdtLosFou_All.Rows(iCtr).Item("FaxExt") = Trim(txtFaxExt.Text) Else mdtLosFou_All.Rows(iCtr).Item("FaxExt") = System.Convert.DBNull
                 If Len(Trim(txtEmail.Text)) > 0 Then mdtLosFou_All.Rows(iCtr).Item("Email") = Trim(txtEmail.Text) Else mdtLosFou_All.Rows(iCtr).Item("Email") = System.Convert.DBNull
                 If Len(Trim(txtKeyItem1.Text)) > 0 Then mdtLosFou_All.Rows(iCtr).Item("KeyItem1") = Trim(txtKeyItem1.Text) Else mdtLosFou_All.Rows(iCtr).Item("KeyItem1") = System.Convert.DBNull
