@@ -581,7 +581,7 @@ Partial Public Class frmSAMSource
 
                 ElseIf dtAddresses.Rows.Count > 1 Then
                     Try
-                        Dim oSelectZipCityCountry As BelroVan.Controls.frmSelectZipCityCountry = New BelroVan.Controls.frmSelectZipCityCountry
+                        Using oSelectZipCityCountry As BelroVan.Controls.frmSelectZipCityCountry = New BelroVan.Controls.frmSelectZipCityCountry
                         oSelectZipCityCountry.DT = dtAddresses
                         oSelectZipCityCountry.ShowDialog()
                         If oSelectZipCityCountry.RowNumber >= 0 Then
@@ -589,8 +589,9 @@ Partial Public Class frmSAMSource
                             txtState.Text = IIf(CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("State")) = "", "", CStr(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("State")))
                             cboCountry.SelectedValue = IIf(CInt(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("CountryID")) > 0, CInt(dtAddresses.Rows(oSelectZipCityCountry.RowNumber)("CountryID")), 0)
                         End If
-                        oSelectZipCityCountry.Dispose()
+                        End Using
                     Catch Ex As Exception
+                        MsgBox(Ex.Message, MsgBoxStyle.Exclamation)
                     End Try
                 End If
 
