@@ -363,7 +363,7 @@ Partial Public Class frmSAMTraAgt
                     ElseIf dtCity.Rows.Count > 1 Then
                         Try
                             ' With several matches, the user picks one. A RowNumber below 0 leaves
-                            ' the fields unchanged. Any exception is discarded, so fields set
+                            ' the fields unchanged. Any exception is reported, and fields set
                             ' before it stay as they are.
                             Using FileForm As New BelroVan.Controls.frmSelectZipCityCountry
                             FileForm.DT = dtCity
@@ -376,6 +376,7 @@ Partial Public Class frmSAMTraAgt
                             End If
                             End Using
                         Catch er As Exception
+                            MsgBox(er.Message, MsgBoxStyle.Information, m_sMsg_Data_Error)
                         End Try
                     End If
                     ' After a UK match, focus goes to Addr1 with the caret at the start, and the
