@@ -184,7 +184,8 @@ Partial Public Class frmSAMTraAgt
                                 .Dispose()
                             End With
                         Catch ex As Exception
-
+                            MsgBox(ex.Message, MsgBoxStyle.Information, m_sMsg_Data_Error)
+                            If frm IsNot Nothing Then frm.Dispose()
                         End Try
                     End If
 
@@ -210,7 +211,8 @@ Partial Public Class frmSAMTraAgt
                                 .Dispose()
                             End With
                         Catch ex As Exception
-
+                            MsgBox(ex.Message, MsgBoxStyle.Information, m_sMsg_Data_Error)
+                            If frm IsNot Nothing Then frm.Dispose()
                         End Try
                     End If
                 End If
