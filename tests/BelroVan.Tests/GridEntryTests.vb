@@ -263,6 +263,27 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' A market segment typed into the new row under the code of the last of thirty kept, further
+    ''' down the list than the grid shows, is refused with the screen's message and not kept twice.
+    ''' </summary>
+    <Fact>
+    Public Sub MarketSegmentUnderACodeFurtherDownTheListIsRefused()
+        SQLServer.ExecSQL("INSERT INTO SalesMarketSegment (MarketSegID, MarketSegment, Description) VALUES " & String.Join(", ", Enumerable.Range(1, 30).Select(Function(i) "(" & i & ", 'S" & i.ToString("00") & "', 'Segment " & i & "')")))
+        Dim home As frmSalesMarket = OpenHome(Of frmSalesMarket)()
+        Click(home, "pbSetup_Click")
+        Dim frm As frmSAMSetup = Screen(Of frmSAMSetup)(home)
+        Type(NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdMarketSegments"), 1), "s30", Keys.Tab)
+        For Each sBox As String In {"chkReqMarquet", "chkRequiredReason", "chkRequiredReferral"}
+            Find(Of CheckBox)(frm, sBox).Checked = True
+        Next
+        frm.Close()
+        Pump()
+
+        Assert.Equal("Duplicate Entries are not allowed.", mMessages.FirstOrDefault())
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM SalesMarketSegment WHERE MarketSegment = 'S30'")))
+    End Sub
+
+    ''' <summary>
     ''' A season typed into the new row (start date, Tab, end date, Tab, description, Enter): the
     ''' dates pass the screen's check as typed and the season is kept when the screen is left.
     ''' </summary>
