@@ -422,6 +422,17 @@ Public Class SalesMarketingTests
         Assert.Equal("Globex", Find(Of TextBox)(frmSource, "txtCompany").Text)
     End Sub
 
+    ''' <summary>A double click on the source listing of a hotel with no sources yet leaves it as it is.</summary>
+    <Fact>
+    Public Sub SourceListingWithNoSourcesIgnoresADoubleClick()
+        Dim frm As frmSAMSouLis = OpenScreen(Of frmSAMSouLis)(OpenModule(), "pbSourceLising_Click")
+        Click(frm, "pbRefresh_Click")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdSources")
+        Assert.Equal(0, grd.RowCount)
+        Assert.Empty(Answering(Sub() Run(frm, "grdSources_DoubleClick", grd, EventArgs.Empty)))
+        Assert.True(frm.Visible)
+    End Sub
+
     ''' <summary>
     ''' The forecast by travel agent of the next two weeks: the agent of the reservation to come
     ''' with its two nights and their rates; the other agent, whose guest stayed last month, not.
