@@ -322,7 +322,11 @@ Partial Public Class frmSAMTraAgt
 
             ' The commission is stored as trimmed text, and the column's type decides how it is
             ' converted.
-            drNew.Item("Commission") = Trim(txtCommission.Text)
+            If Trim(txtCommission.Text) = String.Empty Then
+                drNew.Item("Commission") = 0
+            Else
+                drNew.Item("Commission") = Trim(txtCommission.Text)
+            End If
 
             If rdoEnableYes.Checked = True Then
                 drNew.Item("EnableTAIncentive") = 1
