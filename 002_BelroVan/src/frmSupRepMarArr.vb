@@ -45,6 +45,10 @@ Public Class frmSupRepMarArr
 
         If m_CrystalViewer.ReportSource Is Nothing Then
 
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then
+                Exit Sub
+            End If
+
             m_CrystalViewer.Visible = False
 
             Cursor.Current = Cursors.WaitCursor
@@ -467,6 +471,15 @@ Public Class frmSupRepMarArr
         ' Detaches the report from the viewer before the form closes.
         m_CrystalViewer.ReportSource = Nothing
 
+    End Sub
+
+    Private Sub frmSupAdvMarArr_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' The report is released only once the close has gone through; a cancelled close keeps it.
+        If m_rpt IsNot Nothing Then
+            m_rpt.Close()
+            m_rpt.Dispose()
+            m_rpt = Nothing
+        End If
     End Sub
 
 #End Region
