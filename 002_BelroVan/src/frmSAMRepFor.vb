@@ -250,6 +250,15 @@ myExit:
 
         pbRefresh.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbRefresh_G")
 
+        ' The TaxInclusive system parameter decides whether the tax option is offered. When
+        ' offered, it starts checked.
+        If Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive") Then
+            ChkIncludeTax.Visible = True
+            ChkIncludeTax.Checked = True
+        Else
+            ChkIncludeTax.Visible = False
+        End If
+
         ' Outside frmFrontOffice the group picker is hidden. The dates default to the accounting
         ' date plus 13 days, which keeps the first report in detailed form.
         If Me.MdiParent.Name <> "frmFrontOffice" Then
@@ -261,17 +270,13 @@ myExit:
         Else
             LoadGroupcombo()
             m_CrystalViewer.ReportSource = Nothing
-            RefreshReports(0, Str(iGroId))
+            If iGroId > 0 Then
+                RefreshReports(0, Str(iGroId))
+            Else
+                RefreshReports(0)
+            End If
         End If
         Me.GroupBox1.Text = m_sMsg_Group_Forecast
-        ' The TaxInclusive system parameter decides whether the tax option is offered. When
-        ' offered, it starts checked.
-        If Business.Management.GetSystemParam().Tables(0).Rows(0).Item("TaxInclusive") Then
-            ChkIncludeTax.Visible = True
-            ChkIncludeTax.Checked = True
-        Else
-            ChkIncludeTax.Visible = False
-        End If
 
 
     End Sub
@@ -333,7 +338,7 @@ myExit:
                     LoadGroupcombo()
                 Case 69
                     ' An end date earlier than the start date is ignored.
-                    If e.Start >= CDate(Me.txtResArrival1.Text) Then
+                    If Not IsDate(Me.txtResArrival1.Text) OrElse e.Start >= CDate(Me.txtResArrival1.Text) Then
                         Me.txtResArrival2.Text = e.Start.ToShortDateString
                         LoadGroupcombo()
                     End If
@@ -389,6 +394,9 @@ myExit:
     Private Sub LoadGroupcombo()
         ' The group list depends on the date range, so it is rebuilt whenever either date is
         ' validated or picked.
+        If Not IsDate(Me.txtResArrival1.Text) OrElse Not IsDate(Me.txtResArrival2.Text) Then
+            Exit Sub
+        End If
         marrGroups = Utility.BuildComboArray("dbo.udf_VM_GroupForecast('" & Globals.VM_Date.ToSql(CDate(Me.txtResArrival1.Text)) & "', '" & Globals.VM_Date.ToSql(CDate(Me.txtResArrival2.Text)) & "')", "GroupName", "GroupID", "", "", "", "GroupID", True)
         With cboGroups
             ' The ALL entry takes index 0 with ID 0, the value that pbRefresh_Click treats as no
@@ -404,6 +412,7 @@ myExit:
             Else
                 .SelectedIndex = -1
             End If
+            RemoveHandler cboGroups.KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler cboGroups.KeyDown, AddressOf Utility.ComboKeyDown
         End With
 
