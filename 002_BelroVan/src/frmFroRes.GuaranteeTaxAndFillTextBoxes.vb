@@ -89,10 +89,10 @@ Partial Public Class frmFroRes
                 miExemptFlatTax = mdsFroRes.Tables("Reservation").Rows(0)("ExemptFlatTax")
                 msExemptTaxReason = mdsFroRes.Tables("Reservation").Rows(0)("ExemptTaxReason")
                 SetUpTax()
-                frmMulti.Dispose()
             End If
+            frmMulti.Dispose()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub FillTextBoxesFromResSubFolio()
