@@ -223,7 +223,7 @@ Partial Public Class frmFroGro
             End If
             frmMulti.Dispose()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
