@@ -853,7 +853,7 @@ Public Class frmSetPlanCode
                 Call SetupGrid()
             End If
 
-            frm = Nothing
+            frm.Dispose()
             drv = Nothing
         End If
     End Sub
