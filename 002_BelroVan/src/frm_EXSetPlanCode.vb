@@ -589,7 +589,7 @@ Public Class frm_EXSetPlanCode
                     SetupGrid()
 
                 End If
-                frm = Nothing
+                frm.Dispose()
                 drv = Nothing
             End If
         End If
