@@ -725,7 +725,7 @@ Public Class frm_SM_SetPlanCode
 
                 End If
 
-                frmTax = Nothing
+                frmTax.Dispose()
                 drv = Nothing
 
             End If
