@@ -752,7 +752,7 @@ Public Class frm_SYSetPlanCode
                     ' by stored values.
                     SetupGrid()
                 End If
-                frmFroReserve = Nothing
+                frmFroReserve.Dispose()
                 drv = Nothing
             End If
         End If
