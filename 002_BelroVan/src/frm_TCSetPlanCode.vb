@@ -718,7 +718,7 @@ Public Class frm_TCSetPlanCode
                     ' are dropped.
                     SetupGrid()
                 End If
-                frm = Nothing
+                frm.Dispose()
                 drv = Nothing
             End If
 
