@@ -633,7 +633,7 @@ Public Class frm_WISetPlanCode
                     ' this reload replaces them with the stored values.
                     SetupGrid()
                 End If
-                frmFroTax = Nothing
+                frmFroTax.Dispose()
                 rowView = Nothing
             End If
         End If
