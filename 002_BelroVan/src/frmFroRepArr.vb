@@ -483,6 +483,7 @@ Public Class frmFroRepArr
     End Sub
     Private Sub frmFroRepArr_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
     End Sub
 
     Private Sub cbPreRegOnly_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPreRegOnly.CheckedChanged
