@@ -534,6 +534,7 @@ Public Class frmFroRepDep
     Private Sub frmFroRepDep_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
         ' Detaches the report from the viewer before the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
     End Sub
 
 #End Region
