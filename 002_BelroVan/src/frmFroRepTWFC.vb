@@ -255,6 +255,7 @@ Public Class frmFroRepTWFC
     Private Sub frmFroRepTWFC_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.FormClosing
         ' Detaches the report from the viewer before the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
     End Sub
 
 End Class
