@@ -634,6 +634,14 @@ TabFinished:
     Private Sub frmRepInHouse_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
 
         Me.m_CrystalViewer.ReportSource = Nothing
+        If m_rptInHouse IsNot Nothing Then m_rptInHouse.Close() : m_rptInHouse.Dispose()
+        If m_rptSourceList IsNot Nothing Then m_rptSourceList.Close() : m_rptSourceList.Dispose()
+        If m_rptInHouseHisFreq IsNot Nothing Then m_rptInHouseHisFreq.Close() : m_rptInHouseHisFreq.Dispose()
+        If m_rptChargeVer IsNot Nothing Then m_rptChargeVer.Close() : m_rptChargeVer.Dispose()
+        If m_rptPL IsNot Nothing Then m_rptPL.Close() : m_rptPL.Dispose()
+        If m_rptDL IsNot Nothing Then m_rptDL.Close() : m_rptDL.Dispose()
+        If m_rptExtras IsNot Nothing Then m_rptExtras.Close() : m_rptExtras.Dispose()
+        If m_rptMktSeg IsNot Nothing Then m_rptMktSeg.Close() : m_rptMktSeg.Dispose()
 
     End Sub
 
