@@ -250,6 +250,7 @@ Public Class frmSecLogRep
     ''' </summary>
     Private Sub frmSecLogRep_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
         m_rpt = Nothing
         m_dt.Clear()
     End Sub
