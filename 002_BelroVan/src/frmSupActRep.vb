@@ -261,6 +261,7 @@ NextPhase:
     Private Sub frmSupAdvForOcc_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
         ' Detaches the report from the viewer before the form goes away.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
     End Sub
 
     Private Sub cboField_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboField.SelectedValueChanged
