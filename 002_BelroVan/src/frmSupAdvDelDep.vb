@@ -566,6 +566,8 @@ Public Class frmSupAdvDelDep
     End Sub
     Private Sub frmSupAdvDelDep_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
         m_CrystalViewer.ReportSource = Nothing
+        If m_rptAdv IsNot Nothing Then m_rptAdv.Close() : m_rptAdv.Dispose()
+        If m_rptDel IsNot Nothing Then m_rptDel.Close() : m_rptDel.Dispose()
     End Sub
     ''' <summary>
     ''' Switching report rebuilds the group list from the other query. The prepaid checkbox is shown
