@@ -331,5 +331,6 @@ Public Class frmSupForOcc
     Private Sub frmSupAdvForOcc_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         ' Detaches the report from the viewer before the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
     End Sub
 End Class
