@@ -476,6 +476,7 @@ Public Class frmSupRepResOper
     Private Sub frmSupRepResOper_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         ' Detaches the report from the viewer before the form closes.
         Me.m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
     End Sub
 
 End Class
