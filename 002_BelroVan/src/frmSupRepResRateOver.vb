@@ -491,5 +491,6 @@ Public Class frmSupRepResRateOver
     Private Sub frmSupRepResRateOver_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         ' Detaches the report from the viewer before the form goes away.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
     End Sub
 End Class
