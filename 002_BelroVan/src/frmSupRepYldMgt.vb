@@ -342,6 +342,7 @@ Partial Public Class frmSupRepYldMgt
 
         ' Clearing the source on close drops the viewer's reference to the report.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
 
     End Sub
 
