@@ -397,5 +397,6 @@ Public Class frmSupRoomHistPD
     Private Sub frmSupRoomHistPD_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         ' Detaches the report from the viewer while the form closes.
         m_CrystalViewer.ReportSource = Nothing
+        If m_rpt IsNot Nothing Then m_rpt.Close() : m_rpt.Dispose()
     End Sub
 End Class
