@@ -1905,6 +1905,23 @@ Public Class frmAccNARep
 
 
         m_CrystalViewer.ReportSource = Nothing
+        If m_rptDailyAll IsNot Nothing Then m_rptDailyAll.Close() : m_rptDailyAll.Dispose()
+        If m_rptDailyDetail IsNot Nothing Then m_rptDailyDetail.Close() : m_rptDailyDetail.Dispose()
+        If m_rptDailyDetailSum IsNot Nothing Then m_rptDailyDetailSum.Close() : m_rptDailyDetailSum.Dispose()
+        If m_rptOperXLog IsNot Nothing Then m_rptOperXLog.Close() : m_rptOperXLog.Dispose()
+        If m_rptDailyXLog IsNot Nothing Then m_rptDailyXLog.Close() : m_rptDailyXLog.Dispose()
+        If m_rptCCXLog IsNot Nothing Then m_rptCCXLog.Close() : m_rptCCXLog.Dispose()
+        If m_rptRmTaxList IsNot Nothing Then m_rptRmTaxList.Close() : m_rptRmTaxList.Dispose()
+        If m_rptRmTaxSum IsNot Nothing Then m_rptRmTaxSum.Close() : m_rptRmTaxSum.Dispose()
+        If m_rptRmTaxExempt IsNot Nothing Then m_rptRmTaxExempt.Close() : m_rptRmTaxExempt.Dispose()
+        If m_rptGL IsNot Nothing Then m_rptGL.Close() : m_rptGL.Dispose()
+        If m_rptGLSum IsNot Nothing Then m_rptGLSum.Close() : m_rptGLSum.Dispose()
+        If m_rptSalesHistory IsNot Nothing Then m_rptSalesHistory.Close() : m_rptSalesHistory.Dispose()
+        If m_rptItalyStatistic IsNot Nothing Then m_rptItalyStatistic.Close() : m_rptItalyStatistic.Dispose()
+        If m_rptLORDATIXEliteRecognition IsNot Nothing Then m_rptLORDATIXEliteRecognition.Close() : m_rptLORDATIXEliteRecognition.Dispose()
+        If m_rptCompRms IsNot Nothing Then m_rptCompRms.Close() : m_rptCompRms.Dispose()
+        If m_rptOpXLogSummary IsNot Nothing Then m_rptOpXLogSummary.Close() : m_rptOpXLogSummary.Dispose()
+        If m_rptOOS IsNot Nothing Then m_rptOOS.Close() : m_rptOOS.Dispose()
 
         m_rptDailyAll = Nothing
         m_rptDailyDetail = Nothing
