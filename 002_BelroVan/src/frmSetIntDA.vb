@@ -146,7 +146,7 @@ Public Class frmSetIntDA
                 Cal1.SelectionStart = CType(txtStartDate.Text, DateTime)
                 Cal1.SelectionEnd = CType(txtStartDate.Text, DateTime)
             Else
-                Cal1.SelectionStart = New DateTime(maDate.Year, maDate.Month - 1, 1)
+                Cal1.SelectionStart = New DateTime(maDate.Year, maDate.Month, 1).AddMonths(-1)
                 Cal1.SelectionEnd = New DateTime(maDate.Year, maDate.Month, Date.DaysInMonth(maDate.Year, maDate.Month))
             End If
 
@@ -172,7 +172,7 @@ Public Class frmSetIntDA
                 Cal1.SelectionStart = CType(txtEndDate.Text, DateTime)
                 Cal1.SelectionEnd = CType(txtEndDate.Text, DateTime)
             Else
-                Cal1.SelectionStart = New DateTime(maDate.Year, maDate.Month - 1, 1)
+                Cal1.SelectionStart = New DateTime(maDate.Year, maDate.Month, 1).AddMonths(-1)
                 Cal1.SelectionEnd = New DateTime(maDate.Year, maDate.Month, Date.DaysInMonth(maDate.Year, maDate.Month))
             End If
 
@@ -266,6 +266,11 @@ Public Class frmSetIntDA
 
     Private Sub pbProcess_Click(sender As Object, e As EventArgs) Handles pbProcess.Click
         Dim msgBoxText As String = "Sync Reservations"
+
+        If Not IsDate(txtStartDate.Text) OrElse Not IsDate(txtEndDate.Text) Then
+            MsgBox(m_sMsg_Please_enter_valid_date)
+            Exit Sub
+        End If
 
         If MsgBox("Are you sure you wish to Sync all reservations from '" & txtStartDate.Text & "' to '" & txtEndDate.Text & "' to Digital Alchemy?", vbYesNo + vbDefaultButton2, msgBoxText) = MsgBoxResult.Yes Then
             lblProcessStatus.Text = "Processing ..."
