@@ -139,7 +139,7 @@ Public Class frmSetIntRM
         pbSave.Image = Globals.Translate.GetTranslatedImage("frmPics", "pbSave_G")
     End Sub
     Private Sub pbSave_Click(sender As Object, e As EventArgs) Handles pbSave.Click
-        If Globals.VM_EmpLogIn.EmployeeID = 1 Then
+        If Globals.VM_EmpLogIn.EmployeeID = 1 OrElse Globals.VM_EmpLogIn.Supervisor Then
             Call sbSaveData()
         End If
     End Sub
