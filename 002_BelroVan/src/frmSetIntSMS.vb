@@ -10,8 +10,8 @@ Imports BelroVan.Container
 ''' </summary>
 Public Class frmSetIntSMS
     ''' <summary>
-    ''' Holds what Load read, and Closing saves from it. It stays Nothing until a load returns a
-    ''' result.
+    ''' Holds what Load read, and Closing saves from it. It stays Nothing until a load completes
+    ''' without error.
     ''' </summary>
     Dim clientSettings As SmsConfigurationSettingModel
 
@@ -20,7 +20,7 @@ Public Class frmSetIntSMS
         ' index item 0.
         lstAccType.Items.Add("Twilio")
         FormsHelper.WithDependency(Of SmsCommunicationActions)(Sub(smsAction As SmsCommunicationActions)
-                                                                   ' Any exception ends the load silently. Fields set
+                                                                   ' Any exception ends the load with a message. Fields set
                                                                    ' before the failure keep their values and the rest
                                                                    ' stay blank.
                                                                    Try
@@ -75,7 +75,8 @@ Public Class frmSetIntSMS
                                                                        txtDefaultReplyText.Text = clientSettings.SmsTemplateSettings.DefaultReplayTextTemplate
 
                                                                    Catch ex As Exception
-
+                                                                       clientSettings = Nothing
+                                                                       MsgBox("SMS settings could not be loaded; changes on this screen will not be saved." & vbCrLf & ex.Message)
                                                                    End Try
                                                                End Sub)
     End Sub
@@ -83,9 +84,12 @@ Public Class frmSetIntSMS
 
     Private Sub frmSetIntSMS_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         FormsHelper.WithDependency(Of SmsCommunicationActions)(Sub(smsAction As SmsCommunicationActions)
-                                                                   ' Any failure while saving is dropped, and the form
-                                                                   ' still closes because Cancel is never set.
+                                                                   ' Any failure while saving is shown, and the form
+                                                                   ' stays open unless the user chooses to close anyway.
                                                                    Try
+                                                                       If clientSettings Is Nothing Then
+                                                                           Return
+                                                                       End If
                                                                        ' Reuses the object read at load, so settings this
                                                                        ' form does not show are sent back exactly as they
                                                                        ' were read.
@@ -136,7 +140,9 @@ Public Class frmSetIntSMS
                                                                                                                 clientSettings)
 
                                                                    Catch ex As Exception
-
+                                                                       If MsgBox("SMS settings could not be saved." & vbCrLf & ex.Message & vbCrLf & "Close without saving?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                                                                           e.Cancel = True
+                                                                       End If
                                                                    End Try
                                                                End Sub)
     End Sub
