@@ -175,6 +175,7 @@ Partial Public Class frmSetPCRate
         Dim strYSDWhere As String
         Dim dvOriginal, dvUpdate As DataView
         Dim boolChangesExist As Boolean = False
+        Dim lstPending As New System.Collections.Generic.List(Of DataTable)
 
         '===========================
         ' Handle newly inserted rows
@@ -197,6 +198,7 @@ Partial Public Class frmSetPCRate
                           drvOriginal("DiscountCodeID")
 
             m_dtYSDUpdate = TwoWay.YieldSeasonalDiscountUpdate(strYSDWhere)
+            lstPending.Add(m_dtYSDUpdate)
 
             dvOriginal = New DataView(m_dtYSDUpdate)
 
@@ -257,6 +259,7 @@ Partial Public Class frmSetPCRate
                           drvOriginal("DiscountCodeID")
 
             m_dtYSDUpdate = TwoWay.YieldSeasonalDiscountUpdate(strYSDWhere)
+            lstPending.Add(m_dtYSDUpdate)
 
             dvOriginal = New DataView(m_dtYSDUpdate)
 
@@ -293,6 +296,7 @@ Partial Public Class frmSetPCRate
                             drvOriginal("DiscountCodeID")
 
             m_dtYSDUpdate = TwoWay.YieldSeasonalDiscountUpdate(strYSDWhere)
+            lstPending.Add(m_dtYSDUpdate)
 
             dvOriginal = New DataView(m_dtYSDUpdate)
 
@@ -338,18 +342,22 @@ Partial Public Class frmSetPCRate
             If boolChangesExist Then
                 ' AcceptChanges runs only after a successful write, so the same rows are not sent
                 ' again.
-                TwoWay.UpdateTable(m_dtYSDUpdate)
-                m_dtYSDUpdate.AcceptChanges()
+                For Each dtPending As DataTable In lstPending
+                    TwoWay.UpdateTable(dtPending)
+                    dtPending.AcceptChanges()
+                Next
             End If
 
         Catch vmEx As Exception
 
-            ' On failure, the pending inserts, deletes and edits in the fetched table are
+            ' On failure, the pending inserts, deletes and edits in the fetched tables are
             ' discarded, and the function returns False, the Boolean default.
             MsgBox(vmEx.Message, , "Yield Seasonal Codes")
 
             'Don't leave our dataset in an inconsistent state.
-            m_dtYSDUpdate.RejectChanges()
+            For Each dtPending As DataTable In lstPending
+                dtPending.RejectChanges()
+            Next
 
             ' The cursor is reset here because Exit Function skips the reset below.
             Cursor.Current = Cursors.Arrow
