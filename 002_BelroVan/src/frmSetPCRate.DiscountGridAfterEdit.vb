@@ -388,6 +388,7 @@ Partial Public Class frmSetPCRate
                             ' When no previous rate is held (zero), the entered value becomes the
                             ' baseline, so the change-size check compares the value with itself
                             ' and only the fixed upper and lower limits can fail.
+                            Dim bNoPrevRate As Boolean = (mdecPrevRate = 0)
                             If mdecPrevRate = 0 Then mdecPrevRate = CDec(strTmp1)
 
                             strTmp = ""
@@ -414,9 +415,14 @@ Partial Public Class frmSetPCRate
                                 ' keeps it.
                                 If MsgBox(strTmp, MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2) <> MsgBoxResult.Ok Then
                                     ' A rejected value is replaced by mdecPrevRate, not by the
-                                    ' cell's text before the edit. On a first entry that baseline
-                                    ' is the rejected value itself.
-                                    grdDiscounts(e.Row, e.Col) = mdecPrevRate
+                                    ' cell's text before the edit. On a first entry there is no
+                                    ' baseline, so the cell is left empty.
+                                    If bNoPrevRate Then
+                                        mdecPrevRate = 0
+                                        grdDiscounts(e.Row, e.Col) = ""
+                                    Else
+                                        grdDiscounts(e.Row, e.Col) = mdecPrevRate
+                                    End If
                                     e.Cancel = True
                                     Exit Sub
                                 End If
@@ -490,30 +496,30 @@ Partial Public Class frmSetPCRate
                             ' no override rates.
                             If CInt(dt.Rows(0).Item("DiscountTypeID")) = Reservation.enDiscountType.enOverrideRates Then
                                 oRowView.Item("RatePerOne_WD") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerOne_WD")
+                                grdDiscounts(e.Row, 7) = oRowView.Item("RatePerOne_WD")
                                 oRowView.Item("RatePerTwo_WD") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerTwo_WD")
+                                grdDiscounts(e.Row, 8) = oRowView.Item("RatePerTwo_WD")
                                 oRowView.Item("RatePerThree_WD") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerThree_WD")
+                                grdDiscounts(e.Row, 9) = oRowView.Item("RatePerThree_WD")
                                 oRowView.Item("RatePerFour_WD") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerFour_WD")
+                                grdDiscounts(e.Row, 10) = oRowView.Item("RatePerFour_WD")
                                 oRowView.Item("RatePerFive_WD") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerFive_WD")
+                                grdDiscounts(e.Row, 11) = oRowView.Item("RatePerFive_WD")
                                 oRowView.Item("RatePerSix_WD") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerSix_WD")
+                                grdDiscounts(e.Row, 12) = oRowView.Item("RatePerSix_WD")
 
                                 oRowView.Item("RatePerOne_WE") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerOne_WE")
+                                grdDiscounts(e.Row, 13) = oRowView.Item("RatePerOne_WE")
                                 oRowView.Item("RatePerTwo_WE") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerTwo_WE")
+                                grdDiscounts(e.Row, 14) = oRowView.Item("RatePerTwo_WE")
                                 oRowView.Item("RatePerThree_WE") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerThree_WE")
+                                grdDiscounts(e.Row, 15) = oRowView.Item("RatePerThree_WE")
                                 oRowView.Item("RatePerFour_WE") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerFour_WE")
+                                grdDiscounts(e.Row, 16) = oRowView.Item("RatePerFour_WE")
                                 oRowView.Item("RatePerFive_WE") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerFive_WE")
+                                grdDiscounts(e.Row, 17) = oRowView.Item("RatePerFive_WE")
                                 oRowView.Item("RatePerSix_WE") = Convert.DBNull
-                                grdDiscounts(e.Row, 6) = oRowView.Item("RatePerSix_WE")
+                                grdDiscounts(e.Row, 18) = oRowView.Item("RatePerSix_WE")
                             End If
                         End If
                     Else
