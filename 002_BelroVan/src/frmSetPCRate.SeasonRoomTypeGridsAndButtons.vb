@@ -236,7 +236,7 @@ Partial Public Class frmSetPCRate
             If IsNumeric(Trim(sRate)) Then
                 dRate = CDec(Trim(sRate))
             ElseIf intPos > 0 Then
-                dRate = CDec(Mid(sRate, intPos))
+                dRate = CDec(Mid(sRate, intPos + Len(VM_Format.CurrSymb(False))))
             Else
                 dRate = 0
             End If
@@ -332,30 +332,30 @@ Partial Public Class frmSetPCRate
                                 ' rate is cleared.
                                 If CInt(dtDiscount.Rows(0).Item("DiscountTypeID")) = 0 Then
                                     datarowview.Item("RatePerOne_WD") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerOne_WD")
+                                    grdDiscounts(intCount, 7) = datarowview.Item("RatePerOne_WD")
                                     datarowview.Item("RatePerTwo_WD") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerTwo_WD")
+                                    grdDiscounts(intCount, 8) = datarowview.Item("RatePerTwo_WD")
                                     datarowview.Item("RatePerThree_WD") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerThree_WD")
+                                    grdDiscounts(intCount, 9) = datarowview.Item("RatePerThree_WD")
                                     datarowview.Item("RatePerFour_WD") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerFour_WD")
+                                    grdDiscounts(intCount, 10) = datarowview.Item("RatePerFour_WD")
                                     datarowview.Item("RatePerFive_WD") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerFive_WD")
+                                    grdDiscounts(intCount, 11) = datarowview.Item("RatePerFive_WD")
                                     datarowview.Item("RatePerSix_WD") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerSix_WD")
+                                    grdDiscounts(intCount, 12) = datarowview.Item("RatePerSix_WD")
 
                                     datarowview.Item("RatePerOne_WE") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerOne_WE")
+                                    grdDiscounts(intCount, 13) = datarowview.Item("RatePerOne_WE")
                                     datarowview.Item("RatePerTwo_WE") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerTwo_WE")
+                                    grdDiscounts(intCount, 14) = datarowview.Item("RatePerTwo_WE")
                                     datarowview.Item("RatePerThree_WE") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerThree_WE")
+                                    grdDiscounts(intCount, 15) = datarowview.Item("RatePerThree_WE")
                                     datarowview.Item("RatePerFour_WE") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerFour_WE")
+                                    grdDiscounts(intCount, 16) = datarowview.Item("RatePerFour_WE")
                                     datarowview.Item("RatePerFive_WE") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerFive_WE")
+                                    grdDiscounts(intCount, 17) = datarowview.Item("RatePerFive_WE")
                                     datarowview.Item("RatePerSix_WE") = DBNull.Value
-                                    grdDiscounts(intCount, 6) = datarowview.Item("RatePerSix_WE")
+                                    grdDiscounts(intCount, 18) = datarowview.Item("RatePerSix_WE")
                                 End If
                             End If
                         End If
