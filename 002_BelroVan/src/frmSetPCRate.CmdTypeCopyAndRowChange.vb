@@ -32,7 +32,7 @@ Partial Public Class frmSetPCRate
 
 
     Private Sub pbCopy_Click(sender As Object, e As System.EventArgs) Handles pbCopy.Click
-        Dim frm As New frmSetRatCopyBWTW()
+        Using frm As New frmSetRatCopyBWTW()
         Cursor.Current = Cursors.WaitCursor
         If m_SelectedSeasonID > 0 Then
             frm.SourceSeasonID = m_SelectedSeasonID
@@ -43,6 +43,7 @@ Partial Public Class frmSetPCRate
                 frmSetPCRate_Load(Nothing, Nothing)
             End If
         End If
+        End Using
     End Sub
 
 #End Region
