@@ -242,12 +242,18 @@ Public Class frmSetPlanCode
             ' DBNull.
             If mdtPlanCodes.Rows(idx)("MarketSegmentID") IsNot Convert.DBNull Then
                 grdPCode(idx + 1, 7) = CInt(mdtPlanCodes.Rows(idx)("MarketSegmentID"))
+            Else
+                grdPCode(idx + 1, 7) = Nothing
             End If
             If mdtPlanCodes.Rows(idx)("ReasonCodeID") IsNot Convert.DBNull Then
                 grdPCode(idx + 1, 8) = CInt(mdtPlanCodes.Rows(idx)("ReasonCodeID"))
+            Else
+                grdPCode(idx + 1, 8) = Nothing
             End If
             If mdtPlanCodes.Rows(idx)("ReferralMethodID") IsNot Convert.DBNull Then
                 grdPCode(idx + 1, 9) = CInt(mdtPlanCodes.Rows(idx)("ReferralMethodID"))
+            Else
+                grdPCode(idx + 1, 9) = Nothing
             End If
             If mdtPlanCodes.Rows(idx)("PackageCode") IsNot Convert.DBNull Then
                 grdPCode(idx + 1, 15) = CStr(mdtPlanCodes.Rows(idx)("PackageCode"))
@@ -310,21 +316,29 @@ Public Class frmSetPlanCode
         Dim temp As ComboArray
 
         ' Hashtable.Add throws ArgumentException if an ID appears twice in one lookup.
-        For Each temp In marrDiscount
-            ht.Add(temp.ID, temp.Description)
-        Next
+        If marrDiscount IsNot Nothing Then
+            For Each temp In marrDiscount
+                ht.Add(temp.ID, temp.Description)
+            Next
+        End If
 
-        For Each temp In marrMktSeg
-            htSegment.Add(temp.ID, temp.Description)
-        Next
+        If marrMktSeg IsNot Nothing Then
+            For Each temp In marrMktSeg
+                htSegment.Add(temp.ID, temp.Description)
+            Next
+        End If
 
-        For Each temp In marrReasonCode
-            htReasonCode.Add(temp.ID, temp.Description)
-        Next
+        If marrReasonCode IsNot Nothing Then
+            For Each temp In marrReasonCode
+                htReasonCode.Add(temp.ID, temp.Description)
+            Next
+        End If
 
-        For Each temp In marrRefCode
-            htRefCode.Add(temp.ID, temp.Description)
-        Next
+        If marrRefCode IsNot Nothing Then
+            For Each temp In marrRefCode
+                htRefCode.Add(temp.ID, temp.Description)
+            Next
+        End If
 
         ' Cells store the ID and the DataMap shows its description. The segment, reason and
         ' referral lookups include only active entries, so an inactive ID assigned to a plan has
@@ -765,6 +779,7 @@ Public Class frmSetPlanCode
             SetupGrid()
 
             Dim row As Integer
+            Dim bFound As Boolean = False
             'Loop through all the grid rows and match the plan code,
             'then focus the row
             For row = 1 To grdPCode.Rows.Count - 1
@@ -773,11 +788,12 @@ Public Class frmSetPlanCode
                 ' last matching row wins.
                 If sPlanct = grdPCode(row, 2) Then
                     grdPCode.Row = row
+                    bFound = True
                 End If
             Next
 
             ' Only a row stored with an ID above zero opens the dialog.
-            If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+            If bFound AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
                 Dim frm As New frmSetTWPCPop
                 frm.Mode = frmSetTWPCPop.PopulateMode.Populate
                 frm.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
@@ -799,15 +815,17 @@ Public Class frmSetPlanCode
             SetupGrid()
 
             Dim row As Integer
+            Dim bFound As Boolean = False
             'Loop through all the grid rows and match the plan code,
             'then focus the row
             For row = 1 To grdPCode.Rows.Count - 1
                 If sPlanct = grdPCode(row, 2) Then
                     grdPCode.Row = row
+                    bFound = True
                 End If
             Next
 
-            If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+            If bFound AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
                 Dim frm As New frmSetTWPCPop
                 frm.Mode = frmSetTWPCPop.PopulateMode.UnAssign
                 frm.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
