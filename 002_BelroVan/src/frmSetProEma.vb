@@ -369,5 +369,6 @@ Public Class frmSetProEma
         ' This is modal, so the grid cannot be edited until the mail server settings form is
         ' closed.
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 End Class
