@@ -18,7 +18,7 @@ Public Class frmSetProEma_SMTPEmailSetUp
                 sHotelEmail = "No-Reply@hotel-pms.example"
             End If
 
-            If SendSmtpEmailTest(txtSMTPServer.Text, txtSMTPUserName.Text, txtSMTPPassword.Text, m_sMsg_Email_Settings_Subject, m_sMsg_Email_Settings_Complete, sHotelEmail, sHotelEmail, sRetError, txtSMTPPort.Text, cboSMTPSecurity.SelectedIndex) Then
+            If SendSmtpEmailTest(txtSMTPServer.Text, txtSMTPUserName.Text, txtSMTPPassword.Text, m_sMsg_Email_Settings_Subject, m_sMsg_Email_Settings_Complete, sHotelEmail, sHotelEmail, sRetError, CInt(Val(txtSMTPPort.Text)), cboSMTPSecurity.SelectedIndex) Then
                 Apply_SMTP_Changes()
                 Me.Close()
             Else
@@ -59,17 +59,17 @@ Public Class frmSetProEma_SMTPEmailSetUp
                     Case 1
                         mailman.SmtpSsl = 1
                         mailman.StartTLS = 0
-                        mailman.SmtpPort = IIf(Len(sSmtpPort) = 0, 465, sSmtpPort)
+                        mailman.SmtpPort = IIf(sSmtpPort = 0, 465, sSmtpPort)
 
                     Case 2
                         mailman.SmtpSsl = 0
                         mailman.StartTLS = 1
-                        mailman.SmtpPort = IIf(Len(sSmtpPort) = 0, 587, sSmtpPort)
+                        mailman.SmtpPort = IIf(sSmtpPort = 0, 587, sSmtpPort)
 
                     Case Else
                         mailman.SmtpSsl = 0
                         mailman.StartTLS = 0
-                        mailman.SmtpPort = IIf(Len(sSmtpPort) = 0, 25, sSmtpPort)
+                        mailman.SmtpPort = IIf(sSmtpPort = 0, 25, sSmtpPort)
 
                 End Select
 
