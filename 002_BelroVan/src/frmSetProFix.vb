@@ -349,13 +349,13 @@ Public Class frmSetProFix
                 Exit Sub
             End If
         Else
-            ' When taxable is Sales, the hidden AcctCodeID and the taxable text must also be
+            ' When taxable is Sales, the hidden AcctCodeID and the sales tax code must also be
             ' non-blank. Otherwise only posting code and amount are required. Cancelling stops the
             ' row being committed, so nothing is copied back.
             If RTrim(grdFixedFees.Columns(0).Text) = "" _
                 OrElse RTrim(grdFixedFees.Columns(1).Text) = "" _
                 OrElse RTrim(grdFixedFees.Columns(2).Text) = "" _
-                OrElse RTrim(grdFixedFees.Columns(3).Text) = "" Then
+                OrElse RTrim(grdFixedFees.Columns(4).Text) = "" Then
                 MsgBox(m_sMsg_All_fields_are_required, , m_sMsg_Data_entry_error)
                 e.Cancel = True
                 Exit Sub
@@ -606,7 +606,7 @@ Public Class frmSetProFix
         Select Case e.ColIndex
             Case 1 '/* Posting Codes */
                 For i = 0 To dtAccountingCode.Rows.Count - 1
-                    If dtAccountingCode.Rows(i)("AcctCodeID") = cboFixedPostingCodes.Columns("AcctCodeID").Value Then
+                    If dtAccountingCode.Rows(i)("AcctCodeID") = cboExtraPostingCodes.Columns("AcctCodeID").Value Then
                         grdExtras.Columns(0).Value = dtAccountingCode.Rows(i)("AcctCodeID")
                         grdExtras.Columns(1).Text = dtAccountingCode.Rows(i)("AcctCode")
                         ' A null quantity shows as blank rather than failing on the text
