@@ -321,8 +321,9 @@ Public Class frmSetProFor
         fileBrowser.CheckFileExists = True
         fileBrowser.Multiselect = False
 
-        bContinue = True
+        bContinue = False
         If fileBrowser.ShowDialog() = DialogResult.OK Then
+            bContinue = True
 
             ' This keeps only the name after the last backslash. For example, "C:\img\logo.jpg"
             ' gives idx 7 and "logo.jpg".
@@ -335,17 +336,27 @@ Public Class frmSetProFor
             ''" sure if this is the behavior users will expect (rare occurance)
             Try
                 ' File.Copy without overwrite throws when the name already exists in Photos,
-                ' including when the file was picked from there. The error is ignored, so an
+                ' including when the file was picked from there. That error is ignored, so an
                 ' existing file of that name is kept.
                 File.Copy(m_LogoFileName, sSharePath & "\Photos\" & txtFileName.Text)
             Catch ex As Exception
-                ''" no action is required here, 
+                ''" no action is required when the file already exists, 
                 ''" ... happens when user browses and selects existing image
+                If Not File.Exists(sSharePath & "\Photos\" & txtFileName.Text) Then
+                    MsgBox(ex.Message, CType(MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, MsgBoxStyle), m_sMsg_Error)
+                End If
             End Try
 
             ' The image is disposed right after reading its size because Image.FromFile keeps the
             ' file locked until then.
-            Dim image As System.Drawing.Image = System.Drawing.Image.FromFile(m_LogoFileName)
+            Dim image As System.Drawing.Image
+            Try
+                image = System.Drawing.Image.FromFile(m_LogoFileName)
+            Catch ex As OutOfMemoryException
+                MsgBox(m_sMsg_0xcb78ea79_Invalid_format_selected)
+                cboFormat.SelectedIndex = 0
+                Exit Sub
+            End Try
             m_iWidth = image.Width
             m_iHeight = image.Height
             image.Dispose()
@@ -402,6 +413,7 @@ Public Class frmSetProFor
             m_iSelectedGraphicIndex = 0
 
             txtFileName.Text = ""
+            m_bLoading = False
             Exit Sub
 
         Else
@@ -575,11 +587,14 @@ Public Class frmSetProFor
                 If M_ReloadImage Then
                     ' This reads from the path the user browsed to, not the Photos copy. It only
                     ' happens after a browse; otherwise the stored image and size are kept.
-                    Dim fs As New System.IO.FileStream(m_LogoFileName, IO.FileMode.Open)
-                    Dim br As New System.IO.BinaryReader(fs)
-                    row.Item("LogoImage") = br.ReadBytes(br.BaseStream.Length)
+                    Using fs As New System.IO.FileStream(m_LogoFileName, IO.FileMode.Open)
+                        Using br As New System.IO.BinaryReader(fs)
+                            row.Item("LogoImage") = br.ReadBytes(br.BaseStream.Length)
+                        End Using
+                    End Using
                     row.Item("LogoHeight") = m_iHeight
                     row.Item("LogoWidth") = m_iWidth
+                    M_ReloadImage = False
                 End If
                 row.Item("DisplayAddress") = rdoYesAddress.Checked
                 row.Item("DisplayPhone") = rdoYesPhone.Checked
