@@ -42,7 +42,7 @@ Partial Public Class frmSetProGen
                         ' is caught and ignored, so leaving the field never raises an error.
                         ' Fields filled before the failure keep their new values.
                         Try
-                            Dim frm As Controls.frmSelectZipCityCountry = New Controls.frmSelectZipCityCountry
+                            Using frm As Controls.frmSelectZipCityCountry = New Controls.frmSelectZipCityCountry
                             frm.DT = dt
                             frm.ShowDialog()
 
@@ -55,7 +55,7 @@ Partial Public Class frmSetProGen
                                 txtAddr4.Text = IIf(CStr(dt.Rows(frm.RowNumber)("Addr2")) = "", "", CStr(dt.Rows(frm.RowNumber)("Addr2")))
                                 cboCountry2.SelectedValue = 159
                             End If
-                            frm.Dispose()
+                            End Using
                         Catch ex As Exception
 
                         End Try
