@@ -325,9 +325,13 @@ DaysToPurgeDL:
                 Exit Sub
             End If
             mdsSystemParam.Tables(0).Rows(0)("AutoLogOff") = txtParamAuto.Text
-            ' SelectedItem is Nothing when no list entry is selected, and CInt of Nothing gives 0.
-            mdsSystemParam.Tables(0).Rows(0)("Purge_Reservation_Years") = CInt(cboPurgeReservationYears.SelectedItem)
-            mdsSystemParam.Tables(0).Rows(0)("Purge_Financial_Years") = CInt(cboPurgeFinancialYears.SelectedItem)
+            ' SelectedItem is Nothing when no list entry is selected, and the stored value is then kept.
+            If cboPurgeReservationYears.SelectedItem IsNot Nothing Then
+                mdsSystemParam.Tables(0).Rows(0)("Purge_Reservation_Years") = CInt(cboPurgeReservationYears.SelectedItem)
+            End If
+            If cboPurgeFinancialYears.SelectedItem IsNot Nothing Then
+                mdsSystemParam.Tables(0).Rows(0)("Purge_Financial_Years") = CInt(cboPurgeFinancialYears.SelectedItem)
+            End If
         Catch ex As Exception
             ' Any failure during the writes shows its message and stack trace. Columns written
             ' before it keep their new values.
