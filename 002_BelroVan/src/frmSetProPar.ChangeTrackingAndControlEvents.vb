@@ -399,6 +399,7 @@ Partial Public Class frmSetProPar
             mdsSystemParam.Tables(0).Rows(0).Item("OmitCityLookup") = setupForm.OmitCityLookup
             UpdateModifiedStatus("OmitCityLookup")
         End If
+        setupForm.Dispose()
     End Sub
 
     Private Sub MexTaxSetup()
