@@ -73,6 +73,7 @@ Partial Public Class frmSetProTax
     Private _isExemptionPendingSetup As Boolean = True
     Private _formHasFocus As Boolean
     Private _isFormLoading As Boolean = False
+    Private _loadFailed As Boolean = False
     Private ReadOnly _isItalyLocal As Boolean = False
 
     Public Sub New()
@@ -216,6 +217,7 @@ Partial Public Class frmSetProTax
             _revTaxReportOrder = Business.Management.GetRevTaxReportOrder()
 
         Catch ex As Exception
+            _loadFailed = True
             MsgBox(m_sMsg_29_Could_not_load_System_tables & vbNewLine & ex.Message & vbNewLine & ex.StackTrace)
         End Try
 
@@ -239,6 +241,10 @@ Partial Public Class frmSetProTax
         Dim dt2 As System.Data.DataTable
         Dim iRow As Integer
         dt = New DataTable
+        If _loadFailed Then
+            MyBase.OnClosed(e)
+            Exit Sub
+        End If
 
         ' Validate runs the focused control's validation, such as that of txtAutoExempt, so its
         ' value reaches the row before SaveSystemParam copies the text boxes.
@@ -417,13 +423,7 @@ Partial Public Class frmSetProTax
             sRet /= 10
             i -= 1
         End While
-        Dim whole = sVal.Substring(lDec)
-        If Len(whole) > after Then i = Len(whole) - after
-
-        While i > 0
-            sRet /= 10
-            i -= 1
-        End While
+        sRet = Math.Round(sRet, after, MidpointRounding.AwayFromZero)
 
         Return sRet
 
@@ -438,6 +438,13 @@ Partial Public Class frmSetProTax
         If IsNumeric(input) Then Return True
         Dim fraction = CStr(input).Split("/")
         Return fraction.Length = 2 AndAlso IsNumeric(fraction.First) AndAlso IsNumeric(fraction.Last)
+    End Function
+
+    ' Converts text accepted by IsInputNumeric, including a fraction such as "3/4", to a Decimal.
+    Private Function InputToDecimal(input As String) As Decimal
+        If IsNumeric(input) Then Return CDec(input)
+        Dim fraction = CStr(input).Split("/")
+        Return CDec(fraction.First) / CDec(fraction.Last)
     End Function
 
     Private Sub SaveSystemParam()
@@ -527,6 +534,7 @@ Partial Public Class frmSetProTax
 
         Catch e As Exception
             bSuccess = False
+            MsgBox(m_sMsg_31_Error_Updating_Accounting_Codes & ": " & e.Message)
         Finally
             SaveTaxPercentAfterTaxInclChanged = bSuccess
         End Try
@@ -540,6 +548,10 @@ Partial Public Class frmSetProTax
         _isFormLoading = True
 
         LoadSystemTables()
+        If _loadFailed Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            Exit Sub
+        End If
 
         SetupCheckBoxes()
         UpdateTaxInclusiveControlDisplay()
@@ -611,7 +623,7 @@ Partial Public Class frmSetProTax
 
     Private Sub txtAutoExempt_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtAutoExempt.Validating
         ' A blank value or one below 1 becomes "0": "-3" and "" store "0", while "5" stays.
-        If txtAutoExempt.Text = String.Empty OrElse CInt(txtAutoExempt.Text) < 1 Then
+        If txtAutoExempt.Text = String.Empty OrElse Not IsNumeric(txtAutoExempt.Text) OrElse CInt(txtAutoExempt.Text) < 1 Then
             txtAutoExempt.Text = "0"
         End If
 
@@ -1189,7 +1201,7 @@ Partial Public Class frmSetProTax
 
             Case 1 'tax percent.  Make sure it is numeric.
                 If IsInputNumeric(grdSales.Columns(1).Text) Then
-                    grdSales.Columns(1).Text = EnforcePrecision(CDec(grdSales.Columns(1).Text), 19, 4)
+                    grdSales.Columns(1).Text = EnforcePrecision(InputToDecimal(grdSales.Columns(1).Text), 19, 4)
                 Else
                     ' An invalid percent brings back the text captured in BeforeColEdit.
                     grdSales.Columns(1).Text = grdSales_EditCol
@@ -1444,7 +1456,7 @@ Partial Public Class frmSetProTax
             End If
         ElseIf (e.ColIndex = 1) Then
             If IsInputNumeric(grdRevenue.Columns(1).Text) Then
-                grdRevenue.Columns(1).Text = EnforcePrecision(CDec(grdRevenue.Columns(1).Text), 19, 4)
+                grdRevenue.Columns(1).Text = EnforcePrecision(InputToDecimal(grdRevenue.Columns(1).Text), 19, 4)
             Else
                 ' An invalid percent brings back the text captured in BeforeColEdit.
                 grdRevenue.Columns(1).Text = grdRevenue_EditCol
