@@ -544,6 +544,9 @@ Public Class frmSetProTax_Tourist
         txtAcctCodeDesc.Text = oTTGenInfo.AcctCodeDesc
         txtAddtlDesc1.Text = oTTGenInfo.AcctCodeDesc2
         txtAddtlDesc2.Text = oTTGenInfo.AcctCodeDesc3
+        txtAcctCodeDesc.Enabled = oTTGenInfo.AcctCodeID IsNot Nothing
+        txtAddtlDesc1.Enabled = oTTGenInfo.AcctCodeID IsNot Nothing
+        txtAddtlDesc2.Enabled = oTTGenInfo.AcctCodeID IsNot Nothing
     End Sub
     ''' <summary>
     ''' Writes the general info first, then inserts and updates the seven lists, then applies the
@@ -562,11 +565,15 @@ Public Class frmSetProTax_Tourist
 
         With oTTGenInfo
             .Active = chkActive_General.Checked
-            ' The "0" prefix turns an empty box into "0". For example, "" becomes "0" and "12.5"
-            ' becomes "012.5".
-            .DefaultTax = "0" & Me.txtDefaultTaxAmt.Text
+            ' An empty box is stored as "0". For example, "" becomes "0" and "12.5" stays
+            ' "12.5".
+            .DefaultTax = If(Me.txtDefaultTaxAmt.Text.Trim = "", "0", Me.txtDefaultTaxAmt.Text.Trim)
 
-            .AcctCodeID = cboAcctCodes.SelectedValue
+            If cboAcctCodes.SelectedValue <> -1 Then
+                .AcctCodeID = cboAcctCodes.SelectedValue
+            Else
+                .AcctCodeID = Nothing
+            End If
             .AcctCodeDesc = txtAcctCodeDesc.Text
             .AcctCodeDesc2 = txtAddtlDesc1.Text
             .AcctCodeDesc3 = txtAddtlDesc2.Text
@@ -656,9 +663,16 @@ Public Class frmSetProTax_Tourist
 #End Region
 
     ''' <summary>
-    ''' Every close saves. An exception from ValidateForm comes out of this handler.
+    ''' Every close saves. Invalid input from ValidateForm is reported and the close is cancelled.
     ''' </summary>
     Private Sub frmSetProTax_Tourist_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        Try
+            ValidateForm()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            e.Cancel = True
+            Exit Sub
+        End Try
         SaveForm()
     End Sub
 
