@@ -207,7 +207,7 @@ Public Class frmSetRatCopyBWTW
             Return
         End If
 
-        If cboFrom.SelectedIndex <= 0 Or cboFrom.SelectedIndex <= 0 Then
+        If cboFrom.SelectedIndex <= 0 Or cboTo.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_Please_select_a_valid_S)
             Return
         End If
