@@ -392,11 +392,20 @@ Partial Public Class frmSetRatCopySeason
         End If
         sdateStart = Trim(txtStartDate.Text)
         sdateEnd = Trim(txtEndDate.Text)
+        If sdateEnd < sdateStart Then
+            MsgBox(m_sMsg_20_Invalid_Date_format) 'Invalid Date format.
+            Exit Sub
+        End If
         If DateInSeason(sdateStart) > 0 Then
             MsgBox(m_sMsg_38_Dates_Must_not_overlap_existing_Dates) 'Dates Must not overlap existing Dates.
             Exit Sub
         End If
         If DateInSeason(sdateEnd) > 0 Then
+            MsgBox(m_sMsg_38_Dates_Must_not_overlap_existing_Dates) 'Dates Must not overlap existing Dates.
+            Exit Sub
+        End If
+        Dim dtOverlap As DataTable = DataGlobals.SQLServer.ExecSQLReturnDT("SELECT SeasonID FROM Season WHERE CONVERT(date, StartDate) BETWEEN @S AND @E", {New SqlParameter("@S", sdateStart.Date), New SqlParameter("@E", sdateEnd.Date)}, "Season")
+        If dtOverlap IsNot Nothing AndAlso dtOverlap.Rows.Count > 0 Then
             MsgBox(m_sMsg_38_Dates_Must_not_overlap_existing_Dates) 'Dates Must not overlap existing Dates.
             Exit Sub
         End If
@@ -412,7 +421,13 @@ Partial Public Class frmSetRatCopySeason
             m_WDCXLID = 0
             m_WECXLID = 0
         End If
-        Me.CopyGridToTableRoomTypeOffSet()
+        Try
+            Me.CopyGridToTableRoomTypeOffSet()
+        Catch ex As Exception
+            Cursor.Current = Cursors.Arrow
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
         CopySeason(m_SourceSeasonID, sdateStart, sdateEnd, Trim(txtDesc.Text), m_WDConfirmID, m_WEConfirmID, m_WDCXLID, m_WECXLID)
 
         '- get VmSeasonID
@@ -864,6 +879,7 @@ Partial Public Class frmSetRatCopySeason
                         Globals.SQLServer.ExecSQL(sSql)
                     Next
                 Catch ex As Exception
+                    Throw
                 End Try
             End If
         End With
