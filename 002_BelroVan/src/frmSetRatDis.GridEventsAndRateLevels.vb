@@ -62,6 +62,7 @@ Partial Public Class frmSetRatDis
                 frmSetRatDis_Load(sender, New System.EventArgs)
                 grdDiscountCode.SelectedRows.Clear()
                 grdDiscountCode.Row = prevRow
+                e.Cancel = True
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Information, m_sMsg_12_Delete_Error)
                 ' On a failed delete the row stays in the grid.
