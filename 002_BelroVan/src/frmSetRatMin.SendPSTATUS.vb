@@ -53,6 +53,8 @@ Partial Public Class frmSetRatMin
                             ' description goes out under 6007 instead.
                             If UBound(MyArray) >= 4 Then
                                 Dim sAdditionalMessages As String = ""
+                                Dim sField5 As String = "0"
+                                If UBound(MyArray) >= 5 Then sField5 = MyArray(5)
 
                                 ' CType of a string to an enum converts it as a number, so field 4
                                 ' must hold the numeric status code. A non-numeric field throws,
@@ -73,7 +75,7 @@ Partial Public Class frmSetRatMin
                                                        MyArray(2), _
                                                        MyArray(3), _
                                                        sAdditionalMessages, _
-                                                       MyArray(5), _
+                                                       sField5, _
                                                        False) 'Pass Cancel Penalty For ReservationGuaranteeInformation
                                 ' An empty result means the builder produced nothing to send, so
                                 ' nothing goes out for this command.
