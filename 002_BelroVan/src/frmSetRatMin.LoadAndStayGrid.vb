@@ -329,7 +329,7 @@ Partial Public Class frmSetRatMin
         Select Case e.Col
             Case 0 'Date
                 If IsDate(grdMNS.Item(e.Row, 0)) Then
-                    lblDay.Text = m_SelectedDate.ToShortDateString
+                    lblDay.Text = CType(grdMNS.Item(e.Row, 0), Date).ToShortDateString
                     lblRT.Text = m_sMsg_3_UC_ALL ' "All"
                     lblRTDesc.Text = ""
 
