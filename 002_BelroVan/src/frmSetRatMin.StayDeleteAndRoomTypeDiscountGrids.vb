@@ -418,7 +418,9 @@ Partial Public Class frmSetRatMin
 		' Handlers resume only here, after both grids hold fresh data.
 		m_bFormLoaded = True
 		' Column 1 is hidden, so the selection lands on the first data row with no visible cell.
-		grdDC.Select(1, 1, True)
+		If m_dtDC.Rows.Count > 0 Then
+			grdDC.Select(1, 1, True)
+		End If
 
 	End Sub
 
