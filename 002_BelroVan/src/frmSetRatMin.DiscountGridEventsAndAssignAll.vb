@@ -65,7 +65,7 @@ Partial Public Class frmSetRatMin
                     grdDC(e.Row, 8) = 0
                     grdDC(e.Row, 9) = 0
                 End If
-                lConfirmcodes.Dispose()
+                If Not lConfirmcodes Is Nothing Then lConfirmcodes.Dispose()
             End If
 
             ' Column 5 flags the grid row as changed. Every matching view row is also marked
@@ -120,7 +120,7 @@ Partial Public Class frmSetRatMin
         ' Row 0 is the header, so data rows run from 1 to Rows.Count - 1 and the grid is read at
         ' nRow + 1.
         While nRow < grdDC.Rows.Count - 1
-            If grdDC.GetCellCheck(nRow + 1, 0) <> C1.Win.C1FlexGrid.CheckEnum.TSUnchecked Then
+            If grdDC.GetCellCheck(nRow + 1, 0) <> C1.Win.C1FlexGrid.CheckEnum.TSChecked Then
                 If Globals.LicenseKey.CRBestWestern2 AndAlso CInt(grdDC(nRow + 1, 2)) > 0 Then
                     Dim sTWPlanCode As String
                     Dim nTWPlanCodeID As Integer
