@@ -448,7 +448,8 @@ Public Class frmSetRatRev
                         ' taxes of 10 and 5, choosing the 10 code gives tax % 10 and service % 5.
                         e.Value = CDec(miRevTaxTotal - oRevTaxRow("BudgetPercentage"))
                     End If
-                Else : e.Value = CDec(0)
+                ElseIf oRevTaxRow("AcctCodeID") = grdRateDistribution.Columns(8).CellValue(e.Row) Then
+                    e.Value = CDec(0)
                 End If
             Next
             If grdRateDistribution.Columns(8).CellValue(e.Row) IsNot Nothing Then
