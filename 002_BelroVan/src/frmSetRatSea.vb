@@ -347,7 +347,7 @@ Public Class frmSetRatSea
         UpdateBWTW()
 
 
-        If Not grdSeason.Columns(0).Value Is Nothing Then
+        If Not grdSeason.Columns(0).Value Is Nothing AndAlso Not IsDBNull(grdSeason.Columns(0).Value) Then
             With frmCopy
                 .SourceSeasonID = CInt(grdSeason.Columns(0).Value)
                 .SourceStartDate = CDate(grdSeason.Columns(1).Value)
@@ -355,6 +355,7 @@ Public Class frmSetRatSea
             End With
         Else
             MsgBox(m_sMsg_30_Please_select_a_season_to_copy)
+            frmCopy.Dispose()
             Exit Sub
         End If
 
@@ -373,6 +374,7 @@ Public Class frmSetRatSea
             UpdateBWTW()
             frmSetRatSea_Load(Nothing, Nothing)
         End If
+        frmCopy.Dispose()
 
     End Sub
 
