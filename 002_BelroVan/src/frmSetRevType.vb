@@ -158,6 +158,7 @@ Public Class frmSetRevType
         If Len(Trim(CStr(grdAPT.Item(e.Row, 1)))) > 30 Then
             MsgBox(m_sMsg_Max_length_is_30)
             e.Cancel = True
+            grdAPT.Item(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CStr(grdAPT.Item(e.Row, 0)))(0)("Description"))
         Else
             ' Hidden column 2 is the per-row changed flag. SaveRecords writes back only rows where
             ' it is True.
