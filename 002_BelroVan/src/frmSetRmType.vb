@@ -124,7 +124,7 @@ Public Class frmSetRmType
         Dim i As Integer = 0
 
         grdTWRT.Clear(ClearFlags.Content)
-        grdTWRT.Rows.Count = 2
+        grdTWRT.Rows.Count = 1
         grdTWRT(0, 1) = m_sMsg_VM_RT
         grdTWRT(0, 2) = m_sMsg_Num_RMS
         grdTWRT(0, 3) = m_sMsg_BW_RT
