@@ -43,7 +43,7 @@ Public Class frmSetRooHou
         Dim i As Integer = 0
         Dim iCount As Integer = 0
 
-        While i < grdCity.VisibleRows
+        While i < grdCity.RowCount
             If Trim(UCase(Trim(grdCity.Columns(1).CellText(i)))) = UCase(sEntry) Then iCount = iCount + 1
             i = i + 1
         End While
@@ -56,8 +56,8 @@ Public Class frmSetRooHou
         Dim i As Integer = 0
         Dim iCount As Integer = 0
 
-        ' Only the rows currently displayed (VisibleRows) are compared, using their cell text.
-        While i < grdGuest.VisibleRows
+        ' Every row of the grid (RowCount) is compared, using its cell text.
+        While i < grdGuest.RowCount
             If Trim(UCase(Trim(grdGuest.Columns(1).CellText(i)))) = UCase(sEntry) Then iCount = iCount + 1
             i = i + 1
         End While
