@@ -73,8 +73,8 @@ Public Class frmSetRooQua
 	End Sub
 	
 	Private Sub grdQualifiers_BeforeInsert(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.CancelEventArgs) Handles grdQualifiers.BeforeInsert
-		' This runs before the new row is added, so a table already holding 20 rows gets no more.
-		If mdtRoomQualifierType.Rows.Count >= 20 Then
+		' This runs before the new row is added, so a table already holding 20 rows not marked deleted gets no more.
+		If mdtRoomQualifierType.Select("", "", DataViewRowState.CurrentRows).Length >= 20 Then
 			MsgBox(m_sMsg_31_Only_20_qualifiers_are_allowed)
 			e.Cancel = True
 		End If
