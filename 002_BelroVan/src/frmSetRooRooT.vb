@@ -81,17 +81,17 @@ Public Class frmSetRooRooT
 
     ''' <summary>
     ''' Counts the rows whose RM TYPE matches sEntry, plus one more if the cell being edited
-    ''' matches. Only the rows currently on screen are scanned. With "DLX" in one visible row and
+    ''' matches. Every grid row except the current one is scanned. With "DLX" in another row and
     ''' "dlx" typed in the edit cell, the count is 2, which BeforeColUpdate refuses as a duplicate.
     ''' </summary>
     Private Function GetEntryCount(ByVal sEntry As String, ByVal iColumn As Integer) As Integer
         Dim i As Integer = 0
         Dim count As Integer = 0
 
-        While i < grdRoomTypeConfig.VisibleRows
+        While i < grdRoomTypeConfig.RowCount
             ' Option Compare Text is set for this file, so this "=" ignores case even without the
             ' UCase calls.
-            If (Trim$(UCase$(Trim$(grdRoomTypeConfig.Columns(1).CellText(i)))) = UCase(sEntry)) Then
+            If i <> grdRoomTypeConfig.Row AndAlso (Trim$(UCase$(Trim$(grdRoomTypeConfig.Columns(1).CellText(i)))) = UCase(sEntry)) Then
                 ' we have a match...increment our counter.
                 count += 1
             End If
@@ -402,7 +402,7 @@ Public Class frmSetRooRooT
         If (e.ColIndex = 14) Or (e.ColIndex = 3) Then
             ' Editing either Active or Include in OCC re-applies this rule, so an inactive room
             ' type can never keep OCC set to True.
-            If Not CBool(grdRoomTypeConfig.Columns(14).Value) Then
+            If Not IsDBNull(grdRoomTypeConfig.Columns(14).Value) AndAlso Not CBool(grdRoomTypeConfig.Columns(14).Value) Then
                 grdRoomTypeConfig.Columns(3).Value = False
             End If
         End If
