@@ -59,11 +59,10 @@ Public Class frmSetRoomTypeImages
             ' c.jpg checked as the last item, the result is "a.bmp;c.jpg".
             For i As Integer = 0 To LstRoomTypeImages.Items.Count - 1
                 If LstRoomTypeImages.Items(i).Checked Then
-                    If i = LstRoomTypeImages.Items.Count - 1 Then
-                        mRoomTypeImages += LstRoomTypeImages.Items(i).SubItems(0).Text
-                    Else
-                        mRoomTypeImages += LstRoomTypeImages.Items(i).SubItems(0).Text & ";"
+                    If mRoomTypeImages <> "" Then
+                        mRoomTypeImages += ";"
                     End If
+                    mRoomTypeImages += LstRoomTypeImages.Items(i).SubItems(0).Text
                 End If
             Next
             Me.DialogResult = DialogResult.OK
@@ -166,9 +165,12 @@ Public Class frmSetRoomTypeImages
         End If
 
         Try
-            imgList.Images.Add(Drawing.Image.FromFile(file.FullName))
+            Using img As Drawing.Image = Drawing.Image.FromFile(file.FullName)
+                imgList.Images.Add(New Drawing.Bitmap(img))
+            End Using
         Catch ex As Exception
-            'Cannot open one of the photos (because it is in use) so just skip it
+            'Cannot open one of the photos (because it is in use) so add a blank image in its place
+            imgList.Images.Add(New Drawing.Bitmap(imgList.ImageSize.Width, imgList.ImageSize.Height))
         End Try
         LstRoomTypeImages.Items.Add(item)
     End Sub
