@@ -268,6 +268,14 @@ Partial Public Class frmSetTWOverrideRate
                                         End If
 
                                         'persist the peak rates (used only with flat rate)
+                                        If Not CBool(grdDiscounts(e.Row, 0)) Then
+                                            dvRow("RatePerOne_WD") = System.DBNull.Value
+                                            dvRow("RatePerTwo_WD") = System.DBNull.Value
+                                            dvRow("RatePerThree_WD") = System.DBNull.Value
+                                            dvRow("RatePerFour_WD") = System.DBNull.Value
+                                            dvRow("RatePerFive_WD") = System.DBNull.Value
+                                            dvRow("RatePerSix_WD") = System.DBNull.Value
+                                        End If
                                         If ExtractRate(grdDiscounts(e.Row, 7)) <> 0 Then
                                             dvRow("RatePerOne_WD") = ExtractRate(grdDiscounts(e.Row, 7))
                                         End If
