@@ -49,7 +49,7 @@ Partial Public Class frmSetTWOverrideRate
                     For Index = 7 To MaxAdults + 7 - 1
                         ' Blank or unparsable text gives 0 from ExtractRate, so it fails here like
                         ' a zero rate.
-                        If ExtractRate(CStr(grdDiscounts.Item(RowID, Index))) <= 0 Then
+                        If ExtractRate(Convert.ToString(grdDiscounts.Item(RowID, Index))) <= 0 Then
                             MsgBox(m_sMsg_42_All_override_rates_must_be_filled_in_up & " " & MaxAdults.ToString & " " & m_sMsg_7_LC_people)
                             result = False
                             Exit For
@@ -156,7 +156,7 @@ Partial Public Class frmSetTWOverrideRate
         If Trim(sRate) <> String.Empty Then
             If IsNumeric(Trim(sRate)) Then
                 dResult = CDec(Trim(sRate))
-            ElseIf intDollarPos > 0 Then
+            ElseIf intDollarPos > 0 AndAlso IsNumeric(Mid(sRate, intDollarPos)) Then
                 dResult = CDec(Mid(sRate, intDollarPos))
             Else
                 dResult = 0
