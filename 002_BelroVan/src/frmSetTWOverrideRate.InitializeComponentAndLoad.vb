@@ -235,7 +235,7 @@ Partial Public Class frmSetTWOverrideRate
         m_bLoading = True
         SetupgrdDay()
         ' If the first peak-date cell is not a date, the default date set above stays selected.
-        If grdDay.Rows.Count > 1 And IsDate(Trim(grdDay.Item(1, 0))) Then
+        If grdDay.Rows.Count > 1 AndAlso IsDate(Trim(grdDay.Item(1, 0))) Then
             m_SelectedDate = CDate(grdDay.Item(1, 0))
             m_SelectedDesc = Trim(grdDay(1, 1))
         End If
