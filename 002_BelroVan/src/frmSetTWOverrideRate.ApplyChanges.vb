@@ -278,6 +278,7 @@ Partial Public Class frmSetTWOverrideRate
             ' Errors are shown with their stack trace and not rethrown. The Finally block still
             ' reloads and resets.
             MsgBox(ex.Message & vbNewLine & vbNewLine & ex.StackTrace, MsgBoxStyle.Critical, m_sMsg_12_ApplyChanges)
+            bResult = False
         Finally
             ' This runs even after an error. The rate table is reloaded from storage, so an edit
             ' that was not saved is dropped rather than left half applied in memory.
@@ -289,7 +290,7 @@ Partial Public Class frmSetTWOverrideRate
             bChangesMade = False
         End Try
         bChangesMade = False
-        ' True once any stored row was changed, added or deleted in this call.
+        ' True once any stored row was changed, added or deleted and saved in this call.
         Return bResult
     End Function
 
