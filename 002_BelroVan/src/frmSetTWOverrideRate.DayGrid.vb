@@ -53,7 +53,7 @@ Partial Public Class frmSetTWOverrideRate
                 .StyleNew.ForeColor = Color.FromArgb(255, 255, 255)
                 .StyleNew.TextAlign = TextAlignEnum.CenterCenter
             End With
-            With grdDay.GetCellRange(0, 1, 0, 0)
+            With grdDay.GetCellRange(0, 1, 0, 1)
                 .StyleNew.BackColor = Color.FromArgb(55, 87, 119)
                 .StyleNew.ForeColor = Color.FromArgb(255, 255, 255)
                 .StyleNew.TextAlign = TextAlignEnum.LeftCenter
