@@ -154,6 +154,11 @@ Partial Public Class frmSetTWOverrideRate
         Next
         ' This selection happens while m_bLoading is True, so AfterRowColChange ignores it.
         grdRoomTypeConfig.Select(1, 1, True)
+        If grdRoomTypeConfig.Rows.Count > 1 Then
+            mdecRTRatePerOne = CDec(grdRoomTypeConfig(1, 8))
+            mintRTUptoGuests = CInt(grdRoomTypeConfig(1, 9))
+            mdecRTAddlRate = CDec(grdRoomTypeConfig(1, 10))
+        End If
         m_bLoading = bOriginalLoadingState
     End Sub
     Private Sub grdRoomTypeConfig_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs) Handles grdRoomTypeConfig.AfterRowColChange
