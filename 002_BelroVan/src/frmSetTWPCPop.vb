@@ -196,13 +196,12 @@ Public Class frmSetTWPCPop
 
                                 For Each dr As DataRow In dtSeason.Rows
                                     Try
-                                        ' IIf evaluates both arms before choosing, so each
-                                        ' season's default code columns are converted even when
-                                        ' chkDefault is unchecked; a DBNull there throws, and that
+                                        ' Each season's default code columns are converted only
+                                        ' when chkDefault is checked; a DBNull there throws, and that
                                         ' season is skipped with a message while the loop goes on.
                                         TwoWay.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), intDCId,
                                                                 CInt(dr.Item("TW_SeasonID")), CInt(dr.Item("VMSeasonID")),
-                                                                rcode, grdTWRT.GetData(ct, 6), CInt(IIf(chkDefault.Checked = True, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), CInt(IIf(chkDefault.Checked = True, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), CInt(IIf(chkDefault.Checked = True, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), CInt(IIf(chkDefault.Checked = True, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), CDec(IIf(grdTWRT.GetDataDisplay(ct, 7) <> "", CDec(grdTWRT.GetData(ct, 7)), 0)),
+                                                                rcode, grdTWRT.GetData(ct, 6), CInt(If(chkDefault.Checked = True, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), CInt(If(chkDefault.Checked = True, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), CInt(If(chkDefault.Checked = True, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), CInt(If(chkDefault.Checked = True, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), CDec(IIf(grdTWRT.GetDataDisplay(ct, 7) <> "", CDec(grdTWRT.GetData(ct, 7)), 0)),
                                                                 CInt(IIf(grdTWRT.GetDataDisplay(ct, 8) <> "", CInt(grdTWRT.GetData(ct, 8)), 0)), CDec(IIf(grdTWRT.GetDataDisplay(ct, 9) <> "", CDec(grdTWRT.GetData(ct, 9)), 0)), False)
                                     Catch ex As Exception
                                         MsgBox(m_sMsg_Update_Error & ":" & vbCrLf & ex.Message)
@@ -257,7 +256,7 @@ Public Class frmSetTWPCPop
                                                 ' per-season update error.
                                                 TwoWay.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), intDCId,
                                                                 CInt(dr.Item("TW_SeasonID")), CInt(dr.Item("VMSeasonID")),
-                                                                rcode, grdTWRT.GetData(ct, 6), CInt(IIf(chkDefault.Checked = True, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), CInt(IIf(chkDefault.Checked = True, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), CInt(IIf(chkDefault.Checked = True, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), CInt(IIf(chkDefault.Checked = True, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), CDec(IIf(grdTWRT.GetDataDisplay(ct, 7) <> "", CDec(grdTWRT.GetData(ct, 7)), 0)),
+                                                                rcode, grdTWRT.GetData(ct, 6), CInt(If(chkDefault.Checked = True, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), CInt(If(chkDefault.Checked = True, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), CInt(If(chkDefault.Checked = True, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), CInt(If(chkDefault.Checked = True, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), CDec(IIf(grdTWRT.GetDataDisplay(ct, 7) <> "", CDec(grdTWRT.GetData(ct, 7)), 0)),
                                                                 CInt(IIf(grdTWRT.GetDataDisplay(ct, 8) <> "", CInt(grdTWRT.GetData(ct, 8)), 0)), CDec(IIf(grdTWRT.GetDataDisplay(ct, 9) <> "", CDec(grdTWRT.GetData(ct, 9)), 0)), True)
 
                                             Case PopulateMode.UnAssign
