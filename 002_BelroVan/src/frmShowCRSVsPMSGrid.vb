@@ -615,7 +615,13 @@ Public Class frmShowCRSVsPMSGrid
                         dtCompareRT.Rows.Add(NewDataRow)
                     End If
                 Catch ex As Exception
-
+                    NewDataRow = dtCompareRT.NewRow
+                    NewDataRow("CRSBedType") = Convert.ToString(editRow("RTHeaderBedType"))
+                    NewDataRow("CRSQualifier") = Convert.ToString(editRow("RTHeaderQualifier"))
+                    NewDataRow("CRSMealPlan") = Convert.ToString(editRow("RTHeaderMealPlan"))
+                    NewDataRow("Comments") = "*** Compare Error ***"
+                    NewDataRow("DiscrepancyFlag") = True
+                    dtCompareRT.Rows.Add(NewDataRow)
                 End Try
 
             Next 'editrow
