@@ -62,7 +62,7 @@ Public Class frmShowGrid
             Me.m_CrystalViewer.ReportSource = Nothing
             Me.m_CrystalViewer.Visible = False
 
-            If (Me.DT.Rows.Count <= 0) Then
+            If (filteredDT.Rows.Count <= 0) Then
                 Me.lblWarning.BringToFront()
                 Me.lblWarning.Visible = True
                 Me.m_CrystalViewer.Visible = False
@@ -331,9 +331,10 @@ Public Class frmShowGrid
 
         Catch ex As Exception
             Cursor.Current = Cursors.Default
+            MsgBox(ex.Message)
         Finally
-            ' The Finally restores the cursor on every path. Exceptions are otherwise dropped
-            ' without a message.
+            ' The Finally restores the cursor on every path. Exceptions are shown to the user
+            ' with their message.
             Cursor.Current = Cursors.Default
         End Try
 
