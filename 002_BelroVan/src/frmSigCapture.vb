@@ -332,7 +332,9 @@ Partial Public Class frmSigCapture
             If Not IsDBNull(dt.Rows(0).Item("SignatureImage")) Then
                 byteSignatureImage = CType(dt.Rows(0).Item("SignatureImage"), Byte())
                 msMemoryStream = New IO.MemoryStream(byteSignatureImage)
-                LoadSignature = System.Drawing.Image.FromStream(msMemoryStream)
+                Using imgStream As Image = System.Drawing.Image.FromStream(msMemoryStream)
+                    LoadSignature = New Bitmap(imgStream)
+                End Using
             End If
         End If
 
@@ -465,8 +467,7 @@ Partial Public Class frmSigCapture
                                             DisplayPage(mintPage)
                                         End If
 
-                                        DialogResult = DialogResult.No
-                                        Me.Close()
+                                        CloseWithResult(DialogResult.No)
                                 End Select
                             Case PageType.SigInput
                                 ' An answer longer than 6 characters is taken as signature data.
@@ -891,6 +892,15 @@ Partial Public Class frmSigCapture
     Private Sub btnSigCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSigCancel.Click
         mintPage = PageType.ThankYou
         DisplayPage(mintPage)
+    End Sub
+
+    Private Sub CloseWithResult(ByVal result As DialogResult)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of DialogResult)(AddressOf CloseWithResult), result)
+        Else
+            DialogResult = result
+            Me.Close()
+        End If
     End Sub
 
     Public Delegate Sub SafeDisplayPage(
