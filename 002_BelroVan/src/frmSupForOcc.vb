@@ -29,6 +29,8 @@ Public Class frmSupForOcc
 
         Me.Validate()
 
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
+
         ' A nonzero iNewSource clears the viewer, so it is hidden and the wait cursor shows during
         ' the fetch.
         If iNewSource <> 0 Then m_CrystalViewer.ReportSource = Nothing
@@ -169,9 +171,8 @@ Public Class frmSupForOcc
             If TypeOf m_CrystalViewer.Controls.Item(index1) Is CrystalDecisions.Windows.Forms.PageView Then
                 While index2 < m_CrystalViewer.Controls.Item(index1).Controls.Count
                     If DirectCast(DirectCast(m_CrystalViewer.Controls.Item(index1).Controls.Item(index2), System.Windows.Forms.Control), System.Windows.Forms.TabControl).TabPages.Count > 0 Then
-                        ' The tab always reads Occupancy Forecast, even when the report title is
-                        ' Projected Forecast.
-                        DirectCast(DirectCast(m_CrystalViewer.Controls.Item(index1).Controls.Item(index2), System.Windows.Forms.Control), System.Windows.Forms.TabControl).TabPages.Item(0).Text = m_sMsg_18_Occupancy_Forecast
+                        ' The tab reads the same title as the report.
+                        DirectCast(DirectCast(m_CrystalViewer.Controls.Item(index1).Controls.Item(index2), System.Windows.Forms.Control), System.Windows.Forms.TabControl).TabPages.Item(0).Text = sTitle
                         Exit While
                     End If
                     index2 = index2 + 1
@@ -265,8 +266,8 @@ Public Class frmSupForOcc
                 Cal1.BringToFront()
 
                 Dim dtmDate As DateTime
-                ' This seeds the calendar from the start box, the same as the start button does.
-                DateTime.TryParse(txtResArrival1.Text, dtmDate)
+                ' This seeds the calendar from the end box.
+                DateTime.TryParse(txtResArrival2.Text, dtmDate)
 
                 If dtmDate <> DateTime.MinValue Then Cal1.SetDate(dtmDate)
             End If
