@@ -101,11 +101,15 @@ Public Class frmTWAvailStatus
             Case 56 : txtDtFrom.Text = e.Start.ToShortDateString
             Case 96 : txtDtTo.Text = e.End.ToShortDateString
         End Select
-        m_StartDate = CDate(Trim(txtDtFrom.Text))
+        If IsDate(Trim(txtDtFrom.Text)) Then
+            m_StartDate = CDate(Trim(txtDtFrom.Text))
+        End If
         If m_AuditDate > m_StartDate Then
             m_StartDate = m_AuditDate
         End If
-        m_EndDate = CDate(Trim(txtDtTo.Text))
+        If IsDate(Trim(txtDtTo.Text)) Then
+            m_EndDate = CDate(Trim(txtDtTo.Text))
+        End If
         If m_StartDate > m_EndDate Then
             m_EndDate = m_StartDate
         End If
@@ -422,7 +426,11 @@ Public Class frmTWAvailStatus
                                         If bDoit Then
                                             ' This is a single-day command, with the night count
                                             ' taken from the status lookup.
-                                            sCmd = TwoWay.TW_PSTATUS_1Up(currentDate, currentDate, aRow("VM_RoomTypeID"), Trim(aRowPc("PlanCode")), sAvailStatus, iMinNights, False)
+                                            If CInt(aRowPc("TW_PlanCodeID")) = -1 Then
+                                                sCmd = TwoWay.TW_PSTATUS_1Up(currentDate, currentDate, aRow("VM_RoomTypeID"), "RACK", sAvailStatus, iMinNights, False)
+                                            Else
+                                                sCmd = TwoWay.TW_PSTATUS_1Up(currentDate, currentDate, aRow("VM_RoomTypeID"), Trim(aRowPc("PlanCode")), sAvailStatus, iMinNights, False)
+                                            End If
                                             If Not sCmd = "" Then
                                                 Globals.DeviceServer.sbSend(enFNCodesToTW.PSTATUS, sCmd)
                                             End If
