@@ -396,8 +396,8 @@ Public Class frmTWAvailStatusRL
                     Next iRateLevel
 
                     ' When the new status is not MLOS, runs of MLOS days are switched off first.
-                    ' The status is read once, for the first day of the range, and that value
-                    ' governs every day of the loop.
+                    ' The status is read for each day of the range, and only days that are MLOS
+                    ' join a run.
                     If iStatusCode <> 4 Then                ' Turn OFF the MLOS Nights for the MLOS date range (2 Aug 2019)
                         For Each iRateLevel As DataRowView In m_dvRL
                             For Each drv As DataRowView In m_dv
@@ -405,7 +405,7 @@ Public Class frmTWAvailStatusRL
                                 Dim dtDateStart As DateTime = Globals.VM_Date.gdatDefaultDate
                                 Dim dtDateEnd As DateTime = Globals.VM_Date.gdatDefaultDate
                                 Dim bDateStart As Boolean = True
-                                Dim nStatusCode As Integer = TwoWay.GetAvailStatusByDateRL(dtDateBegin, CInt(drv.Item("VM_RoomTypeID")), CInt(iRateLevel.Item("RateLevelID")))
+                                Dim nStatusCode As Integer
 
                                 ' A run opens on the first chosen weekday and grows with each
                                 ' further chosen day. It is sent when the range end is reached or
@@ -413,6 +413,7 @@ Public Class frmTWAvailStatusRL
                                 ' to Sunday chosen except Wednesday, Monday–Tuesday is sent on
                                 ' reaching Wednesday and Thursday–Sunday on reaching Sunday.
                                 While dtDateBegin <= m_EndDate  'Turnoff the Start and End date range
+                                    nStatusCode = TwoWay.GetAvailStatusByDateRL(dtDateBegin, CInt(drv.Item("VM_RoomTypeID")), CInt(iRateLevel.Item("RateLevelID")))
                                     If IsValidDate(CStr(CInt(dtDateBegin.DayOfWeek))) AndAlso nStatusCode = 4 Then
                                         If bDateStart Then
                                             dtDateStart = dtDateBegin
