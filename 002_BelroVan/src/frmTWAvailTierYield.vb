@@ -33,6 +33,8 @@ Public Class frmTWAvailTierYield
     Dim iRoomTypesArray() As Integer
     Dim iRoomTypesArray_Count As Integer
 
+    Private m_bSending As Boolean
+
     ''' <summary>
     ''' Callers may set this before the form loads. Load then raises it to the audit date if it is
     ''' earlier.
@@ -251,6 +253,8 @@ Public Class frmTWAvailTierYield
         Dim iRoomTypeID As Int32
         Dim iTier As Integer
 
+        If m_bSending Then Exit Sub
+
         If cboTier.SelectedIndex = -1 Then
             MsgBox(m_sMsg_Please_select_the_tier_le)
             Exit Sub
@@ -263,6 +267,7 @@ Public Class frmTWAvailTierYield
         End If
 
 
+        m_bSending = True
         Cursor.Current = Cursors.WaitCursor
 
         Me.m_AuditDate = Utility.AccountingTimeStamp.Date
@@ -286,6 +291,7 @@ Public Class frmTWAvailTierYield
                 ' 0 means Base; 1 to 9 are the numbered tiers.
                 iTier = cboTier.SelectedIndex
 
+                iRoomTypesArray_Count = 0
                 For row = 1 To grdTWRT.Rows.Count - 1
                     If grdTWRT(row, 1) = True Then
                         iRoomTypeID = CInt(grdTWRT(row, 0))
@@ -299,6 +305,7 @@ Public Class frmTWAvailTierYield
         End If
 
         Cursor.Current = Cursors.Arrow
+        m_bSending = False
         Me.Close()
     End Sub
     Private Sub pbOK_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbOK.MouseLeave
@@ -381,6 +388,7 @@ Public Class frmTWAvailTierYield
 
         End If
 
+        iDatesArray_Count = 0
         For iDayPtr = 0 To daysBetween
             dummyDate = DateAdd("d", iDayPtr, dFrom)
             ' CStr of a DayOfWeek gives its number as text, from "0" for Sunday to "6" for
