@@ -183,7 +183,7 @@ Public Class frmTWGrpUpload
             If IsDate(Trim(txtEndDate.Text)) Then
                 datEndDate = CDate(Trim(txtEndDate.Text))
                 'Limit syncing to 51 weeks out
-                If DateDiff(DateInterval.Day, datAudit, datEndDate) > VM_TW.MaxGDSDays Then
+                If DateDiff(DateInterval.Day, datAudit, datEndDate) > VM_TW.MaxGDSDays - 1 Then
                     datEndDate = DateAdd(DateInterval.Day, VM_TW.MaxGDSDays - 1, datAudit)
                 End If
                 dt = GetNewGroups(datEndDate)
@@ -226,7 +226,7 @@ Public Class frmTWGrpUpload
             If IsDate(Trim(txtEndDate.Text)) Then
                 datEndDate = CDate(Trim(txtEndDate.Text))
                 'Limit syncing to 51 weeks out
-                If DateDiff(DateInterval.Day, datAudit, datEndDate) > VM_TW.MaxGDSDays Then
+                If DateDiff(DateInterval.Day, datAudit, datEndDate) > VM_TW.MaxGDSDays - 1 Then
                     datEndDate = DateAdd(DateInterval.Day, VM_TW.MaxGDSDays - 1, datAudit)
                 End If
                 dt = GetNewReservations(datEndDate, True)
@@ -341,6 +341,10 @@ Public Class frmTWGrpUpload
             Exit Sub
         End If
 
+        If Not IsDate(Trim(txtEndDate.Text)) Then
+            Exit Sub
+        End If
+
         btnStep1.Enabled = False
         mblnResyncing = True
 
@@ -354,7 +358,7 @@ Public Class frmTWGrpUpload
         ' date. That is why the second pass recomputes the audit date.
         datStart = AccountingTimeStamp.Date
         datEnd = CDate(Trim(txtEndDate.Text))
-        If DateDiff(DateInterval.Day, datStart, datEnd) > VM_TW.MaxGDSDays Then
+        If DateDiff(DateInterval.Day, datStart, datEnd) > VM_TW.MaxGDSDays - 1 Then
             datEnd = DateAdd(DateInterval.Day, VM_TW.MaxGDSDays - 1, datStart)
         End If
 
@@ -423,7 +427,7 @@ Public Class frmTWGrpUpload
 
         datAudit = AccountingTimeStamp.Date
         datEnd = CDate(Trim(txtEndDate.Text))
-        If DateDiff(DateInterval.Day, datAudit, datEnd) > VM_TW.MaxGDSDays Then
+        If DateDiff(DateInterval.Day, datAudit, datEnd) > VM_TW.MaxGDSDays - 1 Then
             datEnd = DateAdd(DateInterval.Day, VM_TW.MaxGDSDays - 1, datAudit)
         End If
         dtGroups = GetGroupResyncs(datEnd)
@@ -513,7 +517,7 @@ Public Class frmTWGrpUpload
         ' With Wait set, Shell returns 0 if the command exits within the timeout and the process
         ' ID if it is still running. A nonzero result therefore means a timeout. The redirect
         ' needs cmd /c.
-        procID = Shell("cmd /c vmScraper.exe > " & mstrInstallPath & mstrAdjustsFile, AppWinStyle.Hide, True, intTimeOutMs)
+        procID = Shell("cmd /c vmScraper.exe > """ & mstrInstallPath & mstrAdjustsFile & """", AppWinStyle.Hide, True, intTimeOutMs)
         If procID <> 0 Then
             Try
                 Process.GetProcessById(procID).Kill()
@@ -554,6 +558,7 @@ Public Class frmTWGrpUpload
 
             sr = File.OpenText(mstrInstallPath & mstrAdjustsFile)
 
+            Try
             strRecord = sr.ReadLine
             Do While strRecord IsNot Nothing
                 If strRecord <> "" Then
@@ -574,7 +579,7 @@ Public Class frmTWGrpUpload
                                 ' adjustment covers one day.
                                 If TW_PRSADJ_1UP(arrAdj, arrValues(1), intRoomType, CDate(strArrivalDate), CDate(strArrivalDate), False, arrValues(3)) = TW_ErrorCode.vbNoError Then
                                     If arrAdj.Count > 0 AndAlso arrAdj(0) <> "" Then
-                                        lblProgress.Text = "PRSADJ: " & arrValues(1) & " - " & CDate(arrValues(0)).ToShortDateString & " - " & strRooms
+                                        lblProgress.Text = "PRSADJ: " & arrValues(1) & " - " & CDate(strArrivalDate).ToShortDateString & " - " & strRooms
 
                                         '---------------------------------------------------------------------------------------
                                         ' ECHO LOG displays in RED 
@@ -586,7 +591,7 @@ Public Class frmTWGrpUpload
                                             'Sends out for MonitEch 1012. Then File 8 to CR2
                                             DeviceServer.sbSendBW(enFNCodesToSRV.FN_TWCMD, enFNCodesToTW.TW_PRSADJ, arrAdj(0))
                                         Catch exAdj As Exception
-                                            mstrErrorLog &= "Error: PRSADJ sbSendBW - " & arrValues(1) & " - " & CDate(arrValues(0)).ToShortDateString & vbCrLf
+                                            mstrErrorLog &= "Error: PRSADJ sbSendBW - " & arrValues(1) & " - " & CDate(strArrivalDate).ToShortDateString & vbCrLf
                                         End Try
                                         lblProgress.Text = ""
                                         DeviceServer.MySleep(1000)
@@ -610,8 +615,9 @@ Public Class frmTWGrpUpload
                 End If
                 strRecord = sr.ReadLine
             Loop
-
-            sr.Close()
+            Finally
+                sr.Close()
+            End Try
             ' The 15000 ms wait is skipped when nothing was sent.
             If intCounter > 0 Then
                 DeviceServer.MySleep(15000)
@@ -680,7 +686,7 @@ Public Class frmTWGrpUpload
 
     Private Sub txtDateFrom_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDateFrom.Leave
         ' A date outside the audit-to-end window is reset to the audit date.
-        If CDate(txtDateFrom.Text) < mdAuditDate Or
+        If Not IsDate(txtDateFrom.Text) OrElse CDate(txtDateFrom.Text) < mdAuditDate OrElse
            CDate(txtDateFrom.Text) > mdDate51Week Then
             txtDateFrom.Text = mdAuditDate
         End If
@@ -689,7 +695,7 @@ Public Class frmTWGrpUpload
 
     Private Sub txtDateTo_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDateTo.Leave
         ' A date outside the window is reset to the window's end.
-        If CDate(txtDateTo.Text) < mdAuditDate Or
+        If Not IsDate(txtDateTo.Text) OrElse CDate(txtDateTo.Text) < mdAuditDate OrElse
            CDate(txtDateTo.Text) > mdDate51Week Then
             txtDateTo.Text = mdDate51Week
         End If
@@ -737,8 +743,8 @@ Public Class frmTWGrpUpload
             marrSearch.Insert(0, New ComboArray(m_sMsg_19_Individual_Group_ID, 0))
 
             cboSearch.DataSource = marrSearch
-            cboGroups.DisplayMember = "Description"
-            cboGroups.ValueMember = "ID"
+            cboSearch.DisplayMember = "Description"
+            cboSearch.ValueMember = "ID"
 
 
         Catch ex As Exception
@@ -777,15 +783,15 @@ Public Class frmTWGrpUpload
             ' pbArrivalEndDate. Any other value makes a pick change nothing.
             Select Case Cal2.Top
                 Case 21
-                    ' A pick for the start is checked only against the audit date, and a pick for
-                    ' the end only against the window's end.
-                    If CDate(e.Start.ToShortDateString) < mdAuditDate Then
+                    ' A pick for either box is checked against the audit date and the window's
+                    ' end.
+                    If CDate(e.Start.ToShortDateString) < mdAuditDate OrElse CDate(e.Start.ToShortDateString) > mdDate51Week Then
                         MsgBox(m_sMsg_Selected_date_range_shoul & " " & mdAuditDate & " " & m_sMsg_and & " " & mdDate51Week)
                     Else
                         txtDateFrom.Text = e.Start.ToShortDateString
                     End If
                 Case 26
-                    If CDate(e.Start.ToShortDateString) > mdDate51Week Then
+                    If CDate(e.Start.ToShortDateString) > mdDate51Week OrElse CDate(e.Start.ToShortDateString) < mdAuditDate Then
                         MsgBox(m_sMsg_Selected_date_range_shoul & " " & mdAuditDate & " " & m_sMsg_and & " " & mdDate51Week)
                     Else
                         txtDateTo.Text = e.Start.ToShortDateString
