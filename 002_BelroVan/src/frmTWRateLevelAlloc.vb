@@ -315,7 +315,7 @@ Public Class frmTWRateLevelAlloc
             drTmp("RoomType") = ""
             drTmp("Total") = TCt
             m_dtRT.Rows.Add(drTmp)
-            I = 0
+            I = 1
             grdTWRT.Rows.Add()
             grdTWRT.Item(1, 0) = DBNull.Value
             grdTWRT.Item(1, 1) = False
@@ -325,9 +325,8 @@ Public Class frmTWRateLevelAlloc
             grdTWRT.Item(1, 5) = TCt
         End If
         ' The OVERALL row is last in m_dtRT, so reading Ct from 0 for Count-1 rows covers the
-        ' queried room types, placed from grid row 2. Grid rows and table rows do not share
-        ' indexes, so edits are mapped back by ID.
-        I = 1
+        ' queried room types, placed from grid row 2 (from row 1 when there is no OVERALL row).
+        ' Grid rows and table rows do not share indexes, so edits are mapped back by ID.
         Do While I < m_dtRT.Rows.Count
             grdTWRT.Rows.Add()
             grdTWRT.Item(I + 1, 0) = CInt(m_dtRT.Rows(Ct).Item("TW_RoomTypeID"))
@@ -431,13 +430,14 @@ Public Class frmTWRateLevelAlloc
                             ' -1 means no allocation was entered.
                             iAlloc = -1
                         End If
+                        Cursor.Current = Cursors.Arrow
+                        DialogResult = DialogResult.OK
+                        Me.Close()
                     End If
                 End If
             End If
         End If
         Cursor.Current = Cursors.Arrow
-        DialogResult = DialogResult.OK
-        Me.Close()
     End Sub
 
     Private Sub pbOK_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbOK.MouseLeave
@@ -520,6 +520,7 @@ Public Class frmTWRateLevelAlloc
 
         ' The table and the grid are updated separately; both loops are needed to keep them in
         ' step.
+        m_dv.RowStateFilter = DataViewRowState.CurrentRows : m_dv.RowFilter = ""
         For Each drvw In m_dv
             drvw.BeginEdit()
             drvw.Item("Selected") = ChkAssignRoomRype.Checked
