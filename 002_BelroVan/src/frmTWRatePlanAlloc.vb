@@ -11,6 +11,7 @@ Public Class frmTWRatePlanAlloc
     Public m_sMsg_Update_Failed As String = "Update Failed!"
     Public m_sMsg_Select_from_Room_Type_and As String = "Select from Room Type and Code Plan"
     Public m_sMsg_Allocation_number_entered As String = "Allocation number entered exceeds of the room type selected"
+    Public m_sMsg_Enter_valid_date As String = "Enter a valid date."
 
     ''' <summary>
     ''' This value is also used as a column name of m_dtRT in pbOK_Click, so it must stay "RoomType"
@@ -114,11 +115,11 @@ Public Class frmTWRatePlanAlloc
         ' After any pick the range is clamped so the start never falls before the audit date and
         ' the end never falls before the start. For example, with an audit date of the 10th,
         ' picking a start of the 8th and an end of the 9th makes both the 10th.
-        m_StartDate = CDate(Trim(txtDtFrom.Text))
+        If IsDate(Trim(txtDtFrom.Text)) Then m_StartDate = CDate(Trim(txtDtFrom.Text))
         If m_AuditDate > m_StartDate Then
             m_StartDate = m_AuditDate
         End If
-        m_EndDate = CDate(Trim(txtDtTo.Text))
+        If IsDate(Trim(txtDtTo.Text)) Then m_EndDate = CDate(Trim(txtDtTo.Text))
         If m_StartDate > m_EndDate Then
             m_EndDate = m_StartDate
         End If
@@ -378,6 +379,7 @@ Public Class frmTWRatePlanAlloc
                 ' is checked.
                 If Globals.LicenseKey.CRBestWestern2 AndAlso Not Globals.DeviceServer.isDevActive("CR2", 15000) Then
                     MsgBox(m_sMsg_Could_not_Connect_to_Two, MsgBoxStyle.OkOnly, m_sMsg_Update_Failed)
+                    Exit Sub
                 Else
                     ' RowFilter is shared state left behind by the AfterEdit handlers and the
                     ' select-all box. It is reset here before the selected rows are counted.
@@ -432,7 +434,13 @@ Public Class frmTWRatePlanAlloc
                         iAlloc = -1
                     End If
                 End If
+            Else
+                MsgBox(m_sMsg_Enter_valid_date)
+                Exit Sub
             End If
+        Else
+            MsgBox(m_sMsg_Enter_valid_date)
+            Exit Sub
         End If
 
         Cursor.Current = Cursors.Arrow
@@ -543,6 +551,8 @@ Public Class frmTWRatePlanAlloc
         End If
         ' Both the table and the grid cells are set, because pbOK_Click reads the Selected column
         ' of the table, not the grid.
+        m_dv.RowStateFilter = DataViewRowState.CurrentRows
+        m_dv.RowFilter = ""
         For Each odrv In m_dv
             odrv.BeginEdit()
             odrv.Item("Selected") = ChkAssignRoomRype.Checked
