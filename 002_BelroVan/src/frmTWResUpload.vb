@@ -91,10 +91,10 @@ Public Class frmTWResUpload
         Dim dt As DataTable
         If IsDate(Trim(Me.txtEndDate.Text)) Then
             mdatEndDate = CDate(Trim(Me.txtEndDate.Text))
-            ' An end date exactly MaxGDSDays days past the audit date is kept. Only a later one is
-            ' pulled back to MaxGDSDays - 1 days. With MaxGDSDays of 10 and an audit date of the
-            ' 1st, the 11th is kept and the 12th becomes the 10th.
-            If DateDiff(DateInterval.Day, mdatAuditDate, mdatEndDate) > VM_TW.MaxGDSDays Then
+            ' An end date MaxGDSDays or more days past the audit date is pulled back to
+            ' MaxGDSDays - 1 days. With MaxGDSDays of 10 and an audit date of the 1st, the 10th
+            ' is kept and the 11th becomes the 10th.
+            If DateDiff(DateInterval.Day, mdatAuditDate, mdatEndDate) >= VM_TW.MaxGDSDays Then
                 mdatEndDate = DateAdd(DateInterval.Day, VM_TW.MaxGDSDays - 1, mdatAuditDate)
             End If
             dt = TwoWay.GetNewReservations(mdatEndDate, False)
