@@ -57,11 +57,12 @@ Public Class frmTWResUploadOpt
                 ' be run.
                 splitRes.ShowDialog()
             Case eOption.UNPROCESSED_RES
-                ' Any exception here is discarded, so the log below still opens.
+                ' Any exception here is reported to the user, and the log below still opens.
                 Try
                     'Copy Res from GDS to VR tables
                     TwoWay.ProcessCentralRes()
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
                 Dim form As New frmSyncLog
                 form.StartDate = AccountingTimeStamp.Date
