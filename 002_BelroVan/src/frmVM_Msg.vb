@@ -63,8 +63,8 @@ Partial Public Class frmVM_Msg
 
     Private Sub frmVM_Msg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' Lines counts hard line breaks only, so one long wrapped line never gets a scroll bar.
-        If Me.txtMsg.Lines.Length > 14 Then
+        ' Counts the displayed lines, wrapped ones included, so a long wrapped line also gets a scroll bar.
+        If Me.txtMsg.GetLineFromCharIndex(Me.txtMsg.TextLength) + 1 > 14 Then
             Me.txtMsg.ScrollBars = ScrollBars.Vertical
         End If
 
