@@ -126,9 +126,9 @@ Public Class frmVM_RTRatePlanAlloc
         ' Start is raised to the audit date first and end is compared afterwards, so end is never
         ' before the raised start. With audit day 10, picking start day 8 and end day 9 gives 10
         ' and 10.
-        m_StartDate = Trim(txtDtFrom.Text)
+        If IsDate(Trim(txtDtFrom.Text)) Then m_StartDate = Trim(txtDtFrom.Text)
         If m_AuditDate > m_StartDate Then m_StartDate = m_AuditDate
-        m_EndDate = Trim(txtDtTo.Text)
+        If IsDate(Trim(txtDtTo.Text)) Then m_EndDate = Trim(txtDtTo.Text)
         If m_StartDate > m_EndDate Then m_EndDate = m_StartDate
         txtDtFrom.Text = m_StartDate.ToShortDateString
         txtDtTo.Text = m_EndDate.ToShortDateString
@@ -417,14 +417,14 @@ Public Class frmVM_RTRatePlanAlloc
                         ' and end day 14 give 13; equal dates give 0.
                         iDiff = Abs(DateDiff(DateInterval.Day, m_EndDate, m_StartDate))
                         iAlloc = CType(txtAllocation.Text, Integer)
+                        Me.DialogResult = DialogResult.OK
+                        Me.Close()
                     End If
                 End If
             End If
         End If
 
         Cursor.Current = Cursors.Arrow
-        Me.DialogResult = DialogResult.OK
-        Me.Close()
 
     End Sub
 
@@ -541,6 +541,8 @@ Public Class frmVM_RTRatePlanAlloc
         End If
         ' The DataTable and the grid are set separately, because writing grid cells does not raise
         ' AfterEdit.
+        m_dv.RowStateFilter = DataViewRowState.CurrentRows
+        m_dv.RowFilter = ""
         For Each drv In m_dv
             drv.BeginEdit()
             drv.Item("Selected") = (ChkAssignRoomRype.Checked)
