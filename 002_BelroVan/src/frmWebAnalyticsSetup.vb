@@ -77,7 +77,7 @@ Public Class frmWebAnalyticsSetup
             End If
 
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         End Try
     End Sub
 
