@@ -366,7 +366,7 @@ Public Class frm_EXAvailStatus
                                 If bEXUpdate = True Then
                                     exCmd = Expedia.EX_PSTATUS_1Up(tempStartDate, tempStartDate, _
                                                             CInt(CType(rowView, DataRowView).Item("VM_RoomTypeID")), _
-                                                            Trim(cboPlanCode.Text), _
+                                                            If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), _
                                                             sStatus, _
                                                             lExNumNights)
                                     If exCmd <> "" Then
