@@ -31,7 +31,7 @@ Partial Public Class frm_EXSetIntAcc
                 ' Only a move to a different row counts, and only when the grid holds at least one
                 ' data row below the caption row.
                 If e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
-                    If grdSeasons.Row > 0 Then
+                    If e.NewRange.r2 > 0 Then
                         ' Selecting a row with the same season ID does nothing. An ID of -1 marks
                         ' a season row not yet saved and is handled below.
                         If m_iSelectedSeasonID <> CInt(grdSeasons.Item(e.NewRange.r2, 0)) _
