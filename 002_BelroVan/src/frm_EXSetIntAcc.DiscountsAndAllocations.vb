@@ -199,7 +199,9 @@ Partial Public Class frm_EXSetIntAcc
                         'if it is not first init apply cancel rules to whatever was changed
                         ' eventhoug you may be pointing at a different record.
                         If Not m_bFirstInit Then
+                            m_RowRT = e.OldRange.r2
                             ApplyDiscounts()
+                            m_RowRT = e.NewRange.r2
                             ApplyRoomTypes()
                         End If
                         ' ApplyDiscounts and ApplyRoomTypes must run before this line, because
