@@ -42,6 +42,7 @@ Partial Public Class frm_EXSetIntAcc
         rmtype.Location = Me.PointToScreen(Me.Location)
         rmtype.BringToFront()
         rmtype.ShowDialog()
+        rmtype.Dispose()
 
         Dim oCmd As Object
         Dim sMsg As String = ""
@@ -125,6 +126,7 @@ Partial Public Class frm_EXSetIntAcc
         Dim f As New frmSetTWPCOverride()
         f.StartingLoc = Me.PointToScreen(Location)
         f.ShowDialog()
+        f.Dispose()
 
     End Sub 'btnPCAlloc_Click
 
@@ -172,6 +174,7 @@ Partial Public Class frm_EXSetIntAcc
                 frm_EXSetIntAcc_Load(Nothing, Nothing)
             End If
         End If
+        oCopySeasons.Dispose()
 
     End Sub 'pbCopy_Click
 #End Region
@@ -212,7 +215,7 @@ Partial Public Class frm_EXSetIntAcc
             XMLdoc = "<?xml version=" & dquote & "1.0" & dquote & " encoding=" & dquote & "UTF-8" & dquote & "?>" & carrig
             XMLdoc = XMLdoc & "<BookingRetrievalRQ xmlns=" & dquote & "http://www.expediaconnect.com/EQC/BR/2007/02" & dquote
             XMLdoc = XMLdoc & " xmlns:xsi=" & dquote & "http://www.w3.org/2001/XMLSchema-instance" & dquote & ">" & carrig
-            XMLdoc = XMLdoc & "<Authentication username=" & dquote & VMB.Globals.VM_EX.User & dquote & " password=" & dquote & VMB.Globals.VM_EX.Pwd & dquote & "/>" & carrig
+            XMLdoc = XMLdoc & "<Authentication username=" & dquote & System.Security.SecurityElement.Escape(VMB.Globals.VM_EX.User) & dquote & " password=" & dquote & System.Security.SecurityElement.Escape(VMB.Globals.VM_EX.Pwd) & dquote & "/>" & carrig
             XMLdoc = XMLdoc & "<Hotel id=" & dquote & "0000" & dquote & "/>" & carrig
             XMLdoc = XMLdoc & "</BookingRetrievalRQ>"
 
