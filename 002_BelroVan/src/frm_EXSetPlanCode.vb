@@ -160,6 +160,7 @@ Public Class frm_EXSetPlanCode
             ' Each lookup load has its own Try, so one failure does not skip the rest.
             marrDiscount = Business.Utility.BuildComboArray("DiscountCode", "DiscountCode", "DiscountCodeID", "", "", "", "", True)
         Catch
+            marrDiscount = New ArrayList()
         End Try
         Try
             marrYesNo = New ArrayList(3)
@@ -171,14 +172,17 @@ Public Class frm_EXSetPlanCode
         Try
             marrMktSeg = Business.Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", "MarketSegID", "", "", "SegmentActive=1", "", True)
         Catch
+            marrMktSeg = New ArrayList()
         End Try
         Try
             marrReasonCode = Business.Utility.BuildComboArray("SalesReasonForStay", "ReasonCode", "ReasonCodeID", "", "", "ReasonActive=1", "", True)
         Catch
+            marrReasonCode = New ArrayList()
         End Try
         Try
             marrRefCode = Business.Utility.BuildComboArray("SalesReferralCode", "ReferralCode", "ReferralCodeID", "", "", "ReferralActive=1", "", True)
         Catch
+            marrRefCode = New ArrayList()
         End Try
 
         MapComboBoxesToGrid()
@@ -347,9 +351,16 @@ Public Class frm_EXSetPlanCode
 
         If bChanged Then
             ' GetChanges sends only added, modified and deleted rows. AcceptChanges comes after it
-            ' so the next save does not resend them. If UpdateTable throws, the changes stay
-            ' pending in mdtPlanCodes.
-            Business.Expedia.UpdateTable(mdtPlanCodes.GetChanges())
+            ' so the next save does not resend them. If UpdateTable throws, added rows are removed
+            ' so the still flagged grid rows add them again, and other changes stay pending.
+            Try
+                Business.Expedia.UpdateTable(mdtPlanCodes.GetChanges())
+            Catch
+                For i As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+                    If mdtPlanCodes.Rows(i).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(i)
+                Next
+                Throw
+            End Try
             mdtPlanCodes.AcceptChanges()
         End If
     End Sub
@@ -536,6 +547,7 @@ Public Class frm_EXSetPlanCode
                 frmEXSetPCPop.Mode = frm_EXSetPCPop.PopulateMode.Populate
                 frmEXSetPCPop.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 frmEXSetPCPop.ShowDialog()
+                frmEXSetPCPop.Dispose()
             End If
         End If
     End Sub
@@ -560,6 +572,7 @@ Public Class frm_EXSetPlanCode
                 frmEXSetPCPop.Mode = frm_EXSetPCPop.PopulateMode.UnAssign
                 frmEXSetPCPop.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 frmEXSetPCPop.ShowDialog()
+                frmEXSetPCPop.Dispose()
             End If
         End If
     End Sub
@@ -584,8 +597,10 @@ Public Class frm_EXSetPlanCode
                     drv("ExemptFlatTax") = frm.ExemptFlatTax
                     drv("ExemptTaxReason") = frm.ExemptTaxReason
                     drv.EndEdit()
-                    Business.Expedia.UpdateTable(mdtPlanCodes.GetChanges())
-                    mdtPlanCodes.AcceptChanges()
+                    Dim dtChange As DataTable = mdtPlanCodes.Clone()
+                    dtChange.ImportRow(drv.Row)
+                    Business.Expedia.UpdateTable(dtChange)
+                    drv.Row.AcceptChanges()
                     SetupGrid()
 
                 End If
