@@ -191,6 +191,7 @@ Public Class frm_EXSetRevType
         If Len(Trim(grdAPT(e.Row, 1))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT(e.Row, 2) = False
         Else
             grdAPT(e.Row, 2) = True
         End If
