@@ -230,7 +230,7 @@ Public Class frm_EXSetRmType
                     rdtEXRT.Rows.Add(r)
                     bChanges = True
                 Else
-                    ' Existing mappings are matched by EX_RoomTypeID, and only columns 3 to 6 are
+                    ' Existing mappings are matched by EX_RoomTypeID, and columns 1 and 3 to 6 are
                     ' copied back.
                     Dim mDAView As New DataView(rdtEXRT, "EX_RoomTypeID=" & CStr(grdEXRT.Item(i, 0)), "EX_RoomTypeID", DataViewRowState.CurrentRows)
                     Dim rm As DataRowView
@@ -240,6 +240,7 @@ Public Class frm_EXSetRmType
                         rm.Item("RoomQualifier") = CStr(grdEXRT.Item(i, 4))
                         rm.Item("MealCode") = CStr(grdEXRT.Item(i, 5))
                         rm.Item("MaxAdults") = CStr(grdEXRT.Item(i, 6))
+                        rm.Item("VM_RoomTypeID") = CInt(grdEXRT.Item(i, 1))
                         rm.EndEdit()
                         bChanges = True
                     Next
