@@ -167,6 +167,9 @@ Public Class frm_EXSyncLog
         grdTWLog.Cols(5).Width = 80
         grdTWLog.Cols(6).Width = 95
 
+        grdTWLog.Cols(3).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
+        grdTWLog.Cols(4).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
+
         grdTWLog(0, 0) = "Conf#"
         grdTWLog(0, 1) = "Error?"
         grdTWLog(0, 2) = "Log Time"
@@ -202,10 +205,10 @@ Public Class frm_EXSyncLog
             End If
 
             grdTWLog(iX + 1, 2) = mdtLog.Rows(iX).Item("ErrorDesc")
-            grdTWLog(iX + 1, 3) = CDate(mdtLog.Rows(iX).Item("ArrivalDate")).ToShortDateString()
-            grdTWLog(iX + 1, 4) = CDate(mdtLog.Rows(iX).Item("DepartureDate")).ToShortDateString()
-            grdTWLog(iX + 1, 5) = CDate(mdtLog.Rows(iX).Item("GArrDate")).ToShortDateString()
-            grdTWLog(iX + 1, 6) = CDate(mdtLog.Rows(iX).Item("GDepDate")).ToShortDateString()
+            grdTWLog(iX + 1, 3) = CDate(mdtLog.Rows(iX).Item("ArrivalDate"))
+            grdTWLog(iX + 1, 4) = CDate(mdtLog.Rows(iX).Item("DepartureDate"))
+            grdTWLog(iX + 1, 5) = CDate(mdtLog.Rows(iX).Item("GArrDate"))
+            grdTWLog(iX + 1, 6) = CDate(mdtLog.Rows(iX).Item("GDepDate"))
             grdTWLog(iX + 1, 7) = mdtLog.Rows(iX).Item("NumberRoomsReserved")
             grdTWLog(iX + 1, 8) = mdtLog.Rows(iX).Item("NumberRoomsAllocated")
             grdTWLog(iX + 1, 9) = CStr(mdtLog.Rows(iX).Item("ResStatus"))
@@ -236,8 +239,8 @@ Public Class frm_EXSyncLog
             End If
             ' Arrival, departure and ResID are converted without a null check, so a DBNull in any
             ' of them throws InvalidCastException.
-            grdTWLog(iX + 1, 3) = CDate(mdtLog.Rows(iX).Item("ArrivalDate")).ToShortDateString()
-            grdTWLog(iX + 1, 4) = CDate(mdtLog.Rows(iX).Item("DepartureDate")).ToShortDateString()
+            grdTWLog(iX + 1, 3) = CDate(mdtLog.Rows(iX).Item("ArrivalDate"))
+            grdTWLog(iX + 1, 4) = CDate(mdtLog.Rows(iX).Item("DepartureDate"))
             grdTWLog(iX + 1, 5) = CStr(mdtLog.Rows(iX).Item("ResStatus"))
             grdTWLog(iX + 1, 6) = CStr(mdtLog.Rows(iX).Item("RoomType"))
             iX += 1
