@@ -385,7 +385,7 @@ Public Class frm_EYFrotoAva
     End Sub
 
     Private Sub txtSDDate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSDDate.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(13) AndAlso IsDate(Trim(txtSDDate.Text)) Then
             mdBeginDate = CDate(txtSDDate.Text)
 
             ' Enter reloads for the typed date. -1 in the plan combo selects the all-rates view.
@@ -402,7 +402,7 @@ Public Class frm_EYFrotoAva
         Dim dEnd As Date
 
         ' An empty date box resets to the end of the system accounting dates instead of stepping.
-        If txtSDDate.Text = "" Then
+        If txtSDDate.Text = "" OrElse Not IsDate(txtSDDate.Text) Then
 
             Utility.GetSysAccountingDates(dBegin, dEnd)
             dEnd = dEnd.Date
@@ -424,7 +424,7 @@ Public Class frm_EYFrotoAva
         Dim dBegin As Date
         Dim dEnd As Date
 
-        If txtSDDate.Text = "" Then
+        If txtSDDate.Text = "" OrElse Not IsDate(txtSDDate.Text) Then
 
             Utility.GetSysAccountingDates(dBegin, dEnd)
             dEnd = dEnd.Date
@@ -445,7 +445,7 @@ Public Class frm_EYFrotoAva
         Dim dBegin As Date
         Dim dEnd As Date
 
-        If txtSDDate.Text = "" Then
+        If txtSDDate.Text = "" OrElse Not IsDate(txtSDDate.Text) Then
 
             Utility.GetSysAccountingDates(dBegin, dEnd)
             dEnd = dEnd.Date
@@ -466,7 +466,7 @@ Public Class frm_EYFrotoAva
         Dim dBegin As Date
         Dim dEnd As Date
 
-        If txtSDDate.Text = "" Then
+        If txtSDDate.Text = "" OrElse Not IsDate(txtSDDate.Text) Then
 
             Utility.GetSysAccountingDates(dBegin, dEnd)
             dEnd = dEnd.Date
@@ -539,7 +539,7 @@ Public Class frm_EYFrotoAva
     End Sub
 
     Private Sub grdRoomAva_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdRoomAva.DoubleClick
-        Dim fStatus As New frm_EYFroStatusLU
+        Using fStatus As New frm_EYFroStatusLU
         Dim iPlanCodeID As Integer
         Dim sPlanCode As String
         Dim iDiscountCodeID As Integer
@@ -551,6 +551,7 @@ Public Class frm_EYFrotoAva
 
         ' Column 0 holds VM_RoomTypeID, the ID sent to the interface and the store. Column 1's
         ' EY_RoomTypeID is used only to select table rows.
+        If grdRoomAva.Row < grdRoomAva.Rows.Fixed OrElse grdRoomAva.Col < 3 Then Return
         iRoomTypeID = CInt(grdRoomAva.Item(grdRoomAva.Row, 0))
 
         ' A -1 in a day cell marks a room type with no mapping to the plan code, and such a cell
@@ -705,6 +706,7 @@ Public Class frm_EYFrotoAva
                 Next
             End If
         End If
+        End Using
     End Sub
 
 
@@ -744,7 +746,7 @@ Public Class frm_EYFrotoAva
     End Sub
 
     Private Sub pbApplyRange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbApplyRange.Click
-        Dim fAvailStatus As New frm_EYAvailStatus
+        Using fAvailStatus As New frm_EYAvailStatus
         If IsDate(Trim(txtSDDate.Text)) Then
             If CDate(Trim(txtSDDate.Text)) <= Globals.VM_Date.gdatDefaultDate Then
                 Return
@@ -765,6 +767,7 @@ Public Class frm_EYFrotoAva
                 End If
             End If
         End If
+        End Using
     End Sub
 
 
