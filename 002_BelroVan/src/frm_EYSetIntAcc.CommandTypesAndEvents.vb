@@ -33,8 +33,8 @@ Partial Public Class frm_EYSetIntAcc
         Dim sPMS_RC As String
         Dim cPMS_Res As System.Collections.ArrayList
         cPMS_Res = New System.Collections.ArrayList()
-        ' CDate reads these strings by the current culture's date order.
-        sPMS_RC = BelroVan.Business.EZ_Yield.EY_PRATE(cPMS_Res, CDate("2/22/2005"), CDate("2/23/2005"))
+        ' The dates are built from year, month and day, whatever the current culture.
+        sPMS_RC = BelroVan.Business.EZ_Yield.EY_PRATE(cPMS_Res, New Date(2005, 2, 22), New Date(2005, 2, 23))
     End Sub
     Private Sub btnPing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPing.Click
         Dim encoding As System.Text.Encoding
@@ -74,6 +74,8 @@ Partial Public Class frm_EYSetIntAcc
             MsgBox(m_sMsg_26_EZ_Yield_server_is_online)
         Catch ex As Exception
             MsgBox(m_sMsg_63_EZ_Yield_server_is_not_online_or_the_ad)
+        Finally
+            wcWebclient.Dispose()
         End Try
 
     End Sub
