@@ -113,7 +113,8 @@ Public Class frm_EYSetPCPop
             cboGTWE.DisplayMember = "Description"
             cboGTWE.ValueMember = "ID"
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
 
         Try
@@ -130,7 +131,8 @@ Public Class frm_EYSetPCPop
             cboCPWE.DataSource = marrCPWE
             cboCPWE.DisplayMember = "Description"
             cboCPWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
 
         ' A CheckBox starts unchecked, so this raises CheckedChanged, which disables the four code
