@@ -204,10 +204,11 @@ Public Class frm_EYSetRevType
         End If
 
         ' This runs after every edit, including column 3, and a description over 30 trimmed
-        ' characters leaves the row unmarked.
+        ' characters is put back to its stored value.
         If Len(Trim(grdAPT(e.Row, 1))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT(e.Row, 0)))(0).Item("Description"))
             Exit Sub
         End If
 
