@@ -172,6 +172,9 @@ Public Class frm_EYSyncLog
         grdILLog.Cols(5).Width = 80
         grdILLog.Cols(6).Width = 95
 
+        grdILLog.Cols(3).Format = VM_Date.VM_DateInfo.dtShortFormat
+        grdILLog.Cols(4).Format = VM_Date.VM_DateInfo.dtShortFormat
+
         grdILLog(0, 0) = "Conf#"
         grdILLog(0, 1) = "Error?"
         grdILLog(0, 2) = "Log Time"
@@ -209,11 +212,11 @@ Public Class frm_EYSyncLog
 
             grdILLog(intCurrentRow + 1, 2) = mdtLog.Rows(intCurrentRow).Item("ErrorDesc")
 
-            ' The dates are stored as short-date strings, not Date values.
-            grdILLog(intCurrentRow + 1, 3) = CDate(mdtLog.Rows(intCurrentRow).Item("ArrivalDate")).ToShortDateString()
-            grdILLog(intCurrentRow + 1, 4) = CDate(mdtLog.Rows(intCurrentRow).Item("DepartureDate")).ToShortDateString()
-            grdILLog(intCurrentRow + 1, 5) = CDate(mdtLog.Rows(intCurrentRow).Item("GArrDate")).ToShortDateString()
-            grdILLog(intCurrentRow + 1, 6) = CDate(mdtLog.Rows(intCurrentRow).Item("GDepDate")).ToShortDateString()
+            ' The dates are stored as Date values, so the column format applies.
+            grdILLog(intCurrentRow + 1, 3) = CDate(mdtLog.Rows(intCurrentRow).Item("ArrivalDate"))
+            grdILLog(intCurrentRow + 1, 4) = CDate(mdtLog.Rows(intCurrentRow).Item("DepartureDate"))
+            grdILLog(intCurrentRow + 1, 5) = CDate(mdtLog.Rows(intCurrentRow).Item("GArrDate"))
+            grdILLog(intCurrentRow + 1, 6) = CDate(mdtLog.Rows(intCurrentRow).Item("GDepDate"))
             grdILLog(intCurrentRow + 1, 7) = mdtLog.Rows(intCurrentRow).Item("NumberRoomsReserved")
             grdILLog(intCurrentRow + 1, 8) = mdtLog.Rows(intCurrentRow).Item("NumberRoomsAllocated")
             ' CStr also throws on DBNull, so ResStatus and RoomType must be present in every row.
@@ -240,8 +243,8 @@ Public Class frm_EYSyncLog
             Else
                 grdILLog(intCurrentRow + 1, 2) = "None"
             End If
-            grdILLog(intCurrentRow + 1, 3) = CDate(mdtLog.Rows(intCurrentRow).Item("ArrivalDate")).ToShortDateString()
-            grdILLog(intCurrentRow + 1, 4) = CDate(mdtLog.Rows(intCurrentRow).Item("DepartureDate")).ToShortDateString()
+            grdILLog(intCurrentRow + 1, 3) = CDate(mdtLog.Rows(intCurrentRow).Item("ArrivalDate"))
+            grdILLog(intCurrentRow + 1, 4) = CDate(mdtLog.Rows(intCurrentRow).Item("DepartureDate"))
             grdILLog(intCurrentRow + 1, 5) = CStr(mdtLog.Rows(intCurrentRow).Item("ResStatus"))
             grdILLog(intCurrentRow + 1, 6) = CStr(mdtLog.Rows(intCurrentRow).Item("RoomType"))
 
