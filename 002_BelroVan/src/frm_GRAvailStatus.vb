@@ -327,7 +327,7 @@ Public Class frm_GRAvailStatus
                                         bFlag = True
                                 End Select
                                 If bFlag Then
-                                    sStr = GenaRes.GR_PSTATUS_1Up(oDate, oDate, CType(dvRowView("VM_RoomTypeID"), Integer), Trim(cboPlanCode.Text), sStatus, t_nNumNights)
+                                    sStr = GenaRes.GR_PSTATUS_1Up(oDate, oDate, CType(dvRowView("VM_RoomTypeID"), Integer), If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), sStatus, t_nNumNights)
                                     If sStr <> "" Then Globals.DeviceServer.sbSendGR(enFNCodesToGR.fn6022AVAIL_STATUS, sStr)
                                 Else : sStr = ""
                                 End If
