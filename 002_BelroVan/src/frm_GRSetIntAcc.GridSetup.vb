@@ -140,7 +140,7 @@ Partial Public Class frm_GRSetIntAcc
         grdGRAlloc.Sort(SortFlags.Ascending, 2)
 
         grdSeasons.Clear()
-        grdSeasons.Rows.Count = 2
+        grdSeasons.Rows.Count = 1
         ' Columns 0 and 10–15 are hidden and locked. The start and end dates in columns 1 and 2
         ' are shown but cannot be edited.
         grdSeasons.Cols(0).AllowEditing = False
