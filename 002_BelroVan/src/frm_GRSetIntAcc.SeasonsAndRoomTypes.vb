@@ -119,7 +119,7 @@ Partial Public Class frm_GRSetIntAcc
         bFormLoaded = False
 
         grdGRRT.Clear(ClearFlags.All)
-        grdGRRT.Rows.Count = 2
+        grdGRRT.Rows.Count = 1
         ' Column layout: 0 is the hidden GR_RoomTypeID, 1 the room type, 2 the room count, 3 the
         ' editable cutoff, 4 the hidden CutoffID (-1 means no cutoff row yet), 5 the hidden
         ' changed flag, and 6 the editable threshold. ApplyRoomTypes relies on these positions.
