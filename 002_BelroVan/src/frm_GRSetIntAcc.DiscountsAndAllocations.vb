@@ -249,8 +249,8 @@ Partial Public Class frm_GRSetIntAcc
         ' PopulateAllocations is running.
         If bFormLoaded = True Then
 
-            ' This is set before ApplyDiscounts runs below, so the allocation cap in
-            ' ApplyDiscounts reads this newly selected row.
+            ' This holds the newly selected row. While ApplyDiscounts runs below it is
+            ' briefly set to the previous row, so the allocation cap reads that row.
             m_RowRT = e.NewRange.r2
             m_LastAllocRowChanged = -1
             If e.NewRange.r2 > 0 Then
@@ -265,7 +265,9 @@ Partial Public Class frm_GRSetIntAcc
                             ' without saving the previous ones.
                             If Not m_bFirstInit Then
                                 'we are changing row d, let's update the allocation grid data
+                                m_RowRT = e.OldRange.r2
                                 ApplyDiscounts()
+                                m_RowRT = e.NewRange.r2
                                 ApplyRoomTypes()
                             End If
 
