@@ -96,6 +96,7 @@ Partial Public Class frm_GRSetIntAcc
                                 Globals.DeviceServer.sbSendGR(enFNCodesToGR.GR_PostRate, oCmd.Description)
                             Case eCmdType.PSPECIFIC
                                 sCmd = "PSPECIFIC  " & oCmd.Description
+                                Globals.DeviceServer.sbSendGR(enFNCodesToGR.GR_PostSpec, oCmd.Description)
                             Case eCmdType.PSTATUS
                                 sCmd = "PSTATUS  " & oCmd.Description
                                 Globals.DeviceServer.sbSendGR(enFNCodesToGR.GR_PostStat, oCmd.Description)
@@ -230,18 +231,19 @@ Partial Public Class frm_GRSetIntAcc
                     Select Case oCmd.ID
                         Case eCmdType.PGUARANTEE
                             sCmd = "PGUARANTEE  " & oCmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.TC_PostGua, oCmd.Description)
+                            Globals.DeviceServer.sbSendGR(enFNCodesToGR.GR_PostGua, oCmd.Description)
                         Case eCmdType.POVERALL
                             sCmd = "POVERALL  " & oCmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.TC_PostOver, oCmd.Description)
+                            Globals.DeviceServer.sbSendGR(enFNCodesToGR.GR_PostOver, oCmd.Description)
                         Case eCmdType.PRATE
                             sCmd = "PRATE  " & oCmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.TC_PostRate, oCmd.Description)
+                            Globals.DeviceServer.sbSendGR(enFNCodesToGR.GR_PostRate, oCmd.Description)
                         Case eCmdType.PSPECIFIC
                             sCmd = "PSPECIFIC  " & oCmd.Description
+                            Globals.DeviceServer.sbSendGR(enFNCodesToGR.GR_PostSpec, oCmd.Description)
                         Case eCmdType.PSTATUS
                             sCmd = "PSTATUS  " & oCmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.TC_PostStat, oCmd.Description)
+                            Globals.DeviceServer.sbSendGR(enFNCodesToGR.GR_PostStat, oCmd.Description)
                     End Select
                 Catch ex As Exception
                     If Not m_bTWErrorDisplayed Then
