@@ -98,6 +98,7 @@ Partial Public Class frm_GRSetIntAcc
                 frm_GRSetIntAcc_Load(Nothing, Nothing)
             End If
         End If
+        frmCPOpt.Dispose()
     End Sub
 
     Private Sub pbRecap_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRecap.Click
