@@ -159,9 +159,9 @@ Public Class frm_GRSetPlanCode
             grdPCode(iRow + 1, 5) = CBool(mdtPlanCodes.Rows(iRow)("LastRoomInvReq"))
             grdPCode(iRow + 1, 6) = CBool(mdtPlanCodes.Rows(iRow)("ParticipationReq"))
             ' A null lookup leaves the cell empty, which SaveRecords later writes back as DBNull.
-            If mdtPlanCodes.Rows(iRow)("MarketSegmentID") IsNot Convert.DBNull Then grdPCode(iRow + 1, 7) = CInt(mdtPlanCodes.Rows(iRow)("MarketSegmentID"))
-            If mdtPlanCodes.Rows(iRow)("ReasonCodeID") IsNot Convert.DBNull Then grdPCode(iRow + 1, 8) = CInt(mdtPlanCodes.Rows(iRow)("ReasonCodeID"))
-            If mdtPlanCodes.Rows(iRow)("ReferralMethodID") IsNot Convert.DBNull Then grdPCode(iRow + 1, 9) = CInt(mdtPlanCodes.Rows(iRow)("ReferralMethodID"))
+            If mdtPlanCodes.Rows(iRow)("MarketSegmentID") IsNot Convert.DBNull Then grdPCode(iRow + 1, 7) = CInt(mdtPlanCodes.Rows(iRow)("MarketSegmentID")) Else grdPCode(iRow + 1, 7) = Nothing
+            If mdtPlanCodes.Rows(iRow)("ReasonCodeID") IsNot Convert.DBNull Then grdPCode(iRow + 1, 8) = CInt(mdtPlanCodes.Rows(iRow)("ReasonCodeID")) Else grdPCode(iRow + 1, 8) = Nothing
+            If mdtPlanCodes.Rows(iRow)("ReferralMethodID") IsNot Convert.DBNull Then grdPCode(iRow + 1, 9) = CInt(mdtPlanCodes.Rows(iRow)("ReferralMethodID")) Else grdPCode(iRow + 1, 9) = Nothing
             grdPCode(iRow + 1, 10) = CBool(mdtPlanCodes.Rows(iRow)("UpdateCRSRates"))
             grdPCode(iRow + 1, 11) = CBool(mdtPlanCodes.Rows(iRow)("UpdateCRSStatus"))
             grdPCode(iRow + 1, 12) = CBool(mdtPlanCodes.Rows(iRow)("RatePrivate"))
@@ -590,7 +590,7 @@ Public Class frm_GRSetPlanCode
         For i As Integer = 1 To grdPCode.Rows.Count - 1
             If strPlanCode = grdPCode(i, 2) Then grdPCode.Row = i
         Next
-        If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+        If strPlanCode = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
             Dim frmPopulate As New frm_GRSetPCPop()
             frmPopulate.Mode = frm_GRSetPCPop.PopulateMode.Populate
             frmPopulate.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
@@ -614,7 +614,7 @@ Public Class frm_GRSetPlanCode
         For i As Integer = 1 To grdPCode.Rows.Count - 1
             If strPlanCode = grdPCode(i, 2) Then grdPCode.Row = i
         Next
-        If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+        If strPlanCode = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
             Dim frmUnAssign As New frm_GRSetPCPop()
             frmUnAssign.Mode = frm_GRSetPCPop.PopulateMode.UnAssign
             frmUnAssign.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
