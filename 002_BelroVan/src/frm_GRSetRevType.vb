@@ -22,6 +22,7 @@ Public Class frm_GRSetRevType
 
     Private m_bFormLoaded As Boolean
     Private m_bChangesApplied As Boolean
+    Private m_oNameBeforeEdit As Object
 
 #Region "Form Load & Utility Functions"
 
@@ -174,6 +175,10 @@ Public Class frm_GRSetRevType
 
 #Region "Grid Routines"
 
+    Private Sub grdAPT_StartEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdAPT.StartEdit
+        m_oNameBeforeEdit = grdAPT(e.Row, 1)
+    End Sub
+
     ''' <summary>
     ''' Rejects ticking a category that has no accounting code setup, and names over 30 characters
     ''' after trimming.
@@ -195,6 +200,7 @@ Public Class frm_GRSetRevType
         If Len(Trim(CStr(grdAPT(e.Row, 1)))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            If e.Col = 1 Then grdAPT(e.Row, 1) = m_oNameBeforeEdit
             Exit Sub
         End If
         ' Set only after both checks pass, so rejected edits are not saved.
