@@ -169,7 +169,7 @@ Public Class frm_GRSetRmType
 						If grdGRRT(e.Row, 1) = grdGRRT(iRow, 1) Then
 							MsgBox("Please selected diferent Room Type.", MsgBoxStyle.Exclamation, "Warning")
 							m_bGaveWarning = True
-							grdGRRT(e.Row, 1) = ""
+							grdGRRT(e.Row, 1) = Nothing
 							Exit For
 						End If
 					End If
@@ -233,6 +233,7 @@ Public Class frm_GRSetRmType
 						drv.Item("RoomQualifier") = CStr(grdGRRT(i, 4))
 						drv.Item("MealCode") = CStr(grdGRRT(i, 5))
 						drv.Item("MaxAdults") = CStr(grdGRRT(i, 6))
+						If IsNumeric(grdGRRT(i, 1)) Then drv.Item("VM_RoomTypeID") = CInt(grdGRRT(i, 1))
 						drv.EndEdit()
 						bChanged = True
 					Next
