@@ -367,7 +367,7 @@ Public Class frm_ILAvailStatus
                                 End Select
 
                                 If bCmd = True Then
-                                    sCmd = Business.InnLink.IL_PSTATUS_1Up(itcDate, itcDate, CInt(colRR("VM_RoomTypeID")), Trim(cboPlanCode.Text), sStatus, adddays)
+                                    sCmd = Business.InnLink.IL_PSTATUS_1Up(itcDate, itcDate, CInt(colRR("VM_RoomTypeID")), IIf(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), sStatus, adddays)
                                     If sCmd <> "" Then
                                         Business.Globals.DeviceServer.sbSendIL(Business.enFNCodesToIL.PSTATUS, sCmd)
                                     End If
