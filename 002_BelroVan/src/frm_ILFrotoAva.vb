@@ -150,9 +150,11 @@ Public Class frm_ILFrotoAva
             marrStatus.Insert(0, New ComboArray(m_sMsg_3_UC_NA, -1))
 
             For Each IT In marrStatus
-                ' Hashtable.Add throws on a duplicate key, so IL_Status must not use ID -1 or 0.
-                ' The exception is caught below and the grid is left without status names.
-                hshStatus.Add(CInt(IT.ID), CStr(IT.Description))
+                ' The first entry for an ID is kept, so an ID -1 or 0 from IL_Status keeps the
+                ' name inserted above.
+                If Not hshStatus.ContainsKey(CInt(IT.ID)) Then
+                    hshStatus.Add(CInt(IT.ID), CStr(IT.Description))
+                End If
             Next
 
             ' Only the fourteen day columns 3 to 16 show status names. Columns 0 to 2 keep their
@@ -364,7 +366,7 @@ Public Class frm_ILFrotoAva
 
     Private Sub txtSDDate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSDDate.KeyPress
         ' Chr(13) is Enter.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(13) AndAlso IsDate(Trim(txtSDDate.Text)) Then
             mdBeginDate = CDate(txtSDDate.Text)
             If cboPlanCode.SelectedValue = -1 Then
                 RefreshGrid()
@@ -377,7 +379,7 @@ Public Class frm_ILFrotoAva
     Private Sub pbArrowLL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbArrowLL.Click
         Dim datSysArrivalDate As DateTime
         Dim datSysDepartureDate As DateTime
-        If txtSDDate.Text = "" Then
+        If Not IsDate(Trim(txtSDDate.Text)) Then
             Utility.GetSysAccountingDates(datSysArrivalDate, datSysDepartureDate)
             datSysArrivalDate = datSysArrivalDate.Date
             datSysDepartureDate = datSysDepartureDate.Date
@@ -385,8 +387,8 @@ Public Class frm_ILFrotoAva
             ' The refresh below runs as well.
             txtSDDate.Text = datSysDepartureDate.ToShortDateString
         Else
-            ' LL, L, R and RR move the window by -14, -1, +1 and +14 days. An empty box starts
-            ' from the system departure accounting date.
+            ' LL, L, R and RR move the window by -14, -1, +1 and +14 days. A box that is empty or
+            ' holds no date starts from the system departure accounting date.
             txtSDDate.Text = DateAdd(DateInterval.Day, -14, CDate(txtSDDate.Text)).ToShortDateString
         End If
 
@@ -401,7 +403,7 @@ Public Class frm_ILFrotoAva
     Private Sub pbArrowL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbArrowL.Click
         Dim datSysArrivalDate As DateTime
         Dim datSysDepartureDate As DateTime
-        If txtSDDate.Text = "" Then
+        If Not IsDate(Trim(txtSDDate.Text)) Then
             Utility.GetSysAccountingDates(datSysArrivalDate, datSysDepartureDate)
             datSysArrivalDate = datSysArrivalDate.Date
             datSysDepartureDate = datSysDepartureDate.Date
@@ -421,7 +423,7 @@ Public Class frm_ILFrotoAva
     Private Sub pbArrowR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbArrowR.Click
         Dim datSysArrivalDate As DateTime
         Dim datSysDepartureDate As DateTime
-        If txtSDDate.Text = "" Then
+        If Not IsDate(Trim(txtSDDate.Text)) Then
             Utility.GetSysAccountingDates(datSysArrivalDate, datSysDepartureDate)
             datSysArrivalDate = datSysArrivalDate.Date
             datSysDepartureDate = datSysDepartureDate.Date
@@ -441,7 +443,7 @@ Public Class frm_ILFrotoAva
     Private Sub pbArrowRR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbArrowRR.Click
         Dim datSysArrivalDate As DateTime
         Dim datSysDepartureDate As DateTime
-        If txtSDDate.Text = "" Then
+        If Not IsDate(Trim(txtSDDate.Text)) Then
             Utility.GetSysAccountingDates(datSysArrivalDate, datSysDepartureDate)
             datSysArrivalDate = datSysArrivalDate.Date
             datSysDepartureDate = datSysDepartureDate.Date
@@ -517,7 +519,11 @@ Public Class frm_ILFrotoAva
     Public m_sMsg_45_InnLink_Interface_not_active_Update_Ab As String = "InnLink Interface not active, Update Aborted!"
     Public m_sMsg_14_Update_Failed As String = "Update Failed!"
     Private Sub grdRoomAva_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdRoomAva.DoubleClick
-        Dim itmRoom As frm_ILFroStatusLU = New frm_ILFroStatusLU
+        ' Only the day cells of the room type rows hold a status.
+        If grdRoomAva.Row < 2 OrElse grdRoomAva.Col < 3 Then
+            Exit Sub
+        End If
+        Using itmRoom As frm_ILFroStatusLU = New frm_ILFroStatusLU
         ' -1 is the overall entry; every other value is a plan code ID.
         Dim intSelectedPlanCodeID As Integer = CInt(cboPlanCode.SelectedValue)
         Dim strSelectedPlanCode As String = GetPlanCodeByPlanCodeID(intSelectedPlanCodeID)
@@ -686,6 +692,7 @@ Public Class frm_ILFrotoAva
                 Next
             End If
         End If
+        End Using
 
 
     End Sub
@@ -732,7 +739,7 @@ Public Class frm_ILFrotoAva
     End Sub
 
     Private Sub pbApplyRange_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbApplyRange.Click
-        Dim itmApplyRange As frm_ILAvailStatus = New frm_ILAvailStatus
+        Using itmApplyRange As frm_ILAvailStatus = New frm_ILAvailStatus
         ' If the date is invalid or not later than gdatDefaultDate, the range form is not opened.
         If IsDate(Trim(Me.txtSDDate.Text)) Then
             If CDate(Trim(Me.txtSDDate.Text)) > Globals.VM_Date.gdatDefaultDate Then
@@ -752,6 +759,7 @@ Public Class frm_ILFrotoAva
                 End If
             End If
         End If
+        End Using
     End Sub
 
 #End Region
