@@ -206,6 +206,7 @@ Partial Public Class frm_ILSetIntAcc
 			mdtILRT = GetILRoomTypes(m_iSelectedSeasonID)
 
 			liIndex = 0
+			grdILRT.Rows.Count = 1
 
 			bFormLoaded = False
 			While liIndex < mdtILRT.Rows.Count
