@@ -127,7 +127,7 @@ Partial Class frm_ILSetIntAcc
         'InnLink Seasons Tab
 
         grdSeasons.Clear
-        grdSeasons.Rows.Count = 2    'clear grid
+        grdSeasons.Rows.Count = 1    'clear grid
         'set properties for header
 
         grdSeasons.Cols(0).AllowEditing = False
