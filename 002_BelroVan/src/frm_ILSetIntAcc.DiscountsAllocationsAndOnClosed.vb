@@ -190,7 +190,6 @@ Partial Public Class frm_ILSetIntAcc
     Private Sub grdILRT_BeforeRowColChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs) Handles grdILRT.BeforeRowColChange
 
         If bFormLoaded Then
-            m_RowRT = e.NewRange.r2
             m_LastAllocRowChanged = -1
             ' Row 0 of grdILRT is the header, so only data rows load allocations, and reselecting
             ' the same row does nothing.
@@ -229,6 +228,7 @@ Partial Public Class frm_ILSetIntAcc
                     End If
                 End If
             End If
+            m_RowRT = e.NewRange.r2
         End If
 
     End Sub
@@ -383,7 +383,7 @@ Partial Public Class frm_ILSetIntAcc
                     If CType(grdILAlloc.Item(e.Row, 8), Integer) <= 0 AndAlso CType(grdILAlloc.Item(e.Row, 1), Boolean) Then
                         MsgBox(m_sMsg_58_Cannot_set_to_Zero_Please_uncheck_thi, MsgBoxStyle.OkOnly)
                         e.Cancel = True
-                        grdILAlloc.Item(e.Row, 8) = CType(mdtAlloc.Rows(e.Row - 1).Item("Allocated"), String)
+                        grdILAlloc.Item(e.Row, 8) = CType(mdtAlloc.Select("IL_PlanCodeID=" & CType(grdILAlloc.Item(e.Row, 11), Integer))(0).Item("Allocated"), String)
                         Exit Sub
                     End If
                 End If
