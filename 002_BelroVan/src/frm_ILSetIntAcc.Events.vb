@@ -47,6 +47,7 @@ Partial Public Class frm_ILSetIntAcc
                                 DeviceServer.sbSendIL(enFNCodesToIL.PRATE, cmd.Description)
                             Case eCmdType.PSPECIFIC
                                 sMsg = "PSPECIFIC  " & cmd.Description
+                                DeviceServer.sbSendIL(enFNCodesToIL.PSPECIFIC, cmd.Description)
                             Case eCmdType.PSTATUS
                                 sMsg = "PSTATUS  " & cmd.Description
                                 DeviceServer.sbSendIL(enFNCodesToIL.PSTATUS, cmd.Description)
@@ -181,6 +182,7 @@ Partial Public Class frm_ILSetIntAcc
                             DeviceServer.sbSendIL(enFNCodesToIL.PRATE, cmd.Description)
                         Case eCmdType.PSPECIFIC
                             sMsg = "PSPECIFIC  " & cmd.Description
+                            DeviceServer.sbSendIL(enFNCodesToIL.PSPECIFIC, cmd.Description)
                         Case eCmdType.PSTATUS
                             sMsg = "PSTATUS  " & cmd.Description
                             DeviceServer.sbSendIL(enFNCodesToIL.PSTATUS, cmd.Description)
