@@ -18,9 +18,9 @@ Partial Public Class frm_ILSetIntAcc
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim _al As New ArrayList
-        ' CDate reads these strings in the current culture's date order, so their meaning depends
+        ' The dates are built from year, month and day, so their meaning does not depend
         ' on the machine's settings.
-        Business.InnLink.IL_PRATE(_al, CDate("2/22/2005"), CDate("2/23/2005"), 4, "", 0, False)
+        Business.InnLink.IL_PRATE(_al, New Date(2005, 2, 22), New Date(2005, 2, 23), 4, "", 0, False)
 
     End Sub
 
@@ -64,6 +64,8 @@ Partial Public Class frm_ILSetIntAcc
             ' Any exception in the Try, including one while building the request, shows this same
             ' message.
             MsgBox(m_sMsg_62_InnLink_server_is_not_online_or_the_add)
+        Finally
+            myWebClient.Dispose()
         End Try
     End Sub
 
