@@ -164,14 +164,13 @@ Public Class frm_ILSetPCPop
                                             ' Seasons with an IL_SeasonID of zero or less are
                                             ' skipped.
                                             If CInt(dr("IL_SeasonID")) > 0 Then
-                                                ' IIf evaluates every argument whichever way
-                                                ' chkDefault points, so a DBNull code column in the
-                                                ' season row throws even when the combo values are
-                                                ' used; the Catch below reports it and moves to the
-                                                ' next season.
+                                                ' If evaluates only the branch chkDefault points to,
+                                                ' so the season code columns are read only when the
+                                                ' defaults are used; a failure there is reported by
+                                                ' the Catch below, which moves to the next season.
                                                 InnLink.PCPopulateUpdate(cboPlanCode.SelectedValue, objPlanCode, dr("IL_SeasonID"), dr("VMSeasonID"), intRtn, grdILRT.GetData(intRowID, 6),
-                                                                        IIf(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), IIf(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)),
-                                                                                            IIf(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), IIf(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)),
+                                                                        If(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), If(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)),
+                                                                                            If(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), If(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)),
                                                           IIf(grdILRT.GetDataDisplay(intRowID, 7) <> "", CDec(grdILRT.GetData(intRowID, 7)), 0),
                                         IIf(grdILRT.GetDataDisplay(intRowID, 8) <> "", CInt(grdILRT.GetData(intRowID, 8)), 0),
                                         IIf(grdILRT.GetDataDisplay(intRowID, 9) <> "", CDec(grdILRT.GetData(intRowID, 9)), 0), False)
@@ -230,8 +229,8 @@ Public Class frm_ILSetPCPop
                                                 ' Same arguments as the checked branch except the
                                                 ' last flag, True here.
                                                 InnLink.PCPopulateUpdate(cboPlanCode.SelectedValue, objPlanCode, dr("IL_SeasonID"), dr("VMSeasonID"), intRtn, grdILRT.GetData(intRowID, 6),
-                                                IIf(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), IIf(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)),
-                                                IIf(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), IIf(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)),
+                                                If(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), If(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)),
+                                                If(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), If(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)),
                                                 IIf(grdILRT.GetDataDisplay(intRowID, 7) <> "", CDec(grdILRT.GetData(intRowID, 7)), 0),
                                                 IIf(grdILRT.GetDataDisplay(intRowID, 8) <> "", CInt(grdILRT.GetData(intRowID, 8)), 0),
                                                 IIf(grdILRT.GetDataDisplay(intRowID, 9) <> "", CDec(grdILRT.GetData(intRowID, 9)), 0), True)
@@ -259,13 +258,14 @@ Public Class frm_ILSetPCPop
 
             Else
                 MsgBox("Error: Valid Travel Click Plancode to VM DiscountCode lookup not found")
+                Exit Sub
             End If
         Else
             MsgBox("Error: Active Seasons not found!")
+            Exit Sub
         End If
 
-        ' Reached on every path once validation passes, including the error messages above, so
-        ' callers get OK even when nothing was saved.
+        ' Reached once validation passes and the season and discount code lookups succeed.
         DialogResult = System.Windows.Forms.DialogResult.OK
         Close()
     End Sub
