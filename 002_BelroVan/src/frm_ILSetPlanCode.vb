@@ -172,14 +172,20 @@ Public Class frm_ILSetPlanCode
             ' A DBNull here leaves the cell empty. SaveRecords maps an empty cell back to DBNull.
             If mdtPlanCodes.Rows(r).Item("MarketSegmentID") IsNot DBNull.Value Then
                 grdPCode(r + 1, 7) = CInt(mdtPlanCodes.Rows(r).Item("MarketSegmentID"))
+            Else
+                grdPCode(r + 1, 7) = Nothing
             End If
 
             If mdtPlanCodes.Rows(r).Item("ReasonCodeID") IsNot DBNull.Value Then
                 grdPCode(r + 1, 8) = CInt(mdtPlanCodes.Rows(r).Item("ReasonCodeID"))
+            Else
+                grdPCode(r + 1, 8) = Nothing
             End If
 
             If mdtPlanCodes.Rows(r).Item("ReferralMethodID") IsNot DBNull.Value Then
                 grdPCode(r + 1, 9) = CInt(mdtPlanCodes.Rows(r).Item("ReferralMethodID"))
+            Else
+                grdPCode(r + 1, 9) = Nothing
             End If
 
             grdPCode(r + 1, 10) = CBool(mdtPlanCodes.Rows(r).Item("UpdateCRSRates"))
@@ -200,6 +206,7 @@ Public Class frm_ILSetPlanCode
         Try
             marrDiscount = Utility.BuildComboArray("DiscountCode", "DiscountCode", "DiscountCodeID", "", "", "", "", True)
         Catch
+            marrDiscount = New ArrayList
         End Try
 
         Try
@@ -213,16 +220,19 @@ Public Class frm_ILSetPlanCode
         Try
             marrMktSeg = Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", "MarketSegID", "", "", "SegmentActive=1", "", True)
         Catch
+            marrMktSeg = New ArrayList
         End Try
 
         Try
             marrReasonCode = Utility.BuildComboArray("SalesReasonForStay", "ReasonCode", "ReasonCodeID", "", "", "ReasonActive=1", "", True)
         Catch
+            marrReasonCode = New ArrayList
         End Try
 
         Try
             marrRefCode = Utility.BuildComboArray("SalesReferralCode", "ReferralCode", "ReferralCodeID", "", "", "ReferralActive=1", "", True)
         Catch
+            marrRefCode = New ArrayList
         End Try
 
         MapComboBoxesToGrid()
@@ -650,6 +660,7 @@ Public Class frm_ILSetPlanCode
                 ffrmPCPop.Mode = frm_ILSetPCPop.PopulateMode.Populate
                 ffrmPCPop.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 ffrmPCPop.ShowDialog()
+                ffrmPCPop.Dispose()
             End If
         End If
 
@@ -677,6 +688,7 @@ Public Class frm_ILSetPlanCode
                 ffrmPCPop.Mode = frm_ILSetPCPop.PopulateMode.UnAssign
                 ffrmPCPop.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 ffrmPCPop.ShowDialog()
+                ffrmPCPop.Dispose()
             End If
         End If
 
