@@ -212,7 +212,7 @@ Public Class frm_ILSetRatCopy
             Exit Sub
         End If
 
-        If cboFrom.SelectedIndex <= 0 Or cboFrom.SelectedIndex <= 0 Then
+        If cboFrom.SelectedIndex <= 0 Or cboTo.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_31_Please_selected_a_valid_Season)
             Exit Sub
         End If
@@ -222,22 +222,22 @@ Public Class frm_ILSetRatCopy
             Exit Sub
         End If
 
-        If Trim(cboWDConfirm.Text) = "" Then
+        If Trim(cboWDConfirm.Text) = "" Or cboWDConfirm.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_34_Please_selected_a_valid_WD_Confirm)
             Exit Sub
         End If
 
-        If Trim(cboWEConfirm.Text) = "" Then
+        If Trim(cboWEConfirm.Text) = "" Or cboWEConfirm.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_34_Please_selected_a_valid_WE_Confirm)
             Exit Sub
         End If
 
-        If Trim(cboWDCXL.Text) = "" Then
+        If Trim(cboWDCXL.Text) = "" Or cboWDCXL.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_30_Please_selected_a_valid_WD_CXL)
             Exit Sub
         End If
 
-        If Trim(cboWECXL.Text) = "" Then
+        If Trim(cboWECXL.Text) = "" Or cboWECXL.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_30_Please_selected_a_valid_WE_CXL)
             Exit Sub
         End If
