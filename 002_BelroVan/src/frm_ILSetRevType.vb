@@ -142,6 +142,7 @@ Public Class frm_ILSetRevType
         ElseIf Len(Trim(grdAPT(e.Row, 1))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT(e.Row, 0)))(0)("Description"))
         Else
             ' Hidden column 2 marks a row as changed. Only marked rows are written by SaveRecords.
             grdAPT(e.Row, 2) = True
