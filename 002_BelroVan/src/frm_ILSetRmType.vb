@@ -212,7 +212,7 @@ Public Class frm_ILSetRmType
         While i < grdILRT.Rows.Count
             ' Only rows whose column 9 is True are written back.
             If CType(grdILRT(i, 9), Boolean) = True Then
-                If CInt(grdILRT(i, 0)) = -1 Then
+                If CInt(grdILRT(i, 0)) = -1 AndAlso IsNumeric(grdILRT(i, 1)) Then
                     drA = dt_RoomType.NewRow
                     drA("IL_RoomType") = CType(grdILRT(i, 3), String)
                     drA("RoomQualifier") = CType(grdILRT(i, 4), String)
@@ -232,6 +232,7 @@ Public Class frm_ILSetRmType
                         row("RoomQualifier") = CType(grdILRT(i, 4), String)
                         row("MealCode") = CType(grdILRT(i, 5), String)
                         row("MaxAdults") = CType(grdILRT(i, 6), String)
+                        If IsNumeric(grdILRT(i, 1)) Then row("VM_RoomTypeID") = CType(grdILRT(i, 1), Integer)
                         row.EndEdit()
                         bChanged = True
                     Next
