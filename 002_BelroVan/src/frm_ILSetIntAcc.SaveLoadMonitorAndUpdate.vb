@@ -16,6 +16,8 @@ Partial Public Class frm_ILSetIntAcc
 
 #Region " Class Member Data "
 
+    Private m_bSaveFailed As Boolean
+
 #End Region ' Class Member Data
 
 #Region " Class Properties "
@@ -29,6 +31,8 @@ Partial Public Class frm_ILSetIntAcc
 #Region " Save "
 
     Private Sub sbSaveData()
+
+        m_bSaveFailed = False
 
         If mdtDeviceIPC IsNot Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' IIf evaluates both branches, and an empty combo stores -1. That is the same ID as
@@ -73,27 +77,31 @@ Partial Public Class frm_ILSetIntAcc
         End If
 
         Try
-            ' Nothing is written unless both the CR and the posting-code table have a row. Any
-            ' error during the commit or write is swallowed by the empty Catch, and the user is
-            ' not told.
-            If (mdtDevice_CR IsNot Nothing AndAlso mdtDevice_CR.Rows.Count > 0) AndAlso _
-               (mdtDeviceIPC IsNot Nothing AndAlso mdtDeviceIPC.Rows.Count > 0) Then
+            ' Nothing is written unless the CR table has a row. The posting codes are written
+            ' when that table has a row. Any error during the commit or write is shown to the
+            ' user, and the reload and refresh are skipped.
+            If (mdtDevice_CR IsNot Nothing AndAlso mdtDevice_CR.Rows.Count > 0) Then
                 ' Pending edits in bound controls are committed before Update, so they reach the
                 ' rows being written.
                 BindingContext(mdtDevice_CR).EndCurrentEdit()
                 BindingContext(mdtDevices).EndCurrentEdit()
                 BindingContext(mdtDevicePA).EndCurrentEdit()
-                BindingContext(mdtDeviceIPC).EndCurrentEdit()
 
                 Globals.Tables.Update(mdtDevice_CR)
                 Globals.Tables.Update(mdtDevices)
                 Globals.Tables.Update(mdtDevicePA)
-                Globals.Tables.Update(mdtDeviceIPC)
+                If mdtDeviceIPC IsNot Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+                    BindingContext(mdtDeviceIPC).EndCurrentEdit()
+                    Globals.Tables.Update(mdtDeviceIPC)
+                End If
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            m_bSaveFailed = True
+            Exit Sub
         End Try
 
-        ' The InnLink settings are reloaded even when the write above was skipped or failed.
+        ' The InnLink settings are reloaded even when the write above was skipped.
         Call InnLink.Load_VM_IL()
 
     End Sub
@@ -167,7 +175,8 @@ Partial Public Class frm_ILSetIntAcc
                 txtURLUpdate.Enabled = False
                 txtURLRequest.Enabled = False
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         grdSeasons.Focus()
@@ -524,7 +533,8 @@ Partial Public Class frm_ILSetIntAcc
     Private Sub pbUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
         sbSaveData()
         ' Saving runs first so the device server reads the new values. The refresh request is
-        ' still sent if the save wrote nothing.
+        ' still sent if the save was skipped, but not if it failed.
+        If m_bSaveFailed Then Exit Sub
         Globals.DeviceServer.sbSend(enFNCodesToSRV.pcSrvUpdDevice_IL, "CRI")
 
 
