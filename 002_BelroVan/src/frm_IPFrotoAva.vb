@@ -114,7 +114,7 @@ Public Class frm_IPFrotoAva
         If cboPlanCode.Items.Count > 0 Then
             cboPlanCode.SelectedIndex = 0
             m_SelectedPCID = cboPlanCode.SelectedValue
-            m_SelectedPC = cboPlanCode.SelectedText
+            m_SelectedPC = Trim(UCase(cboPlanCode.Text))
             m_SelectedDCID = DalveTias.GetDiscountCodeIDByPlanCodeID(m_SelectedPCID)
         Else
             ' With no plan codes listed, ID 0 is used, and RefreshGridByPlanCode still runs with
@@ -374,7 +374,7 @@ Public Class frm_IPFrotoAva
 
     Private Sub txtSDDate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSDDate.KeyPress
         ' Enter reloads the grid even if TextChanged has already done so.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(13) AndAlso IsDate(Trim(Me.txtSDDate.Text)) Then
             mdBeginDate = Me.txtSDDate.Text
             If cboPlanCode.SelectedValue = -1 Then
                 Call RefreshGrid()
@@ -385,9 +385,9 @@ Public Class frm_IPFrotoAva
     End Sub
 
     Private Sub pbArrowLL_Click(sender As Object, e As EventArgs) Handles pbArrowLL.Click
-        ' If the box is empty, navigation restarts from the end of the accounting dates, not from
-        ' an offset.
-        If txtSDDate.Text = "" Then
+        ' If the box is empty or holds no date, navigation restarts from the end of the accounting
+        ' dates, not from an offset.
+        If Not IsDate(txtSDDate.Text) Then
             Dim dBeginDate As Date, dEndDate As Date
 
             GetSysAccountingDates(dBeginDate, dEndDate)
@@ -408,7 +408,7 @@ Public Class frm_IPFrotoAva
     End Sub
 
     Private Sub pbArrowL_Click(sender As Object, e As EventArgs) Handles pbArrowL.Click
-        If txtSDDate.Text = "" Then
+        If Not IsDate(txtSDDate.Text) Then
             Dim dBeginDate As Date, dEndDate As Date
 
             GetSysAccountingDates(dBeginDate, dEndDate)
@@ -426,7 +426,7 @@ Public Class frm_IPFrotoAva
     End Sub
 
     Private Sub pbArrowR_Click(sender As Object, e As EventArgs) Handles pbArrowR.Click
-        If txtSDDate.Text = "" Then
+        If Not IsDate(txtSDDate.Text) Then
             Dim dBeginDate As Date, dEndDate As Date
 
             GetSysAccountingDates(dBeginDate, dEndDate)
@@ -444,7 +444,7 @@ Public Class frm_IPFrotoAva
     End Sub
 
     Private Sub pbArrowRR_Click(sender As Object, e As EventArgs) Handles pbArrowRR.Click
-        If txtSDDate.Text = "" Then
+        If Not IsDate(txtSDDate.Text) Then
             Dim dBeginDate As Date, dEndDate As Date
 
             GetSysAccountingDates(dBeginDate, dEndDate)
@@ -538,6 +538,9 @@ Public Class frm_IPFrotoAva
 
         ' Hidden column 0 holds VM_RoomTypeID for the row. That value is passed as DayOfWeek to
         ' the status update, the interface message and the status lookup.
+        If grdRoomAva.Row < 2 OrElse grdRoomAva.Col < 3 Then
+            Exit Sub
+        End If
         DayOfWeek = CInt(grdRoomAva(grdRoomAva.Row, 0))
 
 
