@@ -26,7 +26,7 @@ Partial Public Class frm_IPSetIntAcc
                 PopulateRoomTypes()
             ElseIf e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
 
-                If grdSeasons.Row > 0 Then
+                If e.NewRange.r2 > 0 Then
                     ' This reloads only when the target row holds a different season. An ID of -1
                     ' marks a season row not yet saved, which the next branch handles.
                     If m_iSelectedSeasonID <> CInt(grdSeasons(e.NewRange.r2, 0)) AndAlso CInt(grdSeasons(e.NewRange.r2, 0)) <> -1 Then
