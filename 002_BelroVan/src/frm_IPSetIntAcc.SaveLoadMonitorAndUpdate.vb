@@ -14,6 +14,9 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class frm_IPSetIntAcc
     Inherits System.Windows.Forms.Form
 
+    ' Set when the last sbSaveData call could not update the tables.
+    Private m_bIPSaveFailed As Boolean
+
 #Region "Save Data"
     ''' <summary>
     ''' Writes the screen into row 0 of the posting code and CRN tables, commits and updates them,
@@ -86,24 +89,26 @@ Partial Public Class frm_IPSetIntAcc
         End If
 
         Try
-            ' Both device tables need a row before anything is written. Otherwise nothing is
+            m_bIPSaveFailed = False
+            ' The CRN table needs a row before anything is written. Otherwise nothing is
             ' saved, and the reload at the end replaces the edits on screen.
-            If Not (mdtDevice_CR Is Nothing) AndAlso mdtDevice_CR.Rows.Count > 0 AndAlso
-                Not (mdtDeviceIPC Is Nothing) AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+            If Not (mdtDevice_CR Is Nothing) AndAlso mdtDevice_CR.Rows.Count > 0 Then
                 ' FORCE COMMIT
                 BindingContext(mdtDevice_CR).EndCurrentEdit()
                 BindingContext(mdtDevices).EndCurrentEdit()
                 BindingContext(mdtDevicePA).EndCurrentEdit()
-                BindingContext(mdtDeviceIPC).EndCurrentEdit()
+                If mdtDeviceIPC IsNot Nothing Then BindingContext(mdtDeviceIPC).EndCurrentEdit()
 
-                ' Any error in these updates is swallowed without a message, and the reload still
-                ' runs.
+                ' Any error in these updates is shown, and the reload is skipped.
                 Globals.Tables.Update(mdtDevice_CR)
                 Globals.Tables.Update(mdtDevices)
                 Globals.Tables.Update(mdtDevicePA)
-                Globals.Tables.Update(mdtDeviceIPC)
+                If mdtDeviceIPC IsNot Nothing Then Globals.Tables.Update(mdtDeviceIPC)
             End If
-        Catch  'Catch any error
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            m_bIPSaveFailed = True
+            Exit Sub
         End Try
 
         ' RELOAD CRN DATA
@@ -173,7 +178,8 @@ Partial Public Class frm_IPSetIntAcc
                 txtURLConfirm.Enabled = False
             End If
 
-        Catch  'Catch any error
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         grdSeasons.Focus() 'added to add drop down button on load
@@ -450,14 +456,15 @@ Partial Public Class frm_IPSetIntAcc
         GroupBoxSeasons.Visible = True
         GroupBoxSeasons.Enabled = True
 
-        ' This reads the first data row of the seasons grid. If the grid has no data row it
-        ' throws, and the Load Try skips sbFillScreen and the field locks below.
-        m_iSelectedSeasonID = CInt(grdSeasons.Item(1, 0))
-        m_dSeasonStartDate = CDate(grdSeasons.Item(1, 1))
-        m_dSeasonEndDate = CDate(grdSeasons.Item(1, 2))
+        ' This reads the first data row of the seasons grid, when the grid has one.
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = CInt(grdSeasons.Item(1, 0))
+            m_dSeasonStartDate = CDate(grdSeasons.Item(1, 1))
+            m_dSeasonEndDate = CDate(grdSeasons.Item(1, 2))
+        End If
         Call SetupComboBoxes()
         Call grdSeasons.Select(0, 1, True)
-        Call grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then Call grdSeasons.Select(1, 1, True)
     End Sub
 #End Region
 
@@ -495,11 +502,11 @@ Partial Public Class frm_IPSetIntAcc
 
 #Region "Save Record"
     ''' <summary>
-    ''' The CRN service is recycled even if the save swallowed an error, so it restarts with
-    ''' whatever settings are stored.
+    ''' The CRN service is recycled only when the save did not report an error.
     ''' </summary>
     Private Sub pbUpdate_Click(sender As Object, e As EventArgs) Handles pbUpdate.Click
         sbSaveData()
+        If m_bIPSaveFailed Then Exit Sub
         'recycle the service
         Globals.DeviceServer.sbSend(enFNCodesToSRV.Recycle, "CRN")
     End Sub
