@@ -44,8 +44,10 @@ Partial Public Class frm_IPSetIntAcc
                             Case eCmdType.POVERALL
                             Case eCmdType.PSPECIFIC
                                 sTWCmd = "PSPECIFIC  " & asCmd.Description
+                                Business.Globals.DeviceServer.sbSendIP(Business.enFNCodesToIP.SPECIFIC, asCmd.Description)
                             Case eCmdType.PGUARANTEE
                                 sTWCmd = "PGUARANTEE  " & asCmd.Description
+                                Business.Globals.DeviceServer.sbSendIP(Business.enFNCodesToIP.GUARANTEE, asCmd.Description)
                             Case eCmdType.PRATE
                             Case eCmdType.PSTATUS
                         End Select
@@ -172,6 +174,7 @@ Partial Public Class frm_IPSetIntAcc
                         Case eCmdType.POVERALL
                         Case eCmdType.PSPECIFIC
                             sTWCmd = "PSPECIFIC  " & asCmd.Description
+                            Business.Globals.DeviceServer.sbSendIP(Business.enFNCodesToIP.SPECIFIC, asCmd.Description)
                         Case eCmdType.PGUARANTEE
                             sTWCmd = "PGUARANTEE  " & asCmd.Description
                             Business.Globals.DeviceServer.sbSendIP(Business.enFNCodesToIP.GUARANTEE, asCmd.Description)
