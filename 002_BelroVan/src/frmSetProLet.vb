@@ -265,8 +265,10 @@ Public Class frmSetProLet
         mdtLetterNOSHOW = Reports.FormTextLetterNOSHOW(iLanguageID)
 
         ' The caller refills the body from the reloaded table. When that table has no row, the
-        ' body stays empty and the next save creates the row.
+        ' body and HTML file name stay empty and the next save creates the row.
         txtBody.Clear()
+        ChkHTML.Checked = False
+        txtFileName.Clear()
 
     End Sub
 
@@ -391,17 +393,19 @@ Public Class frmSetProLet
 #Region "Promotional Letters"
 
     ''' <summary>
-    ''' Each call resets the language combo and iLanguageID to the default language. mIsCustom must
+    ''' The first call sets the language combo and iLanguageID to the default language. mIsCustom must
     ''' already be set, because it decides whether CUSTOM or PROMO letters fill the list.
     ''' </summary>
     Private Sub LoadCombo_PromoLetters()
 
+        If cboLang.DataSource Is Nothing Then
         arrLang = Utility.BuildComboArray("LanguagePreference", "LanguageDescription", "LanguagePrefID", "", "", "", "", True)
         cboLang.DataSource = arrLang
         cboLang.ValueMember = "ID"
         cboLang.DisplayMember = "Description"
         iLanguageID = LanguagePreference.GetDefaultLanguageID()
         cboLang.SelectedValue = iLanguageID
+        End If
 
         If mIsCustom = True Then
             arrPromo = Utility.BuildComboArray("FormText", "Description", "FormTextID", "", "", "FORM = 'CUSTOM'", "Description", True)
@@ -419,6 +423,7 @@ Public Class frmSetProLet
             ' -1 leaves nothing selected, so UpdateExistingPromo sees an empty combo text and
             ' skips writing until a letter is picked.
             .SelectedIndex = -1
+            RemoveHandler cboPromo.KeyDown, AddressOf Utility.ComboKeyDown
             AddHandler cboPromo.KeyDown, AddressOf Utility.ComboKeyDown
         End With
 
@@ -816,9 +821,9 @@ Public Class frmSetProLet
             Dim TestResID As Integer
             ' An empty or non-numeric entry falls back to reservation 1001. A fractional entry is
             ' rounded by CInt, so "12.7" becomes 13. A numeric entry beyond the Integer range
-            ' makes CInt throw.
+            ' also falls back to 1001.
             IValue = InputBox(m_sMsg_Please_enter_any_valid_reservation_ID, m_sMsg_Test_HTML_Preview, 1001)
-            If Len(IValue) > 0 And IsNumeric(IValue) Then
+            If Len(IValue) > 0 And IsNumeric(IValue) AndAlso Math.Abs(CDbl(IValue)) <= Integer.MaxValue Then
                 TestResID = CInt(IValue)
             Else
                 TestResID = 1001
