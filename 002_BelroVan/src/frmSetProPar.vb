@@ -332,6 +332,7 @@ Partial Public Class frmSetProPar
                 m_bDataValid = False
                 ' Failing validation returns before anything is saved, leaving m_bDataValid False
                 ' for callers reading DataValid.
+                MyBase.OnClosed(e)
                 Return
             End If
         Else
@@ -339,6 +340,7 @@ Partial Public Class frmSetProPar
             If ((Not IsNumeric(txtDaysToPurgeCC.Text)) OrElse (CInt(txtDaysToPurgeCC.Text) < 1) OrElse (CInt(txtDaysToPurgeCC.Text) > 365)) Then
                 MsgBox(m_sMsg_CC_Purge_must_be_Zero_or_between_1_and_365, MsgBoxStyle.Information, m_sMsg_BelroVan_System_Param)
                 m_bDataValid = False
+                MyBase.OnClosed(e)
                 Return
             End If
         End If
@@ -349,6 +351,7 @@ Partial Public Class frmSetProPar
                 OrElse ((CInt(txtDaysToPurgeDL.Text) > 0) AndAlso (CInt(txtDaysToPurgeDL.Text) < 30))) Then
             MsgBox(m_sMsg_DL_Purge_must_be_Zero_or_between_30_and_365, MsgBoxStyle.Information, m_sMsg_BelroVan_System_Param)
             m_bDataValid = False
+            MyBase.OnClosed(e)
             Return
         End If
 
@@ -370,12 +373,11 @@ Partial Public Class frmSetProPar
         Try
             t.Clear()
 
-            ' GetChanges returns a separate copy holding only the changed rows. It is renamed so
-            ' Update receives it as SystemParam.
-            t = mdsSystemParam.GetChanges.Tables(0)
-            t.TableName = "SystemParam"
-
             If mdsSystemParam.HasChanges AndAlso (mdsSystemParam.HasErrors = False) Then
+                ' GetChanges returns a separate copy holding only the changed rows. It is renamed so
+                ' Update receives it as SystemParam.
+                t = mdsSystemParam.GetChanges.Tables(0)
+                t.TableName = "SystemParam"
 
                 DataGlobals.Tables.Update(t)
 
@@ -388,6 +390,7 @@ Partial Public Class frmSetProPar
         Catch ex As Exception
             ' An exception here skips AcceptChanges, so the dataset keeps its pending changes.
             MsgBox(m_sMsg_Caught_exception & ex.Message)
+            MyBase.OnClosed(e)
             Return
         End Try
         MyBase.OnClosed(e)
