@@ -403,7 +403,9 @@ Partial Public Class frmSetProPar
     End Sub
 
     Private Sub MexTaxSetup()
-        BelroVan.Container.FormsHelper.Create(Of frmMexicoSetup)().ShowDialog(Me)
+        Using setupForm = BelroVan.Container.FormsHelper.Create(Of frmMexicoSetup)()
+            setupForm.ShowDialog(Me)
+        End Using
     End Sub
 
     ''' <summary>
