@@ -44,7 +44,7 @@ Public Class frmSetRooHou
         Dim iCount As Integer = 0
 
         While i < grdCity.RowCount
-            If Trim(UCase(Trim(grdCity.Columns(1).CellText(i)))) = UCase(sEntry) Then iCount = iCount + 1
+            If i <> grdCity.Row AndAlso Trim(UCase(Trim(grdCity.Columns(1).CellText(i)))) = UCase(sEntry) Then iCount = iCount + 1
             i = i + 1
         End While
 
@@ -56,9 +56,9 @@ Public Class frmSetRooHou
         Dim i As Integer = 0
         Dim iCount As Integer = 0
 
-        ' Every row of the grid (RowCount) is compared, using its cell text.
+        ' Every row of the grid (RowCount) but the one being edited is compared, using its cell text.
         While i < grdGuest.RowCount
-            If Trim(UCase(Trim(grdGuest.Columns(1).CellText(i)))) = UCase(sEntry) Then iCount = iCount + 1
+            If i <> grdGuest.Row AndAlso Trim(UCase(Trim(grdGuest.Columns(1).CellText(i)))) = UCase(sEntry) Then iCount = iCount + 1
             i = i + 1
         End While
 
@@ -217,7 +217,7 @@ Public Class frmSetRooHou
     Private Sub grdGuest_BeforeColUpdate(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.BeforeColUpdateEventArgs) Handles grdGuest.BeforeColUpdate
         If e.ColIndex = 1 Then
             ' The helper counts the cell being edited once through its final Columns(1).Text
-            ' check, so a result above 1 means another displayed row holds the same code. The
+            ' check, so a result above 1 means another row holds the same code. The
             ' match ignores case.
             If GetEntryCountGuest(UCase(Trim(grdGuest.Columns(1).Text)), 1) > 1 Then
                 If m_bFormHasFocus Or Me.Focused Then MsgBox(m_sMsg_34_Duplicate_Entries_are_not_allowed, vbInformation, m_sMsg_16_Data_entry_error)
