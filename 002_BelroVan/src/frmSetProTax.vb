@@ -152,9 +152,9 @@ Partial Public Class frmSetProTax
     Private Function CalculateEntryCount(grid As C1.Win.C1TrueDBGrid.C1TrueDBGrid, column As Integer, entry As String) As Integer
         Dim row = 0
         Dim count = 0
-        While (row < grid.VisibleRows)
-            ' Matching trims and ignores case, and only the rows currently displayed (VisibleRows)
-            ' are compared. Callers pass the column's display text and treat a count above one as
+        While (row < grid.RowCount)
+            ' Matching trims and ignores case, and every row of the grid (RowCount)
+            ' is compared. Callers pass the column's display text and treat a count above one as
             ' a duplicate.
             If Trim$(UCase$(Trim$(grid.Columns(column).CellText(row)))) = UCase$(entry) Then
                 count = count + 1
