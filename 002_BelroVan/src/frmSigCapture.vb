@@ -501,8 +501,7 @@ Partial Public Class frmSigCapture
                                         DisplayPage(mintPage)
                                     End If
 
-                                    DialogResult = DialogResult.Cancel
-                                    Me.Close()
+                                    CloseWithResult(DialogResult.Cancel)
                                 End If
                             ' A repeated event on this page redraws the thank-you text on the pin
                             ' pad.
@@ -544,8 +543,7 @@ Partial Public Class frmSigCapture
                                                 DisplayPage(mintPage)
                                             End If
 
-                                            DialogResult = DialogResult.No
-                                            Me.Close()
+                                            CloseWithResult(DialogResult.No)
                                         Case "CANCEL"
                                             mintPage = PageType.ThankYou
                                             If Me.InvokeRequired Then
@@ -555,8 +553,7 @@ Partial Public Class frmSigCapture
                                                 DisplayPage(mintPage)
                                             End If
 
-                                            DialogResult = DialogResult.Cancel
-                                            Me.Close()
+                                            CloseWithResult(DialogResult.Cancel)
                                     End Select
                                 Catch ex As Exception
                                 End Try
