@@ -81,7 +81,7 @@ Partial Public Class frmSetProGen
                     cboCountry2.SelectedValue = IIf(CInt(dt.Rows(0)("CountryID")) > 0, CInt(dt.Rows(0)("CountryID")), 0)
                 ElseIf dt.Rows.Count > 1 Then
                     Try
-                        Dim frm As Controls.frmSelectZipCityCountry = New Controls.frmSelectZipCityCountry
+                        Using frm As Controls.frmSelectZipCityCountry = New Controls.frmSelectZipCityCountry
                         frm.DT = dt
                         frm.ShowDialog()
 
@@ -91,7 +91,7 @@ Partial Public Class frmSetProGen
                             cboCountry2.SelectedValue = IIf(CInt(dt.Rows(frm.RowNumber)("CountryID")) > 0, CInt(dt.Rows(frm.RowNumber)("CountryID")), 0)
                         End If
 
-                        frm.Dispose()
+                        End Using
                     Catch ex As Exception
 
                     End Try
@@ -131,7 +131,7 @@ Partial Public Class frmSetProGen
                     ElseIf (dt.Rows.Count > 1) Then
 
                         Try
-                            Dim frm As Controls.frmSelectZipCityCountry = New Controls.frmSelectZipCityCountry
+                            Using frm As Controls.frmSelectZipCityCountry = New Controls.frmSelectZipCityCountry
                             frm.DT = dt
                             frm.ShowDialog()
 
@@ -148,7 +148,7 @@ Partial Public Class frmSetProGen
                             End If
 
 
-                            frm.Dispose()
+                            End Using
                         Catch ex As Exception
 
                         End Try
@@ -169,7 +169,7 @@ Partial Public Class frmSetProGen
                     cboCountry3.SelectedValue = IIf(CInt(dt.Rows(0)("CountryID")) > 0, CInt(dt.Rows(0)("CountryID")), 0)
                 ElseIf dt.Rows.Count > 1 Then
                     Try
-                        Dim frm As Controls.frmSelectZipCityCountry = New Controls.frmSelectZipCityCountry
+                        Using frm As Controls.frmSelectZipCityCountry = New Controls.frmSelectZipCityCountry
                         frm.DT = dt
                         frm.ShowDialog()
 
@@ -178,7 +178,7 @@ Partial Public Class frmSetProGen
                             txtState2.Text = IIf(CStr(dt.Rows(frm.RowNumber)("State")) = "", "", CStr(dt.Rows(frm.RowNumber)("State")))
                             cboCountry3.SelectedValue = IIf(CInt(dt.Rows(frm.RowNumber)("CountryID")) > 0, CInt(dt.Rows(frm.RowNumber)("CountryID")), 0)
                         End If
-                        frm.Dispose()
+                        End Using
                     Catch ex As Exception
 
                     End Try
