@@ -30,10 +30,9 @@ Partial Public Class frmSetProGen
                         txtAddr2.Text = IIf(CStr(DT.Rows(0).Item("Addr2")) = "", "", CStr(DT.Rows(0).Item("Addr2")))
                         cboCountry1.SelectedValue = 159  ' set the country to United Kingdom
                     ElseIf DT.Rows.Count > 1 Then
-                        Dim objList As frmSelectZipCityCountry
 
                         Try
-                            objList = New frmSelectZipCityCountry()
+                            Using objList As New frmSelectZipCityCountry()
                             objList.DT = DT
                             objList.ShowDialog()
 
@@ -46,7 +45,7 @@ Partial Public Class frmSetProGen
                                 txtAddr2.Text = IIf(CStr(DT.Rows(CInt(objList.RowNumber)).Item("Addr2")) = "", "", CStr(DT.Rows(CInt(objList.RowNumber)).Item("Addr2")))
                                 cboCountry1.SelectedValue = 159  ' set the country to United Kingdom
                             End If
-                            objList.Dispose()
+                            End Using
                         Catch ex As Exception
                             '... Intentionally do not display any message to the user
                             '... since we are auto trying to find the city and country
@@ -64,10 +63,9 @@ Partial Public Class frmSetProGen
                     txtCity.Text = IIf(CStr(DT.Rows(0).Item("City")) = "", "", CStr(DT.Rows(0).Item("City")))
                     txtState.Text = IIf(CStr(DT.Rows(0).Item("State")) = "", "", CStr(DT.Rows(0).Item("State")))
                 ElseIf DT.Rows.Count > 1 Then
-                    Dim objList As frmSelectZipCityCountry
 
                     Try
-                        objList = New frmSelectZipCityCountry
+                        Using objList As New frmSelectZipCityCountry
                         objList.DT = DT
                         objList.ShowDialog()
 
@@ -76,7 +74,7 @@ Partial Public Class frmSetProGen
                             txtState.Text = IIf(CStr(DT.Rows(CInt(objList.RowNumber)).Item("State")) = "", "", CStr(DT.Rows(CInt(objList.RowNumber)).Item("State")))
                         End If
 
-                        objList.Dispose()
+                        End Using
                     Catch ex As Exception
                         '... Intentionally do not display any message to the user
                         '... since we are auto trying to find the city and country
@@ -462,10 +460,9 @@ Partial Public Class frmSetProGen
                         cboCountry1.SelectedValue = 159  ' set the country to United Kingdom
 
                     ElseIf dtCity.Rows.Count > 1 Then
-                        Dim objList As frmSelectZipCityCountry
 
                         Try
-                            objList = New frmSelectZipCityCountry
+                            Using objList As New frmSelectZipCityCountry
                             objList.DT = dtCity
                             objList.ShowDialog()
 
@@ -476,7 +473,7 @@ Partial Public Class frmSetProGen
                                 cboCountry1.SelectedValue = 159
                             End If
 
-                            objList.Dispose()
+                            End Using
                         Catch ex As Exception
                             '... Intentionally do not display any message to the user
                             '... since we are auto trying to find the city and country
@@ -507,10 +504,9 @@ Partial Public Class frmSetProGen
                     cboCountry1.SelectedValue = IIf(CInt(DT.Rows(0).Item("CountryID")) > 0, CInt(DT.Rows(0).Item("CountryID")), 0)
 
                 ElseIf DT.Rows.Count > 1 Then
-                    Dim objList As frmSelectZipCityCountry
 
                     Try
-                        objList = New frmSelectZipCityCountry
+                        Using objList As New frmSelectZipCityCountry
                         objList.DT = DT
                         objList.ShowDialog()
 
@@ -522,7 +518,7 @@ Partial Public Class frmSetProGen
 
                         End If
 
-                        objList.Dispose()
+                        End Using
                     Catch ex As Exception
                         '... Intentionally do not display any message to the user
                         '... since we are auto trying to find the city and country
