@@ -1060,6 +1060,20 @@ Public Class MgmtScreensTests
         Assert.True(seen.Count = 0, String.Join(vbLf, seen))
         Assert.Equal("VAT|8.5", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT TaxName, EffectiveRevTaxInclusiveNewPercent FROM SystemParam").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is Decimal OrElse TypeOf o Is Double, CDec(o).ToString("0.##", Globalization.CultureInfo.InvariantCulture), CStr(o)))))
     End Sub
+
+    ''' <summary>The tax screen rounds a revenue tax rate typed with five decimals to four, as 8.12345 to 8.1235.</summary>
+    <Fact>
+    Public Sub RevenueTaxRateWithFiveDecimalsIsRoundedToFour()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frmTax As frmSetProTax = OpenScreen(Of frmSetProTax)(frmModule, "Management.PropertyTaxes")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmTax, "grdRevenue")
+        Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv.Rows(0).Cells(grd.Columns(1).DataField)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = (8.12345D).ToString()
+        Answering(Sub() grd.UpdateData())
+        Assert.Equal(8.1235D, CDec(grd.Columns(1).CellText(0)))
+    End Sub
     ''' <summary>
     ''' The interfaces list: the licensed interfaces (PBX, call accounting, cards, locks) stay off
     ''' the list with the licence off; a reservation channel picked opens its set-up with no channel
