@@ -966,6 +966,21 @@ Public Class MgmtScreensTests
         Assert.Equal("101:1,102:1", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT RoomNumber, RoomTypeID FROM Room ORDER BY RoomNumber").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1))))
     End Sub
 
+    ''' <summary>A room type code typed again in lower case is kept, not refused as a duplicate of itself.</summary>
+    <Fact>
+    Public Sub RoomTypeCodeRetypedInLowerCaseIsKept()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (101, 'RM', 'Room', 1, 2, 1, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount, AcctCodeID) VALUES (1, 'DBL', 'Double', 1, 0, 101)")
+        Dim frmType As frmSetRooRooT = OpenScreen(Of frmSetRooRooT)(OpenModule(Of frmManagement)(), "Management.RoomTypeConfig")
+        Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmType, "grdRoomTypeConfig")
+        Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv.Rows(0).Cells(grd.Columns(1).DataField)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = "dbl"
+        Assert.Empty(Answering(Sub() grd.UpdateData()))
+        Assert.False(dgv.IsCurrentCellInEditMode)
+    End Sub
+
     ''' <summary>
     ''' Rates and discounts: a season moved to overlap the one before it is refused and kept once it
     ''' does not; the room rates typed for a season and room type (base and tier 1) are saved; a
