@@ -1406,8 +1406,8 @@ Public Class MgmtScreensTests
 
     ''' <summary>
     ''' Tourist taxes: switched on with a default of 2.5, the room account and a rate range R1 (0 to 100, 5 %),
-    ''' all kept on leaving; opened again, a default tax "abc" is refused on leaving (the screen throws its
-    ''' message to the program's error handler) and the 2.5 stays.
+    ''' all kept on leaving; opened again, a default tax "abc" is refused on leaving (the screen shows its
+    ''' message and stays open) and the 2.5 stays.
     ''' </summary>
     <Fact>
     Public Sub TouristTaxIsKeptAndANonNumericDefaultRefused()
@@ -1427,15 +1427,8 @@ Public Class MgmtScreensTests
 
         frm = OpenScreen(Of frmSetProTax_Tourist)(frmModule, "Management.PropertyTouristTaxes")
         Find(Of TextBox)(frm, "txtDefaultTaxAmt").Text = "abc"
-        Dim errors As New List(Of String)
-        Dim handler As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception.Message)
-        AddHandler Application.ThreadException, handler
-        Try
-            Answering(Sub() frm.Close())
-        Finally
-            RemoveHandler Application.ThreadException, handler
-        End Try
-        Assert.Equal({"Invalid Default Tax Amount!"}, errors)
+        Assert.Equal({"Invalid Default Tax Amount!"}, Answering(Sub() frm.Close()))
+        Assert.True(frm.Visible)
         Assert.Equal(2.5D, CDec(Scalar("SELECT DefaultTax FROM TouristTaxGeneralInfo")))
     End Sub
 
