@@ -12,15 +12,15 @@ Partial Public Class frmSetRatDis
         marrConfirmCode As ArrayList
 
     ''' <summary>
-    ''' Returns one more than the number of visible rows in the column that match sEntry, so the
+    ''' Returns one more than the number of rows in the column that match sEntry, so the
     ''' entry being checked is counted too. For example, two existing matches give 3. Matching
-    ''' ignores case and surrounding spaces, and rows scrolled out of view are not counted.
+    ''' ignores case and surrounding spaces.
     ''' </summary>
     Private Function GetEntryCount(ByVal sEntry As String, ByVal iColumn As Integer) As Integer
         Dim i As Integer, iCount As Integer
 
         iCount = 1
-        For i = 0 To grdDiscountCode.VisibleRows - 1
+        For i = 0 To grdDiscountCode.RowCount - 1
             If Trim(UCase(Trim(grdDiscountCode.Columns(iColumn).CellText(i)))) = UCase(sEntry) Then
                 iCount = iCount + 1
             End If
@@ -132,7 +132,7 @@ Partial Public Class frmSetRatDis
         End Try
 
         ' An exception anywhere in this block leaves every list after the failing step unbound,
-        ' with no message shown.
+        ' and a message is shown.
         Try
             '--- Confirm Codes
             marrConfirmCode = Utility.BuildComboArray( _
@@ -230,6 +230,7 @@ Partial Public Class frmSetRatDis
             AddHandler cboWE_CXLCodeID.KeyDown, AddressOf BelroVan.Business.Utility.ComboKeyDown
 
         Catch eX As Exception
+            MsgBox(m_sMsg_16_Caught_exception & ": " & eX.Message)
         End Try
         Try
             ' Unlike the other lists, no blank entry is added, so a rate level cannot be cleared
@@ -246,6 +247,7 @@ Partial Public Class frmSetRatDis
             MyComboRateLevel.ColumnHeaders = False
             MyComboRateLevel.Style.HorizontalAlignment = C1.Win.C1TrueDBGrid.AlignHorzEnum.Near
         Catch ex As Exception
+            MsgBox(m_sMsg_16_Caught_exception & ": " & ex.Message)
 
         End Try
 
