@@ -415,9 +415,9 @@ Partial Public Class frmSetRatPac
         Dim bItemInCollection As Integer = 0
         Dim lCntr As Integer = 0
 
-        ' Compares rows 0 to VisibleRows - 1, trimmed and case-insensitive. The row being edited
+        ' Compares rows 0 to RowCount - 1, trimmed and case-insensitive. The row being edited
         ' is counted too, so a result above 1 means a duplicate.
-        Do While bItemInCollection < grdPackage.VisibleRows
+        Do While bItemInCollection < grdPackage.RowCount
             If Trim(UCase(Trim(grdPackage.Columns(iColumn).CellText(bItemInCollection)))) = UCase(sEntry) Then
                 lCntr += 1
             End If
