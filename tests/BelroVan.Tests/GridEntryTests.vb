@@ -583,6 +583,24 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' A discount code deleted with the Delete key (Yes to the question) is gone, and the code
+    ''' that came after it stays.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountCodeDeletedWithTheDeleteKeyLeavesTheNextCode()
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description) VALUES (1, 'AAA', 'Triple A'), (2, 'BBB', 'Bee'), (3, 'CCC', 'Sea')")
+        Dim frm As frmSetRatDis = OpenManagement(Of frmSetRatDis)("RateDiscountSetup")
+        Dim dgv As DataGridView = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdDiscountCode").Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv.Rows(1).Cells(1)
+        Pump()
+        Key(dgv, Keys.Delete, Nothing)
+        frm.Close()
+        Pump()
+
+        Assert.Equal("AAA;CCC", Rows("SELECT DiscountCode FROM DiscountCode ORDER BY DiscountCode"))
+    End Sub
+
+    ''' <summary>
     ''' A package typed into the packages of a season typed before it, its account code typed whole
     ''' (PKG): ended without its number of nights it is refused with the screen's message; with two
     ''' nights it is saved and kept.
