@@ -287,4 +287,36 @@ Public Class HotelSetupStayTests
         Assert.Equal("1|1|1", Rows("SELECT MarketSegmentID, ReferralMethodID, ReasonForStayID FROM Reservation"))
     End Sub
 
+    ''' <summary>
+    ''' Both discount codes ticked on the rate discounts screen for the season and room type are
+    ''' saved when it closes, not only the last.
+    ''' </summary>
+    <Fact>
+    Public Sub RateDiscountsTickedForTwoCodesAreBothSaved()
+        Dim dToday As Date = Utility.AccountingTimeStamp().Date
+        Dim mgmt As frmManagement = OpenModule(Of frmManagement)()
+        Dim seen As New List(Of String)
+        seen.AddRange(AddDailyDetailCategory(mgmt, "REV", "Revenue"))
+        seen.AddRange(AddAccountingCode(mgmt, "RM", "Room", True, "Revenue", "Room", "NO", "Revenue"))
+        seen.AddRange(AddAccountingCode(mgmt, "RD", "Room discount", False, "Revenue", "Room", "NO", "Revenue"))
+        seen.AddRange(AddRoomType(mgmt, "KING", "King", "RM"))
+        seen.AddRange(AddSeason(mgmt, dToday.AddDays(-10), dToday.AddDays(60), "All year"))
+        seen.AddRange(SetRoomRates(mgmt, "All year", "KING", "100", "100"))
+        seen.AddRange(AddDiscountCode(mgmt, "AAA", "Triple A", "%", "10", "", "YES", "YES", "0", "RD", "NO"))
+        seen.AddRange(AddDiscountCode(mgmt, "BBB", "Bee", "%", "5", "", "YES", "YES", "0", "RD", "NO"))
+        Dim pc As frmSetPCRate = OpenScreen(Of frmSetPCRate)(mgmt, "Management.RateDiscounts")
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pc, "grdDiscounts")
+        seen.AddRange(Answering(Sub()
+                                    For iRow As Integer = 1 To grd.Rows.Count - 1
+                                        grd(iRow, 1) = True
+                                        Run(pc, "grdDiscounts_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(iRow, 1))
+                                    Next
+                                    pc.Close()
+                                End Sub))
+        mgmt.Close()
+
+        Assert.Equal({"Rates saved."}, seen)
+        Assert.Equal("1|10;2|5", Rows("SELECT DiscountCodeID, DiscountPercentage FROM VM_YieldSeasonDisc ORDER BY DiscountCodeID"))
+    End Sub
+
 End Class
