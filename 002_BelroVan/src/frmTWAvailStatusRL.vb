@@ -110,12 +110,12 @@ Public Class frmTWAvailStatusRL
                 txtDtTo.Text = e.End.ToShortDateString
         End Select
 
-        ' Both boxes are parsed here, so each must already hold a date. Start is kept no earlier
-        ' than the accounting date, and end no earlier than start.
-        m_StartDate = CType(Trim(txtDtFrom.Text), DateTime)
+        ' A box that does not hold a date keeps the last date. Start is kept no earlier than the
+        ' accounting date, and end no earlier than start.
+        If IsDate(Trim(txtDtFrom.Text)) Then m_StartDate = CType(Trim(txtDtFrom.Text), DateTime)
         If m_AuditDate > m_StartDate Then m_StartDate = m_AuditDate
 
-        m_EndDate = CType(Trim(txtDtTo.Text), DateTime)    'Set the global to the new date changed by the month calendar
+        If IsDate(Trim(txtDtTo.Text)) Then m_EndDate = CType(Trim(txtDtTo.Text), DateTime)    'Set the global to the new date changed by the month calendar
         If m_StartDate > m_EndDate Then m_EndDate = m_StartDate
 
         txtDtFrom.Text = m_StartDate.ToShortDateString
