@@ -94,12 +94,12 @@ Public Class frmTWAvailTierYield
         End Select
 
         ' Make sure the start date isn't before the audit date.
-        m_StartDate = Trim(txtDtFrom.Text)
+        If IsDate(Trim(txtDtFrom.Text)) Then m_StartDate = Trim(txtDtFrom.Text)
         If m_AuditDate > m_StartDate Then
             m_StartDate = m_AuditDate
         End If
 
-        m_EndDate = Trim(txtDtTo.Text)
+        If IsDate(Trim(txtDtTo.Text)) Then m_EndDate = Trim(txtDtTo.Text)
         ' The end is never before the start. With a start of the 10th and an end of the 8th, both
         ' become the 10th.
         If m_StartDate > m_EndDate Then
