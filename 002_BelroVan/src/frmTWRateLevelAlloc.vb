@@ -120,13 +120,13 @@ Public Class frmTWRateLevelAlloc
                 txtDtTo.Text = e.End.ToShortDateString
         End Select
         'validate
-        m_StartDate = Trim(txtDtFrom.Text)
+        If IsDate(Trim(txtDtFrom.Text)) Then m_StartDate = Trim(txtDtFrom.Text)
         ' The start may not precede the audit date, and the end may not precede the start. The
         ' text boxes are then rewritten with the corrected values.
         If Date.Compare(m_AuditDate, m_StartDate) > 0 Then
             m_StartDate = m_AuditDate
         End If
-        m_EndDate = Trim(txtDtTo.Text)
+        If IsDate(Trim(txtDtTo.Text)) Then m_EndDate = Trim(txtDtTo.Text)
         If Date.Compare(m_StartDate, m_EndDate) > 0 Then
             m_EndDate = m_StartDate
         End If
