@@ -1280,6 +1280,32 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' The two-way rate level allocation dialog, with rate levels off (no OVERALL row): each room type
+    ''' mapped to the channel is listed from the first grid row, and one ticked, then all, all are passed on.
+    ''' </summary>
+    <Fact>
+    Public Sub RateLevelAllocationListsEveryRoomTypeAndSelectAllPassesThemOn()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, Active) VALUES (1, 'KING', 'King', 1, 1), (2, 'QQ', 'Two Queens', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '201', 2)")
+        SQLServer.ExecSQL("INSERT INTO TW_RoomType (TW_RoomTypeID, TW_RoomType, RoomQualifier, VM_RoomTypeID) VALUES (11, 'K1', 'N', 1), (12, 'Q2', 'N', 2)")
+        Using frm As New frmTWRateLevelAlloc
+            frm.Show()
+            Application.DoEvents()
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTWRT")
+            Assert.Equal("1|2", String.Join("|", Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(r) Convert.ToString(grd(r, 2)))))
+            grd(1, 1) = True
+            Run(frm, "grdTWRT_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 1))
+            Find(Of CheckBox)(frm, "ChkAssignRoomRype").Checked = True
+            Dim grdLevel = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRateLevel")
+            grdLevel(1, 1) = True
+            Run(frm, "grdRateLevel_AfterEdit", grdLevel, New C1.Win.C1FlexGrid.RowColEventArgs(1, 1))
+            Assert.Empty(Answering(Sub() Run(frm, "pbOK_Click", frm, EventArgs.Empty)))
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal(2, frm.dvRoomType.Count)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Yield management: tiering switched on (confirmed), the occupancy tiers and a row of 7 days in advance
     ''' typed are kept on leaving; opened again, the tier shows and the rate levels of the first occupancy
     ''' column, picked in their dialog, are refused while one is unset and kept once each is open or closed,
