@@ -22,6 +22,7 @@ Public Class frmSupActRep
             m_CrystalViewer.ReportSource = Nothing
         End If
         If m_CrystalViewer.ReportSource Is Nothing Then
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
             m_CrystalViewer.Visible = False
             Cursor.Current = Cursors.WaitCursor
             If Not m_dt Is Nothing Then
@@ -32,8 +33,8 @@ Public Class frmSupActRep
                     m_rpt.Close()
                 End If
             End If
-            ' Both date boxes must hold text CDate can parse, since nothing here catches a
-            ' failure. The filters are compared against m_sMsg_3_UC_ALL but the literal "ALL" is
+            ' Both date boxes were checked above to hold text CDate can parse. The filters are
+            ' compared against m_sMsg_3_UC_ALL but the literal "ALL" is
             ' sent, so the query sees "ALL" whatever that field holds. The field name is cut to 30
             ' characters; the search value is upper-cased but not cut, e.g. " smith " becomes
             ' "SMITH". The operator entry for all staff sends -1.
