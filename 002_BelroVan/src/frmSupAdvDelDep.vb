@@ -61,16 +61,16 @@ Public Class frmSupAdvDelDep
                 sGroupNameParameter = " ( GroupName = '" & Replace(Trim(cboGroups.Text), "'", "''") & "' ) "
                 sConjunction = " AND "
             End If
-            ' The previous reports are closed only when the last run returned rows. The references
+            ' The previous reports are closed whether or not the last run returned rows. The references
             ' and the viewer source are cleared in every case.
             If m_dtPrimary.Rows.Count > 0 Then
                 m_dtPrimary.Clear()
-                If m_rptAdv IsNot Nothing Then
-                    m_rptAdv.Close()
-                End If
-                If m_rptDel IsNot Nothing Then
-                    m_rptDel.Close()
-                End If
+            End If
+            If m_rptAdv IsNot Nothing Then
+                m_rptAdv.Close()
+            End If
+            If m_rptDel IsNot Nothing Then
+                m_rptDel.Close()
             End If
             m_rptAdv = Nothing
             m_rptDel = Nothing
@@ -78,9 +78,13 @@ Public Class frmSupAdvDelDep
 
             ' The end date gets 23:59:59 appended so bookings made at any time on the last day
             ' match. With made dates of the 1st to the 31st, a booking at 18:00 on the 31st is
-            ' included. The group condition, when present, is joined in front with AND. CDate
-            ' raises an exception if either made box holds no date, and nothing here catches it.
-            sDateRangeParameter = sGroupNameParameter & sConjunction & " ( DateMade BETWEEN '" & Business.Globals.VM_Date.ToSql(CDate(Me.txtDateMade1.Text)) & "' AND '" & Business.Globals.VM_Date.ToSql(CDate(Me.txtDateMade2.Text)) & " 23:59:59') "
+            ' included. The group condition, when present, is joined in front with AND. If either
+            ' made box holds no date, the made filter is left out, as in SetupGroupList.
+            If IsDate(Trim(Me.txtDateMade1.Text)) AndAlso IsDate(Trim(Me.txtDateMade2.Text)) Then
+                sDateRangeParameter = sGroupNameParameter & sConjunction & " ( DateMade BETWEEN '" & Business.Globals.VM_Date.ToSql(CDate(Me.txtDateMade1.Text)) & "' AND '" & Business.Globals.VM_Date.ToSql(CDate(Me.txtDateMade2.Text)) & " 23:59:59') "
+            Else
+                sDateRangeParameter = sGroupNameParameter
+            End If
 
             If cboReports.SelectedIndex = 0 Then
                 sReportTitle = m_sMsg_17_Advanced_Deposits
@@ -282,7 +286,7 @@ Public Class frmSupAdvDelDep
                         iScan = 0
                         iDups = 0
                         Do Until iScan >= arrGroups.Count
-                            iScanDel = 1
+                            iScanDel = 0
                             iReduceDup = 0
                             Do Until iScanDel >= arrGroups.Count
                                 ' Names are compared trimmed and case-insensitive. For one iScan,
