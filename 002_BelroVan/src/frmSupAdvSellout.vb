@@ -34,7 +34,7 @@ Public Class frmSupAdvSellout
             m_rpt.Close()
         End If
         ' The boxes are parsed with CDate in the current culture, matching ToShortDateString in
-        ' Load. Text that is not a date throws here, and nothing in this method catches it.
+        ' Load. The click handler lets only text that is a date through.
         m_dtStats = Business.Reports.AdvanceSelloutReport(CDate(txtResArrival1.Text), CDate(txtResArrival2.Text))
         If m_dtStats.Rows.Count > 0 Then
             lblWarning.Visible = False
@@ -225,6 +225,7 @@ Public Class frmSupAdvSellout
     Private Sub pbRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRefresh.Click
         ' With no source, RefreshReports hides the viewer and shows the wait cursor while the
         ' query runs.
+        If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
         m_CrystalViewer.ReportSource = Nothing
         RefreshReports()
     End Sub
