@@ -34,6 +34,10 @@ Public Class frmSupRepResOper
         End If
 
         If Me.m_CrystalViewer.ReportSource Is Nothing Then
+            If Not (IsDate(Me.txtResArrival1.Text) AndAlso IsDate(Me.txtResArrival2.Text) AndAlso _
+                    IsDate(Me.txtDateMade1.Text) AndAlso IsDate(Me.txtDateMade2.Text)) Then
+                Return
+            End If
             Me.m_CrystalViewer.Visible = False
             ' Option Compare Text makes these comparisons with "ALL" case-insensitive.
             If Trim(Me.cboOper.Text) <> m_sMsg_3_UC_ALL Then
@@ -377,7 +381,7 @@ Public Class frmSupRepResOper
                 Case "pbMadeStart"
                     Me.txtDateMade1.Text = e.Start
                     Me.txtDateMade2.Enabled = True
-                    Me.pbArrivalEnd.Enabled = True
+                    Me.pbMadeEnd.Enabled = True
                     SetFromToDate2(e.Start, True)
                 Case "pbArrivalEnd"
                     Me.txtResArrival2.Text = e.Start
