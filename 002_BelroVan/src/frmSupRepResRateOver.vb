@@ -319,7 +319,7 @@ Public Class frmSupRepResRateOver
                 Case _lastSelectedCalendarButton.Equals(pbMadeStart)
                     txtDateMade1.Text = e.Start
                     txtDateMade2.Enabled = True
-                    pbArrivalEnd.Enabled = True
+                    pbMadeEnd.Enabled = True
                     SetFromToDate2(e.Start.ToShortDateString, True)
                 Case _lastSelectedCalendarButton.Equals(pbArrivalEnd)
                     txtResArrival2.Text = e.Start
