@@ -44,6 +44,7 @@ Partial Public Class frmSupRepYldMgt
         End If
 
         If m_CrystalViewer.ReportSource Is Nothing Then
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Return
             m_CrystalViewer.Visible = False
             Cursor.Current = Cursors.WaitCursor
 
@@ -55,8 +56,8 @@ Partial Public Class frmSupRepYldMgt
                 m_rpt.Close()
             End If
 
-            ' CDate throws if either box does not hold a date in the current culture, and nothing
-            ' here catches it. The tax choice is passed as 1 or 0.
+            ' Both boxes were checked above to hold dates in the current culture, so CDate does
+            ' not throw here. The tax choice is passed as 1 or 0.
             m_dtStats = Business.Reports.YieldMgtForecast(CDate(txtResArrival1.Text), CDate(txtResArrival2.Text), sTitle, IIf(ChkIncludeTax.Checked, 1, 0))
 
             ' With no rows, the warning label takes the viewer's place and the method returns
@@ -334,6 +335,7 @@ Partial Public Class frmSupRepYldMgt
     End Sub
 
     Protected Overrides Sub OnActivated(ByVal e As System.EventArgs)
+        MyBase.OnActivated(e)
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
     End Sub
 
