@@ -61,7 +61,7 @@ Public Class frmSupRoomHistPD
             cboTypes.DisplayMember = "Description"
             cboTypes.ValueMember = "ID"
 
-            ' Any exception in Load ends setup silently, and every later step here is skipped.
+            ' Any exception in Load ends setup with a message, and every later step here is skipped.
             AddHandler cboTypes.KeyDown, AddressOf BelroVan.Business.Utility.ComboKeyDown
             cboTypes.SelectedIndex = 0
             cboRoom.SelectedIndex = 0
@@ -71,6 +71,7 @@ Public Class frmSupRoomHistPD
             pbArrivalEnd.Refresh()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
