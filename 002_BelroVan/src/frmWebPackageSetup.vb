@@ -54,8 +54,8 @@ Public Class frmWebPackageSetup
                 Me.txtWebPackageTitle.Focus()
             Catch ex As Exception
             End Try
-            ' SaveData shows and swallows its own errors, so the dialog closes with OK whether or
-            ' not the update succeeded.
+            ' SaveData passes its errors on, so the dialog closes with OK only when the update
+            ' succeeded.
             SaveData()
             Me.DialogResult = DialogResult.OK
             Me.Close()
@@ -191,7 +191,7 @@ Public Class frmWebPackageSetup
                 Globals.SQLServer.UpdateByDataTable(mdtWebPackages, "")
             End If
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -293,8 +293,8 @@ Public Class frmWebPackageSetup
                         Me.grdWebPackages.Rows.Add()
                         'if not on last column then select next column
                         'check for last row
-                        If e.Col + 1 <= Me.grdWebPackages.Cols.Count AndAlso e.Row - 1 <= Me.grdWebPackages.Rows.Count Then
-                            Me.grdWebPackages.Select(e.Row - 1, e.Col + 1)
+                        If e.Col + 1 <= Me.grdWebPackages.Cols.Count AndAlso e.Row <= Me.grdWebPackages.Rows.Count Then
+                            Me.grdWebPackages.Select(e.Row, e.Col + 1)
                         End If
                         Exit For
                     End If
@@ -324,13 +324,14 @@ Public Class frmWebPackageSetup
                         Dim ID As String = ""
                         Dim intID As Integer
 
+                        Dim drRow As DataRowView = mdtWebPackages.DefaultView(Me.grdWebPackages.Row - 1)
                         'if id not 0 then otherwise it is a row that has not been saved yet
-                        ID = mdtWebPackages.DefaultView(Me.grdWebPackages.Row - 1)("WebPackageID")
+                        If Not IsDBNull(drRow("WebPackageID")) Then ID = drRow("WebPackageID")
                         intID = Integer.Parse(IIf(ID Is String.Empty, 0, ID))
 
                         ' Delete marks a loaded row for removal on the next save. A row added
                         ' since loading leaves the table at once.
-                        mdtWebPackages.DefaultView(Me.grdWebPackages.Row - 1).Delete()
+                        drRow.Delete()
                         Me.txtWebPackageDesc.Text = ""
                         Me.txtWebPackageTitle.Text = ""
                         Me.txtWebPackageDesc.Enabled = False
