@@ -123,7 +123,7 @@ Public Class frmWebRoomType
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Try
             SaveData()
-            ' SaveData shows its own errors, so the dialog closes with OK after it returns.
+            ' A failed room type save throws out of SaveData, so the dialog stays open then.
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
@@ -382,11 +382,11 @@ Public Class frmWebRoomType
 
 
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         End Try
 
-        ' The qualifier links are saved in a second step. A failure in the room type save is shown
-        ' but does not stop this step.
+        ' The qualifier links are saved in a second step. A failure in the room type save is passed
+        ' to the caller and this step is skipped.
         Try
             If (dtRoomTypeQualifiers.GetChanges IsNot Nothing) Then
                 Globals.Tables.Update(dtRoomTypeQualifiers)
@@ -623,7 +623,7 @@ Public Class frmWebRoomType
             If (e.Col <> 0) Then
                 ' With no room type in column 0, other columns cannot hold data. The typed text is
                 ' cleared but the edit is not cancelled, so the cell ends up empty.
-                If (grdRoomTypes(e.Row, 0) Is Nothing OrElse grdRoomTypes(e.Row, 0) Is System.DBNull.Value OrElse grdRoomTypes(e.Row, 0) = "") Then
+                If (grdRoomTypes(e.Row, 0) Is Nothing OrElse grdRoomTypes(e.Row, 0) Is System.DBNull.Value OrElse grdRoomTypes(e.Row, 0).ToString() = "") Then
 
                     If grdRoomTypes.Editor.Text <> "" Then
                         grdRoomTypes.Editor.Text = ""
@@ -740,6 +740,8 @@ Public Class frmWebRoomType
 
                     txtRoomTypeDesc.Enabled = False
                     txtRoomTypeDesc.Text = ""
+                    LstQualifiers.Enabled = False
+                    mRoomTypeID = 0
 
                     Try
                         lblSelectedRoomType.Text = m_sMsg_Selected_Room_Type & ": " & grdRoomTypes.GetDataDisplay(grdRoomTypes.Row, 0)
