@@ -58,6 +58,10 @@ Public Class frmSupRepResRateOver
         ' which is why the refresh click clears it before calling here.
         If iNewSource <> 0 Then m_CrystalViewer.ReportSource = Nothing
         If m_CrystalViewer.ReportSource Is Nothing Then
+            If Not (IsDate(txtResArrival1.Text) AndAlso IsDate(txtResArrival2.Text) AndAlso _
+                    IsDate(txtDateMade1.Text) AndAlso IsDate(txtDateMade2.Text)) Then
+                Return
+            End If
             m_CrystalViewer.Visible = False
 
             Dim iOper As Integer
