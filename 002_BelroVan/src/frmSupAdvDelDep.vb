@@ -41,6 +41,7 @@ Public Class frmSupAdvDelDep
             m_CrystalViewer.ReportSource = Nothing
         End If
         If m_CrystalViewer.ReportSource Is Nothing Then
+            If Not IsDate(Me.txtResArrival1.Text) OrElse Not IsDate(Me.txtResArrival2.Text) Then Exit Sub
             m_CrystalViewer.Visible = False
             If Trim(cboGroups.Text) <> m_sMsg_3_UC_ALL Then
                 Dim sCmbGroups = cboGroups.Text
