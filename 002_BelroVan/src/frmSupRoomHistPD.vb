@@ -251,6 +251,7 @@ Public Class frmSupRoomHistPD
         ' The report is rebuilt only when ReportSource is Nothing. A caller must clear it first,
         ' as pbRefresh_Click does, or pass a nonzero iNewSource.
         If Me.m_CrystalViewer.ReportSource Is Nothing Then
+            If Not IsDate(txtResArrival1.Text) OrElse Not IsDate(txtResArrival2.Text) Then Exit Sub
             Me.m_CrystalViewer.Visible = False
             Cursor.Current = Cursors.WaitCursor
 
