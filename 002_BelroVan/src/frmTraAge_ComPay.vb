@@ -238,6 +238,11 @@ Public Class frmTraAge_ComPay
             UpdateData()
         End If
         Dim strFilter As String = BuildFilter()
+        If strFilter = String.Empty Then
+            strFilter = "WHERE CheckNumber IS NULL"
+        Else
+            strFilter &= " AND CheckNumber IS NULL"
+        End If
 
         mdtTADisplay = TravelAgent.GetTACommission(strFilter)
         mdtTADisplayCopy = mdtTADisplay.Copy
@@ -386,20 +391,21 @@ Public Class frmTraAge_ComPay
         Dim fCheck As New frmAccPrintChecks
 
         grdTravelAgent.Update()
+        UpdateData()
         ' Accepting here makes the current values the new baseline for change stamping, and the
         ' dialog gets its own copy of the table.
         mdtTADisplay.AcceptChanges()
         mdtTADisplayCopy = mdtTADisplay.Copy
         fCheck.m_dtDetails = mdtTADisplay.Copy()
         fCheck.ShowDialog()
-        ' A cancelled check dialog clears bYesToSave, which silences every later UpdateData
-        ' (refresh, pay all, remove, closing) until a later print is saved.
+        ' Edits are saved before the dialog opens, so a cancelled check dialog leaves later
+        ' saves enabled.
         If fCheck.SaveChanges Then
             bYesToSave = True
             UpdateData()
             btnRefre_Click(Nothing, Nothing)
         Else
-            bYesToSave = False
+            bYesToSave = True
         End If
 
     End Sub
