@@ -583,6 +583,25 @@ Public Class BackOfficeTests
         Assert.Equal({"1", ""}, SQLServer.ExecSQLReturnDT("SELECT ISNULL(CheckNumber, '') AS C FROM TACurrentDetail ORDER BY TravelAgentID", "C").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
     End Sub
 
+    ''' <summary>A room revenue changed before the check dialog is cancelled is saved, not lost.</summary>
+    <Fact>
+    Public Sub CommissionEditIsKeptWhenTheCheckDialogIsCancelled()
+        SQLServer.ExecSQL("INSERT INTO TravelAgent (TravelAgentID, IATA, AgencyName, Addr1, City, CommissionPercent, TravelAgentTypeID) VALUES (1, '11111111', 'Go Travel', '5 Elm', 'Austin', 10, 4)")
+        SQLServer.ExecSQL("INSERT INTO TACurrentDetail (TravelAgentID, ResID, ConfNumber, ArrivalDate, DepartureDate, RoomNumber, GuestName, RoomRevenue, CommPercentage, Commission) VALUES (1, 1, '1', '2026-12-10', '2026-12-12', '101', 'Smith, John', 400, 10, 40)")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnTraAge_B_Click")
+        Click(home, "mnuTA_ComPay_Click")
+        Dim pay As frmTraAge_ComPay = Screen(Of frmTraAge_ComPay)(home)
+        Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(pay, "grdTravelAgent")
+        grd(1, 9) = 600D
+        pay.GetType().GetMethod("grdTravelAgent_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pay, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 9)})
+        PressOn("frmAccPrintChecks", "pbCancel_Click")
+        Click(pay, "btnPrint_Click")
+        Click(pay, "btnRefre_Click")
+
+        Assert.Equal(600D, CDec(Value("SELECT RoomRevenue FROM TACurrentDetail")))
+    End Sub
+
     ''' <summary>
     ''' On the small hotel, Go Travel kept with 10 % on the agent screen: Smith's night of 100 booked
     ''' through it gives a commission of 10 at the one-button audit, paid with check 1.
