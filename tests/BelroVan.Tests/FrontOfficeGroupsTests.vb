@@ -662,6 +662,17 @@ Public Class FrontOfficeGroupsTests
         End Using
     End Sub
 
+    ''' <summary>A supervisor report refreshed with its arrival start box cleared does not fail.</summary>
+    <Fact>
+    Public Sub SupervisorReportRefreshedWithAClearedDateBoxDoesNotFail()
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupReports")
+            TypeInto(fo.ActiveMdiChild, "txtResArrival1", "")
+            Invoke(fo.ActiveMdiChild, "pbRefresh_Click", fo.ActiveMdiChild, EventArgs.Empty)
+            Assert.Empty(mMessages)
+        End Using
+    End Sub
+
     ''' <summary>Answers the text provider's address (App.config Twilio.ServiceUrl) once, as the provider does (201, the
     ''' message queued), and keeps the path and form of the text.</summary>
     Private Shared Function ListenForTexts(ByVal lstTexts As List(Of String)) As HttpListener
