@@ -115,9 +115,11 @@ Partial Public Class frm_EXSetIntAcc
             mdtDevice_CR.Rows(0).Item("Username") = txtUsr.Text
             mdtDevice_CR.Rows(0).Item("Password") = txtPwd.Text
             ' IsNumeric accepts text such as "2.5" or "1e3". CInt rounds half to even, so "2.5"
-            ' becomes 2 and "3.5" becomes 4. Text beyond Integer range passes IsNumeric, and CInt
-            ' then raises OverflowException here, before the Try below.
-            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) Then
+            ' becomes 2 and "3.5" becomes 4. Text beyond Integer range passes IsNumeric, so it is
+            ' range-checked here and otherwise stores 0.
+            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) >= Integer.MinValue Then
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = CInt(txtNumDays.Text)
             Else
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = 0
@@ -161,7 +163,8 @@ Partial Public Class frm_EXSetIntAcc
                 Business.Globals.Tables.Update(mdtDevicePA)
                 Business.Globals.Tables.Update(mdtDeviceIPC)
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         ' Runs even when the update above was skipped or threw.
         Expedia.Load_VM_EX()
