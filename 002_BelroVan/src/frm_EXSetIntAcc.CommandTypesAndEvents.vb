@@ -232,6 +232,8 @@ Partial Public Class frm_EXSetIntAcc
             MsgBox(m_sMsg_Expedia_server_is_online)
         Catch ex As Exception
             MsgBox(m_sMsg_Expedia_server_is_not_onl)
+        Finally
+            WC.Dispose()
         End Try
     End Sub
 
