@@ -317,6 +317,7 @@ Partial Public Class frm_EYSetIntAcc
         frm.Location = Me.PointToScreen(Me.Location)
         frm.BringToFront()
         frm.ShowDialog()
+        frm.Dispose()
 
         ' After the room-type dialog closes, changes are saved and sent, and then the grids are
         ' reloaded.
@@ -394,6 +395,7 @@ Partial Public Class frm_EYSetIntAcc
         Dim frm = New frmSetTWPCOverride
         frm.StartingLoc = Me.PointToScreen(Me.Location)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -446,10 +448,10 @@ Partial Public Class frm_EYSetIntAcc
             ' The grids are reloaded only when the copy is confirmed with OK.
             If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Dim DestSeasonID As Integer = frm.DestSeasonID
-                frm = Nothing
                 frm_EYSetIntAcc_Load(Nothing, Nothing)
             End If
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub pbRecap_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbRecap.Click
