@@ -188,8 +188,8 @@ Partial Public Class frm_EYSetIntAcc
 
 	Private Sub grdILRT_BeforeRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles grdILRT.BeforeRowColChange
 		If (bFormLoaded) Then
-			' m_RowRT takes the new row here, before ApplyDiscounts runs, and ApplyDiscounts reads
-			' it for its allocation cap.
+			' m_RowRT takes the new row here. ApplyDiscounts below reads it for its allocation cap,
+			' so it is set to the row being left while that runs.
 			m_RowRT = e.NewRange.r2
 			' Resetting to -1 keeps the first edit under the new room type from counting as a
 			' repeat of the same row.
@@ -206,7 +206,9 @@ Partial Public Class frm_EYSetIntAcc
 								' These must run before the selection below is overwritten,
 								' because ApplyDiscounts saves the flagged grid rows against the
 								' room type selected until now.
+								m_RowRT = e.OldRange.r2
 								ApplyDiscounts()
+								m_RowRT = e.NewRange.r2
 								ApplyRoomTypes()
 							End If
 
