@@ -27,7 +27,7 @@ Partial Public Class frm_EYSetIntAcc
             Else
                 ' Acts only when the row really changes and the grid has at least one data row.
                 If e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
-                    If grdSeasons.Row > 0 Then
+                    If e.NewRange.r2 > 0 Then
                         ' Pending room type edits are saved before the selected season ID and
                         ' dates change, because ApplyRoomTypes writes them against
                         ' m_iSelectedSeasonID and the season dates. Reversing this order would
