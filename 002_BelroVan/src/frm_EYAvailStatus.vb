@@ -393,7 +393,7 @@ Public Class frm_EYAvailStatus
 
                             If bDoCLD Then
                                 strMsg = EZ_Yield.EY_PSTATUS_1Up(dtNext, dtNext, CType(dv1.Item("VM_RoomTypeID"), Integer), _
-                                            Trim(cboPlanCode.Text), strMsg, iNumNights)
+                                            If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), strMsg, iNumNights)
                                 If strMsg <> "" Then
                                     Globals.DeviceServer.sbSendEY(enFNCodesToEY.enEY_PSTATUS, strMsg)
                                 End If
