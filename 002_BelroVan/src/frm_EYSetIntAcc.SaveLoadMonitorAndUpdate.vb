@@ -55,9 +55,11 @@ Partial Public Class frm_EYSetIntAcc
             mdtDevice_CR.Rows(0).Item("SendResToCRS") = chkSendRes.Checked
             mdtDevice_CR.Rows(0).Item("Sync_Rates_Nightly") = ChkSyncRatesNightly.Checked
 
-            ' Empty or non-numeric text stores 0. CInt rounds half to even, so "2.5" is stored as
-            ' 2.
-            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) Then
+            ' Empty or non-numeric text, or text beyond Integer range, stores 0. CInt rounds half
+            ' to even, so "2.5" is stored as 2.
+            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) >= Integer.MinValue Then
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = CInt(txtNumDays.Text)
             Else
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = 0
