@@ -73,8 +73,8 @@ Partial Public Class frm_EYSetIntAcc
             End If
         End If
 
-        ' Rows are written only when both the CRZ row and the posting-code row exist. Any failure
-        ' here is swallowed, so the user gets no notice of a failed save.
+        ' Rows are written only when both the CRZ row and the posting-code row exist. A failure
+        ' here is shown to the user.
         Try
             If mdtDevice_CR IsNot Nothing AndAlso mdtDevice_CR.Rows.Count > 0 AndAlso _
                    mdtDeviceIPC IsNot Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
@@ -90,7 +90,8 @@ Partial Public Class frm_EYSetIntAcc
                 Globals.Tables.Update(mdtDevicePA)
                 Globals.Tables.Update(mdtDeviceIPC)
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         ' Runs even when nothing was saved above.
