@@ -112,7 +112,8 @@ Public Class frm_EXSetPCPop
             Me.cboGTWE.DataSource = Me.marrGTWE
             Me.cboGTWE.DisplayMember = "Description"
             Me.cboGTWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
         Try
             Me.marrCPWD = Business.Utility.BuildComboArray("EX_CXLCode", "CodeDesc", "EX_CXLCodeID", "", "", "", "ListOrderID", True)
@@ -125,7 +126,8 @@ Public Class frm_EXSetPCPop
             Me.cboCPWE.DataSource = Me.marrCPWE
             Me.cboCPWE.DisplayMember = "Description"
             Me.cboCPWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
         ' The designer leaves the box unchecked, so this assignment raises CheckedChanged and
         ' disables the four code combos.
