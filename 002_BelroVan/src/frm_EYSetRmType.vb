@@ -232,6 +232,7 @@ Public Class frm_EYSetRmType
                         row("RoomQualifier") = CType(grdEYRT(i, 4), String)
                         row("MealCode") = CType(grdEYRT(i, 5), String)
                         row("MaxAdults") = CType(grdEYRT(i, 6), String)
+                        row("VM_RoomTypeID") = CType(grdEYRT(i, 1), Integer)
                         row.EndEdit()
                         bChanged = True
                     Next
