@@ -187,6 +187,7 @@ Public Class frm_EYSetPlanCode
     Try
       marrDiscount = Utility.BuildComboArray("DiscountCode", "DiscountCode", "DiscountCodeID", "", "", "", "", True)
     Catch
+      marrDiscount = New ArrayList()
     End Try
 
     Try
@@ -200,16 +201,19 @@ Public Class frm_EYSetPlanCode
     Try
       marrMktSeg = Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", "MarketSegID", "", "", "SegmentActive=1", "", True)
     Catch
+      marrMktSeg = New ArrayList()
     End Try
 
     Try
       marrReasonCode = Utility.BuildComboArray("SalesReasonForStay", "ReasonCode", "ReasonCodeID", "", "", "ReasonActive=1", "", True)
     Catch
+      marrReasonCode = New ArrayList()
     End Try
 
     Try
       marrRefCode = Utility.BuildComboArray("SalesReferralCode", "ReferralCode", "ReferralCodeID", "", "", "ReferralActive=1", "", True)
     Catch
+      marrRefCode = New ArrayList()
     End Try
 
     Call MapComboBoxesToGrid()
