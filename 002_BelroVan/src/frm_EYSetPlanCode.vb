@@ -406,10 +406,18 @@ Public Class frm_EYSetPlanCode
 
     If bChanges Then
       ' Only added, modified and deleted rows are sent. AcceptChanges runs after the update so the
-      ' next save does not resend them. If UpdateTable throws, the pending changes remain.
+      ' next save does not resend them. If UpdateTable throws, added rows are removed so the still
+      ' flagged grid rows add them again, and other changes stay pending.
       Dim dtChanges As DataTable = mdtPlanCodes.GetChanges
 
-      EZ_Yield.UpdateTable(dtChanges)
+      Try
+        EZ_Yield.UpdateTable(dtChanges)
+      Catch
+        For i As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+          If mdtPlanCodes.Rows(i).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(i)
+        Next
+        Throw
+      End Try
       mdtPlanCodes.AcceptChanges()
     End If
 
