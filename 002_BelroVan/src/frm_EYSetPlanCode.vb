@@ -609,6 +609,7 @@ Delete:
         dlg.Mode = frm_EYSetPCPop.PopulateMode.Populate
         dlg.PlanCodeID = grdPCode.Item(grdPCode.Row, 0)
         dlg.ShowDialog()
+        dlg.Dispose()
       End If
 
     End If
@@ -634,6 +635,7 @@ Delete:
         dlg.Mode = frm_EYSetPCPop.PopulateMode.UnAssign
         dlg.PlanCodeID = grdPCode.Item(grdPCode.Row, 0)
         dlg.ShowDialog()
+        dlg.Dispose()
       End If
 
     End If
