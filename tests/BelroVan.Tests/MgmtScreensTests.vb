@@ -1126,6 +1126,21 @@ Public Class MgmtScreensTests
             frmSMS.Close()
         Next
     End Sub
+    ''' <summary>The Expedia room types: a saved mapping moved to another property room type keeps the new one.</summary>
+    <Fact>
+    Public Sub ExpediaRoomTypeMappingKeepsThePropertyRoomTypeChangedOnIt()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0), (2, 'KNG', 'King', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO EX_RoomType (EX_RoomTypeID, EX_RoomType, RoomQualifier, MealCode, MaxAdults, VM_RoomTypeID) VALUES (1, 'STD', 'Q', 'RO', 2, 1)")
+        Using frm As New frm_EXSetRmType
+            frm.Show()
+            Application.DoEvents()
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdEXRT")
+            grd(1, 1) = 2
+            Run(frm, "grdEXRT_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 1))
+            Run(frm, "pbOK_Click", frm, EventArgs.Empty)
+        End Using
+        Assert.Equal(2, CInt(Scalar("SELECT VM_RoomTypeID FROM EX_RoomType WHERE EX_RoomTypeID = 1")))
+    End Sub
     ''' <summary>
     ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
     ''' the one room a reservation holds; the statistics recap of those days lists them too.
