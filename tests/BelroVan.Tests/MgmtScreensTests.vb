@@ -1141,6 +1141,19 @@ Public Class MgmtScreensTests
         End Using
         Assert.Equal(2, CInt(Scalar("SELECT VM_RoomTypeID FROM EX_RoomType WHERE EX_RoomTypeID = 1")))
     End Sub
+    ''' <summary>The Expedia sync error log sorted by arrival lists the reservations by date, across a new year.</summary>
+    <Fact>
+    Public Sub ExpediaSyncLogSortsByArrivalDate()
+        SQLServer.ExecSQL("INSERT INTO Reservation (ResID, RoomTypeID, ResStatusID, ArrivalDate, DepartureDate, Adults) VALUES (10, 1, 1, '2026-12-20', '2026-12-22', 2), (11, 1, 1, '2027-01-03', '2027-01-05', 2)")
+        SQLServer.ExecSQL("INSERT INTO CRS_ResSyncError ([TYPE], ResID, ErrorDesc) VALUES ('CR2', 10, 'Rate'), ('CR2', 11, 'Rate')")
+        Using frm As New frm_EXSyncLog With {.Mode = 1, .StartDate = #12/1/2026#, .EndDate = #1/31/2027#}
+            frm.Show()
+            Application.DoEvents()
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTWLog")
+            grd.Sort(C1.Win.C1FlexGrid.SortFlags.Ascending, 3)
+            Assert.Equal("10|11", CStr(grd(1, 0)) & "|" & CStr(grd(2, 0)))
+        End Using
+    End Sub
     ''' <summary>
     ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
     ''' the one room a reservation holds; the statistics recap of those days lists them too.
