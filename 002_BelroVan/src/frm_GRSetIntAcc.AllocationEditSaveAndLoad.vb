@@ -142,8 +142,8 @@ Partial Public Class frm_GRSetIntAcc
                 mdtDevice_CR.Rows(0)("MinsToBR") = 10
             End If
         End If
-        ' Any failure while committing or updating is swallowed, and Load_VM_GR still runs
-        ' afterwards.
+        ' Any failure while committing or updating is shown to the user, and Load_VM_GR is
+        ' then skipped.
         Try
             ' The save runs only when both the CRG row and the posting-code row exist.
             ' Otherwise mdtDevices and mdtDevicePA are not written either.
@@ -160,7 +160,9 @@ Partial Public Class frm_GRSetIntAcc
                 Tables.Update(mdtDevicePA)
                 Tables.Update(mdtDeviceIPC)
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
         End Try
         Load_VM_GR()
     End Sub
@@ -205,19 +207,20 @@ Partial Public Class frm_GRSetIntAcc
             gbCom2.Visible = True
             m_bFirstInit = False
             sbFillScreen()
-            ' Only employee 1 can edit the property ID and the URLs. The URLs are also made
-            ' read-only in the lines above.
-            If VM_EmpLogIn.EmployeeID = 1 Then
-                txtID.Enabled = True
-                txtURLUpdate.Enabled = True
-                txtURLRequest.Enabled = True
-            Else
-                txtID.Enabled = False
-                txtURLUpdate.Enabled = False
-                txtURLRequest.Enabled = False
-            End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
+        ' Only employee 1 can edit the property ID and the URLs. The URLs are also made
+        ' read-only in the lines above.
+        If VM_EmpLogIn.EmployeeID = 1 Then
+            txtID.Enabled = True
+            txtURLUpdate.Enabled = True
+            txtURLRequest.Enabled = True
+        Else
+            txtID.Enabled = False
+            txtURLUpdate.Enabled = False
+            txtURLRequest.Enabled = False
+        End If
         grdSeasons.Focus()
         ' This is set last so that AfterEdit ignores cell changes raised while the grids are
         ' being set up and filled.
