@@ -160,6 +160,7 @@ Partial Public Class frm_GRSetIntAcc
             frm = New frm_GRSetPlanCode
             frm.StartingLoc = PointToScreen(Location)
             frm.ShowDialog()
+            frm.Dispose()
 
             ' ShowDialog blocks, so saving and posting run only after the plan-code screen has
             ' closed.
@@ -290,6 +291,7 @@ Partial Public Class frm_GRSetIntAcc
             frm = New frm_GRFrotoAva
             frm.StartingLoc = PointToScreen(Location)
             frm.ShowDialog()
+            frm.Dispose()
         End If
 
     End Sub
@@ -340,6 +342,7 @@ Partial Public Class frm_GRSetIntAcc
             frm.Location = PointToScreen(Location)
             frm.BringToFront()
             frm.ShowDialog()
+            frm.Dispose()
 
             Cursor.Current = Cursors.WaitCursor
 
