@@ -50,6 +50,7 @@ Partial Public Class frm_GRSetIntAcc
         Dim frm As New frmSetTWPCOverride
         frm.StartingLoc = Me.PointToScreen(Me.Location)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub grdGRAlloc_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdGRAlloc.BeforeEdit
