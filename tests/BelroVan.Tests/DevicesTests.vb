@@ -60,6 +60,22 @@ Public Class DevicesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GenaResRoomTypeMappingSavesAChangedHotelRoomType()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc) VALUES (1, 'DBL', 'Double', 1), (2, 'KNG', 'King', 1)")
+        SQLServer.ExecSQL("INSERT INTO GR_RoomType (GR_RoomTypeID, GR_RoomType, RoomQualifier, MealCode, MaxAdults, VM_RoomTypeID) VALUES (7, 'A1D', 'STD', 'RO', 2, 1)")
+
+        Using frm As New frm_GRSetRmType
+            frm.Show()
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGRRT")
+            grd(1, 1) = 2
+            frm.GetType().GetMethod("grdGRRT_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 1)})
+            Click(frm, "pbOK_Click")
+        End Using
+
+        Assert.Equal(2, CInt(SQLServer.ExecSQLReturnDT("SELECT VM_RoomTypeID FROM GR_RoomType WHERE GR_RoomTypeID = 7").Rows(0)(0)))
+    End Sub
+
     ''' <summary>
     ''' Opens a new reservation and clicks its Scan ID button with the scanner's card folder set, while a
     ''' timer answers the dialogs: the nth region prompt with the nth of sRegionButtons, a message box with
