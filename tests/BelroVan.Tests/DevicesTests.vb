@@ -76,6 +76,22 @@ Public Class DevicesTests
         Assert.Equal(2, CInt(SQLServer.ExecSQLReturnDT("SELECT VM_RoomTypeID FROM GR_RoomType WHERE GR_RoomTypeID = 7").Rows(0)(0)))
     End Sub
 
+    <Fact>
+    Public Sub GenaResPlanCodesReloadedShowNoMarketSegmentOfTheRowBefore()
+        SQLServer.ExecSQL("INSERT INTO GR_PlanCode (GR_PlanCodeID, PlanCode, PlanCodeDesc, DiscountCodeID, MarketSegmentID) VALUES (1, 'MKT', 'Market', 1, 5)")
+
+        Using frm As New frm_GRSetPlanCode
+            frm.Show()
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdPCode")
+            Assert.Equal(5, grd(1, 7))
+            ' A plan code saved without a market segment sorts first when the grid is reloaded.
+            SQLServer.ExecSQL("INSERT INTO GR_PlanCode (GR_PlanCodeID, PlanCode, PlanCodeDesc, DiscountCodeID) VALUES (2, 'ADV', 'Advance', 2)")
+            frm.GetType().GetMethod("SetupGrid", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, Nothing)
+            Assert.Equal("ADV", CStr(grd(1, 2)))
+            Assert.Null(grd(1, 7))
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Opens a new reservation and clicks its Scan ID button with the scanner's card folder set, while a
     ''' timer answers the dialogs: the nth region prompt with the nth of sRegionButtons, a message box with
