@@ -260,7 +260,7 @@ Partial Public Class frm_IPSetIntAcc
         If bFormLoaded Then 'need the check if a layout changed event is occuring on a form load--- don't run anything!
 
             ' ApplyDiscounts reads m_RowRT for its allocation cap, so when it runs from this event
-            ' m_RowRT already holds the newly selected row.
+            ' m_RowRT is set to the row being left for that call.
             m_RowRT = e.NewRange.r2
 
             'reset last alloc variable
@@ -280,7 +280,9 @@ Partial Public Class frm_IPSetIntAcc
                                 ' run before m_iSelected_IPRTID is overwritten below and before
                                 ' PopulateAllocations clears and refills grdILAlloc. Otherwise
                                 ' those edits are lost or written under the new room type.
+                                m_RowRT = e.OldRange.r2
                                 ApplyDiscounts()
+                                m_RowRT = e.NewRange.r2
                                 'applying room types after discount copy is just copying numbers from rt inclusions list into allocated
                                 ApplyRoomTypes()
                             End If
