@@ -479,7 +479,7 @@ Partial Public Class frm_IPSetIntAcc
                     If CInt(grdILAlloc.Item(e.Row, 8)) <= 0 AndAlso CBool(grdILAlloc.Item(e.Row, 1)) Then
                         MsgBox(Me.m_sMsg_58_Cannot_set_to_Zero_Please_uncheck_thi)
                         e.Cancel = True
-                        grdILAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Rows(e.Row - 1)("Allocated"))
+                        grdILAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Select("IP_PlanCodeID=" & CInt(grdILAlloc.Item(e.Row, 11)))(0)("Allocated"))
                         Exit Sub
                     End If
                 End If
