@@ -403,7 +403,8 @@ Partial Public Class frm_IPSetIntAcc
     End Sub
 
     Private Sub btnPing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPing.Click
-        Dim objTest As New System.Net.WebClient()
+        Using objTest As New System.Net.WebClient()
+        End Using
     End Sub
     Private Sub txtPwd_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPwd.Validating
 
