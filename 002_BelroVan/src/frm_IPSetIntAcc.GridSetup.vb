@@ -125,11 +125,9 @@ Partial Public Class frm_IPSetIntAcc
 
             'IP Season Grid
             .grdSeasons.Clear()
-            ' The grid starts with the header plus one row, and each pass adds a row but writes to
-            ' row i + 1. So the data fills rows 1..n and the last row stays blank. For example, 3
-            ' seasons give 5 rows: data in rows 1 to 3 and row 4 empty. With no seasons, only the
-            ' blank row 1 follows the header.
-            .grdSeasons.Rows.Count = 2
+            ' The grid starts with the header row only, and each pass adds a row and writes to
+            ' row i + 1. So the data fills rows 1..n, with no blank row after them.
+            .grdSeasons.Rows.Count = 1
             .grdSeasons.Cols(0).AllowEditing = False
             .grdSeasons.Cols(0).Visible = False
             .grdSeasons.Cols(10).AllowEditing = False
