@@ -97,8 +97,8 @@ Partial Public Class frm_IPSetIntAcc
         bf = bFormLoaded
         bFormLoaded = False
         grdILRT.Clear()
-        ' These are the header and row 1. Each pass adds a row and fills row i + 1, so 3 room
-        ' types give 5 rows, the last one empty.
+        ' These are the header and row 1. The fill below starts again from the header alone, so
+        ' each pass adds a row and fills row i + 1, with no blank row after the room types.
         grdILRT.Rows.Count = 2
 
         grdILRT.Cols(0).AllowEditing = False
@@ -162,6 +162,7 @@ Partial Public Class frm_IPSetIntAcc
             mdtIPRT = BelroVan.Business.InnPoints.GetIPRoomTypes(m_iSelectedSeasonID)
 
             i = 0
+            grdILRT.Rows.Count = 1
             bFormLoaded = False
 
             While (i < mdtIPRT.Rows.Count)
