@@ -44,7 +44,7 @@ Partial Public Class frm_ILSetIntAcc
 				' Acts only on a real row change, and only when the grid has at least one data row
 				' besides the caption row.
 				If e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
-					If grdSeasons.Row > 0 Then
+					If e.NewRange.r2 > 0 Then
 
 						' Reselecting the current season keeps the room-type grid and its unsaved
 						' edits. A column 0 value of -1 marks a season not stored yet, which is
