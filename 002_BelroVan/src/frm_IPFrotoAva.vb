@@ -157,9 +157,11 @@ Public Class frm_IPFrotoAva
             marrStatus.Insert(0, New ComboArray("", 0))
             marrStatus.Insert(0, New ComboArray(m_sMsg_3_UC_NA, -1))
             For Each cbTW_ST In marrStatus
-                ' Hashtable.Add throws on a duplicate key. An IP_Status row with ID 0 or -1 would
-                ' therefore end up in the Catch, and no column would get its DataMap.
-                ht_TW_ST.Add(CInt(cbTW_ST.ID), CStr(cbTW_ST.Description))
+                ' The first entry for an ID is kept, so an ID -1 or 0 from IP_Status keeps the
+                ' name inserted above.
+                If Not ht_TW_ST.ContainsKey(CInt(cbTW_ST.ID)) Then
+                    ht_TW_ST.Add(CInt(cbTW_ST.ID), CStr(cbTW_ST.Description))
+                End If
             Next
             ' Each day column shares one map, so the cells hold status IDs and display their
             ' descriptions.
