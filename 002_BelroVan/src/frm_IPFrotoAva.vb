@@ -524,7 +524,7 @@ Public Class frm_IPFrotoAva
     End Sub
 
     Private Sub grdRoomAva_DoubleClick(sender As Object, e As EventArgs) Handles grdRoomAva.DoubleClick
-        Dim frm_StatusLU As New frm_IPFroStatusLU
+        Using frm_StatusLU As New frm_IPFroStatusLU
         Dim RoomTypeID As Integer
         Dim PCStr As String
         Dim nDiscCodeID As Integer
@@ -666,6 +666,7 @@ Public Class frm_IPFrotoAva
 
             End If
         End If
+        End Using
     End Sub
 
     Private Sub cboPlanCode_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboPlanCode.SelectionChangeCommitted
@@ -709,7 +710,7 @@ Public Class frm_IPFrotoAva
     End Sub
 
     Private Sub pbApplyRange_Click(sender As Object, e As EventArgs) Handles pbApplyRange.Click
-        Dim frm_AvailStatus As New frm_IPAvailStatus
+        Using frm_AvailStatus As New frm_IPAvailStatus
 
         If IsDate(Trim(txtSDDate.Text)) AndAlso CDate(Trim(txtSDDate.Text)) > VM_Date.gdatDefaultDate Then
             frm_AvailStatus.StartDate = txtSDDate.Text
@@ -728,5 +729,6 @@ Public Class frm_IPFrotoAva
             End If
         End If
 
+        End Using
     End Sub
 End Class
