@@ -204,17 +204,17 @@ Partial Public Class frm_IPSetPCPop
                                             ' Only seasons with a positive IP_SeasonID are
                                             ' written.
                                             If CInt(dr("IP_SeasonID")) > 0 Then
-                                                ' IIf evaluates both arguments, so the season's code
-                                                ' columns and the grid cells are converted on every
-                                                ' call whatever chkDefault says. A failing
-                                                ' conversion lands in the Catch below.
+                                                ' If evaluates only the branch chkDefault points to,
+                                                ' so the season's code columns are read only when
+                                                ' the defaults are used. A failing conversion lands
+                                                ' in the Catch below.
                                                 InnPoints.PCPopulateUpdate(CInt(Me.cboPlanCode.SelectedValue), vDiscountCodeID,
                                                                            dr("IP_SeasonID"), dr("VMSeasonID"), intVMRoomTypeID,
                                                                            CInt(Me.grdILRT.GetData(vRow, 6)),
-                                                                           CInt(IIf(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(Me.cboGTWD.SelectedValue))),
-                                                                           CInt(IIf(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(Me.cboGTWE.SelectedValue))),
-                                                                           CInt(IIf(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(Me.cboCPWD.SelectedValue))),
-                                                                           CInt(IIf(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(Me.cboCPWE.SelectedValue))),
+                                                                           CInt(If(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(Me.cboGTWD.SelectedValue))),
+                                                                           CInt(If(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(Me.cboGTWE.SelectedValue))),
+                                                                           CInt(If(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(Me.cboCPWD.SelectedValue))),
+                                                                           CInt(If(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(Me.cboCPWE.SelectedValue))),
                                                                            CDec(IIf(Me.grdILRT.GetDataDisplay(vRow, 7) <> "", CDec(Me.grdILRT.GetData(vRow, 7)), 0)),
                                                                            CInt(IIf(Me.grdILRT.GetDataDisplay(vRow, 8) <> "", CInt(Me.grdILRT.GetData(vRow, 8)), 0)),
                                                                            CDec(IIf(Me.grdILRT.GetDataDisplay(vRow, 9) <> "", CDec(Me.grdILRT.GetData(vRow, 9)), 0)),
@@ -273,10 +273,10 @@ Partial Public Class frm_IPSetPCPop
                                                 InnPoints.PCPopulateUpdate(CInt(Me.cboPlanCode.SelectedValue), vDiscountCodeID,
                                                                            dr("IP_SeasonID"), dr("VMSeasonID"), intVMRoomTypeID,
                                                                            CInt(Me.grdILRT.GetData(vRow, 6)),
-                                                                           CInt(IIf(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(Me.cboGTWD.SelectedValue))),
-                                                                           CInt(IIf(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(Me.cboGTWE.SelectedValue))),
-                                                                           CInt(IIf(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(Me.cboCPWD.SelectedValue))),
-                                                                           CInt(IIf(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(Me.cboCPWE.SelectedValue))),
+                                                                           CInt(If(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(Me.cboGTWD.SelectedValue))),
+                                                                           CInt(If(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(Me.cboGTWE.SelectedValue))),
+                                                                           CInt(If(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(Me.cboCPWD.SelectedValue))),
+                                                                           CInt(If(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(Me.cboCPWE.SelectedValue))),
                                                                            CDec(IIf(Me.grdILRT.GetDataDisplay(vRow, 7) <> "", CDec(Me.grdILRT.GetData(vRow, 7)), 0)),
                                                                            CInt(IIf(Me.grdILRT.GetDataDisplay(vRow, 8) <> "", CInt(Me.grdILRT.GetData(vRow, 8)), 0)),
                                                                            CDec(IIf(Me.grdILRT.GetDataDisplay(vRow, 9) <> "", CDec(Me.grdILRT.GetData(vRow, 9)), 0)),
