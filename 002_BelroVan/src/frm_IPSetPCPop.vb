@@ -304,12 +304,13 @@ Partial Public Class frm_IPSetPCPop
             Else
                 'VM with no GDS CODE chosen
                 MsgBox("Error: Valid Travel Click Plancode to VM DiscountCode lookup not found")
+                Exit Sub
             End If
         Else
             MsgBox("Error: Active Seasons not found!")
+            Exit Sub
         End If
-        ' Reached on every path past validation, including the error messages above, so the caller
-        ' gets OK whether or not anything was written.
+        ' Reached once validation passes and the season and discount code lookups succeed.
         Me.DialogResult = DialogResult.OK
 
         Me.Close()
