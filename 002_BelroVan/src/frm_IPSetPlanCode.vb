@@ -611,6 +611,7 @@ Public Class frm_IPSetPlanCode
                 frm.Mode = frm_IPSetPCPop.PopulateMode.Populate
                 frm.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 frm.ShowDialog()
+                frm.Dispose()
             End If
         End If
     End Sub
@@ -640,6 +641,7 @@ Public Class frm_IPSetPlanCode
                 frm.Mode = frm_IPSetPCPop.PopulateMode.UnAssign
                 frm.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 frm.ShowDialog()
+                frm.Dispose()
             End If
         End If
     End Sub
