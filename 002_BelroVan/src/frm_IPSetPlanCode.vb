@@ -138,12 +138,18 @@ Public Class frm_IPSetPlanCode
             ' columns must never be null.
             If Not mdtPlanCodes.Rows(i)("MarketSegmentID") Is DBNull.Value Then
                 grdPCode(i + 1, 7) = CInt(mdtPlanCodes.Rows(i)("MarketSegmentID"))
+            Else
+                grdPCode(i + 1, 7) = Nothing
             End If
             If Not mdtPlanCodes.Rows(i)("ReasonCodeID") Is DBNull.Value Then
                 grdPCode(i + 1, 8) = CInt(mdtPlanCodes.Rows(i)("ReasonCodeID"))
+            Else
+                grdPCode(i + 1, 8) = Nothing
             End If
             If Not mdtPlanCodes.Rows(i)("ReferralMethodID") Is DBNull.Value Then
                 grdPCode(i + 1, 9) = CInt(mdtPlanCodes.Rows(i)("ReferralMethodID"))
+            Else
+                grdPCode(i + 1, 9) = Nothing
             End If
             grdPCode(i + 1, 10) = CBool(mdtPlanCodes.Rows(i)("UpdateCRSRates"))
             grdPCode(i + 1, 11) = CBool(mdtPlanCodes.Rows(i)("UpdateCRSStatus"))
