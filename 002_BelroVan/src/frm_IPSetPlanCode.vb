@@ -164,6 +164,7 @@ Public Class frm_IPSetPlanCode
         Try
             Me.marrDiscount = utility.BuildComboArray("DiscountCode", "DiscountCode", "DiscountCodeID", "", "", "", "", True)
         Catch ex As Exception
+            Me.marrDiscount = New ArrayList
         End Try
 
         Try
@@ -178,18 +179,21 @@ Public Class frm_IPSetPlanCode
             Me.marrMktSeg = utility.BuildComboArray("SalesMarketSegment", "MarketSegment", "MarketSegID", "", "", _
                                 "SegmentActive=1", "", True)
         Catch ex As Exception
+            Me.marrMktSeg = New ArrayList
         End Try
 
         Try
             Me.marrReasonCode = utility.BuildComboArray("SalesReasonForStay", "ReasonCode", "ReasonCodeID", "", "", _
                                 "ReasonActive=1", "", True)
         Catch ex As Exception
+            Me.marrReasonCode = New ArrayList
         End Try
         Try
 
             Me.marrRefCode = utility.BuildComboArray("SalesReferralCode", "ReferralCode", "ReferralCodeID", "", "", _
                                 "ReferralActive=1", "", True)
         Catch ex As Exception
+            Me.marrRefCode = New ArrayList
         End Try
 
         MapComboBoxesToGrid()
