@@ -162,10 +162,11 @@ Public Class frm_IPSetRevType
         End If
 
         ' Checked after trimming, so a 31-character name is rejected; the row is then not flagged
-        ' and is not saved unless an earlier edit flagged it.
+        ' and the stored name is put back.
         If Len(Trim(CStr(grdAPT.Item(e.Row, 1)))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT.Item(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT.Item(e.Row, 0)))(0)("Description"))
             Exit Sub
         End If
         ' Any other accepted edit, including unchecking column 3, marks the row for saving.
