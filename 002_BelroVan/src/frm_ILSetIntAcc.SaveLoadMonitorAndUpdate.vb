@@ -481,15 +481,17 @@ Partial Public Class frm_ILSetIntAcc
 
 
         ' Row 1 is the first data row. Columns 0 to 2 are taken as the season ID, start date and
-        ' end date. With no season rows this throws, and Load's Catch skips the rest of setup.
-        m_iSelectedSeasonID = grdSeasons(1, 0)
-        m_dSeasonStartDate = grdSeasons(1, 1)
-        m_dSeasonEndDate = grdSeasons(1, 2)
+        ' end date, when the grid has such a row.
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = grdSeasons(1, 0)
+            m_dSeasonStartDate = grdSeasons(1, 1)
+            m_dSeasonEndDate = grdSeasons(1, 2)
+        End If
 
         Call SetupComboBoxes()
 
         grdSeasons.Select(0, 1, True)
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
 
     End Sub
 
