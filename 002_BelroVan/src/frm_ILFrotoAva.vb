@@ -106,7 +106,7 @@ Public Class frm_ILFrotoAva
         If cboPlanCode.Items.Count > 0 Then
             cboPlanCode.SelectedIndex = 0
             m_SelectedPCID = CInt(cboPlanCode.SelectedValue)
-            m_SelectedPC = cboPlanCode.SelectedText
+            m_SelectedPC = Trim(UCase(cboPlanCode.Text))
             m_SelectedDCID = GetDiscountCodeIDByPlanCodeID(m_SelectedPCID)
         Else
             m_SelectedPCID = 0
