@@ -1155,6 +1155,26 @@ Public Class MgmtScreensTests
         End Using
     End Sub
     ''' <summary>
+    ''' The InnLink season copy: a destination season typed that is not on its list is refused, and
+    ''' the screen does not close as copied.
+    ''' </summary>
+    <Fact>
+    Public Sub InnLinkSeasonCopyRefusesADestinationNotOnItsList()
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'LOW', 'Low 2027', '2027-01-01', '2027-06-30'), (2, 'HIGH', 'High 2027', '2027-07-01', '2027-12-31')")
+        SQLServer.ExecSQL("INSERT INTO IL_ConfirmationCode (IL_ConfirmationCodeID, ConfCode, ConfCodeDesc) VALUES (1, 'GT', 'Guaranteed')")
+        SQLServer.ExecSQL("INSERT INTO IL_CXLCode (IL_CXLCodeID, CodeDesc, ListOrderID) VALUES (1, '24 HOURS', 1)")
+        Using frm As New frm_ILSetRatCopy With {.SourceSeasonID = 1}
+            frm.Show()
+            Application.DoEvents()
+            Find(Of ComboBox)(frm, "cboTo").Text = "High 2028"
+            For Each sCode As String In {"cboWDConfirm", "cboWEConfirm", "cboWDCXL", "cboWECXL"}
+                Find(Of ComboBox)(frm, sCode).SelectedIndex = 1
+            Next
+            Assert.Equal({"Please selected a valid Season."}, Answering(Sub() Run(frm, "pbOK_Click", frm, EventArgs.Empty)))
+            Assert.NotEqual(DialogResult.OK, frm.DialogResult)
+        End Using
+    End Sub
+    ''' <summary>
     ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
     ''' the one room a reservation holds; the statistics recap of those days lists them too.
     ''' </summary>
