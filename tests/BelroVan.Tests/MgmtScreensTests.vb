@@ -1175,6 +1175,26 @@ Public Class MgmtScreensTests
         End Using
     End Sub
     ''' <summary>
+    ''' The InnLink room type links: a link given another room type keeps it, and a room type picked
+    ''' twice is refused and left out of the save.
+    ''' </summary>
+    <Fact>
+    Public Sub InnLinkRoomTypeLinkTakesItsNewRoomTypeAndLeavesOutARefusedOne()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc) VALUES (1, 'KING', 'King', 1), (2, 'QUEEN', 'Queen', 1)")
+        SQLServer.ExecSQL("INSERT INTO IL_RoomType (IL_RoomTypeID, IL_RoomType, RoomQualifier, MealCode, MaxAdults, VM_RoomTypeID) VALUES (1, 'KNG', 'RO', 'NO', 2, 1)")
+        Using frm As New frm_ILSetRmType
+            frm.Show()
+            Application.DoEvents()
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdILRT")
+            For Each iRow As Integer In {1, 2}
+                grd(iRow, 1) = 2
+                Assert.Equal(If(iRow = 1, 0, 1), Answering(Sub() Run(frm, "grdILRT_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(iRow, 1))).Count)
+            Next
+            Run(frm, "pbOK_Click", frm, EventArgs.Empty)
+        End Using
+        Assert.Equal("1|2", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT IL_RoomTypeID, VM_RoomTypeID FROM IL_RoomType").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1))))
+    End Sub
+    ''' <summary>
     ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
     ''' the one room a reservation holds; the statistics recap of those days lists them too.
     ''' </summary>
