@@ -1915,6 +1915,16 @@ CREATE TABLE SeasonDiscountRate (
     RatePerOne decimal(19,4) NULL, RatePerTwo decimal(19,4) NULL, RatePerThree decimal(19,4) NULL,
     RatePerFour decimal(19,4) NULL, RatePerFive decimal(19,4) NULL, RatePerSix decimal(19,4) NULL
 );
+-- The Copy Season screen's room type offsets, in its grid's columns' order (it inserts without column names): the room
+-- type, its code and description, and the amounts typed to offset its weekday and its weekend rates by in the new season
+-- (Management.CopySeason adds them to the new season's rates).
+CREATE TABLE ForCopyRmSeason (
+    RoomTypeID int NOT NULL,
+    RoomType nvarchar(10) NULL,
+    Description nvarchar(50) NULL,
+    Weekday_OFFSET decimal(19,4) NOT NULL DEFAULT 0,
+    Weekend_OFFSET decimal(19,4) NOT NULL DEFAULT 0
+);
 -- A season's packages and their parts, in the columns' order of the package set-up grids: the package's
 -- code, description, accounting code, nights and the discount code of its room revenue; a part's accounting code, its
 -- amount for 1 (Amount) to 6 persons, a child's and whether it posts separately.

@@ -317,9 +317,9 @@ Public NotInheritable Class Management
     End Function
 
     ''' <summary>
-    ''' Makes a new season from dStart to dEnd as a copy of a season, with its room type rates,
-    ''' discount code rates and packages, and the given confirmation and cancellation codes for
-    ''' week days and weekends.
+    ''' Makes a new season from dStart to dEnd as a copy of a season, with its room type rates and
+    ''' discount code rates (plus the offsets of ForCopyRmSeason) and packages, and the given
+    ''' confirmation and cancellation codes for week days and weekends.
     ''' </summary>
     Public Shared Sub CopySeason(ByVal iSourceSeasonID As Integer, ByVal dStart As Date, ByVal dEnd As Date, ByVal sDescription As String,
                                  ByVal iWDConfirmID As Integer, ByVal iWEConfirmID As Integer, ByVal iWDCXLID As Integer, ByVal iWECXLID As Integer)
@@ -329,9 +329,19 @@ Public NotInheritable Class Management
             {"WD_ConfirmCodeID", If(iWDConfirmID > 0, CObj(iWDConfirmID), DBNull.Value)}, {"WE_ConfirmCodeID", If(iWEConfirmID > 0, CObj(iWEConfirmID), DBNull.Value)},
             {"WD_CXLCodeID", If(iWDCXLID > 0, CObj(iWDCXLID), DBNull.Value)}, {"WE_CXLCodeID", If(iWECXLID > 0, CObj(iWECXLID), DBNull.Value)}}
         Dim iNewID As Integer = InsertCopy(dtSeason.Rows(0), "Season", "SeasonID", oCodes)
-        For Each sTable As String In New String() {"SeasonRate", "SeasonDiscountRate"}
+        For Each sTable As String In New String() {"SeasonRate", "SeasonDiscountRate", "VM_YieldSeasonDisc"}
             For Each dr As DataRow In ReadDT("SELECT * FROM [" & sTable & "] WHERE SeasonID = @ID", sTable, Param("@ID", iSourceSeasonID)).Rows
                 InsertCopy(dr, sTable, sTable & "ID", New Dictionary(Of String, Object) From {{"SeasonID", iNewID}})
+            Next
+        Next
+        ' The offsets typed on the Copy Season screen (ForCopyRmSeason) are added to the rates copied: the weekday one to the
+        ' room type rates (SeasonRate, every night) and to the discount codes' weekday rates, the weekend one to their weekend
+        ' rates (VM_YieldSeasonDisc); a rate of 0 or none stays, as on the rate tier offset screen.
+        For Each dr As DataRow In ReadDT("SELECT RoomTypeID, Weekday_OFFSET, Weekend_OFFSET FROM [ForCopyRmSeason]", "ForCopyRmSeason").Rows
+            For Each oRates As Tuple(Of String, String, Integer) In {Tuple.Create("SeasonRate", "", 1), Tuple.Create("VM_YieldSeasonDisc", "_WD", 1), Tuple.Create("VM_YieldSeasonDisc", "_WE", 2)}
+                Dim sSuffix As String = oRates.Item2
+                Exec("UPDATE [" & oRates.Item1 & "] SET " & String.Join(", ", {"One", "Two", "Three", "Four", "Five", "Six"}.Select(Function(n) "RatePer" & n & sSuffix & " = CASE WHEN RatePer" & n & sSuffix & " <> 0 THEN RatePer" & n & sSuffix & " + @Offset ELSE RatePer" & n & sSuffix & " END")) &
+                     " WHERE SeasonID = @ID AND RoomTypeID = @RoomTypeID", Param("@Offset", dr(oRates.Item3)), Param("@ID", iNewID), Param("@RoomTypeID", dr(0)))
             Next
         Next
         For Each dr As DataRow In ReadDT("SELECT PackageID FROM [Package] WHERE SeasonID = @ID", "Package", Param("@ID", iSourceSeasonID)).Rows
