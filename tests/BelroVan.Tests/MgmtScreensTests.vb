@@ -1027,6 +1027,38 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' Copy Season, opened from the Seasons screen's Copy button: the room type's offsets typed into
+    ''' its grid (weekday 15, weekend 5) are kept in ForCopyRmSeason and added to the rates the new
+    ''' season copies: the weekday one to the room rates (100 and 110 become 115 and 125; a rate not
+    ''' set stays unset) and to a discount code's weekday rate, the weekend one to its weekend rate.
+    ''' </summary>
+    <Fact>
+    Public Sub CopySeasonAddsTheOffsetsTypedToTheCopiedRates()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'LOW', 'Low 2027', '2027-01-01', '2027-06-30')")
+        SQLServer.ExecSQL("INSERT INTO SeasonRate (SeasonID, RoomTypeID, RatePerOne, RatePerTwo, TierLevel) VALUES (1, 1, 100, 110, 0)")
+        SQLServer.ExecSQL("INSERT INTO VM_YieldSeasonDisc (SeasonID, RoomTypeID, DiscountCodeID, RatePerOne_WD, RatePerOne_WE) VALUES (1, 1, 1, 90, 95)")
+        Dim frmSeason As frmSetRatSea = OpenScreen(Of frmSetRatSea)(OpenModule(Of frmManagement)(), "Management.RateSeasons")
+        Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frmSeason, "grdSeason").Row = 0
+        Dim seen As List(Of String) = Answering(Sub() Run(frmSeason, "pbCopy_Click", frmSeason, EventArgs.Empty),
+                                                Sub(f)
+                                                    Find(Of TextBox)(f, "txtStartDate").Text = New Date(2028, 1, 1).ToShortDateString()
+                                                    Find(Of TextBox)(f, "txtEndDate").Text = New Date(2028, 6, 30).ToShortDateString()
+                                                    Find(Of TextBox)(f, "txtDesc").Text = "Low 2028"
+                                                    Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdCopy_RoomType")
+                                                    grd(1, 4) = "15"
+                                                    grd(1, 5) = "5"
+                                                    Run(f, "pbOK_Click", f, EventArgs.Empty)
+                                                End Sub)
+        Assert.Equal({"frmSetRatCopySeason"}, seen)
+        Assert.Equal("1|DBL|Double|15|5", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT * FROM ForCopyRmSeason").Rows(0).ItemArray.Select(Function(o) If(TypeOf o Is String, CStr(o), CDec(o).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))))
+        Dim r As DataRow = SQLServer.ExecSQLReturnDT("SELECT R.RatePerOne, R.RatePerTwo, R.RatePerThree FROM SeasonRate R JOIN Season S ON S.SeasonID = R.SeasonID WHERE S.Description = 'Low 2028'").Rows(0)
+        Assert.Equal("115.00|125.00|True", Format(r(0), "0.00") & "|" & Format(r(1), "0.00") & "|" & IsDBNull(r(2)))
+        r = SQLServer.ExecSQLReturnDT("SELECT D.RatePerOne_WD, D.RatePerOne_WE FROM VM_YieldSeasonDisc D JOIN Season S ON S.SeasonID = D.SeasonID WHERE S.Description = 'Low 2028'").Rows(0)
+        Assert.Equal("105.00|100.00", Format(r(0), "0.00") & "|" & Format(r(1), "0.00"))
+    End Sub
+
+    ''' <summary>
     ''' Accounting codes and taxes: a new code with the code of another or with no posting category
     ''' is refused, one with its own code kept with its ledger, side, category and description; a
     ''' ledger change cancelled is not saved with the next code; the tax screen refuses a new tax
