@@ -359,7 +359,7 @@ Public Class frm_MRAvailStatus
 
                                     If B00 = True Then
                                         aCmdList.Clear()
-                                        aCmdList = MR_PSTATUS_1Up(dtCurDate, dtCurDate, dr.Item("VM_RoomTypeID"), Trim(cboPlanCode.Text), sStat, nNumNights)
+                                        aCmdList = MR_PSTATUS_1Up(dtCurDate, dtCurDate, dr.Item("VM_RoomTypeID"), If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), sStat, nNumNights)
                                         For i = 0 To aCmdList.Count - 1
                                             DeviceServer.sbSendMR(enFNCodesToMR.ksiResType, aCmdList(i))
                                         Next
