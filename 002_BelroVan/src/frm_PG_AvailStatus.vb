@@ -384,7 +384,7 @@ Public Class frm_PG_AvailStatus
                                         bExRule = True
                                 End Select
                                 If bExRule Then
-                                    sRes = Pegasus.PG_PSTATUS_1Up(dtCurDate, dtCurDate, CInt(oDataView("VM_RoomTypeID")), Trim(cboPlanCode.Text), sStatus, iNumNights)
+                                    sRes = Pegasus.PG_PSTATUS_1Up(dtCurDate, dtCurDate, CInt(oDataView("VM_RoomTypeID")), If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), sStatus, iNumNights)
 
                                     'Send String To Pegasus
                                     If Not sRes = "" Then
