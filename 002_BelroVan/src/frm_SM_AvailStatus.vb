@@ -342,7 +342,7 @@ cont2:
                             End If
 
                             If bCont Then
-                                sCRS = SiteMinder.SM_PSTATUS_1Up(iStartTypeID, iStartTypeID, CInt(dvrow("VM_RoomTypeID")), Trim(cboPlanCode.Text), sCode, iEndSell)
+                                sCRS = SiteMinder.SM_PSTATUS_1Up(iStartTypeID, iStartTypeID, CInt(dvrow("VM_RoomTypeID")), If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), sCode, iEndSell)
                                 If sCRS <> "" Then
                                     Globals.DeviceServer.sbSendSM(enFNCodesToSM.SM_BLOCKAVAIL, sCRS)
                                 End If
