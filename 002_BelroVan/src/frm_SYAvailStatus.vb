@@ -355,7 +355,7 @@ Public Class frm_SYAvailStatus
 
                                 If IsCBD Then
                                     strCmd = SynXis.SY_PSTATUS_1Up(aCurFirst, aCurFirst, CInt(oRow.Item("VM_RoomTypeID")), _
-                                                Trim(cboPlanCode.Text), sStatus, NumNights)
+                                                If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), sStatus, NumNights)
                                     If Not strCmd = "" Then Globals.DeviceServer.sbSendSY(enFNCodesToSY.WB_Command, strCmd)
                                 Else
                                     strCmd = ""
