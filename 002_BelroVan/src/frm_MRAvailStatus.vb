@@ -95,12 +95,16 @@ Public Class frm_MRAvailStatus
 
         ' The start date is clamped to the accounting date, and then the end date to the start
         ' date, so the range is never reversed.
-        m_StartDate = CDate(Trim(txtDtFrom.Text))
+        If IsDate(Trim(txtDtFrom.Text)) Then
+            m_StartDate = CDate(Trim(txtDtFrom.Text))
+        End If
         If DateTime.Compare(m_AuditDate, m_StartDate) > 0 Then
             m_StartDate = m_AuditDate
         End If
 
-        m_EndDate = CDate(Trim(txtDtTo.Text))
+        If IsDate(Trim(txtDtTo.Text)) Then
+            m_EndDate = CDate(Trim(txtDtTo.Text))
+        End If
         If DateTime.Compare(m_StartDate, m_EndDate) > 0 Then
             m_EndDate = m_StartDate
         End If
