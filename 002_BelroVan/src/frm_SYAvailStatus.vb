@@ -112,9 +112,9 @@ Public Class frm_SYAvailStatus
         End Select
         ' Both boxes are re-read after any pick. Start is never before the audit date and end is
         ' never before start.
-        m_StartDate = CDate(Trim(txtDtFrom.Text))
+        If IsDate(Trim(txtDtFrom.Text)) Then m_StartDate = CDate(Trim(txtDtFrom.Text))
         If (m_AuditDate > m_StartDate) Then m_StartDate = m_AuditDate
-        m_EndDate = CDate(Trim(txtDtTo.Text))
+        If IsDate(Trim(txtDtTo.Text)) Then m_EndDate = CDate(Trim(txtDtTo.Text))
         If m_StartDate > m_EndDate Then m_EndDate = m_StartDate
         txtDtFrom.Text = m_StartDate.ToShortDateString
         txtDtTo.Text = m_EndDate.ToShortDateString
