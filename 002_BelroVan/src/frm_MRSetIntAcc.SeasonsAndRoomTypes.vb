@@ -29,7 +29,7 @@ Partial Public Class frm_MRSetIntAcc
                 m_LastAllocRowChanged = -1
                 PopulateRoomTypes()
             ElseIf e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
-                If grdSeasons.Row > 0 Then
+                If e.NewRange.r2 > 0 Then
                     'GRID.Row > 0 then for allow changing tier level while movign around grid
                     If Not m_iSelectedSeasonID = CInt(grdSeasons(e.NewRange.r2, 0)) AndAlso CInt(grdSeasons(e.NewRange.r2, 0)) <> -1 Then
                         ' Must stay ahead of the ID updates below. ApplyRoomTypes writes cutoffs
