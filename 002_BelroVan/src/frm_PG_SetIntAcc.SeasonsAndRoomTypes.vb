@@ -38,7 +38,7 @@ Partial Public Class frm_PG_SetIntAcc
 
             ElseIf e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
 
-                If grdSeasons.Row > 0 Then
+                If e.NewRange.r2 > 0 Then
 
                     ' Moving to the season that is already selected does nothing.
                     If m_iSelectedSeasonID <> CType(grdSeasons.Item(e.NewRange.r2, 0), Int32) AndAlso CType(grdSeasons.Item(e.NewRange.r2, 0), Int32) <> -1 Then 'NOT New
