@@ -28,7 +28,7 @@ Partial Public Class frm_SM_SetIntAcc
                 Me.PopulateRoomTypes()
             Else
                 If e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
-                    If grdSeasons.Row > 0 Then
+                    If e.NewRange.r2 > 0 Then
                         ' The two Apply calls must run before m_iSelectedSeasonID and the season
                         ' dates are overwritten. ApplyRoomTypes saves against the current
                         ' selection, so reversing the order would write the old rows to the new
