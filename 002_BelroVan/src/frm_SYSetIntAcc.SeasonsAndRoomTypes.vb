@@ -39,7 +39,7 @@ Partial Public Class frm_SYSetIntAcc
                 ' when the selected row really changes and the grid has at least one row below the
                 ' header.
                 If e.OldRange.r2 = e.NewRange.r2 = False And Me.grdSeasons.Rows.Count > 1 Then
-                    If Me.grdSeasons.Row > 0 Then
+                    If e.NewRange.r2 > 0 Then
                         If m_iSelectedSeasonID <> CInt(Me.grdSeasons.Item(e.NewRange.r2, 0)) AndAlso CInt(Me.grdSeasons.Item(e.NewRange.r2, 0)) <> -1 Then
                             ' Pending room-type edits are saved before the season ID and dates
                             ' below are overwritten, because ApplyRoomTypes writes them against
