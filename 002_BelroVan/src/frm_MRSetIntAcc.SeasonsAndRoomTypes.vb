@@ -101,9 +101,8 @@ Partial Public Class frm_MRSetIntAcc
         bFormLoaded = False
 
         grdMRRT.Clear(ClearFlags.All)
-        ' Rows are filled from row 1 while each pass appends one more row. The grid therefore ends
-        ' with one blank row after the last room type, and with no room types only blank row 1
-        ' remains.
+        ' Rows are filled from row 1 while each pass appends one more row. The fill below starts
+        ' again from the header alone, so no blank row follows the last room type.
         grdMRRT.Rows.Count = 2
 
         'Set col properties
@@ -171,6 +170,7 @@ Partial Public Class frm_MRSetIntAcc
             mdtMRRT = MakeRes.GetMRRoomTypes(m_iSelectedSeasonID)
 
             iRTCtr = 0
+            grdMRRT.Rows.Count = 1
             bFormLoaded = False
             While iRTCtr < mdtMRRT.Rows.Count
                 grdMRRT.Rows.Add()
