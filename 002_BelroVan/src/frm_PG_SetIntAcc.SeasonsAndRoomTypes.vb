@@ -184,6 +184,7 @@ Partial Public Class frm_PG_SetIntAcc
             mdtGRRT = Pegasus.GetPGRoomTypes(m_iSelectedSeasonID)
 
             loopRow = 0
+            grdGRRT.Rows.Count = 1
             bFormLoaded = False
             While loopRow < mdtGRRT.Rows.Count
 
