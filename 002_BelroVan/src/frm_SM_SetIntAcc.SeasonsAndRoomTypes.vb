@@ -158,6 +158,7 @@ Partial Public Class frm_SM_SetIntAcc
             Me.mdtGRRT = BelroVan.Business.SiteMinder.GetSMRoomTypes(m_iSelectedSeasonID)
 
             iRowCount = 0
+            Me.grdGRRT.Rows.Count = 1
             Me.bFormLoaded = False
             Do While iRowCount < Me.mdtGRRT.Rows.Count
                 Me.grdGRRT.Rows.Add()
