@@ -164,6 +164,7 @@ Partial Public Class frm_SYSetIntAcc
             '---------------------------Populate Data
             mdtSyRT = SynXis.GetSyRoomTypes(m_iSelectedSeasonID)
             i = 0
+            Me.grdSyRT.Rows.Count = 1
             bFormLoaded = False
             While i < mdtSyRT.Rows.Count
                 Me.grdSyRT.Rows.Add()
