@@ -128,7 +128,7 @@ Partial Public Class frm_MRSetIntAcc
 
         'Seasons
         grdSeasons.Clear()
-        grdSeasons.Rows.Count = 2
+        grdSeasons.Rows.Count = 1
         ' Each code column has a hidden ID twin that receives the same value when the grid is
         ' filled.
         grdSeasons.Cols(gdSeasonIDIdx).AllowEditing = False
