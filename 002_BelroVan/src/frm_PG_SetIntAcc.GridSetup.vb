@@ -138,10 +138,9 @@ Partial Public Class frm_PG_SetIntAcc
         ' GRID: Seasons
         '------------------------------------------------
         Me.grdSeasons.Clear()
-        ' Starts with one blank row below the header, and the loop adds one row per season. Data
-        ' rows are 1 to n, so one empty row is left at the end. With 3 seasons there are 5 rows,
-        ' rows 1 to 3 filled and row 4 empty.
-        Me.grdSeasons.Rows.Count = 2
+        ' Starts with the header row only, and the loop adds one row per season. Data rows are 1
+        ' to n, with no empty row after them.
+        Me.grdSeasons.Rows.Count = 1
         Me.grdSeasons.Cols(0).AllowEditing = False
         Me.grdSeasons.Cols(0).Visible = False
         Me.grdSeasons.Cols(10).AllowEditing = False
@@ -207,7 +206,7 @@ Partial Public Class frm_PG_SetIntAcc
         Me.grdSeasons(0, 9) = m_sMsg_6_UC_REOPEN
         ' The header row holds the captions and cannot be edited.
         Me.grdSeasons.Rows(0).AllowEditing = False
-        ' An empty mdtSeasons leaves just the header and one blank row.
+        ' An empty mdtSeasons leaves just the header.
         For i As Integer = 0 To Me.mdtSeasons.Rows.Count - 1
             Me.grdSeasons.Rows.Add()
             ' The season key goes in hidden, read-only column 0, so it is never shown or edited.
