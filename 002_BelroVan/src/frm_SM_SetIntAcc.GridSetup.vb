@@ -171,11 +171,10 @@ Partial Public Class frm_SM_SetIntAcc
         grdGRAlloc.Sort(SortFlags.Ascending, 2)
 
         grdSeasons.Clear()
-        ' The grid starts with the header plus one body row, and each season then appends a row
-        ' while its data goes to row index + 1. Rows 1 to n therefore hold the seasons and the
-        ' last row stays empty. For example, 3 seasons give 5 rows, with rows 1 to 3 filled and
-        ' row 4 blank. With no seasons, row 1 is the only body row and it is empty.
-        grdSeasons.Rows.Count = 2
+        ' The grid starts with the header row only, and each season then appends a row while its
+        ' data goes to row index + 1. Rows 1 to n therefore hold the seasons, with no blank row
+        ' after them.
+        grdSeasons.Rows.Count = 1
         grdSeasons.Cols(0).AllowEditing = False
         ' Columns 0 and 10 to 15 are hidden and read-only. Columns 12 to 15 hold a second copy of
         ' the code IDs loaded into columns 5 to 8.
@@ -244,7 +243,7 @@ Partial Public Class frm_SM_SetIntAcc
         ' Row 0 carries the captions and must not be edited.
         grdSeasons.Rows(0).AllowEditing = False
 
-        ' An empty season table adds no rows, leaving the header and one blank row.
+        ' An empty season table adds no rows, leaving the header alone.
         For lintLoopCounter As Integer = 0 To mdtSeasons.Rows.Count - 1
 
             grdSeasons.Rows.Add()
