@@ -133,10 +133,9 @@ Partial Public Class frm_SYSetIntAcc
 
         '============================== SEASON GRID ==============================
         grdSeasons.Clear()
-        ' Row 0 is the header and row 1 starts blank. Each Rows.Add below appends one row past the
-        ' row being written, so with 3 seasons the grid ends at 5 rows: data in rows 1 to 3, row 4
-        ' blank. With no seasons the grid keeps the header and one blank row.
-        grdSeasons.Rows.Count = 2
+        ' Row 0 is the header and the only row at first. Each Rows.Add below appends the row
+        ' being written, so the seasons fill rows 1 to n with no blank row after them.
+        grdSeasons.Rows.Count = 1
 
         grdSeasons.Cols(eSySeasons.SY_SeasonID).AllowEditing = False
         grdSeasons.Cols(eSySeasons.SY_SeasonID).Visible = False
