@@ -71,14 +71,16 @@ Partial Public Class frm_MRSetIntAcc
 
     ' Row 1 is taken as the current season. The grid needs a data row below header row 0, with
     ' columns 0 to 2 holding the ID, start date and end date.
-    m_iSelectedSeasonID = CInt(grdSeasons(1, 0))
-    m_dSeasonStartDate = CDate(grdSeasons(1, 1))
-    m_dSeasonEndDate = CDate(grdSeasons(1, 2))
+    If grdSeasons.Rows.Count > 1 Then
+      m_iSelectedSeasonID = CInt(grdSeasons(1, 0))
+      m_dSeasonStartDate = CDate(grdSeasons(1, 1))
+      m_dSeasonEndDate = CDate(grdSeasons(1, 2))
+    End If
 
     Call SetupComboBoxes()
 
     grdSeasons.Select(0, 1, True)
-    grdSeasons.Select(1, 1, True)
+    If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
   End Sub
 
   ''' <summary>
