@@ -18,14 +18,16 @@ Partial Public Class frm_PG_SetIntAcc
         grdGRAlloc.Enabled = True
         GroupBoxSeasons.Visible = True
         GroupBoxSeasons.Enabled = True
-        m_iSelectedSeasonID = grdSeasons(1, 0)
-        m_dSeasonStartDate = grdSeasons(1, 1)
-        m_dSeasonEndDate = grdSeasons(1, 2)
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = grdSeasons(1, 0)
+            m_dSeasonStartDate = grdSeasons(1, 1)
+            m_dSeasonEndDate = grdSeasons(1, 2)
+        End If
         SetupComboBoxes()
         ' Row 0 is selected first so that selecting row 1 is always a change of selection, even if
         ' row 1 was already current.
         grdSeasons.Select(0, 1, True)
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
     End Sub
 
     Private Sub pbMonitor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbMonitor.Click
