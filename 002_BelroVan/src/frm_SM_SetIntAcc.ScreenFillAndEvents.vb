@@ -62,16 +62,18 @@ Partial Public Class frm_SM_SetIntAcc
 
         ' Row 0 is the header, so this needs at least one season row. Columns 0 to 2 hold the id,
         ' start date and end date.
-        m_iSelectedSeasonID = grdSeasons(1, 0)
-        m_dSeasonStartDate = grdSeasons(1, 1)
-        m_dSeasonEndDate = grdSeasons(1, 2)
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = grdSeasons(1, 0)
+            m_dSeasonStartDate = grdSeasons(1, 1)
+            m_dSeasonEndDate = grdSeasons(1, 2)
+        End If
 
         SetupComboBoxes()
 
         ' Selecting the header cell first makes the move to row 1 a real selection change, even
         ' when row 1 was already selected.
         grdSeasons.Select(0, 1, True)
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
     End Sub
 
     '============================================================================
