@@ -348,17 +348,19 @@ Partial Public Class frm_SYSetIntAcc
         Me.GroupBoxSeasons.Enabled = True
 
         ' Item takes row then column. Row 1 is the first data row below the header, holding season
-        ' ID, start date and end date. An empty grid throws here.
-        m_iSelectedSeasonID = CInt(Me.grdSeasons.Item(1, 0))
-        m_dSeasonStartDate = CDate(Me.grdSeasons.Item(1, 1))
-        m_dSeasonEndDate = CDate(Me.grdSeasons.Item(1, 2))
+        ' ID, start date and end date. An empty grid keeps the previous selection.
+        If Me.grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = CInt(Me.grdSeasons.Item(1, 0))
+            m_dSeasonStartDate = CDate(Me.grdSeasons.Item(1, 1))
+            m_dSeasonEndDate = CDate(Me.grdSeasons.Item(1, 2))
+        End If
 
         ' This must run before sbFillScreen, because sbFillF builds its maps from these lists.
         SetupComboBoxes()
 
         ' Ends with data row 1 selected.
         Me.grdSeasons.Select(0, 1, True)
-        Me.grdSeasons.Select(1, 1, True)
+        If Me.grdSeasons.Rows.Count > 1 Then Me.grdSeasons.Select(1, 1, True)
 
     End Sub
 
