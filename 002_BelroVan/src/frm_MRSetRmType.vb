@@ -255,6 +255,7 @@ Public Class frm_MRSetRmType
                         drV("RoomQualifier") = CStr(grdMRRT(iCount, 4))
                         drV("MealCode") = CStr(grdMRRT(iCount, 5))
                         drV("MaxAdults") = CStr(grdMRRT(iCount, 6))
+                        If IsNumeric(grdMRRT(iCount, 1)) Then drV("VM_RoomTypeID") = CInt(grdMRRT(iCount, 1))
                         drV.EndEdit()
                         bChanges = True
                     Next
