@@ -259,6 +259,7 @@ Public Class frm_PG_SetRmType
                         drv("RoomQualifier") = CType(grdGRRT(iCount, 4), String)
                         drv("MealCode") = CType(grdGRRT(iCount, 5), String)
                         drv("MaxAdults") = CStr(CInt(grdGRRT(iCount, 6)))
+                        If IsNumeric(grdGRRT(iCount, 1)) Then drv("VM_RoomTypeID") = CInt(grdGRRT(iCount, 1))
                         drv.EndEdit()
                         bApplyChanges = True
                     Next
