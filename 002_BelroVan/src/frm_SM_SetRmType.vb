@@ -241,6 +241,7 @@ Public Class frm_SM_SetRmType
                         drEach.Item("RoomQualifier") = CStr(grdGRRT(lRow, 4))
                         drEach.Item("MealCode") = CStr(grdGRRT(lRow, 5))
                         drEach.Item("MaxAdults") = CStr(grdGRRT(lRow, 6))
+                        If IsNumeric(grdGRRT(lRow, 1)) Then drEach.Item("VM_RoomTypeID") = CInt(grdGRRT(lRow, 1))
 
                         drEach.EndEdit()
                         bChange = True
