@@ -251,6 +251,7 @@ Public Class frm_SySetRmType
                         vRow.Item("RoomQualifier") = CStr(grdSyRT.Item(iLoop, 4))
                         vRow.Item("MealCode") = CStr(grdSyRT.Item(iLoop, 5))
                         vRow.Item("MaxAdults") = CStr(grdSyRT.Item(iLoop, 6))
+                        If IsNumeric(grdSyRT.Item(iLoop, 1)) Then vRow.Item("VM_RoomTypeID") = CInt(grdSyRT.Item(iLoop, 1))
 
                         vRow.EndEdit()
                         bMadeChanges = True
