@@ -233,7 +233,7 @@ Public Class frm_MRSetRmType
         ' Starts at 1 to skip the header row.
         While iCount < grdMRRT.Rows.Count
             If CBool(grdMRRT(iCount, 9)) = True Then
-                If CInt(grdMRRT(iCount, 0)) = -1 Then
+                If CInt(grdMRRT(iCount, 0)) = -1 AndAlso IsNumeric(grdMRRT(iCount, 1)) Then
                     drMRRT = dtMRRT.NewRow
                     drMRRT("MR_RoomType") = CStr(grdMRRT(iCount, 3))
                     drMRRT("RoomQualifier") = CStr(grdMRRT(iCount, 4))
