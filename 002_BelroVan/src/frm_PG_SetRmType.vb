@@ -239,7 +239,7 @@ Public Class frm_PG_SetRmType
 
         Do While iCount < grdGRRT.Rows.Count
             If CBool(grdGRRT(iCount, 9)) = True Then 'if changed column is true
-                If CInt(grdGRRT(iCount, 0)) = -1 Then 'if it is a new row
+                If CInt(grdGRRT(iCount, 0)) = -1 AndAlso IsNumeric(grdGRRT(iCount, 1)) Then 'if it is a new row
                     dr = dtRoomTypeUpdate.NewRow()
                     dr("PG_RoomType") = CType(grdGRRT(iCount, 3), String)
                     dr("RoomQualifier") = CType(grdGRRT(iCount, 4), String)
