@@ -216,7 +216,7 @@ Public Class frm_SM_SetRmType
         ' the database.
         For lRow = 1 To grdGRRT.Rows.Count - 1
             If grdGRRT(lRow, 9) = True Then
-                If CInt(grdGRRT(lRow, 0)) = -1 Then
+                If CInt(grdGRRT(lRow, 0)) = -1 AndAlso IsNumeric(grdGRRT(lRow, 1)) Then
                     drNew = dtRT.NewRow
 
                     drNew.Item("SM_RoomType") = CStr(grdGRRT(lRow, 3))
