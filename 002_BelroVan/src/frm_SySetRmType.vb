@@ -230,7 +230,7 @@ Public Class frm_SySetRmType
 
         Do While iLoop < grdSyRT.Rows.Count
             If CBool(grdSyRT.Item(iLoop, 9)) Then ' If Changed then check it
-                If CInt(grdSyRT.Item(iLoop, 0)) = -1 Then ' This is a insert
+                If CInt(grdSyRT.Item(iLoop, 0)) = -1 AndAlso IsNumeric(grdSyRT.Item(iLoop, 1)) Then ' This is a insert
                     rowIns = dtChanges.NewRow
                     rowIns.Item("SY_RoomType") = CStr(grdSyRT.Item(iLoop, 3))
                     rowIns.Item("RoomQualifier") = CStr(grdSyRT.Item(iLoop, 4))
