@@ -184,17 +184,16 @@ Public Class frm_MRSetPCPop
                                 Case PopulateMode.Populate
                                     For Each drSeason In dtSeasons.Rows
                                         Try
-                                            ' IIf evaluates both arguments, so the season's code
-                                            ' columns and the combo values are converted on every
-                                            ' call whatever chkDefault says. A DBNull season code
-                                            ' therefore throws even with defaults unchecked, and
-                                            ' the Catch below reports it.
+                                            ' If evaluates only the branch chkDefault points to,
+                                            ' so the season's code columns are read only when the
+                                            ' defaults are used; a failure there is reported by the
+                                            ' Catch below.
                                             MakeRes.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), CInt(objDiscountCodeID), CInt(drSeason("MR_SeasonID")), CInt(drSeason("VMSeasonID")), _
                                              intResult, CInt(grdMRRT.GetData(inti, 6)), _
-                                             CInt(IIf(chkDefault.Checked, CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), _
-                                             CInt(IIf(chkDefault.Checked, CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), _
-                                             CInt(IIf(chkDefault.Checked, CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), _
-                                             CInt(IIf(chkDefault.Checked, CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), _
+                                             CInt(If(chkDefault.Checked, CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), _
+                                             CInt(If(chkDefault.Checked, CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), _
+                                             CInt(If(chkDefault.Checked, CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), _
+                                             CInt(If(chkDefault.Checked, CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), _
                                              CDec(IIf(grdMRRT.GetDataDisplay(inti, 7) <> "", CDec(grdMRRT.GetData(inti, 7)), 0)), _
                                              CInt(IIf(grdMRRT.GetDataDisplay(inti, 8) <> "", CInt(grdMRRT.GetData(inti, 8)), 0)), _
                                              CDec(IIf(grdMRRT.GetDataDisplay(inti, 9) <> "", CDec(grdMRRT.GetData(inti, 9)), 0)), False) 
@@ -272,10 +271,10 @@ Public Class frm_MRSetPCPop
                                         Case PopulateMode.Populate
                                             MakeRes.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), CInt(objDiscountCodeID), CInt(drSeason("MR_SeasonID")), CInt(drSeason("VMSeasonID")), _
                                                 intResult, CInt(grdMRRT.GetData(inti, 6)), _
-                                                CInt(IIf(chkDefault.Checked, CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), _
-                                                CInt(IIf(chkDefault.Checked, CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), _
-                                                CInt(IIf(chkDefault.Checked, CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), _
-                                                CInt(IIf(chkDefault.Checked, CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), _
+                                                CInt(If(chkDefault.Checked, CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), _
+                                                CInt(If(chkDefault.Checked, CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), _
+                                                CInt(If(chkDefault.Checked, CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), _
+                                                CInt(If(chkDefault.Checked, CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), _
                                                 CDec(IIf(grdMRRT.GetDataDisplay(inti, 7) <> "", CDec(grdMRRT.GetData(inti, 7)), 0)), _
                                                 CInt(IIf(grdMRRT.GetDataDisplay(inti, 8) <> "", CInt(grdMRRT.GetData(inti, 8)), 0)), _
                                                 CDec(IIf(grdMRRT.GetDataDisplay(inti, 9) <> "", CDec(grdMRRT.GetData(inti, 9)), 0)), True)
