@@ -207,21 +207,20 @@ Public Class frm_PG_SetPCPop
                                             ' Seasons whose PG_SeasonID is not positive are
                                             ' skipped.
                                             If CInt(dr("PG_SeasonID")) > 0 Then
-                                                ' IIf evaluates both arms, so the season code
-                                                ' columns and the combo values are converted
-                                                ' whatever chkDefault says. A failed conversion
-                                                ' lands in the Catch below and only that season is
-                                                ' skipped.
+                                                ' If evaluates only the arm chkDefault points to,
+                                                ' so the season code columns are read only when the
+                                                ' defaults are used. A failed conversion lands in
+                                                ' the Catch below and only that season is skipped.
                                                 PCPopulateUpdate(cboPlanCode.SelectedValue, _
                                                                  objDiscountCodeID, _
                                                                  dr("PG_SeasonID"), _
                                                                  dr("VMSeasonID"), _
                                                                  intResult, _
                                                                  grdGRRT.GetData(intCtr, 6), _
-                                                                 IIf(chkDefault.Checked = True, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
-                                                                 IIf(chkDefault.Checked = True, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
-                                                                 IIf(chkDefault.Checked = True, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
-                                                                 IIf(chkDefault.Checked = True, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
+                                                                 If(chkDefault.Checked = True, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
+                                                                 If(chkDefault.Checked = True, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
+                                                                 If(chkDefault.Checked = True, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
+                                                                 If(chkDefault.Checked = True, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
                                                                  IIf(grdGRRT.GetDataDisplay(intCtr, 7) <> "", CDec(grdGRRT.GetData(intCtr, 7)), 0), _
                                                                  IIf(grdGRRT.GetDataDisplay(intCtr, 8) <> "", CInt(grdGRRT.GetData(intCtr, 8)), 0), _
                                                                  IIf(grdGRRT.GetDataDisplay(intCtr, 9) <> "", CDec(grdGRRT.GetData(intCtr, 9)), 0), _
@@ -288,10 +287,10 @@ Public Class frm_PG_SetPCPop
                                                              dr("VMSeasonID"), _
                                                              intResult, _
                                                              grdGRRT.GetData(intCtr, 6), _
-                                                             IIf(chkDefault.Checked = True, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
-                                                             IIf(chkDefault.Checked = True, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
-                                                             IIf(chkDefault.Checked = True, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
-                                                             IIf(chkDefault.Checked = True, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
+                                                             If(chkDefault.Checked = True, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
+                                                             If(chkDefault.Checked = True, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
+                                                             If(chkDefault.Checked = True, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
+                                                             If(chkDefault.Checked = True, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
                                                              IIf(grdGRRT.GetDataDisplay(intCtr, 7) <> "", CDec(grdGRRT.GetData(intCtr, 7)), 0), _
                                                              IIf(grdGRRT.GetDataDisplay(intCtr, 8) <> "", CInt(grdGRRT.GetData(intCtr, 8)), 0), _
                                                              IIf(grdGRRT.GetDataDisplay(intCtr, 9) <> "", CDec(grdGRRT.GetData(intCtr, 9)), 0), _
