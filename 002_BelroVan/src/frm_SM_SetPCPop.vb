@@ -210,10 +210,10 @@ Public Class frm_SM_SetPCPop
                                                 ' a message, and the loop moves on to the next
                                                 ' season.
                                                 SiteMinder.PCPopulateUpdate(cboPlanCode.SelectedValue, objDiscountCodeID, drSeason("SM_SeasonID"), drSeason("VMSeasonID"), intRoomTypeID, grdGRRT.GetData(intRow, 6), _
-                                                        IIf((chkDefault.Checked), CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
-                                                        IIf((chkDefault.Checked), CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
-                                                        IIf((chkDefault.Checked), CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
-                                                        IIf((chkDefault.Checked), CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
+                                                        If((chkDefault.Checked), CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
+                                                        If((chkDefault.Checked), CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
+                                                        If((chkDefault.Checked), CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
+                                                        If((chkDefault.Checked), CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
                                                         IIf((grdGRRT.GetDataDisplay(intRow, 7) <> ""), CDec(grdGRRT.GetData(intRow, 7)), 0), _
                                                         IIf((grdGRRT.GetDataDisplay(intRow, 8) <> ""), CInt(grdGRRT.GetData(intRow, 8)), 0), _
                                                         IIf((grdGRRT.GetDataDisplay(intRow, 9) <> ""), CDec(grdGRRT.GetData(intRow, 9)), 0), _
@@ -265,10 +265,10 @@ Public Class frm_SM_SetPCPop
                                                 ' PCPopulateUpdate, but with True as the last
                                                 ' argument instead of False.
                                                 SiteMinder.PCPopulateUpdate(cboPlanCode.SelectedValue, objDiscountCodeID, drSeason("SM_SeasonID"), drSeason("VMSeasonID"), intRoomTypeID, grdGRRT.GetData(intRow, 6), _
-                                                       IIf((chkDefault.Checked), CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
-                                                       IIf((chkDefault.Checked), CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
-                                                       IIf((chkDefault.Checked), CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
-                                                       IIf((chkDefault.Checked), CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
+                                                       If((chkDefault.Checked), CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
+                                                       If((chkDefault.Checked), CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
+                                                       If((chkDefault.Checked), CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
+                                                       If((chkDefault.Checked), CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
                                                        IIf((grdGRRT.GetDataDisplay(intRow, 7) <> ""), CDec(grdGRRT.GetData(intRow, 7)), 0), _
                                                        IIf((grdGRRT.GetDataDisplay(intRow, 8) <> ""), CInt(grdGRRT.GetData(intRow, 8)), 0), _
                                                        IIf((grdGRRT.GetDataDisplay(intRow, 9) <> ""), CDec(grdGRRT.GetData(intRow, 9)), 0), _
