@@ -306,14 +306,16 @@ Public Class frm_MRSetPCPop
 
             Else
                 MsgBox("Error: Valid Make-Res Plancode to VM DiscountCode lookup not found")
+                Exit Sub
             End If 
 
         Else
             MsgBox("Error: Active Seasons not found!")
+            Exit Sub
         End If
 
-        ' OK is returned whenever validation passed, even if seasons or the discount-code lookup
-        ' were missing or updates failed.
+        ' OK is returned once validation passed and the seasons and discount-code lookup were
+        ' found, even if single updates failed.
         DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
