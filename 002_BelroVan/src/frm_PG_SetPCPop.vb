@@ -321,12 +321,13 @@ Public Class frm_PG_SetPCPop
                 End If
             Else
                 MsgBox("Error: Valid Travel Click Plancode to VM DiscountCode lookup not found", , Nothing)
+                Exit Sub
             End If
         Else
             MsgBox("Error: Active Seasons not found!", , Nothing)
+            Exit Sub
         End If
-        ' The dialog closes with OK on every path past validation, including the error messages
-        ' above. The caller cannot tell from DialogResult whether anything was written.
+        ' Reached once validation passes and the season and discount code lookups succeed.
         DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
