@@ -302,9 +302,11 @@ Public Class frm_SM_SetPCPop
 
             Else
                 MsgBox("Error: Valid Travel Click Plancode to VM DiscountCode lookup not found")
+                Exit Sub
             End If
         Else
             MsgBox("Error: Active Seasons not found!")
+            Exit Sub
         End If
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
