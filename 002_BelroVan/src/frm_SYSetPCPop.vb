@@ -317,14 +317,16 @@ Public Class frm_SYSetPCPop
 
             Else
                 MsgBox(m_sMsg_64_Error_Valid_Synxis_Plancode_to_VM_Disc)
+                Exit Sub
             End If
         Else
             MsgBox(m_sMsg_32_Error_Active_Seasons_not_found)
+            Exit Sub
         End If
 
 
-        ' The dialog returns OK whenever ValidGrid passed, including when the season or discount
-        ' code lookup failed above and only a message was shown.
+        ' The dialog returns OK once ValidGrid passed and the season and discount code lookups
+        ' succeeded.
         Me.DialogResult = DialogResult.OK
         Me.Close()
 
