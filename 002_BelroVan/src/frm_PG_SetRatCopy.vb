@@ -199,7 +199,7 @@ Public Class frm_PG_SetRatCopy
             Exit Sub
         End If
 
-        If cboFrom.SelectedIndex <= 0 Or cboFrom.SelectedIndex <= 0 Then
+        If cboFrom.SelectedIndex <= 0 Or cboTo.SelectedIndex <= 0 Then
 
             MsgBox("Please selected a valid Season.")
             Exit Sub
