@@ -220,22 +220,22 @@ Public Class frm_SYSetRatCopy
             Return
         End If
 
-        If Trim(cboWDConfirm.Text) = "" Then
+        If Trim(cboWDConfirm.Text) = "" Or cboWDConfirm.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_34_Please_selected_a_valid_WD_Confirm)
             Return
         End If
 
-        If Trim(cboWEConfirm.Text) = "" Then
+        If Trim(cboWEConfirm.Text) = "" Or cboWEConfirm.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_34_Please_selected_a_valid_WE_Confirm)
             Return
         End If
 
-        If Trim(cboWDCXL.Text) = "" Then
+        If Trim(cboWDCXL.Text) = "" Or cboWDCXL.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_30_Please_selected_a_valid_WD_CXL)
             Return
         End If
 
-        If Trim(cboWECXL.Text) = "" Then
+        If Trim(cboWECXL.Text) = "" Or cboWECXL.SelectedIndex <= 0 Then
             MsgBox(m_sMsg_30_Please_selected_a_valid_WE_CXL)
             Return
         End If
