@@ -171,6 +171,7 @@ Public Class frm_MRSetRevType
         ElseIf Len(Trim(CStr(grdAPT.Item(e.Row, 1)))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT.Item(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT.Item(e.Row, 0)))(0)("Description"))
         Else
             grdAPT.Item(e.Row, 2) = True
         End If
