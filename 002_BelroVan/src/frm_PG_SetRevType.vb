@@ -166,11 +166,12 @@ Public Class frm_PG_SetRevType
             End If
         End If
 
-        ' The 30-character limit is checked on the trimmed text. A longer name does not mark the
-        ' row, so this edit is not saved.
+        ' The 30-character limit is checked on the trimmed text. A longer name is put back to its
+        ' stored value and does not mark the row.
         If Len(Trim(CType(grdAPT.Item(e.Row, 1), String))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT.Item(e.Row, 1) = CType(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT.Item(e.Row, 0)))(0)("Description"), String)
             Exit Sub
         End If
         grdAPT.Item(e.Row, 2) = True
