@@ -171,6 +171,7 @@ Public Class frm_SM_SetRevType
         ElseIf Len(Trim(CStr(grdAPT(e.Row, 1)))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT(e.Row, 0)))(0).Item("Description"))
         Else
             ' Only an accepted edit flags the row for saving.
             grdAPT(e.Row, 2) = True
