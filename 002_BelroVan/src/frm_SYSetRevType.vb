@@ -145,6 +145,7 @@ Public Class frm_SYSetRevType
         If Len(Trim(grdAPT(e.Row, 1))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT(e.Row, 0)))(0).Item("Description"))
             Exit Sub
         End If
         grdAPT(e.Row, 2) = True
