@@ -188,7 +188,9 @@ Partial Public Class frm_MRSetIntAcc
                         ' reassigned below, so pending edits in the allocation grid are saved
                         ' against the room type being left, not the one being entered.
                         If Not m_bFirstInit Then
+                            m_RowRT = e.OldRange.r2
                             ApplyDiscounts()
+                            m_RowRT = e.NewRange.r2
                             ApplyRoomTypes()
                         End If
                         m_iSelected_MRRTID = CInt(grdMRRT.Item(e.NewRange.r2, 0))
