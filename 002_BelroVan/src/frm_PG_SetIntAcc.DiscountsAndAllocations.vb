@@ -203,7 +203,9 @@ Partial Public Class frm_PG_SetIntAcc
                     If e.NewRange.r1 > 0 And e.NewRange.r1 > 0 Then
                         '* vp-200 Applies to the Previous item "Selected" i.e. the previous roomtype/plancode/season combination
                         If Not m_bFirstInit Then
+                            m_RowRT = e.OldRange.r2
                             Call ApplyDiscounts()
+                            m_RowRT = e.NewRange.r2
                             Call ApplyRoomTypes()
                         End If
                         m_iSelected_GRRTID = CInt(grdGRRT(e.NewRange.r2, 0))
