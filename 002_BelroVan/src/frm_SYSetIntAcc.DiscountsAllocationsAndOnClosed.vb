@@ -225,7 +225,9 @@ Partial Public Class frm_SYSetIntAcc
                     If e.NewRange.r1 > 0 And e.NewRange.r1 > 0 Then
                         ' No save happens while the form is still in its first initialisation.
                         If Not m_bFirstInit Then
+                            m_RowRT = e.OldRange.r2
                             ApplyDiscounts()
+                            m_RowRT = e.NewRange.r2
                             ApplyRoomTypes()      'Saves the data before populating with a new row and calls update season
                         End If
                         m_iSelected_SyRTID = CInt(grdSyRT.Item(e.NewRange.r2, 0))
