@@ -403,7 +403,7 @@ Partial Public Class frm_SYSetIntAcc
                 ElseIf CInt(grdSyAlloc.Item(e.Row, 8)) <= 0 AndAlso CBool(grdSyAlloc.Item(e.Row, 1)) Then
                     MsgBox(m_sMsg_58_Cannot_set_to_Zero_Please_uncheck_thi, MsgBoxStyle.OkOnly)
                     e.Cancel = True
-                    grdSyAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Rows(e.Row - 1)("Allocated"))
+                    grdSyAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Select("SY_PlanCodeID=" & CInt(grdSyAlloc.Item(e.Row, 11)))(0)("Allocated"))
                     Exit Sub
 
 
