@@ -129,9 +129,11 @@ Partial Public Class frm_MRSetIntAcc
             mdtDevice_CR.Rows(0)("hold_policy") = cboHoldPolicy.SelectedIndex
             mdtDevice_CR.Rows(0)("Username") = txtUsr.Text
             mdtDevice_CR.Rows(0)("Password") = txtPwd.Text
-            ' Empty or non-numeric text falls back to 0 here, 10 for MinsToBR, and 0 for
-            ' MinDiscount. CInt rounds half to even, so "12.5" saves as 12.
-            If Not txtNumDays.Text = "" AndAlso IsNumeric(txtNumDays.Text) Then
+            ' Empty, non-numeric or out-of-range text falls back to 0 here, 10 for MinsToBR, and 0
+            ' for MinDiscount. CInt rounds half to even, so "12.5" saves as 12.
+            If Not txtNumDays.Text = "" AndAlso IsNumeric(txtNumDays.Text) AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) >= Integer.MinValue Then
                 mdtDevice_CR.Rows(0)("MaxGDSDays") = CInt(txtNumDays.Text)
             Else
                 mdtDevice_CR.Rows(0)("MaxGDSDays") = 0
