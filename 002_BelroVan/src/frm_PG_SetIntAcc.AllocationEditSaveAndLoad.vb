@@ -140,9 +140,11 @@ Partial Public Class frm_PG_SetIntAcc
             mdtDevice_CR.Rows(0)("Password") = txtPwd.Text
             mdtDevice_CR.Rows(0)("SendResToCRS") = chkSendRes.Checked
             mdtDevice_CR.Rows(0)("Sync_Rates_Nightly") = ChkSyncRatesNightly.Checked
-            ' IsNumeric accepts decimals and CInt rounds halves to even, so 2.5 saves as 2. Blank
-            ' or non-numeric input saves 0.
-            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) Then
+            ' IsNumeric accepts decimals and CInt rounds halves to even, so 2.5 saves as 2. Blank,
+            ' non-numeric or out-of-range input saves 0.
+            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) >= Integer.MinValue Then
                 mdtDevice_CR.Rows(0)("MaxGDSDays") = CInt(txtNumDays.Text)
             Else
                 mdtDevice_CR.Rows(0)("MaxGDSDays") = 0
