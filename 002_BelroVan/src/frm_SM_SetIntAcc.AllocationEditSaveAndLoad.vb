@@ -110,9 +110,11 @@ Partial Public Class frm_SM_SetIntAcc
             mdtDevice_CR.Rows(0).Item("Password") = txtPwd.Text
             mdtDevice_CR.Rows(0).Item("SendResToCRS") = chkSendRes.Checked
             mdtDevice_CR.Rows(0).Item("Sync_Rates_Nightly") = ChkSyncRatesNightly.Checked
-            ' Blank or non-numeric text stores 0. CInt rounds fractional text to even, so "2.5"
-            ' becomes 2 and "3.5" becomes 4.
-            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) Then
+            ' Blank, non-numeric or out-of-range text stores 0. CInt rounds fractional text to
+            ' even, so "2.5" becomes 2 and "3.5" becomes 4.
+            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) >= Integer.MinValue Then
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = CInt(txtNumDays.Text)
             Else
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = 0
