@@ -29,9 +29,11 @@ Partial Public Class frm_SYSetIntAcc
             mdtDevice_CR.Rows(0).Item("Password") = txtPwd.Text
             mdtDevice_CR.Rows(0).Item("Sync_Rates_Nightly") = ChkSyncRatesNightly.Checked
 
-            ' A decimal entry is rounded by CInt, and an empty or non-numeric entry is stored as
-            ' 0.
-            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) Then
+            ' A decimal entry is rounded by CInt, and an empty, non-numeric or out-of-range entry
+            ' is stored as 0.
+            If txtNumDays.Text <> "" AndAlso IsNumeric(txtNumDays.Text) AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) >= Integer.MinValue Then
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = CInt(txtNumDays.Text)
             Else
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = 0
