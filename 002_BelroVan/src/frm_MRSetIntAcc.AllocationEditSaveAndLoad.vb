@@ -165,7 +165,8 @@ Partial Public Class frm_MRSetIntAcc
                 Globals.Tables.Update(mdtDevicePA)
                 Globals.Tables.Update(mdtDeviceIPC)
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         ' This runs whether or not the updates succeeded.
         MakeRes.Load_VM_MR()
