@@ -175,7 +175,7 @@ Partial Public Class frm_PG_SetIntAcc
                     End With
 
                     ' A failure part way leaves the earlier tables written and the rest not. The
-                    ' empty Catch hides it.
+                    ' Catch shows it to the user.
                     Globals.Tables.Update(mdtDevice_CR)
                     Globals.Tables.Update(mdtDevices)
                     Globals.Tables.Update(mdtDevicePA)
@@ -185,7 +185,8 @@ Partial Public Class frm_PG_SetIntAcc
 
             End If
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         ' This reload runs whether or not the updates above succeeded.
