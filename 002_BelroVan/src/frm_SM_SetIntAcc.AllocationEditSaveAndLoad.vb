@@ -143,7 +143,8 @@ Partial Public Class frm_SM_SetIntAcc
                 Globals.Tables.Update(mdtDeviceIPC)
             End If
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         ' Runs whether or not the updates above ran or succeeded.
