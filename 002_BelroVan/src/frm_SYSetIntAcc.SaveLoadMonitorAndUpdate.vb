@@ -50,7 +50,7 @@ Partial Public Class frm_SYSetIntAcc
 
         Try
             ' Nothing is written unless both the reservation row and the posting-code row exist.
-            ' Any failure while saving is swallowed.
+            ' A failure while saving is shown to the user.
             If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 AndAlso Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
 
                 ' Ending the pending edits first pushes values still held in bound controls into
@@ -66,6 +66,7 @@ Partial Public Class frm_SYSetIntAcc
                 Business.Globals.Tables.Update(mdtDeviceIPC)             'OCT-23
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         ' This runs even when the save above was skipped or failed.
