@@ -31,6 +31,7 @@ Partial Public Class frm_MRSetIntAcc
             frmSet.BringToFront()
 
             frmSet.ShowDialog()
+            frmSet.Dispose()
 
             Dim cmd As Object
             Dim sCmd As String = ""
@@ -138,6 +139,7 @@ Partial Public Class frm_MRSetIntAcc
         frmTWOverride.StartingLoc = Me.PointToScreen(Me.Location)
 
         frmTWOverride.ShowDialog()
+        frmTWOverride.Dispose()
     End Sub
 
     Private Sub grdMRAlloc_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdMRAlloc.BeforeEdit
@@ -196,6 +198,7 @@ Partial Public Class frm_MRSetIntAcc
             End If
 
         End If
+        frmRatCopy.Dispose()
     End Sub
 
     Private Sub pbRecap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRecap.Click
