@@ -239,7 +239,7 @@ Partial Public Class frm_MRSetIntAcc
             sRQ = ""
             sRQ = "<?xml version=" & sQuot & "1.0" & sQuot & " encoding=" & sQuot & "UTF-8" & sQuot & "?>" & sCRLF
             sRQ = sRQ & "<BookingRetrievalRQ xmlns=" & sQuot & "http://www.MakeResconnect.com/EQC/BR/2007/02" & sQuot & " xmlns:xsi=" & sQuot & "http://www.w3.org/2001/XMLSchema-instance" & sQuot & ">" & sCRLF
-            sRQ = sRQ & "<Authentication username=" & sQuot & Globals.VM_MR.User & sQuot & " password=" & sQuot & Globals.VM_MR.Pwd & sQuot & "/>" & sCRLF
+            sRQ = sRQ & "<Authentication username=" & sQuot & System.Security.SecurityElement.Escape(Globals.VM_MR.User) & sQuot & " password=" & sQuot & System.Security.SecurityElement.Escape(Globals.VM_MR.Pwd) & sQuot & "/>" & sCRLF
             sRQ = sRQ & "<Hotel id=" & sQuot & "0000" & sQuot & "/>" & sCRLF
             sRQ = sRQ & "</BookingRetrievalRQ>"
 
