@@ -256,6 +256,8 @@ Partial Public Class frm_MRSetIntAcc
 
         Catch ex As Exception
             MsgBox(m_sMsg_63_MakeRes_server_is_not_online_or_the_ad)
+        Finally
+            oWebClient.Dispose()
         End Try
 
     End Sub
