@@ -221,7 +221,7 @@ Partial Public Class frm_MRSetIntAcc
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim aRates As New ArrayList
 
-        BelroVan.Business.MakeRes.MR_PRATE(aRates, "2/22/2005", "2/23/2005", 4, "", 0)
+        BelroVan.Business.MakeRes.MR_PRATE(aRates, New Date(2005, 2, 22), New Date(2005, 2, 23), 4, "", 0)
     End Sub
 
     Private Sub btnPing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPing.Click
