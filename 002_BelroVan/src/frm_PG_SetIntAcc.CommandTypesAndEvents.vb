@@ -59,6 +59,7 @@ Partial Public Class frm_PG_SetIntAcc
         TWPCOverride.StartingLoc = PointToScreen(Me.Location)
 
         TWPCOverride.ShowDialog()
+        TWPCOverride.Dispose()
     End Sub
 
     Private Sub grdGRAlloc_BeforeEdit(sender As Object, e As RowColEventArgs) Handles grdGRAlloc.BeforeEdit
@@ -110,6 +111,7 @@ Partial Public Class frm_PG_SetIntAcc
                 frm_PG_SetIntAcc_Load(Nothing, Nothing)
             End If
         End If
+        frxform.Dispose()
     End Sub
     Private Sub pbRecap_Click(sender As Object, e As EventArgs) Handles pbRecap.Click
         Dim oPrintBWTWRecap As New PrintBWTWRecap
