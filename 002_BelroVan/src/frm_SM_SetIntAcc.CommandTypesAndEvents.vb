@@ -44,6 +44,7 @@ Partial Public Class frm_SM_SetIntAcc
         frm.Location = PointToScreen(Location)
         frm.BringToFront()
         frm.ShowDialog()
+        frm.Dispose()
 
         Dim cmd As Object
         Dim sCommand As String = ""
@@ -128,6 +129,7 @@ Partial Public Class frm_SM_SetIntAcc
 
         frm.StartingLoc = PointToScreen(Location)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub grdGRAlloc_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdGRAlloc.BeforeEdit
@@ -177,6 +179,7 @@ Partial Public Class frm_SM_SetIntAcc
                 frm_SM_SetIntAcc_Load(Nothing, Nothing)
             End If
         End If
+        CopyForm.Dispose()
 
     End Sub
 
