@@ -219,6 +219,7 @@ Partial Public Class frm_MRSetIntAcc
     Dim fEdit As New frm_MRSetPlanCode()
     fEdit.StartingLoc = PointToScreen(Me.Location)
     fEdit.ShowDialog()
+    fEdit.Dispose()
 
     ' After the plan-code dialog closes, the same apply, save and send sequence runs as for Save.
     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -344,6 +345,7 @@ Partial Public Class frm_MRSetIntAcc
 
       fEdit.StartingLoc = Me.PointToScreen(Me.Location)
       fEdit.ShowDialog()
+      fEdit.Dispose()
     End If
   End Sub
 
