@@ -178,6 +178,7 @@ Partial Public Class frm_PG_SetIntAcc
         frm = New frm_PG_SetPlanCode
         frm.StartingLoc = Me.PointToScreen(Location)
         frm.ShowDialog()
+        frm.Dispose()
 
         '----------------------------------
         'Save action create a command list
@@ -309,6 +310,7 @@ Partial Public Class frm_PG_SetIntAcc
             Dim frm As New frm_PG_FrotoAva
             frm.StartingLoc = Me.PointToScreen(Location)
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -360,6 +362,7 @@ Partial Public Class frm_PG_SetIntAcc
         frm.Location = PointToScreen(Location)
         frm.BringToFront()
         frm.ShowDialog()
+        frm.Dispose()
 
         '----------------------------------
         'Save action create a command list
