@@ -208,6 +208,7 @@ Partial Public Class frm_SM_SetIntAcc
         ' ShowDialog is modal, so the apply, save and send steps below run only after the
         ' plan-code screen closes.
         frmPlanCode.ShowDialog()
+        frmPlanCode.Dispose()
 
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
@@ -339,6 +340,7 @@ Partial Public Class frm_SM_SetIntAcc
             Frotoavail = New frm_SM_FrotoAva
             Frotoavail.StartingLoc = PointToScreen(Location)
             Frotoavail.ShowDialog()
+            Frotoavail.Dispose()
         End If
     End Sub
 
