@@ -167,6 +167,8 @@ Partial Public Class frm_PG_SetIntAcc
             MsgBox(m_sMsg_25_Pegasus_server_is_online)
         Catch oEx As Exception
             MsgBox(m_sMsg_62_PEGASUS_server_is_not_online_or_the_add)
+        Finally
+            oWebClient.Dispose()
         End Try
     End Sub
 
