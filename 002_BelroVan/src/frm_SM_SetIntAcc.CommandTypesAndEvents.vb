@@ -238,6 +238,8 @@ Private Sub btnPing_Click(ByVal sender As System.Object, ByVal e As System.Event
     Catch ex As Exception
         MsgBox(m_sMsg_65_SiteMinder_server_is_not_online_or_the_)
 
+    Finally
+        request.Dispose()
     End Try
 
 End Sub
