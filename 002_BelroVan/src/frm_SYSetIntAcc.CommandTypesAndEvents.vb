@@ -81,6 +81,8 @@ Partial Public Class frm_SYSetIntAcc
 
         Catch ex As Exception
             MsgBox(m_sMsg_61_SynXis_server_is_not_online_or_the_addr)
+        Finally
+            oWebCli.Dispose()
         End Try
 
     End Sub
