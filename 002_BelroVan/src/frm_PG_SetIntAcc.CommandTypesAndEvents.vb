@@ -132,7 +132,7 @@ Partial Public Class frm_PG_SetIntAcc
         Dim aPegasus_AuditLog As New ArrayList
 
 
-        BelroVan.Business.Pegasus.PG_PRATE(aPegasus_AuditLog, CDate("2/22/2005"), CDate("2/23/2005"), 4, "", 0, False)
+        BelroVan.Business.Pegasus.PG_PRATE(aPegasus_AuditLog, New Date(2005, 2, 22), New Date(2005, 2, 23), 4, "", 0, False)
     End Sub
 
 
