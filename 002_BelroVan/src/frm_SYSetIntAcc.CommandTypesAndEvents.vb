@@ -23,7 +23,7 @@ Partial Public Class frm_SYSetIntAcc
 #Region "Button1_Click"
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim colText As New ArrayList
-        Business.SynXis.SY_PRATE(colText, CDate("2/22/2005"), CDate("2/23/2005"), 4, "", 0, False)
+        Business.SynXis.SY_PRATE(colText, New Date(2005, 2, 22), New Date(2005, 2, 23), 4, "", 0, False)
     End Sub
 #End Region
 
