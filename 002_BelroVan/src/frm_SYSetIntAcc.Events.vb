@@ -110,6 +110,7 @@ Partial Public Class frm_SYSetIntAcc
 
         frmSydialog.StartingLoc = Me.PointToScreen(Me.Location)
         Call frmSydialog.ShowDialog()
+        Call frmSydialog.Dispose()
 
         Dim sMsgHdr As String = ""
         Dim lCmd As Object
@@ -239,6 +240,7 @@ Partial Public Class frm_SYSetIntAcc
             Dim frmSydialog As New frm_SyFrotoAva
             frmSydialog.StartingLoc = Me.PointToScreen(Me.Location)
             Call frmSydialog.ShowDialog()
+            Call frmSydialog.Dispose()
 
         End If
 
@@ -287,6 +289,7 @@ Partial Public Class frm_SYSetIntAcc
         frmSydialog.Location = Me.PointToScreen(Me.Location)
         frmSydialog.BringToFront()
         Call frmSydialog.ShowDialog()
+        Call frmSydialog.Dispose()
         Dim sMsgHdr As String = ""
         Dim lCmd As Object
 
@@ -412,6 +415,7 @@ Partial Public Class frm_SYSetIntAcc
                 frm_SYSetIntAcc_Load(Nothing, Nothing)
             End If
         End If
+        frmSeasCopy.Dispose()
 
     End Sub
 
