@@ -299,6 +299,7 @@ Partial Public Class frm_MRSetIntAcc
               Call DeviceServer.sbSendMR(enFNCodesToMR.F6005_Send_Rate_Code, oCmd.Description)
             Case eCmdType.PSPECIFIC
               sCmd = "PSPECIFIC  " & oCmd.Description
+              Call DeviceServer.sbSendMR(enFNCodesToMR.F6004_Send_Specified_Plan_Code, oCmd.Description)
             Case eCmdType.PSTATUS
               sCmd = "PSTATUS  " & oCmd.Description
               Call DeviceServer.sbSendMR(enFNCodesToMR.F6007_Send_Status_Flag, oCmd.Description)
