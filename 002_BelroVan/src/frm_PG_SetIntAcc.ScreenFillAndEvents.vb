@@ -107,9 +107,8 @@ Partial Public Class frm_PG_SetIntAcc
                                 sDescription = "PRATE  " & Cmd.Description
                                 Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreateRoomType, Cmd.Description)
                             Case eCmdType.PSPECIFIC
-                                ' In this handler a PSPECIFIC command only sets the description;
-                                ' no sbSendPG call is made for it.
                                 sDescription = "PSPECIFIC  " & Cmd.Description
+                                Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreateRoomSpecific, Cmd.Description)
                             Case eCmdType.PSTATUS
                                 sDescription = "PSTATUS  " & Cmd.Description
                                 Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreatePackage, Cmd.Description)
