@@ -68,8 +68,8 @@ Partial Public Class frm_PG_SetIntAcc
     End Sub
 
     ''' <summary>
-    ''' Save runs the same apply-and-save sequence as closing, but sends through sbSendPG with PG
-    ''' codes, and only when the license has CRPegasus.
+    ''' Save runs the same apply-and-save sequence as closing, and sends through sbSendPG with PG
+    ''' codes, but only when the license has CRPegasus.
     ''' </summary>
     Private Sub pbSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbSave.Click
         '----------------------------------
@@ -228,7 +228,7 @@ Partial Public Class frm_PG_SetIntAcc
     End Sub
 
     ''' <summary>
-    ''' On close, commands go through sbSendTC with TC codes and with no license check. There is no
+    ''' On close, commands go through sbSendPG with PG codes and with no license check. There is no
     ''' reload because the form is going away.
     ''' </summary>
     Private Sub frm_PG_SetIntAcc_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.FormClosing
@@ -252,20 +252,20 @@ Partial Public Class frm_PG_SetIntAcc
                     Select Case Cmd.ID
                         Case eCmdType.PGUARANTEE
                             sDescription = "PGUARANTEE  " & Cmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.TC_CreateIntergrationAccount, Cmd.Description)
+                            Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreateIntergrationAccount, Cmd.Description)
                         Case eCmdType.POVERALL
                             sDescription = "POVERALL  " & Cmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.TC_CreateRate, Cmd.Description)
+                            Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreateRate, Cmd.Description)
                         Case eCmdType.PRATE
                             sDescription = "PRATE  " & Cmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.TC_CreateRoomType, Cmd.Description)
+                            Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreateRoomType, Cmd.Description)
                         Case eCmdType.PSPECIFIC
                             sDescription = "PSPECIFIC  " & Cmd.Description
-                        ' PSPECIFIC has no TC send, and unknown command IDs fall through to Case
-                        ' Else and are skipped.
+                            Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreateRoomSpecific, Cmd.Description)
+                        ' Unknown command IDs fall through to Case Else and are skipped.
                         Case eCmdType.PSTATUS 'discount status
                             sDescription = "PSTATUS  " & Cmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.TC_CreatePackage, Cmd.Description)
+                            Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreatePackage, Cmd.Description)
                         Case Else
                     End Select
 
