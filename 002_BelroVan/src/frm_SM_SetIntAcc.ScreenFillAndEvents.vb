@@ -145,6 +145,7 @@ Partial Public Class frm_SM_SetIntAcc
                                 Globals.DeviceServer.sbSendSM(enFNCodesToSM.enAddRatePlan, oCmd.Description)
                             Case eCmdType.PSPECIFIC
                                 sCmd = "PSPECIFIC  " & oCmd.Description
+                                Globals.DeviceServer.sbSendSM(enFNCodesToSM.enAddSpecificRP, oCmd.Description)
                             Case eCmdType.PSTATUS
                                 sCmd = "PSTATUS  " & oCmd.Description
                                 Globals.DeviceServer.sbSendSM(enFNCodesToSM.enUpdateRatePlanStatus, oCmd.Description)
