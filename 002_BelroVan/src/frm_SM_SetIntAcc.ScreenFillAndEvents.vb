@@ -273,18 +273,19 @@ Partial Public Class frm_SM_SetIntAcc
                     Select Case oCmd.ID
                         Case eCmdType.PGUARANTEE
                             sCmd = "PGUARANTEE  " & oCmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.enAddPolicyGuarantee, oCmd.Description)
+                            Globals.DeviceServer.sbSendSM(enFNCodesToSM.enAddPolicyGuarantee, oCmd.Description)
                         Case eCmdType.POVERALL
                             sCmd = "POVERALL  " & oCmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.enAddPolicy, oCmd.Description)
+                            Globals.DeviceServer.sbSendSM(enFNCodesToSM.enAddPolicy, oCmd.Description)
                         Case eCmdType.PRATE
                             sCmd = "PRATE  " & oCmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.enAddRatePlan, oCmd.Description)
+                            Globals.DeviceServer.sbSendSM(enFNCodesToSM.enAddRatePlan, oCmd.Description)
                         Case eCmdType.PSPECIFIC
                             sCmd = "PSPECIFIC  " & oCmd.Description
+                            Globals.DeviceServer.sbSendSM(enFNCodesToSM.enAddSpecificRP, oCmd.Description)
                         Case eCmdType.PSTATUS
                             sCmd = "PSTATUS  " & oCmd.Description
-                            Globals.DeviceServer.sbSendTC(enFNCodesToTC.enUpdateRatePlanStatus, oCmd.Description)
+                            Globals.DeviceServer.sbSendSM(enFNCodesToSM.enUpdateRatePlanStatus, oCmd.Description)
                     End Select
                 Catch ex As Exception
                     If Not m_bTWErrorDisplayed Then
