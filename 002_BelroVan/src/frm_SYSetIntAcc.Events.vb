@@ -195,6 +195,9 @@ Partial Public Class frm_SYSetIntAcc
                         Case eCmdType.PSTATUS
                             sMsgHdr = "PSTATUS  " & lCmd.Description
                             Globals.DeviceServer.sbSendSY(enFNCodesToSY.SelectSysStatus, lCmd.Description)
+                        Case eCmdType.PGUARANTEE
+                            sMsgHdr = "PGUARANTEE  " & lCmd.Description
+                            Globals.DeviceServer.sbSendSY(enFNCodesToSY.SelectSysGuarantee, lCmd.Description)
                     End Select
                 Catch ex As Exception
                     If m_bSyErrorDisplayed = False Then
