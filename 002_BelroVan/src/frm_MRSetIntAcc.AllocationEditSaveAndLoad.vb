@@ -218,18 +218,19 @@ Partial Public Class frm_MRSetIntAcc
 
             sbFillScreen()
 
-            ' Only employee ID 1 may edit the property ID and the service addresses.
-            If Globals.VM_EmpLogIn.EmployeeID = 1 Then
-                Me.txtID.Enabled = True
-                Me.txtURLUpdate.Enabled = True
-                Me.txtURLRequest.Enabled = True
-            Else
-                Me.txtID.Enabled = False
-                Me.txtURLUpdate.Enabled = False
-                Me.txtURLRequest.Enabled = False
-            End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
+        ' Only employee ID 1 may edit the property ID and the service addresses.
+        If Globals.VM_EmpLogIn.EmployeeID = 1 Then
+            Me.txtID.Enabled = True
+            Me.txtURLUpdate.Enabled = True
+            Me.txtURLRequest.Enabled = True
+        Else
+            Me.txtID.Enabled = False
+            Me.txtURLUpdate.Enabled = False
+            Me.txtURLRequest.Enabled = False
+        End If
         Me.grdSeasons.Focus()
         bFormLoaded = True
     End Sub
