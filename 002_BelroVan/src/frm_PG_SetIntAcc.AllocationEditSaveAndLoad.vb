@@ -235,19 +235,19 @@ Partial Public Class frm_PG_SetIntAcc
             gbCom2.Visible = True
             m_bFirstInit = False
             sbFillScreen()
-            ' Only employee 1 may change the property ID and the service addresses.
-            If Globals.VM_EmpLogIn.EmployeeID = 1 Then
-                txtID.Enabled = True
-                txtURLUpdate.Enabled = True
-                txtURLRequest.Enabled = True
-            Else
-                txtID.Enabled = False
-                txtURLUpdate.Enabled = False
-                txtURLRequest.Enabled = False
-            End If
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
+        ' Only employee 1 may change the property ID and the service addresses.
+        If Globals.VM_EmpLogIn.EmployeeID = 1 Then
+            txtID.Enabled = True
+            txtURLUpdate.Enabled = True
+            txtURLRequest.Enabled = True
+        Else
+            txtID.Enabled = False
+            txtURLUpdate.Enabled = False
+            txtURLRequest.Enabled = False
+        End If
 
         grdSeasons.Focus()
 
