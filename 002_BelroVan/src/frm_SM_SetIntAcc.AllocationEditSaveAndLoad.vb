@@ -202,17 +202,18 @@ Partial Public Class frm_SM_SetIntAcc
             m_bFirstInit = False
 
             sbFillScreen()
-            If Globals.VM_EmpLogIn.EmployeeID = 1 Then
-                txtID.Enabled = True
-                txtURLUpdate.Enabled = True
-                txtURLRequest.Enabled = True
-            Else
-                txtID.Enabled = False
-                txtURLUpdate.Enabled = False
-                txtURLRequest.Enabled = False
-            End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
+        If Globals.VM_EmpLogIn.EmployeeID = 1 Then
+            txtID.Enabled = True
+            txtURLUpdate.Enabled = True
+            txtURLRequest.Enabled = True
+        Else
+            txtID.Enabled = False
+            txtURLUpdate.Enabled = False
+            txtURLRequest.Enabled = False
+        End If
 
         ' Reached even when setup above fails, so the form still counts as loaded.
         grdSeasons.Focus()
