@@ -111,21 +111,22 @@ Partial Public Class frm_SYSetIntAcc
 
             Me.sbFillScreen()
 
-            ' Only employee ID 1 can edit the property ID, the service addresses and the TA
-            ' option.
-            If Business.Globals.VM_EmpLogIn.EmployeeID = 1 Then
-                txtID.Enabled = True
-                txtURLUpdate.Enabled = True
-                txtURLRequest.Enabled = True
-                chkTA.Enabled = True
-            Else
-                txtID.Enabled = False
-                txtURLUpdate.Enabled = False
-                txtURLRequest.Enabled = False
-                chkTA.Enabled = False
-            End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
+        ' Only employee ID 1 can edit the property ID, the service addresses and the TA
+        ' option.
+        If Business.Globals.VM_EmpLogIn.EmployeeID = 1 Then
+            txtID.Enabled = True
+            txtURLUpdate.Enabled = True
+            txtURLRequest.Enabled = True
+            chkTA.Enabled = True
+        Else
+            txtID.Enabled = False
+            txtURLUpdate.Enabled = False
+            txtURLRequest.Enabled = False
+            chkTA.Enabled = False
+        End If
         ' Set even when loading failed inside the Try above.
         Me.bFormLoaded = True
     End Sub
