@@ -153,17 +153,17 @@ Partial Public Class frm_MRSetIntAcc
         End If
 
         Try
-            ' All four tables are saved only when both the CR and IPC tables have a row.
+            ' The tables are saved only when the CR table has a row, the IPC table when it has one.
             ' EndCurrentEdit first commits any pending bound edits so Update sees them.
-            If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 AndAlso Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+            If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 Then
                 Me.BindingContext(mdtDevice_CR).EndCurrentEdit()
                 Me.BindingContext(mdtDevices).EndCurrentEdit()
                 Me.BindingContext(mdtDevicePA).EndCurrentEdit()
-                Me.BindingContext(mdtDeviceIPC).EndCurrentEdit()
+                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then Me.BindingContext(mdtDeviceIPC).EndCurrentEdit()
                 Globals.Tables.Update(mdtDevice_CR)
                 Globals.Tables.Update(mdtDevices)
                 Globals.Tables.Update(mdtDevicePA)
-                Globals.Tables.Update(mdtDeviceIPC)
+                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then Globals.Tables.Update(mdtDeviceIPC)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
