@@ -159,29 +159,25 @@ Partial Public Class frm_PG_SetIntAcc
 
 
         Try
+            ' The posting codes are written only when their row exists.
             If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 Then
 
-                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 AndAlso _
-                Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+                ' Make sure edits are no longer in progress
+                With Me.BindingContext
+                    ' Pending bound edits must be committed before Update, or the last typed
+                    ' value is not written.
+                    .Item(mdtDevice_CR).EndCurrentEdit()
+                    .Item(mdtDevices).EndCurrentEdit()
+                    .Item(mdtDevicePA).EndCurrentEdit()
+                    If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then .Item(mdtDeviceIPC).EndCurrentEdit()
+                End With
 
-                    ' Make sure edits are no longer in progress
-                    With Me.BindingContext
-                        ' Pending bound edits must be committed before Update, or the last typed
-                        ' value is not written.
-                        .Item(mdtDevice_CR).EndCurrentEdit()
-                        .Item(mdtDevices).EndCurrentEdit()
-                        .Item(mdtDevicePA).EndCurrentEdit()
-                        .Item(mdtDeviceIPC).EndCurrentEdit()
-                    End With
-
-                    ' A failure part way leaves the earlier tables written and the rest not. The
-                    ' Catch shows it to the user.
-                    Globals.Tables.Update(mdtDevice_CR)
-                    Globals.Tables.Update(mdtDevices)
-                    Globals.Tables.Update(mdtDevicePA)
-                    Globals.Tables.Update(mdtDeviceIPC)
-
-                End If
+                ' A failure part way leaves the earlier tables written and the rest not. The
+                ' Catch shows it to the user.
+                Globals.Tables.Update(mdtDevice_CR)
+                Globals.Tables.Update(mdtDevices)
+                Globals.Tables.Update(mdtDevicePA)
+                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then Globals.Tables.Update(mdtDeviceIPC)
 
             End If
 
