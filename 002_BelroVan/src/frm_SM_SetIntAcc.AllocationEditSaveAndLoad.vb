@@ -129,18 +129,19 @@ Partial Public Class frm_SM_SetIntAcc
         End If
 
         Try
-            ' Nothing is written unless both edited tables have a row. EndCurrentEdit commits
-            ' values still pending in bound controls; without it Update would miss them.
-            If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 AndAlso Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+            ' Nothing is written unless the CR table has a row; the IPC table is written when it has
+            ' one. EndCurrentEdit commits values still pending in bound controls; without it
+            ' Update would miss them.
+            If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 Then
                 Me.BindingContext(mdtDevice_CR).EndCurrentEdit()
                 Me.BindingContext(mdtDevices).EndCurrentEdit()
                 Me.BindingContext(mdtDevicePA).EndCurrentEdit()
-                Me.BindingContext(mdtDeviceIPC).EndCurrentEdit()
+                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then Me.BindingContext(mdtDeviceIPC).EndCurrentEdit()
 
                 Globals.Tables.Update(mdtDevice_CR)
                 Globals.Tables.Update(mdtDevices)
                 Globals.Tables.Update(mdtDevicePA)
-                Globals.Tables.Update(mdtDeviceIPC)
+                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then Globals.Tables.Update(mdtDeviceIPC)
             End If
 
         Catch ex As Exception
