@@ -49,21 +49,21 @@ Partial Public Class frm_SYSetIntAcc
         End If
 
         Try
-            ' Nothing is written unless both the reservation row and the posting-code row exist.
-            ' A failure while saving is shown to the user.
-            If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 AndAlso Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+            ' Nothing is written unless the reservation row exists; the posting codes are written
+            ' when their row exists. A failure while saving is shown to the user.
+            If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 Then
 
                 ' Ending the pending edits first pushes values still held in bound controls into
                 ' the rows, so Update sees them.
                 BindingContext(mdtDevice_CR).EndCurrentEdit()
                 BindingContext(mdtDevices).EndCurrentEdit()
                 BindingContext(mdtDevicePA).EndCurrentEdit()
-                BindingContext(mdtDeviceIPC).EndCurrentEdit()
+                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then BindingContext(mdtDeviceIPC).EndCurrentEdit()
 
                 Business.Globals.Tables.Update(mdtDevice_CR)
                 Business.Globals.Tables.Update(mdtDevices)
                 Business.Globals.Tables.Update(mdtDevicePA)
-                Business.Globals.Tables.Update(mdtDeviceIPC)             'OCT-23
+                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then Business.Globals.Tables.Update(mdtDeviceIPC)             'OCT-23
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
