@@ -131,7 +131,7 @@ Partial Public Class frm_MRSyncLog
             .Cols(10).Width = 100
 
             ' These formats apply only to Date values. The populate code stores these columns as
-            ' short-date strings, so they display and sort as text.
+            ' Date values, so they display and sort as dates.
             .Cols(3).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
             .Cols(4).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
             .Cols(5).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
@@ -220,10 +220,10 @@ Partial Public Class frm_MRSyncLog
                 grdTWLog.Item(i + 1, 1) = CInt(mdtLog.Rows(i).Item("CentralConfNumber"))
             End If
             grdTWLog.Item(i + 1, 2) = mdtLog.Rows(i).Item("ErrorDesc")
-            grdTWLog.Item(i + 1, 3) = CDate(mdtLog.Rows(i).Item("ArrivalDate")).ToShortDateString()
-            grdTWLog.Item(i + 1, 4) = CDate(mdtLog.Rows(i).Item("DepartureDate")).ToShortDateString()
-            grdTWLog.Item(i + 1, 5) = CDate(mdtLog.Rows(i).Item("GArrDate")).ToShortDateString()
-            grdTWLog.Item(i + 1, 6) = CDate(mdtLog.Rows(i).Item("GDepDate")).ToShortDateString()
+            grdTWLog.Item(i + 1, 3) = CDate(mdtLog.Rows(i).Item("ArrivalDate"))
+            grdTWLog.Item(i + 1, 4) = CDate(mdtLog.Rows(i).Item("DepartureDate"))
+            grdTWLog.Item(i + 1, 5) = CDate(mdtLog.Rows(i).Item("GArrDate"))
+            grdTWLog.Item(i + 1, 6) = CDate(mdtLog.Rows(i).Item("GDepDate"))
             ' Room counts are copied as they are, so a null count shows as an empty cell.
             grdTWLog.Item(i + 1, 7) = mdtLog.Rows(i).Item("NumberRoomsReserved")
             grdTWLog.Item(i + 1, 8) = mdtLog.Rows(i).Item("NumberRoomsAllocated")
