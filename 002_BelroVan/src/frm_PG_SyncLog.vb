@@ -198,12 +198,12 @@ Public Class frm_PG_SyncLog
                 Me.grdGRLog.Item(intCount + 1, 1) = CInt(mdtLog.Rows(intCount)("CentralConfNumber"))
             End If
             Me.grdGRLog.Item(intCount + 1, 2) = mdtLog.Rows(intCount)("ErrorDesc")
-            ' These dates are written as short-date text in the current culture, so the grid holds
-            ' strings here rather than Date values.
-            Me.grdGRLog.Item(intCount + 1, 3) = CDate(mdtLog.Rows(intCount)("ArrivalDate")).ToShortDateString
-            Me.grdGRLog.Item(intCount + 1, 4) = CDate(mdtLog.Rows(intCount)("DepartureDate")).ToShortDateString
-            Me.grdGRLog.Item(intCount + 1, 5) = CDate(mdtLog.Rows(intCount)("GArrDate")).ToShortDateString
-            Me.grdGRLog.Item(intCount + 1, 6) = CDate(mdtLog.Rows(intCount)("GDepDate")).ToShortDateString
+            ' These dates are written as Date values, so the column format applies and they sort
+            ' as dates.
+            Me.grdGRLog.Item(intCount + 1, 3) = CDate(mdtLog.Rows(intCount)("ArrivalDate"))
+            Me.grdGRLog.Item(intCount + 1, 4) = CDate(mdtLog.Rows(intCount)("DepartureDate"))
+            Me.grdGRLog.Item(intCount + 1, 5) = CDate(mdtLog.Rows(intCount)("GArrDate"))
+            Me.grdGRLog.Item(intCount + 1, 6) = CDate(mdtLog.Rows(intCount)("GDepDate"))
             Me.grdGRLog.Item(intCount + 1, 7) = mdtLog.Rows(intCount)("NumberRoomsReserved")
             Me.grdGRLog.Item(intCount + 1, 8) = mdtLog.Rows(intCount)("NumberRoomsAllocated")
             Me.grdGRLog.Item(intCount + 1, 9) = CStr(mdtLog.Rows(intCount)("ResStatus"))
