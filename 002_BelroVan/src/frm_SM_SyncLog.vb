@@ -195,10 +195,10 @@ Public Class frm_SM_SyncLog
             End If
             grdGRLog(i + 1, 2) = (mdtLog.Rows(i)("ErrorDesc"))
             ' Dates are stored as short date text in the current culture, not as Date values.
-            grdGRLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate")).ToShortDateString
-            grdGRLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate")).ToShortDateString
-            grdGRLog(i + 1, 5) = CDate(mdtLog.Rows(i)("GArrDate")).ToShortDateString
-            grdGRLog(i + 1, 6) = CDate(mdtLog.Rows(i)("GDepDate")).ToShortDateString
+            grdGRLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate"))
+            grdGRLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate"))
+            grdGRLog(i + 1, 5) = CDate(mdtLog.Rows(i)("GArrDate"))
+            grdGRLog(i + 1, 6) = CDate(mdtLog.Rows(i)("GDepDate"))
             grdGRLog(i + 1, 7) = (mdtLog.Rows(i)("NumberRoomsReserved"))
             grdGRLog(i + 1, 8) = (mdtLog.Rows(i)("NumberRoomsAllocated"))
             grdGRLog(i + 1, 9) = CStr(mdtLog.Rows(i)("ResStatus"))
