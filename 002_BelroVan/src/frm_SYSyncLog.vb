@@ -206,11 +206,11 @@ Public Class frm_SYSyncLog
 
             grdSyLog(i + 1, 2) = mdtLog.Rows(i)("ErrorDesc")
             ' These four date fields must not be null, because CDate throws on DBNull. Each value
-            ' is stored as short-date text, not as a Date.
-            grdSyLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate")).ToShortDateString
-            grdSyLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate")).ToShortDateString
-            grdSyLog(i + 1, 5) = CDate(mdtLog.Rows(i)("GArrDate")).ToShortDateString
-            grdSyLog(i + 1, 6) = CDate(mdtLog.Rows(i)("GDepDate")).ToShortDateString
+            ' is stored as a Date, so the column format applies.
+            grdSyLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate"))
+            grdSyLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate"))
+            grdSyLog(i + 1, 5) = CDate(mdtLog.Rows(i)("GArrDate"))
+            grdSyLog(i + 1, 6) = CDate(mdtLog.Rows(i)("GDepDate"))
             grdSyLog(i + 1, 7) = mdtLog.Rows(i)("NumberRoomsReserved")
             grdSyLog(i + 1, 8) = mdtLog.Rows(i)("NumberRoomsAllocated")
             grdSyLog(i + 1, 9) = CStr(mdtLog.Rows(i)("ResStatus"))
