@@ -180,6 +180,9 @@ Partial Public Class frm_MRSyncLog
             .Cols(5).Width = 80
             .Cols(6).Width = 95
 
+            .Cols(3).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
+            .Cols(4).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
+
             .Item(0, 0) = "Conf#"
             .Item(0, 1) = "Error?"
             .Item(0, 2) = "Log Time"
@@ -255,8 +258,8 @@ Partial Public Class frm_MRSyncLog
             End If
 
             ' CDate throws on DBNull, so every row needs ArrivalDate and DepartureDate.
-            grdTWLog.Item(i + 1, 3) = CDate(mdtLog.Rows(i).Item("ArrivalDate")).ToShortDateString()
-            grdTWLog.Item(i + 1, 4) = CDate(mdtLog.Rows(i).Item("DepartureDate")).ToShortDateString()
+            grdTWLog.Item(i + 1, 3) = CDate(mdtLog.Rows(i).Item("ArrivalDate"))
+            grdTWLog.Item(i + 1, 4) = CDate(mdtLog.Rows(i).Item("DepartureDate"))
             grdTWLog.Item(i + 1, 5) = CStr(mdtLog.Rows(i).Item("ResStatus"))
             grdTWLog.Item(i + 1, 6) = CStr(mdtLog.Rows(i).Item("RoomType"))
         Next
