@@ -160,6 +160,9 @@ Public Class frm_PG_SyncLog
             .Cols(5).Width = 80
             .Cols(6).Width = 95
 
+            .Cols(3).Format = BelroVan.Business.Globals.VM_Date.VM_DateInfo.dtShortFormat
+            .Cols(4).Format = BelroVan.Business.Globals.VM_Date.VM_DateInfo.dtShortFormat
+
             .Item(0, 0) = "Conf#"
             .Item(0, 1) = "Error?"
             .Item(0, 2) = "Log Time"
@@ -231,8 +234,8 @@ Public Class frm_PG_SyncLog
             Else
                 Me.grdGRLog.Item(intCount + 1, 2) = "None"
             End If
-            Me.grdGRLog.Item(intCount + 1, 3) = CDate(mdtLog.Rows(intCount)("ArrivalDate")).ToShortDateString
-            Me.grdGRLog.Item(intCount + 1, 4) = CDate(mdtLog.Rows(intCount)("DepartureDate")).ToShortDateString
+            Me.grdGRLog.Item(intCount + 1, 3) = CDate(mdtLog.Rows(intCount)("ArrivalDate"))
+            Me.grdGRLog.Item(intCount + 1, 4) = CDate(mdtLog.Rows(intCount)("DepartureDate"))
             Me.grdGRLog.Item(intCount + 1, 5) = CStr(mdtLog.Rows(intCount)("ResStatus"))
             Me.grdGRLog.Item(intCount + 1, 6) = CStr(mdtLog.Rows(intCount)("RoomType"))
             intCount = intCount + 1
