@@ -159,6 +159,9 @@ Public Class frm_SM_SyncLog
         grdGRLog.Cols(5).Width = 80
         grdGRLog.Cols(6).Width = 95
 
+        grdGRLog.Cols(3).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
+        grdGRLog.Cols(4).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
+
         grdGRLog(0, 0) = "Conf#"
         grdGRLog(0, 1) = "Error?"
         grdGRLog(0, 2) = "Log Time"
@@ -229,8 +232,8 @@ Public Class frm_SM_SyncLog
                 grdGRLog(i + 1, 2) = "None"
             End If
 
-            grdGRLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate")).ToShortDateString
-            grdGRLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate")).ToShortDateString
+            grdGRLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate"))
+            grdGRLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate"))
             grdGRLog(i + 1, 5) = CStr(mdtLog.Rows(i)("ResStatus"))
             grdGRLog(i + 1, 6) = CStr(mdtLog.Rows(i)("RoomType"))
             i += 1
