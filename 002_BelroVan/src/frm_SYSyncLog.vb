@@ -167,6 +167,9 @@ Public Class frm_SYSyncLog
         grdSyLog.Cols(6).Width = 95
 
 
+        grdSyLog.Cols(3).Format = BelroVan.Business.Globals.VM_Date.VM_DateInfo.dtShortFormat
+        grdSyLog.Cols(4).Format = BelroVan.Business.Globals.VM_Date.VM_DateInfo.dtShortFormat
+
         grdSyLog(0, 0) = "Conf#"
         grdSyLog(0, 1) = "Error?"
         grdSyLog(0, 2) = "Log Time"
@@ -247,8 +250,8 @@ Public Class frm_SYSyncLog
             End If
 
             ' ArrivalDate and DepartureDate must not be null, because CDate throws on DBNull.
-            grdSyLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate")).ToShortDateString
-            grdSyLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate")).ToShortDateString
+            grdSyLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate"))
+            grdSyLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate"))
             ' CStr throws on DBNull, so ResStatus and RoomType must be present in every row.
             grdSyLog(i + 1, 5) = CStr(mdtLog.Rows(i)("ResStatus"))
             grdSyLog(i + 1, 6) = CStr(mdtLog.Rows(i)("RoomType"))
