@@ -167,6 +167,7 @@ Public Class frm_MRSetPlanCode
             ' for the stored ID.
             marrDiscount = Utility.BuildComboArray("DiscountCode", "DiscountCode", "DiscountCodeID", "", "", "", "", True)
         Catch
+            marrDiscount = New ArrayList()
         End Try
 
         Try
@@ -181,18 +182,21 @@ Public Class frm_MRSetPlanCode
             marrMktSeg = Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", _
                                              "MarketSegID", "", "", "SegmentActive=1", "", True)
         Catch
+            marrMktSeg = New ArrayList()
         End Try
 
         Try
             marrReasonCode = Utility.BuildComboArray("SalesReasonForStay", "ReasonCode", _
                                                      "ReasonCodeID", "", "", "ReasonActive=1", "", True)
         Catch
+            marrReasonCode = New ArrayList()
         End Try
 
         Try
             marrRefCode = Utility.BuildComboArray("SalesReferralCode", "ReferralCode", _
                                                   "ReferralCodeID", "", "", "ReferralActive=1", "", True)
         Catch
+            marrRefCode = New ArrayList()
         End Try
 
         Call MapComboBoxesToGrid()
