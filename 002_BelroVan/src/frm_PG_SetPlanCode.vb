@@ -189,6 +189,7 @@ Public Class frm_PG_SetPlanCode
             marrDiscount = Business.Utility.BuildComboArray("DiscountCode", "DiscountCode", _
                            "DiscountCodeID", "", "", "", "", True)
         Catch
+            marrDiscount = New ArrayList()
         End Try
 
         ' Create Active, Last Room, Participation Yes No table
@@ -205,6 +206,7 @@ Public Class frm_PG_SetPlanCode
             marrMktSeg = Business.Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", _
                          "MarketSegID", "", "", "SegmentActive=1", "", True)
         Catch
+            marrMktSeg = New ArrayList()
         End Try
 
         ' Create Reason Code array
@@ -212,6 +214,7 @@ Public Class frm_PG_SetPlanCode
             marrReasonCode = Business.Utility.BuildComboArray("SalesReasonForStay", "ReasonCode", _
                              "ReasonCodeID", "", "", "ReasonActive=1", "", True)
         Catch
+            marrReasonCode = New ArrayList()
         End Try
 
         ' Create Referral Code array
@@ -219,6 +222,7 @@ Public Class frm_PG_SetPlanCode
             marrRefCode = Business.Utility.BuildComboArray("SalesReferralCode", "ReferralCode", _
                           "ReferralCodeID", "", "", "ReferralActive=1", "", True)
         Catch
+            marrRefCode = New ArrayList()
         End Try
         Call MapComboBoxesToGrid()
     End Sub
