@@ -178,6 +178,7 @@ Public Class frm_SM_SetPlanCode
             marrDiscount = Utility.BuildComboArray("DiscountCode", "DiscountCode", "DiscountCodeID", _
                                                  "", "", "", "", True)
         Catch
+            marrDiscount = New ArrayList()
         End Try
 
         Try
@@ -192,18 +193,21 @@ Public Class frm_SM_SetPlanCode
             marrMktSeg = Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", "MarketSegID", _
                                                  "", "", "SegmentActive=1", "", True)
         Catch
+            marrMktSeg = New ArrayList()
         End Try
 
         Try
             marrReasonCode = Utility.BuildComboArray("SalesReasonForStay", "ReasonCode", "ReasonCodeID", _
                                                  "", "", "ReasonActive=1", "", True)
         Catch
+            marrReasonCode = New ArrayList()
         End Try
 
         Try
             marrRefCode = Utility.BuildComboArray("SalesReferralCode", "ReferralCode", "ReferralCodeID", _
                                                  "", "", "ReferralActive=1", "", True)
         Catch
+            marrRefCode = New ArrayList()
         End Try
 
         MapComboBoxesToGrid()
