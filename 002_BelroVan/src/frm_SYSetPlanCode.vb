@@ -197,6 +197,7 @@ Public Class frm_SYSetPlanCode
             marrDiscount = Business.Utility.BuildComboArray("DiscountCode", "DiscountCode", "DiscountCodeID", "", "", "", "", True)
 
         Catch
+            marrDiscount = New ArrayList()
 
         End Try
 
@@ -220,6 +221,7 @@ Public Class frm_SYSetPlanCode
             marrMktSeg = Business.Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", "MarketSegID", "", "", "SegmentActive=1", "", True)
 
         Catch
+            marrMktSeg = New ArrayList()
 
         End Try
 
@@ -228,6 +230,7 @@ Public Class frm_SYSetPlanCode
             marrReasonCode = Business.Utility.BuildComboArray("SalesReasonForStay", "ReasonCode", "ReasonCodeID", "", "", "ReasonActive=1", "", True)
 
         Catch
+            marrReasonCode = New ArrayList()
 
         End Try
 
@@ -236,6 +239,7 @@ Public Class frm_SYSetPlanCode
             marrRefCode = Business.Utility.BuildComboArray("SalesReferralCode", "ReferralCode", "ReferralCodeID", "", "", "ReferralActive=1", "", True)
 
         Catch
+            marrRefCode = New ArrayList()
 
         End Try
 
