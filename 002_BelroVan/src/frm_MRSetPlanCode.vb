@@ -433,10 +433,17 @@ Public Class frm_MRSetPlanCode
 
         If bKeepChanges Then
             ' AcceptChanges runs only after UpdateTable returns, so the same changes are not sent
-            ' twice and Deleted rows leave the table. If UpdateTable throws, the pending changes
-            ' stay in the table.
+            ' twice and Deleted rows leave the table. If UpdateTable throws, added rows are removed
+            ' so the still flagged grid rows add them again, and other changes stay pending.
             Dim dtChanges As DataTable = mdtPlanCodes.GetChanges()
-            MakeRes.UpdateTable(dtChanges)
+            Try
+                MakeRes.UpdateTable(dtChanges)
+            Catch
+                For iAdded As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+                    If mdtPlanCodes.Rows(iAdded).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(iAdded)
+                Next
+                Throw
+            End Try
             mdtPlanCodes.AcceptChanges()
         End If
     End Sub
