@@ -446,8 +446,16 @@ Public Class frm_PG_SetPlanCode
         ' Commit changes to database, if any
         If bUpdate Then
             ' AcceptChanges comes after the update so the next SaveRecords, such as from Populate
-            ' followed by OK, does not resend the same changes.
-            Call Business.Pegasus.UpdateTable(mdtPlanCodes.GetChanges)
+            ' followed by OK, does not resend the same changes. If the update throws, added rows
+            ' are removed so the still flagged grid rows add them again.
+            Try
+                Call Business.Pegasus.UpdateTable(mdtPlanCodes.GetChanges)
+            Catch
+                For iAdded As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+                    If mdtPlanCodes.Rows(iAdded).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(iAdded)
+                Next
+                Throw
+            End Try
             mdtPlanCodes.AcceptChanges()
         End If
     End Sub
