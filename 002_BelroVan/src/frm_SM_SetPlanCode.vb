@@ -455,10 +455,18 @@ Public Class frm_SM_SetPlanCode
 
         If bDoUpdate = True Then
             ' GetChanges carries added, modified and deleted rows. AcceptChanges follows the write
-            ' so the same rows are not sent again. If UpdateTable throws, AcceptChanges is skipped
-            ' and the exception leaves SaveRecords.
+            ' so the same rows are not sent again. If UpdateTable throws, AcceptChanges is skipped,
+            ' added rows are removed so the still flagged grid rows add them again, and the
+            ' exception leaves SaveRecords.
             Dim oChanges As DataTable = mdtPlanCodes.GetChanges
-            SiteMinder.UpdateTable(oChanges)
+            Try
+                SiteMinder.UpdateTable(oChanges)
+            Catch
+                For iAdded As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+                    If mdtPlanCodes.Rows(iAdded).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(iAdded)
+                Next
+                Throw
+            End Try
             mdtPlanCodes.AcceptChanges()
         End If
 
