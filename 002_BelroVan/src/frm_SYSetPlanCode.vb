@@ -468,9 +468,17 @@ Public Class frm_SYSetPlanCode
 
         If UpdateFlag = True Then
             ' AcceptChanges after the update keeps the same changes from being sent again. If
-            ' UpdateTable throws, they stay pending.
+            ' UpdateTable throws, added rows are removed so the still flagged grid rows add them
+            ' again, and other changes stay pending.
             Dim dtChanges As DataTable = mdtPlanCodes.GetChanges
-            Business.SynXis.UpdateTable(dtChanges)
+            Try
+                Business.SynXis.UpdateTable(dtChanges)
+            Catch
+                For iAdded As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+                    If mdtPlanCodes.Rows(iAdded).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(iAdded)
+                Next
+                Throw
+            End Try
             mdtPlanCodes.AcceptChanges()
         End If
     End Sub
