@@ -632,6 +632,7 @@ Public Class frm_MRSetPlanCode
                 frmPopulate.Mode = frm_MRSetPCPop.PopulateMode.Populate
                 frmPopulate.PlanCodeID = CType(grdPCode(grdPCode.Row, 0), Integer)
                 Call frmPopulate.ShowDialog()
+                Call frmPopulate.Dispose()
             End If
         End If
     End Sub
@@ -659,6 +660,7 @@ Public Class frm_MRSetPlanCode
                 frmPopulate.Mode = frm_MRSetPCPop.PopulateMode.UnAssign
                 frmPopulate.PlanCodeID = CType(grdPCode(grdPCode.Row, 0), Integer)
                 Call frmPopulate.ShowDialog()
+                Call frmPopulate.Dispose()
             End If
         End If
     End Sub
