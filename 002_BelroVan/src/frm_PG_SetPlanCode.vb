@@ -645,6 +645,7 @@ Public Class frm_PG_SetPlanCode
             frmPC.Mode = frm_PG_SetPCPop.PopulateMode.Populate
             frmPC.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
             frmPC.ShowDialog()
+            frmPC.Dispose()
         End If
     End Sub
 
@@ -668,6 +669,7 @@ Public Class frm_PG_SetPlanCode
             frmPC.Mode = frm_PG_SetPCPop.PopulateMode.UnAssign
             frmPC.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
             frmPC.ShowDialog()
+            frmPC.Dispose()
         End If
     End Sub
 
