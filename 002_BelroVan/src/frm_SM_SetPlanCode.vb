@@ -668,6 +668,7 @@ Public Class frm_SM_SetPlanCode
                 frmPlan.Mode = frm_SM_SetPCPop.PopulateMode.Populate
                 frmPlan.PlanCodeID = CInt(grdPCode.Item(grdPCode.Row, 0))
                 frmPlan.ShowDialog()
+                frmPlan.Dispose()
             End If
         End If
     End Sub
@@ -694,6 +695,7 @@ Public Class frm_SM_SetPlanCode
                 frmPlan.Mode = frm_SM_SetPCPop.PopulateMode.UnAssign
                 frmPlan.PlanCodeID = CInt(grdPCode.Item(grdPCode.Row, 0))
                 frmPlan.ShowDialog()
+                frmPlan.Dispose()
             End If
         End If
     End Sub
