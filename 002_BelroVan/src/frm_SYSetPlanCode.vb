@@ -696,6 +696,7 @@ Public Class frm_SYSetPlanCode
                 frmChoose.PlanCodeID = CType(grdPCode(grdPCode.Row, 0), Integer)
 
                 frmChoose.ShowDialog()
+                frmChoose.Dispose()
 
             End If
 
@@ -731,6 +732,7 @@ Public Class frm_SYSetPlanCode
                 frmChoose.PlanCodeID = CType(grdPCode(grdPCode.Row, 0), Integer)
 
                 frmChoose.ShowDialog()
+                frmChoose.Dispose()
 
             End If
 
