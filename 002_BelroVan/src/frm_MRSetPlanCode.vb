@@ -655,7 +655,7 @@ Public Class frm_MRSetPlanCode
                 End If
             Next
 
-            If CType(grdPCode(grdPCode.Row, 0), Integer) > 0 Then
+            If sPlanCode = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CType(grdPCode(grdPCode.Row, 0), Integer) > 0 Then
                 frmPopulate = New frm_MRSetPCPop()
                 frmPopulate.Mode = frm_MRSetPCPop.PopulateMode.UnAssign
                 frmPopulate.PlanCodeID = CType(grdPCode(grdPCode.Row, 0), Integer)
