@@ -664,7 +664,7 @@ Public Class frm_PG_SetPlanCode
                 grdPCode.Row = i
             End If
         Next
-        If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+        If sPlanCode = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
             Dim frmPC As New frm_PG_SetPCPop()
             frmPC.Mode = frm_PG_SetPCPop.PopulateMode.UnAssign
             frmPC.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
