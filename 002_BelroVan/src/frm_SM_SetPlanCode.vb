@@ -663,7 +663,7 @@ Public Class frm_SM_SetPlanCode
             Next
 
             ' Only a stored plan (positive ID) opens the populate dialog.
-            If CInt(grdPCode.Item(grdPCode.Row, 0)) > 0 Then
+            If strPC = CStr(grdPCode.Item(grdPCode.Row, 2)) AndAlso CInt(grdPCode.Item(grdPCode.Row, 0)) > 0 Then
                 Dim frmPlan As New frm_SM_SetPCPop
                 frmPlan.Mode = frm_SM_SetPCPop.PopulateMode.Populate
                 frmPlan.PlanCodeID = CInt(grdPCode.Item(grdPCode.Row, 0))
