@@ -690,7 +690,7 @@ Public Class frm_SM_SetPlanCode
             Next
 
             ' Only a stored plan (positive ID) opens the unassign dialog.
-            If CInt(grdPCode.Item(grdPCode.Row, 0)) > 0 Then
+            If strPC = CStr(grdPCode.Item(grdPCode.Row, 2)) AndAlso CInt(grdPCode.Item(grdPCode.Row, 0)) > 0 Then
                 Dim frmPlan As New frm_SM_SetPCPop
                 frmPlan.Mode = frm_SM_SetPCPop.PopulateMode.UnAssign
                 frmPlan.PlanCodeID = CInt(grdPCode.Item(grdPCode.Row, 0))
