@@ -686,7 +686,7 @@ Public Class frm_SYSetPlanCode
             Next
 
             ' show the discount code population window
-            If CType(grdPCode(grdPCode.Row, 0), Integer) > 0 Then
+            If sPlanCode = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CType(grdPCode(grdPCode.Row, 0), Integer) > 0 Then
 
                 ' The window only opens for a plan code with a stored ID. A row that stayed
                 ' unsaved, for example one with no discount code, opens nothing.
