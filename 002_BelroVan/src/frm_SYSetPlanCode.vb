@@ -724,7 +724,7 @@ Public Class frm_SYSetPlanCode
             Next
 
             ' show the discount code population window
-            If CType(grdPCode(grdPCode.Row, 0), Integer) > 0 Then
+            If sPlanCode = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CType(grdPCode(grdPCode.Row, 0), Integer) > 0 Then
 
                 Dim frmChoose As New frm_SYSetPCPop
 
