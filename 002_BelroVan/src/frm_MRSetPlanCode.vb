@@ -143,14 +143,20 @@ Public Class frm_MRSetPlanCode
             grdPCode(i + 1, 6) = CType(mdtPlanCodes.Rows(i).Item("ParticipationReq"), Boolean)
             If mdtPlanCodes.Rows(i).Item("MarketSegmentID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 7) = CType(mdtPlanCodes.Rows(i).Item("MarketSegmentID"), Integer)
+            Else
+                grdPCode(i + 1, 7) = Nothing
             End If
 
             If mdtPlanCodes.Rows(i).Item("ReasonCodeID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 8) = CType(mdtPlanCodes.Rows(i).Item("ReasonCodeID"), Integer)
+            Else
+                grdPCode(i + 1, 8) = Nothing
             End If
 
             If mdtPlanCodes.Rows(i).Item("ReferralMethodID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 9) = CType(mdtPlanCodes.Rows(i).Item("ReferralMethodID"), Integer)
+            Else
+                grdPCode(i + 1, 9) = Nothing
             End If
             grdPCode(i + 1, 10) = CType(mdtPlanCodes.Rows(i).Item("UpdateCRSRates"), Boolean)
             grdPCode(i + 1, 11) = CType(mdtPlanCodes.Rows(i).Item("UpdateCRSStatus"), Boolean)
