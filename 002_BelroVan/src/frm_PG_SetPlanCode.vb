@@ -168,12 +168,18 @@ Public Class frm_PG_SetPlanCode
             ' DBNull.
             If mdtPlanCodes.Rows(iRows).Item("MarketSegmentID") IsNot Convert.DBNull Then
                 grdPCode(iRows + 1, 7) = CInt(mdtPlanCodes.Rows(iRows).Item("MarketSegmentID"))
+            Else
+                grdPCode(iRows + 1, 7) = Nothing
             End If
             If mdtPlanCodes.Rows(iRows).Item("ReasonCodeID") IsNot Convert.DBNull Then
                 grdPCode(iRows + 1, 8) = CInt(mdtPlanCodes.Rows(iRows).Item("ReasonCodeID"))
+            Else
+                grdPCode(iRows + 1, 8) = Nothing
             End If
             If mdtPlanCodes.Rows(iRows).Item("ReferralMethodID") IsNot Convert.DBNull Then
                 grdPCode(iRows + 1, 9) = CInt(mdtPlanCodes.Rows(iRows).Item("ReferralMethodID"))
+            Else
+                grdPCode(iRows + 1, 9) = Nothing
             End If
             grdPCode(iRows + 1, 10) = CBool(mdtPlanCodes.Rows(iRows).Item("UpdateCRSRates"))
             grdPCode(iRows + 1, 11) = CBool(mdtPlanCodes.Rows(iRows).Item("UpdateCRSStatus"))
