@@ -150,14 +150,20 @@ Public Class frm_SM_SetPlanCode
             ' cell blank.
             If mdtPlanCodes.Rows(I).Item("MarketSegmentID") IsNot Convert.DBNull Then
                 grdPCode(I + 1, 7) = CInt(mdtPlanCodes.Rows(I).Item("MarketSegmentID"))
+            Else
+                grdPCode(I + 1, 7) = Nothing
             End If
 
             If mdtPlanCodes.Rows(I).Item("ReasonCodeID") IsNot Convert.DBNull Then
                 grdPCode(I + 1, 8) = CInt(mdtPlanCodes.Rows(I).Item("ReasonCodeID"))
+            Else
+                grdPCode(I + 1, 8) = Nothing
             End If
 
             If mdtPlanCodes.Rows(I).Item("ReferralMethodID") IsNot Convert.DBNull Then
                 grdPCode(I + 1, 9) = CInt(mdtPlanCodes.Rows(I).Item("ReferralMethodID"))
+            Else
+                grdPCode(I + 1, 9) = Nothing
             End If
 
             grdPCode(I + 1, 10) = CBool(mdtPlanCodes.Rows(I).Item("UpdateCRSRates"))
