@@ -169,12 +169,18 @@ Public Class frm_SYSetPlanCode
             ' Null lookups are left blank in the grid rather than written as 0.
             If mdtPlanCodes.Rows(i)("MarketSegmentID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 7) = CType(mdtPlanCodes.Rows(i)("MarketSegmentID"), Integer)
+            Else
+                grdPCode(i + 1, 7) = Nothing
             End If
             If mdtPlanCodes.Rows(i)("ReasonCodeID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 8) = CType(mdtPlanCodes.Rows(i)("ReasonCodeID"), Integer)
+            Else
+                grdPCode(i + 1, 8) = Nothing
             End If
             If mdtPlanCodes.Rows(i)("ReferralMethodID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 9) = CType(mdtPlanCodes.Rows(i)("ReferralMethodID"), Integer)
+            Else
+                grdPCode(i + 1, 9) = Nothing
             End If
             grdPCode(i + 1, 10) = CType(mdtPlanCodes.Rows(i)("UpdateCRSRates"), Boolean)
             grdPCode(i + 1, 11) = CType(mdtPlanCodes.Rows(i)("UpdateCRSStatus"), Boolean)
