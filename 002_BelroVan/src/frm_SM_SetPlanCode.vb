@@ -735,10 +735,11 @@ Public Class frm_SM_SetPlanCode
                     drv.EndEdit()
 
                     ' The tax change is written through Expedia.UpdateTable, not SiteMinder.
-                    ' GetChanges also carries any table rows deleted since the last save.
-                    dtTaxes = mdtPlanCodes.GetChanges
+                    ' Only this row is written, so rows deleted since the last save stay pending.
+                    dtTaxes = mdtPlanCodes.Clone()
+                    dtTaxes.ImportRow(drv.Row)
                     Expedia.UpdateTable(dtTaxes)
-                    mdtPlanCodes.AcceptChanges()
+                    drv.Row.AcceptChanges()
                     ' Reloading rebuilds the grid from the table, so unsaved edits in other rows
                     ' are dropped.
                     SetupGrid()
