@@ -762,12 +762,12 @@ Public Class frm_SYSetPlanCode
                     drv("ExemptFlatTax") = frmFroReserve.ExemptFlatTax
                     drv("ExemptTaxReason") = frmFroReserve.ExemptTaxReason
                     drv.EndEdit()
-                    ' GetChanges picks up every pending change in the table, including rows
-                    ' deleted but not yet saved. Grid edits are not in the table until SaveRecords
-                    ' runs.
-                    Dim dtChanges As DataTable = mdtPlanCodes.GetChanges()
+                    ' Only this row is written, so rows deleted but not yet saved stay pending.
+                    ' Grid edits are not in the table until SaveRecords runs.
+                    Dim dtChanges As DataTable = mdtPlanCodes.Clone()
+                    dtChanges.ImportRow(drv.Row)
                     Business.SynXis.UpdateTable(dtChanges)
-                    mdtPlanCodes.AcceptChanges()
+                    drv.Row.AcceptChanges()
                     ' The reload shows the saved tax values, and unsaved grid edits are replaced
                     ' by stored values.
                     SetupGrid()
