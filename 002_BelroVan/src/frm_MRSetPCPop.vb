@@ -106,7 +106,8 @@ Public Class frm_MRSetPCPop
             cboGTWE.DataSource = marrGTWE
             cboGTWE.DisplayMember = "Description"
             cboGTWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
 
         Try
