@@ -126,7 +126,8 @@ Public Class frm_PG_SetPCPop
                 .DisplayMember = "Description"
                 .ValueMember = "ID"
             End With
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
 
         Try
