@@ -123,8 +123,8 @@ Public Class frm_SM_SetPCPop
             cboGTWE.DataSource = marrGTWE
             cboGTWE.DisplayMember = "Description"
             cboGTWE.ValueMember = "ID"
-        Catch
-
+        Catch ex As Exception
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
 
         Try
