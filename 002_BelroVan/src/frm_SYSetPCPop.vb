@@ -148,8 +148,8 @@ Public Class frm_SYSetPCPop
             cboGTWE.DataSource = marrGTWE
             cboGTWE.DisplayMember = "Description"
             cboGTWE.ValueMember = "ID"
-        Catch
-
+        Catch ex As Exception
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
         ' get cancel codes
         Try
