@@ -122,7 +122,8 @@ Public Class frm_MRSetPCPop
             cboCPWE.DataSource = marrCPWE
             cboCPWE.DisplayMember = "Description"
             cboCPWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
 
         ' The designer leaves this unchecked, so setting it fires CheckedChanged and disables the
