@@ -146,7 +146,8 @@ Public Class frm_PG_SetPCPop
                 .DisplayMember = "Description"
                 .ValueMember = "ID"
             End With
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
 
         ' Setting this raises CheckedChanged, which disables the four code combos until the user
