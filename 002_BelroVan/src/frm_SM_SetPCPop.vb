@@ -140,8 +140,8 @@ Public Class frm_SM_SetPCPop
             cboCPWE.DataSource = marrCPWE
             cboCPWE.DisplayMember = "Description"
             cboCPWE.ValueMember = "ID"
-        Catch
-
+        Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
 
         ' The designer leaves this unchecked, so setting it here raises CheckedChanged, which
