@@ -163,8 +163,8 @@ Public Class frm_SYSetPCPop
             cboCPWE.DataSource = marrCPWE
             cboCPWE.DisplayMember = "Description"
             cboCPWE.ValueMember = "ID"
-        Catch
-
+        Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
         ' Checking the box fires CheckedChanged, which disables the four code combos.
         chkDefault.Checked = True
