@@ -346,7 +346,7 @@ Public Class frm_TCAvailStatus
                                 End Select
 
                                 If bSend = True Then
-                                    sCMD = TravelClick.TC_PSTATUS_1Up(dtDate, dtDate, CInt(drvTemp("VM_RoomTypeID")), Trim(cboPlanCode.Text), sStatusText, iNumNights)
+                                    sCMD = TravelClick.TC_PSTATUS_1Up(dtDate, dtDate, CInt(drvTemp("VM_RoomTypeID")), If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), sStatusText, iNumNights)
                                     If sCMD <> "" Then Call Globals.DeviceServer.sbSendTC(enFNCodesToTC.TCAVAILUPDATE, sCMD)
                                 Else
                                     sCMD = ""
