@@ -377,7 +377,7 @@ Public Class frm_WIAvailStatus
                                     End Select
 
                                     If bUpdateCRF = True Then
-                                        strCRFStatus = WindSurfer.WI_PSTATUS_1Up(intSaleDate, intSaleDate, CInt(dv.Item("VM_RoomTypeID")), Trim(cboPlanCode.Text), strCRFStatus, iNumNights) 'CRF UPDATE
+                                        strCRFStatus = WindSurfer.WI_PSTATUS_1Up(intSaleDate, intSaleDate, CInt(dv.Item("VM_RoomTypeID")), If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), strCRFStatus, iNumNights) 'CRF UPDATE
                                         If strCRFStatus <> "" Then
                                             Globals.DeviceServer.sbSendWI(enFNCodesToWI.WisM_PSTATUS, strCRFStatus) 'CRF UPDATE 
                                         End If
