@@ -381,7 +381,7 @@ Public Class frm_VM_AvailStatus
                                             lDate, _
                                             lDate, _
                                             CInt(drv.Item("VM_RT_RoomTypeID")), _
-                                            Trim(cboPlanCode.Text), _
+                                            If(cboPlanCode.SelectedValue = -1, "RACK", Trim(cboPlanCode.Text)), _
                                             sPSTATUS, _
                                             iCurrNights)
                                     If sVMCommand <> "" Then _
