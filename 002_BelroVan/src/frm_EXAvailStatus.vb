@@ -107,11 +107,11 @@ Public Class frm_EXAvailStatus
                 txtDtTo.Text = e.End.ToShortDateString
                 m_EndDate = CDate(txtDtTo.Text)
         End Select
-        m_StartDate = Trim(txtDtFrom.Text)
+        If IsDate(Trim(txtDtFrom.Text)) Then m_StartDate = Trim(txtDtFrom.Text)
         ' Start is never before the audit date, and end never before start; e.g. audit 10th,
         ' picked 8th..9th becomes 10th..10th.
         If m_AuditDate > m_StartDate Then m_StartDate = m_AuditDate
-        m_EndDate = Trim(txtDtTo.Text)
+        If IsDate(Trim(txtDtTo.Text)) Then m_EndDate = Trim(txtDtTo.Text)
         If m_StartDate > m_EndDate Then m_EndDate = m_StartDate
         txtDtFrom.Text = m_StartDate.ToShortDateString
         txtDtTo.Text = m_EndDate.ToShortDateString
