@@ -48,7 +48,7 @@ Partial Public Class frm_GRSetIntAcc
         If e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
             ' BeforeRowColChange fires before the selection moves, so grdSeasons.Row is still the
             ' row being left and e.NewRange.r2 is the row being entered. Row 0 is the header row.
-            If grdSeasons.Row > 0 Then
+            If e.NewRange.r2 > 0 Then
                 ' The season is switched only when a different, saved row is entered. The pending
                 ' discount and room-type edits are applied first, because ApplyRoomTypes saves
                 ' under m_iSelectedSeasonID and the season dates, which still belong to the season
