@@ -34,7 +34,7 @@ Partial Public Class frm_TCSetIntAcc
             ' This runs only when the row really changes and the grid has at least one data row
             ' below the header.
             If e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
-                If grdSeasons.Row > 0 Then
+                If e.NewRange.r2 > 0 Then
                     ' Pending cutoffs are applied before m_iSelectedSeasonID and the season dates
                     ' are replaced. ApplyRoomTypes saves under those fields, so swapping the order
                     ' would write the old season's edits to the new season.
