@@ -37,9 +37,9 @@ Partial Public Class frm_VM_SetIntAcc
                 PopulateRoomTypes()
 
             ElseIf e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
-                ' grdSeasons.Row is still the row being left. When it is 0 or -1, no season is
+                ' e.NewRange.r2 is the row being entered. When it is 0 or -1, no season is
                 ' loaded: every ID is reset and the room-type grid is emptied.
-                If grdSeasons.Row > 0 Then
+                If e.NewRange.r2 > 0 Then
 
                     ' A season ID of -1 marks a season row with no saved season behind it.
                     ' Re-entering the same season does nothing.
