@@ -29,7 +29,7 @@ Partial Public Class frm_WISetIntAcc
 				PopulateRoomTypes()
 			Else
 				If e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
-					If grdSeasons.Row > 0 Then
+					If e.NewRange.r2 > 0 Then
 						' Column 0 holds the season ID, and -1 there marks a season row not yet
 						' saved. Reselecting the current season does nothing.
 						If m_iSelectedSeasonID <> CInt(grdSeasons.Item(e.NewRange.r2, 0)) AndAlso CInt(grdSeasons.Item(e.NewRange.r2, 0)) <> -1 Then
