@@ -223,6 +223,7 @@ Public Class frm_TCSetRmType
                         rv("RoomQualifier") = CStr(grdTCRT(i, 4))
                         rv("MealCode") = CStr(grdTCRT(i, 5))
                         rv("MaxAdults") = CStr(grdTCRT(i, 6))
+                        rv("VM_RoomTypeID") = CInt(grdTCRT(i, 1))
                         rv.EndEdit()
                         bRecordSaved = True
                     Next
