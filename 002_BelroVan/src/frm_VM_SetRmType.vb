@@ -257,6 +257,7 @@ Public Class frm_VM_SetRmType
                         row("RoomQualifier") = CType(grdILRT(iCount, 4), String)
                         row("MealCode") = CType(grdILRT(iCount, 5), String)
                         row("MaxAdults") = CType(grdILRT(iCount, 6), String)
+                        row("VM_RoomTypeID") = CType(grdILRT(iCount, 1), Int32)
                         row.EndEdit()
                         blnAnyChanges = True
 
