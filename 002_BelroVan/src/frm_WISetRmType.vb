@@ -232,6 +232,7 @@ Public Class frm_WISetRmType
                         dvwRowView.Item("RoomQualifier") = CStr(grdILRT.Item(intCount, 4))
                         dvwRowView.Item("MealCode") = CStr(grdILRT.Item(intCount, 5))
                         dvwRowView.Item("MaxAdults") = CStr(grdILRT.Item(intCount, 6))
+                        dvwRowView.Item("VM_RoomTypeID") = CInt(grdILRT.Item(intCount, 1))
                         dvwRowView.EndEdit()
                         bUpdated = True
                     Next
