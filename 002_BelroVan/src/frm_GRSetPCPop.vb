@@ -219,13 +219,13 @@ Public Class frm_GRSetPCPop
                                             Try
                                                 ' Season rows with GR_SeasonID <= 0 are skipped.
                                                 If CInt(dr.Item("GR_SeasonID")) > 0 Then
-                                                    ' IIf evaluates both branches, so both the season's
-                                                    ' default code and the combo value are converted
-                                                    ' whichever is used. With defaults on, each season
+                                                    ' If evaluates only the branch chkDefault points to,
+                                                    ' so the season's default code is converted only
+                                                    ' when it is used. With defaults on, each season
                                                     ' keeps its own codes. With defaults off, the same
                                                     ' four combo codes go to every season. Blank rate or
                                                     ' guest cells are sent as 0.
-                                                    GenaRes.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), CInt(iDiscountCodeID), CInt(dr.Item("GR_SeasonID")), CInt(dr.Item("VMSeasonID")), iSelectedRoomTypeID, CInt(grdGRRT.GetData(i, 6)), CInt(IIf(chkDefault.Checked, CInt(dr.Item("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), CInt(IIf(chkDefault.Checked, CInt(dr.Item("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), CInt(IIf(chkDefault.Checked, CInt(dr.Item("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), CInt(IIf(chkDefault.Checked, CInt(dr.Item("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), CDec(IIf(grdGRRT.GetDataDisplay(i, 7) <> "", CDec(grdGRRT.GetData(i, 7)), 0)), CInt(IIf(grdGRRT.GetDataDisplay(i, 8) <> "", CInt(grdGRRT.GetData(i, 8)), 0)), CDec(IIf(grdGRRT.GetDataDisplay(i, 9) <> "", CDec(grdGRRT.GetData(i, 9)), 0)), False)
+                                                    GenaRes.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), CInt(iDiscountCodeID), CInt(dr.Item("GR_SeasonID")), CInt(dr.Item("VMSeasonID")), iSelectedRoomTypeID, CInt(grdGRRT.GetData(i, 6)), CInt(If(chkDefault.Checked, CInt(dr.Item("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), CInt(If(chkDefault.Checked, CInt(dr.Item("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), CInt(If(chkDefault.Checked, CInt(dr.Item("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), CInt(If(chkDefault.Checked, CInt(dr.Item("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), CDec(IIf(grdGRRT.GetDataDisplay(i, 7) <> "", CDec(grdGRRT.GetData(i, 7)), 0)), CInt(IIf(grdGRRT.GetDataDisplay(i, 8) <> "", CInt(grdGRRT.GetData(i, 8)), 0)), CDec(IIf(grdGRRT.GetDataDisplay(i, 9) <> "", CDec(grdGRRT.GetData(i, 9)), 0)), False)
                                                 End If
                                             Catch ex As Exception
                                                 ' A failure on one season is reported and the loop
@@ -283,7 +283,7 @@ Public Class frm_GRSetPCPop
                                         Select Case Mode
                                             Case PopulateMode.Populate
                                                 If CInt(dr.Item("GR_SeasonID")) > 0 Then
-                                                    GenaRes.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), CInt(iDiscountCodeID), CInt(dr.Item("GR_SeasonID")), CInt(dr.Item("VMSeasonID")), iSelectedRoomTypeID, CInt(grdGRRT.GetData(i, 6)), CInt(IIf(chkDefault.Checked, CInt(dr.Item("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), CInt(IIf(chkDefault.Checked, CInt(dr.Item("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), CInt(IIf(chkDefault.Checked, CInt(dr.Item("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), CInt(IIf(chkDefault.Checked, CInt(dr.Item("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), CDec(IIf(grdGRRT.GetDataDisplay(i, 7) <> "", CDec(grdGRRT.GetData(i, 7)), 0)), CInt(IIf(grdGRRT.GetDataDisplay(i, 8) <> "", CInt(grdGRRT.GetData(i, 8)), 0)), CDec(IIf(grdGRRT.GetDataDisplay(i, 9) <> "", CDec(grdGRRT.GetData(i, 9)), 0)), True)
+                                                    GenaRes.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), CInt(iDiscountCodeID), CInt(dr.Item("GR_SeasonID")), CInt(dr.Item("VMSeasonID")), iSelectedRoomTypeID, CInt(grdGRRT.GetData(i, 6)), CInt(If(chkDefault.Checked, CInt(dr.Item("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), CInt(If(chkDefault.Checked, CInt(dr.Item("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), CInt(If(chkDefault.Checked, CInt(dr.Item("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), CInt(If(chkDefault.Checked, CInt(dr.Item("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), CDec(IIf(grdGRRT.GetDataDisplay(i, 7) <> "", CDec(grdGRRT.GetData(i, 7)), 0)), CInt(IIf(grdGRRT.GetDataDisplay(i, 8) <> "", CInt(grdGRRT.GetData(i, 8)), 0)), CDec(IIf(grdGRRT.GetDataDisplay(i, 9) <> "", CDec(grdGRRT.GetData(i, 9)), 0)), True)
                                                 End If
                                             ' In UnAssign mode an unticked row is left as it is.
                                             Case PopulateMode.UnAssign
