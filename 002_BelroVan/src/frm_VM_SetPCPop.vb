@@ -163,17 +163,16 @@ Public Class frm_VM_SetPCPop
                                         ' sent.
                                         Try
                                             If CType(dr("VM_RT_SeasonID"), Integer) > 0 Then
-                                                ' IIf evaluates both branches. The season's default
-                                                ' code columns and the combo values are both
-                                                ' converted whatever chkDefault says, so a DBNull
-                                                ' default code throws here even when the combos are
-                                                ' in use. The Catch reports it and moves on to the
-                                                ' next season.
+                                                ' If evaluates only the branch chkDefault points to,
+                                                ' so the season's default code columns are converted
+                                                ' only when the defaults are used. A failure is
+                                                ' reported by the Catch, which moves on to the next
+                                                ' season.
                                                 RateTiger.PCPopulateUpdate(cboPlanCode.SelectedValue, intBaselineID, CType(dr("VM_RT_SeasonID"), Integer), CType(dr("VMSeasonID"), Integer), intRT, CType(grdILRT.GetData(intCount, 6), Integer) _
-                                                                        , IIf(chkDefault.Checked, CType(dr("WD_ConfirmCodeID"), Integer), CType(cboGTWD.SelectedValue, Integer)) _
-                                                                        , IIf(chkDefault.Checked, CType(dr("WE_ConfirmCodeID"), Integer), CType(cboGTWE.SelectedValue, Integer)) _
-                                                                        , IIf(chkDefault.Checked, CType(dr("WD_CXLCodeID"), Integer), CType(cboCPWD.SelectedValue, Integer)) _
-                                                                        , IIf(chkDefault.Checked, CType(dr("WE_CXLCodeID"), Integer), CType(cboCPWE.SelectedValue, Integer)) _
+                                                                        , If(chkDefault.Checked, CType(dr("WD_ConfirmCodeID"), Integer), CType(cboGTWD.SelectedValue, Integer)) _
+                                                                        , If(chkDefault.Checked, CType(dr("WE_ConfirmCodeID"), Integer), CType(cboGTWE.SelectedValue, Integer)) _
+                                                                        , If(chkDefault.Checked, CType(dr("WD_CXLCodeID"), Integer), CType(cboCPWD.SelectedValue, Integer)) _
+                                                                        , If(chkDefault.Checked, CType(dr("WE_CXLCodeID"), Integer), CType(cboCPWE.SelectedValue, Integer)) _
                                                                         , CType(IIf(CType(grdILRT.GetDataDisplay(intCount, 7), String) <> "", CType(grdILRT.GetData(intCount, 7), Decimal), 0), Decimal) _
                                                                         , CType(IIf(CType(grdILRT.GetDataDisplay(intCount, 8), String) <> "", CType(grdILRT.GetData(intCount, 8), Integer), 0), Integer) _
                                                                         , CType(IIf(CType(grdILRT.GetDataDisplay(intCount, 9), String) <> "", CType(grdILRT.GetData(intCount, 9), Decimal), 0), Decimal) _
@@ -223,10 +222,10 @@ Public Class frm_VM_SetPCPop
                                         Case PopulateMode.Populate
                                             If CType(dr("VM_RT_SeasonID"), Integer) > 0 Then
                                                 RateTiger.PCPopulateUpdate(cboPlanCode.SelectedValue, intBaselineID, CType(dr("VM_RT_SeasonID"), Integer), CType(dr("VMSeasonID"), Integer), intRT, CType(grdILRT.GetData(intCount, 6), Integer) _
-                                                                        , IIf(chkDefault.Checked, CType(dr("WD_ConfirmCodeID"), Integer), CType(cboGTWD.SelectedValue, Integer)) _
-                                                                        , IIf(chkDefault.Checked, CType(dr("WE_ConfirmCodeID"), Integer), CType(cboGTWE.SelectedValue, Integer)) _
-                                                                        , IIf(chkDefault.Checked, CType(dr("WD_CXLCodeID"), Integer), CType(cboCPWD.SelectedValue, Integer)) _
-                                                                        , IIf(chkDefault.Checked, CType(dr("WE_CXLCodeID"), Integer), CType(cboCPWE.SelectedValue, Integer)) _
+                                                                        , If(chkDefault.Checked, CType(dr("WD_ConfirmCodeID"), Integer), CType(cboGTWD.SelectedValue, Integer)) _
+                                                                        , If(chkDefault.Checked, CType(dr("WE_ConfirmCodeID"), Integer), CType(cboGTWE.SelectedValue, Integer)) _
+                                                                        , If(chkDefault.Checked, CType(dr("WD_CXLCodeID"), Integer), CType(cboCPWD.SelectedValue, Integer)) _
+                                                                        , If(chkDefault.Checked, CType(dr("WE_CXLCodeID"), Integer), CType(cboCPWE.SelectedValue, Integer)) _
                                                                         , CType(IIf(CType(grdILRT.GetDataDisplay(intCount, 7), String) <> "", CType(grdILRT.GetData(intCount, 7), Decimal), 0), Decimal) _
                                                                         , CType(IIf(CType(grdILRT.GetDataDisplay(intCount, 8), String) <> "", CType(grdILRT.GetData(intCount, 8), Integer), 0), Integer) _
                                                                         , CType(IIf(CType(grdILRT.GetDataDisplay(intCount, 9), String) <> "", CType(grdILRT.GetData(intCount, 9), Decimal), 0), Decimal) _
