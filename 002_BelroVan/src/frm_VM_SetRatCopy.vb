@@ -173,8 +173,9 @@ Public Class frm_VM_SetRatCopy
             Exit Sub
         End If
 
-        ' Index 0 is the blank entry, so an index of 0 or below means no source season.
-        If cboFrom.SelectedIndex <= 0 Or cboFrom.SelectedIndex <= 0 Then
+        ' Index 0 is the blank entry, so an index of 0 or below means no source or destination
+        ' season.
+        If cboFrom.SelectedIndex <= 0 Or cboTo.SelectedIndex <= 0 Then
             MsgBox("Please selected a valid Season.")
             Exit Sub
         End If
