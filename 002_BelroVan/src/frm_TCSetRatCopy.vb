@@ -226,22 +226,22 @@ Public Class frm_TCSetRatCopy
          End If
 
          ' The blank row has empty text, so this rejects a missing code.
-         If Trim(cboWDConfirm.Text) = "" Then
+         If Trim(cboWDConfirm.Text) = "" Or cboWDConfirm.SelectedIndex <= 0 Then
             MsgBox("Please selected a valid WD Confirm")
             Exit Sub
          End If
 
-         If Trim(cboWEConfirm.Text) = "" Then
+         If Trim(cboWEConfirm.Text) = "" Or cboWEConfirm.SelectedIndex <= 0 Then
             MsgBox("Please selected a valid WE Confirm")
             Exit Sub
          End If
 
-         If Trim(cboWDCXL.Text) = "" Then
+         If Trim(cboWDCXL.Text) = "" Or cboWDCXL.SelectedIndex <= 0 Then
             MsgBox("Please selected a valid WD CXL")
             Exit Sub
          End If
 
-         If Trim(cboWECXL.Text) = "" Then
+         If Trim(cboWECXL.Text) = "" Or cboWECXL.SelectedIndex <= 0 Then
             MsgBox("Please selected a valid WE CXL")
             Exit Sub
          End If
