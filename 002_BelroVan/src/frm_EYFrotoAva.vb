@@ -103,7 +103,7 @@ Public Class frm_EYFrotoAva
         If cboPlanCode.Items.Count > 0 Then
             cboPlanCode.SelectedIndex = 0
             m_SelectedPCID = cboPlanCode.SelectedValue
-            m_SelectedPC = cboPlanCode.SelectedText
+            m_SelectedPC = Trim(UCase(cboPlanCode.Text))
             m_SelectedDCID = EZ_Yield.GetDiscountCodeIDByPlanCodeID(m_SelectedPCID)
         Else
             m_SelectedPCID = 0
