@@ -181,6 +181,7 @@ Partial Public Class frm_EXSetIntAcc
             mdtEXRT = Business.Expedia.GetEXRoomTypes(m_iSelectedSeasonID)
 
             iCounter = 0
+            grdEXRT.Rows.Count = 1
             bFormLoaded = False
             ' Grid row equals table row plus one, since row 0 holds the captions. Every row starts
             ' unticked.
