@@ -99,8 +99,8 @@ Partial Public Class frm_EYSetIntAcc
         ' check the flag skip while rows are loaded. It is restored at the end on every path.
         bFormLoaded = False
         grdILRT.Clear(C1.Win.C1FlexGrid.ClearFlags.All)
-        ' The header row plus one spare row. Each Rows.Add appends after it, so with 3 room types
-        ' the grid ends with 5 rows: data in rows 1 to 3 and an empty last row.
+        ' The header row plus one spare row. The fill below starts again from the header alone, so
+        ' each Rows.Add appends one room type with no empty row after them.
         grdILRT.Rows.Count = 2
         grdILRT.Cols(0).AllowEditing = False
         grdILRT.Cols(0).Visible = False
@@ -160,6 +160,7 @@ Partial Public Class frm_EYSetIntAcc
             GroupBox6.Enabled = True
             mdtEYRT = Business.EZ_Yield.GetEYRoomTypes(m_iSelectedSeasonID)
             i = 0
+            grdILRT.Rows.Count = 1
             bFormLoaded = False
             Do While i < mdtEYRT.Rows.Count
                 grdILRT.Rows.Add()
