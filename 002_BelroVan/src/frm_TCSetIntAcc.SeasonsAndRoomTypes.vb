@@ -179,6 +179,7 @@ Partial Public Class frm_TCSetIntAcc
 
             mdtTCRT = TravelClick.GetTCRoomTypes(m_iSelectedSeasonID)
             i = 0
+            grdTCRT.Rows.Count = 1
             bFormLoaded = False
             Do While i < mdtTCRT.Rows.Count
                 grdTCRT.Rows.Add()
