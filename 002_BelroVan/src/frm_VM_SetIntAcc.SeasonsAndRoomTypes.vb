@@ -117,9 +117,8 @@ Partial Public Class frm_VM_SetIntAcc
         bFormLoaded = False
 
         grdILRT.Clear(ClearFlags.All)
-        ' Row 0 is the header. Rows are appended after row 1 while data fills from row 1, so
-        ' one empty row stays at the end. For 3 room types, Rows.Count is 5 and row 4 is
-        ' blank.
+        ' Row 0 is the header. The fill below starts again from the header alone, so each
+        ' appended row holds a room type and no empty row stays at the end.
         grdILRT.Rows.Count = 2
 
         grdILRT.Cols(0).AllowEditing = False
@@ -192,6 +191,7 @@ Partial Public Class frm_VM_SetIntAcc
 
 
             i = 0
+            grdILRT.Rows.Count = 1
             bFormLoaded = False
             While i < mdtVMRT.Rows.Count
                 grdILRT.Rows.Add()
