@@ -169,6 +169,7 @@ Partial Public Class frm_WISetIntAcc
 			' BEGIN: Load the data grid
 			mdtILRT = WindSurfer.GetWIRoomTypes(m_iSelectedSeasonID)
 			x = 0
+			grdILRT.Rows.Count = 1
 
 			bFormLoaded = False
 
