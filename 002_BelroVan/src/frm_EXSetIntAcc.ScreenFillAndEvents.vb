@@ -69,16 +69,18 @@ Partial Public Class frm_EXSetIntAcc
         grdEXAlloc.Enabled = True
         GroupBoxSeasons.Visible = True
         GroupBoxSeasons.Enabled = True
-        ' Row 1 is the first season row, with ID, start and end in columns 0 to 2. At least one
-        ' season row must exist, or these reads throw.
-        m_iSelectedSeasonID = grdSeasons(1, 0)
-        m_dSeasonStartDate = grdSeasons(1, 1)
-        m_dSeasonEndDate = grdSeasons(1, 2)
+        ' Row 1 is the first season row, with ID, start and end in columns 0 to 2, when the grid
+        ' has one.
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = grdSeasons(1, 0)
+            m_dSeasonStartDate = grdSeasons(1, 1)
+            m_dSeasonEndDate = grdSeasons(1, 2)
+        End If
         SetupComboBoxes
         ' Selecting row 0 first means the move to row 1 is a real selection change, even when row
         ' 1 was already selected.
         grdSeasons.Select(0, 1, True)
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
     End Sub
 
     Private Sub pbMonitor_Click(Byval sender As Object, Byval e As EventArgs) Handles pbMonitor.Click
