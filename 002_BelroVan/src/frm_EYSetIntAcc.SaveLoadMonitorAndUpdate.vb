@@ -423,18 +423,19 @@ Partial Public Class frm_EYSetIntAcc
         GroupBoxSeasons.Visible = True
         GroupBoxSeasons.Enabled = True
 
-        ' Row 1 is the first season row. If the grid has no data row, this throws and the load
-        ' stops here.
-        m_iSelectedSeasonID = CInt(grdSeasons(1, 0))
-        m_dSeasonStartDate = CDate(grdSeasons(1, 1))
-        m_dSeasonEndDate = CDate(grdSeasons(1, 2))
+        ' Row 1 is the first season row, read when the grid has one.
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = CInt(grdSeasons(1, 0))
+            m_dSeasonStartDate = CDate(grdSeasons(1, 1))
+            m_dSeasonEndDate = CDate(grdSeasons(1, 2))
+        End If
         ' Must run before sbFillScreen, because sbFillF reads these arrays.
         SetupComboBoxes()
 
         ' Row 0 is selected before row 1, so the final selection is a move to a different row.
         grdSeasons.Select(0, 1, True)
 
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
 
     End Sub
 
