@@ -66,18 +66,20 @@ Partial Public Class frm_TCSetIntAcc
         Me.GroupBoxSeasons.Visible = True
         Me.GroupBoxSeasons.Enabled = True
 
-        ' Row 0 is the header, so at least one season row must exist, with ID, start and end in
-        ' columns 0 to 2.
-        m_iSelectedSeasonID = grdSeasons(1, 0)
-        m_dSeasonStartDate = grdSeasons(1, 1)
-        m_dSeasonEndDate = grdSeasons(1, 2)
+        ' Row 0 is the header, so row 1 is the first season row, with ID, start and end in
+        ' columns 0 to 2, when the grid has one.
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = grdSeasons(1, 0)
+            m_dSeasonStartDate = grdSeasons(1, 1)
+            m_dSeasonEndDate = grdSeasons(1, 2)
+        End If
 
         SetupComboBoxes()
 
         ' Selecting row 0 first makes the move to row 1 a real change, even when row 1 was already
         ' selected.
         grdSeasons.Select(0, 1, True)
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
     End Sub
 
     Private Sub pbMonitor_Click(sender As Object, e As EventArgs) Handles pbMonitor.Click
