@@ -69,16 +69,18 @@ Partial Public Class frm_VM_SetIntAcc
         GroupBoxSeasons.Visible = True
         GroupBoxSeasons.Enabled = True
 
-        ' Reads the first data row of grdSeasons (columns 0 to 2), so the grid must hold at least
-        ' one season row.
-        m_iSelectedSeasonID = grdSeasons(1, 0)
-        m_dSeasonStartDate = grdSeasons(1, 1)
-        m_dSeasonEndDate = grdSeasons(1, 2)
+        ' Reads the first data row of grdSeasons (columns 0 to 2), when the grid holds a season
+        ' row.
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = grdSeasons(1, 0)
+            m_dSeasonStartDate = grdSeasons(1, 1)
+            m_dSeasonEndDate = grdSeasons(1, 2)
+        End If
 
         SetupComboBoxes()
 
         grdSeasons.Select(0, 1, True)
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
 
     End Sub
 
