@@ -24,16 +24,19 @@ Partial Public Class frm_WISetIntAcc
         GroupBoxSeasons.Visible = True
         GroupBoxSeasons.Enabled = True
 
-        ' Columns 0, 1 and 2 of a season row hold its ID, start date and end date.
-        m_iSelectedSeasonID = grdSeasons.Item(1, 0)
-        m_dSeasonStartDate = grdSeasons.Item(1, 1)
-        m_dSeasonEndDate = grdSeasons.Item(1, 2)
+        ' Columns 0, 1 and 2 of a season row hold its ID, start date and end date. Row 1 is read
+        ' when the grid has one.
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = grdSeasons.Item(1, 0)
+            m_dSeasonStartDate = grdSeasons.Item(1, 1)
+            m_dSeasonEndDate = grdSeasons.Item(1, 2)
+        End If
 
         SetupComboBoxes()
 
         grdSeasons.Select(0, 1, True)
         ' The second Select leaves the cursor on the first season, row 1 column 1.
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
 
     End Sub
 #End Region
