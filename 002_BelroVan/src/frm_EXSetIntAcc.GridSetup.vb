@@ -130,10 +130,9 @@ Partial Public Class frm_EXSetIntAcc
     'SEASONS
     grdSeasons.Clear()
 
-    ' Starts with the header plus one empty row. Each pass adds a row but writes into iRow + 1, so
-    ' one empty row always remains below the last season. With zero seasons, only the header and
-    ' that empty row are left.
-    grdSeasons.Rows.Count = 2
+    ' Starts with the header row only. Each pass adds a row and writes into iRow + 1, so no empty
+    ' row remains below the last season. With zero seasons, only the header is left.
+    grdSeasons.Rows.Count = 1
     grdSeasons.Cols(0).AllowEditing = False
     grdSeasons.Cols(0).Visible = False
     grdSeasons.Cols(10).AllowEditing = False
