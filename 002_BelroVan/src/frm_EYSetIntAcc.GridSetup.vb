@@ -141,10 +141,9 @@ Partial Public Class frm_EYSetIntAcc
 
 		'EY START SEASONS
 		grdSeasons.Clear()
-		' Two rows are kept here. Each season i is written to row i + 1 after Rows.Add, so the
-		' grid always ends with one blank row under the last season. With no seasons it holds just
-		' the header and that blank row.
-		grdSeasons.Rows.Count = 2
+		' Only the header row is kept here. Each season i is written to row i + 1 after Rows.Add,
+		' so no blank row follows the last season. With no seasons it holds just the header.
+		grdSeasons.Rows.Count = 1
 
 		grdSeasons.Cols(0).AllowEditing = False
 		grdSeasons.Cols(0).Visible = False
