@@ -139,10 +139,9 @@ Partial Public Class frm_TCSetIntAcc
         'TC Seasons Grid Setup
         grdSeasons.Clear()
 
-        ' Starting at two rows, each season adds one row but fills row iRow + 1, so N seasons
-        ' leave N + 2 rows with the last one blank. For example, 3 seasons give 5 rows, with row 4
-        ' empty. With no seasons, row 1 is the blank row.
-        grdSeasons.Rows.Count = 2
+        ' Starting at the header row, each season adds one row and fills row iRow + 1, so N seasons
+        ' give N + 1 rows with no blank row.
+        grdSeasons.Rows.Count = 1
 
         grdSeasons.Cols(enuTCSeasonGrid.COL_ID).AllowEditing = False
         grdSeasons.Cols(enuTCSeasonGrid.COL_ID).Visible = False
