@@ -142,8 +142,8 @@ Partial Public Class frm_WISetIntAcc
         ' Planning Seasons Grid
 
         grdSeasons.Clear()
-        ' Starts with the heading row plus one more row before the season rows are added.
-        grdSeasons.Rows.Count = 2
+        ' Starts with the heading row only before the season rows are added.
+        grdSeasons.Rows.Count = 1
 
         ' Columns 0 and 10 to 15 are hidden and read-only; the two date columns are shown but
         ' read-only too.
