@@ -149,7 +149,7 @@ Partial Public Class frm_VM_SetIntAcc
         '-- Seasons Grid
         grdSeasons.Clear()
         ' Row 0 holds the headings; the season rows are appended below by the loop.
-        grdSeasons.Rows.Count = 2
+        grdSeasons.Rows.Count = 1
         ' The season IDs and the hidden code copies are read-only and invisible; start and end
         ' dates are shown but cannot be edited.
         grdSeasons.Cols(C_Seas_VMRTSeason_Indx).AllowEditing = False
