@@ -190,7 +190,9 @@ Partial Public Class frm_TCSetIntAcc
                         If Not m_bFirstInit Then
                             'Changing roomtypes
                             'Update Special Allocations
+                            m_RowRT = e.OldRange.r2
                             ApplyDiscounts()
+                            m_RowRT = e.NewRange.r2
                             'Update Room Types
                             ApplyRoomTypes()
                         End If
