@@ -198,7 +198,9 @@ Partial Public Class frm_VM_SetIntAcc
                             ' was selected until now. Moving them after that line would write the
                             ' old grid onto the new room type.
                             If Not m_bFirstInit Then
+                                m_RowRT = e.OldRange.r2
                                 ApplyDiscounts()
+                                m_RowRT = e.NewRange.r2
                                 ApplyRoomTypes()
                             End If
 
