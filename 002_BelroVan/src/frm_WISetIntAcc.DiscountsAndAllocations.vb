@@ -209,7 +209,9 @@ Partial Public Class frm_WISetIntAcc
                 If mdtILRT.Rows.Count > 0 AndAlso grdILRT.Rows.Count > 1 Then
                     If e.NewRange.r1 > 0 And e.NewRange.r1 > 0 Then
                         If Not m_bFirstInit Then
+                            m_RowRT = e.OldRange.r2
                             ApplyDiscounts()
+                            m_RowRT = e.NewRange.r2
                             ApplyRoomTypes()
                         End If
 
