@@ -128,7 +128,9 @@ Partial Public Class frm_TCSetIntAcc
 
             Me.mdtDevice_CR.Rows.Item(0).Item("Sync_Rates_Nightly") = Me.ChkSyncRatesNightly.Checked
             ' Blank or non-numeric text saves 0. CInt rounds halves to even, so "2.5" saves 2.
-            If Me.txtNumDays.Text <> "" AndAlso IsNumeric(Me.txtNumDays.Text) Then
+            If Me.txtNumDays.Text <> "" AndAlso IsNumeric(Me.txtNumDays.Text) AndAlso
+                Math.Round(CDbl(Me.txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                Math.Round(CDbl(Me.txtNumDays.Text)) >= Integer.MinValue Then
                 Me.mdtDevice_CR.Rows.Item(0).Item("MaxGDSDays") = CInt(Me.txtNumDays.Text)
             Else
                 Me.mdtDevice_CR.Rows.Item(0).Item("MaxGDSDays") = 0
