@@ -122,9 +122,10 @@ Partial Public Class frm_VM_SetIntAcc
             mdtDevice_CR.Rows(0).Item("SendResToCRS") = chkSendRes.Checked
             mdtDevice_CR.Rows(0).Item("Sync_Rates_Nightly") = ChkSyncRatesNightly.Checked
             ' Blank or non-numeric text is saved as 0. "2.5" becomes 2 and "1e3" becomes 1000.
-            ' Numeric text outside the Integer range throws here, outside the Try below, before
-            ' any table is written.
-            If Not txtNumDays.Text = "" AndAlso IsNumeric(txtNumDays.Text) Then
+            ' Numeric text outside the Integer range is range-checked here and otherwise saved as 0.
+            If Not txtNumDays.Text = "" AndAlso IsNumeric(txtNumDays.Text) AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                Math.Round(CDbl(txtNumDays.Text)) >= Integer.MinValue Then
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = CInt(txtNumDays.Text)
             Else
                 mdtDevice_CR.Rows(0).Item("MaxGDSDays") = 0
