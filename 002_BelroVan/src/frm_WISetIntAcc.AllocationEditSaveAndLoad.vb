@@ -122,7 +122,9 @@ Partial Public Class frm_WISetIntAcc
             mdtDevice_CR.Rows(0).Item("Sync_Rates_Nightly") = ChkSyncRatesNightly.Checked
             ' A blank field keeps the stored value. Non-numeric text stores 0.
             If txtNumDays.Text <> "" Then
-               If IsNumeric(txtNumDays.Text) Then
+               If IsNumeric(txtNumDays.Text) AndAlso
+                  Math.Round(CDbl(txtNumDays.Text)) <= Integer.MaxValue AndAlso
+                  Math.Round(CDbl(txtNumDays.Text)) >= Integer.MinValue Then
                   mdtDevice_CR.Rows(0).Item("MaxGDSDays") = CInt(txtNumDays.Text)
                Else
                   mdtDevice_CR.Rows(0).Item("MaxGDSDays") = 0
