@@ -153,7 +153,7 @@ Partial Public Class frm_TCSetIntAcc
 
         Try
             ' All four tables are written only when both the CR and IPC rows exist. If one Update
-            ' throws, the tables after it are skipped and the form still closes with no message.
+            ' throws, the tables after it are skipped and the error is shown.
             If Not mdtDevice_CR Is Nothing AndAlso _
                mdtDevice_CR.Rows.Count > 0 AndAlso _
                Not mdtDeviceIPC Is Nothing AndAlso _
@@ -168,7 +168,8 @@ Partial Public Class frm_TCSetIntAcc
                 Globals.Tables.Update(mdtDevicePA)
                 Globals.Tables.Update(mdtDeviceIPC)
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         ' Runs whether or not the tables were written.
