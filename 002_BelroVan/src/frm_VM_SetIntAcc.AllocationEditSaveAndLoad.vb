@@ -149,14 +149,15 @@ Partial Public Class frm_VM_SetIntAcc
                 Me.BindingContext(mdtDevices).EndCurrentEdit()
                 Me.BindingContext(mdtDevicePA).EndCurrentEdit()
                 Me.BindingContext(mdtDeviceVMC).EndCurrentEdit()
-                ' Tables are updated in this order. An exception is swallowed silently, so any
-                ' tables after the one that failed are left unsaved.
+                ' Tables are updated in this order. An exception is shown, and any tables after the
+                ' one that failed are left unsaved.
                 Globals.Tables.Update(mdtDevice_CR)
                 Globals.Tables.Update(mdtDevices)
                 Globals.Tables.Update(mdtDevicePA)
                 Globals.Tables.Update(mdtDeviceVMC)
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         ' Runs even when the update was skipped or failed.
