@@ -142,7 +142,7 @@ Partial Public Class frm_WISetIntAcc
       End If
 
 
-      ' Nothing is written unless both tables have a row. Errors are swallowed so the form still
+      ' Nothing is written unless both tables have a row. Errors are shown and the form still
       ' closes, and the edits remain only in memory.
       Try
          If Not mdtDevice_CR Is Nothing AndAlso Not mdtDeviceIPC Is Nothing Then
@@ -158,7 +158,8 @@ Partial Public Class frm_WISetIntAcc
                Globals.Tables.Update(mdtDeviceIPC)
             End If
          End If
-      Catch
+      Catch ex As Exception
+         MsgBox(ex.Message)
       End Try
       ' This reload runs whether or not the save succeeded.
       WindSurfer.Load_VM_WI()
