@@ -233,18 +233,19 @@ Partial Public Class frm_TCSetIntAcc
 
             sbFillScreen()
 
-            If Globals.VM_EmpLogIn.EmployeeID = 1 Then
-                txtID.Enabled = True
-                txtURLUpdate.Enabled = True
-                txtURLRequest.Enabled = True
-            Else
-                txtID.Enabled = False
-                txtURLUpdate.Enabled = False
-                txtURLRequest.Enabled = False
-            End If
-
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
+
+        If Globals.VM_EmpLogIn.EmployeeID = 1 Then
+            txtID.Enabled = True
+            txtURLUpdate.Enabled = True
+            txtURLRequest.Enabled = True
+        Else
+            txtID.Enabled = False
+            txtURLUpdate.Enabled = False
+            txtURLRequest.Enabled = False
+        End If
 
         Me.grdSeasons.Focus()
         ' Set last, so AfterEdit stays inert until loading is complete.
