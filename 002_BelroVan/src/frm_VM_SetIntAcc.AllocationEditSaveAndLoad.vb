@@ -209,21 +209,21 @@ Partial Public Class frm_VM_SetIntAcc
             m_bFirstInit = False
 
             sbFillScreen()
-
-            If Globals.VM_EmpLogIn.EmployeeID = 1 Then
-                txtID.Enabled = True
-                txtURLUpdate.Enabled = True
-                txtURLRequest.Enabled = True
-                txtURLConfirm.Enabled = True
-            Else
-                txtID.Enabled = False
-                txtURLUpdate.Enabled = False
-                txtURLRequest.Enabled = False
-                txtURLConfirm.Enabled = False
-            End If
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
+
+        If Globals.VM_EmpLogIn.EmployeeID = 1 Then
+            txtID.Enabled = True
+            txtURLUpdate.Enabled = True
+            txtURLRequest.Enabled = True
+            txtURLConfirm.Enabled = True
+        Else
+            txtID.Enabled = False
+            txtURLUpdate.Enabled = False
+            txtURLRequest.Enabled = False
+            txtURLConfirm.Enabled = False
+        End If
 
         ' This overrides whatever sbFillScreen loaded. The box is hidden, so the user cannot
         ' change it, and pay_ta is saved as True.
