@@ -209,7 +209,7 @@ Partial Public Class frm_WISetIntAcc
 
       End Try
 
-      ' Any failure here, including an empty settings table read in sbFillScreen, is swallowed.
+      ' Any failure here, including an empty settings table read in sbFillScreen, is shown.
       ' bFormLoaded is still set.
       Try
          SetupWindSurferGrids()
@@ -218,18 +218,19 @@ Partial Public Class frm_WISetIntAcc
          gbCom2.Visible = True
          m_bFirstInit = False
          Call sbFillScreen()
-         If Globals.VM_EmpLogIn.EmployeeID = 1 Then
-            txtID.Enabled = True
-            txtURLUpdate.Enabled = True
-            txtURLRequest.Enabled = True
-            chkSendRes.Visible = True
-         Else
-            txtID.Enabled = False
-            txtURLUpdate.Enabled = False
-            txtURLRequest.Enabled = False
-         End If
-      Catch
+      Catch ex As Exception
+         MsgBox(ex.Message)
       End Try
+      If Globals.VM_EmpLogIn.EmployeeID = 1 Then
+         txtID.Enabled = True
+         txtURLUpdate.Enabled = True
+         txtURLRequest.Enabled = True
+         chkSendRes.Visible = True
+      Else
+         txtID.Enabled = False
+         txtURLUpdate.Enabled = False
+         txtURLRequest.Enabled = False
+      End If
       grdSeasons.Focus()
       ' This is set last so AfterEdit ignores changes made while loading.
       bFormLoaded = True
