@@ -31,6 +31,7 @@ Partial Public Class frm_TCSetIntAcc
         frm.Location = Me.PointToScreen(Location)
         frm.BringToFront()
         frm.ShowDialog()
+        frm.Dispose()
         Dim cmd As Object
         Dim sResult As String = ""
 
@@ -118,6 +119,7 @@ Partial Public Class frm_TCSetIntAcc
 
         frm.StartingLoc = Me.PointToScreen(Location)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub grdTCAlloc_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdTCAlloc.BeforeEdit
@@ -172,6 +174,7 @@ Partial Public Class frm_TCSetIntAcc
             ' Reloads the form so the copied season shows.
             Call frm_TCSetIntAcc_Load(Nothing, Nothing)
         End If
+        f.Dispose()
     End Sub
 
     Private Sub pbRecap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRecap.Click
