@@ -39,6 +39,7 @@ Partial Public Class frm_VM_SetIntAcc
             oForm.Location = Me.PointToScreen(Me.Location)
             oForm.BringToFront()
             oForm.ShowDialog()
+            oForm.Dispose()
 
             'Save After Add / Remove / Edit.
             Dim sCmdDesc As String = ""
@@ -121,6 +122,7 @@ Partial Public Class frm_VM_SetIntAcc
         Dim oForm As New frmSetVM_RTPCOverride
         oForm.StartingLoc = Me.PointToScreen(Me.Location)
         oForm.ShowDialog()
+        oForm.Dispose()
     End Sub
 
     Private Sub grdILAlloc_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdILAlloc.BeforeEdit
@@ -176,6 +178,7 @@ Partial Public Class frm_VM_SetIntAcc
             End If
 
         End If
+        oForm.Dispose()
     End Sub
 
     Private Sub pbRecap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbRecap.Click
