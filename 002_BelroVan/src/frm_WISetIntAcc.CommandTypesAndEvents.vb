@@ -114,6 +114,7 @@ Partial Public Class frm_WISetIntAcc
 
 
         End If
+        frmRatCopy.Dispose()
 
 
 
