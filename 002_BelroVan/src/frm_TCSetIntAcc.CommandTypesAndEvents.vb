@@ -217,7 +217,7 @@ Partial Public Class frm_TCSetIntAcc
 
             request = "<?xml version=" & q & "1.0" & q & " encoding=" & q & "UTF-8" & q & "?>" & n
             request = request & "<BookingRetrievalRQ xmlns=" & q & "http://www.expediaconnect.com/EQC/BR/2007/02" & q & " xmlns:xsi=" & q & "http://www.w3.org/2001/XMLSchema-instance" & q & ">" & n
-            request = request & "<Authentication username=" & q & Globals.VM_TC.User & q & " password=" & q & Globals.VM_TC.Pwd & q & "/>" & n
+            request = request & "<Authentication username=" & q & System.Security.SecurityElement.Escape(Globals.VM_TC.User) & q & " password=" & q & System.Security.SecurityElement.Escape(Globals.VM_TC.Pwd) & q & "/>" & n
             request = request & "<Hotel id=" & q & "0000" & q & "/>" & n
             request = request & "</BookingRetrievalRQ>"
 
