@@ -196,7 +196,7 @@ Partial Public Class frm_TCSetIntAcc
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim aCmds As ArrayList = New ArrayList
-        TravelClick.TC_PRATE(aCmds, CDate("2/22/2005"), CDate("2/23/2005"), 4, "", 0)
+        TravelClick.TC_PRATE(aCmds, New Date(2005, 2, 22), New Date(2005, 2, 23), 4, "", 0)
     End Sub
 
 
