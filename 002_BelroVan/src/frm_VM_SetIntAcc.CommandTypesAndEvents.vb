@@ -201,7 +201,7 @@ Partial Public Class frm_VM_SetIntAcc
         ' VM_PRATE test
         Dim oCmdList As New ArrayList
 
-        RateTiger.VM_PRATE(oCmdList, "2/22/2005", "2/23/2005", 4, "", 0, False)
+        RateTiger.VM_PRATE(oCmdList, New Date(2005, 2, 22), New Date(2005, 2, 23), 4, "", 0, False)
 
     End Sub
 
