@@ -234,6 +234,8 @@ Partial Public Class frm_TCSetIntAcc
             MsgBox(m_sMsg_29_TravelClick_server_is_online)
         Catch ex As Exception
             MsgBox(m_sMsg_66_TravelClick_server_is_not_online_or_the)
+        Finally
+            webClient.Dispose()
         End Try
 
     End Sub
