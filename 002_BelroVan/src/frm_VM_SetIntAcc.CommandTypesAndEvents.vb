@@ -251,6 +251,8 @@ Partial Public Class frm_VM_SetIntAcc
             MsgBox(m_sMsg_30_BelroVan_server_is_online)
         Catch ex As Exception
             MsgBox(m_sMsg_67_BelroVan_server_is_not_online_or_th)
+        Finally
+            oHTTPClient.Dispose()
         End Try
     End Sub
 
