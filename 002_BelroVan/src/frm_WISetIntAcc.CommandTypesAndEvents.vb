@@ -179,6 +179,8 @@ Partial Public Class frm_WISetIntAcc
         Catch ex As Exception
             ' Any failure, including one while building the request, shows the offline message.
             MsgBox(m_sMsg_62_WindSurfer_server_is_not_online_or_the_add)
+        Finally
+            HTTPRequest.Dispose()
         End Try
 
     End Sub
