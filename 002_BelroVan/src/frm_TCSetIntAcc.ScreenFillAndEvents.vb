@@ -147,6 +147,7 @@ Partial Public Class frm_TCSetIntAcc
                             DeviceServer.sbSendTC(enFNCodesToTC.ABSinglePerson, CType(Cmd.Description, String))
                         Case eCmdType.PSPECIFIC
                             sLastCmd = "PSPECIFIC  " & Cmd.Description
+                            DeviceServer.sbSendTC(enFNCodesToTC.PSpecific, CType(Cmd.Description, String))
                         Case eCmdType.PSTATUS
                             sLastCmd = "PSTATUS  " & Cmd.Description
                             DeviceServer.sbSendTC(enFNCodesToTC.PStatus, CType(Cmd.Description, String))
@@ -280,6 +281,7 @@ Partial Public Class frm_TCSetIntAcc
                             DeviceServer.sbSendTC(enFNCodesToTC.ABSinglePerson, CType(Cmd.Description, String))
                         Case eCmdType.PSPECIFIC
                             sLastCmd = "PSPECIFIC  " & Cmd.Description
+                            DeviceServer.sbSendTC(enFNCodesToTC.PSpecific, CType(Cmd.Description, String))
                         Case eCmdType.PSTATUS
                             sLastCmd = "PSTATUS  " & Cmd.Description
                             DeviceServer.sbSendTC(enFNCodesToTC.PStatus, CType(Cmd.Description, String))
