@@ -151,6 +151,7 @@ Partial Public Class frm_VM_SetIntAcc
 
                         Case eCmdType.PSPECIFIC
                             strFunDescript = "PSPECIFIC  " & cmd.Description
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PSPECIFIC, cmd.Description)
 
                         Case eCmdType.PSTATUS
                             strFunDescript = "PSTATUS  " & cmd.Description
@@ -314,6 +315,7 @@ Partial Public Class frm_VM_SetIntAcc
 
                         Case eCmdType.PSPECIFIC
                             strFunDescript = "PSPECIFIC  " & cmd.Description
+                            Globals.DeviceServer.sbSendVM(enFNCodesToVM.PSPECIFIC, cmd.Description)
 
                         Case eCmdType.PSTATUS
                             strFunDescript = "PSTATUS  " & cmd.Description
