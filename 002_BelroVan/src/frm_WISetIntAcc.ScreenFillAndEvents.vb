@@ -144,6 +144,7 @@ Partial Public Class frm_WISetIntAcc
 
                             Case eCmdType.PSPECIFIC
                                 sCmd = "PSPECIFIC  " & objCmd.Description
+                                Globals.DeviceServer.sbSendWI(enFNCodesToWI.PSPECIFIC, objCmd.Description)
 
                             Case eCmdType.PSTATUS
                                 sCmd = "PSTATUS  " & objCmd.Description
@@ -323,6 +324,7 @@ Partial Public Class frm_WISetIntAcc
 
                         Case eCmdType.PSPECIFIC
                             sCmd = "PSPECIFIC  " & objCmd.Description
+                            Globals.DeviceServer.sbSendWI(enFNCodesToWI.PSPECIFIC, objCmd.Description)
 
                         Case eCmdType.PSTATUS
                             sCmd = "PSTATUS  " & objCmd.Description
