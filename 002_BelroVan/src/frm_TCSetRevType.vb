@@ -145,11 +145,12 @@ Public Class frm_TCSetRevType
                 End If
             End If
         End If
-        ' Runs after any column edit; a name over 30 characters leaves the row unmarked, so it is
-        ' not saved.
+        ' Runs after any column edit; a name over 30 characters is put back to its stored value, so
+        ' it is not saved.
         If Len(Trim(grdAPT(e.Row, 1))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT(e.Row, 0)))(0)!Description)
             Exit Sub
         End If
         grdAPT(e.Row, 2) = True
