@@ -169,11 +169,12 @@ Public Class frm_VM_SetRevType
             End If
         End If
 
-        ' An over-long description stays in the grid but leaves the row unflagged, so it is saved
-        ' only if an earlier edit already flagged the row.
+        ' An over-long description is put back to its stored value, so it is not saved even if an
+        ' earlier edit already flagged the row.
         If Len(Trim$(CStr(grdAPT(e.Row, 1)))) > 30 Then
             MsgBox("Max length is 30.")
             e.Cancel = True
+            grdAPT(e.Row, 1) = CStr(mdtAPT.Select("AcctPostingTypeID=" & CInt(grdAPT(e.Row, 0)))(0).Item("Description"))
             Exit Sub
         End If
 
