@@ -197,12 +197,12 @@ Public Class frm_TCSyncLog
                 grdTWLog.Item(row + 1, 1) = CInt(mdtLog.Rows(row)("CentralConfNumber"))
             End If
             grdTWLog.Item(row + 1, 2) = mdtLog.Rows(row)("ErrorDesc")
-            ' Dates are written as short-date strings, so the column Format set in
-            ' SetupGridGroupErrors does not change how they are shown.
-            grdTWLog.Item(row + 1, 3) = CDate(mdtLog.Rows(row)("ArrivalDate")).ToShortDateString
-            grdTWLog.Item(row + 1, 4) = CDate(mdtLog.Rows(row)("DepartureDate")).ToShortDateString
-            grdTWLog.Item(row + 1, 5) = CDate(mdtLog.Rows(row)("GArrDate")).ToShortDateString
-            grdTWLog.Item(row + 1, 6) = CDate(mdtLog.Rows(row)("GDepDate")).ToShortDateString
+            ' Dates are written as Date values, so the column Format set in SetupGridGroupErrors
+            ' applies and they sort by date.
+            grdTWLog.Item(row + 1, 3) = CDate(mdtLog.Rows(row)("ArrivalDate"))
+            grdTWLog.Item(row + 1, 4) = CDate(mdtLog.Rows(row)("DepartureDate"))
+            grdTWLog.Item(row + 1, 5) = CDate(mdtLog.Rows(row)("GArrDate"))
+            grdTWLog.Item(row + 1, 6) = CDate(mdtLog.Rows(row)("GDepDate"))
             grdTWLog.Item(row + 1, 7) = mdtLog.Rows(row)("NumberRoomsReserved")
             grdTWLog.Item(row + 1, 8) = mdtLog.Rows(row)("NumberRoomsAllocated")
             grdTWLog.Item(row + 1, 9) = CStr(mdtLog.Rows(row)("ResStatus"))
