@@ -199,11 +199,11 @@ Public Class frm_VM_SyncLog
             End If
             grdILLog(i + 1, 2) = mdtLog.Rows(i)("ErrorDesc")
 
-            ' The dates are written as short-date strings in the current culture.
-            grdILLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate")).ToShortDateString
-            grdILLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate")).ToShortDateString
-            grdILLog(i + 1, 5) = CDate(mdtLog.Rows(i)("GArrDate")).ToShortDateString
-            grdILLog(i + 1, 6) = CDate(mdtLog.Rows(i)("GDepDate")).ToShortDateString
+            ' The dates are written as Date values, so the column format applies.
+            grdILLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate"))
+            grdILLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate"))
+            grdILLog(i + 1, 5) = CDate(mdtLog.Rows(i)("GArrDate"))
+            grdILLog(i + 1, 6) = CDate(mdtLog.Rows(i)("GDepDate"))
             grdILLog(i + 1, 7) = mdtLog.Rows(i)("NumberRoomsReserved")
             grdILLog(i + 1, 8) = mdtLog.Rows(i)("NumberRoomsAllocated")
             grdILLog(i + 1, 9) = CStr(mdtLog.Rows(i)("ResStatus"))
