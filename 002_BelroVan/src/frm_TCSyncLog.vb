@@ -167,6 +167,9 @@ Public Class frm_TCSyncLog
         grdTWLog.Cols(5).Width = 80
         grdTWLog.Cols(6).Width = 95
 
+        grdTWLog.Cols(3).Format = VM_DateInfo.dtShortFormat
+        grdTWLog.Cols(4).Format = VM_DateInfo.dtShortFormat
+
         grdTWLog.Item(0, 0) = "Conf#"
         grdTWLog.Item(0, 1) = "Error?"
         grdTWLog.Item(0, 2) = "Log Time"
@@ -230,8 +233,8 @@ Public Class frm_TCSyncLog
             Else
                 grdTWLog.Item(row + 1, 2) = "None"
             End If
-            grdTWLog.Item(row + 1, 3) = CDate(mdtLog.Rows(row)("ArrivalDate")).ToShortDateString
-            grdTWLog.Item(row + 1, 4) = CDate(mdtLog.Rows(row)("DepartureDate")).ToShortDateString
+            grdTWLog.Item(row + 1, 3) = CDate(mdtLog.Rows(row)("ArrivalDate"))
+            grdTWLog.Item(row + 1, 4) = CDate(mdtLog.Rows(row)("DepartureDate"))
             grdTWLog.Item(row + 1, 5) = CStr(mdtLog.Rows(row)("ResStatus"))
             grdTWLog.Item(row + 1, 6) = CStr(mdtLog.Rows(row)("RoomType"))
             row = row + 1
