@@ -163,6 +163,9 @@ Public Class frm_VM_SyncLog
         grdILLog.Cols(5).Width = 80
         grdILLog.Cols(6).Width = 95
 
+        grdILLog.Cols(3).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
+        grdILLog.Cols(4).Format = Globals.VM_Date.VM_DateInfo.dtShortFormat
+
 
         grdILLog(0, 0) = "Conf#"
         grdILLog(0, 1) = "Error?"
@@ -229,8 +232,8 @@ Public Class frm_VM_SyncLog
                 grdILLog(i + 1, 2) = "None"
             End If
 
-            grdILLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate")).ToShortDateString
-            grdILLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate")).ToShortDateString
+            grdILLog(i + 1, 3) = CDate(mdtLog.Rows(i)("ArrivalDate"))
+            grdILLog(i + 1, 4) = CDate(mdtLog.Rows(i)("DepartureDate"))
             grdILLog(i + 1, 5) = CStr(mdtLog.Rows(i)("ResStatus"))
             grdILLog(i + 1, 6) = CStr(mdtLog.Rows(i)("RoomType"))
         Next
