@@ -204,7 +204,7 @@ Public Class frm_TCSetRmType
             ' rows are skipped.
             If CBool(grdTCRT(i, 9)) = True Then 'row was updated
 
-                If CInt(grdTCRT(i, 0)) = -1 Then 'insert row
+                If CInt(grdTCRT(i, 0)) = -1 AndAlso IsNumeric(grdTCRT(i, 1)) Then 'insert row
                     row = dtTCRT.NewRow
                     row("TC_RoomType") = CStr(grdTCRT(i, 3))
                     row("RoomQualifier") = CStr(grdTCRT(i, 4))
@@ -223,7 +223,7 @@ Public Class frm_TCSetRmType
                         rv("RoomQualifier") = CStr(grdTCRT(i, 4))
                         rv("MealCode") = CStr(grdTCRT(i, 5))
                         rv("MaxAdults") = CStr(grdTCRT(i, 6))
-                        rv("VM_RoomTypeID") = CInt(grdTCRT(i, 1))
+                        If IsNumeric(grdTCRT(i, 1)) Then rv("VM_RoomTypeID") = CInt(grdTCRT(i, 1))
                         rv.EndEdit()
                         bRecordSaved = True
                     Next
