@@ -230,7 +230,7 @@ Public Class frm_VM_SetRmType
 
             If CType(grdILRT(iCount, 9), Boolean) = True Then
                 'Insert new data'
-                If CType(grdILRT(iCount, 0), Int32) = -1 Then
+                If CType(grdILRT(iCount, 0), Int32) = -1 AndAlso IsNumeric(grdILRT(iCount, 1)) Then
                     NewDR = dtUpdate.NewRow
                     NewDR("VM_RT_RoomType") = CType(grdILRT(iCount, 3), String)
                     NewDR("RoomQualifier") = CType(grdILRT(iCount, 4), String)
@@ -257,7 +257,7 @@ Public Class frm_VM_SetRmType
                         row("RoomQualifier") = CType(grdILRT(iCount, 4), String)
                         row("MealCode") = CType(grdILRT(iCount, 5), String)
                         row("MaxAdults") = CType(grdILRT(iCount, 6), String)
-                        row("VM_RoomTypeID") = CType(grdILRT(iCount, 1), Int32)
+                        If IsNumeric(grdILRT(iCount, 1)) Then row("VM_RoomTypeID") = CType(grdILRT(iCount, 1), Int32)
                         row.EndEdit()
                         blnAnyChanges = True
 
