@@ -213,7 +213,7 @@ Public Class frm_WISetRmType
             If CBool(grdILRT.Item(intCount, 9)) Then
                 ' A key of -1 marks a row that was never saved. AfterEdit sets it when the hidden
                 ' ID cell was blank or 0, so such rows are inserted rather than matched.
-                If CInt(grdILRT.Item(intCount, 0)) = -1 Then
+                If CInt(grdILRT.Item(intCount, 0)) = -1 AndAlso IsNumeric(grdILRT.Item(intCount, 1)) Then
                     drWIRT = dtRoomTypes.NewRow
                     drWIRT.Item("WI_RoomType") = CStr(grdILRT.Item(intCount, 3))
                     drWIRT.Item("RoomQualifier") = CStr(grdILRT.Item(intCount, 4))
@@ -232,7 +232,7 @@ Public Class frm_WISetRmType
                         dvwRowView.Item("RoomQualifier") = CStr(grdILRT.Item(intCount, 4))
                         dvwRowView.Item("MealCode") = CStr(grdILRT.Item(intCount, 5))
                         dvwRowView.Item("MaxAdults") = CStr(grdILRT.Item(intCount, 6))
-                        dvwRowView.Item("VM_RoomTypeID") = CInt(grdILRT.Item(intCount, 1))
+                        If IsNumeric(grdILRT.Item(intCount, 1)) Then dvwRowView.Item("VM_RoomTypeID") = CInt(grdILRT.Item(intCount, 1))
                         dvwRowView.EndEdit()
                         bUpdated = True
                     Next
