@@ -152,10 +152,11 @@ Public Class frm_WIFrotoAva
 
             For Each oITem In Me.marrStatus
                 key = oITem.ID
-                ' Hashtable.Add throws on a repeated key. A WI_Status StatusID of 0 or -1 would
-                ' clash with the two entries above and end in the Catch, leaving the DataMaps
-                ' unset.
-                hshStatus.Add(key, CStr(oITem.Description))
+                ' The first entry for a key is kept, so a WI_Status StatusID of 0 or -1 keeps the
+                ' name inserted above.
+                If Not hshStatus.ContainsKey(key) Then
+                    hshStatus.Add(key, CStr(oITem.Description))
+                End If
             Next
 
             ' CHANGE THE DATAMAP PROPERTY OF GRID
