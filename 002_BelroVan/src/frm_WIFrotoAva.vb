@@ -417,7 +417,7 @@ Public Class frm_WIFrotoAva
 
     Private Sub txtSDDate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSDDate.KeyPress
 
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(13) AndAlso IsDate(Trim(Me.txtSDDate.Text)) Then
 
             mdBeginDate = CDate(Me.txtSDDate.Text)
 
