@@ -442,7 +442,7 @@ Public Class frm_WIFrotoAva
         Dim sdate As Date
         Dim edate As Date
 
-        If Me.txtSDDate.Text = "" Then
+        If Me.txtSDDate.Text = "" OrElse Not IsDate(Me.txtSDDate.Text) Then
             Call GetSysAccountingDates(sdate, edate)
             edate = edate.Date
             Me.txtSDDate.Text = CStr(edate.ToShortDateString)
@@ -473,7 +473,7 @@ Public Class frm_WIFrotoAva
         Dim sdate As Date
         Dim edate As Date
 
-        If Me.txtSDDate.Text = "" Then
+        If Me.txtSDDate.Text = "" OrElse Not IsDate(Me.txtSDDate.Text) Then
             Call GetSysAccountingDates(sdate, edate)
             edate = edate.Date
             Me.txtSDDate.Text = CStr(edate.ToShortDateString)
@@ -502,7 +502,7 @@ Public Class frm_WIFrotoAva
         Dim sdate As Date
         Dim edate As Date
 
-        If Me.txtSDDate.Text = "" Then
+        If Me.txtSDDate.Text = "" OrElse Not IsDate(Me.txtSDDate.Text) Then
             Call GetSysAccountingDates(sdate, edate)
             edate = edate.Date
             Me.txtSDDate.Text = CStr(edate.ToShortDateString)
@@ -529,7 +529,7 @@ Public Class frm_WIFrotoAva
         Dim sdate As Date
         Dim edate As Date
 
-        If Me.txtSDDate.Text = "" Then
+        If Me.txtSDDate.Text = "" OrElse Not IsDate(Me.txtSDDate.Text) Then
             Call GetSysAccountingDates(sdate, edate)
             edate = edate.Date
             Me.txtSDDate.Text = CStr(edate.ToShortDateString)
