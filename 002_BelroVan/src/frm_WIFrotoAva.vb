@@ -636,6 +636,8 @@ Public Class frm_WIFrotoAva
         sPlanCode = WindSurfer.GetPlanCodeByPlanCodeID(iPlanCodeID)
         iDiscountCodeID = WindSurfer.GetDiscountCodeIDByPlanCodeID(iPlanCodeID)
 
+        ' Only the day cells of the room type rows hold a status.
+        If Me.grdRoomAva.Row < 2 OrElse Me.grdRoomAva.Col < 3 Then Exit Sub
         iroom = CInt(Me.grdRoomAva.Item(Me.grdRoomAva.Row, 0))
 
         ' -1 in a day cell is the N/A entry and marks a room type not mapped to the plan code.
