@@ -619,7 +619,7 @@ Public Class frm_WIFrotoAva
     ''' </summary>
     Private Sub grdRoomAva_DoubleClick(sender As Object, e As EventArgs) Handles grdRoomAva.DoubleClick
 
-        Dim objOptions As New frm_ILFroStatusLU
+        Using objOptions As New frm_ILFroStatusLU
         Dim iroom As Integer
         Dim iCol As Integer
         Dim sDay As String
@@ -821,6 +821,7 @@ Public Class frm_WIFrotoAva
 
         End If
 
+        End Using
     End Sub
 
     Private Sub cboPlanCode_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboPlanCode.SelectionChangeCommitted
