@@ -880,7 +880,7 @@ Public Class frm_WIFrotoAva
     Private Sub pbApplyRange_Click(sender As Object, e As EventArgs) Handles pbApplyRange.Click
 
         ' The range editor opens on the 14 days and plan code currently shown.
-        Dim objAvailStatus As New frm_WIAvailStatus
+        Using objAvailStatus As New frm_WIAvailStatus
 
         If IsDate(Trim(Me.txtSDDate.Text)) Then
             If CDate(Trim(Me.txtSDDate.Text)) > gdatDefaultDate Then
@@ -909,5 +909,6 @@ Public Class frm_WIFrotoAva
         End If
 
 
+        End Using
     End Sub
 End Class
