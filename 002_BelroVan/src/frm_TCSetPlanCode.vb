@@ -183,6 +183,7 @@ Public Class frm_TCSetPlanCode
             marrDiscount = Business.Utility.BuildComboArray( _
             "DiscountCode", "DiscountCode", "DiscountCodeID", "", "", "", "", True)
         Catch
+            marrDiscount = New ArrayList()
         End Try
 
         Try
@@ -197,18 +198,21 @@ Public Class frm_TCSetPlanCode
             marrMktSeg = Business.Utility.BuildComboArray( _
             "SalesMarketSegment", "MarketSegment", "MarketSegID", "", "", "SegmentActive=1", "", True)
         Catch
+            marrMktSeg = New ArrayList()
         End Try
 
         Try
             marrReasonCode = Business.Utility.BuildComboArray( _
             "SalesReasonForStay", "ReasonCode", "ReasonCodeID", "", "", "ReasonActive=1", "", True)
         Catch
+            marrReasonCode = New ArrayList()
         End Try
 
         Try
             marrRefCode = Business.Utility.BuildComboArray( _
             "SalesReferralCode", "ReferralCode", "ReferralCodeID", "", "", "ReferralActive=1", "", True)
         Catch
+            marrRefCode = New ArrayList()
         End Try
 
         MapComboBoxesToGrid()
