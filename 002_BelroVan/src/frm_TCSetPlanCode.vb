@@ -657,6 +657,7 @@ Public Class frm_TCSetPlanCode
                 frm.Mode = frm_TCSetPCPop.PopulateMode.Populate
                 frm.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 frm.ShowDialog()
+                frm.Dispose()
             End If
         End If
 
@@ -688,6 +689,7 @@ Public Class frm_TCSetPlanCode
                 frm.Mode = frm_TCSetPCPop.PopulateMode.UnAssign
                 frm.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 frm.ShowDialog()
+                frm.Dispose()
 
             End If
         End If
