@@ -605,6 +605,7 @@ Public Class frm_VM_SetPlanCode
                 oForm.Mode = frm_VM_SetPCPop.PopulateMode.Populate
                 oForm.PlanCodeID = CInt(grdPCode.Item(grdPCode.Row, 0))
                 oForm.ShowDialog()
+                oForm.Dispose()
             End If
         End If
     End Sub
@@ -632,6 +633,7 @@ Public Class frm_VM_SetPlanCode
                 oForm.Mode = frm_VM_SetPCPop.PopulateMode.UnAssign
                 oForm.PlanCodeID = CInt(grdPCode.Item(grdPCode.Row, 0))
                 oForm.ShowDialog()
+                oForm.Dispose()
             End If
         End If
 
