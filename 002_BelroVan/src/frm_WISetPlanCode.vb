@@ -572,6 +572,7 @@ Public Class frm_WISetPlanCode
                 frmPop.Mode = frm_WISetPCPop.PopulateMode.Populate
                 frmPop.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 frmPop.ShowDialog()
+                frmPop.Dispose()
             End If
         End If
     End Sub
@@ -600,6 +601,7 @@ Public Class frm_WISetPlanCode
                 frmPop.Mode = frm_WISetPCPop.PopulateMode.UnAssign
                 frmPop.PlanCodeID = CInt(grdPCode(grdPCode.Row, 0))
                 frmPop.ShowDialog()
+                frmPop.Dispose()
             End If
         End If
     End Sub
