@@ -158,12 +158,18 @@ Public Class frm_TCSetPlanCode
             ' into DBNull.
             If mdtPlanCodes.Rows(i).Item("MarketSegmentID") IsNot System.Convert.DBNull Then
                 grdPCode(i + 1, 7) = CInt(mdtPlanCodes.Rows(i).Item("MarketSegmentID"))
+            Else
+                grdPCode(i + 1, 7) = Nothing
             End If
             If mdtPlanCodes.Rows(i).Item("ReasonCodeID") IsNot System.Convert.DBNull Then
                 grdPCode(i + 1, 8) = CInt(mdtPlanCodes.Rows(i).Item("ReasonCodeID"))
+            Else
+                grdPCode(i + 1, 8) = Nothing
             End If
             If mdtPlanCodes.Rows(i).Item("ReferralMethodID") IsNot System.Convert.DBNull Then
                 grdPCode(i + 1, 9) = CInt(mdtPlanCodes.Rows(i).Item("ReferralMethodID"))
+            Else
+                grdPCode(i + 1, 9) = Nothing
             End If
             grdPCode(i + 1, 10) = CBool(mdtPlanCodes.Rows(i).Item("UpdateCRSRates"))
             grdPCode(i + 1, 11) = CBool(mdtPlanCodes.Rows(i).Item("UpdateCRSStatus"))
