@@ -139,12 +139,18 @@ Public Class frm_VM_SetPlanCode
             ' A null ID leaves the cell empty, which SaveRecords turns back into DBNull.
             If mdtPlanCodes.Rows(i).Item("MarketSegmentID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 7) = CInt(mdtPlanCodes.Rows(i).Item("MarketSegmentID"))
+            Else
+                grdPCode(i + 1, 7) = Nothing
             End If
             If mdtPlanCodes.Rows(i).Item("ReasonCodeID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 8) = CInt(mdtPlanCodes.Rows(i).Item("ReasonCodeID"))
+            Else
+                grdPCode(i + 1, 8) = Nothing
             End If
             If mdtPlanCodes.Rows(i).Item("ReferralMethodID") IsNot Convert.DBNull Then
                 grdPCode(i + 1, 9) = CInt(mdtPlanCodes.Rows(i).Item("ReferralMethodID"))
+            Else
+                grdPCode(i + 1, 9) = Nothing
             End If
             grdPCode(i + 1, 10) = CBool(mdtPlanCodes.Rows(i).Item("UpdateCRSRates"))
             grdPCode(i + 1, 11) = CBool(mdtPlanCodes.Rows(i).Item("UpdateCRSStatus"))
