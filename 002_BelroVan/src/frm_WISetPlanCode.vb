@@ -169,12 +169,18 @@ Public Class frm_WISetPlanCode
             grdPCode(iRow + 1, 6) = CBool(mdtPlanCodes.Rows(iRow)("ParticipationReq"))
             If mdtPlanCodes.Rows(iRow)("MarketSegmentID") IsNot Convert.DBNull Then
                 grdPCode(iRow + 1, 7) = CInt(mdtPlanCodes.Rows(iRow)("MarketSegmentID"))
+            Else
+                grdPCode(iRow + 1, 7) = Nothing
             End If
             If mdtPlanCodes.Rows(iRow)("ReasonCodeID") IsNot Convert.DBNull Then
                 grdPCode(iRow + 1, 8) = CInt(mdtPlanCodes.Rows(iRow)("ReasonCodeID"))
+            Else
+                grdPCode(iRow + 1, 8) = Nothing
             End If
             If mdtPlanCodes.Rows(iRow)("ReferralMethodID") IsNot Convert.DBNull Then
                 grdPCode(iRow + 1, 9) = CInt(mdtPlanCodes.Rows(iRow)("ReferralMethodID"))
+            Else
+                grdPCode(iRow + 1, 9) = Nothing
             End If
             grdPCode(iRow + 1, 10) = CBool(mdtPlanCodes.Rows(iRow)("UpdateCRSRates"))
             grdPCode(iRow + 1, 11) = CBool(mdtPlanCodes.Rows(iRow)("UpdateCRSStatus"))
