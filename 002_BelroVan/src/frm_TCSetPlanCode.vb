@@ -657,7 +657,7 @@ Public Class frm_TCSetPlanCode
             Next
 
             ' This is skipped when the reselected row has no saved ID.
-            If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+            If strPlanCodeSelected = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
                 'Call the popup to request inputs for population
                 Dim frm As New frm_TCSetPCPop()
                 frm.Mode = frm_TCSetPCPop.PopulateMode.Populate
