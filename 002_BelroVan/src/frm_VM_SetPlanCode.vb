@@ -606,7 +606,7 @@ Public Class frm_VM_SetPlanCode
             Next
             ' If the code was not found or the row did not save, the ID is not positive and no
             ' dialog opens.
-            If CInt(grdPCode.Item(grdPCode.Row, 0)) > 0 Then
+            If strPlanCode = CStr(grdPCode.Item(grdPCode.Row, 2)) AndAlso CInt(grdPCode.Item(grdPCode.Row, 0)) > 0 Then
                 Dim oForm As New frm_VM_SetPCPop
                 oForm.Mode = frm_VM_SetPCPop.PopulateMode.Populate
                 oForm.PlanCodeID = CInt(grdPCode.Item(grdPCode.Row, 0))
