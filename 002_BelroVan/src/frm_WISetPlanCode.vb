@@ -572,7 +572,7 @@ Public Class frm_WISetPlanCode
             Next
 
             ' Nothing opens for a plan that was not saved, such as a row without a discount code.
-            If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+            If sPlanCode = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
                 frmPop = New frm_WISetPCPop
 
                 frmPop.Mode = frm_WISetPCPop.PopulateMode.Populate
