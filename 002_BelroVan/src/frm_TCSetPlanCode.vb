@@ -689,7 +689,7 @@ Public Class frm_TCSetPlanCode
                 End If
             Next
 
-            If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+            If strPlanCodeSelected = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
                 'Call the popup to request inputs for population
                 Dim frm As New frm_TCSetPCPop()
                 frm.Mode = frm_TCSetPCPop.PopulateMode.UnAssign
