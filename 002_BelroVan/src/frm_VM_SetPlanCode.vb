@@ -634,7 +634,7 @@ Public Class frm_VM_SetPlanCode
                 End If
             Next
             ' The dialog opens only for a row with a saved ID.
-            If CInt(grdPCode.Item(grdPCode.Row, 0)) > 0 Then
+            If strPlanCode = CStr(grdPCode.Item(grdPCode.Row, 2)) AndAlso CInt(grdPCode.Item(grdPCode.Row, 0)) > 0 Then
                 Dim oForm As New frm_VM_SetPCPop
                 oForm.Mode = frm_VM_SetPCPop.PopulateMode.UnAssign
                 oForm.PlanCodeID = CInt(grdPCode.Item(grdPCode.Row, 0))
