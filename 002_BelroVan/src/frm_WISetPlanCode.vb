@@ -601,7 +601,7 @@ Public Class frm_WISetPlanCode
                 End If
             Next
 
-            If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
+            If sPlanCode = CStr(grdPCode(grdPCode.Row, 2)) AndAlso CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
                 frmPop = New frm_WISetPCPop
 
                 frmPop.Mode = frm_WISetPCPop.PopulateMode.UnAssign
