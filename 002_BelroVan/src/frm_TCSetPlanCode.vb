@@ -451,9 +451,17 @@ Public Class frm_TCSetPlanCode
             ' GetChanges returns only Added, Modified and Deleted rows, so untouched plan codes
             ' are not sent to UpdateTable.
             dt = mdtPlanCodes.GetChanges
-            Business.Expedia.UpdateTable(dt)
-            ' AcceptChanges runs only after UpdateTable returns. If UpdateTable throws, the rows
-            ' keep their pending state and the grid flags are unchanged.
+            ' AcceptChanges runs only after UpdateTable returns. If UpdateTable throws, added rows
+            ' are removed so the still flagged grid rows add them again, and other rows keep their
+            ' pending state.
+            Try
+                Business.Expedia.UpdateTable(dt)
+            Catch
+                For i As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+                    If mdtPlanCodes.Rows(i).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(i)
+                Next
+                Throw
+            End Try
             mdtPlanCodes.AcceptChanges()
         End If
 
