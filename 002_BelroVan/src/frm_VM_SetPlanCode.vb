@@ -418,7 +418,16 @@ Public Class frm_VM_SetPlanCode
             ' AcceptChanges runs only after UpdateTable returns, so nothing is sent twice on a
             ' later save. If UpdateTable throws, the pending changes stay in the table.
             Dim dtParm As DataTable = mdtPlanCodes.GetChanges
-            Expedia.UpdateTable(dtParm)
+            ' If UpdateTable throws, added rows are removed so the still flagged grid rows add
+            ' them again, and other changes stay pending.
+            Try
+                Expedia.UpdateTable(dtParm)
+            Catch
+                For i As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+                    If mdtPlanCodes.Rows(i).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(i)
+                Next
+                Throw
+            End Try
             mdtPlanCodes.AcceptChanges()
         End If
     End Sub
