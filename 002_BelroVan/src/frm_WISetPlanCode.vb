@@ -452,7 +452,16 @@ Public Class frm_WISetPlanCode
             ' GetChanges must run before AcceptChanges, which resets rows to Unchanged and drops
             ' Deleted ones. That reset keeps a later save from resending the same changes.
             dtChanges = mdtPlanCodes.GetChanges
-            WindSurfer.UpdateTable(dtChanges)
+            ' If UpdateTable throws, added rows are removed so the still flagged grid rows add
+            ' them again, and other changes stay pending.
+            Try
+                WindSurfer.UpdateTable(dtChanges)
+            Catch
+                For i As Integer = mdtPlanCodes.Rows.Count - 1 To 0 Step -1
+                    If mdtPlanCodes.Rows(i).RowState = DataRowState.Added Then mdtPlanCodes.Rows.RemoveAt(i)
+                Next
+                Throw
+            End Try
             mdtPlanCodes.AcceptChanges()
         End If
 
