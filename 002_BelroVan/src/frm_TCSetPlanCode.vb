@@ -730,10 +730,10 @@ Public Class frm_TCSetPlanCode
                     drv("ExemptTaxReason") = frm.ExemptTaxReason
                     drv.EndEdit()
                     'Saves the changes to Database
-                    Dim dt As DataTable
-                    dt = mdtPlanCodes.GetChanges
+                    Dim dt As DataTable = mdtPlanCodes.Clone()
+                    dt.ImportRow(drv.Row)
                     Business.Expedia.UpdateTable(dt)
-                    mdtPlanCodes.AcceptChanges()
+                    drv.Row.AcceptChanges()
                     ' The reload replaces the grid, so unsaved grid edits and their change flags
                     ' are dropped.
                     SetupGrid()
