@@ -645,11 +645,12 @@ Public Class frm_WISetPlanCode
                     rowView("ExemptTaxReason") = frmFroTax.ExemptTaxReason
                     rowView.EndEdit()
 
-                    ' GetChanges also picks up other pending table changes, such as plans removed
-                    ' with the Delete key.
-                    Dim dtChanges As DataTable = mdtPlanCodes.GetChanges
+                    ' Only this plan's row is written, so other pending table changes, such as
+                    ' plans removed with the Delete key, are not saved here.
+                    Dim dtChanges As DataTable = mdtPlanCodes.Clone()
+                    dtChanges.ImportRow(rowView.Row)
                     Expedia.UpdateTable(dtChanges)
-                    mdtPlanCodes.AcceptChanges()
+                    rowView.Row.AcceptChanges()
                     ' Grid edits not yet passed through SaveRecords are not in mdtPlanCodes, so
                     ' this reload replaces them with the stored values.
                     SetupGrid()
