@@ -97,7 +97,8 @@ Public Class frm_TCSetPCPop
             cboGTWE.DataSource = marrGTWE
             cboGTWE.DisplayMember = "Description"
             cboGTWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
         Try
             marrCPWD = Utility.BuildComboArray("TC_CXLCode", "CodeDesc", "TC_CXLCodeID", "", "", "", "ListOrderID", True)
