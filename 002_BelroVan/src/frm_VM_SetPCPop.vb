@@ -97,7 +97,7 @@ Public Class frm_VM_SetPCPop
             cboGTWE.DisplayMember = "Description"
             cboGTWE.ValueMember = "ID"
         Catch ex As Exception
-
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
         Try
             marrCPWD = Utility.BuildComboArray("VM_RT_CXLCode", "CodeDesc", "VM_RT_CXLCodeID", "", "", "", "ListOrderID", True)
