@@ -113,7 +113,8 @@ Partial Public Class frm_WISetPCPop
             cboGTWE.DataSource = Me.marrGTWE
             cboGTWE.DisplayMember = "Description"
             cboGTWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
         End Try
 
         ' Populate Cxl Pol combos
