@@ -111,7 +111,8 @@ Public Class frm_TCSetPCPop
             cboCPWE.DataSource = marrCPWE
             cboCPWE.DisplayMember = "Description"
             cboCPWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
         ' Checking the box here fires CheckedChanged, which starts the four code combos disabled.
         chkDefault.Checked = True
