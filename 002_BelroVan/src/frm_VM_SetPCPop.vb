@@ -112,6 +112,7 @@ Public Class frm_VM_SetPCPop
             cboCPWE.DisplayMember = "Description"
             cboCPWE.ValueMember = "ID"
         Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
         ' A CheckBox starts unchecked, so this change raises CheckedChanged and disables the four
         ' code combos.
