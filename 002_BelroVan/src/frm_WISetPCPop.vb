@@ -131,7 +131,8 @@ Partial Public Class frm_WISetPCPop
             cboCPWE.DataSource = Me.marrCPWE
             cboCPWE.DisplayMember = "Description"
             cboCPWE.ValueMember = "ID"
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
         End Try
 
         ' Fires CheckedChanged, which disables the four code combos until the box is cleared.
