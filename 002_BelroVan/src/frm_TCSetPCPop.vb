@@ -255,12 +255,14 @@ Public Class frm_TCSetPCPop
 
             Else
                 MsgBox("Error: Valid Travel Click Plancode to VM DiscountCode lookup not found")
+                Exit Sub
             End If
         Else
             MsgBox("Error: Active Seasons not found!")
+            Exit Sub
         End If
-        ' The dialog returns OK on every path after validation passes, including when no seasons
-        ' or no discount code are found.
+        ' The dialog returns OK once validation passes and the season and discount code lookups
+        ' succeed.
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
