@@ -252,13 +252,14 @@ Public Class frm_VM_SetPCPop
                 End If
             Else
                 MsgBox("Error: Valid Travel Click Plancode to VM DiscountCode lookup not found")
+                Exit Sub
             End If
         Else
             MsgBox("Error: Active Seasons not found!")
+            Exit Sub
         End If
 
-        ' This runs on every path that passes validation, including the lookup error messages
-        ' above. The caller gets OK whenever ValidGrid returned an empty string.
+        ' This runs once validation passes and the season and discount code lookups succeed.
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
