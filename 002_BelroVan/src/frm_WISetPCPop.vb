@@ -298,12 +298,13 @@ Partial Public Class frm_WISetPCPop
                 End If
             Else
                 MsgBox("Error: Valid WindSurfer Plancode to VM DiscountCode lookup not found")
+                Exit Sub
             End If
         Else
             MsgBox("Error: Active Seasons not found!")
+            Exit Sub
         End If
-        ' Reached on every path once validation passes, including the error message branches
-        ' above, so the caller gets OK whether or not anything was written or sent.
+        ' Reached once validation passes and the season and discount code lookups succeed.
         DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
