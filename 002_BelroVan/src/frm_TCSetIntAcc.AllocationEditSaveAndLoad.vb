@@ -29,9 +29,9 @@ Partial Public Class frm_TCSetIntAcc
                 ElseIf CInt(grdTCAlloc.Item(e.Row, 8)) <= 0 AndAlso grdTCAlloc.Item(e.Row, 1) Then
                     MsgBox(m_sMsg_58_Cannot_set_to_Zero_Please_uncheck_thi)
                     e.Cancel = True
-                    ' The grid has one fixed header row, so grid row n matches mdtAlloc row n - 1;
-                    ' grid row 3 reads table row 2.
-                    grdTCAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Rows.Item(e.Row - 1).Item("Allocated")) 'reset the edited value back to its original
+                    ' The stored value is found by the plan code ID in column 11, since the grid is
+                    ' sorted by plan code and its row order differs from mdtAlloc.
+                    grdTCAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Select("TC_PlanCodeID=" & CInt(grdTCAlloc.Item(e.Row, 11)))(0).Item("Allocated")) 'reset the edited value back to its original
                     Exit Sub
                 End If
             End If
