@@ -25,13 +25,12 @@ Partial Public Class frm_VM_SetIntAcc
 
                 End If
                 ' A ticked row (column 1) may not have a count of zero or less. The old value is
-                ' restored from mdtAlloc row e.Row - 1, which relies on grid row 1 showing table
-                ' row 0 behind a single fixed header row. Extra fixed rows or re-sorted grid rows
-                ' would restore the wrong value.
+                ' restored from the mdtAlloc row of the plan code ID in column 11, since the grid is
+                ' sorted by plan code.
                 If CInt(grdILAlloc(e.Row, 8)) <= 0 AndAlso CBool(grdILAlloc(e.Row, 1)) Then
                     MsgBox(m_sMsg_58_Cannot_set_to_Zero_Please_uncheck_thi)
                     e.Cancel = True
-                    grdILAlloc(e.Row, 8) = CStr(mdtAlloc.Rows(e.Row - 1)("Allocated"))
+                    grdILAlloc(e.Row, 8) = CStr(mdtAlloc.Select("VM_RT_PlanCodeID=" & CInt(grdILAlloc(e.Row, 11)))(0)("Allocated"))
                     Return
                 End If
             End If
