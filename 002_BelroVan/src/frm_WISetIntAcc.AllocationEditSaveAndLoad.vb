@@ -23,10 +23,9 @@ Partial Public Class frm_WISetIntAcc
                   If CBool(grdILAlloc.Item(e.Row, 1)) Then
                      MsgBox(m_sMsg_58_Cannot_set_to_Zero_Please_uncheck_thi)
                      e.Cancel = True
-                     ' Grid row e.Row maps to mdtAlloc row e.Row - 1, which assumes one fixed row
-                     ' above the data. The stored count is put back so the cancelled zero does not
-                     ' stay visible.
-                     grdILAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Rows(e.Row - 1)("Allocated"))
+                     ' The stored count of the plan code ID in column 11 is put back so the cancelled
+                     ' zero does not stay visible; the grid is sorted by plan code.
+                     grdILAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Select("WI_PlanCodeID=" & CInt(grdILAlloc.Item(e.Row, 11)))(0)("Allocated"))
                      Exit Sub
                   End If
                End If
