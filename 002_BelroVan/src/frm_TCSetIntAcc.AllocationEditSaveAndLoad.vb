@@ -152,21 +152,22 @@ Partial Public Class frm_TCSetIntAcc
         End If
 
         Try
-            ' All four tables are written only when both the CR and IPC rows exist. If one Update
-            ' throws, the tables after it are skipped and the error is shown.
+            ' The tables are written only when the CR row exists, and the IPC table only when its
+            ' row exists. If one Update throws, the tables after it are skipped and the error is
+            ' shown.
             If Not mdtDevice_CR Is Nothing AndAlso _
-               mdtDevice_CR.Rows.Count > 0 AndAlso _
-               Not mdtDeviceIPC Is Nothing AndAlso _
-               mdtDeviceIPC.Rows.Count > 0 Then
+               mdtDevice_CR.Rows.Count > 0 Then
                 ' Commits pending bound edits so the Update calls below see them.
                 Me.BindingContext.Item(mdtDevice_CR).EndCurrentEdit()
                 Me.BindingContext.Item(mdtDevices).EndCurrentEdit()
                 Me.BindingContext.Item(mdtDevicePA).EndCurrentEdit()
-                Me.BindingContext.Item(mdtDeviceIPC).EndCurrentEdit()
                 Globals.Tables.Update(mdtDevice_CR)
                 Globals.Tables.Update(mdtDevices)
                 Globals.Tables.Update(mdtDevicePA)
-                Globals.Tables.Update(mdtDeviceIPC)
+                If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+                    Me.BindingContext.Item(mdtDeviceIPC).EndCurrentEdit()
+                    Globals.Tables.Update(mdtDeviceIPC)
+                End If
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
