@@ -138,22 +138,24 @@ Partial Public Class frm_VM_SetIntAcc
         End If
 
         Try
-            ' Nothing is written unless both tables hold a row.
-            If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 _
-                AndAlso Not mdtDeviceVMC Is Nothing AndAlso mdtDeviceVMC.Rows.Count > 0 Then
+            ' Nothing is written unless the CR table holds a row; the VMC table is written when it
+            ' holds one.
+            If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 Then
 
                 ' Pending bound edits are committed before each Update so that they are included
                 ' in it.
                 Me.BindingContext(mdtDevice_CR).EndCurrentEdit()
                 Me.BindingContext(mdtDevices).EndCurrentEdit()
                 Me.BindingContext(mdtDevicePA).EndCurrentEdit()
-                Me.BindingContext(mdtDeviceVMC).EndCurrentEdit()
                 ' Tables are updated in this order. An exception is shown, and any tables after the
                 ' one that failed are left unsaved.
                 Globals.Tables.Update(mdtDevice_CR)
                 Globals.Tables.Update(mdtDevices)
                 Globals.Tables.Update(mdtDevicePA)
-                Globals.Tables.Update(mdtDeviceVMC)
+                If Not mdtDeviceVMC Is Nothing AndAlso mdtDeviceVMC.Rows.Count > 0 Then
+                    Me.BindingContext(mdtDeviceVMC).EndCurrentEdit()
+                    Globals.Tables.Update(mdtDeviceVMC)
+                End If
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
