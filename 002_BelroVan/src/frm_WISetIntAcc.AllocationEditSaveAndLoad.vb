@@ -141,20 +141,22 @@ Partial Public Class frm_WISetIntAcc
       End If
 
 
-      ' Nothing is written unless both tables have a row. Errors are shown and the form still
-      ' closes, and the edits remain only in memory.
+      ' Nothing is written unless the CR table has a row; the IPC table is written when it has
+      ' one. Errors are shown and the form still closes, and the edits remain only in memory.
       Try
-         If Not mdtDevice_CR Is Nothing AndAlso Not mdtDeviceIPC Is Nothing Then
-            If mdtDevice_CR.Rows.Count > 0 AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+         If Not mdtDevice_CR Is Nothing Then
+            If mdtDevice_CR.Rows.Count > 0 Then
                ' Pending bound edits are committed before Update, or they would not be written.
                BindingContext(mdtDevice_CR).EndCurrentEdit()
                BindingContext(mdtDevices).EndCurrentEdit()
                BindingContext(mdtDevicePA).EndCurrentEdit()
-               BindingContext(mdtDeviceIPC).EndCurrentEdit()
                Globals.Tables.Update(mdtDevice_CR)
                Globals.Tables.Update(mdtDevices)
                Globals.Tables.Update(mdtDevicePA)
-               Globals.Tables.Update(mdtDeviceIPC)
+               If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
+                  BindingContext(mdtDeviceIPC).EndCurrentEdit()
+                  Globals.Tables.Update(mdtDeviceIPC)
+               End If
             End If
          End If
       Catch ex As Exception
