@@ -99,7 +99,11 @@ Partial Public Class frm_TCSetIntAcc
 
     End Sub
 
+    Private m_bSaveFailed As Boolean
+
     Private Sub sbSaveData()
+
+        m_bSaveFailed = False
 
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' -1 matches the blank entry added at index 0 of these lists, so an empty choice saves
@@ -171,9 +175,11 @@ Partial Public Class frm_TCSetIntAcc
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
+            Exit Sub
         End Try
 
-        ' Runs whether or not the tables were written.
+        ' Runs when the tables were written or the write was skipped, not when it failed.
         TravelClick.Load_VM_TC()
 
     End Sub
