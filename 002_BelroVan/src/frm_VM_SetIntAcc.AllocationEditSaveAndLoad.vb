@@ -93,7 +93,11 @@ Partial Public Class frm_VM_SetIntAcc
         MyBase.OnClosed(e)
     End Sub
 
+    Private m_bSaveFailed As Boolean
+
     Private Sub sbSaveData()
+
+        m_bSaveFailed = False
 
         ' An unselected combo is stored as -1, which is the same ID as the blank entry
         ' SetupComboBoxes puts at index 0.
@@ -159,9 +163,11 @@ Partial Public Class frm_VM_SetIntAcc
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
+            Exit Sub
         End Try
 
-        ' Runs even when the update was skipped or failed.
+        ' Runs even when the update was skipped, but not when it failed.
         RateTiger.Load_VM_VM()
     End Sub
 
