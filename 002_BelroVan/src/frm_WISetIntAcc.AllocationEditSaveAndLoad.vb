@@ -89,7 +89,10 @@ Partial Public Class frm_WISetIntAcc
       MyBase.OnClosed(e)
    End Sub
 
+   Private m_bSaveFailed As Boolean
+
    Private Sub sbSaveData()
+      m_bSaveFailed = False
       If Not (mdtDeviceIPC Is Nothing) Then
          If mdtDeviceIPC.Rows.Count > 0 Then
             ' An empty combo stores -1, the same ID as the blank entry added in SetupComboBoxes.
@@ -161,8 +164,10 @@ Partial Public Class frm_WISetIntAcc
          End If
       Catch ex As Exception
          MsgBox(ex.Message)
+         m_bSaveFailed = True
+         Exit Sub
       End Try
-      ' This reload runs whether or not the save succeeded.
+      ' This reload runs when the save succeeded or was skipped, not when it failed.
       WindSurfer.Load_VM_WI()
 
    End Sub
