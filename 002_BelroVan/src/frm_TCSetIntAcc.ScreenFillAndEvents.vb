@@ -109,8 +109,10 @@ Partial Public Class frm_TCSetIntAcc
     End Sub
 
     Private Sub pbUpdate_Click(sender As Object, e As EventArgs) Handles pbUpdate.Click
-        ' Settings are saved before the send request is issued.
+        ' Settings are saved before the send request is issued, which is not sent if the save
+        ' failed.
         Call sbSaveData()
+        If m_bSaveFailed Then Exit Sub
         DeviceServer.sbSend(enFNCodesToSRV.CRTr, "CRT")
     End Sub
 
