@@ -109,6 +109,7 @@ Partial Public Class frm_VM_SetIntAcc
     Private Sub pbUpdate_Click(sender As Object, e As EventArgs) Handles pbUpdate.Click
 
         sbSaveData()
+        If m_bSaveFailed Then Exit Sub
 
         Globals.DeviceServer.sbSend(enFNCodesToSRV.UPDATECR, "CRV")
 
