@@ -84,8 +84,10 @@ Partial Public Class frm_WISetIntAcc
 
     Private Sub pbUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
 
-        ' Settings are saved before ResetSurfer is sent, so the reset follows the save.
+        ' Settings are saved before ResetSurfer is sent, so the reset follows the save. It is
+        ' not sent if the save failed.
         sbSaveData()
+        If m_bSaveFailed Then Exit Sub
 
         'Tell Windsufer to update
         Globals.DeviceServer.sbSend(enFNCodesToSRV.ResetSurfer, "CRF")
