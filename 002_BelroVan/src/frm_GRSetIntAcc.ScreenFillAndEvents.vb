@@ -18,16 +18,18 @@ Partial Public Class frm_GRSetIntAcc
         GroupBoxSeasons.Enabled = True
 
         ' Row 0 is the grid's header row, so row 1 is the first season. Its ID, start date and end
-        ' date become the default selection before the combo boxes are built.
-        m_iSelectedSeasonID = grdSeasons.Item(1, 0)
-        m_dSeasonStartDate = grdSeasons.Item(1, 1)
-        m_dSeasonEndDate = grdSeasons.Item(1, 2)
+        ' date become the default selection before the combo boxes are built, when the grid has it.
+        If grdSeasons.Rows.Count > 1 Then
+            m_iSelectedSeasonID = grdSeasons.Item(1, 0)
+            m_dSeasonStartDate = grdSeasons.Item(1, 1)
+            m_dSeasonEndDate = grdSeasons.Item(1, 2)
+        End If
         Call SetupComboBoxes()
 
         ' Selecting row 0 and then row 1 leaves the first season selected, and the third argument
         ' scrolls it into view.
         grdSeasons.Select(0, 1, True)
-        grdSeasons.Select(1, 1, True)
+        If grdSeasons.Rows.Count > 1 Then grdSeasons.Select(1, 1, True)
     End Sub
 
     Private Sub pbMonitor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbMonitor.Click
