@@ -338,10 +338,14 @@ Public NotInheritable Class Management
         ' room type rates (SeasonRate, every night) and to the discount codes' weekday rates, the weekend one to their weekend
         ' rates (VM_YieldSeasonDisc); a rate of 0 or none stays, as on the rate tier offset screen.
         For Each dr As DataRow In ReadDT("SELECT RoomTypeID, Weekday_OFFSET, Weekend_OFFSET FROM [ForCopyRmSeason]", "ForCopyRmSeason").Rows
-            For Each oRates As Tuple(Of String, String, Integer) In {Tuple.Create("SeasonRate", "", 1), Tuple.Create("VM_YieldSeasonDisc", "_WD", 1), Tuple.Create("VM_YieldSeasonDisc", "_WE", 2)}
-                Dim sSuffix As String = oRates.Item2
-                Exec("UPDATE [" & oRates.Item1 & "] SET " & String.Join(", ", {"One", "Two", "Three", "Four", "Five", "Six"}.Select(Function(n) "RatePer" & n & sSuffix & " = CASE WHEN RatePer" & n & sSuffix & " <> 0 THEN RatePer" & n & sSuffix & " + @Offset ELSE RatePer" & n & sSuffix & " END")) &
-                     " WHERE SeasonID = @ID AND RoomTypeID = @RoomTypeID", Param("@Offset", dr(oRates.Item3)), Param("@ID", iNewID), Param("@RoomTypeID", dr(0)))
+            For Each sRates As String() In {New String() {"SeasonRate", "", "Weekday_OFFSET"}, New String() {"VM_YieldSeasonDisc", "_WD", "Weekday_OFFSET"}, New String() {"VM_YieldSeasonDisc", "_WE", "Weekend_OFFSET"}}
+                Dim sSet As New List(Of String)
+                For Each sPersons As String In New String() {"One", "Two", "Three", "Four", "Five", "Six"}
+                    Dim sColumn As String = "RatePer" & sPersons & sRates(1)
+                    sSet.Add(sColumn & " = CASE WHEN " & sColumn & " <> 0 THEN " & sColumn & " + @Offset ELSE " & sColumn & " END")
+                Next
+                Exec("UPDATE [" & sRates(0) & "] SET " & String.Join(", ", sSet) & " WHERE SeasonID = @ID AND RoomTypeID = @RoomTypeID",
+                     Param("@Offset", dr(sRates(2))), Param("@ID", iNewID), Param("@RoomTypeID", dr("RoomTypeID")))
             Next
         Next
         For Each dr As DataRow In ReadDT("SELECT PackageID FROM [Package] WHERE SeasonID = @ID", "Package", Param("@ID", iSourceSeasonID)).Rows
