@@ -55,22 +55,22 @@ Public Class ClosedDialogTests
         ' The program's start: the window thread, idle, lets go of the forms it saw open.
         Dim release As EventHandler = CType([Delegate].CreateDelegate(GetType(EventHandler), tMain.GetMethod("ReleaseClosedForms", BindingFlags.NonPublic Or BindingFlags.Static)), EventHandler)
         AddHandler Application.Idle, release
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms.OfType(Of frmFroResResWaiList)().ToList()
-                                     If f.Tag Is Nothing Then f.Tag = New Probe
-                                     f.Close()
-                                 Next
-                             End Sub
+        ' The dialog is closed at an idle, after the program's step has seen it open, as a user's click comes.
+        Dim closeDialog As EventHandler = Sub()
+                                              For Each f As Form In Application.OpenForms.OfType(Of frmFroResResWaiList)().ToList()
+                                                  If f.Tag Is Nothing Then f.Tag = New Probe
+                                                  f.Close()
+                                              Next
+                                          End Sub
         Try
             Using frm As New frmMain
                 HotelSetup.Run(frm, "SignIn", 1)
             End Using
             Using fo As frmFrontOffice = HotelSetup.OpenModule(Of frmFrontOffice)()
                 HotelSetup.OpenScreen(Of Form)(fo, "FrontOffice.WaitList")
-                tmr.Start()
+                AddHandler Application.Idle, closeDialog
                 HotelSetup.Press(fo, "cmdAddWai_Click")
-                tmr.Stop()
+                RemoveHandler Application.Idle, closeDialog
                 ' A collection while the screen draws, the finalizer thread let run before the drawing ends.
                 AddHandler fo.Paint, Sub()
                                          Probe.Drawing = True
@@ -86,6 +86,7 @@ Public Class ClosedDialogTests
             Assert.True(Probe.Finalized, "the dialog was not finalized when the window thread was idle")
             Assert.False(Probe.WhileDrawing, "the dialog was finalized while a screen was drawing")
         Finally
+            RemoveHandler Application.Idle, closeDialog
             RemoveHandler Application.Idle, release
             SQLServer.Dispose()
             Environment.SetEnvironmentVariable("BELROVAN_DB", Nothing)
