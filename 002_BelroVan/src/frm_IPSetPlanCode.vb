@@ -51,6 +51,7 @@ Public Class frm_IPSetPlanCode
         ' Truncates to the header plus one row. Each record is written at i + 1 while Rows.Add
         ' appends, so the grid always ends with one blank entry row. With no records, only that
         ' blank row remains.
+        grdPCode.Rows.Count = 1
         grdPCode.Rows.Count = 2
         grdPCode.Cols(0).AllowEditing = False
         grdPCode.Cols(0).Visible = False
