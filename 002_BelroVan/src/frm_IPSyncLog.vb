@@ -195,6 +195,10 @@ Public Class frm_IPSyncLog
         grdILLog.Cols(5).Width = 80
         grdILLog.Cols(6).Width = 95
 
+        'Set a datetime display format
+        grdILLog.Cols(3).Format = VM_Date.VM_DateInfo.dtShortFormat
+        grdILLog.Cols(4).Format = VM_Date.VM_DateInfo.dtShortFormat
+
         'Setup the headings
         grdILLog(0, 0) = "Conf#"
         grdILLog(0, 1) = "Error?"
@@ -239,10 +243,10 @@ Public Class frm_IPSyncLog
             grdILLog(lInd + 1, 2) = mdtLog.Rows(lInd).Item("ErrorDesc")
             ' CDate throws on DBNull, so every date column read here must be non-null in the
             ' returned table.
-            grdILLog(lInd + 1, 3) = CDate(mdtLog.Rows(lInd).Item("ArrivalDate")).ToShortDateString
-            grdILLog(lInd + 1, 4) = CDate(mdtLog.Rows(lInd).Item("DepartureDate")).ToShortDateString
-            grdILLog(lInd + 1, 5) = CDate(mdtLog.Rows(lInd).Item("GArrDate")).ToShortDateString
-            grdILLog(lInd + 1, 6) = CDate(mdtLog.Rows(lInd).Item("GDepDate")).ToShortDateString
+            grdILLog(lInd + 1, 3) = CDate(mdtLog.Rows(lInd).Item("ArrivalDate"))
+            grdILLog(lInd + 1, 4) = CDate(mdtLog.Rows(lInd).Item("DepartureDate"))
+            grdILLog(lInd + 1, 5) = CDate(mdtLog.Rows(lInd).Item("GArrDate"))
+            grdILLog(lInd + 1, 6) = CDate(mdtLog.Rows(lInd).Item("GDepDate"))
             grdILLog(lInd + 1, 7) = mdtLog.Rows(lInd).Item("NumberRoomsReserved")
             grdILLog(lInd + 1, 8) = mdtLog.Rows(lInd).Item("NumberRoomsAllocated")
             grdILLog(lInd + 1, 9) = CStr(mdtLog.Rows(lInd).Item("ResStatus"))
@@ -273,8 +277,8 @@ Public Class frm_IPSyncLog
             End If
 
             ' CDate throws on DBNull, so the arrival and departure dates must be non-null.
-            grdILLog(lInd + 1, 3) = CDate(mdtLog.Rows(lInd).Item("ArrivalDate")).ToShortDateString
-            grdILLog(lInd + 1, 4) = CDate(mdtLog.Rows(lInd).Item("DepartureDate")).ToShortDateString
+            grdILLog(lInd + 1, 3) = CDate(mdtLog.Rows(lInd).Item("ArrivalDate"))
+            grdILLog(lInd + 1, 4) = CDate(mdtLog.Rows(lInd).Item("DepartureDate"))
             grdILLog(lInd + 1, 5) = CStr(mdtLog.Rows(lInd).Item("ResStatus"))
             grdILLog(lInd + 1, 6) = CStr(mdtLog.Rows(lInd).Item("RoomType"))
             lInd = lInd + 1
