@@ -368,10 +368,6 @@ Partial Public Class frm_PG_SetIntAcc
 
             End If
 
-            ' The changed flag is cleared for every row before UpdateTable runs, so if the write
-            ' throws, those edits are not picked up again by a later call.
-            grdSeasons.Item(iLoopRow, 10) = False
-
             iLoopRow += 1
         End While
 
@@ -382,6 +378,12 @@ Partial Public Class frm_PG_SetIntAcc
             dtUpdate.AcceptChanges()
 
         End If
+
+        ' The changed flag is cleared for every row only once UpdateTable has run, so edits
+        ' that were not written are picked up again by a later call.
+        For iLoopRow = 1 To grdSeasons.Rows.Count - 1
+            grdSeasons.Item(iLoopRow, 10) = False
+        Next
 
     End Sub
 
@@ -444,13 +446,7 @@ Partial Public Class frm_PG_SetIntAcc
 
                     End If
 
-                    grdGRRT.Item(iLoopRow, 5) = False
-
                 End If
-
-                ' As in ApplySeasons, the flag is cleared before UpdateTable runs, so a failed
-                ' write leaves these rows looking unchanged.
-                grdGRRT.Item(iLoopRow, 5) = False
 
                 iLoopRow += 1
             End While
@@ -461,6 +457,11 @@ Partial Public Class frm_PG_SetIntAcc
                 dtUpdate.AcceptChanges()
 
             End If
+
+            ' As in ApplySeasons, the flags are cleared only once UpdateTable has run.
+            For iLoopRow = 1 To grdGRRT.Rows.Count - 1
+                grdGRRT.Item(iLoopRow, 5) = False
+            Next
 
         End If
 
