@@ -120,15 +120,13 @@ Partial Public Class frmFroRes
         If txtLName.Text <> "" Then
             row_New("LastName") = txtLName.Text
         Else
-            MsgBox(m_sMsg_0x9b387909_Please_enter_the_Guest_Last_Nam, MsgBoxStyle.Information)
-            Exit Sub
+            Throw New Exception(m_sMsg_0x9b387909_Please_enter_the_Guest_Last_Nam)
         End If
 
         If txtFName.Text <> "" Then
             row_New("FirstName") = txtFName.Text
         Else
-            MsgBox(m_sMsg_0x915a26d7_Please_enter_the_Guest_First_Na, MsgBoxStyle.Information)
-            Exit Sub
+            Throw New Exception(m_sMsg_0x915a26d7_Please_enter_the_Guest_First_Na)
         End If
 
         If txtAddr1.Text <> "" Then
@@ -155,7 +153,7 @@ Partial Public Class frmFroRes
             row_New("AreaCode") = txtAreaCode.Text
         End If
 
-        If cboCountry.SelectedText <> "" Then
+        If cboCountry.Text <> "" Then
             row_New("CountryID") = CInt(cboCountry.SelectedValue)
         End If
 
