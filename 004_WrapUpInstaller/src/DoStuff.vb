@@ -192,6 +192,7 @@ Public Class DoStuff
         End If
 
         Dim InstallPath = regKey.GetValue("InstallPath")
+        regKey.Close()
 
         If Not IsNothing(InstallPath) AndAlso System.IO.Directory.Exists(InstallPath) Then
 
@@ -299,7 +300,7 @@ Public Class DoStuff
                         Dim lineFromFile As String = ini.ReadLine
 
                         '* Once at end of file -- exit the loop
-                        If ini.Peek < 0 Then
+                        If lineFromFile Is Nothing Then
                             Exit While
                         End If
 
