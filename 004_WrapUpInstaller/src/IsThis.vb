@@ -37,6 +37,8 @@ Public Class IsThis
                 End If
             Catch ex As Exception
                 toReturn = False
+            Finally
+                myKey.Close()
             End Try
 
             Return toReturn
@@ -93,6 +95,8 @@ Public Class IsThis
             Return False
         Catch ex As Exception
             Return False
+        Finally
+            myKey.Close()
         End Try
 
     End Function
