@@ -232,21 +232,21 @@ Partial Public Class frm_IPSetPCPop
 
                                         'Update CRS TTs Status
                                         If Not IsDBNull(dtPlanCode.Rows(0).Item("UpdateCRSStatus")) AndAlso CBool(dtPlanCode.Rows(0).Item("UpdateCRSStatus")) Then
-                                            ' The "/" in these formats is the current culture's
-                                            ' date separator, so the dates sent to the CRS follow
-                                            ' the machine's regional settings. Each message reads
+                                            ' The "/" in these formats is escaped, so the dates
+                                            ' sent to the CRS always use a slash whatever the
+                                            ' machine's regional settings. Each message reads
                                             ' start~end~room type~plan code~, e.g. room type 12
                                             ' and plan code ABC give "<start>~<end>~12~ABC~".
-                                            strMsg = Format(dtLocalDate.Date, "MM/dd/yy") & "~"
-                                            strMsg &= Format(dtFinalDate.Date, "MM/dd/yy") & "~"
+                                            strMsg = Format(dtLocalDate.Date, "MM\/dd\/yy") & "~"
+                                            strMsg &= Format(dtFinalDate.Date, "MM\/dd\/yy") & "~"
                                             strMsg &= CStr(intVMRoomTypeID) & "~" & vPlanCode & "~"
                                             globals.DeviceServer.sbSendIP(enFNCodesToIP.UpdateStatusAllFutureDays, strMsg)
                                         End If
 
                                         'Update CRS TTs Rates
                                         If Not IsDBNull(dtPlanCode.Rows(0).Item("UpdateCRSRates")) AndAlso CBool(dtPlanCode.Rows(0).Item("UpdateCRSRates")) Then
-                                            strMsg = Format(dtLocalDate.Date, "MM/dd/yy") & "~"
-                                            strMsg &= Format(dtFinalDate.Date, "MM/dd/yy") & "~"
+                                            strMsg = Format(dtLocalDate.Date, "MM\/dd\/yy") & "~"
+                                            strMsg &= Format(dtFinalDate.Date, "MM\/dd\/yy") & "~"
                                             strMsg &= CStr(intVMRoomTypeID) & "~" & vPlanCode & "~"
                                             strMsg &= "0~"          'Set to 0 just to force CRS to update the booking engine
                                             globals.DeviceServer.sbSendIP(enFNCodesToIP.UpdateRatesAllFutureDays, strMsg)
@@ -293,8 +293,8 @@ Partial Public Class frm_IPSetPCPop
 
                     If Mode = PopulateMode.Populate AndAlso globals.LicenseKey.CRReservIT Then
                         'Update Availability on the CRS side
-                        strMsg = Format(dtLocalDate.Date, "MM/dd/yy") & "~"
-                        strMsg &= Format(dtFinalDate.Date, "MM/dd/yy") & "~"
+                        strMsg = Format(dtLocalDate.Date, "MM\/dd\/yy") & "~"
+                        strMsg &= Format(dtFinalDate.Date, "MM\/dd\/yy") & "~"
                         ' Sent once after the row loop, even when no row was ticked.
                         strMsg &= "0~" & vPlanCode & "~"        '0 = Force Update All RoomTypes
                         globals.DeviceServer.sbSendIP(enFNCodesToIP.RequestUpdateOfBookingEngine, strMsg)
