@@ -15,11 +15,12 @@ Partial Public Class frm_PG_SetIntAcc
     Private Sub grdGRAlloc_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdGRAlloc.AfterEdit
         If bFormLoaded Then
             If e.Col = AllocPGGridCols.NInv Then
-                ' When the CRS status update fails for this row's plan code, the edit is cancelled
-                ' and nothing further runs.
+                ' When the CRS status update fails for this row's plan code, the old count is put
+                ' back as in the zero case below, and nothing further runs.
                 If Not Pegasus.UpdateCRSStatus(CStr(grdGRAlloc(e.Row, AllocPGGridCols.PGRT))) Then
                     MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this)
                     e.Cancel = True
+                    grdGRAlloc(e.Row, AllocPGGridCols.NInv) = CStr(mdtAlloc.Rows(e.Row - 1)("Allocated"))
                     Exit Sub
                 Else
                     ' A count of zero or less is refused while the row is still marked allocated.
@@ -110,6 +111,10 @@ Partial Public Class frm_PG_SetIntAcc
 
 #Region "Procedures"
 
+    ' Set while the CRP fields are filled, so a fill that throws part way keeps sbSaveData from
+    ' copying the half-filled screen back over the stored settings.
+    Private m_bScreenFillFailed As Boolean
+
     ''' <summary>
     ''' This copies the screen into row 0 of the posting-code and CRP tables, writes all four device
     ''' tables, then reloads the Pegasus data.
@@ -131,7 +136,7 @@ Partial Public Class frm_PG_SetIntAcc
         If txtID.Text = "" Then
             MsgBox(m_sMsg_99_PEGASUS_Property_ID_has_been_left_blank)
         End If
-        If Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 Then
+        If Not m_bScreenFillFailed AndAlso Not mdtDevice_CR Is Nothing AndAlso mdtDevice_CR.Rows.Count > 0 Then
             mdtDevice_CR.Rows(0)("hotel_id") = txtID.Text
             mdtDevice_CR.Rows(0)("URL_Update") = txtURLUpdate.Text
             mdtDevice_CR.Rows(0)("URL_Request") = txtURLRequest.Text
@@ -461,8 +466,9 @@ Partial Public Class frm_PG_SetIntAcc
         End Try
 
 
-        ' There is no Try here. An empty CRP table or a null column throws, and the caller's Catch
-        ' then skips the employee check that follows sbFillScreen.
+        ' There is no Try here. An empty CRP table or a null column throws to the caller's Catch,
+        ' and the flag then stays set.
+        m_bScreenFillFailed = True
         txtID.Text = CStr(mdtDevice_CR.Rows(0)("hotel_id"))
         txtURLUpdate.Text = CStr(mdtDevice_CR.Rows(0)("URL_Update"))
         txtURLRequest.Text = CStr(mdtDevice_CR.Rows(0)("URL_Request"))
@@ -483,6 +489,7 @@ Partial Public Class frm_PG_SetIntAcc
             ChkSyncRatesNightly.Visible = False
         End If
         ChkSyncRatesNightly.Checked = CBool(mdtDevice_CR.Rows(0)("Sync_Rates_Nightly"))
+        m_bScreenFillFailed = False
 
     End Sub
 
