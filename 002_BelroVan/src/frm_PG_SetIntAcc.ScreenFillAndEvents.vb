@@ -205,7 +205,7 @@ Partial Public Class frm_PG_SetIntAcc
                             Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreateRoomType, Cmd.Description)
                         Case eCmdType.PSPECIFIC
                             sDescription = "PSPECIFIC  " & Cmd.Description
-                            ' Unlike the Save button, this path sends PSPECIFIC commands as
+                            ' Like the Save button, this path sends PSPECIFIC commands as
                             ' PG_CreateRoomSpecific.
                             Globals.DeviceServer.sbSendPG(enFNCodesToPG.PG_CreateRoomSpecific, Cmd.Description)
                         Case eCmdType.PSTATUS
