@@ -66,6 +66,7 @@ Public Class frm_PG_SetPlanCode
         mdtPlanCodes = Business.Pegasus.GetPlanCodes("")
 
         ' Setup grid control
+        grdPCode.Rows.Count = 1
         grdPCode.Rows.Count = 2
         ' Column 0 is the key that SaveRecords and DeleteRow match on, so users must not edit it.
         grdPCode.Cols(0).AllowEditing = False
