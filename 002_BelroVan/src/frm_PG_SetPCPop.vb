@@ -244,22 +244,22 @@ Public Class frm_PG_SetPCPop
                                             ' Fields are joined with "~" and dates use "MM/dd/yy".
                                             ' The fourth field stays empty here, while the next
                                             ' two messages carry the plan code there.
-                                            strData = Format(startDateTime.Date, "MM/dd/yy") & "~"
-                                            strData &= Format(endDateTime.Date, "MM/dd/yy") & "~"
+                                            strData = Format(startDateTime.Date, "MM\/dd\/yy") & "~"
+                                            strData &= Format(endDateTime.Date, "MM\/dd\/yy") & "~"
                                             strData &= CStr(intResult) & "~"
                                             strData &= "~" 'ignore filler 1
                                             Globals.DeviceServer.sbSendPG(enFNCodesToPG._COMAVAIL, strData)
 
-                                            strData = Format(startDateTime.Date, "MM/dd/yy") & "~"
-                                            strData &= Format(endDateTime.Date, "MM/dd/yy") & "~"
+                                            strData = Format(startDateTime.Date, "MM\/dd\/yy") & "~"
+                                            strData &= Format(endDateTime.Date, "MM\/dd\/yy") & "~"
                                             strData &= CStr(intResult) & "~"
                                             strData &= strPlancodes & "~"
 
                                             Globals.DeviceServer.sbSendPG(enFNCodesToPG._HCCHECKIN, strData)
                                         End If
                                         If Not IsDBNull(dtMaint.Rows(0).Item("UpdateCRSRates")) AndAlso CBool(dtMaint.Rows(0).Item("UpdateCRSRates")) = True Then
-                                            strData = Format(startDateTime.Date, "MM/dd/yy") & "~"
-                                            strData &= Format(endDateTime.Date, "MM/dd/yy") & "~"
+                                            strData = Format(startDateTime.Date, "MM\/dd\/yy") & "~"
+                                            strData &= Format(endDateTime.Date, "MM\/dd\/yy") & "~"
                                             strData &= CStr(intResult) & "~"
                                             strData &= strPlancodes & "~"
                                             strData &= "0~" 'ignore filler 1
@@ -312,8 +312,8 @@ Public Class frm_PG_SetPCPop
                     ' It needs only the license, not the UpdateCRS flags.
                     If Mode = PopulateMode.Populate Then
                         If Globals.LicenseKey.CRPegasus Then
-                            strData = Format(startDateTime.Date, "MM/dd/yy") & "~"
-                            strData &= Format(endDateTime.Date, "MM/dd/yy") & "~"
+                            strData = Format(startDateTime.Date, "MM\/dd\/yy") & "~"
+                            strData &= Format(endDateTime.Date, "MM\/dd\/yy") & "~"
                             strData &= "0~" 'ignore filler 1
                             strData &= strPlancodes & "~"
 
