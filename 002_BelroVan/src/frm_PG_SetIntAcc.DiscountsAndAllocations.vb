@@ -56,7 +56,7 @@ Partial Public Class frm_PG_SetIntAcc
                             For Each dWerk In dvr
                                 ' Key format is start MM/dd/yy~end MM/dd/yy~VM room type ID~plan
                                 ' code, for example "...~...~42~" followed by the plan code.
-                                s = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & VMRTID & "~" & CStr(grdGRAlloc(i, 2))
+                                s = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & VMRTID & "~" & CStr(grdGRAlloc(i, 2))
                                 If BelroVan.Business.Pegasus.UpdateCRSStatus(grdGRAlloc(i, 2)) Then
                                     m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(s, 3))
                                 End If
@@ -66,7 +66,7 @@ Partial Public Class frm_PG_SetIntAcc
                                 dWerk.EndEdit()
                             Next
                         Else
-                            s = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & VMRTID & "~" & CStr(grdGRAlloc(i, 2))
+                            s = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & VMRTID & "~" & CStr(grdGRAlloc(i, 2))
                             If BelroVan.Business.Pegasus.UpdateCRSStatus(grdGRAlloc(i, 2)) Then
                                 '* UPDATE: 5/23/2016 MUST be /BEFORE/ the insert
                                 m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(s, 3))
@@ -131,7 +131,7 @@ Partial Public Class frm_PG_SetIntAcc
 
                         If CInt(grdGRAlloc(i, 0)) = -1 Then
                             If CBool(grdGRAlloc(i, 1)) Then
-                                s = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & VMRTID & "~" & CStr(grdGRAlloc(i, 2))
+                                s = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & VMRTID & "~" & CStr(grdGRAlloc(i, 2))
                                 If BelroVan.Business.Pegasus.UpdateCRSStatus(grdGRAlloc(i, 2)) Then
                                     m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(s, 3))
                                 End If
