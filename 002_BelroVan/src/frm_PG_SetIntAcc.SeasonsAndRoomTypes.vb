@@ -300,7 +300,7 @@ Partial Public Class frm_PG_SetIntAcc
                     ' The command text is the start and end dates as MM/dd/yy, then 0 and RACK,
                     ' joined by "~". Insert(0) keeps the newest command at the front of
                     ' m_aCmdList.
-                    vSeasonCriteria = Format(CType(grdSeasons.Item(iLoopRow, 1), Date), "MM/dd/yy") + "~" + Format(CType(grdSeasons.Item(iLoopRow, 2), Date), "MM/dd/yy") + "~" + CStr(0) + "~RACK"
+                    vSeasonCriteria = Format(CType(grdSeasons.Item(iLoopRow, 1), Date), "MM\/dd\/yy") + "~" + Format(CType(grdSeasons.Item(iLoopRow, 2), Date), "MM\/dd\/yy") + "~" + CStr(0) + "~RACK"
 
                     m_aCmdList.Insert(0, New ComboArray(vSeasonCriteria, 4))
 
@@ -359,7 +359,7 @@ Partial Public Class frm_PG_SetIntAcc
 
                         bUpdated = True
 
-                        vSeasonCriteria = Format(CType(grdSeasons.Item(iLoopRow, 1), Date), "MM/dd/yy") + "~" + Format(CType(grdSeasons.Item(iLoopRow, 2), Date), "MM/dd/yy") + "~" + CStr(0) + "~RACK"
+                        vSeasonCriteria = Format(CType(grdSeasons.Item(iLoopRow, 1), Date), "MM\/dd\/yy") + "~" + Format(CType(grdSeasons.Item(iLoopRow, 2), Date), "MM\/dd\/yy") + "~" + CStr(0) + "~RACK"
                         m_aCmdList.Insert(0, New ComboArray(vSeasonCriteria, 4))
 
                     Next
@@ -406,7 +406,7 @@ Partial Public Class frm_PG_SetIntAcc
                 If CType(grdGRRT.Item(iLoopRow, 5), Boolean) Then
 
                     Dim vSeasonRTCriteria As String
-                    vSeasonRTCriteria = Format(m_dSeasonStartDate, "MM/dd/yy") + "~" + Format(m_dSeasonEndDate, "MM/dd/yy") + "~" + CType(grdGRRT.Item(iLoopRow, 1), String) + "~"
+                    vSeasonRTCriteria = Format(m_dSeasonStartDate, "MM\/dd\/yy") + "~" + Format(m_dSeasonEndDate, "MM\/dd\/yy") + "~" + CType(grdGRRT.Item(iLoopRow, 1), String) + "~"
 
                     ' Column 4 holds the cutoff row ID. -1 means this room type has no cutoff row
                     ' for the season yet, so a new row is added instead of an existing one being
