@@ -70,8 +70,8 @@ Partial Public Class frm_IPSetIntAcc
                                 '	"ToDate="+ @ToDate +"~" +
                                 '	"IP_RoomTypeID="+ CAST(@IP_RoomTypeID as varchar(15)) +"~" +
                                 '	"IP_DiscountID="+ CAST(@IP_DiscountID as varchar(15))
-                                sCriteria = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & _
-                                            Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & _
+                                sCriteria = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & _
+                                            Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & _
                                             iPrevRT & "~" & _
                                             CStr(grdILAlloc.Item(x, 2))
 
@@ -101,8 +101,8 @@ Partial Public Class frm_IPSetIntAcc
                             '	"ToDate="+ @ToDate +"~" +
                             '	"IP_RoomTypeID="+ CAST(@IP_RoomTypeID as varchar(15)) +"~" +
                             '	"IP_DiscountID="+ CAST(@IP_DiscountID as varchar(15))
-                            sCriteria = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & _
-                                        Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & _
+                            sCriteria = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & _
+                                        Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & _
                                         iPrevRT & "~" & _
                                         CStr(grdILAlloc.Item(x, 2))
                             'add API
@@ -181,8 +181,8 @@ Partial Public Class frm_IPSetIntAcc
                             '	"ToDate="+ @ToDate +"~" +
                             '	"IP_RoomTypeID="+ CAST(@IP_RoomTypeID as varchar(15)) +"~" +
                             '	"IP_DiscountID="+ CAST(@IP_DiscountID as varchar(15))
-                            sCriteria = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & _
-                                        Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & _
+                            sCriteria = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & _
+                                        Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & _
                                         iPrevRT & "~" & _
                                         CStr(grdILAlloc.Item(x, 2))
                             'add API
