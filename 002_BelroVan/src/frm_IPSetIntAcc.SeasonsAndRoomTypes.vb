@@ -264,7 +264,7 @@ Partial Public Class frm_IPSetIntAcc
                     bChanged = True
                     ' The entry text has the form MM/dd/yy~MM/dd/yy~0~RACK. Insert at index 0
                     ' keeps m_aCmdList newest first.
-                    txt = Format(CDate(grdSeasons(i, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM/dd/yy") _
+                    txt = Format(CDate(grdSeasons(i, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM\/dd\/yy") _
                     & "~" & "0" & "~RACK"
                     m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(txt, 4))
 
@@ -312,7 +312,7 @@ Partial Public Class frm_IPSetIntAcc
                         End If
                         drv.EndEdit()
                         bChanged = True
-                        txt = Format(CDate(grdSeasons(i, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM/dd/yy") _
+                        txt = Format(CDate(grdSeasons(i, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM\/dd\/yy") _
                         & "~" & "0" & "~RACK"
 
                         m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(txt, 4))
@@ -349,7 +349,7 @@ Partial Public Class frm_IPSetIntAcc
             While (i < grdILRT.Rows.Count)
 
                 If CBool(grdILRT(i, 5)) Then
-                    txt = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & grdILRT(i, 1) & "~"
+                    txt = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & grdILRT(i, 1) & "~"
                     ' A CutoffID of -1 means the room type has no cutoff record in this season
                     ' yet, so a new row is built. Its VM room type is looked up from the IP room
                     ' type ID in column 0.
