@@ -17,6 +17,10 @@ Partial Public Class frm_IPSetIntAcc
     ' Set when the last sbSaveData call could not update the tables.
     Private m_bIPSaveFailed As Boolean
 
+    ' Set while the CRN fields are filled, so a fill that throws part way keeps sbSaveData from
+    ' copying the half-filled screen back over the stored settings.
+    Private m_bScreenFillFailed As Boolean
+
 #Region "Save Data"
     ''' <summary>
     ''' Writes the screen into row 0 of the posting code and CRN tables, commits and updates them,
@@ -45,7 +49,7 @@ Partial Public Class frm_IPSetIntAcc
             MsgBox(m_sMsg_101_InnPoints_Property_ID_has_been_left_bl)
         End If
 
-        If mdtDevice_CR IsNot Nothing Then
+        If Not m_bScreenFillFailed AndAlso mdtDevice_CR IsNot Nothing Then
             If mdtDevice_CR.Rows.Count > 0 Then
                 mdtDevice_CR.Rows(0)("hotel_id") = txtID.Text
                 mdtDevice_CR.Rows(0)("URL_Request") = txtURLRequest.Text
@@ -410,7 +414,9 @@ Partial Public Class frm_IPSetIntAcc
         Catch
         End Try
 
-        ' No Try here, so a missing CRN row throws. During Load the outer Try catches it.
+        ' No Try here, so a missing CRN row or a null column throws. During Load the outer Try
+        ' catches it, and the flag then stays set.
+        m_bScreenFillFailed = True
         txtID.Text = CStr(mdtDevice_CR.Rows(0).Item("hotel_id"))
         txtURLRequest.Text = CStr(mdtDevice_CR.Rows(0).Item("URL_Request")) 'CRURLs
         txtURLConfirm.Text = CStr(mdtDevice_CR.Rows(0).Item("URL_Confirm")) 'CRURLs
@@ -444,6 +450,7 @@ Partial Public Class frm_IPSetIntAcc
             ChkSyncRatesNightly.Visible = False
         End If
         ChkSyncRatesNightly.Checked = CBool(mdtDevice_CR.Rows(0).Item("Sync_Rates_Nightly"))
+        m_bScreenFillFailed = False
     End Sub
 
     Private Sub ShowBW()
