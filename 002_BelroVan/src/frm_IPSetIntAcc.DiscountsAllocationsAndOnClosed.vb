@@ -472,6 +472,7 @@ Partial Public Class frm_IPSetIntAcc
                 If BelroVan.Business.InnPoints.UpdateCRSStatus(grdILAlloc.Item(e.Row, 2)) = False Then
                     MsgBox(Me.m_sMsg_49_N_Allocated_may_not_be_changed_for_this)
                     e.Cancel = True
+                    grdILAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Select("IP_PlanCodeID=" & CInt(grdILAlloc.Item(e.Row, 11)))(0)("Allocated"))
                     Exit Sub
                 Else
                     ' An allowed row cannot keep 0 or less allocated; the edit is cancelled and
