@@ -111,6 +111,7 @@ Partial Public Class frm_IPSetIntAcc
         Dim frmChild As New frm_IPSetPlanCode
         frmChild.StartingLoc = PointToScreen(Me.Location)
         frmChild.ShowDialog()
+        frmChild.Dispose()
 
         Dim asCmd As Object
         Dim sTWCmd As String = ""
@@ -225,6 +226,7 @@ Partial Public Class frm_IPSetIntAcc
             Dim frmChild As New frm_IPFrotoAva
             frmChild.StartingLoc = PointToScreen(Me.Location)
             frmChild.ShowDialog()
+            frmChild.Dispose()
         End If
 
     End Sub
@@ -272,6 +274,7 @@ Partial Public Class frm_IPSetIntAcc
         frmChild.Location = PointToScreen(Me.Location)
         frmChild.BringToFront()
         frmChild.ShowDialog()
+        frmChild.Dispose()
 
         Dim asCmd As Object
         Dim sTWCmd As String = ""
@@ -338,6 +341,7 @@ Partial Public Class frm_IPSetIntAcc
 
         frmChild.StartingLoc = PointToScreen(Me.Location)
         frmChild.ShowDialog()
+        frmChild.Dispose()
 
     End Sub
 
@@ -385,6 +389,7 @@ Partial Public Class frm_IPSetIntAcc
                 Call frm_IPSetIntAcc_Load(Nothing, Nothing)   'start over
             End If
         End If
+        frmChild.Dispose()
 
     End Sub
 
