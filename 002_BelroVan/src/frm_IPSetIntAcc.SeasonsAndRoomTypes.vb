@@ -377,10 +377,7 @@ Partial Public Class frm_IPSetIntAcc
                             bChanged = True
                         Loop
                     End If 'If the Cutoff already exists or not
-                    grdILRT(i, 5) = False
                 End If 'If this row is marked as changed or not
-                ' The flag is cleared on every row, including rows that were not changed.
-                grdILRT(i, 5) = False
                 i = i + 1
             End While
 
@@ -389,6 +386,11 @@ Partial Public Class frm_IPSetIntAcc
                 BelroVan.Business.InnPoints.UpdateTable(mdtCutoffs)
                 mdtCutoffs.AcceptChanges()
             End If
+            ' The flags are cleared on every row only once UpdateTable has run, so edits that
+            ' were not written are picked up again by a later call.
+            For i = 1 To grdILRT.Rows.Count - 1
+                grdILRT(i, 5) = False
+            Next
         End If
     End Sub
 
