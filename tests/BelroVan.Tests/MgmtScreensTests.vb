@@ -1227,6 +1227,22 @@ Public Class MgmtScreensTests
         Assert.Equal("1|2", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT IL_RoomTypeID, VM_RoomTypeID FROM IL_RoomType").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1))))
     End Sub
     ''' <summary>
+    ''' The Pegasus set-up: with one stored address left empty (NULL), opening the screen says so,
+    ''' and closing it keeps the other stored address and the sign-in instead of blanking them.
+    ''' </summary>
+    <Fact>
+    Public Sub PegasusSetupKeepsItsStoredSettingsWhenOneIsEmpty()
+        SQLServer.ExecSQL("UPDATE DeviceInterface_CR SET hotel_id = 'PG01', URL_Request = 'https://pg.example/req', URL_Update = NULL, Username = 'pguser', Password = 'pgpass' WHERE [TYPE] = 'CRP'")
+        Using frm As New frm_PG_SetIntAcc
+            Assert.Single(Answering(Sub()
+                                        frm.Show()
+                                        Application.DoEvents()
+                                    End Sub))
+            Answering(Sub() frm.Close())
+        End Using
+        Assert.Equal("PG01|https://pg.example/req|pguser|pgpass", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT hotel_id, URL_Request, Username, Password FROM DeviceInterface_CR WHERE [TYPE] = 'CRP'").Rows(0).ItemArray))
+    End Sub
+    ''' <summary>
     ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
     ''' the one room a reservation holds; the statistics recap of those days lists them too.
     ''' </summary>
