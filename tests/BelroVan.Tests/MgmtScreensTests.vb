@@ -1243,6 +1243,33 @@ Public Class MgmtScreensTests
         Assert.Equal("PG01|https://pg.example/req|pguser|pgpass", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT hotel_id, URL_Request, Username, Password FROM DeviceInterface_CR WHERE [TYPE] = 'CRP'").Rows(0).ItemArray))
     End Sub
     ''' <summary>
+    ''' The Pegasus set-up: a season changed queues its dates for Pegasus with slashes, as 07/01/27,
+    ''' also under regional settings whose date separator is a dot.
+    ''' </summary>
+    <Fact>
+    Public Sub PegasusSetupQueuesASeasonsDatesWithSlashesUnderAnyRegionalSettings()
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'HIGH', 'High 2027', '2027-07-01', '2027-12-31')")
+        SQLServer.ExecSQL("INSERT INTO PG_Season (PG_SeasonID, SeasonID) VALUES (1, 1)")
+        Dim oCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Using frm As New frm_PG_SetIntAcc
+            Answering(Sub()
+                          frm.Show()
+                          Application.DoEvents()
+                      End Sub)
+            Dim aCmds As ArrayList = CType(Field(frm, "m_aCmdList"), ArrayList)
+            Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdSeasons")(1, 10) = True
+            Try
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                Run(frm, "ApplySeasons")
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = oCulture
+            End Try
+            Assert.Equal("07/01/27~12/31/27~0~RACK", CType(aCmds(0), ComboArray).Description)
+            aCmds.Clear()
+            Answering(Sub() frm.Close())
+        End Using
+    End Sub
+    ''' <summary>
     ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
     ''' the one room a reservation holds; the statistics recap of those days lists them too.
     ''' </summary>
