@@ -384,8 +384,8 @@ Partial Public Class frm_PG_SetIntAcc
 
     Private Sub sbFillF()
 
-        ' ListDictionary.Add throws on a duplicate ID, and For Each throws if a list failed to
-        ' build. Either aborts every DataMap after that point.
+        ' ListDictionary.Add throws on a duplicate ID, which aborts every DataMap after that point.
+        ' A list whose query failed in SetupComboBoxes is Nothing and is skipped.
         Try
             Dim rtDict As New ListDictionary
             Dim yesNoDict As New ListDictionary
@@ -398,9 +398,11 @@ Partial Public Class frm_PG_SetIntAcc
             Dim ta As ComboArray
 
             ' Use DataMaps
-            For Each ta In marrRoomType
-                rtDict.Add(ta.ID, ta.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each ta In marrRoomType
+                    rtDict.Add(ta.ID, ta.Description)
+                Next
+            End If
             For Each ta In marrYesNo
                 yesNoDict.Add(ta.ID, ta.Description)
             Next
@@ -410,18 +412,26 @@ Partial Public Class frm_PG_SetIntAcc
             For Each ta In marrTier
                 tierDict.Add(ta.ID, ta.Description)
             Next
-            For Each ta In marrCXLCode
-                cxlDict.Add(ta.ID, ta.Description)
-            Next
-            For Each ta In marrConfirmCode
-                confDict.Add(ta.ID, ta.Description)
-            Next
-            For Each ta In marrPlanCode
-                planDict.Add(ta.ID, ta.Description)
-            Next
-            For Each ta In marrDiscount
-                discDict.Add(ta.ID, ta.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each ta In marrCXLCode
+                    cxlDict.Add(ta.ID, ta.Description)
+                Next
+            End If
+            If Not marrConfirmCode Is Nothing Then
+                For Each ta In marrConfirmCode
+                    confDict.Add(ta.ID, ta.Description)
+                Next
+            End If
+            If Not marrPlanCode Is Nothing Then
+                For Each ta In marrPlanCode
+                    planDict.Add(ta.ID, ta.Description)
+                Next
+            End If
+            If Not marrDiscount Is Nothing Then
+                For Each ta In marrDiscount
+                    discDict.Add(ta.ID, ta.Description)
+                Next
+            End If
 
             ' Cells hold IDs. The DataMaps turn them into descriptions for display.
             grdGRAlloc.Cols(AllocPGGridCols.PGRT).DataMap = planDict
