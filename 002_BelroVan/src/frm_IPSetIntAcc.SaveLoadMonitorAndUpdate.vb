@@ -325,13 +325,14 @@ Partial Public Class frm_IPSetIntAcc
         Dim dctPlanCodes As New Specialized.ListDictionary
         Dim dctDiscountCodes As New Specialized.ListDictionary
 
-        ' This is one Try for every map. A duplicate ID makes ListDictionary.Add throw, and an
-        ' array left Nothing by a failed build also throws, so every map after that point is left
-        ' unset.
+        ' This is one Try for every map. A duplicate ID makes ListDictionary.Add throw, so every map
+        ' after that point is left unset. An array left Nothing by a failed query is skipped.
         Try
-            For Each aiRoomType As ComboArray In marrRoomType
-                dctRoomType.Add(aiRoomType.ID, aiRoomType.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each aiRoomType As ComboArray In marrRoomType
+                    dctRoomType.Add(aiRoomType.ID, aiRoomType.Description)
+                Next
+            End If
 
             For Each aiYesNo As ComboArray In marrYesNo
                 dctYesNo.Add(aiYesNo.ID, aiYesNo.Description)
@@ -345,21 +346,29 @@ Partial Public Class frm_IPSetIntAcc
                 dctTier.Add(aiTier.ID, aiTier.Description)
             Next
 
-            For Each aiCXLCode As ComboArray In marrCXLCode
-                dctCXLCodes.Add(aiCXLCode.ID, aiCXLCode.Description)
-            Next
-            For Each aiConfirmCode As ComboArray In marrConfirmCode
-                dctConfirmationCodes.Add(aiConfirmCode.ID, aiConfirmCode.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each aiCXLCode As ComboArray In marrCXLCode
+                    dctCXLCodes.Add(aiCXLCode.ID, aiCXLCode.Description)
+                Next
+            End If
+            If Not marrConfirmCode Is Nothing Then
+                For Each aiConfirmCode As ComboArray In marrConfirmCode
+                    dctConfirmationCodes.Add(aiConfirmCode.ID, aiConfirmCode.Description)
+                Next
+            End If
 
             ''Get Plan Codes
-            For Each aiPlanCode As ComboArray In marrPlanCode
-                dctPlanCodes.Add(aiPlanCode.ID, aiPlanCode.Description)
-            Next
+            If Not marrPlanCode Is Nothing Then
+                For Each aiPlanCode As ComboArray In marrPlanCode
+                    dctPlanCodes.Add(aiPlanCode.ID, aiPlanCode.Description)
+                Next
+            End If
             'Get Discount Codes
-            For Each aiDiscountCode As ComboArray In marrDiscount
-                dctDiscountCodes.Add(aiDiscountCode.ID, aiDiscountCode.Description)
-            Next
+            If Not marrDiscount Is Nothing Then
+                For Each aiDiscountCode As ComboArray In marrDiscount
+                    dctDiscountCodes.Add(aiDiscountCode.ID, aiDiscountCode.Description)
+                Next
+            End If
 
             'ReservIt Allocations
             grdILAlloc.Cols(2).DataMap = dctPlanCodes
