@@ -115,11 +115,17 @@ Partial Public Class frm_PG_SetIntAcc
     ' copying the half-filled screen back over the stored settings.
     Private m_bScreenFillFailed As Boolean
 
+    ' Set when the last sbSaveData call could not update the tables.
+    Private m_bSaveFailed As Boolean
+
     ''' <summary>
     ''' This copies the screen into row 0 of the posting-code and CRP tables, writes all four device
     ''' tables, then reloads the Pegasus data.
     ''' </summary>
     Private Sub sbSaveData()
+
+        m_bSaveFailed = False
+
         'Keep incase the user has changed items on the screen and clicks exit without saving them.
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' -1 is stored when nothing is selected, matching the blank ID -1 entry in the lists.
@@ -188,6 +194,7 @@ Partial Public Class frm_PG_SetIntAcc
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
         End Try
 
         ' This reload runs whether or not the updates above succeeded.
