@@ -60,8 +60,9 @@ Partial Public Class frm_PG_SetIntAcc
 
     Private Sub pbUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
         ' Only sbSaveData runs here. The apply steps and the command list are not used before the
-        ' update request goes out.
+        ' update request goes out, and it does not go out when the save failed.
         Call sbSaveData()
+        If m_bSaveFailed Then Exit Sub
 
         'update la PG wiith reason of change
         Globals.DeviceServer.sbSend(enFNCodesToSRV.Con_Update_PG, "CRP")
