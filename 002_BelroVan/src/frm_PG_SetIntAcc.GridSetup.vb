@@ -40,7 +40,7 @@ Partial Public Class frm_PG_SetIntAcc
 
 
         Me.grdGRRT.Cols(1).TextAlign = TextAlignEnum.LeftCenter
-        Me.grdGRRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
+        Me.grdGRRT.Cols(2).TextAlign = TextAlignEnum.RightCenter
         Me.grdGRRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
         Call PaintGrid(grdGRRT, 0, 1, 0, Me.grdGRRT.Cols.Count - 1, -1, -1, -1, -1)
 
