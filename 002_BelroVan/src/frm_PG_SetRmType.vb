@@ -195,9 +195,6 @@ Public Class frm_PG_SetRmType
                     If e.Row <> i Then
                         If grdGRRT(e.Row, 1) = grdGRRT(i, 1) Then
                             MsgBox("Please selected diferent Room Type.", MsgBoxStyle.Exclamation, "Warning")
-                            ' This shares the flag with the Member Web notice below, so after a
-                            ' duplicate warning that notice is not shown.
-                            m_bGaveWarning = True
                             grdGRRT(e.Row, 1) = ""
                             Exit For
                         End If
