@@ -99,8 +99,8 @@ Partial Public Class frm_MRSetIntAcc
     'End Event Handlers
 
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
-        ' Settings are written on every close, with no prompt to discard.
-        sbSaveData()
+        ' Settings are written on every close of a fully loaded form, with no prompt to discard.
+        If bFormLoaded Then sbSaveData()
         MyBase.OnClosed(e)
     End Sub
     '#Updates Device record 
@@ -202,6 +202,7 @@ Partial Public Class frm_MRSetIntAcc
         End If
         mdtSeasons = MakeRes.GetMRSeasonView(0)
 
+        Dim bLoadFailed As Boolean = False
         Try
             ' m_bFirstInit stays True only while the grids are being set up, and is reset before
             ' sbFillScreen.
@@ -220,6 +221,7 @@ Partial Public Class frm_MRSetIntAcc
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            bLoadFailed = True
         End Try
         ' Only employee ID 1 may edit the property ID and the service addresses.
         If Globals.VM_EmpLogIn.EmployeeID = 1 Then
@@ -232,7 +234,7 @@ Partial Public Class frm_MRSetIntAcc
             Me.txtURLRequest.Enabled = False
         End If
         Me.grdSeasons.Focus()
-        bFormLoaded = True
+        bFormLoaded = Not bLoadFailed
     End Sub
 
     '#Load combos from the Constant files
