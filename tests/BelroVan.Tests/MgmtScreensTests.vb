@@ -1299,6 +1299,21 @@ Public Class MgmtScreensTests
         Assert.Equal("1|50|2;1|50|2;0|0|0", String.Join(";", dt.Select("", "ForecastDate").Select(Function(r) String.Join("|", r("RoomsOccupied"), r("OccPercent"), r("Adults")))))
     End Sub
     ''' <summary>
+    ''' The Cubilis interface set-up: a screen whose load stopped at a setting stored without a
+    ''' user name says so, and closing it keeps the stored settings.
+    ''' </summary>
+    <Fact>
+    Public Sub CubilisSetUpThatStoppedLoadingKeepsTheStoredSettingsOnClose()
+        SQLServer.ExecSQL("INSERT INTO DeviceInterface_CR (DEVID, [TYPE], hotel_id, Username, Password) VALUES (1, 'CRM', '1234', NULL, 'secret')")
+        Dim seen As List(Of String)
+        Using frm As New frm_MRSetIntAcc
+            seen = Answering(Sub() frm.Show())
+            seen.AddRange(Answering(Sub() frm.Close()))
+        End Using
+        Assert.Single(seen)
+        Assert.Equal("1234|secret", CStr(Scalar("SELECT hotel_id FROM DeviceInterface_CR WHERE DEVID = 1")) & "|" & CStr(Scalar("SELECT Password FROM DeviceInterface_CR WHERE DEVID = 1")))
+    End Sub
+    ''' <summary>
     ''' Letters: a new promotional letter without its body is refused, one with its body and title
     ''' kept and offered in the promotional letters' list.
     ''' </summary>
