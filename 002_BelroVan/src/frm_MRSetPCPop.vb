@@ -218,8 +218,8 @@ Public Class frm_MRSetPCPop
                                             If CBool(dtPlanCodes.Rows(0).Item("UpdateCRSStatus")) Then 
 
                                                 'Force CRS Restriction Status for all New!
-                                                strSend = Format(dtFrom.Date, "MM/dd/yy") & "~"  'From   
-                                                strSend &= Format(dtTo.Date, "MM/dd/yy") & "~"    'To  
+                                                strSend = Format(dtFrom.Date, "MM\/dd\/yy") & "~"  'From   
+                                                strSend &= Format(dtTo.Date, "MM\/dd\/yy") & "~"    'To  
                                                 strSend &= CStr(intResult) & "~"             'RoomType
                                                 strSend &= "RACK~" 
 
@@ -227,8 +227,8 @@ Public Class frm_MRSetPCPop
                                                 Globals.DeviceServer.sbSendMR(enFNCodesToMR.MRS_Restriction, strSend) 
 
                                                 'Force CRS All Rates to SEASON for PlanCode() 
-                                                strSend = Format(dtFrom.Date, "MM/dd/yy") & "~"  'From   
-                                                strSend &= Format(dtTo.Date, "MM/dd/yy") & "~"    'To  
+                                                strSend = Format(dtFrom.Date, "MM\/dd\/yy") & "~"  'From   
+                                                strSend &= Format(dtTo.Date, "MM\/dd\/yy") & "~"    'To  
                                                 strSend &= CStr(intResult) & "~" & strPlanCode & "~" 'PlanCode 
 
                                                 'Send 6007
@@ -242,8 +242,8 @@ Public Class frm_MRSetPCPop
                                             If CBool(dtPlanCodes.Rows(0).Item("UpdateCRSRates")) Then 
 
                                                 'Force CRS All Rates to SEASON for PlanCode() 
-                                                strSend = Format(dtFrom.Date, "MM/dd/yy") & "~"  'From   
-                                                strSend &= Format(dtTo.Date, "MM/dd/yy") & "~"    'To  
+                                                strSend = Format(dtFrom.Date, "MM\/dd\/yy") & "~"  'From   
+                                                strSend &= Format(dtTo.Date, "MM\/dd\/yy") & "~"    'To  
                                                 strSend &= CStr(intResult) & "~" & strPlanCode & "~" 'PlanCode
                                                 strSend &= "0~" 'MockShoppedCode
 
@@ -295,8 +295,8 @@ Public Class frm_MRSetPCPop
                     If Mode = PopulateMode.Populate AndAlso Globals.LicenseKey.CRMakeRes Then 
 
                         'Force CRS All Rates to SEASON for PlanCode() 
-                        strSend = Format(dtFrom.Date, "MM/dd/yy") & "~"  'From   
-                        strSend &= Format(dtTo.Date, "MM/dd/yy") & "~"    'To  
+                        strSend = Format(dtFrom.Date, "MM\/dd\/yy") & "~"  'From   
+                        strSend &= Format(dtTo.Date, "MM\/dd\/yy") & "~"    'To  
                         strSend &= "0~" & strPlanCode & "~" 'PlanCode 
 
                         'Send 6006
