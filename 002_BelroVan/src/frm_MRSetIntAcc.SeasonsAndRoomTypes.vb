@@ -269,7 +269,7 @@ Partial Public Class frm_MRSetIntAcc
                     bUpdates = True
                     ' The request key is start~end~0~RACK with MM/dd/yy dates. Season requests put
                     ' 0 where room-type requests put the room type name.
-                    sIndex = Format(CDate(grdSeasons(i, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM/dd/yy") & "~0~RACK"
+                    sIndex = Format(CDate(grdSeasons(i, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM\/dd\/yy") & "~0~RACK"
                     ' Inserting at index 0 puts the newest request first in the list.
                     m_aCmdList.Insert(0, New Business.ComboArray(sIndex, 4))
                 Else
@@ -321,7 +321,7 @@ Partial Public Class frm_MRSetIntAcc
                         rowView.EndEdit()
                         bUpdates = True
 
-                        sIndex = Format(CDate(grdSeasons(i, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM/dd/yy") & "~0~RACK"
+                        sIndex = Format(CDate(grdSeasons(i, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM\/dd\/yy") & "~0~RACK"
                         m_aCmdList.Insert(0, New Business.ComboArray(sIndex, 4))
                     Next
                 End If
