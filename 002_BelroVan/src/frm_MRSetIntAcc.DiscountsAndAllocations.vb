@@ -49,7 +49,7 @@ Partial Public Class frm_MRSetIntAcc
                             For Each selectedDiscountRowView In mrDiscountMatches ' this should only ever show one record to delete
                                 ' The string takes the form start~end~VM room type ID~plan code,
                                 ' with both dates formatted as MM/dd/yy.
-                                ConfString = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(onlyOneRoomType) & "~" & CStr(grdMRAlloc(iR, 2))
+                                ConfString = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(onlyOneRoomType) & "~" & CStr(grdMRAlloc(iR, 2))
                                 ' Insert(0) puts each entry at the front of the list, so commands
                                 ' end up in reverse order. For one row, the code 4 entry ends up
                                 ' ahead of the code 3 entry.
@@ -59,7 +59,7 @@ Partial Public Class frm_MRSetIntAcc
                                 selectedDiscountRowView.EndEdit()
                             Next
                         Else
-                            ConfString = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(onlyOneRoomType) & "~" & CStr(grdMRAlloc(iR, 2))
+                            ConfString = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(onlyOneRoomType) & "~" & CStr(grdMRAlloc(iR, 2))
                             If MakeRes.UpdateCRSStatus(CStr(grdMRAlloc(iR, 2))) Then m_aCmdList.Insert(0, New ComboArray(ConfString, 3))
                             m_aCmdList.Insert(0, New ComboArray(ConfString, 4))
                             'v6.6b changes made to allow for generic house seasons with no room types
@@ -114,7 +114,7 @@ Partial Public Class frm_MRSetIntAcc
                         UpdatedVM_Discount = True
                     ElseIf CInt(grdMRAlloc(iR, 0)) = -1 Then ' new record to insert into the discount choice table
                         If CBool(grdMRAlloc(iR, 1)) Then
-                            ConfString = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(onlyOneRoomType) & "~" & CStr(grdMRAlloc(iR, 2))
+                            ConfString = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(onlyOneRoomType) & "~" & CStr(grdMRAlloc(iR, 2))
                             If MakeRes.UpdateCRSStatus(CStr(grdMRAlloc(iR, 2))) Then m_aCmdList.Insert(0, New ComboArray(ConfString, 3))
                             m_aCmdList.Insert(0, New ComboArray(ConfString, 4))
                             UpdatedVM_Discount = True
