@@ -34,7 +34,7 @@ Partial Public Class frm_MRSetIntAcc
         grdMRRT.Cols(gdRTCloseroomIdx).TextAlignFixed = TextAlignEnum.CenterCenter
 
         grdMRRT.Cols(gdRTDescrIdx).TextAlign = TextAlignEnum.LeftCenter
-        grdMRRT.Cols(gdRTCloseroomIdx).TextAlign = TextAlignEnum.RightCenter
+        grdMRRT.Cols(gdRTNRmsIdx).TextAlign = TextAlignEnum.RightCenter
         grdMRRT.Cols(gdRTCloseroomIdx).TextAlign = TextAlignEnum.RightCenter
 
         PaintGrid(grdMRRT, 0, 1, 0, grdMRRT.Cols.Count - 1, -1, -1, -1, -1)
