@@ -103,8 +103,12 @@ Partial Public Class frm_MRSetIntAcc
         If bFormLoaded Then sbSaveData()
         MyBase.OnClosed(e)
     End Sub
+    Private m_bSaveFailed As Boolean
+
     '#Updates Device record 
     Private Sub sbSaveData()
+        m_bSaveFailed = False
+
         'update device ipc record 
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' -1 is stored when nothing is selected, which matches the ID of the blank "None"
@@ -167,6 +171,7 @@ Partial Public Class frm_MRSetIntAcc
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
         End Try
         ' This runs whether or not the updates succeeded.
         MakeRes.Load_VM_MR()
@@ -350,9 +355,10 @@ Partial Public Class frm_MRSetIntAcc
 
     '# Populate combos from local data structure in the form
     Private Sub sbFillF()
-        ' This relies on the arrays built by SetupComboBoxes. A Nothing array, or an ID repeated
-        ' within a list (ListDictionary.Add rejects duplicate keys), throws inside the Try before
-        ' any DataMap is assigned, so the grids then show raw IDs.
+        ' This relies on the arrays built by SetupComboBoxes. An array whose query failed there is
+        ' Nothing and is skipped. An ID repeated within a list (ListDictionary.Add rejects
+        ' duplicate keys) throws inside the Try before any DataMap is assigned, so the grids then
+        ' show raw IDs.
         Dim ldPropertyRoomType As New System.Collections.Specialized.ListDictionary
         Dim ldPropertyRoomYN As New System.Collections.Specialized.ListDictionary
         Dim ldTierType As New System.Collections.Specialized.ListDictionary
@@ -365,10 +371,12 @@ Partial Public Class frm_MRSetIntAcc
         Try
 
 
-            For Each ca As ComboArray In marrRoomType
-                ldPropertyRoomType.Add(ca.ID, ca.Description)
+            If Not marrRoomType Is Nothing Then
+                For Each ca As ComboArray In marrRoomType
+                    ldPropertyRoomType.Add(ca.ID, ca.Description)
 
-            Next
+                Next
+            End If
 
             For Each ca As ComboArray In marrYesNo
                 ldPropertyRoomYN.Add(ca.ID, ca.Description)
@@ -379,18 +387,26 @@ Partial Public Class frm_MRSetIntAcc
             For Each ca As ComboArray In marrTier
                 ldTier.Add(ca.ID, ca.Description)
             Next
-            For Each ca As ComboArray In marrCXLCode
-                ldCXL.Add(ca.ID, ca.Description)
-            Next
-            For Each ca As ComboArray In marrConfirmCode
-                ldConf.Add(ca.ID, ca.Description)
-            Next
-            For Each ca As ComboArray In marrPlanCode
-                ldDu.Add(ca.ID, ca.Description)
-            Next
-            For Each ca As ComboArray In marrDiscount
-                ldDisc.Add(ca.ID, ca.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each ca As ComboArray In marrCXLCode
+                    ldCXL.Add(ca.ID, ca.Description)
+                Next
+            End If
+            If Not marrConfirmCode Is Nothing Then
+                For Each ca As ComboArray In marrConfirmCode
+                    ldConf.Add(ca.ID, ca.Description)
+                Next
+            End If
+            If Not marrPlanCode Is Nothing Then
+                For Each ca As ComboArray In marrPlanCode
+                    ldDu.Add(ca.ID, ca.Description)
+                Next
+            End If
+            If Not marrDiscount Is Nothing Then
+                For Each ca As ComboArray In marrDiscount
+                    ldDisc.Add(ca.ID, ca.Description)
+                Next
+            End If
 
 
             ' Each DataMap shows the description for the ID stored in the cell. Columns 4 and 5
