@@ -115,9 +115,11 @@ Partial Public Class frm_MRSetIntAcc
 
   ''' <summary>
   ''' Saves first so the service is told to refresh only after the stored settings are current.
+  ''' It is not told when the save failed.
   ''' </summary>
   Private Sub pbUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
     sbSaveData()
+    If m_bSaveFailed Then Exit Sub
     DeviceServer.sbSend(enFNCodesToSRV.FN1004, "CRM")
   End Sub
 
