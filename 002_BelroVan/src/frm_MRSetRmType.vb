@@ -238,7 +238,7 @@ Public Class frm_MRSetRmType
                     drMRRT("MR_RoomType") = CStr(grdMRRT(iCount, 3))
                     drMRRT("RoomQualifier") = CStr(grdMRRT(iCount, 4))
                     drMRRT("MealCode") = CStr(grdMRRT(iCount, 5))
-                    drMRRT("MaxAdults") = CInt(grdMRRT(iCount, 6))
+                    drMRRT("MaxAdults") = If(IsNumeric(grdMRRT(iCount, 6)), CInt(grdMRRT(iCount, 6)), 0)
                     drMRRT("VM_RoomTypeID") = CInt(grdMRRT(iCount, 1))
                     dtMRRT.Rows.Add(drMRRT)
                     bChanges = True
