@@ -74,7 +74,7 @@ Partial Public Class frm_SM_SetIntAcc
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Protected Overrides Sub OnClosed(e As System.EventArgs)
-        ' Saving happens on every close; the screen has no discard path.
+        ' Saving happens on every close of a loaded screen; the screen has no discard path.
         sbSaveData()
         MyBase.OnClosed(e)
     End Sub
@@ -84,6 +84,9 @@ Partial Public Class frm_SM_SetIntAcc
     ''' back.
     ''' </summary>
     Private Sub sbSaveData()
+        ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' A Nothing SelectedValue is stored as -1, the same ID as the blank combo entry.
             mdtDeviceIPC.Rows(0).Item("market_segment") = IIf(cboMktSeg.SelectedValue Is Nothing, -1, cboMktSeg.SelectedValue)
@@ -185,6 +188,7 @@ Partial Public Class frm_SM_SetIntAcc
         End If
         mdtSeasons = Business.SiteMinder.GetSMSeasonView(0)
 
+        Dim bFilled As Boolean = False
         Try
             ' True only while the grids are set up and ShowSM runs; it is cleared before
             ' sbFillScreen.
@@ -203,6 +207,7 @@ Partial Public Class frm_SM_SetIntAcc
             m_bFirstInit = False
 
             sbFillScreen()
+            bFilled = True
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -216,9 +221,9 @@ Partial Public Class frm_SM_SetIntAcc
             txtURLRequest.Enabled = False
         End If
 
-        ' Reached even when setup above fails, so the form still counts as loaded.
+        ' Reached even when setup above fails, but the form counts as loaded only when it succeeded.
         grdSeasons.Focus()
-        bFormLoaded = True
+        bFormLoaded = bFilled
 
     End Sub
 
