@@ -178,9 +178,6 @@ Public Class frm_SM_SetRmType
                     If e.Row <> lRow Then
                         If grdGRRT(e.Row, 1) = grdGRRT(lRow, 1) Then
                             MsgBox("Please selected diferent Room Type.", 48, "Warning")
-                            ' Setting this also suppresses the SiteMinder warning below for the
-                            ' rest of the form's life.
-                            m_bGaveWarning = True
                             grdGRRT(e.Row, 1) = ""
                             Exit For
                         End If
