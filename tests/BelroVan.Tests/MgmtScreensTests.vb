@@ -1333,6 +1333,26 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' The SiteMinder room type links: after a room type picked twice is refused, a change to a
+    ''' SiteMinder room type still brings the reminder to change it on the SiteMinder web too.
+    ''' </summary>
+    <Fact>
+    Public Sub SiteMinderRoomTypeChangeRemindsOfTheMemberWebAfterADuplicateIsRefused()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc) VALUES (1, 'KING', 'King', 1), (2, 'QUEEN', 'Queen', 1)")
+        SQLServer.ExecSQL("INSERT INTO SM_RoomType (SM_RoomTypeID, SM_RoomType, RoomQualifier, MealCode, MaxAdults, VM_RoomTypeID) VALUES (1, 'KNG', 'RO', 'NO', 2, 1)")
+        Using frm As New frm_SM_SetRmType
+            frm.Show()
+            Application.DoEvents()
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGRRT")
+            grd(2, 1) = 1
+            Assert.Equal({"Please selected diferent Room Type."}, Answering(Sub() Run(frm, "grdGRRT_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(2, 1))))
+            grd(1, 3) = "KNS"
+            Dim seen As List(Of String) = Answering(Sub() Run(frm, "grdGRRT_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 3)))
+            Assert.Single(seen)
+            Assert.Contains("SiteMInder Member Web", seen(0))
+        End Using
+    End Sub
+    ''' <summary>
     ''' Letters: the non-guaranteed and advance deposit texts typed are shown again when the screen
     ''' is reopened (one row each), and are the texts the confirmation letter takes for a
     ''' reservation on hold and for one with a deposit.
