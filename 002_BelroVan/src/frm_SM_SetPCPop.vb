@@ -227,21 +227,21 @@ Public Class frm_SM_SetPCPop
                                     If Globals.LicenseKey.CRSiteMinder OrElse Globals.LicenseKey.CRSiteMinder2 Then
                                         If Not IsDBNull(dtSMPlanCodeCRS.Rows(0).Item("UpdateCRSStatus")) Then
                                             If CBool(dtSMPlanCodeCRS.Rows(0).Item("UpdateCRSStatus")) Then
-                                                Dim StrMsg As String = Format((dtSMStartDate).Date, "MM/dd/yy") & "~"
-                                                StrMsg &= Format((dtSMEndDate).Date, "MM/dd/yy") & "~" & intRoomTypeID & "~"
+                                                Dim StrMsg As String = Format((dtSMStartDate).Date, "MM\/dd\/yy") & "~"
+                                                StrMsg &= Format((dtSMEndDate).Date, "MM\/dd\/yy") & "~" & intRoomTypeID & "~"
                                                 StrMsg = StrMsg & "" & "~"
                                                 Globals.DeviceServer.sbSendSM(Business.enFNCodesToSM.SendCRS_Rates_Avalibility_Request, StrMsg)
 
-                                                StrMsg = Format((dtSMStartDate).Date, "MM/dd/yy") & "~"
-                                                StrMsg &= Format((dtSMEndDate).Date, "MM/dd/yy") & "~"
+                                                StrMsg = Format((dtSMStartDate).Date, "MM\/dd\/yy") & "~"
+                                                StrMsg &= Format((dtSMEndDate).Date, "MM\/dd\/yy") & "~"
                                                 StrMsg &= "" & intRoomTypeID & "~" & strPlancode & "~"
                                                 Globals.DeviceServer.sbSendSM(Business.enFNCodesToSM.Process_CRS_Receive_Coverage_Decision, StrMsg)
                                             End If
                                         End If
                                         If Not IsDBNull(dtSMPlanCodeCRS.Rows(0).Item("UpdateCRSRates")) Then
                                             If CBool(dtSMPlanCodeCRS.Rows(0).Item("UpdateCRSRates")) Then
-                                                Dim StrMsg As String = Format((dtSMStartDate).Date, "MM/dd/yy") & "~"
-                                                StrMsg &= Format((dtSMEndDate).Date, "MM/dd/yy") & "~"
+                                                Dim StrMsg As String = Format((dtSMStartDate).Date, "MM\/dd\/yy") & "~"
+                                                StrMsg &= Format((dtSMEndDate).Date, "MM\/dd\/yy") & "~"
                                                 StrMsg = StrMsg & "" & intRoomTypeID & "~" & strPlancode & "~"
                                                 StrMsg = StrMsg & "0" & "~"
                                                 Globals.DeviceServer.sbSendSM(Business.enFNCodesToSM.Process_CRS_Receive_Rate, StrMsg)
@@ -290,8 +290,8 @@ Public Class frm_SM_SetPCPop
                     If Mode = PopulateMode.Populate Then
                         If Globals.LicenseKey.CRSiteMinder OrElse Globals.LicenseKey.CRSiteMinder2 Then
 
-                            Dim StrMsg As String = Format((dtSMStartDate).Date, "MM/dd/yy") & "~"
-                            StrMsg &= Format((dtSMEndDate).Date, "MM/dd/yy") & "~"
+                            Dim StrMsg As String = Format((dtSMStartDate).Date, "MM\/dd\/yy") & "~"
+                            StrMsg &= Format((dtSMEndDate).Date, "MM\/dd\/yy") & "~"
                             StrMsg = StrMsg & "0" & "~" & strPlancode & "~"
                             Globals.DeviceServer.sbSendSM(Business.enFNCodesToSM.Process_CRS_Receive_Coverage_Decision_All, StrMsg)
 
