@@ -266,7 +266,7 @@ Partial Public Class frm_SM_SetIntAcc
                     ' The command text is start and end as MM/dd/yy, then "~0~RACK", e.g.
                     ' "MM/dd/yy~MM/dd/yy~0~RACK". Inserting at index 0 puts the last grid row's
                     ' command first.
-                    sCmd = Format(CDate(Me.grdSeasons(iRowCount, 1)), "MM/dd/yy") & "~" & Format(CDate(Me.grdSeasons(iRowCount, 2)), "MM/dd/yy") & "~0~RACK"
+                    sCmd = Format(CDate(Me.grdSeasons(iRowCount, 1)), "MM\/dd\/yy") & "~" & Format(CDate(Me.grdSeasons(iRowCount, 2)), "MM\/dd\/yy") & "~0~RACK"
                     Me.m_aCmdList.Insert(0, New ComboArray(sCmd, 4))
                 Else
                     ' An existing season is matched on its ID. If no row matches, nothing is
@@ -315,7 +315,7 @@ Partial Public Class frm_SM_SetIntAcc
                         drv.EndEdit()
                         bUpdateSeason = True
 
-                        sCmd = Format(CDate(Me.grdSeasons(iRowCount, 1)), "MM/dd/yy") & "~" & Format(CDate(Me.grdSeasons(iRowCount, 2)), "MM/dd/yy") & "~0~RACK"
+                        sCmd = Format(CDate(Me.grdSeasons(iRowCount, 1)), "MM\/dd\/yy") & "~" & Format(CDate(Me.grdSeasons(iRowCount, 2)), "MM\/dd\/yy") & "~0~RACK"
                         Me.m_aCmdList.Insert(0, New ComboArray(sCmd, 4))
 
                     Next
