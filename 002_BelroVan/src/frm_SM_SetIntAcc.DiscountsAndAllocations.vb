@@ -54,7 +54,7 @@ Partial Public Class frm_SM_SetIntAcc
                             For Each drv In dv
                                 ' Key format is season start~season end~channel room type ID~plan
                                 ' code, with both dates written as MM/dd/yy.
-                                Dim sCRSStatus As String = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iRTID & "~" & CStr(grdGRAlloc(iRow, 2))
+                                Dim sCRSStatus As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iRTID & "~" & CStr(grdGRAlloc(iRow, 2))
                                 If SiteMinder.UpdateCRSStatus(CStr(grdGRAlloc(iRow, 2))) Then
                                     m_aCmdList.Insert(0, New Business.ComboArray(sCRSStatus, 3))
                                 End If
@@ -65,7 +65,7 @@ Partial Public Class frm_SM_SetIntAcc
                             Next
 
                         Else
-                            Dim sCRSStatus As String = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iRTID & "~" & CStr(grdGRAlloc(iRow, 2))
+                            Dim sCRSStatus As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iRTID & "~" & CStr(grdGRAlloc(iRow, 2))
                             If SiteMinder.UpdateCRSStatus(CStr(grdGRAlloc(iRow, 2))) Then
                                 m_aCmdList.Insert(0, New Business.ComboArray(sCRSStatus, 3))
                             End If
@@ -136,7 +136,7 @@ Partial Public Class frm_SM_SetIntAcc
                             'Need to add  new row for this row into DB and SM and add to grid
                             ' If allowed is checked a new row is needed
                             If CBool(grdGRAlloc(iRow, 1)) Then
-                                Dim sCRSStatus As String = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iRTID & "~" & CStr(grdGRAlloc(iRow, 2))
+                                Dim sCRSStatus As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iRTID & "~" & CStr(grdGRAlloc(iRow, 2))
                                 If SiteMinder.UpdateCRSStatus(CStr(grdGRAlloc(iRow, 2))) Then
                                     m_aCmdList.Insert(0, New Business.ComboArray(sCRSStatus, 3))
                                 End If
