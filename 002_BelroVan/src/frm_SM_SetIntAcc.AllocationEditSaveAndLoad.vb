@@ -79,11 +79,15 @@ Partial Public Class frm_SM_SetIntAcc
         MyBase.OnClosed(e)
     End Sub
 
+    Private m_bSaveFailed As Boolean
+
     ''' <summary>
     ''' Copies screen values into the first row of each device table, then writes all four tables
     ''' back.
     ''' </summary>
     Private Sub sbSaveData()
+        m_bSaveFailed = False
+
         ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
         ' stored settings.
         If Not bFormLoaded Then Exit Sub
@@ -149,6 +153,7 @@ Partial Public Class frm_SM_SetIntAcc
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
         End Try
 
         ' Runs whether or not the updates above ran or succeeded.
@@ -330,8 +335,9 @@ Partial Public Class frm_SM_SetIntAcc
 
     ''' <summary>
     ''' Turns the combo lists into ID-to-description maps so grid cells holding IDs show text. This
-    ''' needs SetupComboBoxes to have run first. A Nothing list or a repeated ID makes Add throw,
-    ''' and because one Try covers everything, no DataMap is set then.
+    ''' needs SetupComboBoxes to have run first. A list whose query failed there is Nothing and is
+    ''' skipped. A repeated ID makes Add throw, and because one Try covers everything, no DataMap is
+    ''' set then.
     ''' </summary>
     Private Sub sbFillF()
         Dim ldRoomType As New Specialized.ListDictionary
@@ -346,9 +352,11 @@ Partial Public Class frm_SM_SetIntAcc
         Dim ca As ComboArray
 
         Try
-            For Each ca In marrRoomType
-                ldRoomType.Add(ca.ID, ca.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each ca In marrRoomType
+                    ldRoomType.Add(ca.ID, ca.Description)
+                Next
+            End If
             For Each ca In marrYesNo
                 ldYesNo.Add(ca.ID, ca.Description)
             Next
@@ -360,21 +368,29 @@ Partial Public Class frm_SM_SetIntAcc
                 ldTier.Add(ca.ID, ca.Description)
             Next
 
-            For Each ca In marrCXLCode
-                ldCXLCode.Add(ca.ID, ca.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each ca In marrCXLCode
+                    ldCXLCode.Add(ca.ID, ca.Description)
+                Next
+            End If
 
-            For Each ca In marrConfirmCode
-                ldConfCode.Add(ca.ID, ca.Description)
-            Next
+            If Not marrConfirmCode Is Nothing Then
+                For Each ca In marrConfirmCode
+                    ldConfCode.Add(ca.ID, ca.Description)
+                Next
+            End If
 
-            For Each ca In marrPlanCode
-                ldPlanCode.Add(ca.ID, ca.Description)
-            Next
+            If Not marrPlanCode Is Nothing Then
+                For Each ca In marrPlanCode
+                    ldPlanCode.Add(ca.ID, ca.Description)
+                Next
+            End If
 
-            For Each ca In marrDiscount
-                ldDiscount.Add(ca.ID, ca.Description)
-            Next
+            If Not marrDiscount Is Nothing Then
+                For Each ca In marrDiscount
+                    ldDiscount.Add(ca.ID, ca.Description)
+                Next
+            End If
             grdGRAlloc.Cols(2).DataMap = ldPlanCode
             grdGRAlloc.Cols(3).DataMap = ldDiscount
             grdGRAlloc.Cols(4).DataMap = ldConfCode
