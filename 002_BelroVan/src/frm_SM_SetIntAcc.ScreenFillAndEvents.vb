@@ -98,8 +98,10 @@ Partial Public Class frm_SM_SetIntAcc
 
     Private Sub pbUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
 
-        ' The settings are saved before the activate request is sent.
+        ' The settings are saved before the activate request is sent. It is not sent when the save
+        ' failed.
         sbSaveData()
+        If m_bSaveFailed Then Exit Sub
         'added new method sbSend in device server
         'update the hotel information's related table in database 
         'while adding or updating GHC. RM. CRM,SP codes,
