@@ -740,9 +740,6 @@ Public Class frm_SM_SetPlanCode
                     dtTaxes.ImportRow(drv.Row)
                     Expedia.UpdateTable(dtTaxes)
                     drv.Row.AcceptChanges()
-                    ' Reloading rebuilds the grid from the table, so unsaved edits in other rows
-                    ' are dropped.
-                    SetupGrid()
 
                 End If
 
