@@ -219,7 +219,7 @@ Public Class frm_SM_SetRmType
                     drNew.Item("SM_RoomType") = CStr(grdGRRT(lRow, 3))
                     drNew.Item("RoomQualifier") = CStr(grdGRRT(lRow, 4))
                     drNew.Item("MealCode") = CStr(grdGRRT(lRow, 5))
-                    drNew.Item("MaxAdults") = CInt(grdGRRT(lRow, 6))
+                    drNew.Item("MaxAdults") = If(IsNumeric(grdGRRT(lRow, 6)), CInt(grdGRRT(lRow, 6)), 0)
                     drNew.Item("VM_RoomTypeID") = CInt(grdGRRT(lRow, 1))
 
                     dtRT.Rows.Add(drNew)
