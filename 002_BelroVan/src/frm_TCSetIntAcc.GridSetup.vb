@@ -41,7 +41,7 @@ Partial Public Class frm_TCSetIntAcc
         grdTCRT.Cols(enuTCRTGrid.COL_CLOSED).TextAlignFixed = TextAlignEnum.CenterCenter
 
         grdTCRT.Cols(enuTCRTGrid.COL_RTCD).TextAlign = TextAlignEnum.LeftCenter
-        grdTCRT.Cols(enuTCRTGrid.COL_CLOSED).TextAlign = TextAlignEnum.RightCenter
+        grdTCRT.Cols(enuTCRTGrid.COL_OVERRIDE_RT).TextAlign = TextAlignEnum.RightCenter
         grdTCRT.Cols(enuTCRTGrid.COL_CLOSED).TextAlign = TextAlignEnum.RightCenter
 
         PaintGrid(grdTCRT, 0, 1, 0, grdTCRT.Cols.Count - 1)
