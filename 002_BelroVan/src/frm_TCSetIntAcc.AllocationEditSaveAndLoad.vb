@@ -418,12 +418,14 @@ Partial Public Class frm_TCSetIntAcc
 
         Dim iRecord As ComboArray
 
-        ' ListDictionary.Add throws on a duplicate ID. Because every list shares this one Try, a
-        ' duplicate in any list skips all the DataMap assignments below.
+        ' A list whose query failed in SetupComboBoxes is Nothing and is skipped, so the DataMap
+        ' assignments below still run.
         Try
-            For Each iRecord In marrRoomType
-                ld1.Add(iRecord.ID, iRecord.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each iRecord In marrRoomType
+                    ld1.Add(iRecord.ID, iRecord.Description)
+                Next
+            End If
 
             For Each iRecord In marrYesNo
                 ldlist.Add(iRecord.ID, iRecord.Description)
@@ -437,23 +439,31 @@ Partial Public Class frm_TCSetIntAcc
                 ldTier.Add(iRecord.ID, iRecord.Description)
             Next
 
-            For Each iRecord In marrCXLCode
-                ldCXL.Add(iRecord.ID, iRecord.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each iRecord In marrCXLCode
+                    ldCXL.Add(iRecord.ID, iRecord.Description)
+                Next
+            End If
 
-            For Each iRecord In marrConfirmCode
-                ldConf.Add(iRecord.ID, iRecord.Description)
-            Next
+            If Not marrConfirmCode Is Nothing Then
+                For Each iRecord In marrConfirmCode
+                    ldConf.Add(iRecord.ID, iRecord.Description)
+                Next
+            End If
 
 
-            For Each iRecord In marrPlanCode
-                ldPlan.Add(iRecord.ID, iRecord.Description)
-            Next
+            If Not marrPlanCode Is Nothing Then
+                For Each iRecord In marrPlanCode
+                    ldPlan.Add(iRecord.ID, iRecord.Description)
+                Next
+            End If
 
 
-            For Each iRecord In marrDiscount
-                ldDisc.Add(iRecord.ID, iRecord.Description)
-            Next
+            If Not marrDiscount Is Nothing Then
+                For Each iRecord In marrDiscount
+                    ldDisc.Add(iRecord.ID, iRecord.Description)
+                Next
+            End If
 
 
             ' Columns 4 and 5 share the confirmation code map, and columns 6 and 7 share the CXL
