@@ -181,7 +181,7 @@ Public Class frm_TCSetPlanCode
     End Sub
 
     ''' <summary>
-    ''' Each lookup is built separately, so a failure in one leaves that list unset without stopping
+    ''' Each lookup is built separately, so a failure in one leaves that list empty without stopping
     ''' the others.
     ''' </summary>
     Private Sub SetupComboBoxes()
