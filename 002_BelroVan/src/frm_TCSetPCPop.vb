@@ -190,12 +190,12 @@ Public Class frm_TCSetPCPop
                                                 ' id>~RACK~". Task 6004 must go before 6007, which
                                                 ' repeats the dates and id but carries the plan code
                                                 ' instead of RACK.
-                                                m_ResortCode = Format(dtStart.Date, "MM/dd/yy") & "~"
-                                                m_ResortCode &= Format(dtEnd.Date, "MM/dd/yy") & "~"
+                                                m_ResortCode = Format(dtStart.Date, "MM\/dd\/yy") & "~"
+                                                m_ResortCode &= Format(dtEnd.Date, "MM\/dd\/yy") & "~"
                                                 m_ResortCode &= CStr(lngTCRT) & "~" & "RACK" & "~"
                                                 Globals.DeviceServer.sbSendTC(enFNCodesToTC._6004_Change_in_inventory_for_roomtype_and_dates, m_ResortCode)
-                                                m_ResortCode = Format(dtStart.Date, "MM/dd/yy") & "~"
-                                                m_ResortCode &= Format(dtEnd.Date, "MM/dd/yy") & "~"
+                                                m_ResortCode = Format(dtStart.Date, "MM\/dd\/yy") & "~"
+                                                m_ResortCode &= Format(dtEnd.Date, "MM\/dd\/yy") & "~"
                                                 m_ResortCode &= CStr(lngTCRT) & "~" & m_PlanCode & "~"
                                                 Globals.DeviceServer.sbSendTC(enFNCodesToTC._6007_Change_in_additional_room_inventory, m_ResortCode)
                                             End If
@@ -203,8 +203,8 @@ Public Class frm_TCSetPCPop
 
                                         If Not IsDBNull(dttcp.Rows(0).Item("UpdateCRSRates")) Then
                                             If CBool(dttcp.Rows(0).Item("UpdateCRSRates")) Then
-                                                m_ResortCode = Format(dtStart.Date, "MM/dd/yy") & "~"
-                                                m_ResortCode &= Format(dtEnd.Date, "MM/dd/yy") & "~"
+                                                m_ResortCode = Format(dtStart.Date, "MM\/dd\/yy") & "~"
+                                                m_ResortCode &= Format(dtEnd.Date, "MM\/dd\/yy") & "~"
                                                 m_ResortCode &= CStr(lngTCRT) & "~" & m_PlanCode & "~"
                                                 ' Task 6005 adds a trailing "0~" after the plan code
                                                 ' field.
@@ -245,8 +245,8 @@ Public Class frm_TCSetPCPop
                     ' type "0" rather than a single room type.
                     If Mode = PopulateMode.Populate Then
                         If Globals.LicenseKey.CRTravelClick Then
-                            m_ResortCode = Format(dtStart.Date, "MM/dd/yy") & "~"
-                            m_ResortCode &= Format(dtEnd.Date, "MM/dd/yy") & "~"
+                            m_ResortCode = Format(dtStart.Date, "MM\/dd\/yy") & "~"
+                            m_ResortCode &= Format(dtEnd.Date, "MM\/dd\/yy") & "~"
                             m_ResortCode &= "0" & "~" & m_PlanCode & "~"
                             Globals.DeviceServer.sbSendTC(enFNCodesToTC._6006_Change_in_additional_room_inventory, m_ResortCode)
                         End If
