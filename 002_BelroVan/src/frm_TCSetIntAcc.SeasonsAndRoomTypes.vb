@@ -289,7 +289,7 @@ Partial Public Class frm_TCSetIntAcc
                     dtSeason.Rows.Add(oRow)
                     bNeedSave = True
                     'Format the Start Date - to be in the format OF MM/DD/YY
-                    str = Format(CDate(grdSeasons(i, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM/dd/yy") & "~0~" & "RACK"
+                    str = Format(CDate(grdSeasons(i, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM\/dd\/yy") & "~0~" & "RACK"
                     ' Insert(0) puts the newest entry first, so the list ends up in reverse order
                     ' of the grid rows.
                     m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(str, 4))
@@ -348,7 +348,7 @@ Partial Public Class frm_TCSetIntAcc
                         oRowView.EndEdit()
                         bNeedSave = True
 
-                        str = Format(CDate(grdSeasons(i, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM/dd/yy") & "~0~" & "RACK"
+                        str = Format(CDate(grdSeasons(i, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(i, 2)), "MM\/dd\/yy") & "~0~" & "RACK"
                         m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(str, 4))
                     Next oRowView
 
