@@ -46,7 +46,7 @@ Partial Public Class frm_TCSetIntAcc
                                     ' The criteria reads season start~season end~room type~plan
                                     ' code, with dates as MM/dd/yy. For room type 12 and plan code
                                     ' ABC it ends in "~12~ABC".
-                                    sFileCriteria = CStr(Format(m_dSeasonStartDate, "MM/dd/yy")) & "~" & CStr(Format(m_dSeasonEndDate, "MM/dd/yy")) & "~" & iRoomTypeID & "~" & CStr(grdTCAlloc(iAlloc, 2))
+                                    sFileCriteria = CStr(Format(m_dSeasonStartDate, "MM\/dd\/yy")) & "~" & CStr(Format(m_dSeasonEndDate, "MM\/dd\/yy")) & "~" & iRoomTypeID & "~" & CStr(grdTCAlloc(iAlloc, 2))
                                     'Insert CRS Status update frst if called for
                                     If UpdateCRSStatus(CStr(grdTCAlloc(iAlloc, 2))) = True Then m_aCmdList.Insert(0, New ComboArray(sFileCriteria, 3))
 
@@ -55,7 +55,7 @@ Partial Public Class frm_TCSetIntAcc
                                     rowSAP.EndEdit()
                                 Next
                             Else
-                                sFileCriteria = CStr(Format(m_dSeasonStartDate, "MM/dd/yy")) & "~" & CStr(Format(m_dSeasonEndDate, "MM/dd/yy")) & "~" & iRoomTypeID & "~" & CStr(grdTCAlloc(iAlloc, 2))
+                                sFileCriteria = CStr(Format(m_dSeasonStartDate, "MM\/dd\/yy")) & "~" & CStr(Format(m_dSeasonEndDate, "MM\/dd\/yy")) & "~" & iRoomTypeID & "~" & CStr(grdTCAlloc(iAlloc, 2))
                                 'Insert CRS Status update frst if called for
                                 If UpdateCRSStatus(CStr(grdTCAlloc(iAlloc, 2))) = True Then m_aCmdList.Insert(0, New ComboArray(sFileCriteria, 3))
 
@@ -114,7 +114,7 @@ Partial Public Class frm_TCSetIntAcc
                                 'CRS Status and MC Status are different
                                 'This will update the status on the files
 
-                                sFileCriteria = CStr(Format(m_dSeasonStartDate, "MM/dd/yy")) & "~" & CStr(Format(m_dSeasonEndDate, "MM/dd/yy")) & "~" & iRoomTypeID & "~" & CStr(grdTCAlloc(iAlloc, 2))
+                                sFileCriteria = CStr(Format(m_dSeasonStartDate, "MM\/dd\/yy")) & "~" & CStr(Format(m_dSeasonEndDate, "MM\/dd\/yy")) & "~" & iRoomTypeID & "~" & CStr(grdTCAlloc(iAlloc, 2))
                                 'Insert CRS Status update frst if called for
                                 If UpdateCRSStatus(CStr(grdTCAlloc(iAlloc, 2))) = True Then m_aCmdList.Insert(0, New ComboArray(sFileCriteria, 3))
                                 'Flag to force process to delete all files that match and then reprocess matching files
