@@ -102,6 +102,9 @@ Partial Public Class frm_TCSetIntAcc
     Private m_bSaveFailed As Boolean
 
     Private Sub sbSaveData()
+        ' A form whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
 
         m_bSaveFailed = False
 
@@ -225,6 +228,7 @@ Partial Public Class frm_TCSetIntAcc
 
         mdtSeasons = TravelClick.GetTCSeasonView(0)
 
+        Dim bFilled As Boolean = False
         Try
 
             ' m_bFirstInit is True only while the grids are set up.
@@ -239,6 +243,7 @@ Partial Public Class frm_TCSetIntAcc
             m_bFirstInit = False
 
             sbFillScreen()
+            bFilled = True
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -255,8 +260,9 @@ Partial Public Class frm_TCSetIntAcc
         End If
 
         Me.grdSeasons.Focus()
-        ' Set last, so AfterEdit stays inert until loading is complete.
-        bFormLoaded = True
+        ' Set last, so AfterEdit stays inert until loading is complete. The form counts as loaded
+        ' only when the setup above succeeded.
+        bFormLoaded = bFilled
 
     End Sub
 
