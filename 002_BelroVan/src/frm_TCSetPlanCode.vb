@@ -710,8 +710,8 @@ Public Class frm_TCSetPlanCode
     End Sub
 
     Private Sub btnTaxExempt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTaxExempt.Click
-        ' This works only on saved rows. Grid edits not yet saved are not written first, but any
-        ' pending table changes, such as Delete-key deletions, go out with GetChanges below.
+        ' This works only on saved rows. Only the edited row is written; grid edits and other
+        ' pending table changes, such as Delete-key deletions, stay pending for OK or Cancel.
         If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
             'Call the popup to request inputs for population
             Dim dv As New DataView(mdtPlanCodes, "TC_PlanCodeID=" & grdPCode(grdPCode.Row, 0), "TC_PlanCodeID", DataViewRowState.CurrentRows)
@@ -734,9 +734,6 @@ Public Class frm_TCSetPlanCode
                     dt.ImportRow(drv.Row)
                     Business.Expedia.UpdateTable(dt)
                     drv.Row.AcceptChanges()
-                    ' The reload replaces the grid, so unsaved grid edits and their change flags
-                    ' are dropped.
-                    SetupGrid()
                 End If
                 frm.Dispose()
                 drv = Nothing
