@@ -205,6 +205,7 @@ Partial Public Class frm_TCSetIntAcc
         frmPlan.StartingLoc = Me.PointToScreen(Me.Location)
 
         frmPlan.ShowDialog()
+        frmPlan.Dispose()
 
         Dim Cmd As Object
         Dim sLastCmd As String = ""
@@ -331,6 +332,7 @@ Partial Public Class frm_TCSetIntAcc
             Dim frmFroAva As New frm_TCFrotoAva
             frmFroAva.StartingLoc = Me.PointToScreen(Me.Location)
             frmFroAva.ShowDialog()
+            frmFroAva.Dispose()
         End If
     End Sub
 
