@@ -160,10 +160,6 @@ Public Class frm_TCSetRmType
                     If e.Row <> r2 Then
                         If grdTCRT(e.Row, 1) = grdTCRT(r2, 1) Then
                             MsgBox("Please selected diferent Room Type.", MsgBoxStyle.Exclamation, "Warning")
-                            ' This flag also gates the TravelClick reminder below, so that
-                            ' reminder shows at most once per form and not at all after a
-                            ' duplicate warning.
-                            m_bGaveWarning = True
                             grdTCRT(e.Row, 1) = ""
                             Exit For
                         End If
@@ -209,7 +205,8 @@ Public Class frm_TCSetRmType
                     row("TC_RoomType") = CStr(grdTCRT(i, 3))
                     row("RoomQualifier") = CStr(grdTCRT(i, 4))
                     row("MealCode") = CStr(grdTCRT(i, 5))
-                    row("MaxAdults") = CInt(grdTCRT(i, 6))
+                    ' An empty or cleared column 6 is stored as 0.
+                    row("MaxAdults") = If(IsNumeric(grdTCRT(i, 6)), CInt(grdTCRT(i, 6)), 0)
                     row("VM_RoomTypeID") = CInt(grdTCRT(i, 1))
                     dtTCRT.Rows.Add(row)
                     bRecordSaved = True
