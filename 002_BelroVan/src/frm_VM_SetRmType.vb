@@ -235,9 +235,8 @@ Public Class frm_VM_SetRmType
                     NewDR("VM_RT_RoomType") = CType(grdILRT(iCount, 3), String)
                     NewDR("RoomQualifier") = CType(grdILRT(iCount, 4), String)
                     NewDR("MealCode") = CType(grdILRT(iCount, 5), String)
-                    ' Columns 1 and 6 must hold numbers here; the conversion throws on an empty
-                    ' cell.
-                    NewDR("MaxAdults") = CType(grdILRT(iCount, 6), Int32)
+                    ' An empty or cleared column 6 is stored as 0.
+                    NewDR("MaxAdults") = If(IsNumeric(grdILRT(iCount, 6)), CType(grdILRT(iCount, 6), Int32), 0)
                     NewDR("VM_RoomTypeID") = CType(grdILRT(iCount, 1), Int32)
 
                     dtUpdate.Rows.Add(NewDR)
