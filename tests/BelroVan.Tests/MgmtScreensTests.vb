@@ -1411,6 +1411,27 @@ Public Class MgmtScreensTests
         Assert.Equal("Check-out is at 11 am.", Scalar("SELECT Text FROM FormText WHERE Form = 'Registration Card' AND LanguageID = 1"))
     End Sub
 
+    ''' <summary>
+    ''' The RateTiger room types: a new link given its room type and a Max Guests cleared again is
+    ''' kept, with 0 guests as when the cell is left untouched.
+    ''' </summary>
+    <Fact>
+    Public Sub RateTigerRoomTypeLinkIsKeptWithItsMaxGuestsCleared()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc) VALUES (1, 'KING', 'King', 1), (2, 'QUEEN', 'Queen', 1)")
+        SQLServer.ExecSQL("INSERT INTO VM_RT_RoomType (VM_RT_RoomTypeID, VM_RT_RoomType, RoomQualifier, MealCode, MaxAdults, VM_RoomTypeID) VALUES (1, 'KNG', 'RO', 'NO', 2, 1)")
+        Using frm As New frm_VM_SetRmType
+            frm.Show()
+            Application.DoEvents()
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdILRT")
+            grd(2, 1) = 2
+            Run(frm, "grdILRT_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(2, 1))
+            grd(2, 3) = "QN"
+            grd(2, 6) = ""
+            Run(frm, "grdILRT_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(2, 6))
+            Run(frm, "pbOK_Click", frm, EventArgs.Empty)
+        End Using
+        Assert.Equal("QN|0|2", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT VM_RT_RoomType, MaxAdults, VM_RoomTypeID FROM VM_RT_RoomType WHERE VM_RT_RoomTypeID <> 1").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & r(2))))
+    End Sub
     ''' <summary>The signature pad's text, typed in the same dialog, is kept without a line break after it.</summary>
     <Fact>
     Public Sub SignatureCaptureTextIsKeptWithoutATrailingLineBreak()
