@@ -192,21 +192,21 @@ Public Class frm_VM_SetPCPop
                                             ' years. CRSEnable sends "start~end~RT~~" with an
                                             ' empty plan field. CRSGetRTStatus sends
                                             ' "start~end~RT~PC~".
-                                            strReturn = Format(dtDtStart.Date, "MM/dd/yy") & "~"
-                                            strReturn &= Format(dtDtStartMax.Date, "MM/dd/yy") & "~"
+                                            strReturn = Format(dtDtStart.Date, "MM\/dd\/yy") & "~"
+                                            strReturn &= Format(dtDtStartMax.Date, "MM\/dd\/yy") & "~"
                                             strReturn &= intRT & "~" & "~"
                                             Business.Globals.DeviceServer.sbSendVM(Business.enFNCodesToVM.CRSEnable, strReturn)
 
-                                            strReturn = Format(dtDtStart.Date, "MM/dd/yy") & "~"
-                                            strReturn &= Format(dtDtStartMax.Date, "MM/dd/yy") & "~"
+                                            strReturn = Format(dtDtStart.Date, "MM\/dd\/yy") & "~"
+                                            strReturn &= Format(dtDtStartMax.Date, "MM\/dd\/yy") & "~"
                                             strReturn &= intRT & "~" & strPC & "~"
                                             Business.Globals.DeviceServer.sbSendVM(Business.enFNCodesToVM.CRSGetRTStatus, strReturn)
                                         End If
                                         If Not IsDBNull(dtPC.Rows(0)("UpdateCRSRates")) AndAlso CType(dtPC.Rows(0)("UpdateCRSRates"), Boolean) Then
                                             ' This is the same layout as the status request plus a
                                             ' trailing "0~" field.
-                                            strReturn = Format(dtDtStart.Date, "MM/dd/yy") & "~"
-                                            strReturn &= Format(dtDtStartMax.Date, "MM/dd/yy") & "~"
+                                            strReturn = Format(dtDtStart.Date, "MM\/dd\/yy") & "~"
+                                            strReturn &= Format(dtDtStartMax.Date, "MM\/dd\/yy") & "~"
                                             strReturn &= CStr(intRT) & "~" & CStr(strPC) & "~"
                                             strReturn &= "0" & "~"
                                             Business.Globals.DeviceServer.sbSendVM(Business.enFNCodesToVM.CRSGetRate, strReturn)
@@ -243,8 +243,8 @@ Public Class frm_VM_SetPCPop
 
                     ' CR Item 9
                     If Mode = PopulateMode.Populate AndAlso BelroVan.Business.Globals.LicenseKey.CRBelroVan Then
-                        strReturn = Format(dtDtStart.Date, "MM/dd/yy") & "~"
-                        strReturn &= Format(dtDtStartMax.Date, "MM/dd/yy") & "~"
+                        strReturn = Format(dtDtStart.Date, "MM\/dd\/yy") & "~"
+                        strReturn &= Format(dtDtStartMax.Date, "MM\/dd\/yy") & "~"
                         strReturn &= "0" & "~" & strPC & "~"
                         Business.Globals.DeviceServer.sbSendVM(Business.enFNCodesToVM.CRSGetRatePlan, strReturn)
                     End If
