@@ -291,7 +291,7 @@ Partial Public Class frm_VM_SetIntAcc
                     ' Command text is start~end~0~RACK with dates as MM/dd/yy. Inserting at
                     ' index 0 puts the latest command first, so the list runs in reverse grid
                     ' order.
-                    sTmp = Format(CDate(grdSeasons(iIndx, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(iIndx, 2)), "MM/dd/yy") & "~" & "0" & "~" & "RACK"
+                    sTmp = Format(CDate(grdSeasons(iIndx, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(iIndx, 2)), "MM\/dd\/yy") & "~" & "0" & "~" & "RACK"
                     m_aCmdList.Insert(0, (New ComboArray(sTmp, 4)))
                 Else
                     ' Edits every loaded row for this season and queues one command per match.
@@ -335,7 +335,7 @@ Partial Public Class frm_VM_SetIntAcc
                         End If
                         drv.EndEdit()
                         bUpdate = True
-                        sTmp = Format(CDate(grdSeasons(iIndx, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(iIndx, 2)), "MM/dd/yy") & "~" & "0" & "~" & "RACK"
+                        sTmp = Format(CDate(grdSeasons(iIndx, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(iIndx, 2)), "MM\/dd\/yy") & "~" & "0" & "~" & "RACK"
                         m_aCmdList.Insert(0, (New ComboArray(sTmp, 4)))
                     Next
                 End If
