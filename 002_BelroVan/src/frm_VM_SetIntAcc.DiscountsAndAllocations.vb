@@ -52,7 +52,7 @@ Partial Public Class frm_VM_SetIntAcc
                                     For Each x In dv
                                         ' The key is the season start and end as MM/dd/yy, the
                                         ' room type ID and the plan code, joined by "~".
-                                        CNFG = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iSelectedRoomTypeID & "~" & CStr(grdILAlloc(iRowCtr, 2))
+                                        CNFG = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iSelectedRoomTypeID & "~" & CStr(grdILAlloc(iRowCtr, 2))
                                         If Business.RateTiger.UpdateCRSStatus(CStr(grdILAlloc(iRowCtr, 2))) Then
                                             ' Commands go in at index 0, so the newest is first.
                                             ' For a kept row, command 4 ends up ahead of command
@@ -64,7 +64,7 @@ Partial Public Class frm_VM_SetIntAcc
                                         x.EndEdit()
                                     Next
                                 Else
-                                    CNFG = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iSelectedRoomTypeID & "~" & CStr(grdILAlloc(iRowCtr, 2))
+                                    CNFG = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iSelectedRoomTypeID & "~" & CStr(grdILAlloc(iRowCtr, 2))
                                     If Business.RateTiger.UpdateCRSStatus(CStr(grdILAlloc(iRowCtr, 2))) Then
                                         m_aCmdList.Insert(0, New ComboArray(CNFG, 3))
                                     End If
@@ -119,7 +119,7 @@ Partial Public Class frm_VM_SetIntAcc
                             ElseIf CInt(grdILAlloc(iRowCtr, 0)) = -1 Then
                                 'Inserting new records
                                 If CType(grdILAlloc(iRowCtr, 1), Boolean) = True Then
-                                    CNFG = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iSelectedRoomTypeID & "~" & CStr(grdILAlloc(iRowCtr, 2))
+                                    CNFG = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iSelectedRoomTypeID & "~" & CStr(grdILAlloc(iRowCtr, 2))
                                     If Business.RateTiger.UpdateCRSStatus(CStr(grdILAlloc(iRowCtr, 2))) Then
                                         m_aCmdList.Insert(0, New ComboArray(CNFG, 3))
                                     End If
