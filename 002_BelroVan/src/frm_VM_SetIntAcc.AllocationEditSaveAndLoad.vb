@@ -85,8 +85,8 @@ Partial Public Class frm_VM_SetIntAcc
     End Sub
 
     ''' <summary>
-    ''' Saving happens on every close path. The form is already closed here, so a save cannot stop
-    ''' the close.
+    ''' Saving happens on every close path of a loaded form. The form is already closed here, so a
+    ''' save cannot stop the close.
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         sbSaveData()
@@ -96,6 +96,9 @@ Partial Public Class frm_VM_SetIntAcc
     Private m_bSaveFailed As Boolean
 
     Private Sub sbSaveData()
+        ' A form whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
 
         m_bSaveFailed = False
 
@@ -202,6 +205,7 @@ Partial Public Class frm_VM_SetIntAcc
         If Not mdtSeasons Is Nothing AndAlso mdtSeasons.Rows.Count > 0 Then mdtSeasons.Clear()
         mdtSeasons = RateTiger.GetVMSeasonView(0)
 
+        Dim bFilled As Boolean = False
         Try
 
             ' True only while SetupBelroVanGrids and ShowBW run.
@@ -216,6 +220,7 @@ Partial Public Class frm_VM_SetIntAcc
             m_bFirstInit = False
 
             sbFillScreen()
+            bFilled = True
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -242,8 +247,9 @@ Partial Public Class frm_VM_SetIntAcc
 
         grdSeasons.Focus()
 
-        ' Must stay last, because AfterEdit ignores edits until it is set.
-        bFormLoaded = True
+        ' Must stay last, because AfterEdit ignores edits until it is set. The form counts as
+        ' loaded only when the setup above succeeded.
+        bFormLoaded = bFilled
     End Sub
 
     Private Sub SetupComboBoxes()
@@ -376,13 +382,15 @@ Partial Public Class frm_VM_SetIntAcc
         Dim store_conf As New ListDictionary
         Dim store_Plan As New ListDictionary
         Dim store_disc As New ListDictionary
-        ' ListDictionary.Add throws on a duplicate ID, and a Nothing list throws in For Each.
-        ' Either exception is swallowed. Every DataMap is assigned after all the loops, so a
-        ' single failure leaves every grid column without a map.
+        ' A list whose query failed in SetupComboBoxes is Nothing and is skipped, so the DataMap
+        ' assignments below still run. ListDictionary.Add throws on a duplicate ID; that exception
+        ' is swallowed and leaves every grid column without a map.
         Try
-            For Each mct As ComboArray In marrRoomType
-                store.Add(mct.ID, mct.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each mct As ComboArray In marrRoomType
+                    store.Add(mct.ID, mct.Description)
+                Next
+            End If
             For Each mct As ComboArray In marrYesNo
                 store_yesno.Add(mct.ID, mct.Description)
             Next
@@ -392,18 +400,26 @@ Partial Public Class frm_VM_SetIntAcc
             For Each mct As ComboArray In marrTier
                 store_tier.Add(mct.ID, mct.Description)
             Next
-            For Each mct As ComboArray In marrCXLCode
-                store_cxl.Add(mct.ID, mct.Description)
-            Next
-            For Each mct As ComboArray In marrConfirmCode
-                store_conf.Add(mct.ID, mct.Description)
-            Next
-            For Each mct As ComboArray In marrPlanCode
-                store_Plan.Add(mct.ID, mct.Description)
-            Next
-            For Each mct As ComboArray In marrDiscount
-                store_disc.Add(mct.ID, mct.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each mct As ComboArray In marrCXLCode
+                    store_cxl.Add(mct.ID, mct.Description)
+                Next
+            End If
+            If Not marrConfirmCode Is Nothing Then
+                For Each mct As ComboArray In marrConfirmCode
+                    store_conf.Add(mct.ID, mct.Description)
+                Next
+            End If
+            If Not marrPlanCode Is Nothing Then
+                For Each mct As ComboArray In marrPlanCode
+                    store_Plan.Add(mct.ID, mct.Description)
+                Next
+            End If
+            If Not marrDiscount Is Nothing Then
+                For Each mct As ComboArray In marrDiscount
+                    store_disc.Add(mct.ID, mct.Description)
+                Next
+            End If
 
             grdILAlloc.Cols(2).DataMap = store_Plan
             grdILAlloc.Cols(3).DataMap = store_disc 'rate codes
