@@ -219,6 +219,7 @@ Partial Public Class frm_VM_SetIntAcc
         Dim frm As New frm_VM_SetPlanCode
         frm.StartingLoc = Me.PointToScreen(Me.Location)
         frm.ShowDialog()
+        frm.Dispose()
 
         Dim cmd As Object
         Dim strFunDescript As String = ""
@@ -280,8 +281,8 @@ Partial Public Class frm_VM_SetIntAcc
     End Sub
 
     ''' <summary>
-    ''' Every close saves and sends the queue in the same order as pbSave; Cancel is never set, so
-    ''' closing is never blocked.
+    ''' Every close saves (unless the load failed) and sends the queue in the same order as pbSave;
+    ''' Cancel is never set, so closing is never blocked.
     ''' </summary>
     Private Sub frm_VM_SetIntAcc_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         Dim cmd As Object
@@ -367,6 +368,7 @@ Partial Public Class frm_VM_SetIntAcc
         Dim frm As New frm_VM_FrotoAva
         frm.StartingLoc = Me.PointToScreen(Me.Location)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 #End Region
