@@ -49,7 +49,7 @@ Partial Public Class frm_VM_SetIntAcc
         grdILRT.Cols(C_RUF_INTL_OVRD_NR_Indx).TextAlignFixed = TextAlignEnum.CenterCenter
 
         grdILRT.Cols(C_RUF_INTL_OVRD_RU_Indx).TextAlign = TextAlignEnum.LeftCenter
-        grdILRT.Cols(C_RUF_INTL_OVRD_NR_Indx).TextAlign = TextAlignEnum.RightCenter
+        grdILRT.Cols(C_RUF_INTL_OVRD_RTID_Indx).TextAlign = TextAlignEnum.RightCenter
         grdILRT.Cols(C_RUF_INTL_OVRD_NR_Indx).TextAlign = TextAlignEnum.RightCenter
 
         ' Painting runs after the column visibility is set and before the widths are set.
