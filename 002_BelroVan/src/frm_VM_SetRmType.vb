@@ -180,13 +180,11 @@ Public Class frm_VM_SetRmType
 
         ' dont allow more than one row to have the same VM_RT room type
         If Me.Visible = True Then 'make sure this is not triggered by loading form only after assigning room type to -at least try- existing room type
-            ' Compares the stored IDs. A duplicate clears the cell, and the flag set here also
-            ' stops the column 3/4 reminder from showing.
+            ' Compares the stored IDs. A duplicate clears the cell.
             If e.Col = 1 Then
                 For iTemp = 1 To grdILRT.Rows.Count - 1
                     If e.Row <> iTemp AndAlso grdILRT(e.Row, 1) = grdILRT(iTemp, 1) Then
                         MsgBox("Please selected diferent Room Type.", MsgBoxStyle.Exclamation, "Warning")
-                        m_bGaveWarning = True
                         grdILRT(e.Row, 1) = ""
                         Exit For
                     End If
