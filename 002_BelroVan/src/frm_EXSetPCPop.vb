@@ -192,20 +192,20 @@ Public Class frm_EXSetPCPop
                                             ' closeout for the window and then enables this plan
                                             ' code for the same window. Both messages use the form
                                             ' "MM/dd/yy~MM/dd/yy~roomID~code~".
-                                            strData = Format(dteBegin.Date, "MM/dd/yy") & "~"
-                                            strData = strData & Format(dteEnd.Date, "MM/dd/yy") & "~"
+                                            strData = Format(dteBegin.Date, "MM\/dd\/yy") & "~"
+                                            strData = strData & Format(dteEnd.Date, "MM\/dd\/yy") & "~"
                                             strData = strData & CStr(LRmID) & "~" & _
                                                                 "RACK" & "~"
                                             Globals.DeviceServer.sbSendEX(enFNCodesToEX.EX_CRS_CLOSEOUT, strData)
-                                            strData = Format(dteBegin.Date, "MM/dd/yy") & "~"
-                                            strData = strData & Format(dteEnd.Date, "MM/dd/yy") & "~"
+                                            strData = Format(dteBegin.Date, "MM\/dd\/yy") & "~"
+                                            strData = strData & Format(dteEnd.Date, "MM\/dd\/yy") & "~"
                                             strData = strData & CStr(LRmID) & "~" & _
                                                                 strPlanCode & "~"
                                             Globals.DeviceServer.sbSendEX(enFNCodesToEX.EX_CRS_ENABLE, strData)
                                         End If
                                         If Not IsDBNull(dtPlanCode.Rows(0).Item("UpdateCRSRates")) AndAlso CBool(dtPlanCode.Rows(0).Item("UpdateCRSRates")) Then
-                                            strData = Format(dteBegin.Date, "MM/dd/yy") & "~"
-                                            strData = strData & Format(dteEnd.Date, "MM/dd/yy") & "~"
+                                            strData = Format(dteBegin.Date, "MM\/dd\/yy") & "~"
+                                            strData = strData & Format(dteEnd.Date, "MM\/dd\/yy") & "~"
                                             strData = strData & CStr(LRmID) & "~" & _
                                                                 strPlanCode & "~"
                                             ' The rate message repeats the enable message with a
@@ -238,8 +238,8 @@ Public Class frm_EXSetPCPop
                     ' This is sent once after all rows are done, with room ID "0" in place of a
                     ' real room type.
                     If Mode = PopulateMode.Populate AndAlso Globals.LicenseKey.CRExpedia Then
-                        strData = Format(dteBegin.Date, "MM/dd/yy") & "~"
-                        strData = strData & Format(dteEnd.Date, "MM/dd/yy") & "~"
+                        strData = Format(dteBegin.Date, "MM\/dd\/yy") & "~"
+                        strData = strData & Format(dteEnd.Date, "MM\/dd\/yy") & "~"
                         strData = strData & "0" & "~" & _
                                             strPlanCode & "~"
                         Globals.DeviceServer.sbSendEX(enFNCodesToEX.EX_CRS_RESET_RATE_CHANGES, strData)
