@@ -200,17 +200,17 @@ Public Class frm_EYSetPCPop
                                             If Not IsDBNull(dtPlanCodes.Rows(0)("UpdateCRSStatus")) AndAlso dtPlanCodes.Rows(0)("UpdateCRSStatus") Then
                                                 '--- Trigger CRS Update
                                                 '--- FCode 6004
-                                                strValue = Format(dtmMinDate.Date, "MM/dd/yy") & "~"
+                                                strValue = Format(dtmMinDate.Date, "MM\/dd\/yy") & "~"
                                                 ' CRS messages are tilde-delimited: start date, end
                                                 ' date, room type ID, plan code. The 6004 message
                                                 ' leaves the plan code field empty.
-                                                strValue &= Format(dtmMaxDate.Date, "MM/dd/yy") & "~"
+                                                strValue &= Format(dtmMaxDate.Date, "MM\/dd\/yy") & "~"
                                                 strValue &= CStr(intRTID) & "~" & "~"
                                                 Globals.DeviceServer.sbSendEY(enFNCodesToEY.CRS_UpdateRooms, strValue)
 
                                                 '--- Send 6007 FCode to trigger RO Creation / Update
-                                                strValue = Format(dtmMinDate.Date, "MM/dd/yy") & "~"
-                                                strValue &= Format(dtmMaxDate.Date, "MM/dd/yy") & "~"
+                                                strValue = Format(dtmMinDate.Date, "MM\/dd\/yy") & "~"
+                                                strValue &= Format(dtmMaxDate.Date, "MM\/dd\/yy") & "~"
                                                 strValue &= CStr(intRTID) & "~" & strPlanCode & "~"
                                                 Globals.DeviceServer.sbSendEY(enFNCodesToEY.CRS_POP_UpdateRO, strValue)
                                             End If
@@ -218,8 +218,8 @@ Public Class frm_EYSetPCPop
                                             If Not IsDBNull(dtPlanCodes.Rows(0)("UpdateCRSRates")) AndAlso dtPlanCodes.Rows(0)("UpdateCRSRates") Then
                                                 '--- Trigger CRS Update
                                                 '--- FCode 6005
-                                                strValue = Format(dtmMinDate.Date, "MM/dd/yy") & "~"
-                                                strValue &= Format(dtmMaxDate.Date, "MM/dd/yy") & "~"
+                                                strValue = Format(dtmMinDate.Date, "MM\/dd\/yy") & "~"
+                                                strValue &= Format(dtmMaxDate.Date, "MM\/dd\/yy") & "~"
                                                 strValue &= CStr(intRTID) & "~" & strPlanCode & "~"
                                                 strValue &= "0~"
                                                 Globals.DeviceServer.sbSendEY(enFNCodesToEY.CRS_UpdateRates, strValue)
@@ -256,8 +256,8 @@ Public Class frm_EYSetPCPop
                         If Mode = PopulateMode.Populate AndAlso Globals.LicenseKey.CREZ_Yield Then
                             '--- Trigger CRS Update
                             '--- FCode 6006
-                            strValue = Format(dtmMinDate.Date, "MM/dd/yy") & "~"
-                            strValue &= Format(dtmMaxDate.Date, "MM/dd/yy") & "~"
+                            strValue = Format(dtmMinDate.Date, "MM\/dd\/yy") & "~"
+                            strValue &= Format(dtmMaxDate.Date, "MM\/dd\/yy") & "~"
                             ' Sent once after all rows, with 0 in the room type field. The per-row
                             ' messages above are sent once for each checked room type.
                             strValue &= "0~" & strPlanCode & "~"
