@@ -283,9 +283,9 @@ Partial Public Class frm_EXSetIntAcc
 
                     bChange = True
                     ' The command has the shape start~end~0~RACK, with two-digit years. The "/" in
-                    ' the pattern follows the current culture's date separator.
-                    sCommand = Format(CDate(grdSeasons.Item(iCounter, 1)), "MM/dd/yy") _
-                        & "~" & Format(CDate(grdSeasons.Item(iCounter, 2)), "MM/dd/yy") & "~0~RACK"
+                    ' the pattern is escaped, so it stays a slash under any culture's date separator.
+                    sCommand = Format(CDate(grdSeasons.Item(iCounter, 1)), "MM\/dd\/yy") _
+                        & "~" & Format(CDate(grdSeasons.Item(iCounter, 2)), "MM\/dd\/yy") & "~0~RACK"
                     m_aCmdList.Insert(0, New Business.ComboArray(sCommand, 4))
 
                 Else  ' Update the Datarow.
@@ -337,8 +337,8 @@ Partial Public Class frm_EXSetIntAcc
                         ' Apply the changes to the underlying table.
                         rows.EndEdit()
                         bChange = True
-                        sCommand = Format(CDate(grdSeasons.Item(iCounter, 1)), "MM/dd/yy") _
-                           & "~" & Format(CDate(grdSeasons.Item(iCounter, 2)), "MM/dd/yy") & "~0~RACK"
+                        sCommand = Format(CDate(grdSeasons.Item(iCounter, 1)), "MM\/dd\/yy") _
+                           & "~" & Format(CDate(grdSeasons.Item(iCounter, 2)), "MM\/dd\/yy") & "~0~RACK"
                         m_aCmdList.Insert(0, New Business.ComboArray(sCommand, 4))
                     Next
 
