@@ -253,7 +253,7 @@ Partial Public Class frm_EYSetIntAcc
                     bChanged = True
 
                     ' The command text is start~end~0~RACK, with both dates formatted MM/dd/yy.
-                    sTempCommand = Format(CType(grdSeasons.Item(iCtr, 1), DateTime), "MM/dd/yy") & "~" & Format(CType(grdSeasons.Item(iCtr, 2), DateTime), "MM/dd/yy") & "~0~RACK"
+                    sTempCommand = Format(CType(grdSeasons.Item(iCtr, 1), DateTime), "MM\/dd\/yy") & "~" & Format(CType(grdSeasons.Item(iCtr, 2), DateTime), "MM\/dd\/yy") & "~0~RACK"
                     ' Insert(0) puts each new command at the front, so the list holds commands in
                     ' reverse order of the grid rows processed.
                     m_aCmdList.Insert(0, New Business.ComboArray(sTempCommand, enumCommands.EZYSaveSeason))
@@ -303,7 +303,7 @@ Partial Public Class frm_EYSetIntAcc
 
                         drv.EndEdit()
                         bChanged = True
-                        sTempCommand = Format(CType(grdSeasons.Item(iCtr, 1), DateTime), "MM/dd/yy") & "~" & Format(CType(grdSeasons.Item(iCtr, 2), DateTime), "MM/dd/yy") & "~0~RACK"
+                        sTempCommand = Format(CType(grdSeasons.Item(iCtr, 1), DateTime), "MM\/dd\/yy") & "~" & Format(CType(grdSeasons.Item(iCtr, 2), DateTime), "MM\/dd\/yy") & "~0~RACK"
                         m_aCmdList.Insert(0, New Business.ComboArray(sTempCommand, enumCommands.EZYSaveSeason))
                     Next drv
                 End If
