@@ -60,7 +60,7 @@ Partial Public Class frm_EXSetIntAcc
                             ' Upload key shape is start~end~roomType~planCode, with dates as
                             ' MM/dd/yy. For example, room type 12 and plan code ABC give
                             ' "<start>~<end>~12~ABC".
-                            sVMCode = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & CStr(grdEXAlloc(i, 2))
+                            sVMCode = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & CStr(grdEXAlloc(i, 2))
 
                             If UpdateCRSStatus(grdEXAlloc(i, 2)) Then
                                 ' Insert(0) puts each command at the front, so the upload list is
@@ -75,7 +75,7 @@ Partial Public Class frm_EXSetIntAcc
                         Next
                     Else
                         Dim sVMCode As String
-                        sVMCode = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & CStr(grdEXAlloc(i, 2))
+                        sVMCode = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & CStr(grdEXAlloc(i, 2))
 
                         If UpdateCRSStatus(grdEXAlloc(i, 2)) Then
                             m_aCmdList.Insert(0, New Business.ComboArray(sVMCode, 3)) 'Update Codes
@@ -134,7 +134,7 @@ Partial Public Class frm_EXSetIntAcc
                     If CBool(grdEXAlloc(i, 1)) Then
 
                         Dim sVMCode As String
-                        sVMCode = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & CStr(grdEXAlloc(i, 2))
+                        sVMCode = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & CStr(grdEXAlloc(i, 2))
 
                         If UpdateCRSStatus(grdEXAlloc(i, 2)) Then
                             m_aCmdList.Insert(0, New Business.ComboArray(sVMCode, 3)) 'Update Codes
