@@ -50,7 +50,7 @@ Partial Public Class frm_EYSetIntAcc
 									' Detail is start date, end date (both MM/dd/yy), VM room type
 									' ID and plan code joined by "~", e.g. "<start>~<end>~12~PKG"
 									' for room type 12 and plan code PKG.
-									sCRSUpdateLogDetail = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iVMRoomTypeID) & "~" & CStr(grdILAlloc.GetData(lRow, 2))
+									sCRSUpdateLogDetail = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iVMRoomTypeID) & "~" & CStr(grdILAlloc.GetData(lRow, 2))
 
 									If (EZ_Yield.UpdateCRSStatus(CStr(grdILAlloc.GetData(lRow, 2)))) Then
 										' Insert(0, ...) puts the newest command first, so the
@@ -64,7 +64,7 @@ Partial Public Class frm_EYSetIntAcc
 									drvDisc_CRS.EndEdit()
 								Next
 							Else
-								sCRSUpdateLogDetail = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iVMRoomTypeID) & "~" & CStr(grdILAlloc.GetData(lRow, 2))
+								sCRSUpdateLogDetail = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iVMRoomTypeID) & "~" & CStr(grdILAlloc.GetData(lRow, 2))
 
 								If (EZ_Yield.UpdateCRSStatus(CStr(grdILAlloc.GetData(lRow, 2)))) Then
 									m_aCmdList.Insert(0, New Business.ComboArray(sCRSUpdateLogDetail, 3))
@@ -124,7 +124,7 @@ Partial Public Class frm_EYSetIntAcc
 							itemDelFound = True
 						ElseIf (CInt(grdILAlloc.GetData(lRow, 0)) = -1) Then  'Then it's a new discount to be added.
 							If (CBool(grdILAlloc.GetData(lRow, 1))) Then
-								sCRSUpdateLogDetail = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iVMRoomTypeID) & "~" & CStr(grdILAlloc.GetData(lRow, 2))
+								sCRSUpdateLogDetail = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iVMRoomTypeID) & "~" & CStr(grdILAlloc.GetData(lRow, 2))
 
 								If (EZ_Yield.UpdateCRSStatus(CStr(grdILAlloc.GetData(lRow, 2)))) Then
 									m_aCmdList.Insert(0, New Business.ComboArray(sCRSUpdateLogDetail, 3))
