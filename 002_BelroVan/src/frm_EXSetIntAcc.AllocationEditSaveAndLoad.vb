@@ -78,13 +78,19 @@ Partial Public Class frm_EXSetIntAcc
         End If
     End Sub
     ''' <summary>
-    ''' Settings are written whenever the form closes, and closing cannot be stopped from here.
+    ''' Settings are written whenever a loaded form closes, and closing cannot be stopped from
+    ''' here.
     ''' </summary>
     Protected Overrides Sub OnClosed(e As EventArgs)
         sbSaveData()
         MyBase.OnClosed(e)
     End Sub
+    Private m_bSaveFailed As Boolean
     Private Sub sbSaveData()
+        m_bSaveFailed = False
+        ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
 
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' IIf evaluates both branches. -1 stands for no selection, which matches the blank -1
@@ -165,6 +171,7 @@ Partial Public Class frm_EXSetIntAcc
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
         End Try
         ' Runs even when the update above was skipped or threw.
         Expedia.Load_VM_EX()
@@ -191,6 +198,7 @@ Partial Public Class frm_EXSetIntAcc
 
         mdtSeasons = Expedia.GetEXSeasonView(0)
 
+        Dim bFilled As Boolean = False
         Try
             ' m_bFirstInit is true only while the grids are set up. It is reset before
             ' sbFillScreen runs.
@@ -204,6 +212,7 @@ Partial Public Class frm_EXSetIntAcc
 
             m_bFirstInit = False
             sbFillScreen()
+            bFilled = True
 
             ' Only the login with EmployeeID 1 can edit the property ID and the service addresses.
             ' Everyone else sees them read-only.
@@ -223,8 +232,9 @@ Partial Public Class frm_EXSetIntAcc
         Catch
         End Try
         grdSeasons.Focus()
-        ' Set after filling so AfterEdit starts acting only on user edits.
-        bFormLoaded = True
+        ' Set after filling so AfterEdit starts acting only on user edits. A failed setup leaves
+        ' the form not loaded.
+        bFormLoaded = bFilled
     End Sub
 
 
@@ -357,8 +367,9 @@ Partial Public Class frm_EXSetIntAcc
 
     ''' <summary>
     ''' Builds ID-to-description maps so the grids store IDs but display text. A single Try covers
-    ''' every map. A Nothing array (from a failed query) or a duplicate ID (ListDictionary.Add
-    ''' throws) stops all maps after that point from being built or attached.
+    ''' every map. A Nothing array (from a failed query) is skipped, so the maps are still attached.
+    ''' A duplicate ID (ListDictionary.Add throws) stops all maps after that point from being built
+    ''' or attached.
     ''' </summary>
     Private Sub sbFillF()
         Dim oFlexRoomType As New Specialized.ListDictionary
@@ -372,9 +383,11 @@ Partial Public Class frm_EXSetIntAcc
         Dim oArr As Business.ComboArray
         Try
 
-            For Each oArr In marrRoomType
-                oFlexRoomType.Add(oArr.ID, oArr.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each oArr In marrRoomType
+                    oFlexRoomType.Add(oArr.ID, oArr.Description)
+                Next
+            End If
             For Each oArr In marrYesNo
                 oFlexYesNo.Add(oArr.ID, oArr.Description)
             Next
@@ -384,18 +397,26 @@ Partial Public Class frm_EXSetIntAcc
             For Each oArr In marrTier
                 oFlexTier.Add(oArr.ID, oArr.Description)
             Next
-            For Each oArr In marrCXLCode
-                oFlexCXLCode.Add(oArr.ID, oArr.Description)
-            Next
-            For Each oArr In marrConfirmCode
-                oFlexConfCode.Add(oArr.ID, oArr.Description)
-            Next
-            For Each oArr In marrPlanCode
-                oFlexPlanCode.Add(oArr.ID, oArr.Description)
-            Next
-            For Each oArr In marrDiscount
-                oFlexDiscount.Add(oArr.ID, oArr.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each oArr In marrCXLCode
+                    oFlexCXLCode.Add(oArr.ID, oArr.Description)
+                Next
+            End If
+            If Not marrConfirmCode Is Nothing Then
+                For Each oArr In marrConfirmCode
+                    oFlexConfCode.Add(oArr.ID, oArr.Description)
+                Next
+            End If
+            If Not marrPlanCode Is Nothing Then
+                For Each oArr In marrPlanCode
+                    oFlexPlanCode.Add(oArr.ID, oArr.Description)
+                Next
+            End If
+            If Not marrDiscount Is Nothing Then
+                For Each oArr In marrDiscount
+                    oFlexDiscount.Add(oArr.ID, oArr.Description)
+                Next
+            End If
 
             grdEXAlloc.Cols(2).DataMap = oFlexPlanCode
             grdEXAlloc.Cols(3).DataMap = oFlexDiscount
