@@ -102,8 +102,9 @@ Partial Public Class frm_EXSetIntAcc
 
     Private Sub pbUpdate_Click(Byval sender As Object, Byval e As EventArgs) Handles pbUpdate.Click
         ' Saves without running the Apply steps and without sending queued commands, so m_aCmdList
-        ' is left as it is.
+        ' is left as it is. The server is not told when the save failed.
         sbSaveData
+        If m_bSaveFailed Then Exit Sub
         Globals.DeviceServer.sbSend( enFNCodesToSRV.eGetRatePlanInfo, "CRE" )
     End Sub
     Private Sub pbSave_Click(Byval Sender As Object, Byval e As EventArgs) Handles pbSave.Click
@@ -238,8 +239,8 @@ Partial Public Class frm_EXSetIntAcc
     End Sub
 
     ''' <summary>
-    ''' Saves and sends on every close. e.Cancel is never set, so the form closes even when a send
-    ''' fails.
+    ''' Saves (once loaded) and sends on every close. e.Cancel is never set, so the form closes
+    ''' even when a send fails.
     ''' </summary>
     Private Sub frm_EXSetIntAcc_Closing(Byval sender As Object, Byval e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         Dim cmd As Object, sCmd As String = ""
