@@ -12,8 +12,8 @@ Partial Public Class frm_EYSetIntAcc
 
 
     ''' <summary>
-    ''' Closing always saves the screen back to the tables. There is no prompt and no way to close
-    ''' without saving.
+    ''' Closing always saves a loaded screen back to the tables. There is no prompt and no way to
+    ''' close without saving.
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
 
@@ -26,7 +26,13 @@ Partial Public Class frm_EYSetIntAcc
     ''' Writes the controls into row 0 of the posting-code and interface tables, then commits them.
     ''' Only row 0 of each table is ever read or written.
     ''' </summary>
+    Private m_bSaveFailed As Boolean
+
     Private Sub sbSaveData()
+        m_bSaveFailed = False
+        ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
         If mdtDeviceIPC IsNot Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' -1 is stored when nothing is selected. It matches the blank first entry that
             ' SetupComboBoxes puts in most lookup lists.
@@ -92,6 +98,7 @@ Partial Public Class frm_EYSetIntAcc
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
         End Try
 
         ' Runs even when nothing was saved above.
@@ -143,7 +150,8 @@ Partial Public Class frm_EYSetIntAcc
         mdtSeasons = Business.EZ_Yield.GetEYSeasonView(0)
 
         ' An exception in any step below skips the rest of the setup, including sbFillScreen, and
-        ' the form opens partly filled.
+        ' the form opens partly filled and is not counted as loaded.
+        Dim bFilled As Boolean = False
         Try
 
             'determines that it is the first initialization of the form
@@ -161,6 +169,7 @@ Partial Public Class frm_EYSetIntAcc
             m_bFirstInit = False
 
             sbFillScreen()
+            bFilled = True
 
             If Globals.VM_EmpLogIn.EmployeeID = 1 Then
                 txtID.Enabled = True
@@ -175,7 +184,7 @@ Partial Public Class frm_EYSetIntAcc
         End Try
 
         grdSeasons.Focus()
-        bFormLoaded = True
+        bFormLoaded = bFilled
     End Sub
 
     ''' <summary>
@@ -294,7 +303,8 @@ Partial Public Class frm_EYSetIntAcc
 
     ''' <summary>
     ''' Builds value-to-text maps for the grid columns from the lookup arrays. One Try covers every
-    ''' loop, so a duplicate ID or an unfilled array stops filling all later maps.
+    ''' loop, so a duplicate ID stops filling all later maps. A lookup array whose query failed is
+    ''' Nothing and is skipped.
     ''' </summary>
     Private Sub sbFillF()
         Dim oItems As New Specialized.ListDictionary
@@ -307,10 +317,12 @@ Partial Public Class frm_EYSetIntAcc
         Dim oDiscount As New Specialized.ListDictionary
 
         Try
-            For Each ca As ComboArray In marrRoomType
-                ' ListDictionary.Add throws if an ID appears twice in the same list.
-                oItems.Add(ca.ID, ca.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each ca As ComboArray In marrRoomType
+                    ' ListDictionary.Add throws if an ID appears twice in the same list.
+                    oItems.Add(ca.ID, ca.Description)
+                Next
+            End If
 
             For Each ca As ComboArray In marrYesNo
                 oYesNo.Add(ca.ID, ca.Description)
@@ -324,21 +336,29 @@ Partial Public Class frm_EYSetIntAcc
                 oTier.Add(ca.ID, ca.Description)
             Next
 
-            For Each ca As ComboArray In marrCXLCode
-                oCXLCode.Add(ca.ID, ca.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each ca As ComboArray In marrCXLCode
+                    oCXLCode.Add(ca.ID, ca.Description)
+                Next
+            End If
 
-            For Each ca As ComboArray In marrConfirmCode
-                oConfirmCode.Add(ca.ID, ca.Description)
-            Next
+            If Not marrConfirmCode Is Nothing Then
+                For Each ca As ComboArray In marrConfirmCode
+                    oConfirmCode.Add(ca.ID, ca.Description)
+                Next
+            End If
 
-            For Each ca As ComboArray In marrPlanCode
-                oPlanCode.Add(ca.ID, ca.Description)
-            Next
+            If Not marrPlanCode Is Nothing Then
+                For Each ca As ComboArray In marrPlanCode
+                    oPlanCode.Add(ca.ID, ca.Description)
+                Next
+            End If
 
-            For Each ca As ComboArray In marrDiscount
-                oDiscount.Add(ca.ID, ca.Description)
-            Next
+            If Not marrDiscount Is Nothing Then
+                For Each ca As ComboArray In marrDiscount
+                    oDiscount.Add(ca.ID, ca.Description)
+                Next
+            End If
 
             grdILAlloc.Cols(2).DataMap = oPlanCode
             grdILAlloc.Cols(3).DataMap = oDiscount
@@ -472,8 +492,10 @@ Partial Public Class frm_EYSetIntAcc
     End Sub
 
     Private Sub pbUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
-        ' Saved first, so the device server reloads the values just written.
+        ' Saved first, so the device server reloads the values just written. It is not told when
+        ' the save failed.
         sbSaveData()
+        If m_bSaveFailed Then Exit Sub
         Globals.DeviceServer.sbSend(Business.enFNCodesToSRV.fnFroSysInterfaceUpdae, "CRZ")
     End Sub
 
