@@ -37,7 +37,7 @@ Partial Public Class frm_EXSetIntAcc
     grdEXRT.Cols(3).TextAlignFixed = TextAlignEnum.CenterCenter
 
     grdEXRT.Cols(1).TextAlign = TextAlignEnum.LeftCenter
-    grdEXRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
+    grdEXRT.Cols(2).TextAlign = TextAlignEnum.RightCenter
     grdEXRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
 
     PaintGrid(grdEXRT, 0, 1, 0, grdEXRT.Cols.Count - 1, -1, -1, -1, -1)
