@@ -45,7 +45,7 @@ Partial Public Class frm_EYSetIntAcc
 		grdILRT.Cols(3).TextAlignFixed = TextAlignEnum.CenterCenter
 
 		grdILRT.Cols(1).TextAlign = TextAlignEnum.LeftCenter
-		grdILRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
+		grdILRT.Cols(2).TextAlign = TextAlignEnum.RightCenter
 		grdILRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
 
 		PaintGrid(grdILRT, 0, 1, 0, grdILRT.Cols.Count - 1, -1, -1, -1, -1)
