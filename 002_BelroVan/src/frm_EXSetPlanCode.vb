@@ -582,7 +582,7 @@ Public Class frm_EXSetPlanCode
         Dim drv As DataRowView
 
         ' The exemption is written to the database at once, independent of the OK button.
-        ' SetupGrid then reloads the grid, so other unsaved grid edits are lost.
+        ' Other unsaved grid edits stay pending for OK or Cancel.
         If CInt(grdPCode(grdPCode.Row, 0)) > 0 Then
             Dim dv As New DataView(mdtPlanCodes, "EX_PlanCodeID=" & CStr(grdPCode(grdPCode.Row, 0)), "EX_PlanCodeID", DataViewRowState.CurrentRows)
             If dv.Count > 0 Then
@@ -601,8 +601,6 @@ Public Class frm_EXSetPlanCode
                     dtChange.ImportRow(drv.Row)
                     Business.Expedia.UpdateTable(dtChange)
                     drv.Row.AcceptChanges()
-                    SetupGrid()
-
                 End If
                 frm.Dispose()
                 drv = Nothing
