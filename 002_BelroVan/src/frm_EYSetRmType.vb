@@ -177,14 +177,12 @@ Public Class frm_EYSetRmType
                     ' after the warning.
                     If e.Row <> i AndAlso grdEYRT.Item(e.Row, 1) = grdEYRT.Item(i, 1) Then
                         MsgBox("Please selected diferent Room Type.", MsgBoxStyle.Exclamation, "Warning")
-                        m_bGaveWarning = True
                         grdEYRT(e.Row, 1) = ""
                         Exit For
                     End If
                 Next
             End If
-            ' This notice appears at most once per form, and the duplicate warning above sets the
-            ' same flag, so after a duplicate it is not shown.
+            ' This notice appears at most once per form.
             If e.Col = 3 Or e.Col = 4 Then
                 If m_bGaveWarning = False Then
                     MsgBox("Please ensure these changes are also applied to the EZ Yield extranet or your system may be adversely affected.", MsgBoxStyle.Information, "Warning")
@@ -212,12 +210,13 @@ Public Class frm_EYSetRmType
         While i < grdEYRT.Rows.Count
             ' Only rows whose column 9 is True are written back.
             If CType(grdEYRT(i, 9), Boolean) = True Then
-                If CInt(grdEYRT(i, 0)) = -1 Then
+                If CInt(grdEYRT(i, 0)) = -1 AndAlso IsNumeric(grdEYRT(i, 1)) Then
                     drA = dt_RoomType.NewRow
                     drA("EY_RoomType") = CType(grdEYRT(i, 3), String)
                     drA("RoomQualifier") = CType(grdEYRT(i, 4), String)
                     drA("MealCode") = CType(grdEYRT(i, 5), String)
-                    drA("MaxAdults") = CType(grdEYRT(i, 6), Integer)
+                    ' An empty or cleared column 6 is stored as 0.
+                    drA("MaxAdults") = If(IsNumeric(grdEYRT(i, 6)), CType(grdEYRT(i, 6), Integer), 0)
                     drA("VM_RoomTypeID") = CType(grdEYRT(i, 1), Integer)
                     dt_RoomType.Rows.Add(drA)
                     bChanged = True
@@ -232,7 +231,7 @@ Public Class frm_EYSetRmType
                         row("RoomQualifier") = CType(grdEYRT(i, 4), String)
                         row("MealCode") = CType(grdEYRT(i, 5), String)
                         row("MaxAdults") = CType(grdEYRT(i, 6), String)
-                        row("VM_RoomTypeID") = CType(grdEYRT(i, 1), Integer)
+                        If IsNumeric(grdEYRT(i, 1)) Then row("VM_RoomTypeID") = CType(grdEYRT(i, 1), Integer)
                         row.EndEdit()
                         bChanged = True
                     Next
