@@ -224,7 +224,8 @@ Public Class frm_EXSetRmType
                     r.Item("EX_RoomType") = CStr(grdEXRT.Item(i, 3))
                     r.Item("RoomQualifier") = CStr(grdEXRT.Item(i, 4))
                     r.Item("MealCode") = CStr(grdEXRT.Item(i, 5))
-                    r.Item("MaxAdults") = CInt(grdEXRT.Item(i, 6))
+                    ' An empty or cleared column 6 is stored as 0.
+                    r.Item("MaxAdults") = If(IsNumeric(grdEXRT.Item(i, 6)), CInt(grdEXRT.Item(i, 6)), 0)
                     r.Item("VM_RoomTypeID") = CInt(grdEXRT.Item(i, 1))
 
                     rdtEXRT.Rows.Add(r)
