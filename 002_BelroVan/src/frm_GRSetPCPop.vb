@@ -242,15 +242,15 @@ Public Class frm_GRSetPCPop
                                             If Not IsDBNull(dtPlanCodes.Rows(0).Item("UpdateCRSStatus")) Then
                                                 If CBool(dtPlanCodes.Rows(0).Item("UpdateCRSStatus")) Then
                                                     '[FNCode=6004] SB010510 - BYREF VAR = StartDate(10/01/06)~EndDate(12/31/06)~ControlNumber 
-                                                    sbuf = Format(dtStartDate.Date, "MM/dd/yy") & "~"
-                                                    sbuf = sbuf & Format(dtEndDate.Date, "MM/dd/yy") & "~"
+                                                    sbuf = Format(dtStartDate.Date, "MM\/dd\/yy") & "~"
+                                                    sbuf = sbuf & Format(dtEndDate.Date, "MM\/dd\/yy") & "~"
                                                     sbuf = sbuf & iSelectedRoomTypeID & "~"
                                                     ' This message has an empty plan code field.
                                                     sbuf = sbuf & "~"
                                                     Globals.DeviceServer.sbSendGR(enFNCodesToGR.cSendGR_UpdateCRSStatus, sbuf)
                                                     '[FNCode=6007] SBGDXX - BYREF VAR = StartDate(10/01/06)~EndDate(12/31/06)~RoomType(HX)~PlanCode(BAR)
-                                                    sbuf = Format(dtStartDate.Date, "MM/dd/yy") & "~"
-                                                    sbuf = sbuf & Format(dtEndDate.Date, "MM/dd/yy") & "~"
+                                                    sbuf = Format(dtStartDate.Date, "MM\/dd\/yy") & "~"
+                                                    sbuf = sbuf & Format(dtEndDate.Date, "MM\/dd\/yy") & "~"
                                                     sbuf = sbuf & iSelectedRoomTypeID & "~"
                                                     sbuf = sbuf & sPlanCode & "~"
                                                     Globals.DeviceServer.sbSendGR(enFNCodesToGR.cSendGR_CheckAvailability, sbuf)
@@ -260,8 +260,8 @@ Public Class frm_GRSetPCPop
                                                 If CBool(dtPlanCodes.Rows(0).Item("UpdateCRSRates")) Then
                                                     '[FNCode=6005] SBGDJJ - BYREF VAR = StartDate(01/01/07)~EndDate(12/31/07)~RoomType:PlanCode(HX:MCCORP)~Occupants 
                                                     '*****By default, by sending this FNCode it populates the default occupants in the CRS
-                                                    sbuf = Format(dtStartDate.Date, "MM/dd/yy") & "~"
-                                                    sbuf = sbuf & Format(dtEndDate.Date, "MM/dd/yy") & "~"
+                                                    sbuf = Format(dtStartDate.Date, "MM\/dd\/yy") & "~"
+                                                    sbuf = sbuf & Format(dtEndDate.Date, "MM\/dd\/yy") & "~"
                                                     sbuf = sbuf & iSelectedRoomTypeID & "~"
                                                     sbuf = sbuf & sPlanCode & "~"
                                                     ' An occupants value of 0 sends the default
@@ -300,8 +300,8 @@ Public Class frm_GRSetPCPop
                             ' "0".
                             If Globals.LicenseKey.CRGenaRes Then
                                 '[FNCode=6006] SBGDON - BYREF VAR = StartDate(10/01/06)~EndDate(12/31/06)~PlanCode(BAR)*****SHOULD set GR.GR_Plancode.UpdateCrsStatus = TRUE before sending this FNCode if the user chooses to populate ALL Season Codes & Plancodes*****
-                                sbuf = Format(dtStartDate.Date, "MM/dd/yy") & "~"
-                                sbuf = sbuf & Format(dtEndDate.Date, "MM/dd/yy") & "~"
+                                sbuf = Format(dtStartDate.Date, "MM\/dd\/yy") & "~"
+                                sbuf = sbuf & Format(dtEndDate.Date, "MM\/dd\/yy") & "~"
                                 sbuf = sbuf & "0" & "~"
                                 sbuf = sbuf & sPlanCode & "~"
 
