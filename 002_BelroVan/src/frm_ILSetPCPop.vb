@@ -189,20 +189,20 @@ Public Class frm_ILSetPCPop
                                             ' Fields are from date, to date (MM/dd/yy), room type
                                             ' ID, plan code, each followed by "~"; the rate matrix
                                             ' request leaves the plan code empty.
-                                            strSOAP = Format(dtmFrom.Date, "MM/dd/yy") & "~"
-                                            strSOAP = strSOAP & Format(dtmTo.Date, "MM/dd/yy") & "~"
+                                            strSOAP = Format(dtmFrom.Date, "MM\/dd\/yy") & "~"
+                                            strSOAP = strSOAP & Format(dtmTo.Date, "MM\/dd\/yy") & "~"
                                             strSOAP = strSOAP & CStr(intRtn) & "~" & "~"
                                             Globals.DeviceServer.sbSendIL(enFNCodesToIL.UploadRateMatrix, strSOAP)                                              'Send RM Request
 
-                                            strSOAP = Format(dtmFrom.Date, "MM/dd/yy") & "~"
-                                            strSOAP = strSOAP & Format(dtmTo.Date, "MM/dd/yy") & "~"
+                                            strSOAP = Format(dtmFrom.Date, "MM\/dd\/yy") & "~"
+                                            strSOAP = strSOAP & Format(dtmTo.Date, "MM\/dd\/yy") & "~"
                                             strSOAP = strSOAP & CStr(intRtn) & "~" & strPlanCode & "~"
                                             Globals.DeviceServer.sbSendIL(enFNCodesToIL.UploadAvailability, strSOAP)                                                'Send AV Request
                                         End If
 
                                         If Not IsDBNull(dtParentPlanCode.Rows(0)("UpdateCRSRates")) AndAlso dtParentPlanCode.Rows(0)("UpdateCRSRates") Then
-                                            strSOAP = Format(dtmFrom.Date, "MM/dd/yy") & "~"
-                                            strSOAP = strSOAP & Format(dtmTo.Date, "MM/dd/yy") & "~"
+                                            strSOAP = Format(dtmFrom.Date, "MM\/dd\/yy") & "~"
+                                            strSOAP = strSOAP & Format(dtmTo.Date, "MM\/dd\/yy") & "~"
                                             strSOAP = strSOAP & CStr(intRtn) & "~" & strPlanCode & "~"
                                             ' The rates request carries one more field, "0", after
                                             ' the plan code.
@@ -249,8 +249,8 @@ Public Class frm_ILSetPCPop
                     ' Queued once after all rows, with "0" in the room type field, and even when
                     ' no row was checked.
                     If Me.Mode = PopulateMode.Populate AndAlso Globals.LicenseKey.CRInnLink Then
-                        strSOAP = Format(dtmFrom.Date, "MM/dd/yy") & "~"                                                       'Send RP Request
-                        strSOAP = strSOAP & Format(dtmTo.Date, "MM/dd/yy") & "~"
+                        strSOAP = Format(dtmFrom.Date, "MM\/dd\/yy") & "~"                                                       'Send RP Request
+                        strSOAP = strSOAP & Format(dtmTo.Date, "MM\/dd\/yy") & "~"
                         strSOAP = strSOAP & "0" & "~" & strPlanCode & "~"
                         Globals.DeviceServer.sbSendIL(enFNCodesToIL.UploadRatePlan, strSOAP)
                     End If
