@@ -279,9 +279,9 @@ Partial Public Class frm_GRSetIntAcc
                     mdtGRSeasonUpd.Rows.Add(nRow)
                     bCUpdated = True
 
-                    ' The slash in a .NET date format is the culture's date separator. With "/" as
-                    ' the separator, dates 03/01/10 to 03/31/10 give "03/01/10~03/31/10~0~RACK".
-                    ms = Format(CDate(grdSeasons(iRow, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(iRow, 2)), "MM/dd/yy") & "~0~RACK"
+                    ' The slashes are escaped in the format, so they stay slashes under any
+                    ' culture: dates 03/01/10 to 03/31/10 give "03/01/10~03/31/10~0~RACK".
+                    ms = Format(CDate(grdSeasons(iRow, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(iRow, 2)), "MM\/dd\/yy") & "~0~RACK"
                     ' Inserting at index 0 leaves the command list in reverse order of the grid
                     ' rows.
                     Call m_aCmdList.Insert(0, New ComboArray(ms, 4)) '2010.04.20
@@ -325,7 +325,7 @@ Partial Public Class frm_GRSetIntAcc
                         End If
                         odr.EndEdit()
                         bCUpdated = True
-                        ms = Format(CDate(grdSeasons(iRow, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons(iRow, 2)), "MM/dd/yy") & "~0~RACK"
+                        ms = Format(CDate(grdSeasons(iRow, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons(iRow, 2)), "MM\/dd\/yy") & "~0~RACK"
                         Call m_aCmdList.Insert(0, New ComboArray(ms, 4)) '2010.04.20
                     Next
                 End If
@@ -364,7 +364,7 @@ Partial Public Class frm_GRSetIntAcc
             bCUpdated = False
             While iRow < grdGRRT.Rows.Count
                 If grdGRRT(iRow, 5) = True Then
-                    Dim ms As String = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & grdGRRT(iRow, 1) & "~"
+                    Dim ms As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & grdGRRT(iRow, 1) & "~"
 
                     ' A row with a cutoff ID updates the existing cutoff record. A row with -1
                     ' adds a new record keyed by the room type's VM ID and the season.
