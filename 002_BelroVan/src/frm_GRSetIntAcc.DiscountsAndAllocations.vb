@@ -77,7 +77,7 @@ Partial Public Class frm_GRSetIntAcc
                                 ' The command has the form start~end~roomtype~plancode, with
                                 ' MM/dd/yy dates, and it uses the VM room type ID. One command
                                 ' is built for each index row being deleted.
-                                sCmd = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iRoomTypeID) & "~" & CStr(grdGRAlloc.Item(i, 2))
+                                sCmd = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iRoomTypeID) & "~" & CStr(grdGRAlloc.Item(i, 2))
                                 'set CRS status for rows being changed from this value to changed
                                 If GenaRes.UpdateCRSStatus(CStr(grdGRAlloc.Item(i, 2))) = True Then
                                     ' A type 3 command is queued only when UpdateCRSStatus
@@ -96,7 +96,7 @@ Partial Public Class frm_GRSetIntAcc
 
                             'The grid row is checked to save it 
                             '***********************************SET CRS STATUS*****************************************
-                            sCmd = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iRoomTypeID) & "~" & CStr(grdGRAlloc.Item(i, 2))
+                            sCmd = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iRoomTypeID) & "~" & CStr(grdGRAlloc.Item(i, 2))
                             'set CRS status for rows being changed from this value to changed
                             If GenaRes.UpdateCRSStatus(CStr(grdGRAlloc.Item(i, 2))) = True Then
                                 m_aCmdList.Insert(0, New ComboArray(sCmd, 3))
@@ -167,7 +167,7 @@ Partial Public Class frm_GRSetIntAcc
                             'The grid row is checked to save it 
 
                             '************************************CRS STATUS***********************************
-                            sCmd = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iRoomTypeID) & "~" & CStr(grdGRAlloc.Item(i, 2))
+                            sCmd = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iRoomTypeID) & "~" & CStr(grdGRAlloc.Item(i, 2))
                             'set CRS status for rows being changed from this value to changed
                             If GenaRes.UpdateCRSStatus(CStr(grdGRAlloc.Item(i, 2))) = True Then
                                 m_aCmdList.Insert(0, New ComboArray(sCmd, 3))
