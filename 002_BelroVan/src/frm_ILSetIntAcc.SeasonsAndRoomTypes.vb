@@ -320,7 +320,7 @@ Partial Public Class frm_ILSetIntAcc
 
 					' Command layout is start~end~0~RACK, with both dates in MM/dd/yy form.
 					' Inserting at index 0 puts the newest command first.
-					lscommand = Format(CDate(grdSeasons.Item(lirow, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons.Item(lirow, 2)), "MM/dd/yy") & "~" & "0" & "~" & "RACK"
+					lscommand = Format(CDate(grdSeasons.Item(lirow, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons.Item(lirow, 2)), "MM\/dd\/yy") & "~" & "0" & "~" & "RACK"
 
 					m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(lscommand, 4))
 
@@ -378,7 +378,7 @@ Partial Public Class frm_ILSetIntAcc
 
 						lbUpdate = True
 
-						lscommand = Format(CDate(grdSeasons.Item(lirow, 1)), "MM/dd/yy") & "~" & Format(CDate(grdSeasons.Item(lirow, 2)), "MM/dd/yy") & "~" & "0" & "~" & "RACK"
+						lscommand = Format(CDate(grdSeasons.Item(lirow, 1)), "MM\/dd\/yy") & "~" & Format(CDate(grdSeasons.Item(lirow, 2)), "MM\/dd\/yy") & "~" & "0" & "~" & "RACK"
 
 						m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(lscommand, 4))
 
@@ -428,7 +428,7 @@ Partial Public Class frm_ILSetIntAcc
 
 				If grdILRT.Item(liRow, 5) Then
 
-					lscommand = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(grdILRT.Item(liRow, 1)) & "~"
+					lscommand = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(grdILRT.Item(liRow, 1)) & "~"
 
 					' A cutoff record ID of -1 means no cutoff record exists yet. In that case a
 					' new row is built, with the VM room type looked up from the IL room type in
