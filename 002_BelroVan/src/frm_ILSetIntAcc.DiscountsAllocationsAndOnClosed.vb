@@ -61,7 +61,7 @@ Partial Public Class frm_ILSetIntAcc
                                 ' The key is start~end~room type~plan code, with dates as
                                 ' MM/dd/yy; for room type 12 and plan code RACK it ends in
                                 ' "~12~RACK".
-                                strKey = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & selectedVMRT & "~" & grdILAlloc(index, 2)
+                                strKey = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & selectedVMRT & "~" & grdILAlloc(index, 2)
                                 If UpdateCRSStatus(grdILAlloc(index, 2)) Then
                                     m_aCmdList.Insert(0, New ComboArray(strKey, 3))
                                 End If
@@ -73,7 +73,7 @@ Partial Public Class frm_ILSetIntAcc
                                 drv.EndEdit()
                             Next
                         Else
-                            strKey = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & selectedVMRT & "~" & grdILAlloc(index, 2)
+                            strKey = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & selectedVMRT & "~" & grdILAlloc(index, 2)
                             'update calendar entries
                             If UpdateCRSStatus(grdILAlloc(index, 2)) Then
                                 m_aCmdList.Insert(0, New ComboArray(strKey, 3))
@@ -131,7 +131,7 @@ Partial Public Class frm_ILSetIntAcc
                         bAdded = True
                     ElseIf CType(grdILAlloc(index, 0), Integer) = -1 Then
                         If CType(grdILAlloc(index, 1), Boolean) Then
-                            strKey = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & selectedVMRT & "~" & grdILAlloc(index, 2)
+                            strKey = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & selectedVMRT & "~" & grdILAlloc(index, 2)
                             If UpdateCRSStatus(grdILAlloc(index, 2)) Then
                                 m_aCmdList.Insert(0, New ComboArray(strKey, 3))
                             End If
