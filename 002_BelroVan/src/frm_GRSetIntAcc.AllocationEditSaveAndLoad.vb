@@ -364,10 +364,13 @@ Partial Public Class frm_GRSetIntAcc
 
         Try
             ' ListDictionary.Add throws on a duplicate ID. A single Try covers every map, so
-            ' one duplicate, or an unbuilt list, leaves all later columns without a DataMap.
-            For Each cboColItem In marrRoomType
-                ldMapRoomType.Add(cboColItem.ID, cboColItem.Description)
-            Next
+            ' one duplicate leaves all later columns without a DataMap. A list whose query
+            ' failed in SetupComboBoxes is Nothing and is skipped.
+            If Not marrRoomType Is Nothing Then
+                For Each cboColItem In marrRoomType
+                    ldMapRoomType.Add(cboColItem.ID, cboColItem.Description)
+                Next
+            End If
 
             For Each cboColItem In marrYesNo
                 ldMapYesNo.Add(cboColItem.ID, cboColItem.Description)
@@ -381,21 +384,29 @@ Partial Public Class frm_GRSetIntAcc
                 ListRateTR.Add(cboColItem.ID, cboColItem.Description)
             Next
 
-            For Each cboColItem In marrCXLCode
-                ListCXL.Add(cboColItem.ID, cboColItem.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each cboColItem In marrCXLCode
+                    ListCXL.Add(cboColItem.ID, cboColItem.Description)
+                Next
+            End If
 
-            For Each cboColItem In marrConfirmCode
-                lstConf.Add(cboColItem.ID, cboColItem.Description)
-            Next
+            If Not marrConfirmCode Is Nothing Then
+                For Each cboColItem In marrConfirmCode
+                    lstConf.Add(cboColItem.ID, cboColItem.Description)
+                Next
+            End If
 
-            For Each cboColItem In marrPlanCode
-                lstPlan.Add(cboColItem.ID, cboColItem.Description)
-            Next
+            If Not marrPlanCode Is Nothing Then
+                For Each cboColItem In marrPlanCode
+                    lstPlan.Add(cboColItem.ID, cboColItem.Description)
+                Next
+            End If
 
-            For Each cboColItem In marrDiscount
-                lstDisc.Add(cboColItem.ID, cboColItem.Description)
-            Next
+            If Not marrDiscount Is Nothing Then
+                For Each cboColItem In marrDiscount
+                    lstDisc.Add(cboColItem.ID, cboColItem.Description)
+                Next
+            End If
 
 
             ' Map the data columns to their client side dictionaries
