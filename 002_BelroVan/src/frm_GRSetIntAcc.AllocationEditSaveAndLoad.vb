@@ -100,6 +100,9 @@ Partial Public Class frm_GRSetIntAcc
     End Sub
 
     Private Sub sbSaveData()
+        ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' An empty selection is saved as -1, the same ID as the blank entry placed at the
             ' top of each combo list.
@@ -197,6 +200,7 @@ Partial Public Class frm_GRSetIntAcc
         End If
         mdtSeasons = GetGRSeasonView(0)
 
+        Dim bFilled As Boolean = False
         Try
             m_bFirstInit = True
 
@@ -207,6 +211,7 @@ Partial Public Class frm_GRSetIntAcc
             gbCom2.Visible = True
             m_bFirstInit = False
             sbFillScreen()
+            bFilled = True
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -223,8 +228,8 @@ Partial Public Class frm_GRSetIntAcc
         End If
         grdSeasons.Focus()
         ' This is set last so that AfterEdit ignores cell changes raised while the grids are
-        ' being set up and filled.
-        bFormLoaded = True
+        ' being set up and filled. The form counts as loaded only when the setup above succeeded.
+        bFormLoaded = bFilled
     End Sub
 
     Private Sub SetupComboBoxes()
