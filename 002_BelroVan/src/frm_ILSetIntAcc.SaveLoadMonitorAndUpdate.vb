@@ -338,8 +338,8 @@ Partial Public Class frm_ILSetIntAcc
 
     ''' <summary>
     ''' Builds ID-to-description maps so the grid columns show descriptions for stored IDs. A
-    ''' duplicate ID makes ListDictionary.Add throw, and a list that failed to build is Nothing.
-    ''' Either case leaves every later column without its map.
+    ''' duplicate ID makes ListDictionary.Add throw, which leaves every later column without its
+    ''' map. A list whose query failed in SetupComboBoxes is Nothing and is skipped.
     ''' </summary>
     Private Sub sbFillF()
 
@@ -355,9 +355,11 @@ Partial Public Class frm_ILSetIntAcc
         Try
 
             Dim ComboArrBookingMaster As ComboArray
-            For Each ComboArrBookingMaster In marrRoomType
-                mdicRoomType.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each ComboArrBookingMaster In marrRoomType
+                    mdicRoomType.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
+                Next
+            End If
 
             For Each ComboArrBookingMaster In marrYesNo
                 mdicYesNo.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
@@ -371,21 +373,29 @@ Partial Public Class frm_ILSetIntAcc
                 mdicTier.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
             Next
 
-            For Each ComboArrBookingMaster In marrCXLCode
-                mdicCXLCode.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each ComboArrBookingMaster In marrCXLCode
+                    mdicCXLCode.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
+                Next
+            End If
 
-            For Each ComboArrBookingMaster In marrConfirmCode
-                mdicConfirmCode.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
-            Next
+            If Not marrConfirmCode Is Nothing Then
+                For Each ComboArrBookingMaster In marrConfirmCode
+                    mdicConfirmCode.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
+                Next
+            End If
 
-            For Each ComboArrBookingMaster In marrPlanCode
-                mdicPlanCode.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
-            Next
+            If Not marrPlanCode Is Nothing Then
+                For Each ComboArrBookingMaster In marrPlanCode
+                    mdicPlanCode.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
+                Next
+            End If
 
-            For Each ComboArrBookingMaster In marrDiscount
-                mdicDiscount.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
-            Next
+            If Not marrDiscount Is Nothing Then
+                For Each ComboArrBookingMaster In marrDiscount
+                    mdicDiscount.Add(ComboArrBookingMaster.ID, ComboArrBookingMaster.Description)
+                Next
+            End If
 
 
             ' These column numbers must match the layout set up in SetupInnLinkGrids. Each
