@@ -32,6 +32,10 @@ Partial Public Class frm_ILSetIntAcc
 
     Private Sub sbSaveData()
 
+        ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
+
         m_bSaveFailed = False
 
         If mdtDeviceIPC IsNot Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
@@ -148,6 +152,7 @@ Partial Public Class frm_ILSetIntAcc
         End If
         mdtSeasons = InnLink.GetILSeasonView(0)
 
+        Dim bFilled As Boolean = False
         Try
 
             ' The flag is True only while grids and lists are built. It is cleared before
@@ -175,13 +180,15 @@ Partial Public Class frm_ILSetIntAcc
                 txtURLUpdate.Enabled = False
                 txtURLRequest.Enabled = False
             End If
+            bFilled = True
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
 
         grdSeasons.Focus()
 
-        bFormLoaded = True
+        ' The form counts as loaded only when the setup above succeeded.
+        bFormLoaded = bFilled
 
     End Sub
 
