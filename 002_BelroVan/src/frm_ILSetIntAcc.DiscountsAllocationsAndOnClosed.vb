@@ -429,7 +429,7 @@ Partial Public Class frm_ILSetIntAcc
     End Sub
 #Region "Form Codegen"
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
-        ' Unsaved data is written whenever the form closes.
+        ' Unsaved data is written whenever a loaded form closes.
         sbSaveData()
         MyBase.OnClosed(e)
     End Sub
