@@ -99,10 +99,13 @@ Partial Public Class frm_GRSetIntAcc
         MyBase.OnClosed(e)
     End Sub
 
+    Private m_bSaveFailed As Boolean
+
     Private Sub sbSaveData()
         ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
         ' stored settings.
         If Not bFormLoaded Then Exit Sub
+        m_bSaveFailed = False
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' An empty selection is saved as -1, the same ID as the blank entry placed at the
             ' top of each combo list.
@@ -165,6 +168,7 @@ Partial Public Class frm_GRSetIntAcc
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
             Exit Sub
         End Try
         Load_VM_GR()
