@@ -58,7 +58,9 @@ Partial Public Class frm_GRSetIntAcc
 
     Private Sub pbUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
         ' Saving comes first so the server task, sent right after, works on the current settings.
+        ' It is not sent when the save failed.
         sbSaveData()
+        If m_bSaveFailed Then Exit Sub
         Globals.DeviceServer.sbSend(enFNCodesToSRV.TASK_UPD_GENARES_INTERFACES_SET, "CRG")
     End Sub
 
