@@ -45,7 +45,7 @@ Partial Public Class frm_GRSetIntAcc
         grdGRRT.Cols(3).TextAlignFixed = TextAlignEnum.CenterCenter
 
         grdGRRT.Cols(1).TextAlign = TextAlignEnum.LeftCenter
-        grdGRRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
+        grdGRRT.Cols(2).TextAlign = TextAlignEnum.RightCenter
         grdGRRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
 
         PaintGrid(grdGRRT, 0, 1, 0, grdGRRT.Cols.Count - 1, -1, -1, -1, -1)
