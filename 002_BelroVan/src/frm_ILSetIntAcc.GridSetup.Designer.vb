@@ -27,7 +27,7 @@ Partial Class frm_ILSetIntAcc
         grdILRT.Cols(3).TextAlignFixed = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
 
         grdILRT.Cols(1).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter
-        grdILRT.Cols(3).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
+        grdILRT.Cols(2).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
 
         grdILRT.Cols(3).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
 
