@@ -168,7 +168,6 @@ Public Class frm_GRSetRmType
 						' its DataMap.
 						If grdGRRT(e.Row, 1) = grdGRRT(iRow, 1) Then
 							MsgBox("Please selected diferent Room Type.", MsgBoxStyle.Exclamation, "Warning")
-							m_bGaveWarning = True
 							grdGRRT(e.Row, 1) = Nothing
 							Exit For
 						End If
@@ -176,9 +175,7 @@ Public Class frm_GRSetRmType
 				Next
 			End If
 			If e.Col = 3 Or e.Col = 4 Then
-				' m_bGaveWarning is shared with the duplicate warning, so the GenaRes Member Web
-				' notice shows at most once per form and is skipped if a duplicate warning came
-				' first.
+				' The GenaRes Member Web notice shows at most once per form.
 				If m_bGaveWarning = False Then
 					MsgBox("Please ensure these changes are also applied to the GenaRes Member Web or your system may be adversely affected.", MsgBoxStyle.Information, "Warning")
 					m_bGaveWarning = True
@@ -219,7 +216,8 @@ Public Class frm_GRSetRmType
 					drNewRow("GR_RoomType") = CStr(grdGRRT(i, 3))
 					drNewRow("RoomQualifier") = CStr(grdGRRT(i, 4))
 					drNewRow("MealCode") = CStr(grdGRRT(i, 5))
-					drNewRow("MaxAdults") = CInt(grdGRRT(i, 6))
+					' An empty or cleared column 6 is stored as 0.
+					drNewRow("MaxAdults") = If(IsNumeric(grdGRRT(i, 6)), CInt(grdGRRT(i, 6)), 0)
 					drNewRow("VM_RoomTypeID") = CInt(grdGRRT(i, 1))
 					dtGRRT.Rows.Add(drNewRow)
 					bChanged = True
