@@ -177,14 +177,12 @@ Public Class frm_ILSetRmType
                     ' after the warning.
                     If e.Row <> i AndAlso grdILRT.Item(e.Row, 1) = grdILRT.Item(i, 1) Then
                         MsgBox("Please selected diferent Room Type.", MsgBoxStyle.Exclamation, "Warning")
-                        m_bGaveWarning = True
                         grdILRT(e.Row, 1) = ""
                         Exit For
                     End If
                 Next
             End If
-            ' This notice appears at most once per form, and the duplicate warning above sets the
-            ' same flag, so after a duplicate it is not shown.
+            ' This notice appears at most once per form.
             If e.Col = 3 Or e.Col = 4 Then
                 If m_bGaveWarning = False Then
                     MsgBox("Please ensure these changes are also applied to the InnLink Member Web or your system may be adversely affected.", MsgBoxStyle.Information, "Warning")
@@ -217,7 +215,8 @@ Public Class frm_ILSetRmType
                     drA("IL_RoomType") = CType(grdILRT(i, 3), String)
                     drA("RoomQualifier") = CType(grdILRT(i, 4), String)
                     drA("MealCode") = CType(grdILRT(i, 5), String)
-                    drA("MaxAdults") = CType(grdILRT(i, 6), Integer)
+                    ' An empty or cleared column 6 is stored as 0.
+                    drA("MaxAdults") = If(IsNumeric(grdILRT(i, 6)), CType(grdILRT(i, 6), Integer), 0)
                     drA("VM_RoomTypeID") = CType(grdILRT(i, 1), Integer)
                     dt_RoomType.Rows.Add(drA)
                     bChanged = True
