@@ -218,20 +218,20 @@ Public Class frmSetTWPCPop
                                     ' "MM/dd/yy~MM/dd/yy~roomtype~plancode~". The rates message
                                     ' adds "0~", and the nights message sends "0" as the room type
                                     ' so it covers the whole plan.
-                                    Msg = Format(dtStart.Date, "MM/dd/yy") & "~"
-                                    Msg &= Format(dtEnd.Date, "MM/dd/yy") & "~"
+                                    Msg = Format(dtStart.Date, "MM\/dd\/yy") & "~"
+                                    Msg &= Format(dtEnd.Date, "MM\/dd\/yy") & "~"
                                     Msg &= CStr(rcode) & "~" & TWPlanCode & "~"
                                     Globals.DeviceServer.sbSend(enFNCodesToTW.UpdCRS_PPlanAvailClosed, Msg)
 
-                                    Msg = Format(dtStart.Date, "MM/dd/yy") & "~"
-                                    Msg &= Format(dtEnd.Date, "MM/dd/yy") & "~"
+                                    Msg = Format(dtStart.Date, "MM\/dd\/yy") & "~"
+                                    Msg &= Format(dtEnd.Date, "MM\/dd\/yy") & "~"
                                     Msg &= CStr(rcode) & "~" & TWPlanCode & "~"
                                     Globals.DeviceServer.sbSend(enFNCodesToTW.UpdCRS_PPlanAvailOpen, Msg)
                                 End If
 
                                 If Not IsDBNull(VMPlanCodeDT.Rows(0).Item("UpdateCRSRates")) AndAlso CBool(VMPlanCodeDT.Rows(0).Item("UpdateCRSRates")) = True Then
-                                    Msg = Format(dtStart.Date, "MM/dd/yy") & "~"
-                                    Msg &= Format(dtEnd.Date, "MM/dd/yy") & "~"
+                                    Msg = Format(dtStart.Date, "MM\/dd\/yy") & "~"
+                                    Msg &= Format(dtEnd.Date, "MM\/dd\/yy") & "~"
                                     Msg &= CStr(rcode) & "~" & TWPlanCode & "~"
                                     Msg &= "0" & "~"
                                     Globals.DeviceServer.sbSend(enFNCodesToTW.UpdCRS_PPlanRates, Msg)
@@ -271,8 +271,8 @@ Public Class frmSetTWPCPop
                     Next
                     ' Sent once per save, after all rows, and only in Populate mode.
                     If Mode = PopulateMode.Populate Then
-                        Msg = Format(dtStart.Date, "MM/dd/yy") & "~"
-                        Msg &= Format(dtEnd.Date, "MM/dd/yy") & "~"
+                        Msg = Format(dtStart.Date, "MM\/dd\/yy") & "~"
+                        Msg &= Format(dtEnd.Date, "MM\/dd\/yy") & "~"
                         Msg &= "0" & "~" & TWPlanCode & "~"
                         Globals.DeviceServer.sbSend(enFNCodesToTW.UpdCRS_Nights, Msg)
                     End If
