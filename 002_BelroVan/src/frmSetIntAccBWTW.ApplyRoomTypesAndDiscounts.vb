@@ -34,7 +34,7 @@ Partial Public Class frmSetIntAccBWTW
                 If CBool(grdTWRT(i, 5)) Then
                     ' Notice key: season start and end as MM/dd/yy, the room type from column 1,
                     ' and RACK, joined by "~".
-                    OpDescription = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(grdTWRT.Item(i, 1)) & "~RACK"
+                    OpDescription = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(grdTWRT.Item(i, 1)) & "~RACK"
                     'Add/Update RoomType Cutoff
                     If CInt(grdTWRT(i, 3)) > 0 And Not CInt(grdTWRT(i, 4)) = -1 Then
                         Dim dvCutoff As New DataView(dtCutoff, "TW_CutoffID=" & CStr(grdTWRT(i, 4)), "TW_CutoffID", DataViewRowState.CurrentRows)
@@ -121,7 +121,7 @@ Partial Public Class frmSetIntAccBWTW
                     If CInt(grdTWAlloc(i, 0)) <> -1 Then 'Existing Row
                         If Not CBool(grdTWAlloc.Item(i, 1)) Then 'Rate Group Detail Tab
                             For Each oDRV In dvAlloc
-                                OpDescription = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & intVMRoomTypeID & "~" & CStr(grdTWAlloc.Item(i, 2))
+                                OpDescription = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & intVMRoomTypeID & "~" & CStr(grdTWAlloc.Item(i, 2))
                                 '-----CRS Integration-----
                                 If (mblnRateLevelEnabled = False) OrElse (GrpRateLevel.Visible = False) Then 'not running rate levels - store the info.
                                     '*PLAN CODE MAY NO LONGER EXISTS
@@ -139,7 +139,7 @@ Partial Public Class frmSetIntAccBWTW
                                 oDRV.EndEdit()
                             Next
                         Else 'CREATE Allocation Changes Based on RoomType Inventory
-                            OpDescription = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & intVMRoomTypeID & "~" & CStr(grdTWAlloc.Item(i, 2))
+                            OpDescription = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & intVMRoomTypeID & "~" & CStr(grdTWAlloc.Item(i, 2))
                             '-----CRS Integration-----
                             If (mblnRateLevelEnabled = False) OrElse (GrpRateLevel.Visible = False) Then 'not running rate levels - store the info.
                                 '*PLAN CODE MAY NO LONGER EXISTS
@@ -205,7 +205,7 @@ Partial Public Class frmSetIntAccBWTW
                         ' A new row is added only when checked, but the code broadcast below runs
                         ' either way.
                         If CBool(grdTWAlloc.Item(i, 1)) Then
-                            OpDescription = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & intVMRoomTypeID & "~" & CStr(grdTWAlloc.Item(i, 2))
+                            OpDescription = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & intVMRoomTypeID & "~" & CStr(grdTWAlloc.Item(i, 2))
                             '-----CRS Integration-----
                             If (mblnRateLevelEnabled = False) OrElse (GrpRateLevel.Visible = False) Then 'not running rate levels - store the info.
                                 '*PLAN CODE MAY NO LONGER EXISTS
