@@ -46,12 +46,12 @@ Partial Public Class frmSetPCRate
                         ' end date is never changed.
                         If dtToday > m_SeasonStartDate Then  'if season has started
                             'then set start date to today
-                            sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                            sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                             m_aCmdList.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to TwoWay later
                         Else
-                            ' Format writes the culture's date separator in place of "/" and a
-                            ' two-digit year. The receiving side must read the same layout.
-                            sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                            ' The escaped "/" stays a slash under any culture's date separator,
+                            ' with a two-digit year. The receiving side must read the same layout.
+                            sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                             m_aCmdList.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to TwoWay later
                         End If
                     End If
@@ -69,10 +69,10 @@ Partial Public Class frmSetPCRate
                     If sPlanCode = "RACK" OrElse Expedia.UpdateCRSRates(sPlanCode) Then
                         If dtToday > m_SeasonStartDate Then  'if season has started
                             'then set start date to today
-                            sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                            sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                             m_aCmdList_EX.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to Expedia later
                         Else
-                            sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                            sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                             m_aCmdList_EX.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to Expedia later
                         End If
                     End If
@@ -88,10 +88,10 @@ Partial Public Class frmSetPCRate
                     If SynXis.UpdateCRSRates(sPlanCode) Then
                         If dtToday > m_SeasonStartDate Then  'if season has started
                             'then set start date to today
-                            sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                            sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                             m_aCmdList_SY.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to SynXis later
                         Else
-                            sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                            sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                             m_aCmdList_SY.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to SynXis later
                         End If
                     End If
@@ -108,10 +108,10 @@ Partial Public Class frmSetPCRate
                     AndAlso TravelClick.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_TC.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to TravelClick later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_TC.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to TravelClick later
                     End If
                 End If
@@ -124,10 +124,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso GenaRes.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_GR.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to GenaRes later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_GR.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to GenaRes later
                     End If
                 End If
@@ -140,10 +140,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso InnLink.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_IL.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to InnLink later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_IL.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to InnLink later
                     End If
                 End If
@@ -156,10 +156,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso WindSurfer.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_WI.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to WindSurfer later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_WI.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to WindSurfer later
                     End If
                 End If
@@ -176,10 +176,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso SiteMinder.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_SM.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to SiteMinder later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_SM.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to SiteMinder later
                     End If
                 End If
@@ -192,10 +192,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso EZ_Yield.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_EY.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to EZ_Yield later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_EY.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to EZ_Yield later
                     End If
                 End If
@@ -208,10 +208,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso Pegasus.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_PG.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to Pegasus later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_PG.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to Pegasus later
                     End If
                 End If
@@ -224,10 +224,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso MakeRes.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_MR.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to MakeRes later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_MR.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to MakeRes later
                     End If
                 End If
@@ -240,10 +240,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso InnPoints.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_IP.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to InnPoints later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_IP.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to InnPoints later
                     End If
 
@@ -257,10 +257,10 @@ Partial Public Class frmSetPCRate
                 If (drv.Row.RowState = DataRowState.Added Or drv.Row.RowState = DataRowState.Modified) AndAlso RateTiger.UpdateCRSRates(sPlanCode) Then
                     If dtToday > m_SeasonStartDate Then  'if season has started
                         'then set start date to today
-                        sCmd = Format(dtToday, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(dtToday, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_VM.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to RateTiger later
                     Else
-                        sCmd = Format(m_SeasonStartDate, "MM/dd/yy") & "~" & Format(m_SeasonEndDate, "MM/dd/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
+                        sCmd = Format(m_SeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_SeasonEndDate, "MM\/dd\/yy") & "~" & CStr(drv("RoomTypeID")) & "~" & sPlanCode
                         m_aCmdList_VM.Add(New Business.ComboArray(sCmd, 5)) 'build list of PRATE commands to send to RateTiger later
                     End If
                 End If
