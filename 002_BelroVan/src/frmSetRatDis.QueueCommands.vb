@@ -34,10 +34,10 @@ Partial Public Class frmSetRatDis
                         ' A row is queued only when the channel's UpdateCRSRates accepts its plan
                         ' code. Rows whose plan code is rejected are dropped without notice.
                         If TwoWay.UpdateCRSRates(tmplink) Then
-                            ' Command layout is start~end~0~plancode. With Format, the slash is
-                            ' the current culture's date separator, so the text follows the
-                            ' machine's regional settings.
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            ' Command layout is start~end~0~plancode. The slash is escaped in
+                            ' the format, so the text does not follow the machine's regional
+                            ' settings.
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             ' The second ComboArray argument is 5 for these range commands and 3
                             ' for the single-day commands below. Both kinds share the same
                             ' per-channel lists.
@@ -61,7 +61,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = Expedia.GetEXPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If Expedia.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListEX.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -80,7 +80,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = SynXis.GetSYPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If SynXis.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListSY.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -99,7 +99,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = TravelClick.GetTCPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If TravelClick.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListTC.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -118,7 +118,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = GenaRes.GetGRPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If GenaRes.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListGR.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -136,7 +136,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = InnLink.GetILPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If InnLink.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListIL.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -154,7 +154,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = WindSurfer.GetWIPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If WindSurfer.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListWI.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -174,7 +174,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = SiteMinder.GetSMPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If SiteMinder.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListSM.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -193,7 +193,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = EZ_Yield.GetEYPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If EZ_Yield.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListEY.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -211,7 +211,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = Pegasus.GetPGPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If Pegasus.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListPG.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -229,7 +229,7 @@ Partial Public Class frmSetRatDis
                     If dt_row.RowState = DataRowState.Added Or dt_row.RowState = DataRowState.Modified Then
                         tmplink = MakeRes.GetMRPlanCodeByDCID(dt_row("DiscountCodeID"))
                         If MakeRes.UpdateCRSRates(tmplink) Then
-                            tmpCmd = Format(SendingDate, "MM/dd/yy") & "~" & Format(EndDate, "MM/dd/yy") & "~0~" & tmplink
+                            tmpCmd = Format(SendingDate, "MM\/dd\/yy") & "~" & Format(EndDate, "MM\/dd\/yy") & "~0~" & tmplink
                             m_aCmdListMR.Add(New ComboArray(tmpCmd, 5))
                         End If
                     End If
@@ -253,7 +253,7 @@ Partial Public Class frmSetRatDis
         If Globals.LicenseKey.CRBestWestern2 Then
             ' Start and end are the same day, and the plan code field after the last tilde is left
             ' empty.
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdList.Add(New ComboArray(tmpCmd, 3))
 
         End If
@@ -261,70 +261,70 @@ Partial Public Class frmSetRatDis
 
         ' EXPEDIA 
         If Globals.LicenseKey.CRExpedia Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListEX.Add(New ComboArray(tmpCmd, 3))
         End If
         'EXPEDIA
 
         'SYNXIS
         If Globals.LicenseKey.CRSynXis Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListSY.Add(New ComboArray(tmpCmd, 3))
         End If
         'SYNXIS
 
         '+TRAVELCLICK
         If Globals.LicenseKey.CRTravelClick Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListTC.Add(New ComboArray(tmpCmd, 3))
         End If
         '+TRAVELCLICK
 
         '+GENA RES
         If Globals.LicenseKey.CRGenaRes Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListGR.Add(New ComboArray(tmpCmd, 3))
         End If
         '+GENA RES
 
         '+InnLink
         If Globals.LicenseKey.CRInnLink Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListIL.Add(New ComboArray(tmpCmd, 3))
         End If
         '+InnLink
 
         '+WindSurfer
         If Globals.LicenseKey.CRWindSurfer Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListWI.Add(New ComboArray(tmpCmd, 3))
         End If
         '+WindSurfer
 
         '+SITEMINDER
         If Globals.LicenseKey.CRSiteMinder OrElse Globals.LicenseKey.CRSiteMinder2 Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListSM.Add(New ComboArray(tmpCmd, 3))
         End If
         '+SITEMINDER
 
         '+EZ YIELD
         If Globals.LicenseKey.CREZ_Yield Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListEY.Add(New ComboArray(tmpCmd, 3))
         End If
         '+EZ YIELD
 
         '+PEGASUS
         If Globals.LicenseKey.CRPegasus Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListPG.Add(New ComboArray(tmpCmd, 3))
         End If
         '+PEGASUS
 
         '+MAKERES
         If Globals.LicenseKey.CRMakeRes Then
-            tmpCmd = Format(DayOf.Date, "MM/dd/yy") & "~" & Format(DayOf.Date, "MM/dd/yy") & "~0~"
+            tmpCmd = Format(DayOf.Date, "MM\/dd\/yy") & "~" & Format(DayOf.Date, "MM\/dd\/yy") & "~0~"
             m_aCmdListMR.Add(New ComboArray(tmpCmd, 3))
         End If
         '+MAKERES
