@@ -65,9 +65,9 @@ Partial Public Class frmSetRatMin
                 If cbMinNightByRT.Checked = False Then iRoomTypeID = 0
                 ' Fields are separated by ~ in this order: start date, end date, room type ID,
                 ' plan code, then the previous status if one is given. For room type 5 and plan
-                ' code RACK the line reads <date>~<date>~5~RACK. The / in the format is the
-                ' current culture's date separator.
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                ' code RACK the line reads <date>~<date>~5~RACK. The / in the format is escaped,
+                ' so it stays a slash under any culture's date separator.
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 ' An empty previous status adds no fifth field.
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
@@ -91,7 +91,7 @@ Partial Public Class frmSetRatMin
                 If bOpenAll Then
                     sPlanCode = ""
                     iRoomTypeID = 0
-                    sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                    sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                     If sPreviousStatus <> "" Then
                         sStatus = sStatus & "~" & sPreviousStatus
                     End If
@@ -129,7 +129,7 @@ Partial Public Class frmSetRatMin
                                         ' Each line carries the row's room type, not the season
                                         ' row's, so with room type 0 the lines differ only in plan
                                         ' code.
-                                        sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                                        sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                                         If sPreviousStatus <> "" Then
                                             sStatus = sStatus & "~" & sPreviousStatus
                                         End If
@@ -143,7 +143,7 @@ Partial Public Class frmSetRatMin
                         End If
                     Else
                         sPlanCode = "RACK"
-                        sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                        sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                         If sPreviousStatus <> "" Then
                             sStatus = sStatus & "~" & sPreviousStatus
                         End If
@@ -181,7 +181,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -217,7 +217,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -250,7 +250,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -283,7 +283,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -316,7 +316,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -352,7 +352,7 @@ Partial Public Class frmSetRatMin
                     End If
                 End If
 
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -385,7 +385,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -418,7 +418,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -451,7 +451,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -484,7 +484,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
@@ -517,7 +517,7 @@ Partial Public Class frmSetRatMin
                         sPlanCode = "NONE"
                     End If
                 End If
-                sStatus = Format(dtStartDate, "MM/dd/yy") & "~" & Format(dtEndDate, "MM/dd/yy") & "~" & iRoomTypeID & "~" & sPlanCode
+                sStatus = Format(dtStartDate, "MM\/dd\/yy") & "~" & Format(dtEndDate, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & sPlanCode
                 If sPreviousStatus <> "" Then
                     sStatus = sStatus & "~" & sPreviousStatus
                 End If
