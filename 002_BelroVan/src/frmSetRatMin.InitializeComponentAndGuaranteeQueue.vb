@@ -236,7 +236,7 @@ Partial Public Class frmSetRatMin
                 ' type.
                 If Me.cbMinNightByRT.Checked = False Then iRoomTypeID = 0
                 ' Gives "MM/dd/yy~MM/dd/yy~12~RACK"; begin and end are always the same day.
-                sCmd = Format(DtB, "MM/dd/yy") & "~" & Format(DtE, "MM/dd/yy") & "~" & iRoomTypeID & "~" & strCRSCode
+                sCmd = Format(DtB, "MM\/dd\/yy") & "~" & Format(DtE, "MM\/dd\/yy") & "~" & iRoomTypeID & "~" & strCRSCode
 
                 If strCRSCode <> "NONE" Then
                     ' RACK is queued without calling UpdateCRSGuarantee; other codes only when
