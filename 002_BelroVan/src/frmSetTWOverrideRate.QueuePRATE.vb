@@ -59,7 +59,7 @@ Partial Public Class frmSetTWOverrideRate
                             ' Start and end are both AvailDate with the time removed, so each
                             ' message covers exactly one day. For room type 7 this gives
                             ' "MM/dd/yy~MM/dd/yy~7~" with the plan field empty.
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                             ' Only the BESTWESTERN_1 XML version gets the literal RACK in the last
                             ' field. Other versions keep the trailing "~" with nothing after it.
                             If Globals.VM_TW.XMLVersion = TwoWay.eTW_XMLVERSION.BESTWESTERN_1 Then
@@ -74,7 +74,7 @@ Partial Public Class frmSetTWOverrideRate
                                 ' Four fields separated by "~": start date, end date, room type ID
                                 ' and plan code. Room type 7 with plan code CORP gives
                                 ' "MM/dd/yy~MM/dd/yy~7~CORP".
-                                strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                                strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                                 m_aCmdList.Add(New ComboArray(strCommand, 5))
                             End If
                         End If
@@ -114,14 +114,14 @@ Partial Public Class frmSetTWOverrideRate
                     ' A rack message is queued even when no plan code was found, and
                     ' UpdateCRSRates is not asked. The plan field is always empty here.
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         ' Each system has its own list, and a message added to one list is never
                         ' added to another.
                         m_aCmdList_EX.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (Expedia.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_EX.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -148,12 +148,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_SY.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (SynXis.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_SY.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -178,12 +178,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_TC.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (TravelClick.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_TC.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -208,12 +208,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_GR.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (GenaRes.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_GR.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -238,12 +238,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_IL.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (InnLink.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_IL.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -268,12 +268,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_WI.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (WindSurfer.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_WI.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -298,12 +298,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_EY.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (EZ_Yield.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_EY.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -328,12 +328,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_MR.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (MakeRes.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_MR.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -358,12 +358,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_PG.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (Pegasus.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_PG.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -389,12 +389,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_IP.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (InnPoints.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_IP.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -421,12 +421,12 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_SM.Add(New ComboArray(strCommand, 5))
                     ElseIf strPlanCode <> "" Then
                         'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                         If (SiteMinder.UpdateCRSRates(strPlanCode)) Then
-                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                            strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                             m_aCmdList_SM.Add(New ComboArray(strCommand, 5))
                         End If
                     End If
@@ -452,7 +452,7 @@ Partial Public Class frmSetTWOverrideRate
                         strPlanCode = ""
                     End If
                     If bRack Then
-                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~"
+                        strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~"
                         m_aCmdList_VM.Add(New ComboArray(strCommand, 5))
                     Else
                         ' Nesting this check inside Else has the same effect as the ElseIf used in
@@ -460,7 +460,7 @@ Partial Public Class frmSetTWOverrideRate
                         If strPlanCode <> "" Then
                             'If there is no plancode assigned to the DiscountCodeID, then there is no WK/BW Override: don't send.  If there is no plancode, we still want to send a value
                             If (InnPoints.UpdateCRSRates(strPlanCode)) Then
-                                strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM/dd/yy") & "~" & iNewRT & "~" & strPlanCode
+                                strCommand = Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & Format(CDate(drv.Item("AvailDate")).Date, "MM\/dd\/yy") & "~" & iNewRT & "~" & strPlanCode
                                 m_aCmdList_VM.Add(New ComboArray(strCommand, 5))
                             End If
                         End If
