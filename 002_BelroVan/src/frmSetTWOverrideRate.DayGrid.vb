@@ -221,7 +221,7 @@ Partial Public Class frmSetTWOverrideRate
                     Dim sAddDelData As String
                     ' Start and end are the same day, so each channel gets a one-day range, e.g.
                     ' "03/15/25~03/15/25~0~".
-                    sAddDelData = Format(mDate.Date, "MM/dd/yy") & "~" & Format(mDate.Date, "MM/dd/yy") & "~0~" & ""
+                    sAddDelData = Format(mDate.Date, "MM\/dd\/yy") & "~" & Format(mDate.Date, "MM\/dd\/yy") & "~0~" & ""
 
                     If Globals.LicenseKey.CRBestWestern2 = True Then
                         Globals.DeviceServer.sbSend(enFNCodesToTW.BestWestern_Net_Sync_Rate, sAddDelData)
