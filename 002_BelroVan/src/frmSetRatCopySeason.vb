@@ -440,8 +440,8 @@ Partial Public Class frmSetRatCopySeason
             'expedia begin xml
             Dim iRCode = 0
             Dim sPlanCode = "RACK"
-            Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendEX(enFNCodesToEX._6004_EXPEDIA_COPY_SEND_CHECK_RSPN, sPktData)
             Globals.DeviceServer.MySleep(5000)
@@ -451,8 +451,8 @@ Partial Public Class frmSetRatCopySeason
             For Each dr As DataRow In theDT.Rows
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     sPlanCode = dr("PlanCode")
-                    sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                    sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                    sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                    sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                     sPktData &= iRCode & "~" & sPlanCode & "~"
                     sPktData = sPktData & "0~"
                     Globals.DeviceServer.sbSendEX(enFNCodesToEX._6005_EXPEDIA_COPY_SEND_SMART_PRICE, sPktData)
@@ -461,8 +461,8 @@ Partial Public Class frmSetRatCopySeason
             Globals.DeviceServer.MySleep(5000)
 
             sPlanCode = "" 'send Room Offset
-            sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendEX(enFNCodesToEX._6007_EXPEDIA_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -478,8 +478,8 @@ Partial Public Class frmSetRatCopySeason
             'SynXis begin xml
             Dim iRCode = 0
             Dim sPlanCode = "RACK"
-            Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendSY(enFNCodesToSY._6004_SYNXIS_COPY_SEND_CHECK_RSPN, sPktData)
             Globals.DeviceServer.MySleep(5000)
@@ -489,8 +489,8 @@ Partial Public Class frmSetRatCopySeason
             For Each dr As DataRow In theDT.Rows
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     sPlanCode = dr("PlanCode")
-                    sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                    sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                    sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                    sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                     sPktData &= iRCode & "~" & sPlanCode & "~"
                     sPktData = sPktData & "0~"
                     Globals.DeviceServer.sbSendSY(enFNCodesToSY._6005_SYNXIS_COPY_SEND_SMART_PRICE, sPktData)
@@ -499,8 +499,8 @@ Partial Public Class frmSetRatCopySeason
             Globals.DeviceServer.MySleep(5000)
 
             sPlanCode = "" 'send Room Offset
-            sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendSY(enFNCodesToSY._6007_SYNXIS_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -515,8 +515,8 @@ Partial Public Class frmSetRatCopySeason
             'TravelClick begin xml
             Dim iRCode = 0
             Dim sPlanCode = "RACK"
-            Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendTC(enFNCodesToTC._6004_TRAVELCLICK_COPY_SEND_CHECK_RSPN, sPktData)
             Globals.DeviceServer.MySleep(5000)
@@ -526,8 +526,8 @@ Partial Public Class frmSetRatCopySeason
             For Each dr As DataRow In theDT.Rows
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     sPlanCode = dr("PlanCode")
-                    sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                    sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                    sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                    sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                     sPktData &= iRCode & "~" & sPlanCode & "~"
                     sPktData = sPktData & "0~"
                     Globals.DeviceServer.sbSendTC(enFNCodesToTC._6005_TRAVELCLICK_COPY_SEND_SMART_PRICE, sPktData)
@@ -536,8 +536,8 @@ Partial Public Class frmSetRatCopySeason
             Globals.DeviceServer.MySleep(5000)
 
             sPlanCode = "" 'send Room Offset
-            sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendTC(enFNCodesToTC._6007_TRAVELCLICK_COPY_SEND_ROOM_OFFSET, sPktData)
         End If
@@ -550,15 +550,15 @@ Partial Public Class frmSetRatCopySeason
             Dim sPlanCode As String = ""
             Dim theDT = GenaRes.GetGRRoomTypes(iVmSeasonID)
             For Each dr As DataRow In theDT.Rows
-                Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
 
                 Globals.DeviceServer.sbSendGR(enFNCodesToGR._6004_GENARES_COPY_SEND_CHECK_RSPN, sPktData)
                 Globals.DeviceServer.MySleep(5000)
 
-                sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
                 sPktData &= "0~"
 
@@ -567,8 +567,8 @@ Partial Public Class frmSetRatCopySeason
 
                 sPlanCode = ""
 
-                sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
                 Globals.DeviceServer.sbSendGR(enFNCodesToGR._6007_GENARES_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -584,15 +584,15 @@ Partial Public Class frmSetRatCopySeason
             Dim sPlanCode As String = ""
             Dim theDT = InnLink.GetILRoomTypes(iVmSeasonID)
             For Each dr As DataRow In theDT.Rows
-                Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
 
                 Globals.DeviceServer.sbSendIL(enFNCodesToIL._6004_INNLINK_COPY_SEND_CHECK_RSPN, sPktData)
                 Globals.DeviceServer.MySleep(5000)
 
-                sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
                 sPktData &= "0~"
 
@@ -601,8 +601,8 @@ Partial Public Class frmSetRatCopySeason
 
                 sPlanCode = ""
 
-                sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
                 Globals.DeviceServer.sbSendIL(enFNCodesToIL._6007_INNLINK_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -618,15 +618,15 @@ Partial Public Class frmSetRatCopySeason
             Dim sPlanCode As String = ""
             Dim theDT = WindSurfer.GetWIRoomTypes(iVmSeasonID)
             For Each dr As DataRow In theDT.Rows
-                Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
 
                 Globals.DeviceServer.sbSendWI(enFNCodesToWI._6004_WINDSURFER_COPY_SEND_CHECK_RSPN, sPktData)
                 Globals.DeviceServer.MySleep(5000)
 
-                sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
                 sPktData &= "0~"
 
@@ -635,8 +635,8 @@ Partial Public Class frmSetRatCopySeason
 
                 sPlanCode = ""
 
-                sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                 sPktData &= CStr(dr.Item(4)) & "~" & sPlanCode & "~"
                 Globals.DeviceServer.sbSendWI(enFNCodesToWI._6007_WINDSURFER_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -652,8 +652,8 @@ Partial Public Class frmSetRatCopySeason
             'SiteMinder begin xml
             Dim iRCode = 0
             Dim sPlanCode = "RACK"
-            Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendSM(enFNCodesToSM._6004_SITEMINDER_COPY_SEND_CHECK_RSPN, sPktData)
             Globals.DeviceServer.MySleep(5000)
@@ -663,8 +663,8 @@ Partial Public Class frmSetRatCopySeason
             For Each dr As DataRow In theDT.Rows
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     sPlanCode = dr("PlanCode")
-                    sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                    sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                    sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                    sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                     sPktData &= iRCode & "~" & sPlanCode & "~"
                     sPktData = sPktData & "0~"
                     Globals.DeviceServer.sbSendSM(enFNCodesToSM._6005_SITEMINDER_COPY_SEND_SMART_PRICE, sPktData)
@@ -673,8 +673,8 @@ Partial Public Class frmSetRatCopySeason
             Globals.DeviceServer.MySleep(5000)
 
             sPlanCode = "" 'send Room Offset
-            sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendSM(enFNCodesToSM._6007_SITEMINDER_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -688,8 +688,8 @@ Partial Public Class frmSetRatCopySeason
             'EZ_Yield begin xml
             Dim iRCode = 0
             Dim sPlanCode = "RACK"
-            Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendEY(enFNCodesToEY._6004_EZ_YIELD_COPY_SEND_CHECK_RSPN, sPktData)
             Globals.DeviceServer.MySleep(5000)
@@ -699,8 +699,8 @@ Partial Public Class frmSetRatCopySeason
             For Each dr As DataRow In theDT.Rows
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     sPlanCode = dr("PlanCode")
-                    sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                    sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                    sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                    sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                     sPktData &= iRCode & "~" & sPlanCode & "~"
                     sPktData = sPktData & "0~"
                     Globals.DeviceServer.sbSendEY(enFNCodesToEY._6005_EZ_YIELD_COPY_SEND_SMART_PRICE, sPktData)
@@ -709,8 +709,8 @@ Partial Public Class frmSetRatCopySeason
             Globals.DeviceServer.MySleep(5000)
 
             sPlanCode = "" 'send Room Offset
-            sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendEY(enFNCodesToEY._6007_EZ_YIELD_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -725,8 +725,8 @@ Partial Public Class frmSetRatCopySeason
             'Pegasus begin xml
             Dim iRCode = 0
             Dim sPlanCode = "RACK"
-            Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendPG(enFNCodesToPG._6004_PEGASUS_COPY_SEND_CHECK_RSPN, sPktData)
             Globals.DeviceServer.MySleep(5000)
@@ -736,8 +736,8 @@ Partial Public Class frmSetRatCopySeason
             For Each dr As DataRow In theDT.Rows
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     sPlanCode = dr("PlanCode")
-                    sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                    sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                    sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                    sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                     sPktData &= iRCode & "~" & sPlanCode & "~"
                     sPktData = sPktData & "0~"
                     Globals.DeviceServer.sbSendPG(enFNCodesToPG._6005_PEGASUS_COPY_SEND_SMART_PRICE, sPktData)
@@ -746,8 +746,8 @@ Partial Public Class frmSetRatCopySeason
             Globals.DeviceServer.MySleep(5000)
 
             sPlanCode = "" 'send Room Offset
-            sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendPG(enFNCodesToPG._6007_PEGASUS_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -763,8 +763,8 @@ Partial Public Class frmSetRatCopySeason
             'MakeRes begin xml
             Dim iRCode = 0
             Dim sPlanCode = "RACK"
-            Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendMR(enFNCodesToMR._6004_MAKERES_COPY_SEND_CHECK_RSPN, sPktData)
             Globals.DeviceServer.MySleep(5000)
@@ -774,8 +774,8 @@ Partial Public Class frmSetRatCopySeason
             For Each dr As DataRow In theDT.Rows
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     sPlanCode = dr("PlanCode")
-                    sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                    sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                    sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                    sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                     sPktData &= iRCode & "~" & sPlanCode & "~"
                     sPktData = sPktData & "0~"
                     Globals.DeviceServer.sbSendMR(enFNCodesToMR._6005_MAKERES_COPY_SEND_SMART_PRICE, sPktData)
@@ -784,8 +784,8 @@ Partial Public Class frmSetRatCopySeason
             Globals.DeviceServer.MySleep(5000)
 
             sPlanCode = "" 'send Room Offset
-            sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendMR(enFNCodesToMR._6007_MAKERES_COPY_SEND_ROOM_OFFSET, sPktData)
 
@@ -805,16 +805,16 @@ Partial Public Class frmSetRatCopySeason
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     Dim sPlanCode = Trim(dr("PlanCode"))
                     If Not IsDBNull(dr("UpdateCRSStatus")) AndAlso CBool(dr("UpdateCRSStatus")) Then
-                        Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-                        sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                        Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+                        sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                         sPktData &= iRCode & "~" & sPlanCode & "~"
                         Globals.DeviceServer.sbSendIP(enFNCodesToIP._6004_RESERVIT_COPY_SEND_CHECK_RSPN, sPktData)
                         Globals.DeviceServer.MySleep(3000)
                     End If
 
                     If Not IsDBNull(dr("UpdateCRSRates")) AndAlso CBool(dr("UpdateCRSRates")) Then
-                        Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-                        sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                        Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+                        sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                         sPktData &= iRCode & "~" & sPlanCode & "~"
                         sPktData = sPktData & "0~"
                         Globals.DeviceServer.sbSendIP(enFNCodesToIP._6005_RESERVIT_COPY_SEND_SMART_PRICE, sPktData)
@@ -832,8 +832,8 @@ Partial Public Class frmSetRatCopySeason
             '- begin
             Dim iRCode = 0
             Dim sPlanCode = "RACK"
-            Dim sPktData As String = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            Dim sPktData As String = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendVM(enFNCodesToVM._6004_BELROVAN_COPY_SEND_CHECK_RSPN, sPktData)
             Globals.DeviceServer.MySleep(5000)
@@ -843,8 +843,8 @@ Partial Public Class frmSetRatCopySeason
             For Each dr As DataRow In theDT.Rows
                 If Not IsDBNull(dr("PlanCode")) AndAlso Not (Trim(dr("PlanCode")) = "") Then
                     sPlanCode = dr("PlanCode")
-                    sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-                    sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+                    sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+                    sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
                     sPktData &= iRCode & "~" & sPlanCode & "~"
                     sPktData = sPktData & "0~"
                     Globals.DeviceServer.sbSendVM(enFNCodesToVM._6005_BELROVAN_COPY_SEND_SMART_PRICE, sPktData)
@@ -853,8 +853,8 @@ Partial Public Class frmSetRatCopySeason
             Globals.DeviceServer.MySleep(5000)
 
             sPlanCode = "" 'send Room Offset
-            sPktData = Format((sdateStart), "MM/dd/yy") & "~"
-            sPktData &= Format((sdateEnd), "MM/dd/yy") & "~"
+            sPktData = Format((sdateStart), "MM\/dd\/yy") & "~"
+            sPktData &= Format((sdateEnd), "MM\/dd\/yy") & "~"
             sPktData &= iRCode & "~" & sPlanCode & "~"
             Globals.DeviceServer.sbSendVM(enFNCodesToVM._6007_BELROVAN_COPY_SEND_ROOM_OFFSET, sPktData)
             '- end
