@@ -34,9 +34,9 @@ Partial Public Class frmSetIntAccBWTW
                 ' the same row do nothing.
                 If e.OldRange.r2 <> e.NewRange.r2 And grdSeasons.Rows.Count > 1 Then
 
-                    ' Row is still the row being left. Zero or less means no season was selected,
+                    ' The row being entered is tested. Zero or less means no season is selected,
                     ' so everything is reset.
-                    If grdSeasons.Row > 0 Then
+                    If e.NewRange.r2 > 0 Then
 
                         ' Picking the current season again skips both the apply and the reload. An
                         ' ID of -1 marks an unsaved season row, which is handled below.
@@ -360,14 +360,14 @@ Partial Public Class frmSetIntAccBWTW
                     End If
 
                     'call it's add command
-                    sSeasonEnd = Format(CDate(grdSeasons.Item(row, 1)), "MM/dd/yy") & _
+                    sSeasonEnd = Format(CDate(grdSeasons.Item(row, 1)), "MM\/dd\/yy") & _
                         "~" & _
-                        Format(CDate(grdSeasons.Item(row, 2)), "MM/dd/yy") _
+                        Format(CDate(grdSeasons.Item(row, 2)), "MM\/dd\/yy") _
                         & "~0~RACK"
 
                     ' The command text is the start and end dates as MM/dd/yy, joined by "~" and
-                    ' followed by "~0~RACK". The "/" in the format takes the current culture's
-                    ' date separator.
+                    ' followed by "~0~RACK". The "/" is escaped in the format, so it stays a slash
+                    ' under any culture's date separator.
                     dtSeasonUpd.Rows.Add(dr)
                     ' Inserting at index 0 puts each command ahead of earlier ones, so the list
                     ' ends up in reverse grid-row order.
@@ -425,9 +425,9 @@ Partial Public Class frmSetIntAccBWTW
                         End If
 
                         'call it's add command
-                        sSeasonEnd = Format(CDate(grdSeasons.Item(row, 1)), "MM/dd/yy") & _
+                        sSeasonEnd = Format(CDate(grdSeasons.Item(row, 1)), "MM\/dd\/yy") & _
                             "~" & _
-                            Format(CDate(grdSeasons.Item(row, 2)), "MM/dd/yy") _
+                            Format(CDate(grdSeasons.Item(row, 2)), "MM\/dd\/yy") _
                             & "~0~RACK"
 
                         m_aCmdList.Insert(0, New ComboArray(sSeasonEnd, 4))
