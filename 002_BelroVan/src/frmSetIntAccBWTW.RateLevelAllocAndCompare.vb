@@ -168,7 +168,7 @@ Partial Public Class frmSetIntAccBWTW
                             For Each drwEdit In dvEdit
                                 ' Command layout is start~end~room type~code, with dates as
                                 ' MM/dd/yy; for all room types the third field is -1.
-                                sCmd = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iVMRTID) & "~" & CStr(grdTWRateLevelAlloc.Item(i, 2))
+                                sCmd = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iVMRTID) & "~" & CStr(grdTWRateLevelAlloc.Item(i, 2))
                                 ' Inserting at index 0 puts the newest command first in the list.
                                 m_aCmdList.Insert(0, New ComboArray(sCmd, 3))
 
@@ -177,7 +177,7 @@ Partial Public Class frmSetIntAccBWTW
                                 drwEdit.EndEdit()
                             Next
                         Else
-                            sCmd = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iVMRTID) & "~" & CStr(grdTWRateLevelAlloc.Item(i, 2))
+                            sCmd = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iVMRTID) & "~" & CStr(grdTWRateLevelAlloc.Item(i, 2))
                             m_aCmdList.Insert(0, New ComboArray(sCmd, 3))
 
                             m_RowRT = grdTWRT.Row
@@ -214,7 +214,7 @@ Partial Public Class frmSetIntAccBWTW
 
                     ElseIf CInt(grdTWRateLevelAlloc.Item(i, 0)) = -1 Then
                         If CBool(grdTWRateLevelAlloc.Item(i, 1)) Then
-                            sCmd = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(iVMRTID) & "~" & CStr(grdTWRateLevelAlloc.Item(i, 2))
+                            sCmd = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(iVMRTID) & "~" & CStr(grdTWRateLevelAlloc.Item(i, 2))
                             m_aCmdList.Insert(0, New ComboArray(sCmd, 3))
                             blnUpd = True
 
