@@ -175,8 +175,7 @@ Partial Public Class frmSetIntAccBWTW
         'Segments:TABLE marketsegment
         Try
             ' Each list is built in its own Try, so one failing table does not stop the rest. A
-            ' list left unset here makes sbFillF stop at its loop, so later grid columns get no
-            ' DataMap.
+            ' list left unset here is skipped by sbFillF, so only its own columns get an empty DataMap.
             marrMktSeg = BelroVan.Business.Utility.BuildComboArray("SalesMarketSegment", "MarketSegment", "MarketSegID", "", "", "SegmentActive=1", "", True)
             ' The blank entry with ID -1 goes first, so a stored -1 shows as an empty choice.
             marrMktSeg.Insert(0, New BelroVan.Business.ComboArray("", -1))
@@ -328,12 +327,16 @@ Partial Public Class frmSetIntAccBWTW
         Dim cbocboRateLevel As ComboArray
         Dim cbocboStatus As ComboArray
 
-        ' ListDictionary.Add throws on a duplicate key, and one Try covers every list. A table row
-        ' whose ID equals the inserted blank ID (-1, or 0 for status) stops all mappings after it.
+        ' A list whose query failed in SetupComboBoxes is Nothing and is skipped, so the DataMap
+        ' assignments below still run. ListDictionary.Add throws on a duplicate key, and one Try
+        ' covers every list. A table row whose ID equals the inserted blank ID (-1, or 0 for
+        ' status) stops all mappings after it.
         Try
-            For Each cboRoom In marrRoomType
-                lstRoom.Add(cboRoom.ID, cboRoom.Description)
-            Next
+            If Not marrRoomType Is Nothing Then
+                For Each cboRoom In marrRoomType
+                    lstRoom.Add(cboRoom.ID, cboRoom.Description)
+                Next
+            End If
 
             For Each cboYesNo In marrYesNo
                 lstYesNo.Add(cboYesNo.ID, cboYesNo.Description)
@@ -347,29 +350,41 @@ Partial Public Class frmSetIntAccBWTW
                 lstTier.Add(cboTier.ID, cboTier.Description)
             Next
 
-            For Each cboCXLCode In marrCXLCode
-                lstCXLCode.Add(cboCXLCode.ID, cboCXLCode.Description)
-            Next
+            If Not marrCXLCode Is Nothing Then
+                For Each cboCXLCode In marrCXLCode
+                    lstCXLCode.Add(cboCXLCode.ID, cboCXLCode.Description)
+                Next
+            End If
 
-            For Each cboConfirmCode In marrConfirmCode
-                lstConfirmCode.Add(cboConfirmCode.ID, cboConfirmCode.Description)
-            Next
+            If Not marrConfirmCode Is Nothing Then
+                For Each cboConfirmCode In marrConfirmCode
+                    lstConfirmCode.Add(cboConfirmCode.ID, cboConfirmCode.Description)
+                Next
+            End If
 
-            For Each cboPlanCode In marrPlanCode
-                lstPlanCode.Add(cboPlanCode.ID, cboPlanCode.Description)
-            Next
+            If Not marrPlanCode Is Nothing Then
+                For Each cboPlanCode In marrPlanCode
+                    lstPlanCode.Add(cboPlanCode.ID, cboPlanCode.Description)
+                Next
+            End If
 
-            For Each cboDiscount In marrDiscount
-                lstDiscount.Add(cboDiscount.ID, cboDiscount.Description)
-            Next
+            If Not marrDiscount Is Nothing Then
+                For Each cboDiscount In marrDiscount
+                    lstDiscount.Add(cboDiscount.ID, cboDiscount.Description)
+                Next
+            End If
 
-            For Each cbocboRateLevel In marrRateLevel
-                lstRateLevel.Add(cbocboRateLevel.ID, cbocboRateLevel.Description)
-            Next
+            If Not marrRateLevel Is Nothing Then
+                For Each cbocboRateLevel In marrRateLevel
+                    lstRateLevel.Add(cbocboRateLevel.ID, cbocboRateLevel.Description)
+                Next
+            End If
 
-            For Each cbocboStatus In marrStatus
-                lstStatus.Add(cbocboStatus.ID, cbocboStatus.Description)
-            Next
+            If Not marrStatus Is Nothing Then
+                For Each cbocboStatus In marrStatus
+                    lstStatus.Add(cbocboStatus.ID, cbocboStatus.Description)
+                Next
+            End If
 
             ' The column numbers must match the layout built by SetupTwoWaygrids, which Load runs
             ' before this.
