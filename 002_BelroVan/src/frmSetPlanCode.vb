@@ -866,9 +866,6 @@ Public Class frmSetPlanCode
                 ' the Delete key are deleted from the database here too, not only on OK.
                 Business.TwoWay.UpdateTable(mdtPlanCodes.GetChanges)
                 mdtPlanCodes.AcceptChanges()
-                ' Rebuilding the grid reloads from the database, so unsaved edits in other grid
-                ' rows are dropped at this point.
-                Call SetupGrid()
             End If
 
             frm.Dispose()
