@@ -44,7 +44,7 @@ Partial Public Class frmSetIntAccBWTW
         grdTWRT.Cols(2).TextAlignFixed = TextAlignEnum.CenterCenter
         grdTWRT.Cols(3).TextAlignFixed = TextAlignEnum.CenterCenter
         grdTWRT.Cols(1).TextAlign = TextAlignEnum.LeftCenter
-        grdTWRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
+        grdTWRT.Cols(2).TextAlign = TextAlignEnum.RightCenter
         grdTWRT.Cols(3).TextAlign = TextAlignEnum.RightCenter
 
         PaintGrid(grdTWRT, 0, 1, 0, grdTWRT.Cols.Count - 1, -1, -1, -1, -1)
