@@ -246,11 +246,10 @@ Partial Public Class frm_SYSetIntAcc
                     Else
                         dr("Reopen") = 0
                     End If
-                    ' Builds "start~end~0~RACK" with two-digit years. In a .NET format string "/"
-                    ' is the current culture's date separator, so the text only has slashes under
-                    ' cultures that use them.
-                    dr("SyCommandSeq") = Format(CDate(Me.grdSeasons.Item(i, 1)), "MM/dd/yy") & "~" _
-                                        & Format(CDate(Me.grdSeasons.Item(i, 2)), "MM/dd/yy") & "~0~RACK"
+                    ' Builds "start~end~0~RACK" with two-digit years. The slashes are escaped in the
+                    ' format string, so they stay slashes under any culture's date separator.
+                    dr("SyCommandSeq") = Format(CDate(Me.grdSeasons.Item(i, 1)), "MM\/dd\/yy") & "~" _
+                                        & Format(CDate(Me.grdSeasons.Item(i, 2)), "MM\/dd\/yy") & "~0~RACK"
                     dt.Rows.Add(dr)
                     bSaveNeeded = True
                 Else  ''case row updated
@@ -291,8 +290,8 @@ Partial Public Class frm_SYSetIntAcc
                         Else
                             drV("Reopen") = 0
                         End If
-                        drV("SyCommandSeq") = Format(CDate(Me.grdSeasons.Item(i, 1)), "MM/dd/yy") & "~" _
-                        & Format(CDate(Me.grdSeasons.Item(i, 2)), "MM/dd/yy") & "~0~RACK"
+                        drV("SyCommandSeq") = Format(CDate(Me.grdSeasons.Item(i, 1)), "MM\/dd\/yy") & "~" _
+                        & Format(CDate(Me.grdSeasons.Item(i, 2)), "MM\/dd\/yy") & "~0~RACK"
                         drV.EndEdit()
                         bSaveNeeded = True
                     Next
