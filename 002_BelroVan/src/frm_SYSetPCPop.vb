@@ -242,18 +242,18 @@ Public Class frm_SYSetPCPop
                                     AndAlso CBool(dtPlanCodeInfo.Rows(0).Item("UpdateCRSStatus")) = True Then
                                         ' for the time being VM allows only a single day to send, for GDS hotel it's all record
                                         ' for CRS (Synxis), it's a range of bookings
-                                        strData = Format(dtBDate.Date, "MM/dd/yy") & "~" 'Departure start date
+                                        strData = Format(dtBDate.Date, "MM\/dd\/yy") & "~" 'Departure start date
                                         ' The fields are joined by "~", each with a trailing "~".
                                         ' The 6004 message leaves the rate plan field empty, and
                                         ' the 6007 message carries strSYPlanCode. Both are sent
                                         ' per ticked room type, after all of its seasons have been
                                         ' updated.
-                                        strData = strData & Format(dtEDate.Date, "MM/dd/yy") & "~" 'Departure end date
+                                        strData = strData & Format(dtEDate.Date, "MM\/dd\/yy") & "~" 'Departure end date
                                         strData = strData & intVMRTID & "~" 'Room type by vm rt
                                         strData = strData & "~" 'rate plan
                                         Business.Globals.DeviceServer.sbSendSY(Business.enFNCodesToSY.FnSY6004UpdateHotelPub, strData)
-                                        strData = Format(dtBDate.Date, "MM/dd/yy") & "~" 'Departure start date
-                                        strData = strData & Format(dtEDate.Date, "MM/dd/yy") & "~" 'Departure end date
+                                        strData = Format(dtBDate.Date, "MM\/dd\/yy") & "~" 'Departure start date
+                                        strData = strData & Format(dtEDate.Date, "MM\/dd\/yy") & "~" 'Departure end date
                                         strData = strData & intVMRTID & "~" 'Room type by vm rt
                                         strData = strData & strSYPlanCode & "~" 'rate plan
                                         Business.Globals.DeviceServer.sbSendSY(Business.enFNCodesToSY.FnSY6007UpdateHotelPackRatePub, strData)
@@ -262,8 +262,8 @@ Public Class frm_SYSetPCPop
                                     'Hotel Rates Update for Synxis
                                     If Not IsDBNull(dtPlanCodeInfo.Rows(0).Item("UpdateCRSRates")) _
                                     AndAlso CBool(dtPlanCodeInfo.Rows(0).Item("UpdateCRSRates")) = True Then
-                                        strData = Format(dtBDate.Date, "MM/dd/yy") & "~" 'Departure start date
-                                        strData = strData & Format(dtEDate.Date, "MM/dd/yy") & "~" 'Departure end date
+                                        strData = Format(dtBDate.Date, "MM\/dd\/yy") & "~" 'Departure start date
+                                        strData = strData & Format(dtEDate.Date, "MM\/dd\/yy") & "~" 'Departure end date
                                         strData = strData & intVMRTID & "~" 'Room type by vm rt
                                         strData = strData & strSYPlanCode & "~" 'rate plan
                                         ' "0~" is the source code field; 0 updates all sources.
@@ -304,10 +304,10 @@ Public Class frm_SYSetPCPop
                         ' AO Enhancement - Send RateInfo Update to Shell
                         Case PopulateMode.Populate
                             ' do following to ensure the ratePlan option is enabled for property
-                            strData = Format(dtBDate.Date, "MM/dd/yy") & "~" 'Departure start date
+                            strData = Format(dtBDate.Date, "MM\/dd\/yy") & "~" 'Departure start date
                             ' Sent once after every room type has been processed, not per row. The
                             ' room type field is 0 so that all room types are covered.
-                            strData = strData & Format(dtEDate.Date, "MM/dd/yy") & "~" 'Departure end date
+                            strData = strData & Format(dtEDate.Date, "MM\/dd\/yy") & "~" 'Departure end date
                             strData = strData & "0~" 'all or specificied room type by vm rt; 0 will update for ALL roomtypes
                             strData = strData & strSYPlanCode & "~" 'rate plan
                             Business.Globals.DeviceServer.sbSendSY(Business.enFNCodesToSY.FnSY6006UpdateHotelRInfLastUpDate, strData)
