@@ -3,7 +3,11 @@ Option Compare Text
 Partial Public Class frm_SYSetIntAcc
     Inherits System.Windows.Forms.Form
 
+    Private m_bSaveFailed As Boolean
+
     Private Sub sbSaveData()
+
+        m_bSaveFailed = False
 
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then
             ' -1 matches the blank first entry that SetupComboBoxes gives each list, so "nothing
@@ -67,6 +71,7 @@ Partial Public Class frm_SYSetIntAcc
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            m_bSaveFailed = True
         End Try
 
         ' This runs even when the save above was skipped or failed.
@@ -250,12 +255,14 @@ Partial Public Class frm_SYSetIntAcc
         Dim dmConfirmLst As New Specialized.ListDictionary
         Dim dmDiscLst As New Specialized.ListDictionary
         Dim dmPlanCodeLst As New Specialized.ListDictionary
-        ' One Try covers every list. A null list, or a duplicate ID (ListDictionary.Add throws on
-        ' a repeated key), stops all the DataMap assignments that follow.
+        ' One Try covers every list. A list that failed to build (Nothing) is skipped, and a
+        ' duplicate ID keeps the last description, so the DataMap assignments that follow still run.
         Try
-            For Each li As Business.ComboArray In marrRoomType
-                dmRTLst.Add(li.ID, li.Description)
-            Next li
+            If Not marrRoomType Is Nothing Then
+                For Each li As Business.ComboArray In marrRoomType
+                    dmRTLst(li.ID) = li.Description
+                Next li
+            End If
             For Each li As Business.ComboArray In marrYesNo
                 dmBooleanLst.Add(li.ID, li.Description)
             Next li
@@ -266,18 +273,26 @@ Partial Public Class frm_SYSetIntAcc
                 dmTierLst.Add(li.ID, li.Description)
             Next li
 
-            For Each li As Business.ComboArray In marrCXLCode
-                dmCXLLst.Add(li.ID, li.Description)
-            Next li
-            For Each li As Business.ComboArray In marrConfirmCode
-                dmConfirmLst.Add(li.ID, li.Description)
-            Next li
-            For Each li As Business.ComboArray In marrPlanCode
-                dmPlanCodeLst.Add(li.ID, li.Description)
-            Next li
-            For Each li As Business.ComboArray In marrDiscount
-                dmDiscLst.Add(li.ID, li.Description)
-            Next li
+            If Not marrCXLCode Is Nothing Then
+                For Each li As Business.ComboArray In marrCXLCode
+                    dmCXLLst(li.ID) = li.Description
+                Next li
+            End If
+            If Not marrConfirmCode Is Nothing Then
+                For Each li As Business.ComboArray In marrConfirmCode
+                    dmConfirmLst(li.ID) = li.Description
+                Next li
+            End If
+            If Not marrPlanCode Is Nothing Then
+                For Each li As Business.ComboArray In marrPlanCode
+                    dmPlanCodeLst(li.ID) = li.Description
+                Next li
+            End If
+            If Not marrDiscount Is Nothing Then
+                For Each li As Business.ComboArray In marrDiscount
+                    dmDiscLst(li.ID) = li.Description
+                Next li
+            End If
 
             'Allocation
             Me.grdSyAlloc.Cols(2).DataMap = dmPlanCodeLst
@@ -320,7 +335,7 @@ Partial Public Class frm_SYSetIntAcc
         Catch
         End Try
         ' These reads are outside a Try. A missing row or a DBNull value throws to the caller, and
-        ' in Load that skips the field enablement that follows.
+        ' Load shows the error.
         txtID.Text = CStr(mdtDevice_CR.Rows(0).Item("hotel_id"))
         txtURLUpdate.Text = CStr(mdtDevice_CR.Rows(0).Item("URL_Update"))
         txtURLRequest.Text = CStr(mdtDevice_CR.Rows(0).Item("URL_Request"))
@@ -397,8 +412,9 @@ Partial Public Class frm_SYSetIntAcc
 
     Private Sub pbUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbUpdate.Click
         ' Saving first means the server reads the values just entered when it is told to send
-        ' updates.
+        ' updates. It is not told when the save failed.
         Call sbSaveData()
+        If m_bSaveFailed Then Exit Sub
         Business.Globals.DeviceServer.sbSend(Business.enFNCodesToSRV.fnInterfaceToCallBWSDataFromFile, "CRY")
     End Sub
 
