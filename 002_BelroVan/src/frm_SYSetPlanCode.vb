@@ -193,7 +193,7 @@ Public Class frm_SYSetPlanCode
     End Sub
 
     ''' <summary>
-    ''' Each lookup is loaded on its own. A failure in one is ignored and leaves that list unset, so
+    ''' Each lookup is loaded on its own. A failure in one is ignored and leaves that list empty, so
     ''' the others still load.
     ''' </summary>
     Private Sub SetupComboBoxes()
