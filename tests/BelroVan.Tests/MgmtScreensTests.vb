@@ -1378,6 +1378,30 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' The SynXis set-up: a season saved where the date separator is not a slash keeps the dates
+    ''' of its command with slashes.
+    ''' </summary>
+    <Fact>
+    Public Sub SynXisSeasonCommandKeepsItsSlashesWhereTheDateSeparatorIsADot()
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'LOW', 'Low 2027', '2027-01-05', '2027-06-30')")
+        SQLServer.ExecSQL("INSERT INTO SY_Season (SY_SeasonID, SeasonID, Reopen) VALUES (1, 1, 0)")
+        Dim oCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Using frm As New frm_SYSetIntAcc
+            Dim seen As List(Of String) = Answering(Sub() frm.Show())
+            Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdSeasons")
+            grd(1, 10) = True
+            Try
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                Run(frm, "ApplySeasons")
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = oCulture
+            End Try
+        End Using
+        Assert.Equal("01/05/27~06/30/27~0~RACK", CStr(Scalar("SELECT SyCommandSeq FROM SY_Season WHERE SY_SeasonID = 1")))
+    End Sub
+
+    ''' <summary>
     ''' The Spesometro set-up, left for another screen of the management window (as the main window
     ''' opens it), keeps the thresholds typed; one left empty is stored as none.
     ''' </summary>
