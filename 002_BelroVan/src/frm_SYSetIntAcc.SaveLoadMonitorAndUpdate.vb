@@ -6,6 +6,9 @@ Partial Public Class frm_SYSetIntAcc
     Private m_bSaveFailed As Boolean
 
     Private Sub sbSaveData()
+        ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
 
         m_bSaveFailed = False
 
@@ -103,6 +106,7 @@ Partial Public Class frm_SYSetIntAcc
             mdtSeasons.Clear()
         End If
         mdtSeasons = Business.SynXis.GetSySeasonView(0)
+        Dim bFilled As Boolean = False
         Try
             ' The flag is true only while the grids are set up and ShowSY runs. It is cleared
             ' before the screen is filled.
@@ -115,6 +119,7 @@ Partial Public Class frm_SYSetIntAcc
             m_bFirstInit = False
 
             Me.sbFillScreen()
+            bFilled = True
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -132,8 +137,8 @@ Partial Public Class frm_SYSetIntAcc
             txtURLRequest.Enabled = False
             chkTA.Enabled = False
         End If
-        ' Set even when loading failed inside the Try above.
-        Me.bFormLoaded = True
+        ' The form counts as loaded only when the Try above completed.
+        Me.bFormLoaded = bFilled
     End Sub
 
     Private Sub SetupComboBoxes()
