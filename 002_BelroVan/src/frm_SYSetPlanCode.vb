@@ -768,9 +768,6 @@ Public Class frm_SYSetPlanCode
                     dtChanges.ImportRow(drv.Row)
                     Business.SynXis.UpdateTable(dtChanges)
                     drv.Row.AcceptChanges()
-                    ' The reload shows the saved tax values, and unsaved grid edits are replaced
-                    ' by stored values.
-                    SetupGrid()
                 End If
                 frmFroReserve.Dispose()
                 drv = Nothing
