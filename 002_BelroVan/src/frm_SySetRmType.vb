@@ -235,7 +235,7 @@ Public Class frm_SySetRmType
                     rowIns.Item("SY_RoomType") = CStr(grdSyRT.Item(iLoop, 3))
                     rowIns.Item("RoomQualifier") = CStr(grdSyRT.Item(iLoop, 4))
                     rowIns.Item("MealCode") = CStr(grdSyRT.Item(iLoop, 5))
-                    rowIns.Item("MaxAdults") = CInt(grdSyRT.Item(iLoop, 6))
+                    rowIns.Item("MaxAdults") = If(IsNumeric(grdSyRT.Item(iLoop, 6)), CInt(grdSyRT.Item(iLoop, 6)), 0)
                     rowIns.Item("VM_RoomTypeID") = CInt(grdSyRT.Item(iLoop, 1))
                     dtChanges.Rows.Add(rowIns)
                     bMadeChanges = True
