@@ -84,12 +84,13 @@ Partial Public Class frm_WISetIntAcc
    End Sub
 
    Protected Overrides Sub OnClosed(e As System.EventArgs)
-      ' Every close saves, and there is no path that discards changes.
+      ' Every close saves; the settings fields are written only when they loaded in full.
       sbSaveData()
       MyBase.OnClosed(e)
    End Sub
 
    Private m_bSaveFailed As Boolean
+   Private m_bSettingsFilled As Boolean
 
    Private Sub sbSaveData()
       m_bSaveFailed = False
@@ -110,7 +111,9 @@ Partial Public Class frm_WISetIntAcc
          MsgBox(m_sMsg_99_WindSurfer_Property_ID_has_been_left_blank)
       End If
 
-      If Not (mdtDevice_CR Is Nothing) Then
+      ' The fields are written back only once sbFillScreen has filled them all, so a load that
+      ' failed partway does not store its blanks over the saved settings.
+      If Not (mdtDevice_CR Is Nothing) AndAlso m_bSettingsFilled Then
          If mdtDevice_CR.Rows.Count > 0 Then
             mdtDevice_CR.Rows(0).Item("hotel_id") = txtID.Text
             mdtDevice_CR.Rows(0).Item("URL_Update") = txtURLUpdate.Text
@@ -424,6 +427,7 @@ Partial Public Class frm_WISetIntAcc
    End Sub
 
    Private Sub sbFillScreen()
+      m_bSettingsFilled = False
       sbFillF()
       mdtDevice_CR = Globals.Tables.DeviceInterface_CR(" WHERE TYPE = 'CRF' ")
       mdtDeviceIPC = Globals.Tables.DeviceInterfacePostingCodes("WHERE INTID = 28")
@@ -459,6 +463,7 @@ Partial Public Class frm_WISetIntAcc
       ' The value is loaded even when the box is hidden, so sbSaveData writes it back unchanged
       ' for other users.
       ChkSyncRatesNightly.Checked = CBool(mdtDevice_CR.Rows(0).Item("Sync_Rates_Nightly"))
+      m_bSettingsFilled = True
 
    End Sub
 
