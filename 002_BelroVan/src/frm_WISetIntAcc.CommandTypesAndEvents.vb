@@ -81,10 +81,10 @@ Partial Public Class frm_WISetIntAcc
     End Sub
 
     Private Sub pbCopy_Click(sender As Object, e As EventArgs) Handles pbCopy.Click
-        Dim frmRatCopy As New frm_ILSetRatCopy
-
         ' With no season selected (ID of 0 or less), there is nothing to copy from.
         If m_iSelectedVMSeasonID <= 0 Then Exit Sub
+
+        Dim frmRatCopy As New frm_ILSetRatCopy
 
         Cursor.Current = Cursors.WaitCursor
         ' Pending discount, room type and season edits are applied and saved first, so the copy
