@@ -651,9 +651,6 @@ Public Class frm_WISetPlanCode
                     dtChanges.ImportRow(rowView.Row)
                     Expedia.UpdateTable(dtChanges)
                     rowView.Row.AcceptChanges()
-                    ' Grid edits not yet passed through SaveRecords are not in mdtPlanCodes, so
-                    ' this reload replaces them with the stored values.
-                    SetupGrid()
                 End If
                 frmFroTax.Dispose()
                 rowView = Nothing
