@@ -176,7 +176,6 @@ Public Class frm_WISetRmType
                     If e.Row <> lite Then
                         If grdILRT.Item(e.Row, 1) = grdILRT.Item(lite, 1) Then
                             MsgBox("Please selected diferent Room Type.", MsgBoxStyle.Exclamation, "Warning")
-                            m_bGaveWarning = True
                             grdILRT.Item(e.Row, 1) = ""
                             Exit For
                         End If
