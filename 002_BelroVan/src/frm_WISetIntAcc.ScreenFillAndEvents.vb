@@ -216,6 +216,7 @@ Partial Public Class frm_WISetIntAcc
             Dim frmWISetPlanCode As New frm_WISetPlanCode
             frmWISetPlanCode.StartingLoc = Me.PointToScreen(Me.Location)
             frmWISetPlanCode.ShowDialog()
+            frmWISetPlanCode.Dispose()
 
             'Apply Discounts to Grid
             'Call the Save Sub which commits the changes to disk
@@ -391,6 +392,7 @@ Partial Public Class frm_WISetIntAcc
             Dim frmWTSetAva As New frm_WIFrotoAva
             frmWTSetAva.StartingLoc = Me.PointToScreen(Me.Location)
             frmWTSetAva.ShowDialog()
+            frmWTSetAva.Dispose()
         End If
 
     End Sub
@@ -442,6 +444,7 @@ Partial Public Class frm_WISetIntAcc
             frmWTSetRmType.Location = Me.PointToScreen(Me.Location)
             frmWTSetRmType.BringToFront()
             frmWTSetRmType.ShowDialog()
+            frmWTSetRmType.Dispose()
 
             'Apply Discounts to Grid
             'Call the Save Sub which commits the changes to disk
