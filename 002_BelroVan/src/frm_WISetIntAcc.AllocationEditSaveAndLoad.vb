@@ -316,13 +316,15 @@ Partial Public Class frm_WISetIntAcc
       Try
          marrConfirmCode = Utility.BuildComboArray("WI_ConfirmationCode", "ConfCode", "WI_ConfirmationCodeID", "", "", "", "ConfCode", True)
          marrConfirmCode.Insert(0, New ComboArray("", -1))
-      Catch
+      Catch ex As Exception
+         MsgBox("Error loading Confirmation Codes:" & vbCrLf & ex.Message)
       End Try
 
       Try
          marrCXLCode = Utility.BuildComboArray("WI_CXLCode", "CodeDesc", "WI_CXLCodeID", "", "", "", "ListOrderID", True)
          marrCXLCode.Insert(0, New ComboArray("", -1))
-      Catch
+      Catch ex As Exception
+         MsgBox("Error loading Cancel Codes:" & vbCrLf & ex.Message)
       End Try
 
       Try
