@@ -1469,6 +1469,19 @@ Public Class MgmtScreensTests
         Assert.Equal("Sign below.", Scalar("SELECT Text FROM FormText WHERE Form = 'Signature Capture' AND LanguageID = 1"))
     End Sub
 
+    ''' <summary>
+    ''' The WindSurfer set-up: settings with no user name stored open with the failure shown, and
+    ''' leaving the screen keeps the stored password and addresses.
+    ''' </summary>
+    <Fact>
+    Public Sub WindSurferSetupLeftAfterAFailedLoadKeepsTheStoredSettings()
+        SQLServer.ExecSQL("INSERT INTO DeviceInterface_CR (DEVID, [TYPE], hotel_id, Username, Password, URL_Request, URL_Update) VALUES (1, 'CRF', 'H1', NULL, 'secret', 'http://req', 'http://upd')")
+        Dim frm As New frm_WISetIntAcc
+        Answering(Sub() frm.Show())
+        Answering(Sub() frm.Close())
+        Assert.Equal("secret|http://req|http://upd", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Password, URL_Request, URL_Update FROM DeviceInterface_CR WHERE DEVID = 1").Rows(0).ItemArray))
+    End Sub
+
     ''' <summary>The daily recap of a day with a posting hands the report its currency symbol and revenue total.</summary>
     <Fact>
     Public Sub DailyRecapPassesTheCurrencySymbolAndRevenue()
