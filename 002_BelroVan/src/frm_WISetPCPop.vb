@@ -229,8 +229,8 @@ Partial Public Class frm_WISetPCPop
                                             ' Format: from~to~VM room type ID~plan code~, dates as
                                             ' MM/dd/yy, sent once per checked room type after all
                                             ' its seasons.
-                                            Dim strParams As String = Format(dFromDate.Date, "MM/dd/yy") & "~"
-                                            strParams &= Format(dToDate.Date, "MM/dd/yy") & "~"
+                                            Dim strParams As String = Format(dFromDate.Date, "MM\/dd\/yy") & "~"
+                                            strParams &= Format(dToDate.Date, "MM\/dd\/yy") & "~"
                                             strParams &= li & "~"
                                             strParams &= strPC & "~"
                                             Globals.DeviceServer.sbSendWI(enFNCodesToWI.WI_SET_RES_REQUEST_ACTIVITY, strParams)
@@ -240,8 +240,8 @@ Partial Public Class frm_WISetPCPop
 
                                         If Not IsDBNull(drPC.Rows(0).Item("UpdateCRSRates")) AndAlso _
                                            CBool(drPC.Rows(0).Item("UpdateCRSRates")) = True Then
-                                            strParamRate = Format(dFromDate.Date, "MM/dd/yy") & "~"
-                                            strParamRate &= Format(dToDate.Date, "MM/dd/yy") & "~"
+                                            strParamRate = Format(dFromDate.Date, "MM\/dd\/yy") & "~"
+                                            strParamRate &= Format(dToDate.Date, "MM\/dd\/yy") & "~"
                                             strParamRate &= li & "~"
                                             strParamRate &= strPC & "~"
                                             ' The rate request carries one more field, 0, after
@@ -290,8 +290,8 @@ Partial Public Class frm_WISetPCPop
                     Next i
                     ' Send OnHold activity
                     If Mode = PopulateMode.Populate AndAlso Globals.LicenseKey.CRWindSurfer = True Then
-                        Dim strParams As String = Format(dFromDate.Date, "MM/dd/yy") & "~"
-                        strParams &= Format(dToDate.Date, "MM/dd/yy") & "~"
+                        Dim strParams As String = Format(dFromDate.Date, "MM\/dd\/yy") & "~"
+                        strParams &= Format(dToDate.Date, "MM\/dd\/yy") & "~"
                         strParams &= "0~" & strPC & "~"
                         Globals.DeviceServer.sbSendWI(enFNCodesToWI.WI_SET_RES_REQUEST_ONHOLD, strParams)
                     End If
