@@ -259,7 +259,7 @@ Partial Public Class frm_WISetIntAcc
 					bUpdated = True
 					' Builds a rate list entry of the form "MM/dd/yy~MM/dd/yy~0~RACK" from the
 					' season's start and end dates. It is inserted at the front of the list.
-					cmbDef = Format(CDate(grdSeasons.Item(i, 1)), "MM/dd/yy") + "~" + Format(CDate(grdSeasons.Item(i, 2)), "MM/dd/yy") + "~0~RACK"
+					cmbDef = Format(CDate(grdSeasons.Item(i, 1)), "MM\/dd\/yy") + "~" + Format(CDate(grdSeasons.Item(i, 2)), "MM\/dd\/yy") + "~0~RACK"
 					m_aCmdList.Insert(0, New Business.ComboArray(cmbDef, 4))
 				Else
 					' An existing season is updated through a view filtered on its ID. Rows that
@@ -305,7 +305,7 @@ Partial Public Class frm_WISetIntAcc
 
 						vw.EndEdit()
 						bUpdated = True
-						cmbDef = Format(CDate(grdSeasons.Item(i, 1)), "MM/dd/yy") + "~" + Format(CDate(grdSeasons.Item(i, 2)), "MM/dd/yy") + "~0~RACK"
+						cmbDef = Format(CDate(grdSeasons.Item(i, 1)), "MM\/dd\/yy") + "~" + Format(CDate(grdSeasons.Item(i, 2)), "MM\/dd\/yy") + "~0~RACK"
 						m_aCmdList.Insert(0, New Business.ComboArray(cmbDef, 4))
 					Next
 				End If
