@@ -56,9 +56,9 @@ Partial Public Class frm_WISetIntAcc
                                     For Each drv In dvRemove
                                         ' The command text is start~end~room type~plan code. For
                                         ' room type 12 this gives "<start>~<end>~12~<plan code>".
-                                        ' The "/" in the format is the culture's date separator,
-                                        ' so it follows the machine's regional settings.
-                                        sCRS_Updates = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & nRoomTypeID & "~" & CStr(grdILAlloc(n, 2))
+                                        ' The "/" in the format is escaped, so the dates keep
+                                        ' slashes under any culture's date separator.
+                                        sCRS_Updates = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & nRoomTypeID & "~" & CStr(grdILAlloc(n, 2))
                                         If UpdateCRSStatus(CStr(grdILAlloc(n, 2))) Then
                                             ' Inserting at index 0 puts each new command ahead of
                                             ' the earlier ones, so the list runs newest first.
@@ -69,7 +69,7 @@ Partial Public Class frm_WISetIntAcc
                                         drv.EndEdit()
                                     Next
                                 Else
-                                    Dim sCRS_Updates As String = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & nRoomTypeID & "~" & CStr(grdILAlloc(n, 2))
+                                    Dim sCRS_Updates As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & nRoomTypeID & "~" & CStr(grdILAlloc(n, 2))
                                     If UpdateCRSStatus(CStr(grdILAlloc(n, 2))) Then
                                         m_aCmdList.Insert(0, New ComboArray(sCRS_Updates, 3))
                                     End If
@@ -132,7 +132,7 @@ Partial Public Class frm_WISetIntAcc
                                 If CInt(grdILAlloc(n, 0)) = -1 Then
 
                                     If CBool(grdILAlloc(n, 1)) Then
-                                        Dim sCRS_Updates As String = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & nRoomTypeID & "~" & CStr(grdILAlloc(n, 2))
+                                        Dim sCRS_Updates As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & nRoomTypeID & "~" & CStr(grdILAlloc(n, 2))
                                         If UpdateCRSStatus(CStr(grdILAlloc(n, 2))) Then
                                             m_aCmdList.Insert(0, New ComboArray(sCRS_Updates, 3))
                                         End If
