@@ -370,12 +370,14 @@ Partial Public Class frm_WISetIntAcc
 
       Dim ca As ComboArray
 
-      ' ListDictionary.Add throws on a repeated ID. One Try covers every map, so the first
-      ' duplicate leaves all later columns unmapped.
+      ' A list whose query failed in SetupComboBoxes is Nothing and is skipped, so the DataMap
+      ' assignments below still run.
       Try
-         For Each ca In marrRoomType
-            htRoomType.Add(ca.ID, ca.Description)
-         Next
+         If Not marrRoomType Is Nothing Then
+            For Each ca In marrRoomType
+               htRoomType.Add(ca.ID, ca.Description)
+            Next
+         End If
 
          For Each ca In marrYesNo
             htYesNo.Add(ca.ID, ca.Description)
@@ -389,21 +391,29 @@ Partial Public Class frm_WISetIntAcc
             htTier.Add(ca.ID, ca.Description)
          Next
 
-         For Each ca In marrCXLCode
-            htCXLCode.Add(ca.ID, ca.Description)
-         Next
+         If Not marrCXLCode Is Nothing Then
+            For Each ca In marrCXLCode
+               htCXLCode.Add(ca.ID, ca.Description)
+            Next
+         End If
 
-         For Each ca In marrConfirmCode
-            htConfirmCode.Add(ca.ID, ca.Description)
-         Next
+         If Not marrConfirmCode Is Nothing Then
+            For Each ca In marrConfirmCode
+               htConfirmCode.Add(ca.ID, ca.Description)
+            Next
+         End If
 
-         For Each ca In marrPlanCode
-            htPlanCode.Add(ca.ID, ca.Description)
-         Next
+         If Not marrPlanCode Is Nothing Then
+            For Each ca In marrPlanCode
+               htPlanCode.Add(ca.ID, ca.Description)
+            Next
+         End If
 
-         For Each ca In marrDiscount
-            htDiscount.Add(ca.ID, ca.Description)
-         Next
+         If Not marrDiscount Is Nothing Then
+            For Each ca In marrDiscount
+               htDiscount.Add(ca.ID, ca.Description)
+            Next
+         End If
 
          grdILAlloc.Cols(2).DataMap = htPlanCode
          grdILAlloc.Cols(3).DataMap = htDiscount
