@@ -40,7 +40,7 @@ Partial Public Class frm_WISetIntAcc
         CType(grdILRT.Cols(3), RowCol).TextAlignFixed = TextAlignEnum.CenterCenter
 
         CType(grdILRT.Cols(1), RowCol).TextAlign = TextAlignEnum.LeftCenter
-        CType(grdILRT.Cols(3), RowCol).TextAlign = TextAlignEnum.RightCenter
+        CType(grdILRT.Cols(2), RowCol).TextAlign = TextAlignEnum.RightCenter
         CType(grdILRT.Cols(3), RowCol).TextAlign = TextAlignEnum.RightCenter
 
         'I figure frankly, just go ahead and set the col color here
