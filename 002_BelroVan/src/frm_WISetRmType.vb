@@ -217,7 +217,7 @@ Public Class frm_WISetRmType
                     drWIRT.Item("WI_RoomType") = CStr(grdILRT.Item(intCount, 3))
                     drWIRT.Item("RoomQualifier") = CStr(grdILRT.Item(intCount, 4))
                     drWIRT.Item("MealCode") = CStr(grdILRT.Item(intCount, 5))
-                    drWIRT.Item("MaxAdults") = CInt(grdILRT.Item(intCount, 6))
+                    drWIRT.Item("MaxAdults") = If(IsNumeric(grdILRT.Item(intCount, 6)), CInt(grdILRT.Item(intCount, 6)), 0)
                     drWIRT.Item("VM_RoomTypeID") = CInt(grdILRT.Item(intCount, 1))
                     dtRoomTypes.Rows.Add(drWIRT)
                     bUpdated = True
