@@ -241,7 +241,7 @@ Public Class frm_PG_SetRmType
                     dr("PG_RoomType") = CType(grdGRRT(iCount, 3), String)
                     dr("RoomQualifier") = CType(grdGRRT(iCount, 4), String)
                     dr("MealCode") = CType(grdGRRT(iCount, 5), String)
-                    dr("MaxAdults") = CInt(grdGRRT(iCount, 6))
+                    dr("MaxAdults") = If(IsNumeric(grdGRRT(iCount, 6)), CInt(grdGRRT(iCount, 6)), 0)
                     dr("VM_RoomTypeID") = CInt(grdGRRT(iCount, 1))
                     dtRoomTypeUpdate.Rows.Add(dr)
                     bApplyChanges = True
