@@ -189,7 +189,7 @@ Public Class frm_IPSetRmType
                ' holds in columns 4 and 5.
                drNewRow("RoomQualifier") = " "
                drNewRow("MealCode") = " "
-               drNewRow("MaxAdults") = CInt(grdILRT(iRow, 6))
+               drNewRow("MaxAdults") = If(IsNumeric(grdILRT(iRow, 6)), CInt(grdILRT(iRow, 6)), 0)
                dtIPRT.Rows.Add(drNewRow)
                bApplyflag = True
             Else
