@@ -99,8 +99,8 @@ Partial Public Class frm_MRSetIntAcc
     'End Event Handlers
 
     Protected Overrides Sub OnClosed(ByVal e As EventArgs)
-        ' Settings are written on every close of a fully loaded form, with no prompt to discard.
-        If bFormLoaded Then sbSaveData()
+        ' Settings are written on every close, with no prompt to discard.
+        sbSaveData()
         MyBase.OnClosed(e)
     End Sub
     Private m_bSaveFailed As Boolean
@@ -108,6 +108,9 @@ Partial Public Class frm_MRSetIntAcc
     '#Updates Device record 
     Private Sub sbSaveData()
         m_bSaveFailed = False
+        ' A screen whose load failed is not saved, so its half-filled controls do not overwrite the
+        ' stored settings.
+        If Not bFormLoaded Then Exit Sub
 
         'update device ipc record 
         If Not mdtDeviceIPC Is Nothing AndAlso mdtDeviceIPC.Rows.Count > 0 Then

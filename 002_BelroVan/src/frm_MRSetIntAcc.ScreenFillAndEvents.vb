@@ -271,8 +271,8 @@ Partial Public Class frm_MRSetIntAcc
   End Sub
 
   ''' <summary>
-  ''' Every close of a fully loaded form saves, and every close sends pending commands. e.Cancel is
-  ''' never set, so closing always goes ahead, and no reload is done.
+  ''' Every close saves and sends pending commands. e.Cancel is never set, so closing always goes
+  ''' ahead, and no reload is done.
   ''' </summary>
   Private Sub frm_MRSetIntAcc_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
     Dim oCmd As Object
@@ -283,7 +283,7 @@ Partial Public Class frm_MRSetIntAcc
     Call ApplyDiscounts()
     Call ApplyRoomTypes()
     Call ApplySeasons()
-    If bFormLoaded Then Call sbSaveData()
+    Call sbSaveData()
 
     If m_aCmdList.Count > 0 Then
 
