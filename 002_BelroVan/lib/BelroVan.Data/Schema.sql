@@ -95,7 +95,7 @@ CREATE TABLE SystemParam (
     RsToAlterGrpAlloc bit NOT NULL DEFAULT 0,
     merch_id nvarchar(50) NULL,
     term_id nvarchar(50) NULL,
-    -- Whether the guest's company prints on the folio, registration card and letters (the folio's and letters' given SQL reads it).
+    -- Whether the guest's company prints on the folio, registration card and letters (the folio's and letters' SQL reads it).
     PrintCompanyOnGuestForms bit NOT NULL DEFAULT 0,
     -- Front office screens: the settings, tables and columns that the front office's screens read and write and
     -- that no block above holds. The guest's address fields that a reservation and a group must have (Management's parameters).
@@ -4280,7 +4280,7 @@ CREATE TABLE TW_GNRSync (
     LocalLeg nvarchar(10) NULL
 );
 
--- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the first commit names
+-- The start: the look-up lists the screens' combo boxes read (Utility.BuildComboArray) and the program names
 -- only there, each with the key and text columns they read; languages 1 to 3 are the three of 001_Lang1.
 CREATE TABLE SalesMarketSegment (MarketSegID INTEGER PRIMARY KEY, MarketSegment nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL, Budget decimal(19,4) NULL, SegmentActive bit NOT NULL DEFAULT 1);
 CREATE TABLE SalesSourceCategoryCode (ID INTEGER PRIMARY KEY, Code nvarchar(10) NOT NULL DEFAULT '', Description nvarchar(50) NULL);
@@ -4816,7 +4816,7 @@ INSERT INTO TW_GroupCxlPolicy (TW_GroupCxlPolicyID, GroupCxlPolicy) VALUES (1, '
 UPDATE SystemParam SET AllocDropCode = '0', AllocDropDays = '0' WHERE AllocDropCode IS NULL;
 
 
--- What the first commit's SQL reads and no block held (found running the screens): a confirmation preference's code (the
+-- What else the program's SQL reads: a confirmation preference's code (the
 -- folio is e-mailed at check-out when it is 'E'), a reservation whose prepaid CRS payment must be refunded by hand (the
 -- night audit's CRS error log lists them, then clears the flag), the supervisor's shift schedule (StaffSchedule, which
 -- keeps a shift from being deleted while it is scheduled) and the groups the events calendar lists by their stay.

@@ -75,7 +75,7 @@ Public Module Maintenance
         Return Management.ReadDT("SELECT * FROM [MaintWarrantyList] ORDER BY MaintWarrantyListID", "MaintWarrantyList")
     End Function
 
-    ''' <summary>Every room and common area with its warranty record of the item (the given procedure usp_VM_WarrantyList).</summary>
+    ''' <summary>Every room and common area with its warranty record of the item (the procedure usp_VM_WarrantyList).</summary>
     Public Function GetMaintWarrantyList(ByVal iWarrantyItemID As Integer) As DataTable
         Return SQLServer.ExecSPReturnDT("usp_VM_WarrantyList", New SqlParameter() {P("@WarrantyItemID", iWarrantyItemID)}, "MaintWarrantyList")
     End Function

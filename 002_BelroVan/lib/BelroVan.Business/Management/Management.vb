@@ -70,7 +70,7 @@ Public NotInheritable Class Management
         Return CInt(ReadDT(sSQL, "Count", oParams).Rows(0)(0))
     End Function
 
-    ''' <summary>A day as the database stores it (the given SQL writes 'yyyy-MM-dd').</summary>
+    ''' <summary>A day as the database stores it (the program's SQL writes 'yyyy-MM-dd').</summary>
     Friend Shared Function SqlDay(ByVal dDate As Date) As String
         Return VM_Date.ToSql(dDate)
     End Function

@@ -8,7 +8,7 @@ Imports Mono.Data.Sqlite
 ''' The stored procedures and functions of the program's SQL Server database (usp_..., udf_...),
 ''' which SQLite has not. Each is written in the files of this folder as queries on the schema's
 ''' tables (DatabaseObjects), and the stand-in runs them where the program calls them: by name
-''' through ExecSP...; in given SQL, a statement "EXEC name args" (or "name args"); a table
+''' through ExecSP...; in SQL text, a statement "EXEC name args" (or "name args"); a table
 ''' function in a FROM or JOIN is filled, for that statement, into a temporary table of its own
 ''' name; the scalar functions are functions of the SQLite connection (DbScalarFunctions).
 ''' </summary>
