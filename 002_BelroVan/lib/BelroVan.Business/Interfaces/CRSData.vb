@@ -223,8 +223,7 @@ Friend Module CRSData
 
     ''' <summary>The rows of sTable to edit and hand to UpdateTable: the one with key iRoomTypeID, or all for 0.</summary>
     Friend Function RoomTypeUpdate(ByVal sTable As String, ByVal iRoomTypeID As Integer) As DataTable
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT * FROM [" & sTable & "] WHERE @ID = 0 OR [" & sTable & "ID] = @ID", {Param("@ID", iRoomTypeID)}, sTable)
-        Return dt
+        Return Db.ExecSQLReturnDT("SELECT * FROM [" & sTable & "] WHERE @ID = 0 OR [" & sTable & "ID] = @ID", {Param("@ID", iRoomTypeID)}, sTable)
     End Function
 #End Region
 
@@ -240,8 +239,7 @@ Friend Module CRSData
 
     ''' <summary>The rows of sTable to edit and hand to UpdateTable: the one with key iSeasonID, or all for 0.</summary>
     Friend Function SeasonUpdate(ByVal sTable As String, ByVal iSeasonID As Integer) As DataTable
-        Dim dt As DataTable = Db.ExecSQLReturnDT("SELECT * FROM [" & sTable & "] WHERE @ID <= 0 OR [" & sTable & "ID] = @ID", {Param("@ID", iSeasonID)}, sTable)
-        Return dt
+        Return Db.ExecSQLReturnDT("SELECT * FROM [" & sTable & "] WHERE @ID <= 0 OR [" & sTable & "ID] = @ID", {Param("@ID", iSeasonID)}, sTable)
     End Function
 
     ''' <summary>The hotel's season (Season) that holds dDate; 0 when none does.</summary>
