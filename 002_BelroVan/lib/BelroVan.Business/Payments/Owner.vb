@@ -172,7 +172,7 @@ Public Class Owner
     ''' <summary>Records a check run (eAction; the first check and the number of checks) in the log.</summary>
     Public Shared Sub OwnerLogAction(ByVal eAction As Integer, ByVal iStartCheck As Integer, ByVal iCount As Integer, ByVal iEmployeeID As Integer, ByVal dDate As Date)
         FrontOfficeDb.Exec("INSERT INTO OwnerLog (ActionID, StartCheck, CheckCount, EmployeeID, PostingDate) VALUES (@A, @S, @N, @E, @D)",
-             P("@A", CInt(eAction)), P("@S", iStartCheck), P("@N", iCount), P("@E", iEmployeeID), P("@D", dDate))
+             P("@A", eAction), P("@S", iStartCheck), P("@N", iCount), P("@E", iEmployeeID), P("@D", dDate))
     End Sub
 
     ''' <summary>

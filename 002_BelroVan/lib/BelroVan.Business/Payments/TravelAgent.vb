@@ -201,7 +201,7 @@ Public Class TravelAgent
     ''' <summary>Records a check run or void (eAction, the checks iStart to iEnd) in the log.</summary>
     Public Shared Sub TALogAction(ByVal eAction As Integer, ByVal iStartCheck As Integer, ByVal iEndCheck As Integer, ByVal iEmployeeID As Integer, ByVal dDate As Date)
         FrontOfficeDb.Exec("INSERT INTO TALog (ActionID, StartCheck, EndCheck, EmployeeID, TransDate) VALUES (@A, @S, @E, @Emp, @D)",
-             P("@A", CInt(eAction)), P("@S", iStartCheck), P("@E", iEndCheck), P("@Emp", iEmployeeID), P("@D", dDate))
+             P("@A", eAction), P("@S", iStartCheck), P("@E", iEndCheck), P("@Emp", iEmployeeID), P("@D", dDate))
     End Sub
 
     ''' <summary>The name of a check run's action (eTAAction, eOwnAction) as the log screens show it.</summary>
