@@ -17,7 +17,7 @@ Public Class InvoiceReceiptReport
 
     ''' <summary>Folio types of ItalyFiscalDocument (as ItalyInvoice): 1 reservation, 2 group, 4 city ledger invoice.</summary>
     Private Shared Function FolioType(ByVal bGroup As Boolean) As Integer
-        Return If(bGroup, 2, 1)
+        Return If(bGroup, BelroVan.Business.FolioType.Group, BelroVan.Business.FolioType.Reservation)
     End Function
 
     Private Shared ReadOnly Property Db As BelroVan.Data.SQLServerDatabase
