@@ -188,9 +188,9 @@ Friend Module CRSData
             Dim dDay As Date = dStart.Date
             While dDay <= dEnd.Date
                 Dim iStatus As Integer = AvailStatus(sType, dDay, iRT, -1)
-                If Not bOpenOnly OrElse iStatus = 0 Then
+                If Not bOpenOnly OrElse iStatus = TwoWay.eTW_STATUS.Open Then
                     Dim iNights As Integer = 1
-                    If iStatus = 1 OrElse iStatus = 4 Then iNights = NightsInStatus(sType, dDay, iRT, -1, False, iStatus)
+                    If iStatus = TwoWay.eTW_STATUS.OTA_SOFT_CLOSE OrElse iStatus = TwoWay.eTW_STATUS.OTA_MLOS Then iNights = NightsInStatus(sType, dDay, iRT, -1, False, iStatus)
                     Dim sMsg As String = StatusMessage(sType, dDay, dDay, iRT, "RACK", StatusName(iStatus), iNights)
                     If sMsg = "" OrElse Not fnSend(sMsg) Then bOK = False
                 End If
