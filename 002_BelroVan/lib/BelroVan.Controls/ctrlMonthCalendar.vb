@@ -230,7 +230,7 @@ Public Class ctrlMonthCalendar
             If value.Start.Date < mdMinDate OrElse value.End.Date > mdMaxDate Then Throw New ArgumentOutOfRangeException("SelectionRange", "The dates are outside MinDate and MaxDate.")
             Dim dEnd As Date = value.End.Date
             If (dEnd - value.Start.Date).Days >= miMaxSelectionCount Then dEnd = value.Start.Date.AddDays(miMaxSelectionCount - 1)
-            Select_(value.Start.Date, dEnd)
+            SelectDates(value.Start.Date, dEnd)
         End Set
     End Property
 
@@ -239,7 +239,7 @@ Public Class ctrlMonthCalendar
         SelectionRange = New SelectionRange(dt.Date, dt.Date)
     End Sub
 
-    Private Sub Select_(ByVal dStart As Date, ByVal dEnd As Date)
+    Private Sub SelectDates(ByVal dStart As Date, ByVal dEnd As Date)
         Dim bChanged As Boolean = dStart <> mdStart OrElse dEnd <> mdEnd
         mdStart = dStart
         mdEnd = dEnd
@@ -256,7 +256,7 @@ Public Class ctrlMonthCalendar
         If dEnd < dStart Then dEnd = dStart
         If dEnd > mdMaxDate Then dEnd = mdMaxDate
         If dStart <> mdStart OrElse dEnd <> mdEnd Then
-            Select_(dStart, dEnd)
+            SelectDates(dStart, dEnd)
         Else
             Invalidate()
         End If
