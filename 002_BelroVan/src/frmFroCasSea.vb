@@ -526,7 +526,7 @@ Public Class frmFroCasSea
                     End If
                     txtSDDate.Focus()
                 Case CalMode.ToDate
-                    If CStr(txtSDDate.Text) <> "" AndAlso CDate(txtSDDate.Text) > e.Start Then
+                    If txtSDDate.Text <> "" AndAlso CDate(txtSDDate.Text) > e.Start Then
                         txtEDDate.Focus()
                         Throw New Exception(m_sMsg_To_Date_must_be_greater_t) ' "To Date must be greater than the From Date.")
                     ElseIf e.Start <> e.End Then
