@@ -32,8 +32,7 @@ Public Class frmAccCLAcc_PriSta
     ''' <summary>The open invoices of the chosen account (or all), with the account's number and company.</summary>
     Private Function StatementLines() As DataTable
         Dim dtLines As DataTable = Nothing
-        Dim dtAccounts As DataTable = CityLedger.dtAccLis("")
-        For Each drAcct As DataRow In dtAccounts.Rows
+        For Each drAcct As DataRow In CityLedger.dtAccLis("").Rows
             Dim iCLID As Integer = CInt(drAcct("CLID"))
             If CInt(cboAccount.SelectedValue) <> 0 AndAlso iCLID <> CInt(cboAccount.SelectedValue) Then Continue For
             Dim dtInv As DataTable = CityLedger.GetCLPayments(iCLID).Tables("CLInvoices_summary")

@@ -43,8 +43,7 @@ Public Class frmAccOwn_PosCha
 
     Private Sub ShowLines()
         If marrRooms Is Nothing Then Exit Sub
-        Dim iRoomID As Integer = CInt(If(cboRoom.SelectedValue, 0))
-        grdLines.DataSource = Business.Owner.GetRoomAcctDetail(iRoomID)
+        grdLines.DataSource = Business.Owner.GetRoomAcctDetail(CInt(If(cboRoom.SelectedValue, 0)))
         grdLines.Styles.Fixed.BackColor = Utility.GridHeaderBkgrColor
         grdLines.Styles.Fixed.ForeColor = Utility.GridHeaderTextColor
         grdLines.BackColor = Utility.GridBkgrColor

@@ -151,8 +151,7 @@ Public Class frmFroResCheckIn
 
     ''' <summary>Shows the current reservation folio: guest, room and stay.</summary>
     Private Sub LoadResInfo()
-        Dim dt As DataTable = Reservation.GetGuestReservationsByResID(gResID).Tables(0)
-        For Each dr As DataRow In dt.Rows
+        For Each dr As DataRow In Reservation.GetGuestReservationsByResID(gResID).Tables(0).Rows
             If CStr(dr("FolioNumber") & "") = FolioNumber() Then
                 lblInfo.Text = Trim(dr("LastName") & ", " & dr("FirstName")) & vbCrLf &
                                m_sMsg_ROOM & ": " & dr("ROOM") & "   " & CStr(gResID) & "-" & dr("FolioNumber") & vbCrLf &
