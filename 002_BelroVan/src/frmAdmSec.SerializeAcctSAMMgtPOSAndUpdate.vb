@@ -213,7 +213,7 @@ Partial Public Class frmAdmSec
                             fAllowed = True
                         End If
                     Else
-                        Business.Management.RemoveScreenPermission(m_EmployeeID, 5, eSAMFn.SOURCE)
+                        Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.SAM, eSAMFn.SOURCE)
                         fAllowed = True
                     End If
 
@@ -480,7 +480,7 @@ Partial Public Class frmAdmSec
                             fAllowed = True
                         End If
                     Else
-                        Business.Management.RemoveScreenPermission(m_EmployeeID, 6, eMGTFn.ADMIN)
+                        Business.Management.RemoveScreenPermission(m_EmployeeID, eArea.MGT, eMGTFn.ADMIN)
                         fAllowed = True
                     End If
 
