@@ -252,7 +252,7 @@ Public Class frmFroResCheckIn
             Reservation.AddResModLog(iResID, m_sMsg_Check_In, "", m_sMsg_GROUP & " " & GroupAllocationID, Globals.VM_EmpLogIn.EmployeeID)
         Next
         Dim iBillFolio As Integer = GroupFolioID()
-        If iBillFolio > 0 Then CreditCard.XferAdvDeps(iBillFolio, 2, Utility.AccountingTimeStamp.Date, Globals.VM_EmpLogIn.EmployeeID)
+        If iBillFolio > 0 Then CreditCard.XferAdvDeps(iBillFolio, FolioType.Group, Utility.AccountingTimeStamp.Date, Globals.VM_EmpLogIn.EmployeeID)
         Exec("UPDATE GroupAllocation SET ResStatusID = @S WHERE GroupAllocationID = @G", Par("@S", CInt(ReservationStatus.CheckedIn)), Par("@G", GroupAllocationID))
     End Sub
 
