@@ -23,7 +23,7 @@ Partial Public Class frmFroGro
 
 #Region "     Release CC authorizations     "
     Private Sub ReleaseUnusedAuths(ByVal intGroupID As Integer, ByVal strFolioNumber As String)
-        CreditCard.ReleaseUnusedAuths(intGroupID, strFolioNumber, 2)
+        CreditCard.ReleaseUnusedAuths(intGroupID, strFolioNumber, FolioType.Group)
     End Sub
 #End Region
 
