@@ -343,7 +343,7 @@ Partial Public Class frmFroRes
 					cboRoomCheckedIn.Focus()
 					Throw New Exception(m_sMsg_Please_select_the_room_for_walk_in)
 				Else
-					cboConf.SelectedValue = 4
+					cboConf.SelectedValue = CInt(RegCardConfirmLetter.ConfirmationPref.WalkIn)
 					Dim mfrmCheckIn As New frmFroResCheckIn
 					mfrmCheckIn.Mode = frmFroResCheckIn.FormMode.CheckIn
 					mfrmCheckIn.Text = m_sMsg_Check_In_Process
@@ -468,7 +468,7 @@ Partial Public Class frmFroRes
 			' Check if a recipient of this News Letter should receive an e-mail
 			If CDate(mdsFroRes.Tables("Reservation").Rows(0).Item("ArrivalDate")) >= Utility.AccountingTimeStamp().Date AndAlso
 			 Not IsDBNull(mdsFroRes.Tables("Reservation").Rows(0).Item("ConPrefID")) AndAlso
-			 CInt(mdsFroRes.Tables("Reservation").Rows(0).Item("ConPrefID")) = 2 AndAlso
+			 CInt(mdsFroRes.Tables("Reservation").Rows(0).Item("ConPrefID")) = RegCardConfirmLetter.ConfirmationPref.Email AndAlso
 			 Utility.IsValidEMail(Reservation.GetGuestEmail(CInt(mdsFroRes.Tables("Reservation").Rows(0).Item("GuestHistoryID")))) AndAlso
 			 CBool(Reports.PropertyLogo(" WHERE [Logo] = 'HEADER' ").Rows(0).Item("AutoSendConfLetter")) Then
 				ConfirmLetter(True)
