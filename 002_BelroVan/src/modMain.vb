@@ -688,7 +688,7 @@ Module modMain
         New_ = Hold
         Checked_In = CheckedIn
         Cancelled = Canceled
-        'no status row of the given code carries these
+        'no ResStatus row carries these
         Waitlisted = 6
         RoomConvert = 7
         ConfirmedNotIn = 8
