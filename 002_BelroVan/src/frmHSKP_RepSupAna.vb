@@ -18,7 +18,7 @@ Public Class frmHSKP_RepSupAna
     End Sub
 
     Private Sub frmHSKP_RepSupAna_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Globals.Translate.TranslateForm(CType(Me, Form))
+        Globals.Translate.TranslateForm(Me)
         dtpStart.CustomFormat = Globals.VM_Date.VM_DateInfo.dtShortFormat
         dtpEnd.CustomFormat = Globals.VM_Date.VM_DateInfo.dtShortFormat
         dtpStart.Value = Utility.AccountingTimeStamp.Date
