@@ -50,8 +50,7 @@ Public Class frmSetRooPho
         Dim db As BelroVan.Data.SQLServerDatabase = BelroVan.Data.DataGlobals.SQLServer
         For Each dr As DataRow In mdtPhones.Rows
             If dr.RowState <> DataRowState.Modified Then Continue For
-            Dim oRoom As New System.Data.SqlClient.SqlParameter("@R", CInt(dr("RoomID")))
-            db.ExecSQL("DELETE FROM RoomPhone WHERE RoomID = @R", {oRoom})
+            db.ExecSQL("DELETE FROM RoomPhone WHERE RoomID = @R", {New System.Data.SqlClient.SqlParameter("@R", CInt(dr("RoomID")))})
             Dim sExt As String = Trim(CStr(dr("PhoneExt") & ""))
             If sExt <> "" Then
                 db.ExecSQL("INSERT INTO RoomPhone (RoomID, PhoneExt) VALUES (@R, @Ext)",

@@ -71,9 +71,8 @@ Public Class frmSetRooRoo
         Dim drv As DataRowView = mdtRoom.DefaultView(grdRooms.Row - grdRooms.Rows.Fixed)
         If MsgBox(m_sMsg_Delete_Row, MsgBoxStyle.YesNo, m_sMsg_Caution) <> MsgBoxResult.Yes Then Exit Sub
         If Not IsDBNull(drv("RoomID")) AndAlso drv.Row.RowState <> DataRowState.Added Then
-            Dim oCount As Object = BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT COUNT(*) AS N FROM Reservation WHERE RoomID = @R",
-                                        {New SqlParameter("@R", CInt(drv("RoomID")))}, "Count").Rows(0)("N")
-            If CInt(oCount) > 0 Then
+            If CInt(BelroVan.Data.DataGlobals.SQLServer.ExecSQLReturnDT("SELECT COUNT(*) AS N FROM Reservation WHERE RoomID = @R",
+                                        {New SqlParameter("@R", CInt(drv("RoomID")))}, "Count").Rows(0)("N")) > 0 Then
                 MsgBox(m_sMsg_Room_has_reservations, MsgBoxStyle.OkOnly, m_sMsg_Caution)
                 Exit Sub
             End If
