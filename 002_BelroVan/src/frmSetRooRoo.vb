@@ -60,7 +60,7 @@ Public Class frmSetRooRoo
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Dim dr As DataRow = mdtRoom.NewRow()
         dr("RoomNumber") = ""
-        dr("HskpStatus") = 1
+        dr("HskpStatus") = HSKP.eCleanStatus.Clean
         dr("OutOfService") = False
         mdtRoom.Rows.Add(dr)
         grdRooms.Row = grdRooms.Rows.Count - 1
