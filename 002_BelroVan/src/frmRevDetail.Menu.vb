@@ -5,12 +5,11 @@ Imports BelroVan.Business
 
 ''' <summary>
 ''' The revenue-management module window's menu. The main window opens frmRevDetail for revenue
-''' management; the window that held its tabs and the other revenue-management screens is not in
-''' the program, so this menu above the details joins them: the four tabs of this window
-''' (ChangeTab), the set-up screens (definition, budget, high occupancy) and the reports (analysis,
-''' analysis by occupancy, projected occupancy, rate history, change log). A set-up or report
-''' screen is shown in the window's own area below the menu, in place of the tabs, until another
-''' item is chosen.
+''' management, and this menu above the details joins the revenue-management screens: the four
+''' tabs of this window (ChangeTab), the set-up screens (definition, budget, high occupancy) and the
+''' reports (analysis, analysis by occupancy, projected occupancy, rate history, change log). A
+''' set-up or report screen is shown in the window's own area below the menu, in place of the tabs,
+''' until another item is chosen.
 ''' </summary>
 Partial Public Class frmRevDetail
 
