@@ -192,10 +192,10 @@ Public Class frm_MRSetPCPop
                                             ' Catch below.
                                             MakeRes.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), CInt(objDiscountCodeID), CInt(drSeason("MR_SeasonID")), CInt(drSeason("VMSeasonID")), _
                                              intResult, CInt(grdMRRT.GetData(inti, 6)), _
-                                             CInt(If(chkDefault.Checked, CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), _
-                                             CInt(If(chkDefault.Checked, CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), _
-                                             CInt(If(chkDefault.Checked, CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), _
-                                             CInt(If(chkDefault.Checked, CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), _
+                                             If(chkDefault.Checked, CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
+                                             If(chkDefault.Checked, CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
+                                             If(chkDefault.Checked, CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
+                                             If(chkDefault.Checked, CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
                                              CDec(IIf(grdMRRT.GetDataDisplay(inti, 7) <> "", CDec(grdMRRT.GetData(inti, 7)), 0)), _
                                              CInt(IIf(grdMRRT.GetDataDisplay(inti, 8) <> "", CInt(grdMRRT.GetData(inti, 8)), 0)), _
                                              CDec(IIf(grdMRRT.GetDataDisplay(inti, 9) <> "", CDec(grdMRRT.GetData(inti, 9)), 0)), False) 
@@ -273,10 +273,10 @@ Public Class frm_MRSetPCPop
                                         Case PopulateMode.Populate
                                             MakeRes.PCPopulateUpdate(CInt(cboPlanCode.SelectedValue), CInt(objDiscountCodeID), CInt(drSeason("MR_SeasonID")), CInt(drSeason("VMSeasonID")), _
                                                 intResult, CInt(grdMRRT.GetData(inti, 6)), _
-                                                CInt(If(chkDefault.Checked, CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), _
-                                                CInt(If(chkDefault.Checked, CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), _
-                                                CInt(If(chkDefault.Checked, CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), _
-                                                CInt(If(chkDefault.Checked, CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), _
+                                                If(chkDefault.Checked, CInt(drSeason("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
+                                                If(chkDefault.Checked, CInt(drSeason("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
+                                                If(chkDefault.Checked, CInt(drSeason("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
+                                                If(chkDefault.Checked, CInt(drSeason("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
                                                 CDec(IIf(grdMRRT.GetDataDisplay(inti, 7) <> "", CDec(grdMRRT.GetData(inti, 7)), 0)), _
                                                 CInt(IIf(grdMRRT.GetDataDisplay(inti, 8) <> "", CInt(grdMRRT.GetData(inti, 8)), 0)), _
                                                 CDec(IIf(grdMRRT.GetDataDisplay(inti, 9) <> "", CDec(grdMRRT.GetData(inti, 9)), 0)), True)

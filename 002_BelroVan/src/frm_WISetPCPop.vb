@@ -203,10 +203,10 @@ Partial Public Class frm_WISetPCPop
                                                                                  CInt(dr("VMSeasonID")), _
                                                                                  li, _
                                                                                  CInt(grdWIRT.GetData(i, 6)), _
-                                                                                 CInt(If(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), _
-                                                                                 CInt(If(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), _
-                                                                                 CInt(If(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), _
-                                                                                 CInt(If(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), _
+                                                                                 If(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
+                                                                                 If(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
+                                                                                 If(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
+                                                                                 If(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
                                                                                  CDec(IIf(grdWIRT.GetDataDisplay(i, 7) <> "", CDec(grdWIRT.GetData(i, 7)), 0)), _
                                                                                  CInt(IIf(grdWIRT.GetDataDisplay(i, 8) <> "", CInt(grdWIRT.GetData(i, 8)), 0)), _
                                                                                  CDec(IIf(grdWIRT.GetDataDisplay(i, 9) <> "", CDec(grdWIRT.GetData(i, 9)), 0)), _
@@ -269,10 +269,10 @@ Partial Public Class frm_WISetPCPop
                                                                                  CInt(dr("VMSeasonID")), _
                                                                                  li, _
                                                                                  CInt(grdWIRT.GetData(i, 6)), _
-                                                                                 CInt(If(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue))), _
-                                                                                 CInt(If(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue))), _
-                                                                                 CInt(If(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue))), _
-                                                                                 CInt(If(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue))), _
+                                                                                 If(chkDefault.Checked, CInt(dr("WD_ConfirmCodeID")), CInt(cboGTWD.SelectedValue)), _
+                                                                                 If(chkDefault.Checked, CInt(dr("WE_ConfirmCodeID")), CInt(cboGTWE.SelectedValue)), _
+                                                                                 If(chkDefault.Checked, CInt(dr("WD_CXLCodeID")), CInt(cboCPWD.SelectedValue)), _
+                                                                                 If(chkDefault.Checked, CInt(dr("WE_CXLCodeID")), CInt(cboCPWE.SelectedValue)), _
                                                                                  CDec(IIf(grdWIRT.GetDataDisplay(i, 7) <> "", CDec(grdWIRT.GetData(i, 7)), 0)), _
                                                                                  CInt(IIf(grdWIRT.GetDataDisplay(i, 8) <> "", CInt(grdWIRT.GetData(i, 8)), 0)), _
                                                                                  CDec(IIf(grdWIRT.GetDataDisplay(i, 9) <> "", CDec(grdWIRT.GetData(i, 9)), 0)), _
