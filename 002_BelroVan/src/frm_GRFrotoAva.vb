@@ -36,7 +36,7 @@ Public Class frm_GRFrotoAva
     End Function
     Protected Overrides Sub SendStatus(ByVal dDate As Date, ByVal iRoomTypeID As Integer, ByVal sPlanCode As String, ByVal sStatus As String, ByVal iNights As Integer)
         Dim sMsg As String = Business.GenaRes.GR_PSTATUS_1Up(dDate, dDate, iRoomTypeID, sPlanCode, sStatus, iNights)
-        If sMsg <> "" Then Business.Globals.DeviceServer.sbSendGR(6022, sMsg)
+        If sMsg <> "" Then Business.Globals.DeviceServer.sbSendGR(Business.enFNCodesToGR.fn6022AVAIL_STATUS, sMsg)
     End Sub
     Protected Overrides Function InterfaceReady() As Boolean
         ' The device check runs only under the channel's licence flag.
