@@ -1707,7 +1707,7 @@ Public Class MgmtScreensTests
         Assert.True(seen.Count = 0, String.Join(vbLf, seen))
         Dim frm As frmFroRLAva = frmModule.MdiChildren.OfType(Of frmFroRLAva)().Single()
         Assert.False(Find(Of Control)(frm, "pbOK").Visible)
-        Assert.Equal(",SOFT CLOSE,CLOSE,HARD CLOSE,MLOS,CTA", String.Join(",", CType(Field(frm, "marrStatus"), ArrayList).Cast(Of Object)().Select(Function(o) CStr(CObj(o).Description))))
+        Assert.Equal(",SOFT CLOSE,CLOSE,HARD CLOSE,MLOS,CTA", String.Join(",", CType(Field(frm, "marrStatus"), ArrayList).Cast(Of Object)().Select(Function(o) CStr(o.Description))))
     End Sub
 
     ''' <summary>
