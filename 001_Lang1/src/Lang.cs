@@ -134,26 +134,22 @@ namespace Lang1
 
         private Image GetImage2(string sFileName)
         {
-            Image image = new Lang2.Lang().GetImage(sFileName);
-            return image;
+            return new Lang2.Lang().GetImage(sFileName);
         }
 
         private Image GetImage3(string sFileName)
         {
-            Image image = new Lang3.Lang().GetImage(sFileName);
-            return image;
+            return new Lang3.Lang().GetImage(sFileName);
         }
 
         private Image GetImage4(string sFileName)
         {
-            Image image = null;
-            return image;
+            return null;
         }
 
         private Image GetImage5(string sFileName)
         {
-            Image image = null;
-            return image;
+            return null;
         }
 
         private void Initialize()
