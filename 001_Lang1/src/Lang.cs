@@ -103,10 +103,8 @@ namespace Lang1
                         }
                 }
             }
-            catch (Exception exception)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(exception);
-                ProjectData.ClearProjectError();
             }
             return image;
         }
@@ -124,10 +122,8 @@ namespace Lang1
                     image = new Bitmap(stream, true);
                 }
             }
-            catch (Exception exception)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(exception);
-                ProjectData.ClearProjectError();
             }
             return image;
         }
