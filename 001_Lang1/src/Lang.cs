@@ -152,7 +152,6 @@ namespace Lang1
         {
             // Resets the count because the list is rebuilt from scratch below.
             this.m_iScriptCount = 0;
-            string text;
             string[] manifestResourceNames = Assembly.GetExecutingAssembly().GetManifestResourceNames();
             // Copies the names into a new array of the same length, so the loop below works on a
             // copy.
@@ -160,12 +159,11 @@ namespace Lang1
             m_sScripts = new ArrayList();
             foreach (string resourceName in manifestResourceNames)
             {
-                text = resourceName;
                 // Keeps any resource whose name contains ".jpg" anywhere, ignoring case, not only
                 // at the end; "A.JPG.txt" would also be counted.
-                if (Strings.InStrRev(text, ".jpg", -1, CompareMethod.Text) > 0)
+                if (Strings.InStrRev(resourceName, ".jpg", -1, CompareMethod.Text) > 0)
                 {
-                    m_sScripts.Add(text);
+                    m_sScripts.Add(resourceName);
                     this.m_iScriptCount = checked(this.m_iScriptCount + 1);
                 }
             }
