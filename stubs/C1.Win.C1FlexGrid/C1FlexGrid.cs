@@ -481,8 +481,7 @@ namespace C1.Win.C1FlexGrid
             else if (m == SelectionModeEnum.Column || m == SelectionModeEnum.ColumnRange)
             { if (m == SelectionModeEnum.Column) c2 = c1; r1 = _rows.Fixed; r2 = _rows.Count - 1; }
             else if (m == SelectionModeEnum.Cell) { r2 = r1; c2 = c1; }
-            var rg = new CellRange(this, r1, c1, r2, c2);
-            return rg;
+            return new CellRange(this, r1, c1, r2, c2);
         }
 
         internal bool IsRowSelected(int row)

@@ -47,9 +47,8 @@ namespace IdParser
             var elements = new Dictionary<string, string>();
             foreach (string line in Regex.Split(text, "[\r\n\u001e]+"))
             {
-                string l = line.Trim();
                 // The first element follows the subfile type ("DL") on the same line.
-                var m = Regex.Match(l, "(?:^|DL)(D[A-Z]{2})(.*)$");
+                var m = Regex.Match(line.Trim(), "(?:^|DL)(D[A-Z]{2})(.*)$");
                 if (!m.Success) continue;
                 string code = m.Groups[1].Value, value = m.Groups[2].Value.Trim();
                 if (!elements.ContainsKey(code)) elements[code] = value;
