@@ -131,7 +131,7 @@ namespace NetScanW
         public int InitLibrary(string license) { return (int)NetScanW.ISLibEx_RetVals.ISLibEx_LIC_WRONG; }
 
         /// <summary>OK when the card folder is there, else not supported (no scanner).</summary>
-        public int IsScannerValid { get { return CardFolder.Init() == 1 ? 1 : (int)ISLibEx_RetVals.ISLibEx_NOT_SUPPORTED; } }
+        public int IsScannerValid { get { return CardFolder.Init() == (int)ISLibEx_RetVals.ISLibEx_OK ? (int)ISLibEx_RetVals.ISLibEx_OK : (int)ISLibEx_RetVals.ISLibEx_NOT_SUPPORTED; } }
 
         public int IsNeedCalibration { get { return 0; } }
 
