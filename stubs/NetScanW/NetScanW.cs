@@ -8,7 +8,7 @@
 //   card.jpg   the scanned image of the card, face.jpg the holder's photo, sign.jpg the holder's signature (each
 //              optional).
 // With no folder set (or one that does not exist) no scanner is attached: every library reports the scanner as
-// not found, as before. With the folder but no card.txt the tray is empty and a scan reports that no paper (no
+// not found. With the folder but no card.txt the tray is empty and a scan reports that no paper (no
 // card) was there. InitLibrary is the SDK's licence check: no key verifies here (the program's key is a
 // placeholder), so every library answers that the licence is wrong and the program keeps its scanner off; a test
 // begins behind that check. State ids
