@@ -1294,6 +1294,10 @@ Public Class frmFroGroRoo
             ' Only rows flagged MODIFIED are written, and the flag is cleared afterwards. Repeated
             ' calls from row changes, Leave and the pick-ups button therefore never resend a row.
             If grdRoomList.GetData(i, eColumns.MODIFIED) Then
+                intRoomID = 0
+                strLastName = ""
+                strFirstName = ""
+                strComments = ""
 
                 If IsDBNull(grdRoomList.GetData(i, eColumns.RESSUBFOLIOID)) = False Then
                     intRoomID = grdRoomList.GetData(i, eColumns.RESSUBFOLIOID)

@@ -94,6 +94,22 @@ Public Class GroupRoomingListTests
     End Sub
 
     <Fact>
+    Public Sub TwoEditedRoomingListRowsAreSavedEachWithItsOwnComments()
+        Using frm As New frmFroGroRoo(4, 0)
+            frm.Show()
+            Application.DoEvents()
+            ' A comment typed for Lee and a new last name typed for Berg, who has no comment; both saved together.
+            Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRoomList")
+            grd(1, 13) = "Late arrival" : grd(1, 20) = True
+            grd(2, 8) = "Bergh" : grd(2, 20) = True
+            GetType(frmFroGroRoo).GetMethod("UpdateTables", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, Nothing)
+        End Using
+        Assert.Empty(mMessages)
+        Dim dt = SQLServer.ExecSQLReturnDT("SELECT ResID, Comments FROM Reservation ORDER BY ResID", "Reservation")
+        Assert.Equal({"5 Late arrival", "6 "}, dt.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r(0) & " " & r(1)))
+    End Sub
+
+    <Fact>
     Public Sub AdultCountTypedForABookedActivityWithNoChildCountIsSaved()
         ' A kayak tour (20 an adult, 10 a child, ten places) booked for the group with one adult and no child count.
         SQLServer.ExecSQL("INSERT INTO Activity (ActivityID, ActivityCode, Description, AcctCodeID, TotalQty, PerAdultCharge, PerChildCharge) VALUES (1, 'KAYAK', 'Kayak tour', 1, 10, 20, 10)")
