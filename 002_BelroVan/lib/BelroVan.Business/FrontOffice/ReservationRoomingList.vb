@@ -118,15 +118,14 @@ Partial Public NotInheritable Class Reservation
     End Sub
 
     ''' <summary>
-    ''' Writes a rooming list row: the folio's room (0 none; folio A moves the reservation), its
-    ''' type, its guest's name (a new guest when the folio has none) and the reservation's comments.
+    ''' Writes a rooming list row (iResSubFolioID, the folio's row; 0 none yet): the folio's type,
+    ''' its guest's name (a new guest when the folio has none) and the reservation's comments. The
+    ''' room is written apart, by UpdateReservationRoomID.
     ''' </summary>
-    Public Shared Sub UpdateResSubFolio(ByVal iResID As Integer, ByVal sFolioNumber As String, ByVal iRoomID As Integer, ByVal iSubFolioTypeID As Integer,
+    Public Shared Sub UpdateResSubFolio(ByVal iResID As Integer, ByVal sFolioNumber As String, ByVal iResSubFolioID As Integer, ByVal iSubFolioTypeID As Integer,
                                         ByVal sLastName As String, ByVal sFirstName As String, ByVal sComments As String)
-        Dim oRoom As Object = If(iRoomID > 0, CObj(iRoomID), DBNull.Value)
-        Exec("UPDATE ReservationSubFolio SET RoomID = @Room, SubFolioTypeID = @Type WHERE ResID = @ID AND FolioNumber = @F",
-             P("@Room", oRoom), P("@Type", If(iSubFolioTypeID > 0, iSubFolioTypeID, CInt(FolioTypes.REGULAR_FOLIO))), P("@ID", iResID), P("@F", sFolioNumber))
-        If sFolioNumber = "A" Then Exec("UPDATE Reservation SET RoomID = @Room WHERE ResID = @ID", P("@Room", oRoom), P("@ID", iResID))
+        Exec("UPDATE ReservationSubFolio SET SubFolioTypeID = @Type WHERE ResID = @ID AND FolioNumber = @F",
+             P("@Type", If(iSubFolioTypeID > 0, iSubFolioTypeID, CInt(FolioTypes.REGULAR_FOLIO))), P("@ID", iResID), P("@F", sFolioNumber))
         Dim iGuest As Integer = ScalarInt("SELECT GuestHistoryID FROM ReservationSubFolio WHERE ResID = @ID AND FolioNumber = @F", P("@ID", iResID), P("@F", sFolioNumber))
         If iGuest > 0 Then
             Exec("UPDATE GuestHistory SET LastName = @L, FirstName = @N WHERE GuestHistoryID = @G", P("@L", sLastName), P("@N", sFirstName), P("@G", iGuest))
