@@ -638,7 +638,7 @@ Partial Public Class frmFroCC
             ' Appending "" lets a null name show as an empty string.
             txtNameOnCard.Text = CStr(dr.Item("NameOnCard") & "")
             'Set controls
-            txtTrackOne.Text = dr.Item("TrackOne")
+            txtTrackOne.Text = CStr(dr.Item("TrackOne") & "")
             txtAuxData.Text = CStr(dr.Item("AuxData"))
 
             dr = Nothing

@@ -432,6 +432,21 @@ Public Class FrontOfficeDeskTests
         Assert.Equal("ML-100", CC_Interface.CCD_MLTranID)
     End Sub
 
+    ''' <summary>
+    ''' The card form opens on a folio's stored card whose track data was never kept (NULL), and checking its expiry
+    ''' shows the card as not swiped.
+    ''' </summary>
+    <Fact>
+    Public Sub StoredCardWithNoTrackDataLoadsAndItsExpiryCheckAsksForASwipe()
+        Dim iAuth As Integer = Business.CreditCard.PostCCAuth(Date.Now, Business.CreditCard.CCType.VISA, "4111111111111111", "1230", , , Business.CreditCard.CCAuthStatus.Approved, 5)
+        SQLServer.ExecSQL("UPDATE CCAuth SET TrackOne = NULL WHERE CCAuthID = " & iAuth)
+        Using frm As New frmFroCC With {.Mode = Business.CreditCard.CCFormMode.ChargeNew, .ResSubFolioID = 5}
+            Member(Of MaskedTextBox)(frm, "txtCCNum").Text = "4111111111111111"
+            Invoke(frm, "txtExpDate_Validated", frm, EventArgs.Empty)
+            Assert.Equal("NO - PLEASE SWIPE CARD! ", Member(Of TextBox)(frm, "txtSwiped").Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PostingDraggedToTheGuestsSecondFolioMovesThere()
         Using fo As frmFrontOffice = OpenFrontOffice()
