@@ -447,6 +447,27 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' An Elavon credit of 25.00 keyed on a house account (no reservation behind the card) goes out as a keyed-card credit.
+    ''' </summary>
+    <Fact>
+    Public Sub ElavonCreditForACardWithNoReservationIsSent()
+        SQLServer.ExecSQL("INSERT INTO DeviceInterface_CC (INTID, Is_Used) VALUES (" & CInt(Business.CreditCard.CCProcessor.Elavon) & ", 1)")
+        LicenseKey.CC = True
+        Try
+            Using frm As New frmFroCC With {.Mode = Business.CreditCard.CCFormMode.ChargeNew, .CCPayTypeID = Business.CreditCard.CCType.VISA, .HouseAcctID = 9}
+                Member(Of MaskedTextBox)(frm, "txtCCNum").Text = "4111111111111111"
+                Member(Of Control)(frm, "txtExpDate").Text = "1228"
+                Member(Of Control)(frm, "txtAmount").Text = "-25"
+                Invoke(frm, "txtExpDate_Validated", frm, EventArgs.Empty)
+                Invoke(frm, "btnAuthorize_Click", frm, EventArgs.Empty)
+            End Using
+        Finally
+            LicenseKey.CC = False
+        End Try
+        Assert.Equal("1", CC_Interface.CCD_CardEntryMode)
+    End Sub
+
     <Fact>
     Public Sub PostingDraggedToTheGuestsSecondFolioMovesThere()
         Using fo As frmFrontOffice = OpenFrontOffice()
