@@ -782,7 +782,7 @@ Partial Public Class frmAccOwn_Home
                             If CInt(trRow("CountryID")) = 1 Then
                                 cboCountry.SelectedValue = 1
                             Else
-                                cboCountry.SelectedValue = CStr(trRow("CountryID"))
+                                cboCountry.SelectedValue = CInt(trRow("CountryID"))
                             End If
                         Else
                             cboCountry.SelectedValue = IIf(Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country") Is System.Convert.DBNull, -1, Business.Management.GetPropertyInfo.Tables(0).Rows(0)("Country"))

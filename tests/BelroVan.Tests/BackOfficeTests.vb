@@ -733,6 +733,23 @@ Public Class BackOfficeTests
         Assert.Equal("PRINT CHECKS|1|1", drLog("TransType") & "|" & drLog("StartCheck") & "|" & drLog("EndCheck"))
     End Sub
 
+    ''' <summary>An owner saved with Canada shows Canada again when the owner's room is picked.</summary>
+    <Fact>
+    Public Sub OwnerPickedByRoomShowsTheCountrySaved()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, Active) VALUES (1, 'KING', 'King', 1)")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1)")
+        SQLServer.ExecSQL("INSERT INTO OwnerCategoryCode (OwnerCatCodeID, CategoryCode, Description) VALUES (1, 'STD', 'Standard')")
+        Dim home As frmAccounting = OpenHome(Of frmAccounting)()
+        Click(home, "btnOwnSta_B_Click")
+        AddOwner(home, "Olga", "Owner", "101", "STD")
+        SQLServer.ExecSQL("UPDATE Owner SET CountryID = 31")
+        Dim frm As frmAccOwn_Home = Screen(Of frmAccOwn_Home)(home)
+        Pick(frm, "cboRoom", "101 - Owner, Olga")
+        Run(frm, "cboRoom_SelectionChangeCommitted", frm, EventArgs.Empty)
+
+        Assert.Equal("Canada", Find(Of ComboBox)(frm, "cboCountry").Text)
+    End Sub
+
     ''' <summary>
     ''' The revenue code MF made on the accounting code screen and picked in the fee grid's drop-down
     ''' of the owners' set-up for the category STD typed there is kept, once the screen closes, for
