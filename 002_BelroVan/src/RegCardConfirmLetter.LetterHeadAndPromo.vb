@@ -226,10 +226,11 @@ Partial Public Class RegCardConfirmLetter
                             MsgBox(Globals.Translate.TranslatePhrase(Nothing, "sStr_Email Sent") & " " & drow("Email"))
                         End If
                     End If
-                    ' The report is loaded once and reused. Unbinding and closing after each guest
-                    ' keeps one guest's data out of the next letter.
+                    ' Unbinding, closing and dropping the report after each guest keeps one
+                    ' guest's data out of the next letter, which loads the report again.
                     m_rpt_Promo.SetDataSource(Nothing)
                     m_rpt_Promo.Close()   'Clean up report
+                    m_rpt_Promo = Nothing
                 End If
             End If
         Next
