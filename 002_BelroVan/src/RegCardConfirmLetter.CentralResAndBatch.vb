@@ -125,7 +125,7 @@ Partial Public Class RegCardConfirmLetter
             End If
         End If
 
-        ' The report document is loaded once and reused by later calls on this instance.
+        ' The report document is loaded when this instance holds none; the end of each call drops it.
         If m_rpt Is Nothing Then
             m_rpt = ReportFactory.Get("FroRegConfirmLetter", False, False)
         End If
@@ -341,11 +341,12 @@ Partial Public Class RegCardConfirmLetter
             End If
         End If
 
-        ' The report is closed and its data source cleared on every path, including when nothing
-        ' was printed, because m_rpt is kept for the next call.
-        m_rpt.Close()
-
+        ' The report's data source is cleared and the report closed and dropped on every path,
+        ' including when nothing was printed, so the next call loads it again.
         m_rpt.SetDataSource(CType(Nothing, DataTable))
+
+        m_rpt.Close()
+        m_rpt = Nothing
     End Sub
 
     ''' <summary>

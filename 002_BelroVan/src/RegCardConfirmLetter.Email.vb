@@ -123,8 +123,8 @@ Partial Public Class RegCardConfirmLetter
                 End If
             End If
 
-            ' The report object is created once and kept in m_rpt across calls. The Close and
-            ' SetDataSource(Nothing) at the end are what make it reusable.
+            ' The report object is kept in m_rpt only for this call. The end of the call closes
+            ' it and drops it, so the next call loads it again.
             If m_rpt Is Nothing Then m_rpt = Business.ReportFactory.Get("FroRegConfirmLetter", False, False)
 
             If pRSFoverride > 0 Then
@@ -346,11 +346,12 @@ Partial Public Class RegCardConfirmLetter
                     MsgBox(Business.Globals.Translate.TranslatePhrase(Nothing, "sStr_NoConfForNameOnly") & vbCrLf & vbCrLf & Business.Globals.Translate.TranslatePhrase(Nothing, "sStr_IncorrectFolioToSendConfLetter"))
                 End If
             End If
-            ' Close the cached report and detach its data, so the next call cannot show this
+            ' Detach the report's data, then close and drop it, so the next call cannot show this
             ' reservation's rows. This runs after both the send path and the no-data path, but not
             ' after the travel-agent path.
-            m_rpt.Close()
             m_rpt.SetDataSource(CType(Nothing, DataTable))
+            m_rpt.Close()
+            m_rpt = Nothing
         End If
     End Sub
 

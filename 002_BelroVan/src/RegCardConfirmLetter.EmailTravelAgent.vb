@@ -304,8 +304,8 @@ Partial Public Class RegCardConfirmLetter
         Finally
             ' This runs on every path, including when nothing was sent, so the report is always
             ' closed.
-            Rpt.Close()
             Rpt.SetDataSource(Nothing)
+            Rpt.Close()
         End Try
     End Sub
 #End Region

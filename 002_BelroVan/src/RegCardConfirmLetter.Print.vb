@@ -111,8 +111,8 @@ Partial Public Class RegCardConfirmLetter
             End If
         End If
 
-        ' The report is loaded only on the first call. Later calls reuse the same document, which
-        ' is closed at the end of each call.
+        ' The report is loaded when this instance holds none. Each call that reaches its end closes
+        ' the document and drops it.
         If m_rpt Is Nothing Then m_rpt = Business.ReportFactory.Get("FroRegConfirmLetter", False, False)
 
         If pRSFoverride > 0 Then
@@ -309,10 +309,11 @@ Partial Public Class RegCardConfirmLetter
             If Not m_bBatchMode Then MsgBox(Globals.Translate.TranslatePhrase(Nothing, "sStr_NoConfLetterForNameOnlyORCheckedIn") & vbNewLine & vbNewLine & Globals.Translate.TranslatePhrase(Nothing, "sStr_IncorrectFolioToSendConfLetter"))
         End If
 
-        ' This runs on every non-travel-agent path, including when nothing printed. m_rpt keeps
-        ' its reference for the next call.
-        m_rpt.Close()
+        ' This runs on every non-travel-agent path, including when nothing printed. The closed
+        ' report is dropped, so the next call loads it again.
         m_rpt.SetDataSource(Nothing)
+        m_rpt.Close()
+        m_rpt = Nothing
 
     End Sub
 

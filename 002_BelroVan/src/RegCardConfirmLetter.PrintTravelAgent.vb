@@ -312,8 +312,8 @@ Partial Public Class RegCardConfirmLetter
       Finally
          ' Runs on both the printed and the no-data paths, so the report is always closed and its
          ' data source released.
-         ReportDoc.Close()
          ReportDoc.SetDataSource(Nothing)
+         ReportDoc.Close()
       End Try
    End Sub
 

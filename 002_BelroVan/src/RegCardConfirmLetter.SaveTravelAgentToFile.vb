@@ -276,8 +276,8 @@ Partial Public Class RegCardConfirmLetter
 
         Finally
             ' These run whether or not an export happened.
-            newReport.Close()
             newReport.SetDataSource(Nothing)
+            newReport.Close()
         End Try
 
         Return sFName
