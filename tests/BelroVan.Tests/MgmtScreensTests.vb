@@ -1435,6 +1435,19 @@ Public Class MgmtScreensTests
         Assert.Equal("Check-out is at 11 am.", Scalar("SELECT Text FROM FormText WHERE Form = 'Registration Card' AND LanguageID = 1"))
     End Sub
 
+    ''' <summary>The city ledger invoice's text, typed in its dialog from the forms set-up, is the text the invoice prints.</summary>
+    <Fact>
+    Public Sub CityLedgerInvoiceTextIsTypedAndPrinted()
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As frmSetProFor = OpenScreen(Of frmSetProFor)(frmModule, "Management.PropertyForms")
+        Answering(Sub() Run(frm, "pbDBInvoice_Click", frm, EventArgs.Empty),
+                  Sub(f)
+                      Find(Of TextBox)(f, "txtMessage").Text = "Payable in 30 days."
+                      Run(f, "pbOK_Click", f, EventArgs.Empty)
+                  End Sub)
+        Assert.Equal("Payable in 30 days.", Reports.CLInvoiceText(1))
+    End Sub
+
     ''' <summary>
     ''' The RateTiger room types: a new link given its room type and a Max Guests cleared again is
     ''' kept, with 0 guests as when the cell is left untouched.

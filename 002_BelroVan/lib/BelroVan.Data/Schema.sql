@@ -2503,7 +2503,7 @@ CREATE TABLE DeviceInterface_DA (
 );
 
 -- Reports: the texts of the printed forms and letters by language (Form: GTD, NONGTD, CXL, ADVDEP,
--- NOSHOW, PROMO, CUSTOM, REGCARDFOOTER, FOLIOFOOTER, OTHERFOOTER, INVOICE, STATEMENT, ...;
+-- NOSHOW, PROMO, CUSTOM, REGCARDFOOTER, FOLIOFOOTER, OTHERFOOTER, CLInvoice, CLStatement, CLTAStatement, ...;
 -- 'Registration Card' and 'Cashiering Folio' hold their copies), the header formats of the forms
 -- (ReportFormatID: 1 pre-printed paper, 2 user selected logo, 3 print the hotel's address), the
 -- letterhead logos, the reports' header texts by language, the guests' signatures and the

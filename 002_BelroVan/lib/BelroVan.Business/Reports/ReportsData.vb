@@ -804,19 +804,19 @@ Partial Public Module Reports
         Return Convert.ToString(dt.Rows(0)("Text"))
     End Function
 
-    ''' <summary>The text printed on city ledger invoices in the language (FormText INVOICE).</summary>
+    ''' <summary>The text printed on city ledger invoices in the language (FormText CLInvoice, as frmAdmCLInvText writes it).</summary>
     Public Function CLInvoiceText(ByVal iLanguageID As Integer) As String
-        Return FormTextValue("INVOICE", iLanguageID)
+        Return FormTextValue("CLInvoice", iLanguageID)
     End Function
 
-    ''' <summary>The text printed on city ledger statements in the language (FormText STATEMENT).</summary>
+    ''' <summary>The text printed on city ledger statements in the language (FormText CLStatement, as frmAdmCLStmtText writes it).</summary>
     Public Function CLStatementText(ByVal iLanguageID As Integer) As String
-        Return FormTextValue("STATEMENT", iLanguageID)
+        Return FormTextValue("CLStatement", iLanguageID)
     End Function
 
-    ''' <summary>The text printed on travel agent commission statements (FormText TASTATEMENT).</summary>
+    ''' <summary>The text printed on travel agent commission statements (FormText CLTAStatement, as frmAdmTAStmtText writes it).</summary>
     Public Function CLTAStatementText() As String
-        Return FormTextValue("TASTATEMENT", 1)
+        Return FormTextValue("CLTAStatement", 1)
     End Function
 
     ''' <summary>The text printed on owner statements (FormText OWNERSTATEMENT).</summary>
