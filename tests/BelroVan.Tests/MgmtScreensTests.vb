@@ -821,6 +821,44 @@ Public Class MgmtScreensTests
         Assert.False(VM_EmpLogIn.AccessMGT)
     End Sub
 
+    ''' <summary>A new employee's security saved (as on leaving his row): what is cleared afterwards is taken away.</summary>
+    Private Function SecurityOfANewEmployee(ByRef frm As frmAdmSec) As Integer
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        frm = OpenScreen(Of frmAdmSec)(frmModule, "Management.Security")
+        Dim dtEmployees As DataTable = Field(frm, "m_dtEmployees")
+        Dim dr As DataRow = dtEmployees.NewRow()
+        dr("EmpLogIn") = "JDOE" : dr("FirstName") = "Jane" : dr("LastName") = "Doe"
+        dtEmployees.Rows.Add(dr)
+        Run(frm, "grdEmployee_AfterInsert", frm, EventArgs.Empty)
+        Return CInt(Scalar("SELECT EmployeeID FROM SecEmployee WHERE EmpLogIn = 'JDOE'"))
+    End Function
+
+    ''' <summary>Security: Front Office given with reservations and cashiering, saved; reservations cleared and saved again.</summary>
+    <Fact>
+    Public Sub SecurityTakesAwayAClearedReservationsBox()
+        Dim frm As frmAdmSec = Nothing
+        Dim iEmployeeID As Integer = SecurityOfANewEmployee(frm)
+        Find(Of CheckBox)(frm, "cbFrontOffice").Checked = True
+        Find(Of CheckBox)(frm, "cbFO_Cashiering").Checked = True
+        Run(frm, "UpdateSecurityRecord")
+        Find(Of CheckBox)(frm, "cbFO_Res").Checked = False
+        Run(frm, "UpdateSecurityRecord")
+        Assert.Equal("3", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT FunctionID FROM SecEmployeePermission WHERE EmployeeID = " & iEmployeeID).Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
+    End Sub
+
+    ''' <summary>Security: accounting given, saved; the accounting area cleared and saved again.</summary>
+    <Fact>
+    Public Sub SecurityTakesAwayAClearedArea()
+        Dim frm As frmAdmSec = Nothing
+        Dim iEmployeeID As Integer = SecurityOfANewEmployee(frm)
+        Find(Of CheckBox)(frm, "cbAccounting").Checked = True
+        Run(frm, "UpdateSecurityRecord")
+        Find(Of CheckBox)(frm, "cbAccounting").Checked = False
+        Run(frm, "UpdateSecurityRecord")
+        SignIn(iEmployeeID)
+        Assert.False(VM_EmpLogIn.AccessACCOUNTING)
+    End Sub
+
     ''' <summary>
     ''' The e-mail set-up's test mail: the mail component stays locked (no unlock code is valid),
     ''' so its send fails before the SMTP server named is reached, the screen says the test

@@ -130,9 +130,9 @@ Public NotInheritable Class Management
 #End Region
 
 #Region "Security and change log"
-    ''' <summary>Takes one function (and all its options) of a system area away from an employee.</summary>
+    ''' <summary>Takes one function (and all its options) of a system area away from an employee; function 0 takes the whole area.</summary>
     Public Shared Sub RemoveScreenPermission(ByVal iEmployeeID As Integer, ByVal iSystemAreaID As Integer, ByVal iFunctionID As Integer)
-        Exec("DELETE FROM [SecEmployeePermission] WHERE EmployeeID = @EmployeeID AND SystemAreaID = @SystemAreaID AND FunctionID = @FunctionID",
+        Exec("DELETE FROM [SecEmployeePermission] WHERE EmployeeID = @EmployeeID AND SystemAreaID = @SystemAreaID AND (@FunctionID = 0 OR FunctionID = @FunctionID)",
              Param("@EmployeeID", iEmployeeID), Param("@SystemAreaID", iSystemAreaID), Param("@FunctionID", iFunctionID))
     End Sub
 
