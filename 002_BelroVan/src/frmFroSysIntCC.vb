@@ -672,7 +672,8 @@ Public Class frmFroSysIntCC
 
         ' The audit-date column is used, so missing days can be resettled as well.
         dDate = CDate(lvBatch.Items(lvBatch.SelectedItems(0).Index).SubItems(1).Text)
-        If IsDate(dDate) Then
+        ' Only users with MGT_ADMIN access may resettle; anyone else is told so.
+        If IsDate(dDate) AndAlso VM_EmpLogIn.AccessMGT_ADMIN Then
             ' With the iPCharge processor only employee 1 can resettle, and anyone else returns
             ' without a message.
             If CCProcessorType() = CCProcessor.iPCharge And VM_EmpLogIn.EmployeeID <> 1 Then Exit Sub

@@ -875,6 +875,31 @@ Public Class FrontOfficeGroupsTests
         End Using
     End Sub
 
+    ''' <summary>A supervisor without the management administration right double-clicks a day of the card batches: he is told
+    ''' that he may not resettle it.</summary>
+    <Fact>
+    Public Sub CardBatchResettleIsRefusedWithoutTheAdministrationRight()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive, Supervisor, LanguagePrefID) VALUES (2, 'DESK', 'Dana', 'Desk', 1, 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO SecEmployeePermission (EmployeeID, SystemAreaID, FunctionID) VALUES (2, 1, 6)")
+        Using frm As New frmMain
+            Invoke(frm, "SignIn", 2)
+        End Using
+        Using fo As frmFrontOffice = OpenFrontOffice()
+            OpenEntry(fo, "ResSup_Click", "SupSysIntCC")
+            Dim cc As Form = fo.ActiveMdiChild
+            Invoke(cc, "pbRefresh_Click", cc, EventArgs.Empty)
+            Dim lv As ListView = Find(Of ListView)(cc, "lvBatch")
+            ' The day is picked without its card list below (its table, CCAuth_Batch, is not in this database).
+            Dim oLoaded As FieldInfo = cc.GetType().GetField("bFormLoaded", BindingFlags.NonPublic Or BindingFlags.Instance)
+            oLoaded.SetValue(cc, False)
+            lv.Items(0).Selected = True
+            oLoaded.SetValue(cc, True)
+            mAnswers.Enqueue("No")
+            Invoke(cc, "lvBatch_DoubleClick", lv, EventArgs.Empty)
+            Assert.Equal({"Your passcode does not allow you to re-settle the credit card batch!"}, mMessages)
+        End Using
+    End Sub
+
     ''' <summary>A supervisor without the management administration right runs the card incrementals: no password
     ''' (the prompt left empty) ends quietly, a wrong one is told.</summary>
     <Fact>
