@@ -174,8 +174,8 @@ Public Class frmFroSysIntCA
                 sPosition = mdtCashTL.Rows(iRec)("AcctCodeID").ToString
                 sRoom = ""
                 If mdtCashTL.Rows(iRec)("ResSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
-                If mdtCashTL.Rows(iRec)("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
-                If mdtCashTL.Rows(iRec)("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("ResSubFolioID").ToString)
+                If mdtCashTL.Rows(iRec)("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("GroupSubFolioID").ToString)
+                If mdtCashTL.Rows(iRec)("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRec)("HouseAcctID").ToString)
 
                 ' An empty room box shows every room. Otherwise the match is exact, and
                 ' case-insensitive because of Option Compare Text.

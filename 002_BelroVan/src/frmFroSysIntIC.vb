@@ -194,11 +194,11 @@ Public Class frmFroSysIntIC
                         End If
 
                         If mdtCashTL.Rows(j).Item("GroupSubFolioID").ToString <> "" Then
-                            sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
+                            sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("GroupSubFolioID").ToString)
                         End If
 
                         If mdtCashTL.Rows(j).Item("HouseAcctID").ToString <> "" Then
-                            sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("ResSubFolioID").ToString)
+                            sRoomNum = fnGetRoom(mdtCashTL.Rows(j).Item("HouseAcctID").ToString)
                         End If
 
 
