@@ -151,7 +151,8 @@ Public Class frmFroSupReadMail
     Private Sub pbOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbOk.Click
         Dim dtm As DateTime = Utility.AccountingTimeStamp
 
-        mdtSupervisorMail.Rows(0)("DateRead") = dtm
+        ' The read time is set only once, by the recipient.
+        If mdtSupervisorMail.Rows(0)("DateRead") Is System.Convert.DBNull AndAlso CInt(mdtSupervisorMail.Rows(0)("ToID")) = Globals.VM_EmpLogIn.EmployeeID Then mdtSupervisorMail.Rows(0)("DateRead") = dtm
         Try
             'If FRO mode the row will be filled when saved in the last form
             If Me.m_eMailMode = eMailMode.NEWMAIL Then

@@ -859,6 +859,18 @@ Public Class MgmtScreensTests
         Assert.False(VM_EmpLogIn.AccessACCOUNTING)
     End Sub
 
+    ''' <summary>A new mail read again by its recipient and closed with OK keeps the time it was first read.</summary>
+    <Fact>
+    Public Sub MailReadAgainKeepsItsFirstReadTime()
+        SQLServer.ExecSQL("INSERT INTO SupervisorInternalMail (SupervisorInternalMailID, DateSent, ToID, FromID, Message, DateRead) VALUES (1, '2026-01-02 07:00:00', 1, 1, 'Hello', '2026-01-02 08:00:00')")
+        Using frm As New frmFroSupReadMail With {.SupervisorInternalMailID = 1, .MailMode = frmFroSupReadMail.eMailMode.NEWMAIL}
+            frm.Show()
+            Application.DoEvents()
+            Run(frm, "pbOk_Click", frm, EventArgs.Empty)
+        End Using
+        Assert.Equal(#1/2/2026 8:00:00 AM#, CDate(Scalar("SELECT DateRead FROM SupervisorInternalMail")))
+    End Sub
+
     ''' <summary>
     ''' The e-mail set-up's test mail: the mail component stays locked (no unlock code is valid),
     ''' so its send fails before the SMTP server named is reached, the screen says the test
