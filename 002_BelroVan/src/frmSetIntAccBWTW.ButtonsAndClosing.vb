@@ -208,8 +208,10 @@ Partial Public Class frmSetIntAccBWTW
 
             f.Dispose()
 
-            ' The typed text is matched without regard to case, so "support_password" also passes.
-            If UCase(strPwd) = "SUPPORT_PASSWORD" Then
+            ' The password is the setting BelroVan.SupportPassword (App.config); nothing passes while it
+            ' is empty. The typed text is matched without regard to case.
+            Dim sSupportPassword As String = System.Configuration.ConfigurationManager.AppSettings("BelroVan.SupportPassword") & ""
+            If sSupportPassword <> "" AndAlso UCase(strPwd) = UCase(sSupportPassword) Then
                 bStatus = True
             Else
                 bStatus = False

@@ -859,6 +859,24 @@ Public Class MgmtScreensTests
         Assert.False(VM_EmpLogIn.AccessACCOUNTING)
     End Sub
 
+    ''' <summary>
+    ''' An employee other than ADMIN opening the plan codes of the Best Western set-up with the password the code held: refused,
+    ''' as the tests' settings give no support password.
+    ''' </summary>
+    <Fact>
+    Public Sub PlanCodesNeedTheSupportPasswordOfTheSettings()
+        SQLServer.ExecSQL("INSERT INTO SecEmployee (EmployeeID, EmpLogIn, FirstName, LastName, StatusActive, Supervisor, LanguagePrefID) VALUES (2, 'DESK', 'Dana', 'Desk', 1, 1, 1)")
+        SignIn(2)
+        Using frm As New frmSetIntAccBWTW
+            Dim seen As List(Of String) = Answering(Sub() Run(frm, "btnPlanCodes_Click", frm, EventArgs.Empty),
+                                                   Sub(f)
+                                                       If TypeOf f Is frmMsgBox Then Find(Of TextBox)(f, "txtPassword").Text = "SUPPORT_PASSWORD"
+                                                       f.Close()
+                                                   End Sub)
+            Assert.Equal({"frmMsgBox", "Option not available for your Login ID!" & vbCrLf & "Please call support."}, seen)
+        End Using
+    End Sub
+
     ''' <summary>A new mail read again by its recipient and closed with OK keeps the time it was first read.</summary>
     <Fact>
     Public Sub MailReadAgainKeepsItsFirstReadTime()
