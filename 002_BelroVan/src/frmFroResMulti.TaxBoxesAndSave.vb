@@ -223,6 +223,7 @@ Partial Public Class frmFroResMulti
                         Reservation.UpdateResSpecialRequest(mdsTemp)
 
                     ElseIf mbIsDirty Then
+                        Reservation.UpdateResSpecialRequest(mdsTemp)
                         If mintResID > 0 Then
                             intResID = mintResID
                         Else
