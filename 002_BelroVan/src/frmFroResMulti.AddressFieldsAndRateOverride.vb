@@ -266,6 +266,7 @@ Partial Public Class frmFroResMulti
         If (Len(Trim(txtOverrideWD.Text)) > 0) Then
             If Not IsNumeric(txtOverrideWD.Text) Then
                 txtOverrideWD.Text = ""
+                MsgBox(m_sMsg_0x110f7570_Please_reenter)
                 txtOverrideWD.Focus()
                 Exit Sub
             End If
@@ -289,6 +290,7 @@ Partial Public Class frmFroResMulti
         If (Len(Trim(txtOverrideWE.Text)) > 0) Then
             If Not IsNumeric(txtOverrideWE.Text) Then
                 txtOverrideWE.Text = ""
+                MsgBox(m_sMsg_0x110f7570_Please_reenter)
                 txtOverrideWE.Focus()
                 Exit Sub
             End If

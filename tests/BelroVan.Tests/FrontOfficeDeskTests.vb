@@ -976,6 +976,17 @@ Public Class FrontOfficeDeskTests
         End Using
     End Sub
 
+    ''' <summary>Apply refuses, with a message, a weekend override that is no amount.</summary>
+    <Fact>
+    Public Sub OverrideThatIsNoAmountIsRefusedOnApply()
+        Using d As New frmFroResMulti
+            d.Mode = frmFroResMulti.FormMode.RateDetail
+            Find(Of TextBox)(d, "txtOverrideWE").Text = "abc"
+            Invoke(d, "btnApply_Click", d, EventArgs.Empty)
+            Assert.Equal({"Please re-enter!"}, mMessages)
+        End Using
+    End Sub
+
     ''' <summary>A new source's profile opens from the reservation screen with no totals of its own yet.</summary>
     <Fact>
     Public Sub NewSourcesProfileOpensFromTheReservation()
