@@ -10,15 +10,19 @@ Partial Public NotInheritable Class Reservation
     ''' <summary>
     ''' The special requests of a reservation (iResID) or of a group (iGroupID when iResID is 0), as
     ''' "SpecialRequest", and its stay ("SpecialRequestDates": ArrivalDate, DepartureDate), whose
-    ''' days the request dialog offers.
+    ''' days the request dialog offers. The request columns are in the order the dialog's grid reads
+    ''' them: 3 RequestStatus, 7 FilledDate, 8 FilledBy (the login of the clerk who filled it),
+    ''' 9 SpRequestID, 11 FilledByID.
     ''' </summary>
     Public Shared Function GetSpecialRequest(ByVal iResID As Integer, ByVal iGroupID As Integer) As DataSet
         Dim ds As New DataSet
+        Dim sSelect As String = "SELECT S.DeptID, S.ResID, S.GroupID, S.RequestStatus, S.Request, S.RequestDate, S.RequestedByDate, S.FilledDate, E.EmpLogIn AS FilledBy, " &
+                                "S.SpRequestID, S.RequestedByID, S.FilledByID, S.GuestRequest FROM SpecialRequest S LEFT JOIN SecEmployee E ON E.EmployeeID = S.FilledByID "
         If iResID > 0 Then
-            ds.Tables.Add(QueryDT("SELECT * FROM SpecialRequest WHERE ResID = @ID ORDER BY RequestDate", "SpecialRequest", P("@ID", iResID)))
+            ds.Tables.Add(QueryDT(sSelect & "WHERE S.ResID = @ID ORDER BY S.RequestDate", "SpecialRequest", P("@ID", iResID)))
             ds.Tables.Add(QueryDT("SELECT ArrivalDate, DepartureDate FROM Reservation WHERE ResID = @ID", "SpecialRequestDates", P("@ID", iResID)))
         Else
-            ds.Tables.Add(QueryDT("SELECT * FROM SpecialRequest WHERE GroupID = @ID ORDER BY RequestDate", "SpecialRequest", P("@ID", iGroupID)))
+            ds.Tables.Add(QueryDT(sSelect & "WHERE S.GroupID = @ID ORDER BY S.RequestDate", "SpecialRequest", P("@ID", iGroupID)))
             ds.Tables.Add(QueryDT("SELECT ArrivalDate, DepartureDate FROM GroupAllocation WHERE GroupAllocationID = @ID", "SpecialRequestDates", P("@ID", iGroupID)))
         End If
         Return ds
