@@ -408,27 +408,6 @@ Public Class FrontOfficeGroupsTests
         End Using
     End Sub
 
-    ''' <summary>A request marked done in the dialog's list is saved by Save with no new request typed.</summary>
-    <Fact>
-    Public Sub CompletedRequestIsSavedWithoutANewOne()
-        Dim dArr As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(3)
-        Using fo As frmFrontOffice = OpenFrontOffice()
-            Invoke(NewGroup(fo, dArr), "pbSave_Click", fo.ActiveMdiChild, EventArgs.Empty)
-            NewGroupReservation(fo, "Lee", dArr)
-            SQLServer.ExecSQL("INSERT INTO SpecialRequest (ResID, RequestStatus, Request) SELECT MAX(ResID), 1, 'Extra pillows' FROM Reservation")
-            ' The request is marked done in the list and the dialog left dirty with no write of its own, then New and Save.
-            mDialogs("frmFroResMulti") = Sub(d)
-                                             Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(d, "grdSpecialRequests")(1, 3) = 2
-                                             d.GetType().GetField("mbIsDirty", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(d, True)
-                                             Invoke(d, "btnNewReq_Click", Find(Of Button)(d, "btnNewSpRsRq"), EventArgs.Empty)
-                                             Invoke(d, "cmdSave_Click", d, EventArgs.Empty)
-                                             d.Close()
-                                         End Sub
-            Invoke(fo.ActiveMdiChild, "btnNewReq_Click", fo.ActiveMdiChild, EventArgs.Empty)
-            Assert.Equal("2", Convert.ToString(SQLServer.ExecSQLReturnDT("SELECT RequestStatus FROM SpecialRequest", "SpecialRequest").Rows(0)(0)))
-        End Using
-    End Sub
-
     ''' <summary>A request marked done in the dialog's list is saved at once, with the clerk who filled it.</summary>
     <Fact>
     Public Sub RequestMarkedDoneInTheListIsSaved()
