@@ -155,10 +155,10 @@ Public Class frmFroSysIntIRM
                             sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
                         End If
                         If mdtCashTL.Rows(iRow)("GroupSubFolioID").ToString <> "" Then
-                            sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
+                            sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("GroupSubFolioID").ToString)
                         End If
                         If mdtCashTL.Rows(iRow)("HouseAcctID").ToString <> "" Then
-                            sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("ResSubFolioID").ToString)
+                            sRoomNumber = fnGetRoom(mdtCashTL.Rows(iRow)("HouseAcctID").ToString)
                         End If
                         ' An empty room box lists every room. Option Compare Text makes this
                         ' comparison case-insensitive.

@@ -136,8 +136,8 @@ Public Class frmFroSysIntMB
                     If sCode = cArrFields(iIDX) And dtPosted >= dtStart And dtPosted <= dtEnd Then
                         sRoom = ""
                         If mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
-                        If mdtCashTL.Rows(iRecNum).Item("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
-                        If mdtCashTL.Rows(iRecNum).Item("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("ResSubFolioID").ToString)
+                        If mdtCashTL.Rows(iRecNum).Item("GroupSubFolioID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("GroupSubFolioID").ToString)
+                        If mdtCashTL.Rows(iRecNum).Item("HouseAcctID").ToString <> "" Then sRoom = fnGetRoom(mdtCashTL.Rows(iRecNum).Item("HouseAcctID").ToString)
                         ' With Option Compare Text, this room match ignores case. An empty box shows
                         ' every room.
                         If txtRoom.Text = "" Or txtRoom.Text = sRoom Then

@@ -199,11 +199,11 @@ Partial Public Class frmFroSysIntR
                     End If
 
                     If mdtCashTL.Rows(j)("GroupSubFolioID").ToString <> "" Then
-                        sRoom = fnGetRoom(mdtCashTL.Rows(j)("ResSubFolioID").ToString)
+                        sRoom = fnGetRoom(mdtCashTL.Rows(j)("GroupSubFolioID").ToString)
                     End If
 
                     If mdtCashTL.Rows(j)("HouseAcctID").ToString <> "" Then
-                        sRoom = fnGetRoom(mdtCashTL.Rows(j)("ResSubFolioID").ToString)
+                        sRoom = fnGetRoom(mdtCashTL.Rows(j)("HouseAcctID").ToString)
                     End If
 
                     If sRoom = "NTH" Then
