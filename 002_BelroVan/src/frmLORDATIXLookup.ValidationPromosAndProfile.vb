@@ -449,7 +449,11 @@ Partial Public Class frmLORDATIXLookup
             lastUpdated = IIf(IsDBNull(guestInfoDT.Rows(0).Item("LastUpdated")), "", guestInfoDT.Rows(0).Item("LastUpdated"))
             nightsToNextTier = IIf(IsDBNull(guestInfoDT.Rows(0).Item("NightsToNextTier")), "", guestInfoDT.Rows(0).Item("NightsToNextTier"))
             nightsToMaintainTier = IIf(IsDBNull(guestInfoDT.Rows(0).Item("NightsToMaintainTier")), "", guestInfoDT.Rows(0).Item("NightsToMaintainTier"))
-            affinityProgram = IIf(IsDBNull(guestInfoDT.Rows(0).Item("NightsToMaintainTier")), "", guestInfoDT.Rows(0).Item("NightsToMaintainTier"))
+            ' The program code is kept with the guest's history (its LORDATIX_PromotionID), as the
+            ' night audit stores it.
+            Dim programDT As DataTable = DataGlobals.SQLServer.ExecSQLReturnDT("SELECT pc.PromotionCode FROM GuestHistory gh JOIN LORDATIX_PromotionCode pc ON pc.PromotionID = gh.LORDATIX_PromotionID WHERE gh.GuestHistoryID = @ID",
+                                                                               {New System.Data.SqlClient.SqlParameter("@ID", guestHistoryId)}, "NewTable")
+            affinityProgram = If(programDT.Rows.Count > 0, programDT.Rows(0).Item("PromotionCode").ToString, "")
 
             Return True
         Else
