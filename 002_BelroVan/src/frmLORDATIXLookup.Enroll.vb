@@ -276,11 +276,10 @@ Partial Public Class frmLORDATIXLookup
     Private Sub pbPrintRep(ByVal sCardNumber As String, ByVal sFName As String, ByVal sLName As String, ByVal sStreet As String, ByVal sCity As String, ByVal sState As String, ByVal sZip As String)
         Dim oRep As CrystalDecisions.CrystalReports.Engine.ReportDocument
 
-        ' Get is outside this method's Try. If it throws, the error reaches pbEnroll_Click's
-        ' handler, and the form stays open although enrolment already succeeded.
-        oRep = BelroVan.Business.ReportFactory.Get("BW_EnrollLetter", False, False)
-
+        ' Loading the report is inside the Try, so a missing report file is shown here and the
+        ' caller still completes the enrolment.
         Try
+            oRep = BelroVan.Business.ReportFactory.Get("BW_EnrollLetter", False, False)
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             oRep.SetParameterValue("FirstName", sFName)
             oRep.SetParameterValue("LastName", sLName)
