@@ -427,13 +427,13 @@ Partial Public Class frmSAMCitLed
                 AddNewCLModDetail(field, OldValue, NewValue)
             End If
 
-            If Trim(m_sPhone) <> Trim(txtPhone.Text) Then
+            If Trim(m_sPhone) <> Strings.Left(Utility.OnlyNumeric(txtPhone.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3) Then
                 field = "Telephone"
                 OldValue = m_sPhone
                 ' The recorded phone number is cut to iTelephonePart2 + iTelephonePart3 characters
                 ' of the OnlyNumeric result; with parts of 3 and 4 that is 7 characters. The test
-                ' above compares the raw text, so a change in formatting alone still produces an
-                ' entry.
+                ' above compares the same digits with the saved ones, so a change in formatting
+                ' alone produces no entry.
                 NewValue = Strings.Left(Utility.OnlyNumeric(txtPhone.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3)
                 AddNewCLModDetail(field, OldValue, NewValue)
 
@@ -454,7 +454,7 @@ Partial Public Class frmSAMCitLed
                 AddNewCLModDetail(field, OldValue, NewValue)
             End If
 
-            If Trim(m_sFax) <> Trim(txtFax.Text) Then
+            If Trim(m_sFax) <> Strings.Left(Utility.OnlyNumeric(txtFax.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3) Then
                 field = "Fax number"
                 OldValue = m_sFax
                 NewValue = Strings.Left(Utility.OnlyNumeric(txtFax.Text), Globals.VM_App.iTelephonePart2 + Globals.VM_App.iTelephonePart3)
