@@ -21,7 +21,7 @@ Partial Public Class frmSAMCitLed
         aRow("CLID") = mCLID
         ' Local machine time from Now(), not server time.
         aRow("ModifiedDate") = Now()
-        aRow("ModifiedByID") = 14
+        aRow("ModifiedByID") = Globals.VM_EmpLogIn.EmployeeID
         aRow("FieldName") = fName
         If oValue = String.Empty Then
             aRow("oldValue") = " "

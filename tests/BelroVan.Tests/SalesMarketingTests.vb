@@ -372,6 +372,18 @@ Public Class SalesMarketingTests
         Assert.Equal("22222222", String.Join(",", SQLServer.ExecSQLReturnDT("SELECT IATA FROM TravelAgent").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
     End Sub
 
+    ''' <summary>City ledger accounts: a company name changed and saved is the one change logged (not the phone left as it was), under the employee signed in.</summary>
+    <Fact>
+    Public Sub CityLedgerChangeIsLoggedUnderTheSignedInEmployee()
+        Seed()
+        Dim frm As frmSAMCitLed = OpenScreen(Of frmSAMCitLed)(OpenModule(), "pbCity_Click")
+        Find(Of ComboBox)(frm, "cboAccount").SelectedValue = 2
+        Find(Of TextBox)(frm, "txtCompany").Text = "Umbrella Corp"
+        Dim seen = Answering(Sub() Click(frm, "pbSave_Click"))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("Company|Umbrella|Umbrella Corp|" & VM_EmpLogIn.EmployeeID, String.Join(";", SQLServer.ExecSQLReturnDT("SELECT FieldName, OldValue, NewValue, ModifiedByID FROM CLModDetail").Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray))))
+    End Sub
+
     ''' <summary>Sources: a code already in use is refused as the code box is left; a new source under its own code is kept beside the two.</summary>
     <Fact>
     Public Sub SourceUnderACodeInUseIsRefused()
