@@ -273,7 +273,7 @@ Public Class frmSAMMarCit
         End If
 
         If (m_lCtrlsModified(eCTRL_ID.txtZipCode1) Or m_lCtrlsModified(eCTRL_ID.txtZipCode2)) Then
-            If Trim(txtZipCode1.Text) <> m_sMsg_All Then
+            If Trim(txtZipCode1.Text) <> "" AndAlso Trim(txtZipCode1.Text) <> m_sMsg_All Then
                 If Trim(txtZipCode2.Text) = "" Or Trim(txtZipCode1.Text) = Trim(txtZipCode2.Text) Then
                     sWhere &= sAndor & "Zip = '" & SqlText(Trim(txtZipCode1.Text)) & "'"
                     If bAll Then sAndor = " AND " Else sAndor = " OR "
@@ -285,7 +285,7 @@ Public Class frmSAMMarCit
         End If
 
         If (m_lCtrlsModified(eCTRL_ID.txtState1) Or m_lCtrlsModified(eCTRL_ID.txtState2)) Then
-            If Trim(txtState.Text) <> m_sMsg_All Then
+            If Trim(txtState.Text) <> "" AndAlso Trim(txtState.Text) <> m_sMsg_All Then
                 If Trim(txtState1.Text) = "" Or Trim(txtState.Text) = Trim(txtState1.Text) Then
                     sWhere &= sAndor & "State = '" & SqlText(Trim(txtState.Text)) & "'"
                     If bAll Then sAndor = " AND " Else sAndor = " OR "

@@ -300,6 +300,19 @@ Public Class SalesMarketingTests
         Assert.Equal("frmSAMMarCitLis:C200", Listed(frmModule, "CLAcct"))
     End Sub
 
+    ''' <summary>Marketing by city ledger account: a zip typed and then deleted filters nothing, so both accounts are listed.</summary>
+    <Fact>
+    Public Sub MarketingCityIgnoresAZipTypedThenDeleted()
+        Seed()
+        Dim frmModule As frmSalesMarket = OpenModule()
+        Dim frm As frmSAMMarCit = OpenScreen(Of frmSAMMarCit)(frmModule, "pbMarketCity_Click")
+        Type(frm, "txtZipCode1", "78701")
+        Type(frm, "txtZipCode1", "")
+        Dim seen = Answering(Sub() Click(frm, "pbProcess_Click"))
+        Assert.True(seen.Count = 0, String.Join(vbLf, seen))
+        Assert.Equal("frmSAMMarCitLis:C100,C200", Listed(frmModule, "CLAcct"))
+    End Sub
+
     ''' <summary>
     ''' A marketing list exported: the share folder left as the file name is refused; a file named
     ''' in it (its name in lower case, on a file system that tells case apart) gets both sources.
