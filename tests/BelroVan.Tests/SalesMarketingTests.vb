@@ -495,6 +495,18 @@ Public Class SalesMarketingTests
         Assert.Equal("Acme Meeting|KING|1|3|0|3|0;Smith Wedding|QQ|2|10|2|8|185", String.Join(";", dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r("GroupName"), r("RoomType"), r("Nights"), r("Allocated"), r("PickedUp"), r("Remaining"), CDec(r("Revenue")).ToString("0.##")))))
     End Sub
 
+    ''' <summary>The group forecast: a start typed that is not a date, left and then refreshed, is answered with the date format message.</summary>
+    <Fact>
+    Public Sub GroupForecastRefusesAStartThatIsNotADate()
+        Dim frm As frmSAMRepFor = OpenScreen(Of frmSAMRepFor)(OpenModule(), "pbForecastGroups_Click")
+        Dim txt As TextBox = Find(Of TextBox)(frm, "txtResArrival1")
+        txt.Text = "13/45"
+        Assert.Equal({"Invalid Date format."}, Answering(Sub()
+                                                               Run(frm, "txtResArrival1_Validated", txt, EventArgs.Empty)
+                                                               Click(frm, "pbRefresh_Click")
+                                                           End Sub))
+    End Sub
+
     ''' <summary>
     ''' The set-up: a new market segment typed into its list; closing is refused while a default is
     ''' blank, then the screen closes with its defaults picked and keeps the segment and the defaults.
