@@ -605,8 +605,8 @@ Public Class frmSetAccRep
                 End If
 
                 ' Equal start and end dates pass this check. The comparison is skipped while the
-                ' end date is still empty.
-                If grdAccountingPeriod.Columns(2).Value Is DBNull.Value OrElse CDate(grdAccountingPeriod.Columns(e.ColIndex).Text) <= CDate(grdAccountingPeriod.Columns(2).Value) Then
+                ' end date is still empty (DBNull, or "" in the blank rows added to make 13).
+                If grdAccountingPeriod.Columns(2).Value Is DBNull.Value OrElse CStr(grdAccountingPeriod.Columns(2).Value) = "" OrElse CDate(grdAccountingPeriod.Columns(e.ColIndex).Text) <= CDate(grdAccountingPeriod.Columns(2).Value) Then
                     Exit Sub
                 End If
 
