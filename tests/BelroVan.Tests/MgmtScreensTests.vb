@@ -1748,6 +1748,29 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' Activities: a new activity given an end time of 10:00 AM and no start time is saved with the
+    ''' end time picked.
+    ''' </summary>
+    <Fact>
+    Public Sub ActivityWithoutAStartTimeKeepsItsEndTime()
+        SQLServer.ExecSQL("INSERT INTO AccountingCode (AcctCodeID, AcctCode, Description, AcctTypeID, AcctRevTypeID, IsDebit, GuestLedger, Active) VALUES (101, 'ACT', 'Activities', 1, 2, 1, 1, 1)")
+        Dim frm As frmSetActv = OpenScreen(Of frmSetActv)(OpenModule(Of frmManagement)(), "Management.Activities")
+        Run(frm, "btnAddNew_Click", frm, EventArgs.Empty)
+        Dim dStart As Date = Business.Utility.AccountingTimeStamp().Date.AddDays(1)
+        For Each t In {Tuple.Create("txtActvCode", "KAYAK"), Tuple.Create("txtDescription", "Kayak tour"), Tuple.Create("txtItemCharge", "20"), Tuple.Create("txtTotalItems", "10"),
+                       Tuple.Create("txtStartDate", dStart.ToShortDateString()), Tuple.Create("txtEndDate", dStart.AddDays(30).ToShortDateString())}
+            Find(Of TextBox)(frm, t.Item1).Text = t.Item2
+        Next
+        For Each t In {Tuple.Create("cboAccountingCode", 101), Tuple.Create("cboFrequency", 1), Tuple.Create("cboChargeType", 1)}
+            Find(Of ComboBox)(frm, t.Item1).SelectedValue = t.Item2
+        Next
+        Find(Of CheckBox)(frm, "chkMonday").Checked = True
+        Find(Of ComboBox)(frm, "cboEndTime").Text = "10:00 AM"
+        Assert.Empty(Answering(Sub() Run(frm, "pbSave_Click", frm, EventArgs.Empty)))
+        Assert.Equal("10:00 AM", Scalar("SELECT ISNULL(EndTime, '') FROM Activity WHERE ActivityCode = 'KAYAK'"))
+    End Sub
+
+    ''' <summary>
     ''' Tourist taxes: switched on with a default of 2.5, the room account and a rate range R1 (0 to 100, 5 %),
     ''' all kept on leaving; opened again, a default tax "abc" is refused on leaving (the screen shows its
     ''' message and stays open) and the 2.5 stays.
