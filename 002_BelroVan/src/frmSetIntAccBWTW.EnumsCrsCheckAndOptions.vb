@@ -69,10 +69,10 @@ Partial Public Class frmSetIntAccBWTW
 
             Cursor.Current = Cursors.WaitCursor
             If Globals.LORDATIX_Interface.ProcessLORDATIX_WS(enFNCodesToTW.R224_GetCRSRLCheckData, enQuePrio.VeryHigh, 305000) Then
-                ' Parse only when there is no Success element at all, or an empty one such as
-                ' <Success/>. A Success element with content drops to the branches below and is
-                ' read as a message.
-                If Not InStr(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML, "<Success", vbTextCompare) > 0 OrElse _
+                ' Parse only when there is no Success element at all (and the reply is no fault),
+                ' or an empty one such as <Success/>. A Success element with content, or a fault,
+                ' drops to the branches below and is read as a message.
+                If Not InStr(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML, "<Success", vbTextCompare) > 0 AndAlso Not InStr(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML, "<fault", vbTextCompare) > 0 OrElse _
                     InStr(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML, "<Success/>", vbTextCompare) > 0 OrElse _
                     InStr(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML, "<Success />", vbTextCompare) > 0 Then
                     xDoc.LoadXml(Globals.LORDATIX_Interface.LORDATIX_WS_RET_XML)

@@ -877,6 +877,45 @@ Public Class MgmtScreensTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The Best Western set-up's check against the central system answered with a fault (the
+    ''' device server of the settings sends it back): the fault's text is shown and no comparison opens.
+    ''' </summary>
+    <Fact>
+    Public Sub BestWesternCheckAnsweredWithAFaultShowsTheFault()
+        Dim listener As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 47365)
+        listener.Start()
+        Dim server As New System.Threading.Thread(
+            Sub()
+                Try
+                    Using client As System.Net.Sockets.TcpClient = listener.AcceptTcpClient()
+                        Dim s As System.Net.Sockets.NetworkStream = client.GetStream()
+                        Dim b As Integer = s.ReadByte()
+                        While b >= 0
+                            If b = 1 Then
+                                Dim buf() As Byte = System.Text.Encoding.UTF8.GetBytes("0|CR2|<soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/""><soap:Body><soap:Fault>" &
+                                    "<faultcode>soap:Server</faultcode><faultstring>Unknown hotel</faultstring></soap:Fault></soap:Body></soap:Envelope>" & ChrW(1))
+                                s.Write(buf, 0, buf.Length)
+                            End If
+                            b = s.ReadByte()
+                        End While
+                    End Using
+                Catch
+                End Try
+            End Sub) With {.IsBackground = True}
+        server.Start()
+        Try
+            SQLServer.ExecSQL("UPDATE DeviceSRV SET ServerIP = '127.0.0.1'")
+            Using frm As New frmSetIntAccBWTW
+                Dim seen As List(Of String) = Answering(Sub() Run(frm, "pbCheckCompare_Click", frm, EventArgs.Empty), sButtons:="No,OK")
+                Assert.Equal("Error retrieving CRS RL Check Conversion XML: Unknown hotel", String.Join(vbLf, seen.Skip(1)))
+            End Using
+        Finally
+            DeviceServer.StopSCK(True)
+            listener.Stop()
+        End Try
+    End Sub
+
     ''' <summary>A new mail read again by its recipient and closed with OK keeps the time it was first read.</summary>
     <Fact>
     Public Sub MailReadAgainKeepsItsFirstReadTime()
