@@ -565,7 +565,7 @@ Public Class frmSetAccRep
         ' end date (for example 1/31 against 1/1–1/31) is rejected as an overlap.
         Do While iX <= 12  'for each period in dataset
             'if value exists
-            If grdAccountingPeriod.Columns(1).CellValue(iX) IsNot DBNull.Value Then
+            If grdAccountingPeriod.Columns(1).CellValue(iX) IsNot DBNull.Value AndAlso CStr(grdAccountingPeriod.Columns(1).CellValue(iX)) <> "" Then
                 'If it's not the row you are currently editing
                 If iX <> grdAccountingPeriodRow Then
                     'if (value of startdate for current row) > (startdate of this period) and

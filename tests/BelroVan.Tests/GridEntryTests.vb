@@ -303,24 +303,24 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
-    ''' An accounting period typed into one of the blank period rows (start date, Tab, end date,
-    ''' Enter): the start date passes the screen's check while the end date is still blank, and the
-    ''' period is kept when the screen is left.
+    ''' An accounting period typed into the first of two blank period rows (start date, Tab, end
+    ''' date, Enter): the start date passes the screen's check while the end date is still blank,
+    ''' the other blank row overlaps nothing, and the period is kept when the screen is left.
     ''' </summary>
     <Fact>
     Public Sub AccountingPeriodTypedIntoABlankRowIsKept()
-        SQLServer.ExecSQL("DELETE FROM AccountingPeriod WHERE AcctPeriodID = 13")
+        SQLServer.ExecSQL("DELETE FROM AccountingPeriod WHERE AcctPeriodID >= 12")
         Dim frm As frmSetAccRep = OpenManagement(Of frmSetAccRep)("AccountingReportHeadings")
         Dim grd = Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdAccountingPeriod")
         Dim dgv As DataGridView = grd.Controls.OfType(Of DataGridView)().Single()
-        dgv.CurrentCell = dgv.Rows(12).Cells(grd.Columns(1).DataField)
+        dgv.CurrentCell = dgv.Rows(11).Cells(grd.Columns(1).DataField)
         Pump()
         Type(dgv, "01/01/2030", Keys.Tab)
         Type(dgv, "01/31/2030", Keys.Enter)
         frm.Close()
         Pump()
 
-        Assert.Equal("2030-01-01|2030-01-31", Rows("SELECT CONVERT(varchar(10), StartDate, 120), CONVERT(varchar(10), EndDate, 120) FROM AccountingPeriod WHERE AcctPeriodID = 13"))
+        Assert.Equal("2030-01-01|2030-01-31", Rows("SELECT CONVERT(varchar(10), StartDate, 120), CONVERT(varchar(10), EndDate, 120) FROM AccountingPeriod WHERE AcctPeriodID >= 12"))
         Assert.Empty(mMessages)
     End Sub
 
