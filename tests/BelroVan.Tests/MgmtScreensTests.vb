@@ -1265,6 +1265,26 @@ Public Class MgmtScreensTests
             frmSMS.Close()
         Next
     End Sub
+
+    ''' <summary>
+    ''' The in-room movie set-up, opened as the interfaces list opens it (behind the licence check
+    ''' that leaves it off the list): a format deleted leaves the database and the list together, so
+    ''' the format ticked next is the one kept in use.
+    ''' </summary>
+    <Fact>
+    Public Sub InRoomMovieFormatDeletedLeavesTheNextOneToBeTicked()
+        SQLServer.ExecSQL("INSERT INTO DeviceInterface_IRM (INTID, DEVID, acnt_type, Is_Used) VALUES (1, 6, 'Hotel', 1), (2, 6, 'Old', 0), (3, 6, 'New', 0)")
+        Dim frmModule As frmManagement = OpenModule(Of frmManagement)()
+        Dim frm As New frmSetIntAccIRM With {.MdiParent = frmModule}
+        frm.Show()
+        Application.DoEvents()
+        Dim lst As CheckedListBox = Find(Of CheckedListBox)(frm, "lstAccType")
+        lst.SelectedIndex = 1
+        Assert.Single(Answering(Sub() Run(frm, "pbDel_Click", frm, EventArgs.Empty), Nothing, "Yes"))
+        lst.SetItemChecked(1, True)
+        Assert.Equal("Hotel:False,New:True", String.Join(",", CType(Field(frm, "mdsDevice_IRM"), DataSet).Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) r("acnt_type") & ":" & CBool(r("Is_Used")))))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM DeviceInterface_IRM WHERE acnt_type = 'Old'")))
+    End Sub
     ''' <summary>The Expedia room types: a saved mapping moved to another property room type keeps the new one.</summary>
     <Fact>
     Public Sub ExpediaRoomTypeMappingKeepsThePropertyRoomTypeChangedOnIt()
