@@ -28,11 +28,12 @@ Partial Public NotInheritable Class TwoWay
 
     ''' <summary>
     ''' The hotel's room types, each ticked (Selected) when the rule of the night, status and number
-    ''' of nights has rows for it; the screen marks the ones it changes (Modified).
+    ''' of nights has rows for it, with the rule's status and number of nights (StatusID, NumNights)
+    ''' that the screen filters on; the screen marks the ones it changes (Modified).
     ''' </summary>
     Public Shared Function MinNightStayRoomTypeList(ByVal dDate As Date, ByVal iStatusID As Integer, ByVal iNights As Integer) As DataTable
         Return MnsDT("SELECT t.RoomTypeID, t.RoomType, ISNULL(t.Description, '') AS Description, " &
-                     "CASE WHEN EXISTS (SELECT 1 FROM MinNightStay m WHERE " & RuleWhere & " AND m.RoomTypeID = t.RoomTypeID) THEN 1 ELSE 0 END AS Selected, 0 AS Modified " &
+                     "CASE WHEN EXISTS (SELECT 1 FROM MinNightStay m WHERE " & RuleWhere & " AND m.RoomTypeID = t.RoomTypeID) THEN 1 ELSE 0 END AS Selected, 0 AS Modified, @S AS StatusID, @N AS NumNights " &
                      "FROM RoomTypeConfig t ORDER BY t.SortOrder, t.RoomType",
                      {P("@D", dDate.Date), P("@S", iStatusID), P("@N", iNights)}, "RoomTypeConfig")
     End Function
