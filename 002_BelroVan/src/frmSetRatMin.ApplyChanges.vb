@@ -423,9 +423,9 @@ Partial Public Class frmSetRatMin
                     m_dvRT.RowStateFilter = DataViewRowState.CurrentRows
 
                     For Each drv In m_dvRT
-                        ' The loop repeats until GetMinNightStayIDFrom returns -1 for this date
-                        ' and room type. In the unselected branch each pass deletes and commits
-                        ' the match, so the next lookup finds the next one.
+                        ' A selected row passes once. An unselected row repeats until
+                        ' GetMinNightStayIDFrom returns -1 for this date and room type; each pass
+                        ' deletes and commits the match, so the next lookup finds the next one.
                         Do
                             'look for other records that may be in the updates table
                             'that have the same RTID, mindaysnotice and minutes before
@@ -438,15 +438,16 @@ Partial Public Class frmSetRatMin
 
                             nMNSID = TwoWay.GetMinNightStayIDFrom(m_dtMNS_Update, CDate(grdMNS(MNSRowID, 0)), CInt(drv("RoomTypeID")), -1)
 
-                            If nMNSID <> -1 Then
+                            If nMNSID <> -1 OrElse drv("Selected") Then
 
                                 If drv("Selected") Then
 
                                     m_dvMNS_Update.RowStateFilter = DataViewRowState.CurrentRows
                                     m_dvMNS_Update.RowFilter = "MinNightStayID=" & nMNSID
 
-                                    ' A row is added only when no queued row has this ID. An
-                                    ' existing row is left unchanged.
+                                    ' A row is added only when no queued row for this date and
+                                    ' room type was found (nMNSID -1). An existing row is left
+                                    ' unchanged.
                                     If m_dvMNS_Update.Count <= 0 Then
 
                                         'Needs to be added to the MinStay Update Table
@@ -551,7 +552,7 @@ Partial Public Class frmSetRatMin
 
                             End If
 
-                        Loop Until nMNSID = -1
+                        Loop Until nMNSID = -1 OrElse drv("Selected")
 
                     Next drv
 

@@ -697,6 +697,38 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' With minimum stays kept by room type, two minimum stays typed (12/24/2026, 3 nights, Xmas, and
+    ''' 12/25/2026, 2 nights, Boxing, both MLOS): the first, picked again and ticked for the KING room
+    ''' type, is stored for KING as the cursor leaves its row.
+    ''' </summary>
+    <Fact>
+    Public Sub MinimumStayTickedForARoomTypeIsKept()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, Active) VALUES (1, 'KING', 'King room', 1, 1)")
+        Dim frm As frmSetRatMin = OpenManagement(Of frmSetRatMin)("RateMinNightStay")
+        Find(Of CheckBox)(frm, "cbMinNightByRT").Checked = True
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMNS")
+        For iRow As Integer = 1 To 2
+            grd.Select(iRow, 0)
+            For Each s As String In If(iRow = 1, {"12/24/2026", "3", "Xmas", "M"}, {"12/25/2026", "2", "Boxing", "M"})
+                Key(grd, Keys.F2, Nothing)
+                For Each ch As Char In s
+                    Key(grd.Editor, CType(AscW(Char.ToUpperInvariant(ch)), Keys), ch)
+                Next
+                If s <> "M" Then Key(grd.Editor, Keys.Tab, Nothing)
+            Next
+            grd.Select(iRow, 2)
+        Next
+        grd.Select(1, 0)
+        Dim grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRT")
+        grdRT.Select(1, 0)
+        Key(grdRT, Keys.Space, " "c)
+        grd.Select(2, 0)
+
+        Assert.Equal("2026-12-24|3|Xmas|4|KING", Rows("SELECT CONVERT(varchar(10), m.MinNightStayDate, 120), m.MinNumberNights, m.MinNightStayDesc, m.StatusID, t.RoomType FROM MinNightStay m JOIN RoomTypeConfig t ON t.RoomTypeID = m.RoomTypeID"))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
     ''' House accounts typed into the guest ledger grid's new row, clicked with the mouse: reopened
     ''' with the accounts it keeps, the screen takes the next one below them.
     ''' </summary>
