@@ -1180,7 +1180,7 @@ Public Class frmSetRatYie
                      m_dtYieldAdvDay.Rows.Add(lDR)
                      TwoWay.UpdateTable(m_dtYieldAdvDay)
                      m_dtYieldAdvDay.AcceptChanges()
-                     .Item(lintRow, 0) = CInt(lDR.Item("YieldAvdDaysID"))
+                     .Item(lintRow, 1) = CInt(lDR.Item("YieldAvdDaysID"))
                      .Item(lintRow, 12) = False
 
                   Else
