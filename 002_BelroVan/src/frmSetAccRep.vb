@@ -88,8 +88,8 @@ Public Class frmSetAccRep
 
     ''' <summary>
     ''' Counting starts at 1 for the value being entered, so callers treat a result above 1 as a
-    ''' duplicate. Only rows currently shown in the grid (VisibleRows) are compared. With Option
-    ''' Compare Text, the = comparison ignores case.
+    ''' duplicate. Every row of the grid (RowCount) is compared, shown or not. With Option Compare
+    ''' Text, the = comparison ignores case.
     ''' </summary>
     Private Function GetEntryCount(ByVal GRID_ID As eGRID, ByVal sEntry As String, ByVal iColumn As Integer) As Integer
         Dim I As Integer
@@ -97,28 +97,28 @@ Public Class frmSetAccRep
         
         Select Case GRID_ID
             Case eGRID.OPERATORY_CASH_DROP
-                Do While I < grdOperatorCashDrop.VisibleRows
+                Do While I < grdOperatorCashDrop.RowCount
                     If UCase(Trim(UCase(Trim(grdOperatorCashDrop.Columns(iColumn).CellText(I))))) = UCase(sEntry) Then
                         iCount = iCount + 1
                     End If
                     I = I + 1
                 Loop
             Case eGRID.DAILY_DETAIL
-                Do While I < grdDailyDetail.VisibleRows
+                Do While I < grdDailyDetail.RowCount
                     If UCase(Trim(UCase(Trim(grdDailyDetail.Columns(iColumn).CellText(I))))) = UCase(sEntry) Then
                         iCount = iCount + 1
                     End If
                     I = I + 1
                 Loop
             Case eGRID.GL_ACCOUNT
-                Do While I < grdGLAccount.VisibleRows
+                Do While I < grdGLAccount.RowCount
                     If UCase(Trim(UCase(Trim(grdGLAccount.Columns(iColumn).CellText(I))))) = UCase(sEntry) Then
                         iCount = iCount + 1
                     End If
                     I = I + 1
                 Loop
             Case eGRID.GL_ACCOUNTING_PERIOD
-                Do While I < grdAccountingPeriod.VisibleRows
+                Do While I < grdAccountingPeriod.RowCount
                     If Trim(UCase(Trim(grdAccountingPeriod.Columns(iColumn).CellText(I)))) = Trim(sEntry) Then
                         iCount = iCount + 1
                     End If

@@ -284,6 +284,22 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' A daily detail heading typed into the new row under the code of the last of thirty kept, further
+    ''' down the list than the grid shows, is refused with the screen's message and not kept twice.
+    ''' </summary>
+    <Fact>
+    Public Sub DailyDetailHeadingUnderACodeFurtherDownTheListIsRefused()
+        SQLServer.ExecSQL("INSERT INTO ReportCategory (ReportCatID, CategoryCode, CategoryType, CategoryHeading) VALUES " & String.Join(", ", Enumerable.Range(1, 30).Select(Function(i) "(" & i & ", 'H" & i.ToString("00") & "', 'G', 'Heading " & i & "')")))
+        Dim frm As frmSetAccRep = OpenManagement(Of frmSetAccRep)("AccountingReportHeadings")
+        Type(NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdDailyDetail"), 1), "H30", Keys.Tab)
+        frm.Close()
+        Pump()
+
+        Assert.Equal("Code already in use.", mMessages.FirstOrDefault())
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM ReportCategory WHERE CategoryCode = 'H30'")))
+    End Sub
+
+    ''' <summary>
     ''' A season typed into the new row (start date, Tab, end date, Tab, description, Enter): the
     ''' dates pass the screen's check as typed and the season is kept when the screen is left.
     ''' </summary>
