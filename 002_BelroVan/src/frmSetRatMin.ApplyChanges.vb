@@ -424,7 +424,7 @@ Partial Public Class frmSetRatMin
 
                     For Each drv In m_dvRT
                         ' A selected row passes once. An unselected row repeats until
-                        ' GetMinNightStayIDFrom returns -1 for this date and room type; each pass
+                        ' GetMinNightStayIDFrom finds no row of this rule and room type; each pass
                         ' deletes and commits the match, so the next lookup finds the next one.
                         Do
                             'look for other records that may be in the updates table
@@ -436,7 +436,11 @@ Partial Public Class frmSetRatMin
                             'want to delete any records that may be part of the update
                             'queue
 
-                            nMNSID = TwoWay.GetMinNightStayIDFrom(m_dtMNS_Update, CDate(grdMNS(MNSRowID, 0)), CInt(drv("RoomTypeID")), -1)
+                            ' Only the queued rows of this rule (its status and number of nights)
+                            ' are looked up, so other rules of the same night are left alone.
+                            m_dvMNS_Update.RowStateFilter = DataViewRowState.CurrentRows
+                            m_dvMNS_Update.RowFilter = "StatusID=" & CInt(grdMNS(MNSRowID, 3)) & " AND MinNumberNights=" & CInt(grdMNS(MNSRowID, 1))
+                            nMNSID = TwoWay.GetMinNightStayIDFrom(m_dvMNS_Update.ToTable(), CDate(grdMNS(MNSRowID, 0)), CInt(drv("RoomTypeID")), -1)
 
                             If nMNSID <> -1 OrElse drv("Selected") Then
 

@@ -745,6 +745,29 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' With minimum stays kept by room type, two minimum stays on one night for the KING room type (3
+    ''' nights MLOS, 1 night CTA): KING unticked on the second, as the cursor leaves its row only that
+    ''' one is removed and the first is kept.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomTypeUntickedOnOneOfTwoMinimumStaysOfANightKeepsTheOther()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, Active) VALUES (1, 'KING', 'King room', 1, 1)")
+        SQLServer.ExecSQL("INSERT INTO MinNightStay (MinNightStayID, MinNightStayDate, RoomTypeID, MinNumberNights, StatusID, MinNightStayDesc) VALUES (1, '2026-12-24', 1, 3, 4, 'Xmas'), (2, '2026-12-24', 1, 1, 5, 'Eve')")
+        Dim frm As frmSetRatMin = OpenManagement(Of frmSetRatMin)("RateMinNightStay")
+        Find(Of CheckBox)(frm, "cbMinNightByRT").Checked = True
+        Dim grd = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdMNS")
+        grd.Select(2, 0)
+        Dim grdRT = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdRT")
+        Assert.Equal(C1.Win.C1FlexGrid.CheckEnum.TSChecked, grdRT.GetCellCheck(1, 0))
+        grdRT.Select(1, 0)
+        Key(grdRT, Keys.Space, " "c)
+        grd.Select(1, 0)
+
+        Assert.Equal("Xmas|3|4", Rows("SELECT MinNightStayDesc, MinNumberNights, StatusID FROM MinNightStay"))
+        Assert.Empty(mMessages)
+    End Sub
+
+    ''' <summary>
     ''' House accounts typed into the guest ledger grid's new row, clicked with the mouse: reopened
     ''' with the accounts it keeps, the screen takes the next one below them.
     ''' </summary>
