@@ -413,12 +413,13 @@ Partial Public Class frmSetRatPac
 
     Private Function GetEntryCount(ByVal sEntry As String, ByVal iColumn As Integer) As Integer
         Dim bItemInCollection As Integer = 0
-        Dim lCntr As Integer = 0
+        Dim lCntr As Integer = 1
 
-        ' Compares rows 0 to RowCount - 1, trimmed and case-insensitive. The row being edited
-        ' is counted too, so a result above 1 means a duplicate.
+        ' Compares rows 0 to RowCount - 1 but the one being edited (its cell text is still the old
+        ' value), trimmed and case-insensitive. Counting starts at 1 for the entry itself, so a
+        ' result above 1 means a duplicate.
         Do While bItemInCollection < grdPackage.RowCount
-            If Trim(UCase(Trim(grdPackage.Columns(iColumn).CellText(bItemInCollection)))) = UCase(sEntry) Then
+            If bItemInCollection <> grdPackage.Row AndAlso Trim(UCase(Trim(grdPackage.Columns(iColumn).CellText(bItemInCollection)))) = UCase(sEntry) Then
                 lCntr += 1
             End If
             bItemInCollection += 1

@@ -668,6 +668,23 @@ Public Class GridEntryTests
     End Sub
 
     ''' <summary>
+    ''' A package typed into the new row under the code of the last of thirty packages of its season,
+    ''' further down the list than the grid shows, is refused with the screen's message and not kept twice.
+    ''' </summary>
+    <Fact>
+    Public Sub PackageUnderACodeFurtherDownTheListIsRefused()
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'ALL', 'All year', '2026-01-01', '2027-12-31')")
+        SQLServer.ExecSQL("INSERT INTO Package (PackageID, SeasonID, PackageCode, Description, NumNights) VALUES " & String.Join(", ", Enumerable.Range(1, 30).Select(Function(i) "(" & i & ", 1, 'P" & i.ToString("00") & "', 'Package " & i & "', 1)")))
+        Dim frm As frmSetRatPac = OpenManagement(Of frmSetRatPac)("RatePackage")
+        Type(NewRow(Find(Of C1.Win.C1TrueDBGrid.C1TrueDBGrid)(frm, "grdPackage"), 2), "P30", Keys.Tab)
+        frm.Close()
+        Pump()
+
+        Assert.Equal("Duplicate Entries are not allowed.", mMessages.FirstOrDefault())
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM Package WHERE PackageCode = 'P30'")))
+    End Sub
+
+    ''' <summary>
     ''' A minimum stay typed into the minimum night stay screen (12/24/2026, 3 nights, Xmas, MLOS)
     ''' and ticked for a discount code is stored as the cursor leaves its row, and is shown again,
     ''' ticked, when the screen is opened again.
