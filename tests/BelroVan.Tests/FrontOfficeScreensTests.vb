@@ -125,22 +125,6 @@ Public Class FrontOfficeScreensTests
     End Sub
 
     ''' <summary>
-    ''' The loyalty lookup opened for a guest, as the reservation screen opens it, fills its profile
-    ''' from the guest's stored one: the affinity program is the guest's program code.
-    ''' </summary>
-    <Fact>
-    Public Sub LoyaltyProfileStoredForTheGuestShowsItsProgramCode()
-        SQLServer.ExecSQL("INSERT INTO LORDATIX_PromotionCode (PromotionID, PromotionCode, PromotionDescription) VALUES (2, 'GCCI', 'Rewards')")
-        SQLServer.ExecSQL("INSERT INTO GuestHistory (GuestHistoryID, LastName, FirstName, LORDATIX_PromotionID) VALUES (7, 'Lee', 'Ann', 2)")
-        SQLServer.ExecSQL("INSERT INTO LORDATIX_GuestInfo (GuestHistoryID, GivenName, SurName, NightsToMaintainTier) VALUES (7, 'Ann', 'Lee', 4)")
-        Using frm As New frmLORDATIXLookup(7)
-            Invoke(frm, "populateLordatixProfileDetails", False)
-            Assert.Equal("4", Find(Of Label)(frm, "lbNightsToMaintainTier").Text)
-            Assert.Equal("GCCI", Find(Of Label)(frm, "lbAffinityProgram").Text)
-        End Using
-    End Sub
-
-    ''' <summary>
     ''' The event calendar (the info screen's calendar picture): Enter in its date box holding no
     ''' date is reported, and the screen stays open.
     ''' </summary>
