@@ -382,9 +382,10 @@ Partial Public Class frm_EXSetIntAcc
             dtCutoff = Business.Expedia.GetCutoffBySeason(m_iSelectedSeasonID)
             While iCounter < grdEXRT.Rows.Count
                 If CBool(grdEXRT.Item(iCounter, 5)) = True Then
-                    Dim sCommand As String = Format(m_dSeasonStartDate, "MM/dd/yy") _
-                                                & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" _
+                    Dim sCommand As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") _
+                                                & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" _
                                                 & CStr(grdEXRT.Item(iCounter, 1)) & "~RACK"
+                    m_aCmdList.Insert(0, New Business.ComboArray(sCommand, 4))
 
                     ' A cutoff ID of -1 means the room type has no cutoff row for this season yet,
                     ' so a new one is added below. Otherwise the existing row takes the grid's

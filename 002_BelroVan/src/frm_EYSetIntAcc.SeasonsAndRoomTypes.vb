@@ -335,7 +335,8 @@ Partial Public Class frm_EYSetIntAcc
             dtRmType = Business.EZ_Yield.GetCutoffBySeason(m_iSelectedSeasonID)
             Do While i < grdILRT.Rows.Count
                 If grdILRT.Item(i, 5) Then
-                    Dim sTempCommand As String = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(grdILRT.Item(i, 1)) & "~"
+                    Dim sTempCommand As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(grdILRT.Item(i, 1)) & "~"
+                    m_aCmdList.Insert(0, New Business.ComboArray(sTempCommand, enumCommands.EZYSaveSeason))
                     ' A CutoffID of -1 means the room type has no cutoff row for this season yet,
                     ' so a new row is added instead of editing an existing one.
                     If CInt(grdILRT.Item(i, 4)) <> -1 Then 'we have a cutoff code from the database

@@ -365,6 +365,7 @@ Partial Public Class frm_GRSetIntAcc
             While iRow < grdGRRT.Rows.Count
                 If grdGRRT(iRow, 5) = True Then
                     Dim ms As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & grdGRRT(iRow, 1) & "~"
+                    Call m_aCmdList.Insert(0, New ComboArray(ms, 4))
 
                     ' A row with a cutoff ID updates the existing cutoff record. A row with -1
                     ' adds a new record keyed by the room type's VM ID and the season.

@@ -429,6 +429,7 @@ Partial Public Class frm_ILSetIntAcc
 				If grdILRT.Item(liRow, 5) Then
 
 					lscommand = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(grdILRT.Item(liRow, 1)) & "~"
+					m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(lscommand, 4))
 
 					' A cutoff record ID of -1 means no cutoff record exists yet. In that case a
 					' new row is built, with the VM room type looked up from the IL room type in

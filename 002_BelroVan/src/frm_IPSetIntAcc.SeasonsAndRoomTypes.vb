@@ -350,6 +350,7 @@ Partial Public Class frm_IPSetIntAcc
 
                 If CBool(grdILRT(i, 5)) Then
                     txt = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & grdILRT(i, 1) & "~"
+                    m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(txt, 4))
                     ' A CutoffID of -1 means the room type has no cutoff record in this season
                     ' yet, so a new row is built. Its VM room type is looked up from the IP room
                     ' type ID in column 0.

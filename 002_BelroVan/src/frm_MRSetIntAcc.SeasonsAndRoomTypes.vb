@@ -357,8 +357,9 @@ Partial Public Class frm_MRSetIntAcc
 
                 If CBool(grdMRRT(i, 5)) Then
                     'Update record
-                    sIndex = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" _
+                    sIndex = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" _
                         & CStr(grdMRRT(i, 1)) & "~RACK"
+                    m_aCmdList.Insert(0, New Business.ComboArray(sIndex, 4))
 
                     ' A cutoff ID other than -1 updates the existing cutoff record. Otherwise a
                     ' new record is added, keyed by the room type ID looked up from column 0.

@@ -407,6 +407,7 @@ Partial Public Class frm_PG_SetIntAcc
 
                     Dim vSeasonRTCriteria As String
                     vSeasonRTCriteria = Format(m_dSeasonStartDate, "MM\/dd\/yy") + "~" + Format(m_dSeasonEndDate, "MM\/dd\/yy") + "~" + CType(grdGRRT.Item(iLoopRow, 1), String) + "~"
+                    m_aCmdList.Insert(0, New ComboArray(vSeasonRTCriteria, 4))
 
                     ' Column 4 holds the cutoff row ID. -1 means this room type has no cutoff row
                     ' for the season yet, so a new row is added instead of an existing one being

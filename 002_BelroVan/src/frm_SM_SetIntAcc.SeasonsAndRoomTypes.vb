@@ -352,7 +352,8 @@ Partial Public Class frm_SM_SetIntAcc
             Do While iRowCount < grdGRRT.Rows.Count
                 If grdGRRT(iRowCount, 5) Then
                     ' Each record is keyed by start date, end date and room type name.
-                    Dim sMsg As String = Format(Me.m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(Me.m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(grdGRRT(iRowCount, 1)) & "~"
+                    Dim sMsg As String = Format(Me.m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(Me.m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(grdGRRT(iRowCount, 1)) & "~"
+                    Me.m_aCmdList.Insert(0, New ComboArray(sMsg, 4))
 
                     ' A cutoff ID of -1 means the room type has no cutoff record for this season
                     ' yet, so a new row is built and linked through its VM room type ID.

@@ -390,7 +390,8 @@ Partial Public Class frm_TCSetIntAcc
                 ' Column 5 marks room type rows whose cutoff or threshold must be written. It is
                 ' cleared for each row once processed.
                 If CBool(grdTCRT(i, 5)) Then
-                    sTemp = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(grdTCRT(i, 1)) & "~" & "RACK"
+                    sTemp = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(grdTCRT(i, 1)) & "~" & "RACK"
+                    m_aCmdList.Insert(0, New BelroVan.Business.ComboArray(sTemp, 4))
                     ' A cutoff ID of -1 means the room type has no cutoff row for this season yet,
                     ' so one is inserted instead of updated.
                     If CInt(grdTCRT(i, 4)) <> -1 Then

@@ -373,8 +373,9 @@ Partial Public Class frm_VM_SetIntAcc
         Do While iIndx < grdILRT.Rows.Count()
             If CBool(grdILRT(iIndx, 5)) = True Then
                 'Threshold insert
-                Dim sRTList As String = Format(m_dSeasonStartDate, "MM/dd/yy") & "~" &
-                                Format(m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(grdILRT(iIndx, 1)) & "~"
+                Dim sRTList As String = Format(m_dSeasonStartDate, "MM\/dd\/yy") & "~" &
+                                Format(m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(grdILRT(iIndx, 1)) & "~"
+                m_aCmdList.Insert(0, (New ComboArray(sRTList, 4)))
                 ' A cutoff ID of -1 means the room type has no cutoff row in this season yet,
                 ' so one is added. Otherwise the matching rows are edited.
                 If CInt(grdILRT(iIndx, 4)) <> -1 Then

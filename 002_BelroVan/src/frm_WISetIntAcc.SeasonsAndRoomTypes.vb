@@ -336,7 +336,8 @@ Partial Public Class frm_WISetIntAcc
 			Do Until i >= grdILRT.Rows.Count
 				If CBool(grdILRT.Item(i, 5)) = True Then ' if record changed
 					Dim sK As String
-					sK = Format(Me.m_dSeasonStartDate, "MM/dd/yy") & "~" & Format(Me.m_dSeasonEndDate, "MM/dd/yy") & "~" & CStr(grdILRT.Item(i, 1)) & "~"
+					sK = Format(Me.m_dSeasonStartDate, "MM\/dd\/yy") & "~" & Format(Me.m_dSeasonEndDate, "MM\/dd\/yy") & "~" & CStr(grdILRT.Item(i, 1)) & "~"
+					m_aCmdList.Insert(0, New Business.ComboArray(sK, 4))
 					' If a cutoff row exists, it is updated in place. Otherwise a new one is
 					' inserted, keyed by the room type ID that GetVMRoomTypeID returns for column
 					' 0.
