@@ -200,6 +200,7 @@ Partial Public Class frmSetIntAccBWTW
         mdtTWRT = TwoWay.GetTWRoomType(m_iSelectedSeasonID)
 
         iIndex = 0
+        grdTWRT.Rows.Count = 1
         bFormLoaded = False
         ' In rate-level mode an OVERALL row is added holding the sum of all room counts, with
         ' cutoff 0 and CutoffID -1. For example, 10 and 5 rooms give 15. It is appended to the end

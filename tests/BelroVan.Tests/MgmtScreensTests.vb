@@ -1529,6 +1529,23 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' The Best Western set-up: a season lists its room types one row each, with no blank row after
+    ''' them to type a cutoff into.
+    ''' </summary>
+    <Fact>
+    Public Sub BestWesternSeasonListsItsRoomTypesWithNoBlankRowAfterThem()
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'LOW', 'Low 2027', '2027-01-05', '2027-06-30')")
+        SQLServer.ExecSQL("INSERT INTO TW_Season (TW_SeasonID, SeasonID, Reopen) VALUES (1, 1, 0)")
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc) VALUES (1, 'DBL', 'Double', 1)")
+        SQLServer.ExecSQL("INSERT INTO TW_RoomType (TW_RoomTypeID, TW_RoomType, VM_RoomTypeID) VALUES (1, 'DBX', 1)")
+        Using frm As New frmSetIntAccBWTW
+            Assert.Empty(Answering(Sub() frm.Show()))
+            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdTWRT")
+            Assert.Equal({"DBL"}, Enumerable.Range(1, grd.Rows.Count - 1).Select(Function(i) CStr(grd(i, 1))))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The Spesometro set-up, left for another screen of the management window (as the main window
     ''' opens it), keeps the thresholds typed; one left empty is stored as none.
     ''' </summary>
