@@ -138,9 +138,8 @@ Partial Public Class frm_EXSetIntAcc
                             sCmd = "PRATE  " & CStr(cmd.Description)
                             Globals.DeviceServer.sbSendEX( enFNCodesToEX.eRPRATE, cmd.Description )
                         Case eCmdType.PSPECIFIC
-                            ' In this handler PSPECIFIC only sets the label; nothing is sent for
-                            ' it.
                             sCmd = "PSPECIFIC  " & CStr(cmd.Description)
+                            Globals.DeviceServer.sbSendEX( enFNCodesToEX.eRPSPECOFFER, cmd.Description )
                         Case eCmdType.PSTATUS
                             sCmd = "PSTATUS  " & CStr(cmd.Description)
                             Globals.DeviceServer.sbSendEX( enFNCodesToEX.eRPSTATUS, cmd.Description )
@@ -201,8 +200,7 @@ Partial Public Class frm_EXSetIntAcc
             ApplySeasons
             sbSaveData
 
-            ' Unlike pbSave, this sends every queued type, including PSPECIFIC, and checks no
-            ' license.
+            ' Unlike pbSave, this checks no license.
             If m_aCmdList.Count > 0 Then
                 For Each cmd In m_aCmdList
                     Try
@@ -268,6 +266,7 @@ Partial Public Class frm_EXSetIntAcc
                             Globals.DeviceServer.sbSendEX( enFNCodesToEX.eRPRATE, cmd.Description )
                         Case eCmdType.PSPECIFIC
                             sCmd = "PSPECIFIC  " & CStr(cmd.Description)
+                            Globals.DeviceServer.sbSendEX( enFNCodesToEX.eRPSPECOFFER, cmd.Description )
                         Case eCmdType.PSTATUS
                             sCmd = "PSTATUS  " & CStr(cmd.Description)
                             Globals.DeviceServer.sbSendEX( enFNCodesToEX.eRPSTATUS, cmd.Description )

@@ -1477,6 +1477,28 @@ Public Class MgmtScreensTests
         Assert.Equal("1234|secret", CStr(Scalar("SELECT hotel_id FROM DeviceInterface_CR WHERE DEVID = 1")) & "|" & CStr(Scalar("SELECT Password FROM DeviceInterface_CR WHERE DEVID = 1")))
     End Sub
     ''' <summary>
+    ''' The Expedia set-up closed with a specific plan command queued sends it to the device server
+    ''' (here a listener of this test, on a port of its own) before the queue is cleared.
+    ''' </summary>
+    <Fact>
+    Public Sub ExpediaSetUpSendsAQueuedSpecificCommandOnClose()
+        Dim listener As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Try
+            GetType(DeviceServer).GetField("mClient", Flags).SetValue(Nothing, New System.Net.Sockets.TcpClient("127.0.0.1", CType(listener.LocalEndpoint, System.Net.IPEndPoint).Port))
+            Using server As System.Net.Sockets.TcpClient = listener.AcceptTcpClient(), frm As New frm_EXSetIntAcc
+                Answering(Sub() frm.Show())
+                CType(Field(frm, "m_aCmdList"), ArrayList).Add(New ComboArray("SPEC1~2027", 3))
+                Answering(Sub() frm.Close())
+                DeviceServer.StopSCK(True)
+                Assert.Contains(CInt(enFNCodesToEX.eRPSPECOFFER) & "|CRE|SPEC1~2027" & ChrW(1), New StreamReader(server.GetStream()).ReadToEnd())
+            End Using
+        Finally
+            DeviceServer.StopSCK(True)
+            listener.Stop()
+        End Try
+    End Sub
+    ''' <summary>
     ''' Letters: a new promotional letter without its body is refused, one with its body and title
     ''' kept and offered in the promotional letters' list.
     ''' </summary>
