@@ -15,6 +15,7 @@ Partial Public Class frm_EXSetIntAcc
                 If (Not Expedia.UpdateCRSStatus(CStr(grdEXAlloc(e.Row, 2)))) Then
                     MsgBox("# " + m_sMsg_Allocated_may_not_be_chan)
                     e.Cancel = True
+                    grdEXAlloc(e.Row, 8) = CStr(mdtAlloc.Rows(e.Row - 1)("Allocated"))
                     Return
                 ElseIf (CInt(grdEXAlloc(e.Row, 8)) <= 0) AndAlso (CBool(grdEXAlloc(e.Row, 1))) Then
                     MsgBox(m_sMsg_Cannot_set_to_Zero_Please)

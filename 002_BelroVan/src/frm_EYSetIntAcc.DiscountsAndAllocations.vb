@@ -380,6 +380,7 @@ Partial Public Class frm_EYSetIntAcc
 				If Not (BelroVan.Business.EZ_Yield.UpdateCRSStatus(CStr(grdILAlloc.GetData(e.Row, 2)))) Then
 					MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this)	  'can't change alloc in Setup
 					e.Cancel = True
+					Me.grdILAlloc.SetData(e.Row, 8, CStr(Me.mdtAlloc.Rows(e.Row - 1)("Allocated")))
 					Exit Sub
 				End If
 				'Don't allow allocating 0  8/13/09

@@ -19,6 +19,7 @@ Partial Public Class frm_GRSetIntAcc
                     MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this)
 
                     e.Cancel = True
+                    grdGRAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Rows(e.Row - 1)("Allocated"))
                     Exit Sub
                 Else
                     ' A row that is assigned (column 1 checked) must keep an allocation above

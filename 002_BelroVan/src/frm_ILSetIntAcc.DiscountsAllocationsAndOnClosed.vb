@@ -376,6 +376,7 @@ Partial Public Class frm_ILSetIntAcc
                 If Not UpdateCRSStatus(grdILAlloc.Item(e.Row, 2)) Then
                     MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this, MsgBoxStyle.OkOnly)
                     e.Cancel = True
+                    grdILAlloc.Item(e.Row, 8) = CType(mdtAlloc.Select("IL_PlanCodeID=" & CType(grdILAlloc.Item(e.Row, 11), Integer))(0).Item("Allocated"), String)
                     Exit Sub
                 Else
                     ' A checked row may not have an allocation of zero or less; the edit is

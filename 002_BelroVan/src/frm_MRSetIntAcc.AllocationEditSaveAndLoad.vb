@@ -30,6 +30,7 @@ Partial Public Class frm_MRSetIntAcc
 
                     MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this) 'Can change allocated only for cnot syncronising rate or (cs not synchonised occupancy if cs full sync for rates or occupancy)
                     e.Cancel = True
+                    grdMRAlloc(e.Row, 8) = CStr(mdtAlloc.Rows(e.Row - 1).Item("Allocated"))
                     Exit Sub
                 End If
 

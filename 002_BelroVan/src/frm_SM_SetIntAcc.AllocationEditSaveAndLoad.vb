@@ -16,6 +16,7 @@ Partial Public Class frm_SM_SetIntAcc
                 If Not Business.SiteMinder.UpdateCRSStatus(CStr(grdGRAlloc(e.Row, 2))) Then
                     MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this)
                     e.Cancel = True
+                    grdGRAlloc(e.Row, 8) = CType(mdtAlloc.Rows(e.Row - 1).Item("Allocated"), String)
                     Exit Sub
                 End If
                 ' A ticked row must keep an allocation above zero.

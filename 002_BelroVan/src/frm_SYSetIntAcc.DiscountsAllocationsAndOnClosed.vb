@@ -398,6 +398,7 @@ Partial Public Class frm_SYSetIntAcc
                 If SynXis.UpdateCRSStatus(CStr(grdSyAlloc.Item(e.Row, 2))) = False Then 'locked plan code or there is no RT-Season record for this RT
                     MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this, MsgBoxStyle.OkOnly)
                     e.Cancel = True
+                    grdSyAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Select("SY_PlanCodeID=" & CInt(grdSyAlloc.Item(e.Row, 11)))(0)("Allocated"))
                     Exit Sub
 
                 ElseIf CInt(grdSyAlloc.Item(e.Row, 8)) <= 0 AndAlso CBool(grdSyAlloc.Item(e.Row, 1)) Then

@@ -21,9 +21,10 @@ Partial Public Class frm_TCSetIntAcc
 
                 If Not Business.TravelClick.UpdateCRSStatus(grdTCAlloc.Item(e.Row, 2)) Then
                     ' Column 2 holds the plan code, and the status call decides whether the
-                    ' allocated count may change for it. e.Cancel rejects the edit.
+                    ' allocated count may change for it. A refused edit gets its stored value back.
                     MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this)
                     e.Cancel = True
+                    grdTCAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Select("TC_PlanCodeID=" & CInt(grdTCAlloc.Item(e.Row, 11)))(0).Item("Allocated"))
                     Exit Sub
 
                 ElseIf CInt(grdTCAlloc.Item(e.Row, 8)) <= 0 AndAlso grdTCAlloc.Item(e.Row, 1) Then

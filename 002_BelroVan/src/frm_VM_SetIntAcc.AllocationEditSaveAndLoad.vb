@@ -21,6 +21,7 @@ Partial Public Class frm_VM_SetIntAcc
                     MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this)
 
                     e.Cancel = True
+                    grdILAlloc(e.Row, 8) = CStr(mdtAlloc.Select("VM_RT_PlanCodeID=" & CInt(grdILAlloc(e.Row, 11)))(0)("Allocated"))
                     Return
 
                 End If

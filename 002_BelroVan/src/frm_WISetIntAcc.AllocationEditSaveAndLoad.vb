@@ -17,6 +17,7 @@ Partial Public Class frm_WISetIntAcc
             If Not WindSurfer.UpdateCRSStatus(grdILAlloc.Item(e.Row, 2)) Then
                MsgBox(m_sMsg_49_N_Allocated_may_not_be_changed_for_this)
                e.Cancel = True
+               grdILAlloc.Item(e.Row, 8) = CStr(mdtAlloc.Select("WI_PlanCodeID=" & CInt(grdILAlloc.Item(e.Row, 11)))(0)("Allocated"))
                Exit Sub
             Else
                If CInt(grdILAlloc.Item(e.Row, 8)) <= 0 Then
