@@ -216,9 +216,18 @@ Friend Module CRSData
         Return Trim(dt.Rows(0)(0) & "")
     End Function
 
-    ''' <summary>The channel's room types with the number of the hotel's rooms of each (TotalNumberRooms).</summary>
-    Friend Function RoomTypes(ByVal sTable As String) As DataTable
-        Return SQLServer.ExecSQLReturnDT("SELECT t.*, (SELECT COUNT(*) FROM Room r WHERE r.RoomTypeID = t.VM_RoomTypeID) AS TotalNumberRooms FROM [" & sTable & "] t ORDER BY t.[" & sTable & "]", sTable)
+    ''' <summary>
+    ''' The channel's room types with the hotel's room type (RoomType), the number of its rooms
+    ''' (TotalNumberRooms) and the cutoff the channel season iSeasonID keeps for it (Cutoff and
+    ''' Threshold, 0 when none; CutoffID, -1 when none).
+    ''' </summary>
+    Friend Function RoomTypes(ByVal sTable As String, Optional ByVal iSeasonID As Integer = 0) As DataTable
+        Dim sPrefix As String = Left(sTable, Len(sTable) - Len("RoomType"))
+        Return Db.ExecSQLReturnDT("SELECT t.*, rtc.RoomType, (SELECT COUNT(*) FROM Room r WHERE r.RoomTypeID = t.VM_RoomTypeID) AS TotalNumberRooms, " &
+                                  "ISNULL(c.RTCutoff, 0) AS Cutoff, ISNULL(c.[" & sPrefix & "CutoffID], -1) AS CutoffID, ISNULL(c.Threshold, 0) AS Threshold " &
+                                  "FROM [" & sTable & "] t LEFT JOIN RoomTypeConfig rtc ON rtc.RoomTypeID = t.VM_RoomTypeID " &
+                                  "LEFT JOIN [" & sPrefix & "Cutoff] c ON c.[" & sPrefix & "SeasonID] = @Season AND c.VM_RoomTypeID = t.VM_RoomTypeID ORDER BY t.[" & sTable & "]",
+                                  {Param("@Season", iSeasonID)}, sTable)
     End Function
 
     ''' <summary>The rows of sTable to edit and hand to UpdateTable: the one with key iRoomTypeID, or all for 0.</summary>

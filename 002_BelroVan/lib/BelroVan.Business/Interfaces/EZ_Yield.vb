@@ -152,11 +152,11 @@ Public NotInheritable Class EZ_Yield
     End Function
 
     ''' <summary>
-    ''' The EZ_Yield room types with the number of the hotel's rooms of each. The mapping is the same in
-    ''' every season, so iSeasonID (0 for none) gives the same rows.
+    ''' The EZ_Yield room types with the hotel's room type, the number of its rooms and the cutoff and threshold
+    ''' the season iSeasonID keeps for each.
     ''' </summary>
     Public Shared Function GetEYRoomTypes(ByVal iSeasonID As Integer) As DataTable
-        Return RoomTypes(RoomTypeTable)
+        Return RoomTypes(RoomTypeTable, iSeasonID)
     End Function
 
     ''' <summary>The EZ_Yield seasons with their dates (VMSeasonID, StartDate, EndDate); iEYSeasonID 0 for all.</summary>

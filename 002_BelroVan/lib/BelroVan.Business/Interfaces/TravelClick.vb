@@ -154,11 +154,11 @@ Public NotInheritable Class TravelClick
     End Function
 
     ''' <summary>
-    ''' The TravelClick room types with the number of the hotel's rooms of each. The mapping is the same in
-    ''' every season, so iSeasonID (0 for none) gives the same rows.
+    ''' The TravelClick room types with the hotel's room type, the number of its rooms and the cutoff and threshold
+    ''' the season iSeasonID keeps for each.
     ''' </summary>
     Public Shared Function GetTCRoomTypes(ByVal iSeasonID As Integer) As DataTable
-        Return RoomTypes(RoomTypeTable)
+        Return RoomTypes(RoomTypeTable, iSeasonID)
     End Function
 
     ''' <summary>The room type rows to edit and hand to UpdateTable: the one with key iTCRoomTypeID, or all for 0.</summary>
