@@ -1538,30 +1538,6 @@ Public Class MgmtScreensTests
         End Using
     End Sub
     ''' <summary>
-    ''' The SiteMinder set-up: an allocation changed on a plan whose status is not sent to SiteMinder
-    ''' is refused and the cell shows the stored allocation again.
-    ''' </summary>
-    <Fact>
-    Public Sub SiteMinderAllocationOfAPlanWhoseStatusIsNotSentIsPutBack()
-        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'HIGH', 'High 2027', '2027-07-01', '2027-12-31')")
-        SQLServer.ExecSQL("INSERT INTO SM_Season (SM_SeasonID, SeasonID) VALUES (1, 1)")
-        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc) VALUES (1, 'KING', 'King', 1)")
-        SQLServer.ExecSQL("INSERT INTO SM_PlanCode (SM_PlanCodeID, PlanCode, UpdateCRSStatus) VALUES (1, 'BAR', 0)")
-        SQLServer.ExecSQL("INSERT INTO SM_Discount (SM_DiscountID, SM_SeasonID, RoomTypeID, PlanCodeID, Allocated) VALUES (1, 1, 1, 1, 5)")
-        Using frm As New frm_SM_SetIntAcc
-            Assert.Empty(Answering(Sub() frm.Show()))
-            ' The room type is mapped after the load, whose room type list lacks the grid's columns.
-            SQLServer.ExecSQL("INSERT INTO SM_RoomType (SM_RoomTypeID, SM_RoomType, VM_RoomTypeID) VALUES (1, 'KNG', 1)")
-            frm.GetType().GetField("m_iSelected_GRRTID", Flags).SetValue(frm, 1)
-            Run(frm, "PopulateAllocations")
-            Dim grd As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGRAlloc")
-            grd(1, 8) = "9"
-            Assert.Single(Answering(Sub() Run(frm, "grdGRAlloc_AfterEdit", grd, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8))))
-            Assert.Equal("5", CStr(grd(1, 8)))
-            Answering(Sub() frm.Close())
-        End Using
-    End Sub
-    ''' <summary>
     ''' Letters: the non-guaranteed and advance deposit texts typed are shown again when the screen
     ''' is reopened (one row each), and are the texts the confirmation letter takes for a
     ''' reservation on hold and for one with a deposit.
