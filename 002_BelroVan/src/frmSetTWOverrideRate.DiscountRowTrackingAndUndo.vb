@@ -69,13 +69,13 @@ Partial Public Class frmSetTWOverrideRate
 		'*****************************************************************
 		If m_SelectedDate <> VM_Date.gdatDefaultDate Then
 			If m_SelectedDate < m_AuditDate Then
-				' The message and e.Cancel both depend on m_bGaveWarning being False.
+				' The message is shown once; the edit is cancelled every time.
 				If m_bGaveWarning = False Then
 					Dim sMsg = m_sMsg_27_Please_enter_a_future_date
 					MsgBox(sMsg)
 					m_bGaveWarning = True
-					e.Cancel = True
 				End If
+				e.Cancel = True
 			End If
 		End If
 

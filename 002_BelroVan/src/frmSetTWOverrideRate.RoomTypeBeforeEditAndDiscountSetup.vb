@@ -10,13 +10,13 @@ Partial Public Class frmSetTWOverrideRate
         ' Edits are checked only when no load is running and a real date is chosen.
         ' gdatDefaultDate means no date has been picked.
         If m_bLoading = False AndAlso m_SelectedDate <> gdatDefaultDate AndAlso m_SelectedDate < m_AuditDate Then
-            ' Only the first edit before the audit date is cancelled. Once m_bGaveWarning is set,
-            ' later edits go ahead without a prompt.
+            ' Every edit before the audit date is cancelled. Once m_bGaveWarning is set, later
+            ' edits are cancelled without a prompt.
             If Not m_bGaveWarning Then
                 MsgBox(m_sMsg_27_Please_enter_a_future_date)
-                e.Cancel = True
                 m_bGaveWarning = True
             End If
+            e.Cancel = True
         End If
     End Sub
 

@@ -1731,6 +1731,24 @@ Public Class MgmtScreensTests
     End Sub
 
     ''' <summary>
+    ''' Override rates of a day before the accounting date: the room type rate is refused with the warning,
+    ''' then refused again without it, and so is a discount of that day.
+    ''' </summary>
+    <Fact>
+    Public Sub OverrideRatesOfAPastDayStayRefusedAfterTheWarning()
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description, IncludeInOcc, OverbookCount) VALUES (1, 'DBL', 'Double', 1, 0)")
+        Dim frm As frmSetTWOverrideRate = OpenScreen(Of frmSetTWOverrideRate)(OpenModule(Of frmManagement)(), "Management.TWOverrideRates")
+        Dim grdDay = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdDay")
+        grdDay(1, 0) = Utility.AccountingTimeStamp().Date.AddDays(-3)
+        Run(frm, "grdDay_AfterEdit", grdDay, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
+        For Each t In {Tuple.Create("grdRoomTypeConfig", 8, "Please enter a future date."), Tuple.Create("grdRoomTypeConfig", 8, ""), Tuple.Create("grdDiscounts", 0, "")}
+            Dim e As New C1.Win.C1FlexGrid.RowColEventArgs(1, t.Item2)
+            Assert.Equal(t.Item3, String.Concat(Answering(Sub() Run(frm, t.Item1 & "_BeforeEdit", Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, t.Item1), e))))
+            Assert.True(e.Cancel, t.Item1)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The two-way rate level allocation dialog, with rate levels off (no OVERALL row): each room type
     ''' mapped to the channel is listed from the first grid row, and one ticked, then all, all are passed on.
     ''' </summary>
