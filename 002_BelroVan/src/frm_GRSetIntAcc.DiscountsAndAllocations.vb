@@ -139,8 +139,8 @@ Partial Public Class frm_GRSetIntAcc
 
                             Dim iGRPlanCodeID As Integer
                             iGRPlanCodeID = GenaRes.GetGRPlanCodeID(CStr(grdGRAlloc.Item(i, 2)))
-                            ' The filter has no room type term. dtAllocDetails was already
-                            ' fetched for this room type, so this filter narrows it to the
+                            ' The filter has no room type term. dtAllocDetails holds only the
+                            ' season's other room types, so this filter narrows it to the
                             ' plan code and season.
                             dvAllocDetails.RowFilter = "PlanCodeID=" & iGRPlanCodeID & " AND GR_SeasonID = " & m_iSelectedSeasonID
                             dvAllocDetails.RowStateFilter = DataViewRowState.CurrentRows

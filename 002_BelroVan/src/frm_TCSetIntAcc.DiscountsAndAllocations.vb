@@ -24,8 +24,8 @@ Partial Public Class frm_TCSetIntAcc
             'Get the VM Roomtype ID for hte RT selected.
             iRoomTypeID = GetVMRoomTypeID(m_iSelected_TCRTID)
             m_iSelected_VMRTID = iRoomTypeID
-            ' The 0 set is edited as dtExDay and the 1 set as dtDefDay, both for the selected
-            ' season and the property room type.
+            ' The 0 set (the property room type's rows of the selected season) is edited as
+            ' dtExDay and the 1 set (the season's other room types' rows) as dtDefDay.
             dtExDay = GetDiscount(m_iSelectedSeasonID, iRoomTypeID , 0)
             dtDefDay = GetDiscount(m_iSelectedSeasonID, iRoomTypeID , 1)
             iAlloc = 1

@@ -1697,6 +1697,32 @@ Public Class MgmtScreensTests
         Assert.Equal("secret|http://req|http://upd", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT Password, URL_Request, URL_Update FROM DeviceInterface_CR WHERE DEVID = 1").Rows(0).ItemArray))
     End Sub
 
+    ''' <summary>
+    ''' The Pegasus set-up: a plan's weekday confirmation code changed on one room type is kept, for
+    ''' that room type and the plan's other room type of the season, when the other is selected.
+    ''' </summary>
+    <Fact>
+    Public Sub PegasusConfirmationCodeChangedOnARoomTypeIsKeptWhenAnotherIsSelected()
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'HIGH', 'High 2027', '2027-07-01', '2027-12-31')")
+        SQLServer.ExecSQL("INSERT INTO PG_Season (PG_SeasonID, SeasonID) VALUES (1, 1)")
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description) VALUES (1, 'DBL', 'Double'), (2, 'SGL', 'Single')")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '201', 2)")
+        SQLServer.ExecSQL("INSERT INTO PG_RoomType (PG_RoomTypeID, PG_RoomType, VM_RoomTypeID) VALUES (1, 'DBL', 1), (2, 'SGL', 2)")
+        SQLServer.ExecSQL("INSERT INTO PG_ConfirmationCode (PG_ConfirmationCodeID, ConfCode) VALUES (1, 'CF1'), (2, 'CF2')")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description) VALUES (1, 'AAA', 'Auto club')")
+        SQLServer.ExecSQL("INSERT INTO PG_PlanCode (PG_PlanCodeID, PlanCode, DiscountCodeID) VALUES (1, 'RACK', 1)")
+        SQLServer.ExecSQL("INSERT INTO PG_Discount (PG_DiscountID, PG_SeasonID, RoomTypeID, PlanCodeID, WD_ConfirmCodeID, WE_ConfirmCodeID, WD_CXLCodeID, WE_CXLCodeID, Allocated) VALUES (1, 1, 1, 1, 1, 1, 0, 0, 1), (2, 1, 2, 1, 1, 1, 0, 0, 1)")
+        Using frm As New frm_PG_SetIntAcc
+            Answering(Sub() frm.Show())
+            Dim grdAlloc As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGRAlloc")
+            grdAlloc(1, 4) = 2
+            Run(grdAlloc, "OnAfterEdit", New C1.Win.C1FlexGrid.RowColEventArgs(1, 4))
+            Assert.Empty(Answering(Sub() Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGRRT").Select(2, 1)))
+            Answering(Sub() frm.Close())
+        End Using
+        Assert.Equal("2|2", String.Join("|", SQLServer.ExecSQLReturnDT("SELECT WD_ConfirmCodeID FROM PG_Discount ORDER BY PG_DiscountID").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0)))))
+    End Sub
+
     ''' <summary>The daily recap of a day with a posting hands the report its currency symbol and revenue total.</summary>
     <Fact>
     Public Sub DailyRecapPassesTheCurrencySymbolAndRevenue()

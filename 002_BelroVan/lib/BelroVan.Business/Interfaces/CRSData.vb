@@ -362,10 +362,10 @@ Friend Module CRSData
 #Region "Plan codes a channel season offers"
     ''' <summary>
     ''' The allocation rows (sPrefix_Discount) of the channel season iSeasonID, to edit and hand to
-    ''' UpdateTable: those of the room type iRoomTypeID (iKind 0), or of every room type (iKind 1).
+    ''' UpdateTable: those of the room type iRoomTypeID (iKind 0), or of every other room type (iKind 1).
     ''' </summary>
     Friend Function SeasonDiscounts(ByVal sPrefix As String, ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
-        Return Db.ExecSQLReturnDT("SELECT * FROM [" & sPrefix & "_Discount] WHERE [" & sPrefix & "_SeasonID] = @Season AND (@Kind = 1 OR RoomTypeID = @RT)",
+        Return Db.ExecSQLReturnDT("SELECT * FROM [" & sPrefix & "_Discount] WHERE [" & sPrefix & "_SeasonID] = @Season AND ((@Kind = 1 AND RoomTypeID <> @RT) OR (@Kind <> 1 AND RoomTypeID = @RT))",
                                   {Param("@Season", iSeasonID), Param("@RT", iRoomTypeID), Param("@Kind", iKind)}, sPrefix & "_Discount")
     End Function
 

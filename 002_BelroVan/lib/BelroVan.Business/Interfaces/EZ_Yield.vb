@@ -204,7 +204,7 @@ Public NotInheritable Class EZ_Yield
         Return CutoffBySeason("EY", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (EY_Discount) of the EZ_Yield season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (EY_Discount) of the EZ_Yield season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("EY", iSeasonID, iRoomTypeID, iKind)
     End Function

@@ -201,7 +201,7 @@ Partial Public NotInheritable Class Expedia
         Return CutoffBySeason("EX", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (EX_Discount) of the Expedia season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (EX_Discount) of the Expedia season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("EX", iSeasonID, iRoomTypeID, iKind)
     End Function

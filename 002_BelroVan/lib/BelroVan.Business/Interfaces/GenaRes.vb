@@ -219,7 +219,7 @@ Public NotInheritable Class GenaRes
         Return CutoffBySeason("GR", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (GR_Discount) of the GenaRes season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (GR_Discount) of the GenaRes season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("GR", iSeasonID, iRoomTypeID, iKind)
     End Function

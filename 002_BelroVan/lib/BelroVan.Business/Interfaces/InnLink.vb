@@ -215,7 +215,7 @@ Public NotInheritable Class InnLink
         Return CutoffBySeason("IL", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (IL_Discount) of the InnLink season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (IL_Discount) of the InnLink season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("IL", iSeasonID, iRoomTypeID, iKind)
     End Function

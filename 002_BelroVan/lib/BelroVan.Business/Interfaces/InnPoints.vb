@@ -192,7 +192,7 @@ Public NotInheritable Class InnPoints
         Return CutoffBySeason("IP", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (IP_Discount) of the InnPoints season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (IP_Discount) of the InnPoints season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("IP", iSeasonID, iRoomTypeID, iKind)
     End Function

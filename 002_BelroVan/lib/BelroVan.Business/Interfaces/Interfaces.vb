@@ -9,7 +9,7 @@ Partial Public NotInheritable Class Expedia
     Public Enum DiscountType
         ''' <summary>The rows of the season for the room type.</summary>
         SeasonRate = 0
-        ''' <summary>The rows of the season for every room type.</summary>
+        ''' <summary>The rows of the season for every other room type.</summary>
         SeasonRestriction = 1
     End Enum
 End Class

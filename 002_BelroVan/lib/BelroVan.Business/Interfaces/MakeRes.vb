@@ -219,7 +219,7 @@ Public NotInheritable Class MakeRes
         Return CutoffBySeason("MR", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (MR_Discount) of the MakeRes season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (MR_Discount) of the MakeRes season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("MR", iSeasonID, iRoomTypeID, iKind)
     End Function

@@ -205,7 +205,7 @@ Partial Public NotInheritable Class Pegasus
         Return CutoffBySeason("PG", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (PG_Discount) of the Pegasus season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (PG_Discount) of the Pegasus season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("PG", iSeasonID, iRoomTypeID, iKind)
     End Function

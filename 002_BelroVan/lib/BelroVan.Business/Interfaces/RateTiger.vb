@@ -208,7 +208,7 @@ Public NotInheritable Class RateTiger
         Return CutoffBySeason("VM_RT", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (VM_RT_Discount) of the RateTiger season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (VM_RT_Discount) of the RateTiger season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("VM_RT", iSeasonID, iRoomTypeID, iKind)
     End Function

@@ -206,7 +206,7 @@ Public NotInheritable Class SiteMinder
         Return CutoffBySeason("SM", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (SM_Discount) of the SiteMinder season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (SM_Discount) of the SiteMinder season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("SM", iSeasonID, iRoomTypeID, iKind)
     End Function

@@ -209,7 +209,7 @@ Public NotInheritable Class SynXis
         Return CutoffBySeason("SY", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (SY_Discount) of the SynXis season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (SY_Discount) of the SynXis season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("SY", iSeasonID, iRoomTypeID, iKind)
     End Function

@@ -215,7 +215,7 @@ Public NotInheritable Class TravelClick
         Return CutoffBySeason("TC", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (TC_Discount) of the TravelClick season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (TC_Discount) of the TravelClick season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("TC", iSeasonID, iRoomTypeID, iKind)
     End Function

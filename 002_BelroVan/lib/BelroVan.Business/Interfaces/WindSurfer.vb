@@ -180,7 +180,7 @@ Public NotInheritable Class WindSurfer
         Return CutoffBySeason("WI", iSeasonID)
     End Function
 
-    ''' <summary>The allocation rows (WI_Discount) of the WindSurfer season: those of the room type (iKind 0) or of every room type (iKind 1).</summary>
+    ''' <summary>The allocation rows (WI_Discount) of the WindSurfer season: those of the room type (iKind 0) or of every other room type (iKind 1).</summary>
     Public Shared Function GetDiscount(ByVal iSeasonID As Integer, ByVal iRoomTypeID As Integer, ByVal iKind As Integer) As DataTable
         Return SeasonDiscounts("WI", iSeasonID, iRoomTypeID, iKind)
     End Function
