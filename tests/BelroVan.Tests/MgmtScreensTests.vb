@@ -1397,31 +1397,29 @@ Public Class MgmtScreensTests
         End Using
     End Sub
     ''' <summary>
-    ''' The Pegasus set-up: a plan code unticked and ticked again on a room type of three rooms
-    ''' keeps its three rooms allocated when a room type of one room is selected next.
+    ''' The Pegasus set-up loads the season's room types with their rooms; a plan code unticked and
+    ''' ticked again on a room type of three rooms keeps its three rooms allocated when a room type
+    ''' of one room is selected next.
     ''' </summary>
     <Fact>
     Public Sub PegasusAllocationKeepsItsRoomTypesCountWhenAnotherRoomTypeIsSelected()
         SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'HIGH', 'High 2027', '2027-07-01', '2027-12-31')")
         SQLServer.ExecSQL("INSERT INTO PG_Season (PG_SeasonID, SeasonID) VALUES (1, 1)")
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description) VALUES (1, 'DBL', 'Double'), (2, 'SGL', 'Single')")
+        SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1), (3, '103', 1), (4, '201', 2)")
+        SQLServer.ExecSQL("INSERT INTO PG_RoomType (PG_RoomTypeID, PG_RoomType, VM_RoomTypeID) VALUES (1, 'DBL', 1), (2, 'SGL', 2)")
+        SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description) VALUES (1, 'AAA', 'Auto club')")
+        SQLServer.ExecSQL("INSERT INTO PG_PlanCode (PG_PlanCodeID, PlanCode, DiscountCodeID) VALUES (1, 'RACK', 1)")
+        SQLServer.ExecSQL("INSERT INTO PG_Discount (PG_DiscountID, PG_SeasonID, RoomTypeID, PlanCodeID, WD_ConfirmCodeID, WE_ConfirmCodeID, WD_CXLCodeID, WE_CXLCodeID, Allocated) VALUES (1, 1, 1, 1, 0, 0, 0, 0, 3)")
         Using frm As New frm_PG_SetIntAcc
-            Answering(Sub()
-                          frm.Show()
-                          Application.DoEvents()
-                      End Sub)
-            SQLServer.ExecSQL("INSERT INTO Room (RoomID, RoomNumber, RoomTypeID) VALUES (1, '101', 1), (2, '102', 1), (3, '103', 1), (4, '201', 2)")
-            SQLServer.ExecSQL("INSERT INTO PG_RoomType (PG_RoomTypeID, PG_RoomType, VM_RoomTypeID) VALUES (1, 'DBL', 1), (2, 'SGL', 2)")
-            SQLServer.ExecSQL("INSERT INTO DiscountCode (DiscountCodeID, DiscountCode, Description) VALUES (1, 'AAA', 'Auto club')")
-            SQLServer.ExecSQL("INSERT INTO PG_PlanCode (PG_PlanCodeID, PlanCode, DiscountCodeID) VALUES (1, 'RACK', 1)")
-            SQLServer.ExecSQL("INSERT INTO PG_Discount (PG_DiscountID, PG_SeasonID, RoomTypeID, PlanCodeID, WD_ConfirmCodeID, WE_ConfirmCodeID, WD_CXLCodeID, WE_CXLCodeID, Allocated) VALUES (1, 1, 1, 1, 0, 0, 0, 0, 3)")
-            ' The room types and their grid as PopulateRoomTypes fills them: ID, name, rooms, cutoff.
-            frm.GetType().GetField("mdtGRRT", Flags).SetValue(frm, Pegasus.GetPGRoomTypes(1))
+            Dim seen As List(Of String) = Answering(Sub()
+                                                        frm.Show()
+                                                        Application.DoEvents()
+                                                    End Sub)
+            Assert.Empty(seen)
+            ' The load lists the season's room types with their rooms.
             Dim grdRT As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGRRT")
-            grdRT.Rows.Count = 3
-            grdRT(1, 0) = 1 : grdRT(1, 1) = "DBL" : grdRT(1, 2) = 3 : grdRT(1, 3) = 0
-            grdRT(2, 0) = 2 : grdRT(2, 1) = "SGL" : grdRT(2, 2) = 1 : grdRT(2, 3) = 0
-            grdRT.Select(2, 1)
-            grdRT.Select(1, 1)
+            Assert.Equal("DBL|3;SGL|1", String.Join(";", Enumerable.Range(1, grdRT.Rows.Count - 1).Select(Function(r) grdRT(r, 1) & "|" & grdRT(r, 2))))
             Dim grdAlloc As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGRAlloc")
             For Each bTicked As Boolean In {False, True}
                 grdAlloc(1, 1) = bTicked
