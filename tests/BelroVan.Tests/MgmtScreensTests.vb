@@ -1431,6 +1431,32 @@ Public Class MgmtScreensTests
         Assert.Equal(3, CInt(Scalar("SELECT Allocated FROM PG_Discount WHERE PG_DiscountID = 1")))
     End Sub
     ''' <summary>
+    ''' The Pegasus set-up: a cutoff typed for a room type is saved for its season and queued for
+    ''' Pegasus with the season's dates and the room type when another season is selected.
+    ''' </summary>
+    <Fact>
+    Public Sub PegasusRoomTypeCutoffIsQueuedWhenAnotherSeasonIsSelected()
+        SQLServer.ExecSQL("INSERT INTO Season (SeasonID, Season, Description, StartDate, EndDate) VALUES (1, 'HIGH', 'High 2027', '2027-07-01', '2027-12-31'), (2, 'LOW', 'Low 2028', '2028-01-01', '2028-06-30')")
+        SQLServer.ExecSQL("INSERT INTO PG_Season (PG_SeasonID, SeasonID) VALUES (1, 1), (2, 2)")
+        SQLServer.ExecSQL("INSERT INTO RoomTypeConfig (RoomTypeID, RoomType, Description) VALUES (1, 'DBL', 'Double')")
+        SQLServer.ExecSQL("INSERT INTO PG_RoomType (PG_RoomTypeID, PG_RoomType, VM_RoomTypeID) VALUES (1, 'DBL', 1)")
+        Using frm As New frm_PG_SetIntAcc
+            Answering(Sub()
+                          frm.Show()
+                          Application.DoEvents()
+                      End Sub)
+            Dim aCmds As ArrayList = CType(Field(frm, "m_aCmdList"), ArrayList)
+            Dim grdRT As C1.Win.C1FlexGrid.C1FlexGrid = Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdGRRT")
+            grdRT(1, 3) = 5
+            Run(frm, "grdGRRT_AfterEdit", grdRT, New C1.Win.C1FlexGrid.RowColEventArgs(1, 3))
+            Find(Of C1.Win.C1FlexGrid.C1FlexGrid)(frm, "grdSeasons").Select(2, 1)
+            Assert.Contains("07/01/27~12/31/27~DBL~", aCmds.Cast(Of ComboArray)().Select(Function(c) c.Description))
+            aCmds.Clear()
+            Answering(Sub() frm.Close())
+        End Using
+        Assert.Equal(5, CInt(Scalar("SELECT RTCutoff FROM PG_Cutoff WHERE PG_SeasonID = 1 AND VM_RoomTypeID = 1")))
+    End Sub
+    ''' <summary>
     ''' Forecasts and management reports: the occupancy forecast of three days lists each day with
     ''' the one room a reservation holds; the statistics recap of those days lists them too.
     ''' </summary>
